@@ -1,0 +1,60 @@
+Partial Class MainMDI
+    Inherits System.Windows.Forms.Form
+
+    Friend WithEvents NewWindowToolStripMenuItem As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents CascadeToolStripMenuItem As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents TileVerticalToolStripMenuItem As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents TileHorizontalToolStripMenuItem As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents CloseAllToolStripMenuItem As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents ArrangeIconsToolStripMenuItem As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents Timer1 As System.Windows.Forms.Timer
+    Friend WithEvents Timer2 As System.Windows.Forms.Timer
+    Friend WithEvents lblLoginMessages As System.Windows.Forms.Label
+    Friend WithEvents grbMessageBox As System.Windows.Forms.GroupBox
+    Friend WithEvents ProgressBar1 As System.Windows.Forms.ProgressBar
+    Friend WithEvents Label1 As System.Windows.Forms.Label
+    Friend WithEvents LinkLabel1 As System.Windows.Forms.LinkLabel
+    Friend WithEvents OFDialog1 As System.Windows.Forms.OpenFileDialog
+    Friend WithEvents PictureBox1 As System.Windows.Forms.PictureBox
+    Friend WithEvents rtxtOrderMess As System.Windows.Forms.RichTextBox
+    Friend WithEvents PicHeader As System.Windows.Forms.PictureBox
+    Friend WithEvents ScripAdd1 As Client.ScripAdd
+    Friend WithEvents MyIndiceStrip As System.Windows.Forms.ToolStrip
+    Friend WithEvents MenuStrip As System.Windows.Forms.MenuStrip
+    Friend WithEvents mnuMarket As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents mnuMarketWatch As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents mnuMarketWatchNew As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents mnuMarketWatchOpen As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents mnuMarketWatchSave As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents mnuMFMarketWatch As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents mnuSectorwiseWatch As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents mnuMarketAnalyser As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents mnuSnapQuote As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents mnuSnapQuoteEquity As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents mnuSnapQuoteFO As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents mnuPriceAlerts As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents mnuIndices As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents ToolStripSeparator1 As System.Windows.Forms.ToolStripSeparator
+    Friend WithEvents mnuBuy As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents mnuSell As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents mnuAMO As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents mnuAMOBuy As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents mnuAMOSell As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents mnuTicker As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents mnuSecurityInformation As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents ToolStripSeparator2 As System.Windows.Forms.ToolStripSeparator
+    Friend WithEvents mnuOptionCalculator As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents ToolStripSeparator3 As System.Windows.Forms.ToolStripSeparator
+    Friend WithEvents mnuDownloadMasters As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents ToolStripSeparator4 As System.Windows.Forms.ToolStripSeparator
+    Friend WithEvents mnuNSESymbolList As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents mnuSpanMarginDetails As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents mnuCharts As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents mnuIntraday As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents mnuHistorical As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents mnuSettings As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents mnuView As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents mnuOrderBook As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents mnuTradeBook As System.Windows.Forms.ToolStripMenuItem
+
+End Class

@@ -1,0 +1,53 @@
+Partial Class MarketWatch
+    Inherits System.Windows.Forms.Form
+
+    Friend WithEvents lblLotSize As System.Windows.Forms.Label
+    Friend WithEvents lblTotalOffQty As System.Windows.Forms.Label
+    Friend WithEvents lblTotalBidQty As System.Windows.Forms.Label
+    Friend WithEvents lblValue As System.Windows.Forms.Label
+    Friend WithEvents lblTotalQty As System.Windows.Forms.Label
+    Friend WithEvents lblWavgRate As System.Windows.Forms.Label
+    Friend WithEvents lblOpen As System.Windows.Forms.Label
+    Friend WithEvents lblLastQty As System.Windows.Forms.Label
+    Friend WithEvents lblChange As System.Windows.Forms.Label
+    Friend WithEvents lblTime As System.Windows.Forms.Label
+    Friend WithEvents lblPremium As System.Windows.Forms.Label
+    Friend WithEvents lblOpenInt As System.Windows.Forms.Label
+    Friend WithEvents lblSeries As System.Windows.Forms.Label
+    Friend WithEvents lblExpiry As System.Windows.Forms.Label
+    Friend WithEvents GroupBox17 As System.Windows.Forms.GroupBox
+    Friend WithEvents Label16 As System.Windows.Forms.Label
+    Friend WithEvents GroupBox16 As System.Windows.Forms.GroupBox
+    Friend WithEvents Label15 As System.Windows.Forms.Label
+    Friend WithEvents Label14 As System.Windows.Forms.Label
+    Friend WithEvents Grid As C1.Win.C1FlexGrid.C1FlexGrid
+    Friend WithEvents CMS1 As System.Windows.Forms.ContextMenuStrip
+    Friend WithEvents mnuBuy As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents mnuSell As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents ToolStripMenuItem3 As System.Windows.Forms.ToolStripSeparator
+    Friend WithEvents mnuCorporateDetail As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents mnuIntraDayChart As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents mnuHistoricalChart As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents mnuPreviousIntraDayChart As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents mnuT1 As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents mnuT2 As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents mnuT3 As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents mnuTickList As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents mnuMarketDepth As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents ToolStripMenuItem1 As System.Windows.Forms.ToolStripSeparator
+    Friend WithEvents mnuLoadNewGroup As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents mnuAppendGroup As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents mnuSaveToGroup As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents ToolStripMenuItem5 As System.Windows.Forms.ToolStripSeparator
+    Friend WithEvents mnuExportScripList As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents mnuImportScripList As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents mnuSendTo As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents MnuSendToCsv As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents MnuSendToHtml As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents MnuSendToTabbed As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents ToolStripSeparator2 As System.Windows.Forms.ToolStripSeparator
+    Friend WithEvents mnuMarketWatchSetting As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents mnuHideUnhideCol As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents mnuGridSetting As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents mnuChangeGridFont As System.Windows.Forms.ToolStripMenuItem
+End Class

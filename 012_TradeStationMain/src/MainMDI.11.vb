@@ -1,0 +1,579 @@
+Imports CefSharp.WinForms
+Imports Functions.MyFileIO
+Imports System.Drawing.Imaging
+Imports System.Runtime.Serialization.Formatters.Binary
+Imports System.IO.Ports
+Imports System.Threading
+Imports System.Net.Http.Headers
+Imports System.Net.Http
+Partial Public Class MainMDI
+    Inherits Form
+
+#Region "Menu Item Code"
+
+
+#Region "Mutual Fund"
+    Private Sub mnuMFMarketWatch_Click(sender As Object, e As EventArgs) Handles mnuMFMarketWatch.Click, ToolStripMenuItem4.Click
+        Try
+            UserActionLog("MainMDI", "mnuMFMarketWatch_Click", g_OrderRequestCode)
+            Try
+                ' One market watch instance is reused across clicks; only the first click creates
+                ' it.
+                If MFMarketWatch Is Nothing Then
+                    MFMarketWatch = New Mutual_Fund.frmMarketWatch
+                End If
+
+                MFMarketWatch.MdiParent = Me
+                ClrElm(MFMarketWatch)
+                MFMarketWatch.StartPosition = FormStartPosition.CenterParent
+                MFMarketWatch.Show()
+                Mutual_Fund.Module1.ShowMFMarketWatch1(MFMarketWatch)
+            Catch ex As Exception
+                ErrorLog(ex.StackTrace, ex.ToString)
+            End Try
+        Catch ex As Exception
+            ErrorLog(ex.StackTrace, ex.ToString)
+        End Try
+    End Sub
+    Private Sub mnuMFReportBook_Click(sender As Object, e As EventArgs) Handles mnuMFReportBook.Click, ToolStripMenuItem8.Click
+        Try
+            UserActionLog("MainMDI", "mnuMFReportBook_Click", g_OrderRequestCode)
+            If MFReport Is Nothing Then
+                MFReport = New Mutual_Fund.frmMFReport
+            End If
+
+            MFReport.MdiParent = Me
+            MFReport.Show()
+            Mutual_Fund.Module1.ShowMFReport11(MFReport)
+        Catch ex As Exception
+            ErrorLog(ex.StackTrace, ex.ToString)
+        End Try
+    End Sub
+#End Region
+#Region "Market Watch Add Scrip"
+    Private Sub ScripAdd1_OnScripAdd(ByVal Exch As String, ByVal ExchType As String, ByVal Scripcode As String, ByVal Symbol As String, ByVal ScripFullName As String, ByVal Category As String) Handles ScripAdd1.OnScripAdd
+        Try
+            ' Both sides are upper-cased, so "m" also goes to the mutual fund watch. Every other
+            ' type goes to the equity market watch.
+            If ExchType.ToUpper = "M".ToUpper Then
+                SendScripInMutualFundMW(Scripcode, Exch, ExchType)
+            Else
+                SendScripInMW()
+            End If
+        Catch ex As Exception
+            ErrorLog(ex.StackTrace, ex.ToString)
+        End Try
+    End Sub
+#End Region
+#Region "Top Menu Code"
+    Private Sub mnuLogin_Click(ByVal sender As Object, ByVal e As System.EventArgs) Handles mnuLogin.Click
+        Try
+            UserActionLog("MainMDI", "mnuLogin_Click", g_OrderRequestCode)
+            ShowLogin()
+            g_LastKPressTime = GetDate()
+        Catch ex As Exception
+            ErrorLog("mnuLogin_Click", ex.ToString)
+        End Try
+    End Sub
+    Private Sub MnuLogout_Click(ByVal sender As Object, ByVal e As System.EventArgs) Handles MnuLogout.Click, LogoutToolStripMenuItem.Click
+        Try
+            Dim RetVal As MsgBoxResult
+            UserActionLog("MainMDI", "MnuLogOut_Click", g_OrderRequestCode)
+            RetVal = MsgBox("Do you want to logout ?", MsgBoxStyle.Question + MsgBoxStyle.YesNo, "Message")
+            If RetVal = MsgBoxResult.Yes Then
+                ' Menus and panels are disabled before the session state is cleared, so no menu
+                ' command can run against a half-cleared session.
+                MDIMenuStatus(False)
+                MenuStripMain.Enabled = False
+                btnIndicesChange.Visible = False
+                pnlMenuPanel.Enabled = False
+                frmMDI.ScripAdd1.Visible = False
+
+                stLogin.ClientCode = ""
+                ApplicationClose(True)
+                stLogin.RequestNo = 1
+                GlobalParam.iClientType = 1
+                g_ClientCode = ""
+                g_OrderRequestCode = ""
+                g_scripDetails.Clear()
+                ClosseFormsOnLogOff()
+                g_bMeger = True
+                AppLoginStatus = False
+                Timer1.Enabled = False
+                Timer2.Enabled = False
+                g_IsNONPOAClient = False
+                ShowLogin()
+                ' Lets pending window messages run so the login screen paints before the handler
+                ' returns.
+                System.Windows.Forms.Application.DoEvents()
+            End If
+        Catch ex As Exception
+            ErrorLog(ex.StackTrace, ex.ToString)
+        End Try
+    End Sub
+#Region " Connection Related "
+    Private Sub MnuReconnect_Click(ByVal sender As Object, ByVal e As System.EventArgs) Handles MnuReconnect.Click, mnuReconnectMNU.Click
+        Try
+            UserActionLog("MainMDI", "mnuReConnect_Click", g_OrderRequestCode)
+            ' Both reconnect items are disabled so a second click cannot start another
+            ' reconnection from the menu.
+            MnuReconnect.Enabled = False
+            mnuReconnectMNU.Enabled = False
+            ' VSAT connects to the interactive server address. Every other connection type uses
+            ' the broadcast server address.
+            If stLogin.ConnectionType = ClientConnectionTypes.VSAT Then
+                TCPWraper.MakeReConnection("Reconnect_VSAT", GlobalParam.InteractiveIP, GlobalParam.InteractivePort)
+            Else
+                TCPWraper.MakeReConnection("Reconnect_BroadCIP", GlobalParam.BroadCIP, GlobalParam.BroadCPort)
+            End If
+        Catch ex As Exception
+            ErrorLog(ex.StackTrace, ex.ToString)
+        End Try
+    End Sub
+    Private Sub MnuChangeBastServer_Click(ByVal sender As Object, ByVal e As System.EventArgs) Handles MnuChangeBastServer.Click, mnuChangeBroadcast.Click
+        Try
+            ChangeBroadCastServer()
+        Catch ex As Exception
+            ErrorLog(ex.StackTrace, ex.ToString)
+        End Try
+    End Sub
+#End Region
+
+#Region "Lock Or Unlock Terminals code"
+    Private Sub MnuLock_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles MnuLock.Click, mnuLockTerminal.Click
+        Try
+            UserActionLog("MainMDI", "MnuLock_Click", g_OrderRequestCode)
+            Timer1.Enabled = False
+            Timer2.Enabled = False 'Disable Timer2 to prevent After start subsequent Login
+            g_IsLock = True
+            MnuLock.Visible = False
+            MnuUnlock.Visible = True
+            frmMDI.HeaderText(g_ClientCode)
+
+            CloseOnLockTerminal()
+        Catch ex As Exception
+            ErrorLog(ex.StackTrace, ex.ToString)
+        End Try
+    End Sub
+    Private Sub MnuUnlock_Click(sender As Object, e As EventArgs) Handles MnuUnlock.Click
+        Try
+            ' Does nothing unless the terminal is locked, and then only restarts the
+            ' last-key-press time.
+            If g_IsLock = False Then Exit Sub
+            g_LastKPressTime = GetDate()
+        Catch ex As Exception
+            ErrorLog(ex.StackTrace, ex.ToString)
+        End Try
+    End Sub
+#End Region
+    Private Sub MnuChangePwd_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles MnuChangePwd.Click, mnuPasswordchangeAcc.Click
+        Try
+            UserActionLog("MainMDI", "MnuChangePassword_Click", g_OrderRequestCode)
+            If aObjChangePassword Is Nothing Then
+                aObjChangePassword = New frmChangePassword
+            End If
+            ' Owned by the main window so it stays above it. The same instance is shown again on
+            ' later clicks.
+            frmMDI.AddOwnedForm(aObjChangePassword)
+            aObjChangePassword.Show()
+        Catch ex As Exception
+            ErrorLog(ex.StackTrace, ex.ToString)
+        End Try
+    End Sub
+    Private Sub MnuExit_Click(ByVal sender As Object, ByVal e As System.EventArgs) Handles MnuExit.Click
+        Try
+            UserActionLog("MainMDI", "ExitToolsStripMenuItem_Click", g_OrderRequestCode)
+            Application.Exit()
+        Catch ex As Exception
+            ErrorLog(ex.StackTrace, ex.ToString)
+        End Try
+    End Sub
+#End Region
+
+#Region "Dow Jones NewsWire"
+
+
+    Private Sub mnuDowJonesNewsWire_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles mnuDowJonesNewsWire.Click
+        Try
+            OpenWebLinks("https://reports.example/myaccount/DJNews.aspx?", "" & mnuDowJonesNewsWire.Name & "", mnuDowJonesNewsWire.Text, False, False)
+        Catch ex As Exception
+            ErrorLog(ex.StackTrace, ex.ToString)
+        End Try
+    End Sub
+
+#End Region
+
+    Private Sub PictureBox1_MouseHover(ByVal sender As Object, ByVal e As System.EventArgs) Handles PictureBox1.MouseHover
+        Try
+            ToolTip1.ToolTipTitle = "Connection Status"
+            ' Zero delays show the tooltip at once. The text is set again on every hover from the
+            ' current connection state.
+            ToolTip1.AutomaticDelay = 0
+            ToolTip1.InitialDelay = 0
+            ToolTip1.UseFading = True
+            If TCPWraper.IsServerConnected Then
+                ToolTip1.SetToolTip(PictureBox1, "You are connected to broadcast server")
+            Else
+                ToolTip1.SetToolTip(PictureBox1, "You are not connected to broadcast server. " & vbNewLine & "Please reconnect from settings menu")
+            End If
+        Catch ex As Exception
+            ErrorLog(ex.StackTrace, ex.ToString)
+        End Try
+    End Sub
+
+#Region "Market Analyser Equity & Commodity"
+    Private Sub MnuMarketAnalEquity_Click(ByVal sender As Object, ByVal e As System.EventArgs) Handles MnuMarketAnalEquity.Click, mnuMarketAnalyzer.Click
+        Try
+            UserActionLog("MainMDI", "MnuMarketAnalEquity_Click", g_OrderRequestCode)
+            g_LastKPressTime = GetDate()
+            If objMarketAnalEqu Is Nothing Then
+                objMarketAnalEqu = New frmMarketAnalEquity
+                ' MdiParent is set only when the form is first created; later clicks reuse the
+                ' same instance.
+                objMarketAnalEqu.MdiParent = Me
+            End If
+            ' Saved geometry is applied only when its height exceeds 10. Smaller heights leave the
+            ' form's own size and position.
+            If g_MarketAnalyzerEQ.Height > 10 Then
+                objMarketAnalEqu.pLeft = g_MarketAnalyzerEQ.Left
+                objMarketAnalEqu.pTop = g_MarketAnalyzerEQ.Top
+                objMarketAnalEqu.pHeight = g_MarketAnalyzerEQ.Height
+                objMarketAnalEqu.pWidth = g_MarketAnalyzerEQ.Width
+            End If
+            objMarketAnalEqu.Show()
+            objMarketAnalEqu.Activate()
+        Catch ex As Exception
+            ErrorLog(ex.StackTrace, ex.ToString)
+        End Try
+    End Sub
+    Private Sub MnuMarketanalCommodity_Click(ByVal sender As Object, ByVal e As System.EventArgs) Handles MnuMarketanalCommodity.Click
+        Try
+            UserActionLog("MainMDI", "MnuMarketAnalCommodity_Click", g_OrderRequestCode)
+            g_LastKPressTime = GetDate()
+            If objMarketAnalComm Is Nothing Then
+                objMarketAnalComm = New FrmMarketAnalCommodity
+                objMarketAnalComm.MdiParent = Me
+            End If
+
+            If g_MarketAnalyzerComm.Height > 10 Then
+                objMarketAnalComm.pLeft = g_MarketAnalyzerComm.Left
+                objMarketAnalComm.pTop = g_MarketAnalyzerComm.Top
+                objMarketAnalComm.pHeight = g_MarketAnalyzerComm.Height
+                objMarketAnalComm.pWidth = g_MarketAnalyzerComm.Width
+            End If
+            objMarketAnalComm.Show()
+            objMarketAnalComm.Activate()
+        Catch ex As Exception
+            ErrorLog(ex.StackTrace, ex.ToString)
+        End Try
+    End Sub
+    Private Sub mnuChart_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles mnuChart.Click
+        Try
+            ' Each click opens a new chart window.
+            Dim frmwebchart As New FrmWebChart
+
+            frmwebchart.MdiParent = Me
+
+            frmwebchart.StartPosition = FormStartPosition.CenterParent
+            frmwebchart.Show()
+        Catch ex As Exception
+            ErrorLog(ex.StackTrace, ex.ToString)
+        End Try
+    End Sub
+#End Region
+#End Region
+
+
+    Public WriteOnly Property MyLeft() As Object
+        Set(value As Object)
+
+            m_Left = value
+
+        End Set
+    End Property
+
+    Public WriteOnly Property MyTop() As Object
+        Set(value As Object)
+            m_Top = value
+        End Set
+    End Property
+
+#Region "WriteSys"
+    ''' <summary>
+    ''' Can be called from any thread. BeginInvoke queues the write on the UI thread and does not
+    ''' wait for it.
+    ''' </summary>
+    Public Sub WriteSys(ByVal sData As String, ByVal bSelectTab As Boolean, ByVal bShowPopup As Boolean)
+        Try
+            Dim objWriteDelegate As New MainMDI.cbWriteSys(AddressOf WriteSys_NonInvoke)
+            BeginInvoke(objWriteDelegate, New Object() {sData, bSelectTab, bShowPopup})
+        Catch ex As Exception
+            ErrorLog(ex.StackTrace, ex.ToString)
+        End Try
+    End Sub
+    Delegate Sub cbWriteSys(ByVal sData As String, ByVal bSelectTab As Boolean, ByVal bShowPopup As Boolean)
+    Public Sub WriteSys_NonInvoke(ByVal sData As String, ByVal bSelectTab As Boolean, ByVal bShowPopup As Boolean)
+        Try
+            SyncLock _SyncObj1.SyncRoot
+                ' Once the message box is hidden, the login-message label below is not updated for
+                ' this message.
+                If bShowPopup Then
+                    frmMDI.grbMessageBox.Visible = False
+                End If
+                ' The newest line goes first. An empty sData still adds a timestamp line here but
+                ' is not written to the daily file.
+                txtSys.Text = GetTimeF() & ": " & sData & vbNewLine & txtSys.Text
+                If sData IsNot Nothing And sData <> "" Then
+                    WriteToFile(g_DailyMessage, GetTimeF() & ": " & sData & vbNewLine, False)
+                End If
+                If frmMDI.grbMessageBox.Visible = True Then
+                    frmMDI.lblLoginMessages.Text = GetTimeF() & ": " & sData & vbNewLine & frmMDI.lblLoginMessages.Text
+                End If
+                ' Yellow tab text marks unread system messages and is only set while the tab is
+                ' not selected.
+                If tbsysmessage.IsSelected = False Then
+                    tbsysmessage.TabForeColor = Color.Yellow
+                    tbsysmessage.Font = m_TabInfoFont
+                End If
+            End SyncLock
+        Catch ex As Exception
+            ErrorLog(ex.StackTrace, ex.ToString)
+        End Try
+    End Sub
+#End Region
+
+    ''' <summary>
+    ''' Returns at once. The message and popup flag travel through the thread pool as one
+    ''' "message|flag" string and are then handled on the UI thread. The message must not contain
+    ''' "|", because index 1 is read as the flag.
+    ''' </summary>
+    Public Sub ConfirmationsMess(ByVal p_sData As String, ByVal bShowPopup As Boolean)
+        Try
+            ThreadPool.QueueUserWorkItem(New WaitCallback(AddressOf ConfirmationsMess11), p_sData & "|" & bShowPopup)
+        Catch ex As Exception
+            ErrorLog(ex.StackTrace, ex.ToString)
+        End Try
+    End Sub
+    Public Sub ConfirmationsMess11(ByVal sData1 As String)
+        Try
+            Dim objWriteDelegate As New MainMDI.cbConfirmationsMess11(AddressOf ConfirmationsMess11_NonInvoke)
+            ' Invoke blocks this pool thread, not the original caller, until the UI thread has
+            ' written the line.
+            Invoke(objWriteDelegate, New Object() {sData1})
+        Catch ex As Exception
+            ErrorLog(ex.StackTrace, ex.ToString)
+        End Try
+    End Sub
+    Public Sub ConfirmationsMess11_NonInvoke(ByVal sData1 As String)
+        Try
+            Dim arr() As String
+
+            arr = sData1.Split("|")
+            ' Input with no "|" carries no flag, so the message is dropped.
+            If arr.GetUpperBound(0) < 1 Then
+                Exit Sub
+            End If
+            If CBool(arr.GetValue(1)) Then
+                frmMDI.grbMessageBox.Visible = False
+            End If
+            C1DockingTab1.SlideShowPage(TbConfirmation)
+            ' For this role, the box is trimmed before each new line is added.
+            If (GlobalParam.UserRole = Module1.UserRole.SupperUser) Then
+                RemoveMessage()
+            End If
+            FillSystemMessages(GetTimeF() & ": " & arr.GetValue(0))
+            If frmMDI.grbMessageBox.Visible Then
+
+                frmMDI.lblLoginMessages.Text = GetTimeF() & ": " & arr.GetValue(0) & vbNewLine & frmMDI.lblLoginMessages.Text
+            End If
+        Catch ex As Exception
+            ErrorLog(ex.StackTrace, ex.ToString)
+        End Try
+    End Sub
+    ''' <summary>
+    ''' Keeps the confirmation box short. It cuts the RTF from just before the sixth visible line up
+    ''' to the last 46 characters. New confirmations are inserted at the top, so what stays is the
+    ''' newest five lines plus the RTF tail.
+    ''' </summary>
+    Private Sub RemoveMessage()
+        Try
+            Dim iAnd As Integer = 0
+            Dim iStart As Integer = 0
+            If rtxtConfirmation.Lines.Length > 8 Then
+                Dim iRes As Integer
+                Dim sTmp As String = rtxtConfirmation.Rtf
+                ' Finds line index 5 by its trimmed text in the raw RTF, taking the first match.
+                iRes = sTmp.IndexOf(rtxtConfirmation.Lines(5).Trim)
+                ' Backs up 5 characters from the match so the codes written just ahead of the text
+                ' go too. Example: text found at 900 gives iAnd 895, and s1 keeps characters 0 to
+                ' 893.
+                iAnd = iRes - 5
+                ' Example: in a 2000-character RTF, characters from 1954 onward are kept as the
+                ' closing part of the document.
+                iStart = sTmp.Length - 46
+                ' Text that is not found gives iRes -1 and iAnd -6, so nothing is trimmed.
+                If iAnd < 0 Then
+                    Exit Sub
+                End If
+                Dim s1 As String = sTmp.Substring(0, iAnd - 1)
+                Dim s2 As String = sTmp.Substring(iStart)
+                rtxtConfirmation.Rtf = s1 + s2
+            End If
+        Catch ex As Exception
+            ErrorLog(ex.StackTrace, ex.ToString)
+        End Try
+    End Sub
+    Public Sub MessageFontSetting()
+        Try
+            txt5pcalls.Font = GeneralSetting.MessageWinFont
+            txtMarketNews.Font = GeneralSetting.MessageWinFont
+        Catch ex As Exception
+            ErrorLog(ex.StackTrace, ex.ToString)
+        End Try
+    End Sub
+
+    ''' <summary>
+    ''' Colours each confirmation line. The colour table comes from GetColorTextString, \cf1 and
+    ''' \cf2 are its first two entries, and \cf0 is the default colour.
+    ''' </summary>
+    Private Sub FillSystemMessages(ByVal sMessage As String)
+        Try
+            ' Static locals keep their values between calls on this form, so the colour state and
+            ' the captured font size carry over from one message to the next.
+            Static LastBuySell As Integer
+            Static sfsize As String
+            Dim istart As Integer = 0
+            Dim sRtf As String = rtxtConfirmation.Rtf
+            ' This branch runs when the box has no colour table yet. One is added, and the message
+            ' is appended rather than inserted at the top.
+            If sRtf.IndexOf("\colortbl") = -1 Then
+                Dim imid As Integer
+                Dim iBracestart As Integer
+                iBracestart = sRtf.IndexOf("\rtf")
+                ' The colour table goes right after the first "}}" following \rtf. With no "}}",
+                ' the single "}" position is shifted back one so that imid + 2 still lands just
+                ' after it.
+                imid = sRtf.IndexOf("}}", iBracestart)
+                If imid = -1 Then imid = sRtf.IndexOf("}", iBracestart) - 1
+                sRtf = sRtf.Insert(imid + 2, "{\colortbl ;" & GetColorTextString() & "}") 'Insert your colortbl where u want
+                ' Drops the trailing empty paragraph so the first message is not preceded by a
+                ' blank line.
+                sRtf = sRtf.Remove(sRtf.LastIndexOf("\par"), 4)
+                istart = sRtf.LastIndexOf("}")
+                If sfsize = "" Then
+                    ' Captures the font size control once, five characters such as "\fs17", and
+                    ' reuses it for every later line.
+                    sfsize = sRtf.Substring(sRtf.IndexOf("\fs"), 5)
+                End If
+
+                sRtf = sRtf.Insert(istart, "\cf1 " & sMessage & " \cf2 " & "\par")
+                rtxtConfirmation.Rtf = sRtf
+            Else
+                Static lfk As Integer
+                ' lfk is 1 when the previous message was neutral. That line starts with \cf0, not
+                ' \cf1, so the insert point is found by the text of the first visible line
+                ' instead.
+                If lfk = 1 Then
+                    istart = sRtf.IndexOf(rtxtConfirmation.Lines(0))
+                Else
+                    istart = sRtf.IndexOf("\cf1")
+                End If
+                Dim iBuy As Integer = sMessage.IndexOf(" BUY ")
+                Dim iSell As Integer = sMessage.IndexOf(" SELL ")
+                ' In this branch at most one of " BUY " and " SELL " is present. When both are
+                ' present, the else branch lets the earlier one decide.
+                If iSell < 0 Or iBuy < 0 Then
+                    If sMessage.IndexOf(" BUY ") >= 0 Then
+                        ' LastBuySell chooses between \cf1 and \cf2. A SELL sets it to 1, and the
+                        ' next BUY uses \cf2 and resets it to 0. The code written after the
+                        ' message sets the colour of the text that follows. After a neutral line
+                        ' that text has no colour code of its own, so \cf0 is written.
+                        If LastBuySell = 0 Then
+                            sRtf = sRtf.Insert(istart, "\cf1 " & sfsize & " " & sMessage & IIf(lfk <> 0, "\cf0", " \cf2 ") & " \par ")
+                        Else
+                            sRtf = sRtf.Insert(istart, "\cf2 " & sfsize & " " & sMessage & IIf(lfk <> 0, "\cf0", " \cf1 ") & " \par ")
+                            LastBuySell = 0
+                        End If
+                        lfk = 0
+                    ElseIf sMessage.IndexOf(" SELL ") >= 0 Then
+                        If LastBuySell = 0 Then
+                            sRtf = sRtf.Insert(istart, "\cf2 " & sfsize & " " & sMessage & IIf(lfk <> 0, "\cf0", " \cf1 ") & "\par ")
+                            LastBuySell = 1
+                        Else
+                            sRtf = sRtf.Insert(istart, "\cf1 " & sfsize & " " & sMessage & IIf(lfk <> 0, "\cf0", " \cf2 ") & "\par ")
+                        End If
+                        lfk = 0
+                    Else
+                        sRtf = sRtf.Insert(istart, "\cf0 " & sfsize & " " & sMessage & "\cf0 \par ")
+                        lfk = 1
+                    End If
+                Else
+                    If (iBuy < iSell) Then
+                        If LastBuySell = 0 Then
+                            sRtf = sRtf.Insert(istart, "\cf1 " & sfsize & " " & sMessage & IIf(lfk <> 0, "\cf0", " \cf2 ") & " \par ")
+                        Else
+                            sRtf = sRtf.Insert(istart, "\cf2 " & sfsize & " " & sMessage & IIf(lfk <> 0, "\cf0", " \cf1 ") & " \par ")
+                            LastBuySell = 0
+                        End If
+                        lfk = 0
+                    ElseIf (iBuy > iSell) Then
+                        If LastBuySell = 0 Then
+                            sRtf = sRtf.Insert(istart, "\cf2 " & sfsize & " " & sMessage & IIf(lfk <> 0, "\cf0", " \cf1 ") & "\par ")
+                            LastBuySell = 1
+                        Else
+                            sRtf = sRtf.Insert(istart, "\cf1 " & sfsize & " " & sMessage & IIf(lfk <> 0, "\cf0", " \cf2 ") & "\par ")
+                        End If
+                        lfk = 0
+                    Else
+                        sRtf = sRtf.Insert(istart, "\cf0 " & sfsize & " " & sMessage & "\cf0 \par ")
+                        lfk = 1
+                    End If
+                End If
+                rtxtConfirmation.Rtf = sRtf
+
+                C1DockingTab1.SlideShowPage(TbConfirmation)
+            End If
+        Catch ex As Exception
+            ErrorLog(ex.StackTrace, ex.ToString)
+        End Try
+    End Sub
+
+#Region "Exchange Messages"
+    Public Sub nsecashgenmsg(ByVal BroadcastMessage As String, ByVal Exch As Char, ByVal ExchType As Char)
+        Try
+            Dim objWriteDelegate As New MainMDI.cbNseCashGenMsg(AddressOf nsecashgenmsg_NonInvoke)
+            ' Invoke waits until the line has been appended on the UI thread.
+            Invoke(objWriteDelegate, New Object() {BroadcastMessage, Exch, ExchType})
+        Catch ex As Exception
+            ErrorLog(ex.StackTrace, ex.ToString)
+        End Try
+    End Sub
+    Public Sub nsecashgenmsg_NonInvoke(ByVal BroadcastMessage As String, ByVal Exch As Char, ByVal ExchType As Char)
+        Try
+            ' Only "N" is labelled NSE; any other exchange code is labelled BSE.
+            If CStr(Exch) = "N" Then
+                txtMessage.AppendText(Format(GetDate(), "hh:mm:ss tt") & " : " & "NSE " & BroadcastMessage & vbNewLine)
+            Else
+                txtMessage.AppendText(Format(GetDate(), "hh:mm:ss tt") & " : " & "BSE " & BroadcastMessage & vbNewLine)
+            End If
+            ' The tab colour marks unread exchange messages only while the tab is not selected.
+            If TbExchMessage.IsSelected = False Then
+                TbExchMessage.TabForeColor = m_TabInfoColor
+                TbExchMessage.Font = m_TabInfoFont
+            End If
+        Catch ex As Exception
+            ErrorLog(ex.StackTrace, ex.ToString)
+        End Try
+    End Sub
+    Public Sub ExchMsgCommoditymsg(ByVal BroadcastMessage As String, ByVal p_Exch As Char, ByVal p_ExchType As Char)
+        Try
+            Dim objWriteDelegate As New MainMDI.cbExchMsgComm(AddressOf ExchMsgCommoditymsg_NonInvoke)
+            Invoke(objWriteDelegate, New Object() {BroadcastMessage, p_Exch, p_ExchType})
+        Catch ex As Exception
+            ErrorLog(ex.StackTrace, ex.ToString)
+        End Try
+    End Sub
+
+#End Region
+
+End Class

@@ -1,0 +1,5 @@
+Partial Public Class MainMDI
+     Inherits System.Windows.Forms.Form
+
+
+End Class

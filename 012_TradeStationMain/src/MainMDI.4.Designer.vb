@@ -1,0 +1,50 @@
+Partial Class MainMDI
+    Inherits System.Windows.Forms.Form
+
+    Friend WithEvents mnuFundTransfer As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents mnuMyAccountSummary As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents mnuCharges As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents mnuDelayedPayin As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents mnuISB2P As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents mnuSTT As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents mnuTradeDetails As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents mnuListing As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents mnuVolume As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents mnuPortfolioTracker As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents mnuDP As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents mnuDPProfile As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents mnuDPHolding As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents mnuDPTransaction As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents mnuDPISINListing As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents mnuFormFormats As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents mnuBrkrgPlan As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents mnuLinks As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents mnuNationalStockExchangeofIndia As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents mnuStockExchangeOfMumbai As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents mnuSecuritiesandExchngeBoardofIndia As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents mnuSolroRiaWebsite As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents mnuPrivacyPolicy As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents mnuDisclaimer As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents mnuRBI As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents mnuRiskDisclosure As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents mnuRiskDisNSECash As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents mnuRiskDisNSEDerivatives As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents mnuRiskDisBSECash As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents CurrencyToolStripMenuItem As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents mnuComplaintsArbitrationForms As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents mnuInvestmentinIndianCompanies As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents mnuTools As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents mnuToolSettings As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents mnuAddNewScrip As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents mnuScripDetail As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents mnuApplicationDiagonosisTool As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents mnuSetControlKeys As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents mnuCustomizeTT As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents mnuResetPLM As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents mnuUploadOrder As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents Mnushortcuts As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents mnuMarketStatus As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents BasketOrderToolStripMenuItem As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents mnuResearch As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents mnuMarketMantra As System.Windows.Forms.ToolStripMenuItem
+End Class

@@ -1,0 +1,49 @@
+Partial Class MainMDI
+    Inherits System.Windows.Forms.Form
+
+    Friend WithEvents mnuResearchReports As ToolStripMenuItem
+    Friend WithEvents mnuWeeklyWrap As ToolStripMenuItem
+    Friend WithEvents mnuEnglishWW As ToolStripMenuItem
+    Friend WithEvents mnuHindiWW As ToolStripMenuItem
+    Friend WithEvents mnuGujaratiWW As ToolStripMenuItem
+    Friend WithEvents mnuBELDAVEXCalls As ToolStripMenuItem
+    Friend WithEvents mnuCommodityMantra As ToolStripMenuItem
+    Friend WithEvents mnuPreMarketCM As ToolStripMenuItem
+    Friend WithEvents mnuMorningsession As ToolStripMenuItem
+    Friend WithEvents mnuAfternoonsession As ToolStripMenuItem
+    Friend WithEvents mnuEveningSession As ToolStripMenuItem
+    Friend WithEvents mnuForexMantra As ToolStripMenuItem
+    Friend WithEvents mnuDowJonesNewsWire As ToolStripMenuItem
+    Friend WithEvents mnuETNowTVVideo As ToolStripMenuItem
+    Friend WithEvents TradeWizToolStripMenuItem As ToolStripMenuItem
+    Friend WithEvents FINDNewsAnalyticsToolStripMenuItem As ToolStripMenuItem
+    Friend WithEvents NewsAnalatyicsToolStripMenuItem As ToolStripMenuItem
+    Friend WithEvents FOToolStripMenuItem As ToolStripMenuItem
+    Friend WithEvents mnuManager As ToolStripMenuItem
+    Friend WithEvents mnuDeptOrders As ToolStripMenuItem
+    Friend WithEvents mnuWire As ToolStripMenuItem
+    Friend WithEvents mnuManagerMargin As ToolStripMenuItem
+    Friend WithEvents mnuCommManagerMargin As ToolStripMenuItem
+    Friend WithEvents mnuEQManagerMargin As ToolStripMenuItem
+    Friend WithEvents ToolStripSeparator7 As ToolStripSeparator
+    Friend WithEvents mnuRealTimeClientPosition As ToolStripMenuItem
+    Friend WithEvents mnuShortClient As ToolStripMenuItem
+    Friend WithEvents mnuClientActivation As ToolStripMenuItem
+    Friend WithEvents mnuCommActivation As ToolStripMenuItem
+    Friend WithEvents mnuCommWebWire As ToolStripMenuItem
+    Friend WithEvents mnuClientMapView As ToolStripMenuItem
+    Friend WithEvents ToolStripSeparator8 As ToolStripSeparator
+    Friend WithEvents mnuGurukul As ToolStripMenuItem
+    Friend WithEvents mnuBAQTTest As ToolStripMenuItem
+    Friend WithEvents mnuWindows As ToolStripMenuItem
+    Friend WithEvents mnuWinAboutUS As ToolStripMenuItem
+    Friend WithEvents ToolStripSeparator9 As ToolStripSeparator
+    Friend WithEvents mnuCascade As ToolStripMenuItem
+    Friend WithEvents mnuTileVertical As ToolStripMenuItem
+    Friend WithEvents mnuTileHorizontal As ToolStripMenuItem
+    Friend WithEvents mnuCloseAll As ToolStripMenuItem
+    Friend WithEvents mnuArrangeIcons As ToolStripMenuItem
+    Friend WithEvents ToolStripSeparator10 As ToolStripSeparator
+    Friend WithEvents mnuContactUs As ToolStripMenuItem
+    Friend WithEvents HelpToolStripMenuItem As ToolStripMenuItem
+End Class

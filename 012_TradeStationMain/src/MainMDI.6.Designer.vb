@@ -1,0 +1,57 @@
+Partial Class MainMDI
+    Inherits System.Windows.Forms.Form
+
+    Friend WithEvents mnuIndicativeMargin As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents mnuLockTerminal As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents mnuMyProfileAcc As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents mnuMydetailsAcc As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents mnuPasswordchangeAcc As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents mnuCopyofKYCAcc As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents mnuLedgerAcc As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents mnuBillsAcc As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents mnuMyAccountSummaryAcc As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents mnuChargesAcc As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents mnuDelayedPayinAcc As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents mnuTradeDetailsAcc As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents mnuListingAcc As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents mnuPortfolioAcc As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents mnuDPAcc As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents mnuProfileAcc As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents mnuISINListingAcc As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents mnuSTTCertificateAcc As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents VolumeToolStripMenuItem As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents ListingToolStripMenuItem As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents PLSummaryRealizedToolStripMenuItem1 As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents TrackerUnrealizedToolStripMenuItem1 As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents pnlHome As System.Windows.Forms.Panel
+    Friend WithEvents seperatorPayinout As System.Windows.Forms.Panel
+    Friend WithEvents Panel6 As System.Windows.Forms.Panel
+    Friend WithEvents seperatorWatchlist As System.Windows.Forms.Panel
+    Friend WithEvents Panel5 As System.Windows.Forms.Panel
+    Friend WithEvents btnWatchList As System.Windows.Forms.Button
+    Friend WithEvents seperatorBook As System.Windows.Forms.Panel
+    Friend WithEvents Panel4 As System.Windows.Forms.Panel
+    Friend WithEvents seperatorSell As System.Windows.Forms.Panel
+    Friend WithEvents Panel3 As System.Windows.Forms.Panel
+    Friend WithEvents sepratorBuy As System.Windows.Forms.Panel
+    Friend WithEvents Panel1 As System.Windows.Forms.Panel
+    Friend WithEvents btnBuy As System.Windows.Forms.Button
+    Friend WithEvents tsMarketWatch As System.Windows.Forms.ToolStrip
+    Friend WithEvents tsdMarketWatch As System.Windows.Forms.ToolStripDropDownButton
+    Friend WithEvents NewMarketWatchToolStripMenuItem As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents OpenMarketWatchToolStripMenuItem As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents btnBook As System.Windows.Forms.Button
+    Friend WithEvents btnSell As System.Windows.Forms.Button
+    Friend WithEvents btnFundTransfer As System.Windows.Forms.Button
+    Friend WithEvents btnLedger As System.Windows.Forms.Button
+    Friend WithEvents miniToolStrip As System.Windows.Forms.ToolStrip
+    Friend WithEvents Panel20 As System.Windows.Forms.Panel
+    Friend WithEvents Panel21 As System.Windows.Forms.Panel
+    Friend WithEvents Panel2 As System.Windows.Forms.Panel
+    Friend WithEvents Panel11 As System.Windows.Forms.Panel
+    Friend WithEvents Panel22 As System.Windows.Forms.Panel
+    Friend WithEvents Panel23 As System.Windows.Forms.Panel
+    Friend WithEvents btnMutualFund1 As System.Windows.Forms.Button
+    Friend WithEvents ToolStrip6 As System.Windows.Forms.ToolStrip
+    Friend WithEvents tsdMutualFund As System.Windows.Forms.ToolStripDropDownButton
+End Class

@@ -1,0 +1,51 @@
+Partial Class MarketWatch
+	Inherits System.Windows.Forms.Form
+
+	Friend WithEvents CMS1 As System.Windows.Forms.ContextMenuStrip
+	Friend WithEvents mnuBuy As System.Windows.Forms.ToolStripMenuItem
+	Friend WithEvents mnuSell As System.Windows.Forms.ToolStripMenuItem
+	Friend WithEvents ToolStripMenuItem3 As System.Windows.Forms.ToolStripSeparator
+	Friend WithEvents mnuCorporateDetail As System.Windows.Forms.ToolStripMenuItem
+	Friend WithEvents mnuIntraDayChart As System.Windows.Forms.ToolStripMenuItem
+	Friend WithEvents mnuHistoricalChart As System.Windows.Forms.ToolStripMenuItem
+	Friend WithEvents mnuPreviousIntraDayChart As System.Windows.Forms.ToolStripMenuItem
+	Friend WithEvents mnuT1 As System.Windows.Forms.ToolStripMenuItem
+	Friend WithEvents mnuT2 As System.Windows.Forms.ToolStripMenuItem
+	Friend WithEvents mnuT3 As System.Windows.Forms.ToolStripMenuItem
+	Friend WithEvents mnuTickList As System.Windows.Forms.ToolStripMenuItem
+	Friend WithEvents mnuMarketDepth As System.Windows.Forms.ToolStripMenuItem
+	Friend WithEvents ToolStripMenuItem1 As System.Windows.Forms.ToolStripSeparator
+	Friend WithEvents mnuLoadNewGroup As System.Windows.Forms.ToolStripMenuItem
+	Friend WithEvents mnuAppendGroup As System.Windows.Forms.ToolStripMenuItem
+	Friend WithEvents mnuSaveToGroup As System.Windows.Forms.ToolStripMenuItem
+	Friend WithEvents ToolStripMenuItem5 As System.Windows.Forms.ToolStripSeparator
+	Friend WithEvents mnuExportScripList As System.Windows.Forms.ToolStripMenuItem
+	Friend WithEvents mnuImportScripList As System.Windows.Forms.ToolStripMenuItem
+	Friend WithEvents mnuSendTo As System.Windows.Forms.ToolStripMenuItem
+	Friend WithEvents MnuSendToCsv As System.Windows.Forms.ToolStripMenuItem
+	Friend WithEvents MnuSendToHtml As System.Windows.Forms.ToolStripMenuItem
+	Friend WithEvents MnuSendToTabbed As System.Windows.Forms.ToolStripMenuItem
+	Friend WithEvents ToolStripSeparator2 As System.Windows.Forms.ToolStripSeparator
+	Friend WithEvents mnuMarketWatchSetting As System.Windows.Forms.ToolStripMenuItem
+	Friend WithEvents mnuHideUnhideCol As System.Windows.Forms.ToolStripMenuItem
+	Friend WithEvents mnuGridSetting As System.Windows.Forms.ToolStripMenuItem
+	Friend WithEvents mnuChangeGridFont As System.Windows.Forms.ToolStripMenuItem
+	Friend WithEvents ChangeGridColor As System.Windows.Forms.ToolStripMenuItem
+	Friend WithEvents mnuShowColumnLine As System.Windows.Forms.ToolStripMenuItem
+	Friend WithEvents mnuShowRowLine As System.Windows.Forms.ToolStripMenuItem
+	Friend WithEvents ToolStripMenuItem2 As System.Windows.Forms.ToolStripSeparator
+	Friend WithEvents mnuAddScrip As System.Windows.Forms.ToolStripMenuItem
+	Friend WithEvents mnuAddFOScrip As System.Windows.Forms.ToolStripMenuItem
+	Friend WithEvents mnuAddCommodityScrip As System.Windows.Forms.ToolStripMenuItem
+	Friend WithEvents mnuAddBankRow As System.Windows.Forms.ToolStripMenuItem
+	Friend WithEvents mnuOptionChain As System.Windows.Forms.ToolStripMenuItem
+	Friend WithEvents mnuRemoveScrip As System.Windows.Forms.ToolStripMenuItem
+	Friend WithEvents mnuRemoveAll As System.Windows.Forms.ToolStripMenuItem
+	Friend WithEvents ToolStripMenuItem7 As System.Windows.Forms.ToolStripSeparator
+	Friend WithEvents mnuOptionPricing As System.Windows.Forms.ToolStripMenuItem
+	Friend WithEvents mnuSnapQuoteEquity As System.Windows.Forms.ToolStripMenuItem
+	Friend WithEvents mnuSnapQuoteDrivative As System.Windows.Forms.ToolStripMenuItem
+	Friend WithEvents ToolStripSeparator1 As System.Windows.Forms.ToolStripSeparator
+	Friend WithEvents ODialog As System.Windows.Forms.OpenFileDialog
+	Friend WithEvents FontDialog1 As System.Windows.Forms.FontDialog
+End Class

@@ -1,0 +1,87 @@
+#Region "Imports"
+Imports C1.Win.C1FlexGrid
+Imports Common.Functions
+Imports System.Runtime.Serialization.Formatters.Binary
+Imports CefSharp
+Imports CefSharp.WinForms
+Imports System.Web.Script.Serialization
+Imports System.Web
+Imports System.Drawing.Printing
+Imports System.Data
+Imports BOExcelDownload
+Imports AppUserRights
+Imports Newtonsoft.Json
+#End Region
+
+
+Partial Public Class frmReport
+    Inherits System.Windows.Forms.Form
+
+    Private Delegate Sub cCloseWaitSign(Value As WaitSignCloseStatus)
+    Private Delegate Sub cEnableOrderTrade(status As Boolean)
+    Private Delegate Sub cbRefreshSelTab(nTab As Short)
+    Private Delegate Sub cbFillOrdReqCode()
+    Private Delegate Sub cbUpdateMarginInfo(stRes As Custom.MarginInfoResponse)
+    Private Delegate Sub cLabelPosition(MyGrid As GridType)
+    Private Delegate Sub cUpdateMarginInfoForComm(stRes As Custom.MarginInfoResponse)
+    Private Delegate Sub cUpdateMarginInfoForCommNew(p_Ds As DataSet)
+    Private Delegate Sub cUpdateTradeConfirmation(sClientCode As String, lScripCode As Long, lExchTradeID As Long, lExchOrderID As Long, lTradedQty As Long, lRemainingVol As Long, dTradedRate As Double, sOrderType As String, Exch As Char, ExchType As Char, OrderFor As Char)
+    ''' <summary>
+    ''' Takes the scrip code as UInteger, unlike the Long in cUpdateTradeConfirmation; a Long
+    ''' outside UInteger range overflows when converted.
+    ''' </summary>
+    Private Delegate Function cUpdateCurrentRate(ByVal iScripCode As UInteger,
+                                                 ByVal Exch As Char,
+                                                 ByVal ExchType As Char,
+                                                 ByVal LastRate As Double,
+                                                 ByVal PrevClose As Double) As Boolean
+
+    '--------------Close Wait sign ---
+    Public Enum WaitSignCloseStatus
+        ''' <summary>
+        ''' Values are implicit, 0 to 5 in declaration order; inserting a member renumbers every one
+        ''' after it.
+        ''' </summary>
+        Start
+        CloseForOrder
+        CloseForTrade
+        CloseForNetPosition
+        StartForHolding
+        CloseForHolding
+    End Enum
+
+    Public Enum ConversionType
+        Trades
+        Position
+    End Enum
+
+    Public Enum GridType
+        OrderGrid = 0
+        TradeGrid = 1
+        NetPositionGrid = 2
+        Exercise = 3
+        ''' <summary>
+        ''' Explicit values skip 4 and 5, so these are not dense indexes; a new kind needs an unused
+        ''' number, or two kinds would compare equal.
+        ''' </summary>
+        HoldingGrid = 6
+        HoldingGridComm = 7
+        HoldingGridCurr = 8
+        PLSummary = 9
+        HoldingsNonPOA = 10
+        OrderGridVTT = 11
+    End Enum
+
+End Class
+
+Public Class TradeBookSummary
+    Public BuySell As String
+    Public UniqueKey As String
+    Public TotQty As Long
+    Public TradedBuyQty As Long
+    Public TradedSellQty As Long
+    ''' <summary>
+    ''' Starts False on every new summary; nothing in this class sets it.
+    ''' </summary>
+    Public MergeFlag As Boolean = False
+End Class
