@@ -1,0 +1,37 @@
+Imports Xunit
+Imports Functions
+
+Public Class FunctionsTests
+
+    ' The 4-byte header that 011 and 012 put in front of every message.
+    Public Structure MSG_HEADER
+        Public MsgLen As Short
+        Public MsgCd As UShort
+    End Structure
+
+    <Fact>
+    Public Sub HeaderRoundTripsThroughBytes()
+        Dim hdr As New MSG_HEADER With {.MsgLen = 300, .MsgCd = 26}
+        Dim bytes() As Byte = MyFunc.BuildByteArr(Nothing, hdr)
+        Assert.Equal(New Byte() {44, 1, 26, 0}, bytes)
+        Dim back As MSG_HEADER = MyFunc.BuildStru(bytes, GetType(MSG_HEADER))
+        Assert.Equal(300S, back.MsgLen)
+        Assert.Equal(26US, back.MsgCd)
+    End Sub
+
+    <Fact>
+    Public Sub DateConversionsCountFromTheirBases()
+        Assert.Equal(#1/2/1980#, MyFunc.SecondsFrom1980ToDt(86400))
+        Assert.Equal(86400UI, MyFunc.SecondsFrom01011980(#1/2/1980#))
+        Assert.Equal(0UI, MyFunc.SecondsFrom01011980(#12/31/1979#))
+        Assert.Equal(#1/1/1970 1:00:00 AM#, MyFunc.SecondsFrom1970ToDt(3600))
+    End Sub
+
+    <Fact>
+    Public Sub TextToDoubleReadsNumbersAndZeroesTheRest()
+        Assert.Equal(12.5, MyFunc.TextToDouble("12.5"))
+        Assert.Equal(0.0, MyFunc.TextToDouble("abc"))
+        Assert.Equal(0.0, MyFunc.TextToDouble("  "))
+    End Sub
+
+End Class
