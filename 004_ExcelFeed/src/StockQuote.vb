@@ -82,7 +82,11 @@ Public Class StockQuote
 
     Public Sub DisconnectData(ByVal TopicID As Integer) Implements Microsoft.Office.Interop.Excel.IRtdServer.DisconnectData
         Try
-            m_RemoteClient.StopServer()
+            ' Only this topic's entry is released; the feed stops once the last topic has gone.
+            For Each objRtdData As BELDAVEXData In m_colRTDData
+                If objRtdData.TopicID = TopicID Then objRtdData.TopicID = -1
+            Next
+            If m_ConnectionCount <= 1 Then m_RemoteClient.StopServer()
 
             ' The timer stops only once no entries remain.
             If m_colRTDData.Count = 0 And m_tmrTimer.Enabled Then
@@ -120,10 +124,10 @@ Public Class StockQuote
             ' Collection items are numbered from 1.
             For jdx = 1 To m_colRTDData.Count
                 objRTDData = CType(m_colRTDData.Item(jdx), BELDAVEXData)
-                ' Unsubscribed entries leave their column empty and are not counted in TopicCount.
+                ' Subscribed entries fill the columns from the first, one per counted topic.
                 If Not (objRTDData.TopicID = -1) Then
-                    varOutput(0, jdx - 1) = objRTDData.TopicID
-                    varOutput(1, jdx - 1) = objRTDData.Value
+                    varOutput(0, intCount) = objRTDData.TopicID
+                    varOutput(1, intCount) = objRTDData.Value
                     intCount = intCount + 1
                 Else
                 End If

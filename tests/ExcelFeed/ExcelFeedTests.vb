@@ -1,0 +1,62 @@
+Imports Xunit
+Imports Microsoft.Office.Interop.Excel
+
+Public Class ExcelFeedTests
+
+    Private Class Notify
+        Implements IRTDUpdateEvent
+        Public ReadOnly Notified As New Threading.AutoResetEvent(False)
+        Public Sub UpdateNotify() Implements IRTDUpdateEvent.UpdateNotify
+            Notified.Set()
+        End Sub
+        Public Property HeartbeatInterval As Integer Implements IRTDUpdateEvent.HeartbeatInterval
+        Public Sub Disconnect() Implements IRTDUpdateEvent.Disconnect
+        End Sub
+    End Class
+
+    Private Shared Function Tick(ByVal server As RemoteServer.Class1, ByVal token As String, ByVal last As Double) As Boolean
+        server.UpdateFeed(token, last, 100, "N"c, "C"c, 10, 500, last + 1, 99, 100, 100.5, 5, last - 0.05, 7, last + 0.05, "10:15:00")
+        Return True
+    End Function
+
+    Private Shared Function Cells(ByVal rtd As IRtdServer) As Dictionary(Of Integer, Object)
+        Dim count As Integer
+        Dim values As Object(,) = rtd.RefreshData(count)
+        Dim found As New Dictionary(Of Integer, Object)
+        For j As Integer = 0 To count - 1
+            found(values(0, j)) = values(1, j)
+        Next
+        Return found
+    End Function
+
+    <Fact>
+    Public Sub TicksFromTheTerminalReachTheConnectedCellsAndADisconnectStopsOnlyItsTopic()
+        Dim server As New RemoteServer.Class1
+        server.StartServer()
+        Dim rtd As IRtdServer = New ExcelFeed.StockQuote()
+        Dim callback As New Notify
+        rtd.ServerStart(callback)
+        rtd.ConnectData(1, New Object() {"2885NCL"}, True)
+        rtd.ConnectData(2, New Object() {"2885NCH"}, True)
+        Tick(server, "2885NC", 101.25)
+        Tick(server, "11536NC", 3500)
+        Assert.True(callback.Notified.WaitOne(5000))
+        Threading.Thread.Sleep(700)
+        ' A key the feed brought before any cell asked for it.
+        rtd.ConnectData(3, New Object() {"11536NCL"}, True)
+        Dim found = Cells(rtd)
+        Assert.Equal("101.25", CStr(found(1)))
+        Assert.Equal("102.25", CStr(found(2)))
+        Assert.Equal("3500", CStr(found(3)))
+
+        rtd.DisconnectData(2)
+        Tick(server, "2885NC", 102)
+        Threading.Thread.Sleep(1200)
+        found = Cells(rtd)
+        Assert.Equal("102", CStr(found(1)))
+        Assert.False(found.ContainsKey(2))
+        Assert.True(found.ContainsKey(3))
+        rtd.ServerTerminate()
+    End Sub
+
+End Class
