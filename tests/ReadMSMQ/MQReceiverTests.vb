@@ -1,0 +1,28 @@
+Imports Xunit
+
+Public Class MQReceiverTests
+
+    <Fact>
+    Public Sub MessagesWrittenToTheQueueAreHandedOnInOrderAndRemoved()
+        Dim writer As New System.Messaging.MessageQueue With {.Path = "FormatName:DIRECT=TCP:127.0.0.1\private$\IVRTEST"}
+        Dim folder As String = IO.Path.Combine(IO.Path.GetTempPath(), "msmq", "ivrtest")
+        If IO.Directory.Exists(folder) Then IO.Directory.Delete(folder, True)
+        writer.Send("C|A123")
+        writer.Send("X|junk")
+
+        Dim got As New Concurrent.BlockingCollection(Of String)
+        Dim reader As New ReadMSMQ.MQReceiver
+        AddHandler reader.ReceiveMessage, Sub(s As String) got.Add(s)
+        Assert.True(reader.Connect("127.0.0.1", "\private$\IVRTEST"))
+        writer.Send("C|B456")
+
+        Dim first As String = Nothing, second As String = Nothing, third As String = Nothing
+        Assert.True(got.TryTake(first, 5000))
+        Assert.True(got.TryTake(second, 5000))
+        Assert.True(got.TryTake(third, 5000))
+        reader.StopReceiving1 = True
+        Assert.Equal({"C|A123", "X|junk", "C|B456"}, {first, second, third})
+        Assert.Empty(IO.Directory.GetFiles(folder))
+    End Sub
+
+End Class
