@@ -10,7 +10,7 @@ Public Module Module1
     Public g_StopWatch As New Stopwatch
     Public g_DailyAtivityLog As String = "\ActivityLog.txt"
     Public WithEvents g_frmDashBoard As New frmDashBoard
-    Public g_OrderWindowPos As OtherWindowPosition = New OtherWindowPosition
+    Public g_OrderWindowPos As Object
     Public g_OrderRequestCode As String
     Public g_ClientCode As String
 

@@ -439,9 +439,9 @@ Public Class frmDashBoard
             Dim strXML As String
             Dim DS As New DataSet
 
-            Dim WebServ As RealReports.Equity
-            Dim header As New RealReports.SecuredHeader()
-            WebServ = New RealReports.Equity()
+            Dim WebServ As Object
+            Dim header As Object = WebSerMethod.NewSecuredHeader()
+            WebServ = WebSerMethod.NewEquity()
             header.UserName = "svc-user"
             header.Password = Encryption("<service-password>")
             WebServ.SecuredHeaderValue = header
@@ -624,9 +624,9 @@ Public Class frmDashBoard
         Try
             Dim DS As New DataSet
 
-            Dim WebServ As RealReports.Equity
-            Dim header As New RealReports.SecuredHeader()
-            WebServ = New RealReports.Equity()
+            Dim WebServ As Object
+            Dim header As Object = WebSerMethod.NewSecuredHeader()
+            WebServ = WebSerMethod.NewEquity()
             header.UserName = "svc-user"
             header.Password = Encryption("<service-password>")
             WebServ.SecuredHeaderValue = header
@@ -705,9 +705,9 @@ Public Class frmDashBoard
         Try
             Dim DS As New DataSet
 
-            Dim WebServ As RealReports.Equity
-            Dim header As New RealReports.SecuredHeader()
-            WebServ = New RealReports.Equity()
+            Dim WebServ As Object
+            Dim header As Object = WebSerMethod.NewSecuredHeader()
+            WebServ = WebSerMethod.NewEquity()
             header.UserName = "svc-user"
             header.Password = Encryption("<service-password>")
             WebServ.SecuredHeaderValue = header

@@ -55,7 +55,6 @@ Partial Public Class frmChart
         Dim X2Price As Long
     End Structure
 
-    Private Delegate Sub uUpdateBest5Offer(ByVal offer1Qty As Single, ByVal offer1Price As Single, ByVal offer2Qty As Single, ByVal offer2Price As Single, ByVal offer3Qty As Single, ByVal offer3Price As Single, ByVal offer4Qty As Single, ByVal offer4Price As Single, ByVal offer5Qty As Single, ByVal offer5Price As Single)
 
     Private Sub picVolume_MouseMove(ByVal sender As Object, ByVal e As System.Windows.Forms.MouseEventArgs) Handles picVolume.MouseMove
 

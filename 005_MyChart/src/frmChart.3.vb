@@ -293,9 +293,9 @@ Partial Public Class frmChart
 
             For I = Low To High Step StepVal
                 objGraphics.DrawString(I, chartFont, cTextColor, picChart.Width - 50, OriginY - ((I - Low) * 10 * DrawYWidth))
-                objGraphics.DrawLine(cLines, picChart.Width - 60, OriginY - ((I - Low) * 10 * DrawYWidth), picChart.Width - 55, OriginY - ((I - Low) * 10 * DrawYWidth))
+                objGraphics.DrawLine(cLines, picChart.Width - 60, CSng(OriginY - ((I - Low) * 10 * DrawYWidth)), picChart.Width - 55, CSng(OriginY - ((I - Low) * 10 * DrawYWidth)))
                 If ShowHGrid = True Then
-                    objGraphics.DrawLine(cGrid, 0, OriginY - ((I - Low) * 10 * DrawYWidth), picChart.Width - 70, OriginY - ((I - Low) * 10 * DrawYWidth))
+                    objGraphics.DrawLine(cGrid, 0, CSng(OriginY - ((I - Low) * 10 * DrawYWidth)), picChart.Width - 70, CSng(OriginY - ((I - Low) * 10 * DrawYWidth)))
                 End If
             Next
 

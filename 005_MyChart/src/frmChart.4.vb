@@ -123,6 +123,8 @@ Partial Public Class frmChart
                 LowVol = dLowVol
 
                 IntradayList = IntraDayTick
+                ' The hosts send the ticks alone; the list keeps its empty last slot (see UpdateTickA).
+                ReDim Preserve IntradayList(IntraDayTick.Length)
 
                 frmTick = objfrmTick
                 frmTick.ChartType = 1
@@ -170,6 +172,7 @@ Partial Public Class frmChart
                     If IntraDayTick(i).LTV < LowVol Or LowVol = 0 Then LowVol = IntraDayTick(i).LTV
 
                 Next
+                ReDim Preserve IntradayList(IntraDayTick.Length)
 
                 ApplyGlobalChartSetting()
                 ProcessIntradayData(Interval)

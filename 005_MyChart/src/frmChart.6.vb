@@ -200,7 +200,7 @@ Partial Public Class frmChart
             ' so a 110-pixel panel gives 0.5 pixel per unit.
             iRange = (picStudy.Height / m_BottumStCount) / (2 * MaxVal)
             'Draw X Line On Center 
-            GRStudy.DrawLine(cGrid, 0, (picStudy.Height / m_BottumStCount / 2) + lHeightStart, picStudy.Width - 60, (picStudy.Height / m_BottumStCount / 2) + lHeightStart)
+            GRStudy.DrawLine(cGrid, 0, CSng((picStudy.Height / m_BottumStCount / 2) + lHeightStart), picStudy.Width - 60, CSng((picStudy.Height / m_BottumStCount / 2) + lHeightStart))
 
             'Draw Y Line On End.
             GRStudy.DrawLine(cLines, picStudy.Width - 60, 0, picStudy.Width - 60, picStudy.Height)
@@ -474,7 +474,7 @@ Partial Public Class frmChart
 
             iRange = (picStudy.Height / m_BottumStCount) / (MaxVal * 2)
             'Draw X Line On Center 
-            GRStudy.DrawLine(cGrid, 0, (picStudy.Height / m_BottumStCount / 2) + lHeightStart, picStudy.Width - 60, (picStudy.Height / m_BottumStCount / 2) + lHeightStart)
+            GRStudy.DrawLine(cGrid, 0, CSng((picStudy.Height / m_BottumStCount / 2) + lHeightStart), picStudy.Width - 60, CSng((picStudy.Height / m_BottumStCount / 2) + lHeightStart))
 
             'Draw Y Line On End.
             GRStudy.DrawLine(cLines, picStudy.Width - 60, 0, picStudy.Width - 60, picStudy.Height)

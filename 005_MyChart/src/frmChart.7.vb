@@ -390,7 +390,7 @@ Partial Public Class frmChart
             GRStudy.DrawLine(cLines, picStudy.Width - 60, 0, picStudy.Width - 60, picStudy.Height)
 
             ' The zero line of the MACD band, at half the band height below lHeightStart.
-            GRStudy.DrawLine(cGrid, 0, ((picStudy.Height / m_BottumStCount) / 2) + lHeightStart, picStudy.Width - 60, CInt(((picStudy.Height / m_BottumStCount) / 2) + lHeightStart))
+            GRStudy.DrawLine(cGrid, 0, CSng(((picStudy.Height / m_BottumStCount) / 2) + lHeightStart), picStudy.Width - 60, CInt(((picStudy.Height / m_BottumStCount) / 2) + lHeightStart))
 
             Try
                 ' After this the symbol's data file holds MACD values in place of prices, and any
@@ -453,9 +453,9 @@ Partial Public Class frmChart
                 ' and only that branch advances yPrev.
                 If MyStudy.StudyValue4 = 1 Then
                     If MyData2.getValue("A", i) >= 0 Then
-                        GRStudy.DrawLine(cUpColor, xVal, (picStudy.Height / m_BottumStCount / 2) + lHeightStart, xVal, yCur)
+                        GRStudy.DrawLine(cUpColor, xVal, CSng((picStudy.Height / m_BottumStCount / 2) + lHeightStart), xVal, yCur)
                     Else
-                        GRStudy.DrawLine(cDownColor, xVal, yCur, xVal, (picStudy.Height / m_BottumStCount / 2) + lHeightStart)
+                        GRStudy.DrawLine(cDownColor, xVal, yCur, xVal, CSng((picStudy.Height / m_BottumStCount / 2) + lHeightStart))
                     End If
                 Else
                     GRStudy.DrawLine(cStudies1, xVal1, yPrev, xVal, yCur)

@@ -99,6 +99,7 @@ Public Class SecurityQuestions
             rdbopt2.Text = row("Option1")
             rdbopt3.Text = row("Option2")
             rdbopt4.Text = row("Option3")
+            ShuffleOptions()
             lblQnumber.Text = row("ID")
             Radiostate(False)
             If m_TotalNumberOfQuestion - 1 <= m_CurrentQuestion Then
@@ -201,6 +202,7 @@ Public Class SecurityQuestions
                     rdbopt2.Text = m_ds.Tables(0).Rows(0)("Option1")
                     rdbopt3.Text = m_ds.Tables(0).Rows(0)("Option2")
                     rdbopt4.Text = m_ds.Tables(0).Rows(0)("Option3")
+                    ShuffleOptions()
                     gbSecurityQ.Visible = True
                     Radiostate(False)
                     txtClientCode.Visible = False
@@ -227,6 +229,19 @@ Public Class SecurityQuestions
         End Try
     End Sub
 
+
+    ' The answer is always set on the first option; the four texts are then dealt out in a random
+    ' order, so the place of the right answer tells nothing.
+    Private Sub ShuffleOptions()
+        Dim opts() As RadioButton = {rdbopt1, rdbopt2, rdbopt3, rdbopt4}
+        Dim rnd As New Random
+        For i As Integer = 3 To 1 Step -1
+            Dim j As Integer = rnd.Next(i + 1)
+            Dim sText As String = opts(i).Text
+            opts(i).Text = opts(j).Text
+            opts(j).Text = sText
+        Next
+    End Sub
 
     Public Sub Radiostate(ByVal sState As Boolean)
         Try

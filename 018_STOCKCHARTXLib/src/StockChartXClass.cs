@@ -611,5 +611,199 @@ namespace STOCKCHARTXLib {
         [DispId(177)]
         [MethodImpl(MethodImplOptions.PreserveSig | MethodImplOptions.InternalCall)]
         public virtual extern void Freeze(bool Freeze);
+
+        // The members added to _DStockChartX for the AxStockChartX wrapper (020).
+
+        [DispId(1)]
+        public virtual extern bool RealTimeXLabels { get; set; }
+
+        [DispId(2)]
+        public virtual extern int ScalePrecision { get; set; }
+
+        [DispId(3)]
+        public virtual extern bool UseLineSeriesUpDownColors { get; set; }
+
+        [DispId(4)]
+        public virtual extern string ID { get; set; }
+
+        [DispId(33)]
+        public virtual extern uint ValuePanelColor { get; set; }
+
+        [DispId(34)]
+        public virtual extern uint ChartBackColor { get; set; }
+
+        [DispId(35)]
+        public virtual extern uint ChartForeColor { get; set; }
+
+        [DispId(36)]
+        public virtual extern uint Gridcolor { get; set; }
+
+        [DispId(37)]
+        public virtual extern ScaleType ScaleType { get; set; }
+
+        [DispId(38)]
+        public virtual extern string Symbol { get; set; }
+
+        [DispId(39)]
+        public virtual extern uint UpColor { get; set; }
+
+        [DispId(40)]
+        public virtual extern uint DownColor { get; set; }
+
+        [DispId(41)]
+        public virtual extern int ScaleAlignment { get; set; }
+
+        [DispId(42)]
+        public virtual extern int WorkspaceRight { get; set; }
+
+        [DispId(43)]
+        public virtual extern int WorkspaceLeft { get; set; }
+
+        [DispId(44)]
+        public virtual extern bool Changed { get; set; }
+
+        [DispId(45)]
+        public virtual extern int VisibleRecordCount { get; set; }
+
+        [DispId(46)]
+        public virtual extern int RecordCount { get; set; }
+
+        [DispId(47)]
+        public virtual extern int FirstVisibleRecord { get; set; }
+
+        [DispId(48)]
+        public virtual extern int LastVisibleRecord { get; set; }
+
+        [DispId(49)]
+        public virtual extern int SeriesCount { get; set; }
+
+        [DispId(50)]
+        public virtual extern uint LineColor { get; set; }
+
+        [DispId(51)]
+        public virtual extern int hWnd { get; set; }
+
+        [DispId(52)]
+        public virtual extern int RightDrawingSpacePixels { get; set; }
+
+        [DispId(53)]
+        public virtual extern bool DarvasBoxes { get; set; }
+
+        [DispId(54)]
+        public virtual extern double DarvasStopPercent { get; set; }
+
+        [DispId(5)]
+        public virtual extern bool HorizontalSeparators { get; set; }
+
+        [DispId(6)]
+        public virtual extern uint HorizontalSeparatorColor { get; set; }
+
+        [DispId(7)]
+        public virtual extern bool ShowRecordsForXLabels { get; set; }
+
+        [DispId(8)]
+        public virtual extern bool DisplayTitles { get; set; }
+
+        [DispId(9)]
+        public virtual extern bool DisplayTitleBorder { get; set; }
+
+        [DispId(55)]
+        public virtual extern int BarWidth { get; set; }
+
+        [DispId(10)]
+        public virtual extern string Version { get; set; }
+
+        [DispId(11)]
+        public virtual extern bool ThreeDStyle { get; set; }
+
+        [DispId(12)]
+        public virtual extern bool YGrid { get; set; }
+
+        [DispId(13)]
+        public virtual extern PriceStyle PriceStyle { get; set; }
+
+        [DispId(14)]
+        public virtual extern bool XGrid { get; set; }
+
+        [DispId(56)]
+        public virtual extern int PanelCount { get; set; }
+
+        [DispId(57)]
+        public virtual extern int Alignment { get; set; }
+
+        [DispId(58)]
+        public virtual extern int BarInterval { get; set; }
+
+        [DispId(15)]
+        public virtual extern bool DisplayInfoText { get; set; }
+
+        [DispId(16)]
+        public virtual extern int MaxDisplayRecords { get; set; }
+
+        [DispId(17)]
+        public virtual extern bool IgnoreSeriesLengthErrors { get; set; }
+
+        [DispId(18)]
+        public virtual extern uint ValueViewGradientTop { get; set; }
+
+        [DispId(19)]
+        public virtual extern uint ValueViewGradientBottom { get; set; }
+
+        [DispId(20)]
+        public virtual extern bool CrossHairs { get; set; }
+
+        [DispId(21)]
+        public virtual extern uint BackGradientTop { get; set; }
+
+        [DispId(22)]
+        public virtual extern uint BackGradientBottom { get; set; }
+
+        [DispId(23)]
+        public virtual extern MousePointer MousePointer { get; set; }
+
+        [DispId(24)]
+        public virtual extern uint CandleDownOutlineColor { get; set; }
+
+        [DispId(25)]
+        public virtual extern uint CandleUpOutlineColor { get; set; }
+
+        [DispId(59)]
+        public virtual extern bool UserEditing { get; set; }
+
+        [DispId(26)]
+        public virtual extern bool UseVolumeUpDownColors { get; set; }
+
+        [DispId(27)]
+        public virtual extern double BarStartTime { get; set; }
+
+        [DispId(28)]
+        public virtual extern double YScaleMinTick { get; set; }
+
+        [DispId(60)]
+        public virtual extern string SelectedKey { get; set; }
+
+        [DispId(61)]
+        public virtual extern ObjectType SelectedType { get; set; }
+
+        [DispId(29)]
+        public virtual extern int TextAreaFontSize { get; set; }
+
+        [DispId(30)]
+        public virtual extern string TextAreaFontName { get; set; }
+
+        [DispId(62)]
+        public virtual extern short CurrentPanel { get; set; }
+
+        [DispId(31)]
+        public virtual extern string VolumePostfixLetter { get; set; }
+
+        [DispId(32)]
+        public virtual extern bool ExtraTimePrecision { get; set; }
+
+        [MethodImpl(MethodImplOptions.PreserveSig | MethodImplOptions.InternalCall)]
+        public virtual extern int get_SeriesWeight([MarshalAs(UnmanagedType.BStr)] string Name);
+
+        [MethodImpl(MethodImplOptions.PreserveSig | MethodImplOptions.InternalCall)]
+        public virtual extern void set_SeriesWeight([MarshalAs(UnmanagedType.BStr)] string Name, int p1);
     }
 }

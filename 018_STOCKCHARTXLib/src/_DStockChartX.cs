@@ -424,5 +424,197 @@ namespace STOCKCHARTXLib
         
         [DispId(177)]
         void Freeze(bool Freeze);
+
+        // The properties and SeriesWeight that the AxStockChartX wrapper (020) reads and writes.
+
+        [DispId(1)]
+        bool RealTimeXLabels { get; set; }
+
+        [DispId(2)]
+        int ScalePrecision { get; set; }
+
+        [DispId(3)]
+        bool UseLineSeriesUpDownColors { get; set; }
+
+        [DispId(4)]
+        string ID { get; set; }
+
+        [DispId(33)]
+        uint ValuePanelColor { get; set; }
+
+        [DispId(34)]
+        uint ChartBackColor { get; set; }
+
+        [DispId(35)]
+        uint ChartForeColor { get; set; }
+
+        [DispId(36)]
+        uint Gridcolor { get; set; }
+
+        [DispId(37)]
+        ScaleType ScaleType { get; set; }
+
+        [DispId(38)]
+        string Symbol { get; set; }
+
+        [DispId(39)]
+        uint UpColor { get; set; }
+
+        [DispId(40)]
+        uint DownColor { get; set; }
+
+        [DispId(41)]
+        int ScaleAlignment { get; set; }
+
+        [DispId(42)]
+        int WorkspaceRight { get; set; }
+
+        [DispId(43)]
+        int WorkspaceLeft { get; set; }
+
+        [DispId(44)]
+        bool Changed { get; set; }
+
+        [DispId(45)]
+        int VisibleRecordCount { get; set; }
+
+        [DispId(46)]
+        int RecordCount { get; set; }
+
+        [DispId(47)]
+        int FirstVisibleRecord { get; set; }
+
+        [DispId(48)]
+        int LastVisibleRecord { get; set; }
+
+        [DispId(49)]
+        int SeriesCount { get; set; }
+
+        [DispId(50)]
+        uint LineColor { get; set; }
+
+        [DispId(51)]
+        int hWnd { get; set; }
+
+        [DispId(52)]
+        int RightDrawingSpacePixels { get; set; }
+
+        [DispId(53)]
+        bool DarvasBoxes { get; set; }
+
+        [DispId(54)]
+        double DarvasStopPercent { get; set; }
+
+        [DispId(5)]
+        bool HorizontalSeparators { get; set; }
+
+        [DispId(6)]
+        uint HorizontalSeparatorColor { get; set; }
+
+        [DispId(7)]
+        bool ShowRecordsForXLabels { get; set; }
+
+        [DispId(8)]
+        bool DisplayTitles { get; set; }
+
+        [DispId(9)]
+        bool DisplayTitleBorder { get; set; }
+
+        [DispId(55)]
+        int BarWidth { get; set; }
+
+        [DispId(10)]
+        string Version { get; set; }
+
+        [DispId(11)]
+        bool ThreeDStyle { get; set; }
+
+        [DispId(12)]
+        bool YGrid { get; set; }
+
+        [DispId(13)]
+        PriceStyle PriceStyle { get; set; }
+
+        [DispId(14)]
+        bool XGrid { get; set; }
+
+        [DispId(56)]
+        int PanelCount { get; set; }
+
+        [DispId(57)]
+        int Alignment { get; set; }
+
+        [DispId(58)]
+        int BarInterval { get; set; }
+
+        [DispId(15)]
+        bool DisplayInfoText { get; set; }
+
+        [DispId(16)]
+        int MaxDisplayRecords { get; set; }
+
+        [DispId(17)]
+        bool IgnoreSeriesLengthErrors { get; set; }
+
+        [DispId(18)]
+        uint ValueViewGradientTop { get; set; }
+
+        [DispId(19)]
+        uint ValueViewGradientBottom { get; set; }
+
+        [DispId(20)]
+        bool CrossHairs { get; set; }
+
+        [DispId(21)]
+        uint BackGradientTop { get; set; }
+
+        [DispId(22)]
+        uint BackGradientBottom { get; set; }
+
+        [DispId(23)]
+        MousePointer MousePointer { get; set; }
+
+        [DispId(24)]
+        uint CandleDownOutlineColor { get; set; }
+
+        [DispId(25)]
+        uint CandleUpOutlineColor { get; set; }
+
+        [DispId(59)]
+        bool UserEditing { get; set; }
+
+        [DispId(26)]
+        bool UseVolumeUpDownColors { get; set; }
+
+        [DispId(27)]
+        double BarStartTime { get; set; }
+
+        [DispId(28)]
+        double YScaleMinTick { get; set; }
+
+        [DispId(60)]
+        string SelectedKey { get; set; }
+
+        [DispId(61)]
+        ObjectType SelectedType { get; set; }
+
+        [DispId(29)]
+        int TextAreaFontSize { get; set; }
+
+        [DispId(30)]
+        string TextAreaFontName { get; set; }
+
+        [DispId(62)]
+        short CurrentPanel { get; set; }
+
+        [DispId(31)]
+        string VolumePostfixLetter { get; set; }
+
+        [DispId(32)]
+        bool ExtraTimePrecision { get; set; }
+
+        int get_SeriesWeight([MarshalAs(UnmanagedType.BStr)] string Name);
+
+        void set_SeriesWeight([MarshalAs(UnmanagedType.BStr)] string Name, int p1);
     }
 }

@@ -1,0 +1,96 @@
+' Stands in for the broker's web servers on 127.0.0.1: one HttpListener answers the SOAP
+' services (*.asmx), the REST services (*.svc/<method>) and the download site (GET of files under
+' DATA/www). Start: mono BrokerServer.exe --port 8090 --data DIR  (DIR is filled from the shipped
+' data folder when empty; the one-time codes that a real server would send by SMS go to
+' DIR/BrokerServer.log and the console).
+Public Class Program
+    Public Shared Data As Store
+    Private Shared m_LogFile As String
+    Private Shared ReadOnly m_LogLock As New Object
+
+    Public Shared Sub Main(ByVal args() As String)
+        Dim port As Integer = 8090
+        Dim dir As String = Path.Combine(Path.GetTempPath, "BrokerServerData")
+        For i As Integer = 0 To args.Length - 2
+            If args(i) = "--port" Then port = CInt(args(i + 1))
+            If args(i) = "--data" Then dir = args(i + 1)
+        Next
+        Dim l As HttpListener = Start(port, dir)
+        Log("listening on http://127.0.0.1:" & port & "/ with data " & Path.GetFullPath(dir))
+        Threading.Thread.Sleep(Threading.Timeout.Infinite)
+    End Sub
+
+    ''' <summary>Loads the data folder and serves it until the process ends.</summary>
+    Public Shared Function Start(ByVal port As Integer, ByVal dir As String) As HttpListener
+        m_LogFile = Path.Combine(dir, "BrokerServer.log")
+        Data = New Store(dir)
+        MfApi.Load()
+        Dim l As New HttpListener
+        l.Prefixes.Add("http://127.0.0.1:" & port & "/")
+        l.Start()
+        Dim t As New Threading.Thread(Sub()
+                                          While l.IsListening
+                                              Try
+                                                  Dim c As HttpListenerContext = l.GetContext
+                                                  Threading.ThreadPool.QueueUserWorkItem(Sub() Serve(c))
+                                              Catch ex As Exception
+                                              End Try
+                                          End While
+                                      End Sub)
+        t.IsBackground = True
+        t.Start()
+        Return l
+    End Function
+
+    Public Shared Sub Log(ByVal text As String)
+        Dim line As String = Now.ToString("HH:mm:ss") & " " & text
+        SyncLock m_LogLock
+            Console.WriteLine(line)
+            If m_LogFile IsNot Nothing Then IO.File.AppendAllText(m_LogFile, line & Environment.NewLine)
+        End SyncLock
+    End Sub
+
+    Private Shared Sub Serve(ByVal c As HttpListenerContext)
+        Dim status As Integer = 200, type As String = "text/plain", body() As Byte = {}
+        Try
+            Dim pathText As String = c.Request.Url.AbsolutePath
+            Dim text As String = ""
+            If c.Request.HasEntityBody Then
+                Using r As New StreamReader(c.Request.InputStream, Encoding.UTF8)
+                    text = r.ReadToEnd
+                End Using
+            End If
+            Dim svc As Integer = pathText.IndexOf(".svc", StringComparison.OrdinalIgnoreCase)
+            If pathText.EndsWith(".asmx", StringComparison.OrdinalIgnoreCase) AndAlso c.Request.HttpMethod = "POST" Then
+                type = "text/xml; charset=utf-8"
+                Dim reply As String = SoapApi.Handle(pathText, text, status)
+                body = Encoding.UTF8.GetBytes(reply)
+            ElseIf svc >= 0 Then
+                type = "application/json; charset=utf-8"
+                Dim cookies As New List(Of String)
+                Dim reply As String = RestApi.Handle(pathText.Substring(svc + 4), text, c.Request.Headers, cookies, status)
+                If cookies.Count > 0 Then c.Response.AddHeader("Set-Cookie", String.Join(",", cookies))
+                body = Encoding.UTF8.GetBytes(reply)
+            Else
+                Dim f As String = Path.Combine(Data.DataDir, "www", Uri.UnescapeDataString(pathText.TrimStart("/"c)).Replace("/"c, Path.DirectorySeparatorChar))
+                If Not Path.GetFullPath(f).StartsWith(Path.GetFullPath(Path.Combine(Data.DataDir, "www"))) OrElse Not IO.File.Exists(f) Then
+                    status = 404 : body = Encoding.UTF8.GetBytes("Not found")
+                Else
+                    type = "application/octet-stream" : body = IO.File.ReadAllBytes(f)
+                End If
+            End If
+            Log(c.Request.HttpMethod & " " & pathText & " -> " & status & " (" & body.Length & " bytes)")
+        Catch ex As Exception
+            status = 500 : body = Encoding.UTF8.GetBytes(ex.Message)
+            Log("error " & ex.ToString)
+        End Try
+        Try
+            c.Response.StatusCode = status
+            c.Response.ContentType = type
+            c.Response.ContentLength64 = body.Length
+            c.Response.OutputStream.Write(body, 0, body.Length)
+            c.Response.OutputStream.Close()
+        Catch ex As Exception
+        End Try
+    End Sub
+End Class

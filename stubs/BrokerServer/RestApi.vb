@@ -1,0 +1,284 @@
+' Stands in for the broker's REST services (MServiceURL .../Mob/Service1.svc, MServiceURLAuth
+' .../AuthenticateService/Service1.svc, MServiceURLJWT .../PreOrderMargin/Service1.svc): the
+' JSON {head, body} requests the terminal posts and the replies its Custom classes read.
+Imports System.Security.Cryptography
+Imports Newtonsoft.Json
+
+Public Class RestApi
+    Private Shared ReadOnly Property D As Store
+        Get
+            Return Program.Data
+        End Get
+    End Property
+
+    Public Shared Function Handle(ByVal method As String, ByVal text As String, ByVal headers As Specialized.NameValueCollection, ByVal cookies As List(Of String), ByRef status As Integer) As String
+        Dim tok As JToken = If(text.Trim = "", New JObject, JToken.Parse(text))
+        Dim req As JObject = If(TryCast(tok, JObject), New JObject)
+        Dim b As JObject = If(TryCast(req("body"), JObject), req)
+        Select Case method.ToLower
+            Case "/v2/getdevicebindingstatus", "/getdevicebindingstatus" : Return DeviceBinding(b)
+            Case "/v2/getotpforlogin", "/v1/getotpforlogin" : Return GetOtp(b)
+            Case "/v2/loginviaotp", "/v1/loginviaotp" : Return LoginViaOtp(b, True, cookies)
+            Case "/v1/loginviaotpwithoutcookie" : Return LoginViaOtp(b, False, cookies)
+            Case "/validateqrcodeforlogin" : Return ValidateTotp(b)
+            Case "/ttexelogin" : Return TTExeLogin(b)
+            Case "/v4/setuserpin", "/v3/setuserpin" : Return SetPin(b)
+            Case "/v1/userpinverificationwithclientcodegettoken", "/v2/userpinverificationwithclientc" : Return VerifyPin(b, cookies)
+            Case "/v4/orderrequest" : Return OrderRequest(b)
+            Case "/v2/preordmargincalculation", "/v1/preordmargincalculation" : Return PreOrderMargin(b)
+            Case "/marketstatus" : Return MarketStatus()
+            Case "/getclienttoken" : Return ClientToken(b)
+            Case "/downloadurl" : Return Reply(0, New JObject From {{"Status", 0}, {"Message", "Success"}, {"URL", "http://127.0.0.1:" & HostPort(headers) & "/TTAvatar/Download/ExeVersion4/TradeStationMain.exe"}})
+            Case "/v7/holding" : Return Holding(b)
+            Case "/getdpholding" : Return DPHolding(b)
+            Case "/v1/checkissliceenable"
+                ' slicing is offered for F&O contracts, above the exchange's freeze of 20 lots
+                Dim sc As DataRow = D.FindScrip(S(b, "Exch"), S(b, "ExchType"), CLng(Val(S(b, "ScripCode"))))
+                Dim fo As Boolean = sc IsNot Nothing AndAlso CStr(sc("ExchType")) <> "C"
+                Return Reply(0, New JObject From {{"status", 0}, {"Message", "Success"}, {"SliceEnable", If(fo, "Y", "N")}, {"Qtylimit", If(fo, 20 * CInt(sc("MktLot")), 0)}, {"Slot", ""}})
+            Case "/v1/clientloginrequest" : Return ClientLogin(If(tok.Type = JTokenType.String, CStr(tok), S(b, "ClientCode")), cookies)
+            Case "/getclientsite" : Return ClientSite(If(tok.Type = JTokenType.String, New JObject From {{"ClientCode", CStr(tok)}}, b))
+        End Select
+        status = 404
+        Return Reply(1, New JObject From {{"Status", 1}, {"Message", "No such method " & method}})
+    End Function
+
+    Private Shared Function HostPort(ByVal headers As Specialized.NameValueCollection) As String
+        Dim h As String = headers("Host")
+        Return If(h IsNot Nothing AndAlso h.Contains(":"), h.Substring(h.IndexOf(":"c) + 1), "80")
+    End Function
+
+    ''' <summary>Body first: the terminal reads the reply into a DataSet whose Tables(0) must be the body.</summary>
+    Public Shared Function Reply(ByVal headStatus As Integer, ByVal body As JObject) As String
+        Dim o As New JObject From {{"body", body}, {"head", New JObject From {{"responseCode", "5PSTUB"}, {"status", CStr(headStatus)}, {"statusDescription", If(headStatus = 0, "Success", "Failure")}}}}
+        Return JsonOut(o)
+    End Function
+
+    Public Shared Function JsonOut(ByVal o As JToken) As String
+        Return JsonConvert.SerializeObject(o, New JsonSerializerSettings With {.DateFormatHandling = DateFormatHandling.MicrosoftDateFormat, .DateTimeZoneHandling = DateTimeZoneHandling.Utc})
+    End Function
+
+    Private Shared Function S(ByVal o As JObject, ByVal name As String) As String
+        Dim t As JToken = o(name)
+        Return If(t Is Nothing OrElse t.Type = JTokenType.Null, "", CStr(t))
+    End Function
+
+    ''' <summary>MySecurity.Encrypt of the terminal (Rijndael, its own key and IV), Base64 on the wire.</summary>
+    Public Shared Function Decrypt(ByVal b64 As String) As String
+        Try
+            Dim key() As Byte = Encoding.ASCII.GetBytes("KEY_PLACEHOLDER_24_BYTES")
+            Dim iv() As Byte = Encoding.ASCII.GetBytes("IV_PLACEHOLDER16")
+            Using r As New StreamReader(New CryptoStream(New MemoryStream(Convert.FromBase64String(b64)), New RijndaelManaged().CreateDecryptor(key, iv), CryptoStreamMode.Read))
+                Return r.ReadToEnd
+            End Using
+        Catch ex As Exception
+            Return Nothing
+        End Try
+    End Function
+
+#Region "login"
+    Private Shared Function DeviceBinding(ByVal b As JObject) As String
+        Dim u As DataRow = D.FindUser(S(b, "LoginId"))
+        If u Is Nothing Then Return Reply(0, New JObject From {{"Status", 1}, {"Message", "Invalid login ID"}})
+        Dim pin As Boolean = D.GetPin(CStr(u("LoginId"))) <> ""
+        Return Reply(0, New JObject From {{"Status", 0}, {"Message", "Success"}, {"AuthenticationType", If(pin, "MPI", "")}, {"IsDeviceBinded", If(pin, "Y", "N")},
+                     {"NoOfDeviceBinded", If(pin, "1", "0")}, {"twoFA", CStr(u("TwoFA"))}, {"IsTOTPEnabled", If(CStr(u("TOTPSecret") & "") <> "", "Y", "N")}})
+    End Function
+
+    Private Shared Function GetOtp(ByVal b As JObject) As String
+        Dim u As DataRow = D.FindUser(S(b, "LoginId"))
+        If u Is Nothing Then Return JsonOut(New JObject From {{"Status", "1"}, {"Message", "Invalid login ID"}})
+        D.NewOtp(u)
+        Dim mob As String = CStr(u("Mobile"))
+        Return JsonOut(New JObject From {{"Status", "0"}, {"Message", "OTP sent to mobile XXXXXX" & mob.Substring(mob.Length - 4)}, {"AlertMessage", ""}, {"ClientCode", CStr(u("LoginId"))},
+                       {"MobileNumber", mob}, {"EmailID", CStr(u("Email"))}, {"ResendOTPCountsLeft", "3"}, {"ResendOTPAfter", "00:00:30"}, {"OTPExpiryDateTime", Now.AddMinutes(5)}})
+    End Function
+
+    ''' <summary>The login reply body (LoginViaOTPResBodyV2 and the columns OnLoginDone reads).
+    ''' CheckSum comes first and is empty when unused: the terminal's row merge matches on it.</summary>
+    Public Shared Function LoginBody(ByVal u As DataRow, ByVal checkSum As String) As JObject
+        Dim client As Boolean = CInt(u("ClientType")) = 1
+        Return New JObject From {{"CheckSum", checkSum}, {"Status", 0}, {"ServerDt", Now}, {"ClientType", CInt(u("ClientType"))}, {"LastLogin", ""},
+            {"TCPBcastLocalIP", "127.0.0.1"}, {"TCPBcastPublicIP", "127.0.0.1"}, {"TCPBCastPort", 9001}, {"UDPBcastIP", "239.1.1.1"}, {"UDPBCastPort", 9003},
+            {"InteractiveLocalIP", "127.0.0.1"}, {"InteractivePublicIP", "127.0.0.1"}, {"InteractivePort", 9002}, {"Message", "Login successful"},
+            {"LastPasswordModify", Now.Date.AddDays(-30)}, {"LastAccessedTime", Now.Date.AddDays(-1)}, {"CleareDt", Now.Date}, {"VersionChanged", 0},
+            {"IsPLMDefined", "0"}, {"IsPLM", "0"}, {"IsIDBound", "0"}, {"IsIDBound2", "0"}, {"PLMsAllowed", 0}, {"BulkOrderAllowed", 1}, {"RunningAuthorization", "Y"},
+            {"OTPCredentialID", ""}, {"ClientName", CStr(u("Name"))}, {"EmailId", CStr(u("Email"))}, {"MobileNumber", CStr(u("Mobile"))}, {"PasswordChangeFlag", 0},
+            {"PasswordChangeMessage", ""}, {"ClientCode", CStr(u("LoginId"))}, {"AllowNseCash", "Y"}, {"AllowNseDeriv", "Y"}, {"AllowBseCash", "Y"}, {"AllowMCXComm", "Y"},
+            {"AllowNSEL", "N"}, {"AllowNSECurrency", "Y"}, {"AllowNseMF", "Y"}, {"AllowBseMF", "Y"}, {"AllowMcxSx", "N"}, {"AllowNseComm", "N"}, {"AllowBseDeriv", "Y"},
+            {"IsOnlyMF", "N"}, {"DemoTrial", "N"}, {"POAStatus", "Y"}, {"CommodityEnabled", "Y"}, {"DPInfoAvailable", "Y"}, {"PGCharges", 0}, {"CustomerType", If(client, "BASIC", "DEALER")},
+            {"DirectMFCharges", 0}, {"ReferralBenefits", 0}, {"SecKey", ""}, {"SASToken", ""}, {"BaseURLZalbevanMob", ""}, {"BaseURLZalbevanTrade", ""},
+            {"BaseURLWebsocket", ""}, {"BaseURLZalbevanBhau", ""}, {"BaseURLZalbevanJan", ""}}
+    End Function
+
+    Private Shared Sub SessionCookies(ByVal u As DataRow, ByVal cookies As List(Of String))
+        Dim token As String = D.OpenSession(u)
+        ' one header that both of the terminal's parsers read: split on "," (OTP screens) or on blanks (ClientCookies)
+        cookies.Add("5paisacookie=" & token & "; ")
+        cookies.Add("JwtToken=" & token.Substring(0, 16) & "." & CStr(u("LoginId")) & ";")
+    End Sub
+
+    Private Shared Function LoginViaOtp(ByVal b As JObject, ByVal withDob As Boolean, ByVal cookies As List(Of String)) As String
+        Dim u As DataRow = D.FindUser(S(b, "LoginId"))
+        Dim fail As String = Nothing
+        If u Is Nothing Then
+            fail = "Invalid login ID"
+        ElseIf Not D.CheckOtp(u, S(b, "OTP")) Then
+            fail = "Invalid or expired OTP"
+        ElseIf withDob AndAlso (S(b, "DOB") <> "" OrElse CStr(u("TwoFA")) = "N") AndAlso Decrypt(S(b, "DOB")) <> CStr(u("DOB")) Then
+            fail = "Invalid date of birth"
+        End If
+        If fail IsNot Nothing Then Return Reply(0, New JObject From {{"CheckSum", ""}, {"Status", 1}, {"Message", fail}})
+        SessionCookies(u, cookies)
+        Dim sum As String = ""
+        If Not withDob Then
+            Using sha As SHA256 = SHA256.Create
+                sum = String.Concat(sha.ComputeHash(Encoding.UTF8.GetBytes("CROSSVERIFY|" & CStr(u("LoginId")).ToUpper & "|0|" & S(b, "OTP"))).Select(Function(x) x.ToString("x2")))
+            End Using
+        End If
+        Dim body As JObject = LoginBody(u, sum)
+        body("MTFQty") = 0 : body("HaveHolding") = If(D.Holdings.Select("ClientCode='" & CStr(u("LoginId")).Replace("'", "''") & "'").Length > 0, "Y", "N")
+        Return Reply(0, body)
+    End Function
+
+    Private Shared Function ValidateTotp(ByVal b As JObject) As String
+        Dim u As DataRow = D.FindUser(S(b, "LoginId"))
+        If u Is Nothing OrElse Not D.CheckTotp(u, S(b, "OTP")) Then Return Reply(0, New JObject From {{"Status", 1}, {"Message", "Invalid TOTP"}, {"IsValidOTP", False}})
+        D.OpenSession(u)
+        Dim body As JObject = LoginBody(u, "")
+        body("IsValidOTP") = True
+        Return Reply(0, body)
+    End Function
+
+    ''' <summary>The terminal's profile part of the login (TTExeLoginRes), flat.</summary>
+    Private Shared Function TTExeLogin(ByVal b As JObject) As String
+        Dim u As DataRow = D.FindUser(S(b, "ClientCode"))
+        If u Is Nothing OrElse Not D.HasSession(CStr(u("LoginId"))) Then Return JsonOut(New JObject From {{"Status", "1"}, {"Msg", "Session expired, please login again"}})
+        Return ProfileJson(u)
+    End Function
+
+    Public Shared Function ProfileJson(ByVal u As DataRow) As String
+        Return JsonOut(New JObject From {{"UserDescription", CStr(u("Role"))}, {"Status", "0"}, {"Msg", "Welcome " & CStr(u("Name")) & ", last login " & Now.Date.AddDays(-1).ToString("dd-MMM-yyyy")},
+            {"AllowNCDEX", "N"}, {"AllowBSEFO", "Y"}, {"IsRegiteredForTM", "Y"}, {"IsCommIntraAllowed", "Y"}, {"IsRegiteredForTMDR", "Y"}, {"IsRegiteredForTMCurr", "Y"},
+            {"PassChangeFlag", "0"}, {"PassChangeMessage", ""}, {"BSECashViewRights", "Y"}, {"NSECashViewRights", "Y"}, {"NSEFOViewRights", "Y"}, {"BSEFOViewRights", "Y"},
+            {"IsChangeInIndice", "N"}, {"IsOIClient", "N"}, {"Category", "A"}, {"MCXCommViewRights", "Y"}, {"BSECurrViewRights", "Y"}, {"NSECurrViewRights", "Y"}})
+    End Function
+
+    Private Shared Function SetPin(ByVal b As JObject) As String
+        Dim u As DataRow = D.FindUser(S(b, "ClientCode"))
+        Dim pin As String = Decrypt(S(b, "Pin"))
+        If u Is Nothing OrElse Not D.HasSession(CStr(u("LoginId"))) Then Return Reply(0, New JObject From {{"Status", 1}, {"Message", "Please verify the OTP first"}})
+        If pin Is Nothing OrElse pin.Length <> 6 OrElse Not pin.All(AddressOf Char.IsDigit) Then Return Reply(0, New JObject From {{"Status", 1}, {"Message", "PIN must be 6 digits"}})
+        D.SetPin(CStr(u("LoginId")), pin)
+        Program.Log("PIN set for " & CStr(u("LoginId")))
+        Return Reply(0, New JObject From {{"Status", 0}, {"Message", "PIN set successfully"}, {"SetTime", Now}})
+    End Function
+
+    Private Shared Function VerifyPin(ByVal b As JObject, ByVal cookies As List(Of String)) As String
+        Dim u As DataRow = D.FindUser(S(b, "ClientCode"))
+        Dim pin As String = Decrypt(S(b, "Pin"))
+        If u Is Nothing OrElse D.GetPin(CStr(u("LoginId"))) = "" OrElse D.GetPin(CStr(u("LoginId"))) <> pin Then Return Reply(0, New JObject From {{"Status", 1}, {"Message", "Invalid PIN"}})
+        SessionCookies(u, cookies)
+        Dim body As JObject = LoginBody(u, "")
+        body("LastloginDate") = Now.Date.AddDays(-1) : body("AttemptMPINCountLeft") = "3"
+        Return Reply(0, body)
+    End Function
+#End Region
+
+#Region "orders and account"
+    ''' <summary>Place (P), modify (M) or cancel (C) of OrderReqV2; the reply is OrderV2Res.</summary>
+    Private Shared Function OrderRequest(ByVal b As JObject) As String
+        Dim client As String = S(b, "ClientCode").ToUpper
+        If Not D.HasSession(client) AndAlso Not D.HasSession(S(b, "OrderRequesterCode")) Then Return Reply(1, New JObject From {{"Status", 1}, {"Message", "Session expired"}})
+        Dim msg As String = ""
+        Dim orderFor As String = S(b, "OrderFor").ToUpper
+        Dim o As DataRow = D.PlaceOrder(client, S(b, "OrderRequesterCode"), orderFor, S(b, "Exchange"), S(b, "ExchangeType"), CLng(Val(S(b, "ScripCode"))), S(b, "OrderType"),
+                                        CInt(Val(S(b, "Qty"))), CInt(Val(S(b, "DisQty"))), CDec(Val(S(b, "Price"))), S(b, "AtMarket").ToLower = "true", S(b, "IsStopLossOrder").ToLower = "true",
+                                        CDec(Val(S(b, "StopLossPrice"))), S(b, "IsIntraday").ToLower = "true", CInt(Val(S(b, "OrderID"))), S(b, "RemoteOrderID"), S(b, "ExchOrderID"), CInt(Val(S(b, "iOrderValidity"))), msg)
+        Dim ok As Boolean = o IsNot Nothing AndAlso If(orderFor = "P", Not CStr(o("Status")).StartsWith("Rejected"), msg = "Order modified" OrElse msg = "Order cancelled")
+        Dim m() As Decimal = D.Margin(client)
+        Return Reply(0, New JObject From {{"ClientCode", client}, {"LocalOrderID", CInt(Val(S(b, "OrderID")))}, {"BrokerOrderID", If(o Is Nothing, 0, CInt(o("BrokerOrderId")))},
+            {"ExchOrderID", If(o Is Nothing, "0", CStr(o("ExchOrderId")))}, {"ExchType", S(b, "ExchangeType")}, {"Exch", S(b, "Exchange")}, {"RMSResponseCode", If(ok, 0, -1)},
+            {"Status", If(ok, 0, -1)}, {"Message", msg}, {"Time", Now}, {"ScripCode", CInt(Val(S(b, "ScripCode")))}, {"AvlbMgn", m(2)}, {"AddReqMgn", 0}})
+    End Function
+
+    Private Shared Function PreOrderMargin(ByVal b As JObject) As String
+        Dim client As String = S(b, "ClientCode").ToUpper
+        If Not D.HasSession(client) Then Return Reply(0, New JObject From {{"Status", 9}, {"Message", "Token expired"}})
+        Dim sc As DataRow = D.FindScrip(S(b, "Exch"), S(b, "ExchType"), CLng(Val(S(b, "ScripCode"))))
+        Dim price As Decimal = CDec(Val(S(b, "Price")))
+        If price = 0 AndAlso sc IsNot Nothing Then price = D.LastRate(S(b, "Exch"), S(b, "ExchType"), CLng(Val(S(b, "ScripCode"))))
+        Dim need As Decimal = CDec(Val(S(b, "Qty"))) * price * If(sc Is Nothing, 1D, CDec(sc("Multiplier")))
+        Dim m() As Decimal = D.Margin(client)
+        Return Reply(0, New JObject From {{"Status", 0}, {"Message", "Success"}, {"ReqMargin", need}, {"AvlbMargin", m(2)}, {"AvlbMarginCash", m(2)}})
+    End Function
+
+    Private Shared Function MarketStatus() As String
+        Dim a As New JArray
+        For Each seg As String In {"NC", "ND", "NU", "BC", "BD", "BU", "MD"}
+            Dim t As TimeSpan = Now.TimeOfDay
+            Dim open As Boolean = Now.DayOfWeek <> DayOfWeek.Saturday AndAlso Now.DayOfWeek <> DayOfWeek.Sunday AndAlso t >= New TimeSpan(9, 15, 0) AndAlso
+                t <= If(seg(0) = "M"c, New TimeSpan(23, 30, 0), If(seg(1) = "U"c, New TimeSpan(17, 0, 0), New TimeSpan(15, 30, 0)))
+            a.Add(New JObject From {{"Exch", seg(0).ToString}, {"ExchType", seg(1).ToString}, {"ExchOpen", If(open, "Y", "N")}})
+        Next
+        Return Reply(0, New JObject From {{"Status", 0}, {"Message", "Success"}, {"Data", a}})
+    End Function
+
+    Private Shared Function ClientToken(ByVal b As JObject) As String
+        Dim client As String = S(b, "ClientCode")
+        If Not D.HasSession(client) Then Return Reply(0, New JObject From {{"Status", 1}, {"Message", "Session expired"}, {"Token", ""}})
+        Return Reply(0, New JObject From {{"Status", 0}, {"Message", "Success"}, {"Token", Guid.NewGuid.ToString("N")}})
+    End Function
+
+    Private Shared Function Holding(ByVal b As JObject) As String
+        Dim client As String = S(b, "ClientCode").ToUpper
+        Dim a As New JArray
+        For Each h As DataRow In D.Holdings.Rows
+            If CStr(h("ClientCode")) <> client Then Continue For
+            Dim sc As DataRow = D.FindScrip(CStr(h("Exch")), CStr(h("ExchType")), CLng(h("ScripCode")))
+            Dim q As Integer = D.HeldQty(client, CStr(h("Exch")), CStr(h("ExchType")), CLng(h("ScripCode")))
+            a.Add(New JObject From {{"Exch", CStr(h("Exch"))}, {"ExchType", CStr(h("ExchType"))}, {"NseCode", If(CStr(h("Exch")) = "N", CInt(h("ScripCode")), 0)}, {"BseCode", If(CStr(h("Exch")) = "B", CInt(h("ScripCode")), 0)},
+                {"Symbol", If(sc Is Nothing, "", CStr(sc("Name")))}, {"FullName", If(sc Is Nothing, "", CStr(sc("FullName")))}, {"Quantity", q}, {"CurrentPrice", D.LastRate(CStr(h("Exch")), CStr(h("ExchType")), CLng(h("ScripCode")))},
+                {"PoolQty", 0}, {"DPQty", q}, {"POASigned", "Y"}, {"ScripMultiplier", 1}, {"UniqueKey", CStr(h("ScripCode"))}, {"AvgRate", CDec(Val(h("AvgRate")))}, {"PledgeQty", 0},
+                {"TotalQty", q}, {"UnsettledQty", 0}, {"Category", "A"}, {"MarginPledge", 0}, {"MTFPledge", 0}, {"MTFQty", 0}})
+        Next
+        Return Reply(0, New JObject From {{"Status", 0}, {"Message", "Success"}, {"CacheTime", 0}, {"Data", a}})
+    End Function
+
+    Private Shared Function DPHolding(ByVal b As JObject) As String
+        Dim client As String = S(b, "ClientCode").ToUpper
+        Dim a As New JArray
+        For Each h As DataRow In D.Holdings.Rows
+            If CStr(h("ClientCode")) <> client Then Continue For
+            Dim sc As DataRow = D.FindScrip(CStr(h("Exch")), CStr(h("ExchType")), CLng(h("ScripCode")))
+            Dim q As Integer = D.HeldQty(client, CStr(h("Exch")), CStr(h("ExchType")), CLng(h("ScripCode")))
+            a.Add(New JObject From {{"ScripName", If(sc Is Nothing, "", CStr(sc("Name")))}, {"ISIN", If(sc Is Nothing, "", CStr(sc("ISIN")))}, {"PayinQty", q}, {"MarginQty", q},
+                {"Rate", D.LastRate(CStr(h("Exch")), CStr(h("ExchType")), CLng(h("ScripCode")))}, {"Category", "A"}})
+        Next
+        Return Reply(0, New JObject From {{"Status", 0}, {"Message", "Success"}, {"Data", a}, {"NoOfTimeTrans", "0"}})
+    End Function
+
+    ''' <summary>Site (session prefix) of each client code asked for, for a dealer's cookie per client.</summary>
+    Private Shared Function ClientSite(ByVal b As JObject) As String
+        Dim a As New JArray
+        For Each c As String In S(b, "ClientCode").Split(","c)
+            Dim u As DataRow = D.FindUser(c)
+            If u IsNot Nothing Then a.Add(New JObject From {{"ClientCode", CStr(u("LoginId"))}, {"Site", "|127.0.0.1"}})
+        Next
+        Return Reply(0, New JObject From {{"lstClientSite", a}, {"Status", If(a.Count = 0, 1, 0)}, {"Message", If(a.Count = 0, "Invalid client", "Success")}})
+    End Function
+
+    ''' <summary>A dealer's session for one of his clients (ClientLoginResponseV1, flat, with cookies).</summary>
+    Private Shared Function ClientLogin(ByVal client As String, ByVal cookies As List(Of String)) As String
+        Dim u As DataRow = D.FindUser(client)
+        If u Is Nothing OrElse Not D.HasSession(CStr(u("LoginId"))) Then Return JsonOut(New JObject From {{"Success", 1}, {"Msg", "Not authorised for this client"}})
+        SessionCookies(u, cookies)
+        Dim j As JObject = LoginBody(u, "")
+        j.Remove("CheckSum") : j.Remove("Status")
+        j.AddFirst(New JProperty("Success", 0))
+        j("Msg") = "Login successful" : j("RunningAuthorization") = 1
+        Return JsonOut(j)
+    End Function
+
+#End Region
+End Class

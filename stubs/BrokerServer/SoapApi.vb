@@ -1,0 +1,562 @@
+' Stands in for the broker's SOAP services (document/literal, wrapped): JalriMex service.asmx
+' and RealReports Equity.asmx of the terminal. The reply element carries the namespace the
+' request came in (each web method has its own), "<Method>Response/<Method>Result" as the .NET
+' proxies read them; byte[] goes as base64 and XmlElement results as DataSet tables.
+Imports System.IO.Compression
+Imports System.Xml
+
+Public Class SoapApi
+    Private Shared ReadOnly Property D As Store
+        Get
+            Return Program.Data
+        End Get
+    End Property
+
+    ''' <summary>An XmlElement result: the tables of the set, read back by DataSet.ReadXml.</summary>
+    Private Class XmlResult
+        Public Tables As DataSet
+        Public Sub New(ByVal ds As DataSet)
+            Tables = ds
+        End Sub
+    End Class
+
+    ''' <summary>A result with a ref/out parameter after it (e.g. bIsCompress).</summary>
+    Private Class WithOut
+        Public Value As Object, Name As String, OutValue As Object
+    End Class
+
+    Public Shared Function Handle(ByVal path As String, ByVal text As String, ByRef status As Integer) As String
+        Dim doc As XDocument = XDocument.Parse(text)
+        Dim soap As XNamespace = "http://schemas.xmlsoap.org/soap/envelope/"
+        Dim op As XElement = doc.Root.Element(soap + "Body").Elements.First
+        Dim p As List(Of String) = op.Elements.Select(Function(e) e.Value).ToList
+        Dim name As String = op.Name.LocalName
+        Dim result As Object
+        Try
+            result = Invoke(name, p, op)
+        Catch ex As MissingMethodException
+            status = 500
+            Program.Log("SOAP " & name & " is not answered here")
+            Return Envelope("<soap:Fault><faultcode>soap:Client</faultcode><faultstring>" & SecurityElement(ex.Message) & "</faultstring></soap:Fault>")
+        End Try
+        Program.Log("SOAP " & name & "(" & String.Join(", ", p.Select(Function(x) If(x.Length > 40, x.Substring(0, 40) & "...", x))) & ")")
+        Dim sb As New StringBuilder
+        sb.Append("<" & name & "Response xmlns=""" & op.Name.NamespaceName & """>")
+        Dim outPart As String = ""
+        Dim w As WithOut = TryCast(result, WithOut)
+        If w IsNot Nothing Then
+            result = w.Value
+            outPart = "<" & w.Name & ">" & Value(w.OutValue) & "</" & w.Name & ">"
+        End If
+        If result IsNot Nothing Then sb.Append("<" & name & "Result>" & Value(result) & "</" & name & "Result>")
+        sb.Append(outPart)
+        sb.Append("</" & name & "Response>")
+        Return Envelope(sb.ToString)
+    End Function
+
+    Private Shared Function Envelope(ByVal inner As String) As String
+        Return "<?xml version=""1.0"" encoding=""utf-8""?><soap:Envelope xmlns:soap=""http://schemas.xmlsoap.org/soap/envelope/"" xmlns:xsi=""http://www.w3.org/2001/XMLSchema-instance"" xmlns:xsd=""http://www.w3.org/2001/XMLSchema""><soap:Body>" & inner & "</soap:Body></soap:Envelope>"
+    End Function
+
+    Private Shared Function SecurityElement(ByVal s As String) As String
+        Return Security.SecurityElement.Escape(s)
+    End Function
+
+    Private Shared Function Value(ByVal o As Object) As String
+        If TypeOf o Is Byte() Then Return Convert.ToBase64String(CType(o, Byte()))
+        If TypeOf o Is Boolean Then Return If(CBool(o), "true", "false")
+        If TypeOf o Is DataSetResult Then
+            Dim ds As DataSet = CType(o, DataSetResult).Data
+            ds.AcceptChanges()
+            Dim w As New StringWriter
+            ds.WriteXmlSchema(w)
+            ds.WriteXml(w, XmlWriteMode.DiffGram)
+            ' the set's element must not take the namespace of the response element around it
+            Dim x As String = w.ToString.Replace("<?xml version=""1.0"" encoding=""utf-16""?>", "")
+            Dim i As Integer = x.IndexOf("<" & ds.DataSetName & ">")
+            Return If(i < 0, x, x.Substring(0, i) & "<" & ds.DataSetName & " xmlns="""">" & x.Substring(i + ds.DataSetName.Length + 2))
+        End If
+        If TypeOf o Is XmlResult Then
+            ' The proxy's XmlElement is the one element inside <Method>Result, so the tables go in a set element.
+            Dim sb As New StringBuilder("<NewDataSet xmlns="""">")
+            For Each t As DataTable In CType(o, XmlResult).Tables.Tables
+                For Each r As DataRow In t.Rows
+                    sb.Append("<" & t.TableName & ">")
+                    For Each c As DataColumn In t.Columns
+                        If r(c) IsNot DBNull.Value Then sb.Append("<" & c.ColumnName & ">" & SecurityElement(Convert.ToString(r(c), Globalization.CultureInfo.InvariantCulture)) & "</" & c.ColumnName & ">")
+                    Next
+                    sb.Append("</" & t.TableName & ">")
+                Next
+            Next
+            Return sb.Append("</NewDataSet>").ToString
+        End If
+        Return SecurityElement(Convert.ToString(o, Globalization.CultureInfo.InvariantCulture))
+    End Function
+
+    ''' <summary>gzip of the DataSet XML with its schema (read back with XmlReadMode.ReadSchema).</summary>
+    Private Shared Function Gzip(ByVal t As DataTable) As Byte()
+        Dim ds As New DataSet("NewDataSet")
+        ds.Tables.Add(t)
+        Dim m As New MemoryStream
+        Using z As New GZipStream(m, CompressionMode.Compress)
+            ds.WriteXml(z, XmlWriteMode.WriteSchema)
+        End Using
+        Return m.ToArray
+    End Function
+
+    Private Shared Function Rows(ByVal src As DataTable, ByVal clients As List(Of String)) As DataTable
+        Dim t As DataTable = src.Clone
+        SyncLock D.Lock
+            For Each r As DataRow In src.Rows
+                If clients.Contains(CStr(r("ClientCode"))) Then t.ImportRow(r)
+            Next
+        End SyncLock
+        Return t
+    End Function
+
+    Private Shared Function One(ByVal code As String) As List(Of String)
+        Return New List(Of String) From {code.Trim.ToUpper}
+    End Function
+
+    Private Shared Function Table(ByVal name As String, ByVal columns As String) As DataTable
+        Dim t As New DataTable(name)
+        For Each c As String In columns.Split(","c)
+            t.Columns.Add(c)
+        Next
+        Return t
+    End Function
+
+    Private Shared Function Invoke(ByVal name As String, ByVal p As List(Of String), ByVal op As XElement) As Object
+        D.MatchOrders()
+        Dim mf As Object = MfApi.Invoke(name, op)
+        If mf IsNot Nothing Then Return If(TypeOf mf Is DataSet, New XmlResult(CType(mf, DataSet)), mf)
+        Select Case name
+            ' ---- RealReports Equity.asmx ----
+            Case "OrdersBookCombinedEqComm" : Return Gzip(Rows(D.Orders, One(p(0))))
+            Case "OrdersBookForManager" : Return Gzip(Rows(D.Orders, D.MappedClients(p(0))))
+            Case "TradesBookCombinedEqComm" : Return Gzip(Rows(D.Trades, One(p(0))))
+            Case "TradeBookOfAllClient" : Return Gzip(Rows(D.Trades, D.MappedClients(p(0))))
+            Case "TradesBookCombinedEqCommV1"
+                Dim ds As New DataSet : ds.Tables.Add(Rows(D.Trades, One(p(0)))) : Return New XmlResult(ds)
+            Case "SpreadOrderBook", "SpreadOrderBookForManager"
+                Dim ds As New DataSet("NewDataSet")
+                ds.Tables.Add(Table("SpreadOrder", "ClientCode,BrokerOrderId,Status")) : ds.Tables.Add(Table("SpreadDetail", "BrokerOrderId,Qty,PendingQty"))
+                Dim m As New MemoryStream
+                Using z As New GZipStream(m, CompressionMode.Compress)
+                    ds.WriteXml(z, XmlWriteMode.WriteSchema)
+                End Using
+                Return m.ToArray
+            Case "getClientCategory"
+                ' MyClientCategory: Category (10 bytes), 2 bytes padding, MaxQty and MaxValue (UInt32)
+                Dim ms As New MemoryStream, w As New BinaryWriter(ms)
+                w.Write(Encoding.ASCII.GetBytes("A".PadRight(10))) : w.Write(CShort(0))
+                w.Write(CUInt(100000)) : w.Write(CUInt(Math.Max(0, Math.Min(UInteger.MaxValue, D.Margin(p(0).Trim.ToUpper)(0)))))
+                Return ms.ToArray
+            Case "GetTradeConfirmationNew" : Return TradeConfirmations(p(0).Trim.ToUpper, p(1).Trim)
+            Case "MarginInfo" : Return MarginBytes(p(0).Trim.ToUpper)
+            Case "GetScripDetail" : Return ScripDetail(CLng(p(0)), ChrW(CInt(p(1))).ToString, ChrW(CInt(p(2))).ToString)
+            Case "HoldingV1"
+                Dim t As DataTable = Table("Holding", "ClientCode,Exch,ExchType,ScripCode,ScripName,ISIN,Qty,AvgRate,LTP,Value")
+                For Each h As DataRow In D.Holdings.Rows
+                    If CStr(h("ClientCode")) <> p(0).Trim.ToUpper Then Continue For
+                    Dim sc As DataRow = D.FindScrip(CStr(h("Exch")), CStr(h("ExchType")), CLng(h("ScripCode")))
+                    Dim q As Integer = D.HeldQty(CStr(h("ClientCode")), CStr(h("Exch")), CStr(h("ExchType")), CLng(h("ScripCode")))
+                    Dim lst As Decimal = D.LastRate(CStr(h("Exch")), CStr(h("ExchType")), CLng(h("ScripCode")))
+                    t.Rows.Add(h("ClientCode"), h("Exch"), h("ExchType"), h("ScripCode"), If(sc Is Nothing, "", sc("Name")), If(sc Is Nothing, "", sc("ISIN")), q, h("AvgRate"), lst, q * lst)
+                Next
+                Dim ds As New DataSet : ds.Tables.Add(t) : Return New XmlResult(ds)
+            Case "GetLatestScripUpdateNew"
+                Dim ds As New DataSet : ds.Tables.Add(D.MasterTable(Nothing, Nothing)) : Return New XmlResult(ds)
+            Case "GetVSAT_BlockRequest" : Return ""
+            Case "PivotValue"
+                ' classic floor pivots of the day's high, low and close
+                Dim hlc() As Decimal = D.HighLowClose(ChrW(CInt(p(0))).ToString, ChrW(CInt(p(1))).ToString, CLng(p(2)))
+                Dim pp As Decimal = Math.Round((hlc(0) + hlc(1) + hlc(2)) / 3, 2)
+                Dim t As DataTable = Table("Table", "PivotPoint,R1,R2,S1,S2")
+                t.Rows.Add(pp, 2 * pp - hlc(1), pp + hlc(0) - hlc(1), 2 * pp - hlc(0), pp - hlc(0) + hlc(1))
+                Dim ds As New DataSet : ds.Tables.Add(t) : Return New XmlResult(ds)
+
+            ' ---- OFS issues (001 Bidder): ofs.csv, open from IssueOpenDays to IssueCloseDays around today ----
+            Case "OFSScripMaster", "OFSCategories"
+                Dim src As DataTable = ReadOfs()
+                Dim t As DataTable = src.Clone
+                t.Columns.Remove("IssueOpenDays") : t.Columns.Remove("IssueCloseDays")
+                t.Columns.Add("IssueOpenDT") : t.Columns.Add("IssueCloseDT")
+                For Each r As DataRow In src.Rows
+                    Dim opens As Date = Now.Date.AddDays(CInt(r("IssueOpenDays"))), closes As Date = Now.Date.AddDays(CInt(r("IssueCloseDays"))).AddHours(15.5)
+                    If Now < opens OrElse Now > closes Then Continue For
+                    If name = "OFSScripMaster" AndAlso t.Select("ScripCode='" & CStr(r("ScripCode")) & "'").Length > 0 Then Continue For
+                    Dim n As DataRow = t.NewRow
+                    For Each c As DataColumn In src.Columns
+                        If t.Columns.Contains(c.ColumnName) Then n(c.ColumnName) = r(c)
+                    Next
+                    n("IssueOpenDT") = opens.ToString("yyyy-MM-ddTHH:mm:ss") : n("IssueCloseDT") = closes.ToString("yyyy-MM-ddTHH:mm:ss")
+                    t.Rows.Add(n)
+                Next
+                If name = "OFSScripMaster" Then t.Columns.Remove("Category")
+                Dim ds As New DataSet : ds.Tables.Add(t) : Return New XmlResult(ds)
+            Case "OFSOrdersBook"
+                ' bids come as binary order packets through PlaceOrderNew, which this stand-in does not take yet
+                Dim ds As New DataSet : ds.Tables.Add(Table("Table", "ClientCode,OrderRequesterCode,BrokerOrderID,RequestType,Exchg,ExchgType,Scrip_Code,Scrip_Name,Margin,Category,CutOff,Qty,Rate,OldOrderQty,ExchOrderID,ExchOrderTime,Status,UniqueID"))
+                Return New XmlResult(ds)
+            ' ---- JalriMex service.asmx ----
+            Case "LoginRequestXMLAuth", "LoginRequestXMLAuthClient" : Return PasswordLogin(Convert.FromBase64String(p(0)))
+            Case "PasswordChange" : Return PasswordChange(Convert.FromBase64String(p(0)))
+            Case "CheckDLLsVersionForManager" : Return VersionFlags(p(0))
+            Case "AllMarketStatus"
+                Dim j As JObject = JObject.Parse(RestApi.Handle("/MarketStatus", "", New Specialized.NameValueCollection, New List(Of String), 200))
+                Return String.Join(vbCrLf, j("body")("Data").Select(Function(x) CStr(x("Exch")) & CStr(x("ExchType")) & " : " & If(CStr(x("ExchOpen")) = "Y", "Open", "Closed")))
+            Case "GetClientSubscriptiondetails" : Return "U|P"
+            Case "GetCampaigns" : Return New XmlResult(New DataSet)
+            Case "DefultScrips"
+                Dim t As DataTable = Table("Table", "Exch,ExchType,ScripCode")
+                For Each s As DataRow In D.Scrips.Rows
+                    If CStr(s("ExchType")) = "C" Then t.Rows.Add(s("Exch"), s("ExchType"), s("ScripCode"))
+                Next
+                Dim ds As New DataSet : ds.Tables.Add(t) : Return New XmlResult(ds)
+            Case "SendMsgOnLogin", "CheckBlockSell" : Return ""
+            Case "GetBirthDay"
+                Dim u As DataRow = D.FindUser(p(0))
+                If u IsNot Nothing AndAlso CStr(u("DOB")).Length = 8 AndAlso CStr(u("DOB")).Substring(4) = Now.ToString("MMdd") Then Return "Happy Birthday " & CStr(u("Name")) & "!"
+                Return ""
+            Case "ForgotPassword_GetOwnerCode"
+                Dim u As DataRow = D.FindUser(p(0))
+                If u Is Nothing Then Return "1;Invalid code"
+                Return "0;" & If(CStr(u("Manager")) = "", CStr(u("LoginId")), CStr(u("Manager")))
+            Case "MappedClients"
+                Dim t As DataTable = Table("Mapping", "ClientCode")
+                For Each c As String In D.MappedClients(p(0))
+                    t.Rows.Add(c)
+                Next
+                Dim ds As New DataSet : ds.Tables.Add(t) : Return New XmlResult(ds)
+            Case "SaveUserSystemInfo", "SetPLMRequest_New1", "SetBindingRequest_New1", "PLMsAllowed", "CheckService", "SetUserAction", "OrderTimeTrace" : Return Nothing
+            Case "SetPLM" : Return 1
+            Case "RunningAccountAuthorization_New" : Return True
+            Case "UploadFile"
+                Dim dir As String = Path.Combine(D.DataDir, "uploads")
+                Directory.CreateDirectory(dir)
+                IO.File.WriteAllText(Path.Combine(dir, Path.GetFileName(p(1))), p(0))
+                Return True
+            Case "BulkOrderCount" : Return If(CInt(p(0)) = 5, 10, 50)
+            Case "GetOrderWarningMessage" : Return New XmlResult(New DataSet)
+            Case "GetClientDPDetail"
+                Dim u As DataRow = D.FindUser(p(0))
+                If u Is Nothing Then Return "You are not authorized"
+                Return "STUBBANK|" & CStr(u("LoginId"))
+            Case "ChangeBCASTServerIPNew" : Return "127.0.0.1|127.0.0.1"
+            Case "GetDownloadURL_New" : Return "/TTAvatar/Download/ExeVersion4/"
+            Case "HOCallRequestNew1" : Return New WithOut With {.Value = New Byte() {}, .Name = "bIsCompress", .OutValue = False}
+            Case "GetIndiceValue" : Return New Byte() {}
+            Case "GetIndices" : Return New XmlResult(New DataSet)
+            Case "LogOut"
+                D.CloseSession(p(0).Trim.ToUpper) : Return 1
+            Case "GetClientCode"
+                Dim l As String = String.Join(",", D.Users.Rows.Cast(Of DataRow).Where(Function(r) CStr(r("Mobile")) = p(0).Trim).Select(Function(r) CStr(r("LoginId"))))
+                Return If(l = "", "Not Authorized to user this server", l)
+            Case "ForgotPassword"
+                ' client, PAN, DOB yyyyMMdd, mobile: a new password goes to the log in place of a mail
+                Dim u As DataRow = D.FindUser(p(0))
+                If u Is Nothing OrElse CStr(u("DOB")) <> p(2).Trim OrElse CStr(u("Mobile")) <> p(3).Trim Then Return "Details do not match our records"
+                Return NewPassword(u)
+            Case "ForgotPassword_PWDResetNew"
+                Dim u As DataRow = D.FindUser(p(0))
+                If u Is Nothing Then Return "1;Invalid client code"
+                If CInt(p(1)) = 3 Then Return "0;Account unlocked for " & CStr(u("LoginId"))
+                Return "0;PLM reset for " & CStr(u("LoginId"))
+            Case "ForgotPassword_Manager"
+                Dim u As DataRow = D.CheckPassword(p(0), p(1))
+                If u Is Nothing OrElse CInt(u("ClientType")) < 2 Then Return "3;Invalid user ID or password"
+                Return "2;" & NewPassword(u)
+            ' ---- TLService (014 ZalteRix): caller verification for call-centre agents ----
+            Case "TLSecurityQuestion" : Return New DataSetResult(Questions(p(0).Trim.ToUpper, CInt(Val(p(1)))))
+            Case "TLSecurityCheck"
+                Dim want As DataSet = Questions(p(1).Trim.ToUpper, 0)
+                If want.Tables.Count = 0 Then Return False
+                Dim given As List(Of String) = op.Elements.First.Elements.Select(Function(e) e.Value.Trim).ToList
+                Dim ok As Boolean = want.Tables(0).Rows.Cast(Of DataRow).All(Function(r) given.Contains(CStr(r("ID")) & "|" & CStr(r("Answer"))))
+                Program.Log("security check of " & p(1) & ": " & If(ok, "passed", "failed"))
+                Return ok
+            ' ---- WebWireSurve (019 Surveillance): manager's view of a client ----
+            Case "WIRECheckValidClient" : Return D.MappedClients(p(0)).Contains(p(1).Trim.ToUpper)
+            Case "WireBOD" : Return Store.Codec(WireBod(p(0), p(1).Trim.ToUpper))
+            Case "WIRELmtStat"
+                Dim m() As Decimal = D.Margin(p(1).Trim.ToUpper)
+                Return m(2).ToString("0") & "|" & m(2).ToString("0") & "|" & If(m(2) > 100000, "A", "B")
+            Case "WIRERealTime" : Return Store.Codec(WireCash(p(0).Trim.ToUpper))
+            Case "WireHoldingFNO" : Return Store.Codec(WireFno(p(1).Trim.ToUpper))
+            Case "WireUndlv"
+                Dim ds As New DataSet : ds.Tables.Add(Table("Undlv", "Br_ScripName,br_undlvqty,br_Edqty,UnAdjUndlvQty,br_rate,value,AdjVal")) : Return Store.Codec(ds)
+            Case "WIREGetAllRequests" : Return "|||"
+            Case "WIREContactInfo"
+                Dim u As DataRow = D.FindUser(p(1))
+                If u Is Nothing Then Return ""
+                Dim n() As String = CStr(u("Name")).Split(" "c)
+                Return String.Join("|", {CStr(u("LoginId")), "", n(0) & " ", If(n.Length > 1, n(1), ""), "", "", "", "", "", "", "", CStr(u("Mobile")), CStr(u("Email")), "STUBDP", CStr(u("LoginId"))})
+            Case "WIREBrokerageInfo"
+                ' the broker's tariff: intra-settlement and fund charges, then % and minimum per trade/delivery, F&O per lot
+                Return String.Join("|", {p(1).Trim.ToUpper, "", "0", "0", "0.05", "0.5", "0.01", "0.05", "0.05", "0.5", "0.01", "0.05", "20", "20"})
+            Case "GetShortClients", "GetShortClientsHold"
+                Dim ds As New DataSet : ds.Tables.Add(ShortClients(p(0), name = "GetShortClientsHold")) : Return Store.Codec(ds)
+        End Select
+        Throw New MissingMethodException("Method " & name & " is not served by this stand-in")
+    End Function
+
+    ''' <summary>The block after the 4-byte MSG_HEADER, as MySecurity.Encrypt made it (Rijndael, the
+    ''' terminal's key and IV); the wrapper's fixed array may cut the last block, so no padding check.</summary>
+    Private Shared Function Field(ByVal wrapped() As Byte, ByVal offset As Integer, ByVal length As Integer) As String
+        Dim data() As Byte = wrapped.Skip(4).Take(((wrapped.Length - 4) \ 16) * 16).ToArray
+        Dim aes As New Security.Cryptography.RijndaelManaged With {.Padding = Security.Cryptography.PaddingMode.None}
+        Dim dec As Security.Cryptography.ICryptoTransform = aes.CreateDecryptor(Encoding.ASCII.GetBytes("KEY_PLACEHOLDER_24_BYTES"), Encoding.ASCII.GetBytes("IV_PLACEHOLDER16"))
+        Dim plain(data.Length - 1) As Byte
+        Dim n As Integer = dec.TransformBlock(data, 0, data.Length, plain, 0)
+        dec.TransformFinalBlock(data, 0, 0).CopyTo(plain, n)
+        Return Encoding.ASCII.GetString(plain, offset, length).Trim(" "c, ChrW(0))
+    End Function
+
+    ''' <summary>UTF-8 XML of a DataSet, encrypted the way MySecurity.Decrypt reads it.</summary>
+    Private Shared Function EncryptedXml(ByVal t As DataTable) As Byte()
+        Dim ds As New DataSet("NewDataSet")
+        ds.Tables.Add(t)
+        Dim ms As New MemoryStream
+        Using cs As New Security.Cryptography.CryptoStream(ms, New Security.Cryptography.RijndaelManaged().CreateEncryptor(Encoding.ASCII.GetBytes("KEY_PLACEHOLDER_24_BYTES"), Encoding.ASCII.GetBytes("IV_PLACEHOLDER16")), Security.Cryptography.CryptoStreamMode.Write)
+            Dim b() As Byte = Encoding.UTF8.GetBytes(ds.GetXml)
+            cs.Write(b, 0, b.Length)
+        End Using
+        Return ms.ToArray
+    End Function
+
+    Private Shared Function GeneralError(ByVal client As String, ByVal msg As String) As Byte()
+        Dim t As DataTable = Table("GEResult", "ClientCode,ErrNo,Msg")
+        t.Rows.Add(client, 1, msg)
+        Return EncryptedXml(t)
+    End Function
+
+    ''' <summary>ClientLoginRequestWraper: client code (10), e-mail (50), password (12) lead the record.</summary>
+    Private Shared Function PasswordLogin(ByVal req() As Byte) As Byte()
+        Dim code As String = Field(req, 0, 10), mail As String = Field(req, 10, 50), pw As String = Field(req, 60, 12)
+        Dim u As DataRow = D.CheckPassword(If(code = "", mail, code), pw)
+        Program.Log("password login " & If(code = "", mail, code) & ": " & If(u Is Nothing, "refused", "accepted"))
+        If u Is Nothing Then Return GeneralError(If(code = "", mail, code), "Invalid user ID or password")
+        D.OpenSession(u)
+        Dim j As JObject = RestApi.LoginBody(u, "")
+        For Each kv In JObject.Parse(RestApi.ProfileJson(u))
+            j(kv.Key) = kv.Value
+        Next
+        Dim t As New DataTable("Table")
+        For Each kv In j
+            t.Columns.Add(kv.Key)
+        Next
+        t.Rows.Add(j.Properties.Select(Function(x) If(x.Value.Type = JTokenType.Date, CDate(x.Value).ToString("yyyy-MM-ddTHH:mm:ss"), CStr(x.Value))).ToArray)
+        Return EncryptedXml(t)
+    End Function
+
+    ''' <summary>ClientPasswordChangeRequest: client code (10), old (12) and new (12) password; the
+    ''' new one must be 8-12 characters with a letter and a digit and differ from the old.</summary>
+    Private Shared Function PasswordChange(ByVal req() As Byte) As Byte()
+        Dim code As String = Field(req, 0, 10), oldPw As String = Field(req, 10, 12), newPw As String = Field(req, 22, 12)
+        Dim u As DataRow = D.CheckPassword(code, oldPw)
+        If u Is Nothing Then Return GeneralError(code, "Invalid old password")
+        Dim t As DataTable = Table("Table", "Success,Msg,AddressFlag")
+        If newPw.Length < 8 OrElse newPw.Length > 12 OrElse Not newPw.Any(AddressOf Char.IsDigit) OrElse Not newPw.Any(AddressOf Char.IsLetter) OrElse newPw = oldPw Then
+            t.Rows.Add(1, "New password must be 8 to 12 characters with a letter and a digit, and differ from the old one", "N")
+        Else
+            SyncLock D.Lock
+                u("Password") = newPw
+                D.WriteCsv("users.csv", D.Users)
+            End SyncLock
+            Program.Log("password changed for " & code)
+            t.Rows.Add(0, "Your password has been changed", "N")
+        End If
+        Return EncryptedXml(t)
+    End Function
+
+    Private Shared Function Typed(ByVal name As String, ByVal textCols As String, ByVal numCols As String) As DataTable
+        Dim t As DataTable = Table(name, textCols)
+        For Each c As String In numCols.Split(","c)
+            t.Columns.Add(c, GetType(Double))
+        Next
+        Return t
+    End Function
+
+    ''' <summary>Beginning-of-day figures of one client: ledger and holding value from the data files.</summary>
+    Private Shared Function WireBod(ByVal emp As String, ByVal client As String) As DataSet
+        Dim t As DataTable = Typed("BOD", "LOGINID,BR_NAME,BRANCH,POA,BR_OPENDT,CM_PANNO,UnclearChqDt,MappedIn,Client_GC", "NBFCDEBIT,ALB,UNDELIVERED,ND,MTOM,UNCLRCHQ,BR_GHV,AHV,BR_ZHV,SPAN,GHVC,AHVC")
+        Dim u As DataRow = D.FindUser(client)
+        If u IsNot Nothing AndAlso D.MappedClients(emp).Contains(client) Then
+            Dim hv As Double = 0
+            For Each h As DataRow In D.Holdings.Rows
+                If CStr(h("ClientCode")) = client Then hv += CDbl(D.LastRate(CStr(h("Exch")), CStr(h("ExchType")), CLng(h("ScripCode")))) * CInt(h("Qty"))
+            Next
+            Dim m() As Decimal = D.Margin(client)
+            Dim mtom As Double = D.Positions(client).Rows.Cast(Of DataRow).Sum(Function(r) CDbl(r("MTOM")))
+            t.Rows.Add(client, CStr(u("Name")), "HO", "Y", "20100101", "", "", "EQ", "A", 0, CDbl(m(0)), 0, 0, mtom, 0, hv, hv * 0.8, hv * 0.5, 0, If(CDbl(m(1)) = 0, 100, hv / Math.Max(1, CDbl(m(1))) * 100), 100)
+        End If
+        Dim ds As New DataSet : ds.Tables.Add(t) : Return ds
+    End Function
+
+    ''' <summary>Cash holdings with the day's buys and sells against the last price.</summary>
+    Private Shared Function WireCash(ByVal client As String) As DataSet
+        Dim t As DataTable = Typed("Cash", "ScripName,wirecat", "BoDQty,PreviousClose,TotalVal,Wi_HairCutVal,ADJVal,buyqty,BAP,sellqty,SAP,LASTRATE")
+        Dim pos As DataTable = D.Positions(client)
+        For Each h As DataRow In D.Holdings.Rows
+            If CStr(h("ClientCode")) <> client Then Continue For
+            Dim lst As Double = CDbl(D.LastRate(CStr(h("Exch")), CStr(h("ExchType")), CLng(h("ScripCode"))))
+            Dim p As DataRow = pos.Rows.Cast(Of DataRow).FirstOrDefault(Function(r) CStr(r("ScripCode")) = CStr(h("ScripCode")) AndAlso CStr(r("Exch")) = CStr(h("Exch")))
+            Dim sc As DataRow = D.FindScrip(CStr(h("Exch")), CStr(h("ExchType")), CLng(h("ScripCode")))
+            t.Rows.Add(If(sc Is Nothing, CStr(h("ScripCode")), CStr(sc("Name"))), "A", CDbl(h("Qty")), lst, CDbl(h("Qty")) * lst, 0.2, CDbl(h("Qty")) * lst * 0.8,
+                       If(p Is Nothing, 0, CDbl(p("BuyQty"))), If(p Is Nothing, 0, CDbl(p("BuyAvgRate"))), If(p Is Nothing, 0, CDbl(p("SellQty"))), If(p Is Nothing, 0, CDbl(p("SellAvgRate"))), lst)
+        Next
+        Dim ds As New DataSet : ds.Tables.Add(t) : Return ds
+    End Function
+
+    Private Shared Function WireFno(ByVal client As String) As DataSet
+        Dim t As DataTable = Typed("FNO", "fo_symbol,fo_productcd,fo_expirydt,fo_callput", "fo_buy,fo_sell,fo_net,fo_avgrate,ms_lastprice,margin,fo_strikeprice")
+        For Each r As DataRow In D.Positions(client).Rows
+            If CStr(r("ExchType")) <> "D" Then Continue For
+            Dim sc As DataRow = D.FindScrip(CStr(r("Exch")), "D", CLng(r("ScripCode")))
+            Dim net As Double = CDbl(r("NetQty"))
+            t.Rows.Add(CStr(r("ScripName")), If(sc Is Nothing, "", CStr(sc("Instrument"))), If(sc Is Nothing, "", New Date(1980, 1, 1).AddSeconds(CLng(sc("Expiry"))).ToString("dd-MMM-yyyy")), If(sc Is Nothing, "", CStr(sc("CpType"))),
+                       CDbl(r("BuyQty")), CDbl(r("SellQty")), net, If(net >= 0, CDbl(r("BuyAvgRate")), CDbl(r("SellAvgRate"))), CDbl(r("LTP")), Math.Abs(net) * CDbl(r("LTP")) * 0.15, If(sc Is Nothing, 0, CDbl(sc("StrikeRate"))))
+        Next
+        Dim ds As New DataSet : ds.Tables.Add(t) : Return ds
+    End Function
+
+    ''' <summary>Clients of the manager whose delivery sells exceed what they hold (or their holdings).</summary>
+    Private Shared Function ShortClients(ByVal emp As String, ByVal holdings As Boolean) As DataTable
+        Dim t As DataTable = If(holdings, Typed("Hold", "ClientCode,NSECode,BSECode", "BodQty"), Typed("Short", "ClientCode,ScripCode,ScripName,Exch", "Qty,Value,Networth"))
+        For Each c As String In D.MappedClients(emp)
+            If holdings Then
+                For Each h As DataRow In D.Holdings.Rows
+                    If CStr(h("ClientCode")) = c Then t.Rows.Add(c, If(CStr(h("Exch")) = "N", CStr(h("ScripCode")), ""), If(CStr(h("Exch")) = "B", CStr(h("ScripCode")), ""), CDbl(h("Qty")))
+                Next
+                Continue For
+            End If
+            For Each r As DataRow In D.Positions(c).Rows
+                If CStr(r("ExchType")) <> "C" OrElse CStr(r("delvIntra")) <> "D" Then Continue For
+                Dim held As Integer = D.HeldQty(c, CStr(r("Exch")), "C", CLng(r("ScripCode")))
+                If held < 0 Then t.Rows.Add(c, CStr(r("ScripCode")), CStr(r("ScripName")), CStr(r("Exch")), CDbl(held), held * CDbl(r("LTP")), CDbl(D.Margin(c)(2)))
+            Next
+        Next
+        Return t
+    End Function
+
+    ''' <summary>A DataSet result (schema + diffgram, as a .NET DataSet return is read).</summary>
+    Private Class DataSetResult
+        Public Data As DataSet
+        Public Sub New(ByVal ds As DataSet)
+            Data = ds
+        End Sub
+    End Class
+
+    ''' <summary>Three questions from the client's own record; the right answer is in Answer.</summary>
+    Private Shared Function Questions(ByVal client As String, ByVal attempt As Integer) As DataSet
+        Dim u As DataRow = D.FindUser(client)
+        If u Is Nothing Then Return New DataSet("NoRecord")
+        If attempt >= 3 Then Return New DataSet("OverLimit")
+        Dim t As DataTable = Table("Table", "ID,Question,Answer,Option1,Option2,Option3,ClientCode")
+        Dim dob As Date = Date.ParseExact(CStr(u("DOB")), "yyyyMMdd", Globalization.CultureInfo.InvariantCulture)
+        Dim mob As String = CStr(u("Mobile"))
+        t.Rows.Add("1", "What is your date of birth?", dob.ToString("dd-MM-yyyy"), dob.AddDays(3).ToString("dd-MM-yyyy"), dob.AddMonths(-2).ToString("dd-MM-yyyy"), dob.AddYears(1).ToString("dd-MM-yyyy"), CStr(u("LoginId")))
+        t.Rows.Add("2", "Last four digits of your registered mobile?", mob.Substring(mob.Length - 4), "4821", "7730", "1296", CStr(u("LoginId")))
+        t.Rows.Add("3", "Your registered e-mail?", CStr(u("Email")), "info@example.com", "help@example.com", "mail@example.com", CStr(u("LoginId")))
+        Dim ds As New DataSet("Question") : ds.Tables.Add(t)
+        Return ds
+    End Function
+
+    ''' <summary>MSG_HEADER2 (Integer length, UShort code, Short count) and one CommonTrade (80 bytes,
+    ''' default alignment) per trade of the exchange order; prices in paise (currency: 1/10^7 NSE, 1/10^4 BSE).</summary>
+    Private Shared Function TradeConfirmations(ByVal client As String, ByVal exchOrderId As String) As Byte()
+        Dim rows As List(Of DataRow)
+        SyncLock D.Lock
+            rows = D.Trades.Rows.Cast(Of DataRow).Where(Function(t) CStr(t("ClientCode")) = client AndAlso CStr(t("ExchangeOrderID")) = exchOrderId).ToList
+        End SyncLock
+        Dim ms As New MemoryStream, w As New BinaryWriter(ms)
+        w.Write(8 + rows.Count * 80) : w.Write(CUShort(2222)) : w.Write(CShort(rows.Count))
+        For Each t As DataRow In rows
+            Dim rec(79) As Byte
+            Dim b As New BinaryWriter(New MemoryStream(rec))
+            Dim ex As String = CStr(t("Exch")), ty As String = CStr(t("ExchType"))
+            Dim scale As Decimal = If(ex = "N" AndAlso ty = "U", 10000000D, If(ty = "U", 10000D, 100D))
+            b.Write(CShort(80)) : b.Write(CUShort(2222)) : b.Write(CByte(AscW(ex))) : b.Write(CByte(AscW(ty))) : b.Write(CShort(0))
+            b.Write(CInt(t("ScripCode"))) : b.Write(Encoding.ASCII.GetBytes(CStr(t("ScripName")).PadRight(10).Substring(0, 10)))
+            b.Write(Encoding.ASCII.GetBytes(client.PadRight(10).Substring(0, 10))) : b.Write(Encoding.ASCII.GetBytes("EQ"))
+            b.Write(CShort(If(CStr(t("BuySell")) = "B", 1, 2))) : b.Write(CInt(t("Qty")))
+            b.Write(CInt(Decimal.Parse(CStr(t("Rate")), Globalization.CultureInfo.InvariantCulture) * scale)) : b.Write(CInt(t("OrgQty"))) : b.Write(CInt(t("PendingQty")))
+            b.Write(0) : b.Write(CLng(t("ExchangeOrderID"))) : b.Write(CInt(t("ExchangeTradeID")))
+            b.Write(CInt((Date.Parse(CStr(t("ExchangeTradeTime")), Globalization.CultureInfo.InvariantCulture) - New Date(1980, 1, 1)).TotalSeconds)) : b.Write(CByte(AscW(CStr(t("delvIntra")))))
+            w.Write(rec)
+        Next
+        Return ms.ToArray
+    End Function
+
+    Private Shared Function ReadOfs() As DataTable
+        Dim t As New DataTable("Table")
+        Dim f As String = Path.Combine(D.DataDir, "ofs.csv")
+        If Not IO.File.Exists(f) Then Return t
+        Dim lines() As String = IO.File.ReadAllLines(f)
+        For Each h As String In lines(0).Split(","c)
+            t.Columns.Add(h)
+        Next
+        For Each l As String In lines.Skip(1).Where(Function(x) x.Trim <> "")
+            t.Rows.Add(l.Split(","c).Take(t.Columns.Count).ToArray)
+        Next
+        Return t
+    End Function
+
+    Private Shared Function NewPassword(ByVal u As DataRow) As String
+        Dim pw As String = "Pw" & New Random().Next(100000, 999999).ToString & "x"
+        SyncLock D.Lock
+            u("Password") = pw
+            D.WriteCsv("users.csv", D.Users)
+        End SyncLock
+        Program.Log("new password for " & CStr(u("LoginId")) & ": " & pw)
+        Return "A new password has been sent to your registered e-mail " & CStr(u("Email"))
+    End Function
+
+    ''' <summary>MarginInfoResponse: MSG_HEADER (Short length, UShort code 41), 10-byte client code,
+    ''' padding to 4, fourteen Integers.</summary>
+    Private Shared Function MarginBytes(ByVal client As String) As Byte()
+        Dim m() As Decimal = D.Margin(client)
+        Dim pend As Decimal = 0
+        SyncLock D.Lock
+            For Each o As DataRow In D.Orders.Rows
+                If CStr(o("ClientCode")) = client AndAlso CStr(o("Status")) = "Pending" AndAlso CStr(o("BuySell")) = "B" Then pend += CInt(o("PendingQty")) * CDec(o("Rate"))
+            Next
+        End SyncLock
+        Dim ms As New MemoryStream
+        Dim w As New BinaryWriter(ms)
+        w.Write(CShort(72)) : w.Write(CUShort(41))
+        w.Write(Encoding.ASCII.GetBytes(client.PadRight(10).Substring(0, 10)))
+        w.Write(CShort(0))
+        For Each v As Decimal In {m(0), 0D, 0D, 0D, 0D, m(0), 0D, 0D, 0D, 0D, m(0), m(1) - pend, pend, m(2)}
+            w.Write(CInt(Math.Round(v)))
+        Next
+        Return ms.ToArray
+    End Function
+
+    ''' <summary>"|"-separated: name, instrument, DPR, lot, ISIN, tick, 52w-high date and rate,
+    ''' 52w-low date and rate, issued capital, freeze %, face value, seven event dates, then Exch, ExchType, ScripCode.</summary>
+    Private Shared Function ScripDetail(ByVal code As Long, ByVal exch As String, ByVal exchType As String) As String
+        Dim s As DataRow = D.FindScrip(exch, exchType, code)
+        If s Is Nothing Then Return ""
+        Dim lst As Decimal = D.LastRate(exch, exchType, code)
+        Dim dpr As String = (lst * 0.8D).ToString("0.00") & "-" & (lst * 1.2D).ToString("0.00")
+        Dim hlc() As Decimal = D.HighLowClose(exch, exchType, code)
+        Dim none As String = "1/1/1980"   ' fields 13-19 are dates of corporate events; none here
+        Return String.Join("|", {CStr(s("FullName")), CStr(s("Instrument")), dpr, CStr(s("MktLot")), CStr(s("ISIN") & ""), CStr(s("TickSize")), Now.ToString("yyyyMMdd"), hlc(0).ToString("0.00"),
+                                 Now.ToString("yyyyMMdd"), hlc(1).ToString("0.00"), "0", "20", "1", none, none, none, none, none, none, none, exch, exchType, CStr(code), ""})
+    End Function
+
+    ''' <summary>Launcher version check: one flag per comma-separated version, "T" when the file is
+    ''' current (or www/versions.txt names no version for that place), "F" when it must be fetched.</summary>
+    Private Shared Function VersionFlags(ByVal versions As String) As String
+        Dim f As String = Path.Combine(D.DataDir, "www", "versions.txt")
+        Dim want() As String = If(IO.File.Exists(f), IO.File.ReadAllText(f).Trim.Split(","c), New String() {})
+        Dim have() As String = versions.Split(","c)
+        Dim sb As New StringBuilder
+        For i As Integer = 0 To have.Length - 1
+            sb.Append(If(i < want.Length AndAlso want(i).Trim <> "" AndAlso want(i).Trim <> have(i).Trim, "F", "T"))
+        Next
+        Return sb.ToString
+    End Function
+End Class

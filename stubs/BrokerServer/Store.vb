@@ -1,0 +1,521 @@
+' Stands in for the broker's back office behind its web services: the user master (logins,
+' passwords, PINs, OTPs), the scrip master and the six .gz masters of the download site, the
+' order book, the trade book, holdings, positions and margins. Everything lives in CSV files of
+' the data folder, so another process (the TCP feed stand-in) can read orders.csv / trades.csv
+' and change prices.csv; orders are filled against the last price of prices.csv.
+Imports System.IO.Compression
+Imports System.Runtime.Serialization.Formatters.Binary
+Imports System.Security.Cryptography
+
+Public Class Store
+    Public ReadOnly DataDir As String
+    Public Users As DataTable
+    Public Scrips As DataTable
+    Public Holdings As DataTable
+    Public Orders As DataTable   ' the terminal's "Order" schema (XMLHandler.getOrderHistoryDs)
+    Public Trades As DataTable   ' the terminal's "Trade" schema (XMLHandler.getTradesEquityDS)
+    Public Pins As DataTable
+    Private Prices As New Dictionary(Of String, Decimal)
+    Private PriceRows As New Dictionary(Of String, DataRow)
+    Private m_PricesStamp As Date
+    Private ReadOnly m_Otp As New Dictionary(Of String, KeyValuePair(Of String, Date))
+    Private ReadOnly m_Sessions As New Dictionary(Of String, String)  ' client -> token
+    Private m_NextBrokerId As Integer = 1
+    Private ReadOnly m_Rnd As New Random
+    Public ReadOnly Lock As New Object
+
+    Public Sub New(ByVal dataDir As String)
+        Me.DataDir = dataDir
+        Directory.CreateDirectory(dataDir)
+        ' A new data folder gets the shipped files.
+        Dim shipped As String = Path.Combine(AppDomain.CurrentDomain.BaseDirectory, "data")
+        If Directory.Exists(shipped) Then
+            For Each f As String In Directory.GetFiles(shipped)
+                Dim target As String = Path.Combine(dataDir, Path.GetFileName(f))
+                If Not File.Exists(target) Then File.Copy(f, target)
+            Next
+        End If
+        Users = ReadCsv("users.csv", Nothing)
+        Scrips = ReadCsv("scrips.csv", Nothing)
+        Holdings = ReadCsv("holdings.csv", Nothing)
+        Pins = ReadCsv("pins.csv", New DataTable("Pins"))
+        If Pins.Columns.Count = 0 Then Pins.Columns.Add("LoginId") : Pins.Columns.Add("Pin")
+        Orders = ReadCsv("orders.csv", OrderTable())
+        Trades = ReadCsv("trades.csv", TradeTable())
+        For Each r As DataRow In Orders.Rows
+            m_NextBrokerId = Math.Max(m_NextBrokerId, CInt(r("BrokerOrderId")) + 1)
+        Next
+        LoadPrices()
+        WriteMasters()
+    End Sub
+
+#Region "files"
+    Private Function ReadCsv(ByVal name As String, ByVal schema As DataTable) As DataTable
+        Dim dt As DataTable = If(schema, New DataTable(Path.GetFileNameWithoutExtension(name)))
+        Dim file As String = Path.Combine(DataDir, name)
+        If Not IO.File.Exists(file) Then Return dt
+        Dim lines() As String = IO.File.ReadAllLines(file)
+        If lines.Length = 0 Then Return dt
+        Dim head() As String = lines(0).Split(","c)
+        For Each h As String In head
+            If Not dt.Columns.Contains(h) Then dt.Columns.Add(h)
+        Next
+        For i As Integer = 1 To lines.Length - 1
+            If lines(i).Trim = "" Then Continue For
+            Dim v() As String = lines(i).Split(","c)
+            Dim r As DataRow = dt.NewRow
+            For c As Integer = 0 To Math.Min(head.Length, v.Length) - 1
+                If v(c) <> "" Then r(head(c)) = v(c)
+            Next
+            dt.Rows.Add(r)
+        Next
+        Return dt
+    End Function
+
+    Public Sub WriteCsv(ByVal name As String, ByVal dt As DataTable)
+        Dim sb As New StringBuilder
+        sb.AppendLine(String.Join(",", dt.Columns.Cast(Of DataColumn).Select(Function(c) c.ColumnName)))
+        For Each r As DataRow In dt.Rows
+            sb.AppendLine(String.Join(",", r.ItemArray.Select(Function(o) CsvValue(o))))
+        Next
+        Dim tmp As String = Path.Combine(DataDir, name & ".tmp")
+        IO.File.WriteAllText(tmp, sb.ToString)
+        If IO.File.Exists(Path.Combine(DataDir, name)) Then IO.File.Delete(Path.Combine(DataDir, name))
+        IO.File.Move(tmp, Path.Combine(DataDir, name))
+    End Sub
+
+    Private Shared Function CsvValue(ByVal o As Object) As String
+        If o Is DBNull.Value Then Return ""
+        If TypeOf o Is Date Then Return CDate(o).ToString("yyyy-MM-ddTHH:mm:ss")
+        If TypeOf o Is Decimal Then Return CDec(o).ToString(Globalization.CultureInfo.InvariantCulture)
+        Return CStr(o).Replace(",", " ")
+    End Function
+
+    Public Sub SaveBooks()
+        WriteCsv("orders.csv", Orders)
+        WriteCsv("trades.csv", Trades)
+    End Sub
+
+    Public Shared Function OrderTable() As DataTable
+        Dim t As New DataTable("Order")
+        For Each c As String In ("ClientCode,OrderRequesterCode,LocalOrderId:I,LocalOrderTime:T,BrokerOrderId:I,BrokerOrderTime:T,RequestType,Exch,ExchType,ScripCode:I,ScripName,BuySell,Qty:I,DisclosedQty:I,Rate:D,AtMarket,WithSL,SLTriggerRate:D,SLTriggered,TradedQty:I,PendingQty:I,OldOrderQty:I,ExchOrderId,ExchOrderTime:I,Status,Reason,AfterHours,AHProcess,PropriteryOrd,TerminalId:I,OrderFor,OldOrderStatus,OldRate:D,OldPendingQty:I,OldDisclosedQty:I,OldWithSL,OldSLTriggerRate:D,OldBrokerOrderId:I,OldOrderFor,UniqueOrderID,OrderValidity:I,OrderValidityUpTo,OldOrderValidity:I,OldOrderValidityUpTo:T,ImgFlag,SMOSLLimitRate:D,SMOProfitRate:D,SMOSLTriggerRate:D,SMOTrailingSL:D,OldSMOSLLimitRate:D,OldSMOProfitRate:D,OldSMOSLTriggerRate:D,OldSMOTrailingSL:D,UniqueKey,MTFFlag").Split(","c)
+            Dim p() As String = c.Split(":"c)
+            Dim ty As Type = GetType(String)
+            If p.Length > 1 Then ty = If(p(1) = "I", GetType(Integer), If(p(1) = "D", GetType(Decimal), GetType(Date)))
+            t.Columns.Add(p(0), ty)
+        Next
+        Return t
+    End Function
+
+    Public Shared Function TradeTable() As DataTable
+        Dim t As New DataTable("Trade")
+        For Each c As String In "ClientCode,Exch,ExchType,ScripCode,ScripName,BuySell,Qty,Rate,OrgQty,PendingQty,ExchangeOrderID,ExchangeTradeID,ExchangeTradeTime,TradeType,delvIntra,Multiplier,UniqueKey,MTFFlag".Split(","c)
+            t.Columns.Add(c, GetType(String))
+        Next
+        Return t
+    End Function
+#End Region
+
+#Region "users and sessions"
+    Public Function FindUser(ByVal loginId As String) As DataRow
+        If loginId Is Nothing Then Return Nothing
+        Dim id As String = loginId.Trim.ToUpper
+        For Each r As DataRow In Users.Rows
+            If CStr(r("LoginId")).ToUpper = id OrElse CStr(r("Email")).ToUpper = id OrElse CStr(r("Mobile")) = id Then Return r
+        Next
+        Return Nothing
+    End Function
+
+    Public Function CheckPassword(ByVal loginId As String, ByVal password As String) As DataRow
+        Dim u As DataRow = FindUser(loginId)
+        If u IsNot Nothing AndAlso CStr(u("Password")) = password Then Return u
+        Return Nothing
+    End Function
+
+    ''' <summary>Makes a one-time code, valid five minutes; it goes to the log instead of an SMS.</summary>
+    Public Function NewOtp(ByVal u As DataRow) As String
+        Dim code As String = m_Rnd.Next(0, 1000000).ToString("000000")
+        SyncLock Lock
+            m_Otp(CStr(u("LoginId"))) = New KeyValuePair(Of String, Date)(code, Now.AddMinutes(5))
+        End SyncLock
+        Program.Log("OTP for " & CStr(u("LoginId")) & " (mobile " & CStr(u("Mobile")) & "): " & code)
+        Return code
+    End Function
+
+    Public Function CheckOtp(ByVal u As DataRow, ByVal otp As String) As Boolean
+        SyncLock Lock
+            Dim k As String = CStr(u("LoginId"))
+            If Not m_Otp.ContainsKey(k) Then Return False
+            Dim v = m_Otp(k)
+            If v.Value < Now OrElse v.Key <> (If(otp, "")).Trim Then Return False
+            m_Otp.Remove(k)
+            Return True
+        End SyncLock
+    End Function
+
+    ''' <summary>RFC 6238 code (30 s, 6 digits, SHA1) of the user's base32 secret, one step either side.</summary>
+    Public Function CheckTotp(ByVal u As DataRow, ByVal otp As String) As Boolean
+        Dim secret As String = If(u("TOTPSecret") Is DBNull.Value, "", CStr(u("TOTPSecret")))
+        If secret = "" Then Return False
+        Dim step0 As Long = CLng(Math.Floor((DateTime.UtcNow - New DateTime(1970, 1, 1)).TotalSeconds / 30))
+        For d As Integer = -1 To 1
+            If Totp(secret, step0 + d) = (If(otp, "")).Trim Then Return True
+        Next
+        Return False
+    End Function
+
+    Public Shared Function Totp(ByVal base32 As String, ByVal counter As Long) As String
+        Dim alphabet As String = "ABCDEFGHIJKLMNOPQRSTUVWXYZ234567"
+        Dim bits As New List(Of Byte), buffer As Integer = 0, n As Integer = 0
+        For Each ch As Char In base32.ToUpper.TrimEnd("="c)
+            buffer = (buffer << 5) Or alphabet.IndexOf(ch) : n += 5
+            If n >= 8 Then bits.Add(CByte((buffer >> (n - 8)) And &HFF)) : n -= 8
+        Next
+        Dim msg(7) As Byte
+        For i As Integer = 7 To 0 Step -1
+            msg(i) = CByte(counter And &HFF) : counter >>= 8
+        Next
+        Dim h() As Byte = New HMACSHA1(bits.ToArray).ComputeHash(msg)
+        Dim o As Integer = h(19) And &HF
+        Dim bin As Integer = ((h(o) And &H7F) << 24) Or (h(o + 1) << 16) Or (h(o + 2) << 8) Or h(o + 3)
+        Return (bin Mod 1000000).ToString("000000")
+    End Function
+
+    Public Function GetPin(ByVal loginId As String) As String
+        For Each r As DataRow In Pins.Rows
+            If CStr(r("LoginId")) = loginId Then Return CStr(r("Pin"))
+        Next
+        Return ""
+    End Function
+
+    Public Sub SetPin(ByVal loginId As String, ByVal pin As String)
+        SyncLock Lock
+            For Each r As DataRow In Pins.Rows
+                If CStr(r("LoginId")) = loginId Then r("Pin") = pin : WriteCsv("pins.csv", Pins) : Return
+            Next
+            Pins.Rows.Add(loginId, pin)
+            WriteCsv("pins.csv", Pins)
+        End SyncLock
+    End Sub
+
+    ''' <summary>Opens a session after a passed check and returns its token (the 5paisacookie value).</summary>
+    Public Function OpenSession(ByVal u As DataRow) As String
+        Dim token As String = Guid.NewGuid.ToString("N")
+        SyncLock Lock
+            m_Sessions(CStr(u("LoginId"))) = token
+        End SyncLock
+        Program.Log("session opened for " & CStr(u("LoginId")))
+        Return token
+    End Function
+
+    ''' <summary>The terminal's session cookie is set for the broker's domain and never reaches
+    ''' 127.0.0.1, so a session is known by the client code (or the token when one comes).</summary>
+    Public Function HasSession(ByVal loginId As String) As Boolean
+        If loginId Is Nothing Then Return False
+        SyncLock Lock
+            Dim u As DataRow = FindUser(loginId)
+            If u IsNot Nothing AndAlso m_Sessions.ContainsKey(CStr(u("LoginId"))) Then Return True
+            ' a dealer's or manager's session covers the clients mapped to him
+            For Each k As String In m_Sessions.Keys
+                Dim m As DataRow = FindUser(k)
+                If m IsNot Nothing AndAlso CInt(m("ClientType")) > 1 AndAlso u IsNot Nothing AndAlso CStr(u("Manager")) = CStr(m("LoginId")) Then Return True
+                If m IsNot Nothing AndAlso CInt(m("ClientType")) > 1 AndAlso u IsNot Nothing AndAlso CStr(m("Manager")) <> "" AndAlso CStr(u("Manager")) = CStr(m("Manager")) Then Return True
+            Next
+            Return False
+        End SyncLock
+    End Function
+
+    Public Sub CloseSession(ByVal loginId As String)
+        SyncLock Lock
+            m_Sessions.Remove(loginId)
+        End SyncLock
+    End Sub
+
+    ''' <summary>Clients a dealer or manager looks after (a manager sees every client mapped to him
+    ''' or to his dealers); a client sees himself.</summary>
+    Public Function MappedClients(ByVal code As String) As List(Of String)
+        Dim l As New List(Of String)
+        Dim me1 As DataRow = FindUser(code)
+        If me1 Is Nothing Then Return l
+        If CInt(me1("ClientType")) = 1 Then l.Add(CStr(me1("LoginId"))) : Return l
+        For Each r As DataRow In Users.Rows
+            If CInt(r("ClientType")) = 1 AndAlso (CStr(r("Manager")) = CStr(me1("LoginId")) OrElse (CStr(me1("Manager")) <> "" AndAlso CStr(r("Manager")) = CStr(me1("Manager")))) Then l.Add(CStr(r("LoginId")))
+        Next
+        Return l
+    End Function
+#End Region
+
+#Region "scrips, prices and masters"
+    Public Function FindScrip(ByVal exch As String, ByVal exchType As String, ByVal code As Long) As DataRow
+        For Each r As DataRow In Scrips.Rows
+            If CStr(r("Exch")) = exch AndAlso CStr(r("ExchType")) = exchType AndAlso CLng(r("ScripCode")) = code Then Return r
+        Next
+        Return Nothing
+    End Function
+
+    Private Sub LoadPrices()
+        Dim f As String = Path.Combine(DataDir, "prices.csv")
+        If Not File.Exists(f) Then Return
+        Dim stamp As Date = File.GetLastWriteTime(f)
+        If stamp = m_PricesStamp Then Return
+        Dim dt As DataTable = ReadCsv("prices.csv", Nothing)
+        Prices.Clear() : PriceRows.Clear()
+        For Each r As DataRow In dt.Rows
+            Prices(CStr(r("Exch")) & CStr(r("ExchType")) & CStr(r("ScripCode"))) = Decimal.Parse(CStr(r("LastRate")), Globalization.CultureInfo.InvariantCulture)
+            PriceRows(CStr(r("Exch")) & CStr(r("ExchType")) & CStr(r("ScripCode"))) = r
+        Next
+        m_PricesStamp = stamp
+    End Sub
+
+    Public Function LastRate(ByVal exch As String, ByVal exchType As String, ByVal code As Long) As Decimal
+        SyncLock Lock
+            LoadPrices()
+            Dim k As String = exch & exchType & code
+            Return If(Prices.ContainsKey(k), Prices(k), 0D)
+        End SyncLock
+    End Function
+
+    ''' <summary>Day's High, Low and Close of prices.csv (the last price where a column is missing).</summary>
+    Public Function HighLowClose(ByVal exch As String, ByVal exchType As String, ByVal code As Long) As Decimal()
+        Dim lst As Decimal = LastRate(exch, exchType, code)
+        Dim v() As Decimal = {lst, lst, lst}
+        SyncLock Lock
+            Dim r As DataRow = Nothing
+            If Not PriceRows.TryGetValue(exch & exchType & code, r) Then Return v
+            For i As Integer = 0 To 2
+                Dim c As String = {"High", "Low", "Close"}(i)
+                If r.Table.Columns.Contains(c) AndAlso r(c) IsNot DBNull.Value Then v(i) = Decimal.Parse(CStr(r(c)), Globalization.CultureInfo.InvariantCulture)
+            Next
+        End SyncLock
+        Return v
+    End Function
+
+    ''' <summary>The scrip-master DataSet in the terminal's columns (ScripMaster.xml).</summary>
+    Public Function MasterTable(ByVal exch As String, ByVal exchType As String) As DataTable
+        Dim t As New DataTable("Table")
+        For Each c As String In "Exch,ExchType,ScripCode:I,Name,FullName,Series,Expiry:L,CpType,StrikeRate:D,TradeforTrade,WireCat,MktLot:I,TickSize:D,ISIN,Instrument,Units,PriceNumerator:I,PriceDenominator:I,GeneralNumerator:I,GeneralDenumerator:I,Multiplier:I".Split(","c)
+            Dim p() As String = c.Split(":"c)
+            Dim ty As Type = GetType(String)
+            If p.Length > 1 Then ty = If(p(1) = "I", GetType(Integer), If(p(1) = "L", GetType(Long), GetType(Decimal)))
+            t.Columns.Add(p(0), ty)
+        Next
+        For Each s As DataRow In Scrips.Rows
+            If exch IsNot Nothing AndAlso (CStr(s("Exch")) <> exch OrElse CStr(s("ExchType")) <> exchType) Then Continue For
+            Dim r As DataRow = t.NewRow
+            For Each c As DataColumn In Scrips.Columns
+                If t.Columns.Contains(c.ColumnName) AndAlso s(c) IsNot DBNull.Value Then r(c.ColumnName) = Convert.ChangeType(s(c), t.Columns(c.ColumnName).DataType, Globalization.CultureInfo.InvariantCulture)
+            Next
+            r("TradeforTrade") = "N" : r("WireCat") = "A" : r("Units") = ""
+            r("PriceNumerator") = 1 : r("PriceDenominator") = 1 : r("GeneralNumerator") = 1 : r("GeneralDenumerator") = 1
+            t.Rows.Add(r)
+        Next
+        Return t
+    End Function
+
+    ''' <summary>DataSetCodec.CompressDataSet of the terminal: Deflate of a binary-formatted DataSet.</summary>
+    Public Shared Function Codec(ByVal ds As DataSet) As Byte()
+        ds.RemotingFormat = SerializationFormat.Binary
+        Dim bin As New MemoryStream
+        Call New BinaryFormatter().Serialize(bin, ds)
+        Dim deflated As New MemoryStream
+        Using z As New DeflateStream(deflated, CompressionMode.Compress)
+            z.Write(bin.ToArray, 0, CInt(bin.Length))
+        End Using
+        Return deflated.ToArray
+    End Function
+
+    ''' <summary>Writes the six masters (and BSE currency) the launcher and MastersDownload fetch:
+    ''' gzip of DataSetCodec.CompressDataSet (Deflate of a binary-formatted DataSet).</summary>
+    Private Sub WriteMasters()
+        Dim dir As String = Path.Combine(DataDir, "www", "Download", "TTADVClient")
+        Directory.CreateDirectory(dir)
+        For Each m As String() In {New String() {"NseCash", "N", "C"}, New String() {"NseFO", "N", "D"}, New String() {"BseCash", "B", "C"}, New String() {"BseFO", "B", "D"}, New String() {"Currency", "N", "U"}, New String() {"BseCurrency", "B", "U"}, New String() {"MDCommFNO", "M", "D"}}
+            Dim ds As New DataSet
+            ds.Tables.Add(MasterTable(m(1), m(2)))
+            Dim d() As Byte = Codec(ds)
+            Using f As New FileStream(Path.Combine(dir, "ScripMaster" & m(0) & ".gz"), FileMode.Create), g As New GZipStream(f, CompressionMode.Compress)
+                g.Write(d, 0, d.Length)
+            End Using
+        Next
+    End Sub
+#End Region
+
+#Region "orders, fills, positions, margins"
+    Public Function Margin(ByVal client As String) As Decimal()
+        ' {ledger cash, used, available}: used = value of pending buy orders + net bought value today.
+        Dim u As DataRow = FindUser(client)
+        Dim cash As Decimal = If(u Is Nothing OrElse u("Cash") Is DBNull.Value, 0D, Decimal.Parse(CStr(u("Cash")), Globalization.CultureInfo.InvariantCulture))
+        Dim used As Decimal = MfApi.BuyAmount(client)
+        For Each o As DataRow In Orders.Rows
+            If CStr(o("ClientCode")) = client AndAlso CStr(o("Status")) = "Pending" AndAlso CStr(o("BuySell")) = "B" Then used += CInt(o("PendingQty")) * OrderPrice(o) * Mult(o)
+        Next
+        For Each t As DataRow In Trades.Rows
+            If CStr(t("ClientCode")) <> client Then Continue For
+            Dim v As Decimal = CDec(t("Qty")) * Decimal.Parse(CStr(t("Rate")), Globalization.CultureInfo.InvariantCulture) * CDec(t("Multiplier"))
+            used += If(CStr(t("BuySell")) = "B", v, -v)
+        Next
+        Return New Decimal() {cash, used, cash - used}
+    End Function
+
+    Private Function Mult(ByVal o As DataRow) As Decimal
+        Dim s As DataRow = FindScrip(CStr(o("Exch")), CStr(o("ExchType")), CLng(o("ScripCode")))
+        Return If(s Is Nothing OrElse s("Multiplier") Is DBNull.Value, 1D, CDec(s("Multiplier")))
+    End Function
+
+    Private Function OrderPrice(ByVal o As DataRow) As Decimal
+        If CStr(o("AtMarket")) = "Y" Then Return LastRate(CStr(o("Exch")), CStr(o("ExchType")), CLng(o("ScripCode")))
+        Return CDec(o("Rate"))
+    End Function
+
+    ''' <summary>Net quantity held: opening holdings plus delivery trades of the day.</summary>
+    Public Function HeldQty(ByVal client As String, ByVal exch As String, ByVal exchType As String, ByVal code As Long) As Integer
+        Dim q As Integer = 0
+        Dim isin As String = ""
+        Dim sc As DataRow = FindScrip(exch, exchType, code)
+        If sc IsNot Nothing AndAlso sc("ISIN") IsNot DBNull.Value Then isin = CStr(sc("ISIN"))
+        For Each h As DataRow In Holdings.Rows
+            Dim hs As DataRow = FindScrip(CStr(h("Exch")), CStr(h("ExchType")), CLng(h("ScripCode")))
+            If CStr(h("ClientCode")) = client AndAlso ((CStr(h("Exch")) = exch AndAlso CLng(h("ScripCode")) = code) OrElse (isin <> "" AndAlso hs IsNot Nothing AndAlso CStr(hs("ISIN")) = isin)) Then q += CInt(h("Qty"))
+        Next
+        For Each t As DataRow In Trades.Rows
+            If CStr(t("ClientCode")) = client AndAlso CStr(t("Exch")) = exch AndAlso CStr(t("ExchType")) = exchType AndAlso CLng(t("ScripCode")) = code AndAlso CStr(t("delvIntra")) = "D" Then q += If(CStr(t("BuySell")) = "B", 1, -1) * CInt(t("Qty"))
+        Next
+        Return q
+    End Function
+
+    ''' <summary>RMS check and entry of a new order, or modify/cancel of a pending one.
+    ''' Returns the order row and a message; the row's Status tells the result.</summary>
+    Public Function PlaceOrder(ByVal client As String, ByVal requester As String, ByVal orderFor As String, ByVal exch As String, ByVal exchType As String,
+                               ByVal code As Long, ByVal buySell As String, ByVal qty As Integer, ByVal disQty As Integer, ByVal price As Decimal,
+                               ByVal atMarket As Boolean, ByVal withSL As Boolean, ByVal slRate As Decimal, ByVal intraday As Boolean,
+                               ByVal localId As Integer, ByVal uniqueId As String, ByVal exchOrderId As String, ByVal validity As Integer, ByRef message As String) As DataRow
+        SyncLock Lock
+            buySell = If(buySell Is Nothing, "", buySell.Trim.ToUpper.Substring(0, Math.Min(1, buySell.Trim.Length)))
+            Dim o As DataRow
+            If orderFor = "M" OrElse orderFor = "C" Then
+                o = Nothing
+                For Each r As DataRow In Orders.Rows
+                    If CStr(r("ClientCode")) = client AndAlso (CStr(r("ExchOrderId")) = exchOrderId OrElse CStr(r("BrokerOrderId")) = exchOrderId) Then o = r
+                Next
+                If o Is Nothing Then message = "Order not found" : Return Nothing
+                If CStr(o("Status")) <> "Pending" Then message = "Order is " & CStr(o("Status")) & ", it cannot be changed" : Return o
+                o("OldOrderQty") = o("Qty") : o("OldRate") = o("Rate") : o("OldPendingQty") = o("PendingQty") : o("OldOrderStatus") = o("Status")
+                o("RequestType") = orderFor : o("LocalOrderId") = localId : o("BrokerOrderTime") = Now
+                If orderFor = "C" Then
+                    o("Status") = "Cancelled" : o("Reason") = "Cancelled by user" : o("PendingQty") = 0
+                    message = "Order cancelled"
+                Else
+                    If qty <= CInt(o("TradedQty")) Then message = "Quantity must be more than the traded quantity" : Return o
+                    o("Qty") = qty : o("PendingQty") = qty - CInt(o("TradedQty")) : o("DisclosedQty") = disQty : o("Rate") = price
+                    o("AtMarket") = If(atMarket, "Y", "N") : o("WithSL") = If(withSL, "Y", "N") : o("SLTriggerRate") = slRate
+                    message = "Order modified"
+                End If
+            Else
+                Dim s As DataRow = FindScrip(exch, exchType, code)
+                o = Orders.NewRow
+                o("ClientCode") = client : o("OrderRequesterCode") = requester : o("LocalOrderId") = localId : o("LocalOrderTime") = Now
+                o("BrokerOrderId") = m_NextBrokerId : m_NextBrokerId += 1
+                o("BrokerOrderTime") = Now : o("RequestType") = "P" : o("Exch") = exch : o("ExchType") = exchType : o("ScripCode") = code
+                o("ScripName") = If(s Is Nothing, "", CStr(s("Name"))) : o("BuySell") = buySell : o("Qty") = qty : o("DisclosedQty") = disQty
+                o("Rate") = price : o("AtMarket") = If(atMarket, "Y", "N") : o("WithSL") = If(withSL, "Y", "N") : o("SLTriggerRate") = slRate
+                o("SLTriggered") = "N" : o("TradedQty") = 0 : o("PendingQty") = qty : o("OldOrderQty") = 0 : o("ExchOrderId") = "0" : o("ExchOrderTime") = 0
+                o("AfterHours") = "N" : o("AHProcess") = "N" : o("PropriteryOrd") = "N" : o("TerminalId") = 0 : o("OrderFor") = If(intraday, "I", "D")
+                o("UniqueOrderID") = uniqueId : o("OrderValidity") = validity : o("UniqueKey") = CStr(o("BrokerOrderId")) : o("MTFFlag") = "N"
+                Dim lst As Decimal = LastRate(exch, exchType, code)
+                Dim reason As String = ""
+                If s Is Nothing Then
+                    reason = "Invalid scrip"
+                ElseIf qty <= 0 OrElse qty Mod CInt(s("MktLot")) <> 0 Then
+                    reason = "Quantity should be in multiples of market lot " & CStr(s("MktLot"))
+                ElseIf buySell <> "B" AndAlso buySell <> "S" Then
+                    reason = "Invalid order side"
+                ElseIf Not atMarket AndAlso price <= 0 Then
+                    reason = "Invalid price"
+                ElseIf buySell = "B" AndAlso qty * If(atMarket, lst, price) * Mult(o) > Margin(client)(2) Then
+                    reason = "Insufficient margin: required " & (qty * If(atMarket, lst, price) * Mult(o)).ToString("0.00") & ", available " & Margin(client)(2).ToString("0.00")
+                ElseIf buySell = "S" AndAlso Not intraday AndAlso exchType = "C" AndAlso qty > HeldQty(client, exch, exchType, code) - PendingSellQty(client, exch, exchType, code) Then
+                    reason = "Insufficient holding to sell"
+                End If
+                If reason <> "" Then
+                    o("Status") = "Rejected By Fabrikam" : o("Reason") = reason : o("PendingQty") = 0
+                    message = reason
+                Else
+                    o("Status") = "Pending" : o("ExchOrderId") = (1100000000000L + CLng(o("BrokerOrderId"))).ToString
+                    o("ExchOrderTime") = CInt((Now - New Date(1980, 1, 1)).TotalSeconds)
+                    message = "Order placed"
+                End If
+                Orders.Rows.Add(o)
+            End If
+            Program.Log("order " & CStr(o("BrokerOrderId")) & " " & orderFor & " " & client & " " & buySell & " " & CStr(o("Qty")) & " " & exch & exchType & code & " @" & If(atMarket, "MKT", CStr(price)) & ": " & message)
+            MatchOrders()
+            SaveBooks()
+            Return o
+        End SyncLock
+    End Function
+
+    Private Function PendingSellQty(ByVal client As String, ByVal exch As String, ByVal exchType As String, ByVal code As Long) As Integer
+        Dim q As Integer = 0
+        For Each o As DataRow In Orders.Rows
+            If CStr(o("ClientCode")) = client AndAlso CStr(o("Exch")) = exch AndAlso CStr(o("ExchType")) = exchType AndAlso CLng(o("ScripCode")) = code AndAlso CStr(o("BuySell")) = "S" AndAlso CStr(o("Status")) = "Pending" AndAlso CStr(o("OrderFor")) = "D" Then q += CInt(o("PendingQty"))
+        Next
+        Return q
+    End Function
+
+    ''' <summary>Fills pending orders against the last price: market orders at once, limit orders
+    ''' when the price reaches them, stop-loss orders once triggered.</summary>
+    Public Sub MatchOrders()
+        SyncLock Lock
+            Dim changed As Boolean = False
+            For Each o As DataRow In Orders.Rows
+                If CStr(o("Status")) <> "Pending" Then Continue For
+                Dim lst As Decimal = LastRate(CStr(o("Exch")), CStr(o("ExchType")), CLng(o("ScripCode")))
+                If lst <= 0 Then Continue For
+                Dim buy As Boolean = CStr(o("BuySell")) = "B"
+                If CStr(o("WithSL")) = "Y" AndAlso CStr(o("SLTriggered")) <> "Y" Then
+                    If (buy AndAlso lst >= CDec(o("SLTriggerRate"))) OrElse (Not buy AndAlso lst <= CDec(o("SLTriggerRate"))) Then o("SLTriggered") = "Y" : changed = True Else Continue For
+                End If
+                If CStr(o("AtMarket")) <> "Y" AndAlso ((buy AndAlso lst > CDec(o("Rate"))) OrElse (Not buy AndAlso lst < CDec(o("Rate")))) Then Continue For
+                Dim q As Integer = CInt(o("PendingQty"))
+                Dim t As DataRow = Trades.NewRow
+                t("ClientCode") = o("ClientCode") : t("Exch") = o("Exch") : t("ExchType") = o("ExchType") : t("ScripCode") = CStr(o("ScripCode"))
+                t("ScripName") = o("ScripName") : t("BuySell") = o("BuySell") : t("Qty") = CStr(q) : t("Rate") = lst.ToString(Globalization.CultureInfo.InvariantCulture)
+                t("OrgQty") = CStr(o("Qty")) : t("PendingQty") = "0" : t("ExchangeOrderID") = o("ExchOrderId")
+                t("ExchangeTradeID") = (5000000 + Trades.Rows.Count + 1).ToString : t("ExchangeTradeTime") = Now.ToString("yyyy-MM-ddTHH:mm:ss")
+                t("TradeType") = "N" : t("delvIntra") = o("OrderFor") : t("Multiplier") = Mult(o).ToString(Globalization.CultureInfo.InvariantCulture)
+                t("UniqueKey") = t("ExchangeTradeID") : t("MTFFlag") = o("MTFFlag")
+                Trades.Rows.Add(t)
+                o("TradedQty") = CInt(o("TradedQty")) + q : o("PendingQty") = 0 : o("Status") = "Fully Executed" : o("Rate") = lst
+                Program.Log("trade " & CStr(t("ExchangeTradeID")) & " order " & CStr(o("BrokerOrderId")) & " " & q & " @" & lst)
+                changed = True
+            Next
+            If changed Then SaveBooks()
+        End SyncLock
+    End Sub
+
+    ''' <summary>Net position per scrip of a client from the day's trades.</summary>
+    Public Function Positions(ByVal client As String) As DataTable
+        Dim p As New DataTable("NetPosition")
+        For Each c As String In "ClientCode,Exch,ExchType,ScripCode,ScripName,BuyQty,BuyValue,SellQty,SellValue,NetQty,BuyAvgRate,SellAvgRate,LTP,MTOM,delvIntra".Split(","c)
+            p.Columns.Add(c)
+        Next
+        For Each t As DataRow In Trades.Rows
+            If CStr(t("ClientCode")) <> client Then Continue For
+            Dim r As DataRow = p.Rows.Cast(Of DataRow).FirstOrDefault(Function(x) CStr(x("Exch")) = CStr(t("Exch")) AndAlso CStr(x("ExchType")) = CStr(t("ExchType")) AndAlso CStr(x("ScripCode")) = CStr(t("ScripCode")) AndAlso CStr(x("delvIntra")) = CStr(t("delvIntra")))
+            If r Is Nothing Then
+                r = p.Rows.Add(client, t("Exch"), t("ExchType"), t("ScripCode"), t("ScripName"), 0, 0, 0, 0, 0, 0, 0, 0, 0, t("delvIntra"))
+            End If
+            Dim q As Decimal = CDec(t("Qty")), v As Decimal = q * Decimal.Parse(CStr(t("Rate")), Globalization.CultureInfo.InvariantCulture)
+            If CStr(t("BuySell")) = "B" Then r("BuyQty") = CDec(r("BuyQty")) + q : r("BuyValue") = CDec(r("BuyValue")) + v Else r("SellQty") = CDec(r("SellQty")) + q : r("SellValue") = CDec(r("SellValue")) + v
+        Next
+        For Each r As DataRow In p.Rows
+            Dim lst As Decimal = LastRate(CStr(r("Exch")), CStr(r("ExchType")), CLng(r("ScripCode")))
+            r("NetQty") = CDec(r("BuyQty")) - CDec(r("SellQty"))
+            r("BuyAvgRate") = If(CDec(r("BuyQty")) = 0, 0, Math.Round(CDec(r("BuyValue")) / CDec(r("BuyQty")), 2))
+            r("SellAvgRate") = If(CDec(r("SellQty")) = 0, 0, Math.Round(CDec(r("SellValue")) / CDec(r("SellQty")), 2))
+            r("LTP") = lst
+            r("MTOM") = Math.Round(CDec(r("SellValue")) - CDec(r("BuyValue")) + CDec(r("NetQty")) * lst, 2)
+        Next
+        Return p
+    End Function
+#End Region
+End Class

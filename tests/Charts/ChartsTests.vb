@@ -1,0 +1,108 @@
+Imports System.Runtime.InteropServices
+Imports Xunit
+
+Public Class ChartsTests
+
+    ' The reply layout the hosts parse: MSG_HEADER2, then 40-byte Tick_Data or EODResponse records.
+    Public Structure MSG_HEADER2
+        Public MsgLen As Integer
+        Public MsgCd As UShort
+        Public NoOfRecords As Short
+    End Structure
+
+    <StructLayout(LayoutKind.Sequential, Pack:=2)> Public Structure Tick_Data
+        Public Token As UInteger
+        Public TickDt As Date
+        Public LastRate As UInteger
+        Public LastQty As UInteger
+        Public LastTime As UInteger
+        Public TotalQty As UInteger
+        Public ATP As UInteger
+        Public High As UInteger
+        Public Low As UInteger
+    End Structure
+
+    Public Structure EODResponse
+        Public Token As UInteger
+        Public TradeDt As Date
+        Public Open As UInteger
+        Public Close As UInteger
+        Public High As UInteger
+        Public Low As UInteger
+        Public Qty As UInteger
+    End Structure
+
+    ' A tick: token, OLE date, rate, qty, seconds since 1980; the rest 0.
+    Friend Shared Function TickBytes(token As UInteger, dt As Date, rate As UInteger, qty As UInteger) As Byte()
+        Dim b(39) As Byte
+        BitConverter.GetBytes(token).CopyTo(b, 0)
+        BitConverter.GetBytes(dt.ToOADate).CopyTo(b, 4)
+        BitConverter.GetBytes(rate).CopyTo(b, 12)
+        BitConverter.GetBytes(qty).CopyTo(b, 16)
+        BitConverter.GetBytes(CUInt((dt - #1/1/1980#).TotalSeconds)).CopyTo(b, 20)
+        Return b
+    End Function
+
+    Friend Shared Function Reply(ParamArray ticks()() As Byte) As Byte()
+        Dim b As New List(Of Byte)(BitConverter.GetBytes(8 + 40 * ticks.Length))
+        b.AddRange(BitConverter.GetBytes(0US))
+        b.AddRange(BitConverter.GetBytes(CShort(ticks.Length)))
+        For Each t In ticks : b.AddRange(t) : Next
+        Return b.ToArray
+    End Function
+
+    <Fact>
+    Public Sub TickAndEodRecordsKeepTheirDates()
+        Dim tick As Tick_Data = MyChart.MyFunc.BuildStru(TickBytes(7, #3/2/2026 9:15:30 AM#, 12345, 10), GetType(Tick_Data))
+        Assert.Equal(#3/2/2026 9:15:30 AM#, tick.TickDt)
+        Assert.Equal(12345UI, tick.LastRate)
+        Dim eod(39) As Byte
+        BitConverter.GetBytes(9UI).CopyTo(eod, 0)
+        BitConverter.GetBytes(#3/2/2026#.ToOADate).CopyTo(eod, 8)
+        BitConverter.GetBytes(500UI).CopyTo(eod, 32)
+        Dim rec As EODResponse = MyChart.MyFunc.BuildStru(eod, GetType(EODResponse))
+        Assert.Equal(#3/2/2026#, rec.TradeDt)
+        Assert.Equal(500UI, rec.Qty)
+    End Sub
+
+    <Fact>
+    Public Sub SimpleMovingAverageOfTheStudyFile()
+        ' Written as frmChart.ProcessStudyData prints it: print-zone padding, records ended by vbCr.
+        Dim file As String = IO.Path.GetTempFileName()
+        Dim closes() As Double = {10, 12, 11, 16, 18}
+        FileOpen(1, file, OpenMode.Output)
+        For Each c In closes
+            Print(1, "03/02/2026," & c & ",", c & "," & c & "," & c & ",100" & vbCr)
+        Next
+        FileClose(1)
+        Dim db As New TASDK.Database
+        db.OpenDatabase(file, ",")
+        Dim ma As TASDK.RecordSet = New TASDK.MovingAverage().SimpleMovingAverage(db, db.getRecordset.getField("Close"), 3, "A")
+        Assert.Equal(5, db.getRecordCount)
+        Assert.Equal({0.0, 0, 11, 13, 15}, Enumerable.Range(1, 5).Select(Function(i) ma.getValue("A", i)))
+    End Sub
+
+    <Fact>
+    Public Sub MyChartOpensAnIntradayChartFromTickBytes()
+        ' Parsed as the host's CreateChart1 does: header, then one Tick_Data after another.
+        Dim bytes = Reply(TickBytes(7, #3/2/2026 9:15:10 AM#, 10000, 5), TickBytes(7, #3/2/2026 9:15:40 AM#, 10250, 3),
+                          TickBytes(7, #3/2/2026 9:16:05 AM#, 9900, 8), TickBytes(7, #3/2/2026 9:17:00 AM#, 10100, 2))
+        Dim hdr As MSG_HEADER2 = MyChart.MyFunc.BuildStru(bytes, GetType(MSG_HEADER2))
+        Dim ticks(hdr.NoOfRecords - 1) As MyChart.frmChart.Intraday
+        For i = 0 To hdr.NoOfRecords - 1
+            Dim t As Tick_Data = MyChart.MyFunc.BuildStru(bytes.Skip(8 + 40 * i).ToArray, GetType(Tick_Data))
+            ticks(i).LTP = t.LastRate / 100
+            ticks(i).LTV = t.LastQty
+            ticks(i).mDateTime = Format(MyChart.MyFunc.SecondsFrom1980ToDt(t.LastTime), "hh:mm:ss tt")
+        Next
+        Using chart As New MyChart.frmChart
+            chart.Show()
+            chart.OpenChartIntraDayExist(7, "ABC", ticks, 1)
+            Dim field = Function(n As String) GetType(MyChart.frmChart).GetField(n, Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance).GetValue(chart)
+            Assert.Equal(102.5, field("High"))
+            Assert.Equal(99.0, field("Low"))
+            Assert.StartsWith("[7]ABC 101.00 / 2 - 09:17:00 AM", chart.Text)
+        End Using
+    End Sub
+
+End Class
