@@ -37,6 +37,9 @@ Public Class RestApi
                 Dim fo As Boolean = sc IsNot Nothing AndAlso CStr(sc("ExchType")) <> "C"
                 Return Reply(0, New JObject From {{"status", 0}, {"Message", "Success"}, {"SliceEnable", If(fo, "Y", "N")}, {"Qtylimit", If(fo, 20 * CInt(sc("MktLot")), 0)}, {"Slot", ""}})
             Case "/v1/clientloginrequest" : Return ClientLogin(If(tok.Type = JTokenType.String, CStr(tok), S(b, "ClientCode")), cookies)
+            Case "/forgotpassword_otpgeneration" : Return ForgotOtp(b)
+            Case "/forgotpassword_otpauthentication" : Return ForgotOtpCheck(b)
+            Case "/forgotpassword_changepassword" : Return ForgotChange(b)
             Case "/getclientsite" : Return ClientSite(If(tok.Type = JTokenType.String, New JObject From {{"ClientCode", CStr(tok)}}, b))
         End Select
         status = 404
@@ -280,5 +283,33 @@ Public Class RestApi
         Return JsonOut(j)
     End Function
 
+#End Region
+#Region "forgot password (frmForgotPassword): e-mail, one-time code, new password"
+    Private Shared Function ForgotOtp(ByVal b As JObject) As String
+        Dim u As DataRow = D.FindUser(S(b, "EmailAddress"))
+        If u Is Nothing Then Return JsonOut(New JObject From {{"Status", 1}, {"Message", "This e-mail ID is not registered"}})
+        D.NewOtp(u)
+        Return JsonOut(New JObject From {{"Status", 0}, {"Message", "OTP sent to " & CStr(u("Email"))}})
+    End Function
+
+    Private Shared Function ForgotOtpCheck(ByVal b As JObject) As String
+        Dim u As DataRow = D.FindUser(S(b, "EmailAddress"))
+        If u Is Nothing OrElse Not D.CheckOtp(u, S(b, "Token"), False) Then Return JsonOut(New JObject From {{"Status", 1}, {"Message", "Invalid or expired OTP"}})
+        Return JsonOut(New JObject From {{"Status", 0}, {"Message", "OTP verified, please set the new password"}})
+    End Function
+
+    ''' <summary>E-mail ID and new password come Rijndael-encrypted (Module1.Encrypt) in Base64.</summary>
+    Private Shared Function ForgotChange(ByVal b As JObject) As String
+        Dim u As DataRow = D.FindUser(Decrypt(S(b, "EmailID")))
+        Dim pw As String = Decrypt(S(b, "NewPassword"))
+        If u Is Nothing OrElse Not D.CheckOtp(u, S(b, "OTP"), True) Then Return JsonOut(New JObject From {{"Status", 1}, {"Message", "Invalid or expired OTP"}})
+        If pw Is Nothing OrElse pw.Length < 8 OrElse pw.Length > 12 OrElse Not pw.Any(AddressOf Char.IsDigit) OrElse Not pw.Any(AddressOf Char.IsLetter) Then Return JsonOut(New JObject From {{"Status", 1}, {"Message", "Password must be 8 to 12 characters with a letter and a digit"}})
+        SyncLock D.Lock
+            u("Password") = pw
+            D.WriteCsv("users.csv", D.Users)
+        End SyncLock
+        Program.Log("password reset for " & CStr(u("LoginId")))
+        Return JsonOut(New JObject From {{"Status", 0}, {"Message", "Your password has been changed"}})
+    End Function
 #End Region
 End Class

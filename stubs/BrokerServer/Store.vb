@@ -142,13 +142,13 @@ Public Class Store
         Return code
     End Function
 
-    Public Function CheckOtp(ByVal u As DataRow, ByVal otp As String) As Boolean
+    Public Function CheckOtp(ByVal u As DataRow, ByVal otp As String, Optional ByVal consume As Boolean = True) As Boolean
         SyncLock Lock
             Dim k As String = CStr(u("LoginId"))
             If Not m_Otp.ContainsKey(k) Then Return False
             Dim v = m_Otp(k)
             If v.Value < Now OrElse v.Key <> (If(otp, "")).Trim Then Return False
-            m_Otp.Remove(k)
+            If consume Then m_Otp.Remove(k)
             Return True
         End SyncLock
     End Function
