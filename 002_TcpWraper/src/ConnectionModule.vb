@@ -164,10 +164,10 @@ Public Class ConnectionModule
                 m_lServerPort = p_lPort
                 If m_ConnectionFor = ConnectionFor.InterActive Then
                     Displaymess("Request for interactive connection." & p_sServerIP & ".." & p_CallerID, False, False)
-                    ServerConnection.ConnectToServer(p_sServerIP, p_lPort, IPWorkConnect.ReceiverType.Interactive)
+                    ServerConnection.ConnectToServer(p_sServerIP, p_lPort, IPWorkConnect.ReceiverType.Normal)
                 Else
                     Displaymess("Request for broadcast connection." & p_sServerIP & ".." & p_CallerID, False, False)
-                    ServerConnection.ConnectToServer(p_sServerIP, p_lPort, IPWorkConnect.ReceiverType.Broadcast)
+                    ServerConnection.ConnectToServer(p_sServerIP, p_lPort, IPWorkConnect.ReceiverType.Bcast)
                 End If
             Else
                 Displaymess("Busy in previous connection." & m_sServerIP & ".." & p_CallerID, False, False)
@@ -213,8 +213,7 @@ Public Class ConnectionModule
         Try
             If m_ServerReadyToSend Then
                 m_BcastRev = Now
-                ServerConnection.Send(Databytes)
-                Return True
+                Return ServerConnection.Send(Databytes)
             Else
                 Displaymess("Network too busy for sending data. Please try after some time" & methodname, True, False)
             End If
@@ -272,7 +271,7 @@ Public Class ConnectionModule
 
             MM.ReConnectionCount = m_ReConnectCount
             MM.CycleCount = m_ConnectionCycleCount
-            If ConnType = IPWorkConnect.ReceiverType.Broadcast Then
+            If ConnType = IPWorkConnect.ReceiverType.Bcast Then
                 MM.RT = ConnectionFor.BroadCast
             Else
                 MM.RT = ConnectionFor.InterActive
@@ -413,13 +412,13 @@ Public Class ConnectionModule
                     If token.IsCancellationRequested() Then
                         Exit While
                     End If
-                    For Each item In m_blRecevedData.GetConsumingEnumerable(token)
+                    While m_blRecevedData.TryTake(item, 1000, token)
                         ProcessDeQueuedData(item)
                         m_BcastRev = Now
                         If m_ConnectionFor = ConnectionFor.BroadCast Then
                             If m_StatarProcess = True Then RaiseEvent ReceivePacket(item.Length)
                         End If
-                    Next
+                    End While
 
                 Catch ex As Exception
                     RaiseEvent OnError(ex.StackTrace, ex.ToString)

@@ -2,6 +2,9 @@ Imports System.IO
 Partial Class ctlChart
     Inherits System.Windows.Forms.UserControl
 
+    'Required by the Windows Form Designer
+    Private components As System.ComponentModel.IContainer
+
     'NOTE: The following procedure is required by the Windows Form Designer
     'It can be modified using the Windows Form Designer.  
     'Do not modify it using the code editor.

@@ -363,9 +363,9 @@ Partial Public Class ctlChart
                         ' Open, High and Low.
                         GroupedData.Volume = 0
                         If Me.StockChartX1.Height > 0 Then
-                            StockChartX1.PanelY1(1) = Me.StockChartX1.Height * 0.8
+                            StockChartX1.set_PanelY1(1, Me.StockChartX1.Height * 0.8)
                         Else
-                            StockChartX1.PanelY1(1) = 250
+                            StockChartX1.set_PanelY1(1, 250)
                         End If
                     End If
 
@@ -558,9 +558,9 @@ Partial Public Class ctlChart
 
             If m_ChartDrawType = enumChartDrawType.Line Then
                 StockChartX1.SetSeriesUpDownColors(m_ScripSymbol & ".close", RGB(UpColor.R, UpColor.G, UpColor.B), RGB(DownColor.R, DownColor.G, DownColor.B))
-                StockChartX1.SeriesColor(m_ScripSymbol & ".high") = ColorTranslator.ToOle(Color.Blue)
-                StockChartX1.SeriesColor(m_ScripSymbol & ".low") = ColorTranslator.ToOle(Color.Blue)
-                StockChartX1.SeriesColor(m_ScripSymbol & ".open") = ColorTranslator.ToOle(Color.Blue)
+                StockChartX1.set_SeriesColor(m_ScripSymbol & ".high", ColorTranslator.ToOle(Color.Blue))
+                StockChartX1.set_SeriesColor(m_ScripSymbol & ".low", ColorTranslator.ToOle(Color.Blue))
+                StockChartX1.set_SeriesColor(m_ScripSymbol & ".open", ColorTranslator.ToOle(Color.Blue))
             Else
                 StockChartX1.DownColor = DownColor
                 StockChartX1.UpColor = UpColor
@@ -571,12 +571,12 @@ Partial Public Class ctlChart
             ' zero. The matching AppendValue calls use the same test.
             If m_Open > 0 Then
                 StockChartX1.AddSeries(m_ScripSymbol & ".openLine", SeriesType.stLineChart, MainPanel)
-                StockChartX1.SeriesColor(m_ScripSymbol & ".openLine") = ColorTranslator.ToOle(Color.Blue)
+                StockChartX1.set_SeriesColor(m_ScripSymbol & ".openLine", ColorTranslator.ToOle(Color.Blue))
             End If
 
             If m_PClose > 0 Then
                 StockChartX1.AddSeries(m_ScripSymbol & ".closeLine", SeriesType.stLineChart, MainPanel)
-                StockChartX1.SeriesColor(m_ScripSymbol & ".closeLine") = ColorTranslator.ToOle(Color.Lime)
+                StockChartX1.set_SeriesColor(m_ScripSymbol & ".closeLine", ColorTranslator.ToOle(Color.Lime))
             End If
 
 
@@ -584,12 +584,12 @@ Partial Public Class ctlChart
             ' hidden but still receive values.
             If m_ChartDrawType = enumChartDrawType.Line Then
                 If MyChartIntervalForIntraDay = 0 Then
-                    StockChartX1.SeriesVisible(m_ScripSymbol & ".high") = False
-                    StockChartX1.SeriesVisible(m_ScripSymbol & ".low") = False
+                    StockChartX1.set_SeriesVisible(m_ScripSymbol & ".high", False)
+                    StockChartX1.set_SeriesVisible(m_ScripSymbol & ".low", False)
                 Else
-                    StockChartX1.SeriesVisible(m_ScripSymbol & ".open") = False
-                    StockChartX1.SeriesVisible(m_ScripSymbol & ".high") = False
-                    StockChartX1.SeriesVisible(m_ScripSymbol & ".low") = False
+                    StockChartX1.set_SeriesVisible(m_ScripSymbol & ".open", False)
+                    StockChartX1.set_SeriesVisible(m_ScripSymbol & ".high", False)
+                    StockChartX1.set_SeriesVisible(m_ScripSymbol & ".low", False)
                 End If
             Else
                 If MyChartIntervalForIntraDay = 0 Then
@@ -608,16 +608,16 @@ Partial Public Class ctlChart
                 End If
                 VolumePanel = StockChartX1.AddChartPanel
                 StockChartX1.AddSeries(m_ScripSymbol & ".volume", SeriesType.stVolumeChart, VolumePanel)
-                StockChartX1.SeriesColor(m_ScripSymbol & ".volume") = RGB(0, 102, 221)
-                StockChartX1.SeriesWeight(m_ScripSymbol & ".volume") = 3
+                StockChartX1.set_SeriesColor(m_ScripSymbol & ".volume", RGB(0, 102, 221))
+                StockChartX1.set_SeriesWeight(m_ScripSymbol & ".volume", 3)
 
 
                 ' Panel 1's top edge is set at 80% of the control height, so 500 px gives 400.
                 ' When the control has no height yet, 250 is used.
                 If Me.StockChartX1.Height > 0 Then
-                    StockChartX1.PanelY1(1) = Me.StockChartX1.Height * 0.8
+                    StockChartX1.set_PanelY1(1, Me.StockChartX1.Height * 0.8)
                 Else
-                    StockChartX1.PanelY1(1) = 250
+                    StockChartX1.set_PanelY1(1, 250)
                 End If
 
             End If

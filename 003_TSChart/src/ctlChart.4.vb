@@ -140,24 +140,24 @@ Partial Public Class ctlChart
             End If
             If m_Open > 0 Then
                 StockChartX1.AddSeries(m_ScripSymbol & ".openLine", SeriesType.stLineChart, MainPanel)
-                StockChartX1.SeriesColor(m_ScripSymbol & ".openLine") = ColorTranslator.ToOle(Color.Blue)
+                StockChartX1.set_SeriesColor(m_ScripSymbol & ".openLine", ColorTranslator.ToOle(Color.Blue))
             End If
             If m_PClose > 0 Then
                 StockChartX1.AddSeries(m_ScripSymbol & ".closeLine", SeriesType.stLineChart, MainPanel)
-                StockChartX1.SeriesColor(m_ScripSymbol & ".closeLine") = ColorTranslator.ToOle(Color.Lime)
+                StockChartX1.set_SeriesColor(m_ScripSymbol & ".closeLine", ColorTranslator.ToOle(Color.Lime))
             End If
             StockChartX1.SetSeriesUpDownColors(m_ScripSymbol & ".close", RGB(UpColor.R, UpColor.G, UpColor.B), RGB(DownColor.R, DownColor.G, DownColor.B))
-            StockChartX1.SeriesColor(m_ScripSymbol & ".high") = ColorTranslator.ToOle(Color.Blue)
-            StockChartX1.SeriesColor(m_ScripSymbol & ".low") = ColorTranslator.ToOle(Color.Blue)
+            StockChartX1.set_SeriesColor(m_ScripSymbol & ".high", ColorTranslator.ToOle(Color.Blue))
+            StockChartX1.set_SeriesColor(m_ScripSymbol & ".low", ColorTranslator.ToOle(Color.Blue))
 
             If m_Open > 0 Then
-                StockChartX1.SeriesColor(m_ScripSymbol & ".open") = ColorTranslator.ToOle(Color.Blue)
+                StockChartX1.set_SeriesColor(m_ScripSymbol & ".open", ColorTranslator.ToOle(Color.Blue))
             End If
             If m_PClose > 0 Then
-                StockChartX1.SeriesColor(m_ScripSymbol & ".Pclose") = ColorTranslator.ToOle(Color.Lime)
+                StockChartX1.set_SeriesColor(m_ScripSymbol & ".Pclose", ColorTranslator.ToOle(Color.Lime))
             End If
-            StockChartX1.SeriesVisible(m_ScripSymbol & ".high") = False
-            StockChartX1.SeriesVisible(m_ScripSymbol & ".low") = False
+            StockChartX1.set_SeriesVisible(m_ScripSymbol & ".high", False)
+            StockChartX1.set_SeriesVisible(m_ScripSymbol & ".low", False)
 
 
             Dim i As Long
@@ -190,10 +190,10 @@ Partial Public Class ctlChart
                     End If
                 Next
             Else
-                StockChartX1.SeriesVisible(m_ScripSymbol & ".high") = False
-                StockChartX1.SeriesVisible(m_ScripSymbol & ".low") = False
-                StockChartX1.SeriesVisible(m_ScripSymbol & ".open") = False
-                StockChartX1.SeriesVisible(m_ScripSymbol & ".Pclose") = False
+                StockChartX1.set_SeriesVisible(m_ScripSymbol & ".high", False)
+                StockChartX1.set_SeriesVisible(m_ScripSymbol & ".low", False)
+                StockChartX1.set_SeriesVisible(m_ScripSymbol & ".open", False)
+                StockChartX1.set_SeriesVisible(m_ScripSymbol & ".Pclose", False)
                 For i = 0 To DataGr.Count - 1
                     StockChartX1.AppendValue(m_ScripSymbol & ".close", CDbl(DataGr(i).jDate), DataGr(i).Close)
                     StockChartX1.AppendValue(m_ScripSymbol & ".high", CDbl(Data(i).jDate), DataGr(i).High)
@@ -260,10 +260,10 @@ Partial Public Class ctlChart
 
                 End If
                 If m_Open > 0 Then
-                    StockChartX1.SeriesColor(m_ScripSymbol & ".openLine") = ColorTranslator.ToOle(Color.Blue)
+                    StockChartX1.set_SeriesColor(m_ScripSymbol & ".openLine", ColorTranslator.ToOle(Color.Blue))
                 End If
                 If m_PClose > 0 Then
-                    StockChartX1.SeriesColor(m_ScripSymbol & ".closeLine") = ColorTranslator.ToOle(Color.Lime)
+                    StockChartX1.set_SeriesColor(m_ScripSymbol & ".closeLine", ColorTranslator.ToOle(Color.Lime))
 
                 End If
                 ' Ticks are grouped with interval 60 only when the interval is 0. For any other
@@ -278,9 +278,9 @@ Partial Public Class ctlChart
                 ' and low stay hidden.
                 If m_ChartDrawType = enumChartDrawType.Line Then
                     StockChartX1.SetSeriesUpDownColors(m_ScripSymbol & ".close", RGB(UpColor.R, UpColor.G, UpColor.B), RGB(DownColor.R, DownColor.G, DownColor.B))
-                    StockChartX1.SeriesVisible(m_ScripSymbol & ".open") = False
-                    StockChartX1.SeriesVisible(m_ScripSymbol & ".high") = False
-                    StockChartX1.SeriesVisible(m_ScripSymbol & ".low") = False
+                    StockChartX1.set_SeriesVisible(m_ScripSymbol & ".open", False)
+                    StockChartX1.set_SeriesVisible(m_ScripSymbol & ".high", False)
+                    StockChartX1.set_SeriesVisible(m_ScripSymbol & ".low", False)
 
                 End If
 
@@ -328,8 +328,8 @@ Partial Public Class ctlChart
             End If
             VolumePanel = StockChartX1.AddChartPanel()
             StockChartX1.AddSeries(m_ScripSymbol & ".volume", SeriesType.stVolumeChart, CInt(VolumePanel))
-            StockChartX1.SeriesColor(m_ScripSymbol & ".volume") = RGB(0, 102, 221)
-            StockChartX1.SeriesWeight(m_ScripSymbol & ".volume") = 3
+            StockChartX1.set_SeriesColor(m_ScripSymbol & ".volume", RGB(0, 102, 221))
+            StockChartX1.set_SeriesWeight(m_ScripSymbol & ".volume", 3)
             If MyChartIntervalForIntraDay = 0 Then
 
                 For i = 0 To Data.Count - 1
@@ -342,7 +342,7 @@ Partial Public Class ctlChart
             End If
             ' Sets PanelY1 of panel 1 to 80% of the control height. For example, a height of 500
             ' gives 400.
-            StockChartX1.PanelY1(1) = CInt(StockChartX1.Height * 0.8)
+            StockChartX1.set_PanelY1(1, CInt(StockChartX1.Height * 0.8))
         Catch ex As Exception
             RaiseEvent OnError(ex.StackTrace, ex.ToString)
         End Try
@@ -362,12 +362,12 @@ Partial Public Class ctlChart
 
             VolumePanel = StockChartX1.AddChartPanel()
             StockChartX1.AddSeries(m_ScripSymbol & ".volume", SeriesType.stVolumeChart, CInt(VolumePanel))
-            StockChartX1.SeriesColor(m_ScripSymbol & ".volume") = RGB(0, 102, 221)
-            StockChartX1.SeriesWeight(m_ScripSymbol & ".volume") = 3
+            StockChartX1.set_SeriesColor(m_ScripSymbol & ".volume", RGB(0, 102, 221))
+            StockChartX1.set_SeriesWeight(m_ScripSymbol & ".volume", 3)
             For i = 0 To DataGr.Count - 1
                 StockChartX1.AppendValue(m_ScripSymbol & ".volume", CDbl(DataGr(i).jDate), DataGr(i).Volume)
             Next
-            StockChartX1.PanelY1(1) = CInt(StockChartX1.Height * 0.8)
+            StockChartX1.set_PanelY1(1, CInt(StockChartX1.Height * 0.8))
         Catch ex As Exception
             RaiseEvent OnError(ex.StackTrace, ex.ToString)
         End Try

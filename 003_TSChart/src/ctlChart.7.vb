@@ -145,7 +145,6 @@ Partial Public Class ctlChart
 
 #Region " Windows Form Designer generated code "
 
-    Public Property ShowVolumePanel As Boolean
     'Required by the Windows Form Designer
 
     'NOTE: The following procedure is required by the Windows Form Designer

@@ -224,7 +224,7 @@ namespace TcpClientConnector
             Bcast
         }
 
-        public bool ConnectToServer(string ServerIP, short ProtNum, ReceiverType RT)
+        public bool ConnectToServer(string ServerIP, int ProtNum, ReceiverType RT)
         {
             try
             {

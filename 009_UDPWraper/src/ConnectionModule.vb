@@ -32,7 +32,7 @@ Public Class ConnectionModule
                 If UDPConnection Is Nothing Then
                     Return False
                 Else
-                    Return UDPConnection.Connected
+                    Return UDPConnection.IsBound AndAlso Not StopReceiving
                 End If
             Catch ex As Exception
                 RaiseEvent OnError(ex.StackTrace, ex.ToString)

@@ -410,7 +410,7 @@ Public Module Custom
     Public Structure ClientLoginResponse
         <MarshalAs(UnmanagedType.Struct)> Public MsgHeader As MSG_HEADER         ''  2
         <MarshalAs(UnmanagedType.I1)> Public Success As Byte        ''  1
-        Public ServerDt As Date            '   8 Date of the server i.e. prev day's date
+        Private pServerDt As Double            '   8 Date of the server i.e. prev day's date (OLE date, as a Date field marshals)
         <MarshalAs(UnmanagedType.ByValArray, Sizeconst:=50)> Private pLastLogin As Byte() ''  50 Last Logged In Time
         <MarshalAs(UnmanagedType.ByValArray, Sizeconst:=15)> Private pTCPBcastLocalIP() As Byte        ''  15
         <MarshalAs(UnmanagedType.ByValArray, Sizeconst:=15)> Private pTCPBcastPublicIP() As Byte        ''  15
@@ -424,7 +424,7 @@ Public Module Custom
         <MarshalAs(UnmanagedType.ByValArray, Sizeconst:=50)> Private pMsg() As Byte                      ''  50
         Public LastPasswordModify As UInteger             ''  4
         Public LastAccessedTime As UInteger               ''  4
-        Public CleareDt As Date                    '   8
+        Private pCleareDt As Double                    '   8
         Public VersionChanged As Byte                     ''  1
         Public IsPLMDefined As Byte                       ''  1
         Public IsPLM As Byte                              ''  1
@@ -437,6 +437,22 @@ Public Module Custom
         Public BulkOrderAllowed As Byte                   ''  1
         Public RunningAuthorization As Byte               ''  1
         <MarshalAs(UnmanagedType.ByValArray, Sizeconst:=15)> Private pOTPCredentialID() As Byte          ''  15
+        Public Property ServerDt() As Date
+            Get
+                Return Date.FromOADate(pServerDt)
+            End Get
+            Set(ByVal Value As Date)
+                pServerDt = Value.ToOADate
+            End Set
+        End Property
+        Public Property CleareDt() As Date
+            Get
+                Return Date.FromOADate(pCleareDt)
+            End Get
+            Set(ByVal Value As Date)
+                pCleareDt = Value.ToOADate
+            End Set
+        End Property
         Public Property LastLogin() As String
             Get
                 Return Trim(System.Text.ASCIIEncoding.ASCII.GetString(pLastLogin))

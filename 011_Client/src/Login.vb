@@ -349,8 +349,8 @@ Public Class Login
                     TCPWraper.MakeConnection("Start", InteractiveIP, CInt(InteractivePort))
                     MakeMcastConnection("Start", stLogin.ConnectionType, BroadVSATIP, CInt(BroadCVSATPort))
                 Else
-                    TCPWraper.CurrentConnectionFor = Global.TcpWraper.ConnectionModule.ConnectionFor.Internet
-                    BroadCIP = "172.16.1.105"
+                    TCPWraper.CurrentConnectionFor = Global.TcpWraper.ConnectionModule.ConnectionFor.BroadCast
+                    BroadCIP = My.Settings.BroadcastIP
                     TCPWraper.MakeConnection("Start", BroadCIP, CInt(BroadCPort))
                 End If
                 OnIntractiveConnect()

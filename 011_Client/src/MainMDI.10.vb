@@ -21,7 +21,6 @@ Partial Public Class MainMDI
     Private Delegate Sub cUpdateChart(ByVal FrmChart As frmChart, ByVal TokenNO As Long, ByVal Symbol As String, ByVal lTime As Date, _
                                           ByVal LastRate As Double, ByVal LastQty As Long, ByVal AvgRate As Double, _
                                           ByVal Data As String, ByVal High As Double, ByVal Low As Double)
-    Private Delegate Sub cUpdateTickList(ByVal iScripCode As UInt32, ByVal Exch As Char, ByVal ExchType As Char)
     Private Delegate Sub cUpdateClientMapping(ByVal ClientCode As String)
     Private Delegate Sub cServerNotAvlbMag(ByVal RecvType As ReceiverType, ByVal sMsg As String)
     Private Delegate Sub cUpdateConfirmationInOrderWidow(ByVal DR As DataRow, ByVal bForModify As Boolean, ByVal ExchOrderID As Long, ByVal BrokerOrderID As Integer, ByVal LocalOrderID As Short)

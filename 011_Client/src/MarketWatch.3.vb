@@ -206,7 +206,7 @@ Partial Public Class MarketWatch
             If objHideshow Is Nothing Then
                 objHideshow = New MarketWatchColumns
                 AddOwnedForm(objHideshow)
-                objHideshow.ColumnHeaders() = GetMyHeaderSetting()
+                objHideshow.ColumnHeaders = GetMyHeaderSetting()
 
                 objHideshow.Show()
                 objHideshow.ShowInTaskbar = False

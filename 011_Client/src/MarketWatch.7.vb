@@ -9,7 +9,6 @@ Partial Public Class MarketWatch
 
 #Region "Declaration"
 
-    Public Property Index As Short()
 #End Region
 
     Public Sub RequestForRate(ByVal DR() As DataRow, ByVal isFoScrip As Boolean)
@@ -83,7 +82,7 @@ Partial Public Class MarketWatch
                             WebSerMethod.UDP_BroadCast_Scrip(BuildArr, 1)
 
                         Else
-                            TCPWraper.SendDataToServer(BuildArr)
+                            TCPWraper.SendDataToServer(BuildArr, "")
 
                         End If
 
@@ -106,7 +105,7 @@ Partial Public Class MarketWatch
                     If stLogin.ConnectionType = ClientConnectionTypes.VSAT Then
                         WebSerMethod.UDP_BroadCast_Scrip(BuildArr, 1)
                     Else
-                        TCPWraper.SendDataToServer1(BuildArr)
+                        TCPWraper.SendDataToServer(BuildArr, "")
                     End If
 
                     Cnt = 0

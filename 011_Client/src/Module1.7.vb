@@ -488,9 +488,9 @@ Partial Module Module1
         Try
             strDTFile = Application.StartupPath & "\IP.txt"
             If GlobalParam.stLogin.ConnectionType = Custom.ClientConnectionTypes.InternetPublic Then
-                wcWebClient.DownloadFile("http://203.0.113.10/myip.aspx", strDTFile)
+                wcWebClient.DownloadFile(My.Settings.PublicIPPage, strDTFile)
             Else
-                wcWebClient.DownloadFile("http://172.16.1.235/myip.aspx", strDTFile)
+                wcWebClient.DownloadFile(My.Settings.LocalIPPage, strDTFile)
             End If
             Dim fs As New IO.FileStream(strDTFile, IO.FileMode.Open)
             Dim sr As New IO.StreamReader(fs)

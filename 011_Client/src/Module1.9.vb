@@ -36,7 +36,7 @@ Partial Public Module Module1
             If stLogin.ConnectionType = Custom.ClientConnectionTypes.VSAT Then
                 Market_Depth_UDPScrips(SendBytes)
             Else
-                TCPWraper.SendDataToServer1(SendBytes)
+                TCPWraper.SendDataToServer(SendBytes, "")
             End If
 
 
@@ -248,6 +248,7 @@ Partial Public Module Module1
         SendTo5P
         RMSConfirmation
         ExchConfirmation
+        TradeReject
     End Enum
 
     Enum DataSender
@@ -292,6 +293,7 @@ Partial Public Module Module1
         Public TotalQty As Integer
         Public GetBcast As Boolean
         Public UseInTickList As Boolean
+        Public CircuitUpper, CircuitLower As Double
     End Structure
 
     Enum OrderBuySell

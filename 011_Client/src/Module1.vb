@@ -32,20 +32,9 @@ Partial Public Module Module1
     Public g_arBcastBidOffScripData As New ArrayList
     Private m_sPublicIP As String = ""
     ''' <summary>
-    ''' Upper bound 17 gives 18 slots, 0 to 17. MyIndex is a class, so every slot is Nothing until
-    ''' an instance is assigned to it.
+    ''' Upper bound 17 gives 18 slots, 0 to 17.
     ''' </summary>
     Public BIndex(17) As MyIndex
-
-    Public Class MyIndex
-        Public l_14, l_6, l_8, l_52, l_13, l_5, l_23, l_25 As Long
-        Public l_9 As Double
-        Public l_16 As String
-        Public l_20 As Double
-        Public d_21 As DateTime
-        Public MyToken As Long
-        Public l_10, l_11, l_17 As Integer
-    End Class
 
     Public g_MCX_ScripName As New AutoCompleteStringCollection
     Public g_NSECash_ScripName As New AutoCompleteStringCollection
@@ -53,9 +42,6 @@ Partial Public Module Module1
     Public g_BSECash_ScripName As New AutoCompleteStringCollection
     Public g_NCDEX_ScripName As New AutoCompleteStringCollection
 
-    ''' <summary>
-    ''' An unassigned enum field holds 0, so this starts as None.
-    ''' </summary>
     Public VSAT_Block_Req_Flag As VSAT_Block_Request
 
     Public Const g_cXLITECOLS As Short = 18
@@ -150,27 +136,6 @@ Partial Public Module Module1
     Public g_bMeger As Boolean = True
     Public g_IsLock As Boolean = False
     Public g_RemoveScripFMw As Long = -1
-
-    ''' <summary>
-    ''' Members carry explicit values that are not contiguous. None is 0.
-    ''' </summary>
-    Public Enum VSAT_Block_Request
-        None = 0
-        Connect_Subscription = 30
-        DisConnect_Subscription = 31
-        ApiLoginReq = 91
-        ApiLoginResp = 92
-        Depth = 500
-        Exch_Status_Res = 510
-        FO_OI = 901
-        Index = 902
-        Log_Request = 903
-        Eod = 904
-        PreOpen = 905
-        MsgReq = 2005
-        Connect_Ack = 2010
-        DisConnect_Ack = 2011
-    End Enum
 
     Public g_AfterReqCurrentChartTick As String = ""
 

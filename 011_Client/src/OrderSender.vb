@@ -170,7 +170,7 @@ Public Class OrderSender
                     End If
                 Else
                     If TCPWraper.IsServerConnected Then
-                        If TCPWraper.SendDataToServer(Order) = False Then
+                        If TCPWraper.SendDataToServer(Order, "") = False Then
                             FailedToSendOrder(LocalOrderID)
                             frmMDI.Write2MsgBoard("Failed to send. Reason: Due to connection fail, Application not able to place this order", True, ConfirmationType.TradeReject, cOrder.ClientCode)
                             frmMsg.ConfirmationsMess("Failed to send. Reason: Due to connection fail, Application not able to place this order", False, False)
@@ -367,7 +367,7 @@ Public Class OrderSender
 
                 Else
                     If TCPWraper.IsServerConnected Then
-                        If TCPWraper.SendDataToServer(Order) = False Then
+                        If TCPWraper.SendDataToServer(Order, "") = False Then
                             FailedToSendOrder(LocalOrderID)
                             frmMDI.Write2MsgBoard("Failed to send. Reason: Due to connection fail, Application not able to place this order", True, ConfirmationType.TradeReject, cOrder.ClientCode)
                             frmMsg.ConfirmationsMess("Failed to send. Reason: Due to connection fail, Application not able to place this order", False, False)
@@ -515,7 +515,7 @@ Public Class OrderSender
                     End If
                 Else
                     If TCPWraper.IsServerConnected Then
-                        If TCPWraper.SendDataToServer(Order) = False Then
+                        If TCPWraper.SendDataToServer(Order, "") = False Then
                             FailedToSendOrder(LocalOrderID)
                             frmMDI.Write2MsgBoard("Failed to send. Reason: Due to connection fail, Application not able to place this order", True, ConfirmationType.TradeReject, cOrder.ClientCode)
                             frmMsg.ConfirmationsMess("Failed to send. Reason: Due to connection fail, Application not able to place this order", False, False)

@@ -157,7 +157,7 @@ Module RESTServerMethod
         Try
             If InStr(sData, " ", CompareMethod.Text) > 0 Then sData = Microsoft.VisualBasic.Strings.Replace(sData, " ", "+", 1, -1, CompareMethod.Text)
             Dim oMemoryStream As New MemoryStream(0)
-            Dim oCryptoStream As New CryptoStream(oMemoryStream, New Security.Cryptography.FromBase64Transform(FromBase64TransformMode.DoNotIgnoreWhiteSpaces), CryptoStreamMode.Write)
+            Dim oCryptoStream As New CryptoStream(oMemoryStream, New System.Security.Cryptography.FromBase64Transform(FromBase64TransformMode.DoNotIgnoreWhiteSpaces), CryptoStreamMode.Write)
             Dim oSWEncrypted As New StreamWriter(oCryptoStream)
             oSWEncrypted.Write(sData)
 
@@ -172,7 +172,7 @@ Module RESTServerMethod
     Public Function Byte2Str(ByVal aData() As Byte) As String
         Try
             Dim oMemoryStream As New MemoryStream(aData)
-            Dim oCryptoStream As New CryptoStream(oMemoryStream, New Security.Cryptography.ToBase64Transform(), CryptoStreamMode.Read)
+            Dim oCryptoStream As New CryptoStream(oMemoryStream, New System.Security.Cryptography.ToBase64Transform(), CryptoStreamMode.Read)
             Dim oSR As New StreamReader(oCryptoStream)
             Dim decryptedMessage As String = oSR.ReadToEnd()
             Return decryptedMessage

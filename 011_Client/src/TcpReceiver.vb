@@ -2276,7 +2276,7 @@ Exit_Here:
                 objMyData.NoOfRecords = 0
                 objMyData.DownloadComplete = 2
                 Bytes = BuildByteArr(Bytes, objMyData)
-                TCPWraper.SendDataToServer(Bytes)
+                TCPWraper.SendDataToServer(Bytes, "")
             Else
                 objRead = ReadFile(strFileName)
                 Dim sData As String = "", sDataLine As String = ""
@@ -2290,7 +2290,7 @@ Exit_Here:
                     objMyData.NoOfRecords = 0
                     objMyData.DownloadComplete = 1
                     Bytes = BuildByteArr(Bytes, objMyData)
-                    TCPWraper.SendDataToServer(Bytes)
+                    TCPWraper.SendDataToServer(Bytes, "")
                 End If
             End If
         Catch ex As Exception
@@ -2321,7 +2321,7 @@ Exit_Here:
                 objMyData.NoOfRecords = 0
                 objMyData.DownloadComplete = 2
                 Bytes = BuildByteArr(Bytes, objMyData)
-                TCPWraper.SendDataToServer(Bytes)
+                TCPWraper.SendDataToServer(Bytes, "")
             Else
                 strData = ""
                 ' The file only has to exist. The uploaded text is built from g_DSActivityLog in
@@ -2339,7 +2339,7 @@ Exit_Here:
                     objMyData.NoOfRecords = 0
                     objMyData.DownloadComplete = 1
                     Bytes = BuildByteArr(Bytes, objMyData)
-                    TCPWraper.SendDataToServer(Bytes)
+                    TCPWraper.SendDataToServer(Bytes, "")
                 End If
             End If
         Catch ex As Exception
@@ -2362,7 +2362,7 @@ Exit_Here:
                 objMyData.NoOfRecords = 0
                 objMyData.DownloadComplete = 2
                 Bytes = BuildByteArr(Bytes, objMyData)
-                TCPWraper.SendDataToServer(Bytes)
+                TCPWraper.SendDataToServer(Bytes, "")
                 Exit Sub
             Else
                 objRead = ReadFile(strFileName)
@@ -2377,7 +2377,7 @@ Exit_Here:
                     objMyData.NoOfRecords = 0
                     objMyData.DownloadComplete = 1
                     Bytes = BuildByteArr(Bytes, objMyData)
-                    TCPWraper.SendDataToServer(Bytes)
+                    TCPWraper.SendDataToServer(Bytes, "")
                 End If
 
             End If

@@ -215,7 +215,7 @@ Public Class frmIntegratedNet
 
             ' Prop future-option clients see only their own positions, so the client list is
             ' filled only for other client types.
-            If GlobalParam.iClientType <> Module1.ClientType.PropFutureOption Then
+            If GlobalParam.iClientType <> Custom.ClientType.PropFutureOption Then
                 AddClientCode()
                 cmbClient.SelectedIndex = 0
             End If
@@ -237,7 +237,7 @@ Public Class frmIntegratedNet
                 If iIndex >= 0 Then cmbSymbol.SelectedIndex = iIndex
             End If
 
-            If GlobalParam.iClientType <> Module1.ClientType.PropFutureOption Then
+            If GlobalParam.iClientType <> Custom.ClientType.PropFutureOption Then
                 CreateNetPosition()
             Else
                 lblClient.Visible = False

@@ -138,8 +138,8 @@ Public Class frmLoginNew
                 Application.DoEvents()
             End While
 
-            WebSerMethod.WebRefTTAdv.Url = "https://terminal.example/JalriMex/Service.asmx"
-            WebSerMethod.webRefReports.Url = "http://reports.example/Service.asmx"
+            WebSerMethod.WebRefTTAdv.Url = My.Settings.Client_JalriMex_Service
+            WebSerMethod.webRefReports.Url = My.Settings.Client_RealReports_Service
             GlobalParam.stLogin.ClientCode = quavotraUsername.Text
             GlobalParam.stLogin.Password = quavotraPassword.Text
             While GlobalParam.stLogin.MACAddress = ""
@@ -535,12 +535,12 @@ Public Class frmLoginNew
                 WebSerMethod.GetIndiceValue()
 
                 If GlobalParam.stLogin.ConnectionType = Custom.ClientConnectionTypes.VSAT Then
-                    TCPWraper.CurrentConnectionFor = Global.TcpWraper.ConnectionModule.ConnectionFor.VSAT
+                    TCPWraper.CurrentConnectionFor = Global.TcpWraper.ConnectionModule.ConnectionFor.InterActive
                     TCPWraper.MakeConnection("Start", GlobalParam.InteractiveIP, GlobalParam.InteractivePort)
                     Call MakeMcastConnection("Start", GlobalParam.stLogin.ConnectionType, GlobalParam.BroadVSATIP, GlobalParam.BroadCVSATPort)
                 Else
-                    TCPWraper.CurrentConnectionFor = Global.TcpWraper.ConnectionModule.ConnectionFor.TCPMain
-                    GlobalParam.BroadCIP = "172.16.1.105"
+                    TCPWraper.CurrentConnectionFor = Global.TcpWraper.ConnectionModule.ConnectionFor.BroadCast
+                    GlobalParam.BroadCIP = My.Settings.BroadcastIP
                     TCPWraper.MakeConnection("Start", GlobalParam.BroadCIP, GlobalParam.BroadCPort)
                 End If
                 OnIntractiveConnect()

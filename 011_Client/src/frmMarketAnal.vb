@@ -706,7 +706,7 @@ Public Class frmMarketAnal
         bt = BuildByteArr(bt, stHead)
         If stLogin.ConnectionType = ClientConnectionTypes.InternetLocal Or _
         stLogin.ConnectionType = ClientConnectionTypes.InternetPublic Then
-            TCPWraper.SendDataToServer(bt)
+            TCPWraper.SendDataToServer(bt, "")
         End If
     End Sub
 
@@ -1428,7 +1428,7 @@ Public Class frmMarketAnal
             RqMsg.MsgHeader.MsgLen = Marshal.SizeOf(RqMsg)
             bt = BuildByteArr(bt, RqMsg)
             If stLogin.ConnectionType = ClientConnectionTypes.InternetLocal Or stLogin.ConnectionType = ClientConnectionTypes.InternetPublic Then
-                TCPWraper.SendDataToServer(bt)
+                TCPWraper.SendDataToServer(bt, "")
             End If
         Catch ex As Exception
             ErrorLog(ex.StackTrace, ex.ToString)

@@ -26,10 +26,7 @@ Partial Public Class frmReport
 
     Private Delegate Sub cCloseWaitSign(ByVal Value As frmReport.WaitSignCloseStatus)
     Private Delegate Sub cEnableOrderTrade(ByVal status As Boolean)
-    Private Delegate Sub cLabelPosition(ByVal MyGrid As frmReport.GridType)
     Private Delegate Function cUpdateCurrentRate(ByVal iScripCode As UInteger, ByVal Exch As Char, ByVal ExchType As Char) As Boolean
-    Private Delegate Sub cUpdateTradeConfirmation(ByVal sClientCode As String, ByVal lScripCode As Long, ByVal lExchTradeID As Long, ByVal lExchOrderID As Long, ByVal lTradedQty As Long, ByVal lRemainingVol As Long, ByVal dTradedRate As Double, ByVal sOrderType As String)
-    Private Delegate Sub cbRefreshSelTab(ByVal nTab As Short)
     Private Delegate Sub cbUpdateMarginInfo(ByVal stRes As Custom.MarginInfoResponse)
 
     ''' <summary>

@@ -514,7 +514,7 @@ Partial Public Class frmReport
                         If GlobalParam.stLogin.ConnectionType = Custom.ClientConnectionTypes.VSAT Then
                             UDP_BroadCast_Scrip(bArr, 1)
                         Else
-                            TCPWraper.SendDataToServer(bArr)
+                            TCPWraper.SendDataToServer(bArr, "")
                         End If
                         iCntScrip = 0
                         ' When the batch is full the current row has not been stored, so stepping
@@ -532,7 +532,7 @@ Partial Public Class frmReport
                     If GlobalParam.stLogin.ConnectionType = Custom.ClientConnectionTypes.VSAT Then
                         UDP_BroadCast_Scrip(bArr, 1)
                     Else
-                        TCPWraper.SendDataToServer(bArr)
+                        TCPWraper.SendDataToServer(bArr, "")
                     End If
 
                     iCntScrip = 0

@@ -20,7 +20,6 @@ Partial Public Class frmReport
 
     '
 
-    Private WithEvents lblOrderWait, lblTradeWait As System.Windows.Forms.Label 'for wait image
     '
 
     Private Sub grHoldings_CellClick(ByVal sender As Object, ByVal e As System.Windows.Forms.DataGridViewCellEventArgs) Handles grHoldings.CellClick

@@ -726,7 +726,7 @@ Public Class frmSnapQuote
                 If GlobalParam.stLogin.ConnectionType = ClientConnectionTypes.VSAT Then
                     WebSerMethod.UDP_BroadCast_Scrip(bytSnapQuote, 1)
                 Else
-                    TCPWraper.SendDataToServer(bytSnapQuote)
+                    TCPWraper.SendDataToServer(bytSnapQuote, "")
                 End If
                 m_bIsConditionApplyed = True
             Else
@@ -776,7 +776,7 @@ Public Class frmSnapQuote
                 If GlobalParam.stLogin.ConnectionType = ClientConnectionTypes.VSAT Then
                     WebSerMethod.UDP_BroadCast_Scrip(byt, 1)
                 Else
-                    TCPWraper.SendDataToServer(byt)
+                    TCPWraper.SendDataToServer(byt, "")
                 End If
 
                 m_bInCondition = False

@@ -3,7 +3,7 @@ Imports Surveillance.clsCriticalReport
 Imports System.Collections
 Imports TcpWraper
 Imports Functions
-Imports MyChart
+Imports frmChart = MyChart.frmChart
 
 Module modWindows
 
@@ -51,9 +51,9 @@ Module modWindows
         End Try
     End Sub
 
-    Private Sub TCPWraper_ConnectionStatus(ByVal p_Color As System.Drawing.Brush) Handles TCPWraper.ConnectionStatus
+    Private Sub TCPWraper_ConnectionStatus(ByVal p_Color As System.Drawing.Color, ByVal StatusType As TcpWraper.ConnectionModule.ConnectionStatusType) Handles TCPWraper.ConnectionStatus
         Try
-            frmMDI.DrawBroadServerStatus(p_Color)
+            frmMDI.DrawBroadServerStatus(New SolidBrush(p_Color))
             If (p_Color.Equals(Brushes.Green) = True) Then
             ElseIf (p_Color.Equals(Brushes.Red) = True) Then
             End If
@@ -91,8 +91,8 @@ Module modWindows
         Dim bytes() As Byte
         Dim Status As Custom.ClientConnectionTypeReply
         Try
-            If (RT = ConnectionModule.ConnectionFor.NonBcast) Then
-                TCPWraper.SendDataToServer(GetLoingBytes(1))
+            If (RT = ConnectionModule.ConnectionFor.InterActive) Then
+                TCPWraper.SendDataToServer(GetLoingBytes(1), "")
                 Exit Sub
             End If
             frmMsg.WriteSys("Bcast Server Connected", False, False)
@@ -101,8 +101,8 @@ Module modWindows
             Status.MsgHeader.MsgLen = Marshal.SizeOf(Status)
             Status.ConnectionType = GlobalParam.stLogin.ConnectionType
             bytes = Functions.MyFunc.BuildByteArr(bytes, Status)
-            TCPWraper.SendDataToServer(bytes)
-            TCPWraper.SendDataToServer(GetLoingBytes(1))
+            TCPWraper.SendDataToServer(bytes, "")
+            TCPWraper.SendDataToServer(GetLoingBytes(1), "")
             ScripRequestOnReConnect()
         Catch ex As Exception
             ErrorLog(ex.StackTrace, ex.ToString())
@@ -115,7 +115,7 @@ Module modWindows
     ''' </summary>
     Private Sub TCPWraper_OnDataIn(ByVal RT As TcpWraper.ConnectionModule.ConnectionFor, ByVal Data() As Byte) Handles TCPWraper.OnDataIn
         Try
-            If (RT = ConnectionModule.ConnectionFor.NonBcast) Then
+            If (RT = ConnectionModule.ConnectionFor.InterActive) Then
                 Module1.Receiver.AcceptData(Data)
             Else
                 BcastRecv.ProcessBytesRes(Data)
@@ -180,7 +180,7 @@ Module modWindows
     Private Sub TCPWraper_ReConnectAttemptsFailed(ByVal RT As TcpWraper.ConnectionModule.ConnectionFor, ByVal Message As String) Handles TCPWraper.ReConnectAttemptsFailed
         Try
             Dim objMsgBox As New MsgBoxOnThread
-            If (RT = ConnectionModule.ConnectionFor.Bcast) Then
+            If (RT = ConnectionModule.ConnectionFor.BroadCast) Then
                 objMsgBox.RT = Module1.ReceiverType.Bcast
             Else
                 objMsgBox.RT = Module1.ReceiverType.Normal
@@ -574,7 +574,7 @@ Module modWindows
                 Call WebSerMethod.Market_Depth_UDPScrips(MyFunc.BuildByteArr(Bytes, lScripCode))
                 Exit Sub
             End If
-            TCPWraper.SendDataToServer(MyFunc.BuildByteArr(Bytes, Status))
+            TCPWraper.SendDataToServer(MyFunc.BuildByteArr(Bytes, Status), "")
         Catch ex As Exception
             ErrorLog(ex.StackTrace, ex.ToString & " ---- " & lScripCode)
         End Try
@@ -734,7 +734,7 @@ Module modWindows
                     If (GlobalParam.stLogin.ConnectionType = Custom.ClientConnectionTypes.VSAT) Then
                         Call WebSerMethod.UDP_BroadCast_Scrip(Bytes, 1)
                     Else
-                        TCPWraper.SendDataToServer(Bytes)
+                        TCPWraper.SendDataToServer(Bytes, "")
                     End If
                     iDSCount = 0
                 End If
@@ -752,7 +752,7 @@ Module modWindows
                 If (GlobalParam.stLogin.ConnectionType = Custom.ClientConnectionTypes.VSAT) Then
                     Call WebSerMethod.UDP_BroadCast_Scrip(Bytes, 1)
                 Else
-                    TCPWraper.SendDataToServer(Bytes)
+                    TCPWraper.SendDataToServer(Bytes, "")
                 End If
                 iDSCount = 0
             End If
@@ -842,7 +842,7 @@ Module modWindows
             ' its leading space and is placed as-is between the two numbers. Any text Date.Parse
             ' rejects ends in the catch and gives 0.
             dExpiryDt = Date.Parse(CStr(lExpMonth) & sExpMonth & lExpDate & " 14:30")
-            ExpiryDtFromScripName = DateDiff(DateInterval.Second, "1980-01-01", dExpiryDt)
+            ExpiryDtFromScripName = DateDiff(DateInterval.Second, #1/1/1980#, dExpiryDt)
         Catch ex As Exception
             ErrorLog(ex.StackTrace, ex.ToString())
             ExpiryDtFromScripName = 0

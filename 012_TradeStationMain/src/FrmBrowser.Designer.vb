@@ -32,8 +32,8 @@ Partial Class FrmBrowser
         Me.atbclientcode.AllowNegative = False
         Me.atbclientcode.AllowSpaces = False
         Me.atbclientcode.AllowSplChars = False
-        Me.atbclientcode.CaseType = Bidder.QUAVOTRA.eCase.UpperCase
-        Me.atbclientcode.DataType = Bidder.QUAVOTRA.MyStringType.String
+        Me.atbclientcode.CaseType = Bidder.QUAVOTRA.eCase.UPPER
+        Me.atbclientcode.DataType = Bidder.QUAVOTRA.MyStringType.None
         Me.atbclientcode.DecimalPlaces = CType(0, Short)
         Me.atbclientcode.Location = New System.Drawing.Point(70, 5)
         Me.atbclientcode.Name = "atbclientcode"

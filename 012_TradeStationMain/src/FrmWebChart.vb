@@ -166,7 +166,7 @@ Public Class FrmWebChart
             Dim parsedDate As Date
             ' Nothing selects the current culture, so month abbreviations must match it. On a
             ' failed parse the result is an empty string and expiry_date goes out blank.
-            If Date.TryParseExact(inputDateString, "dd-MMM-yyyy", Nothing, Globalization.DateTimeStyles.None, parsedDate) Then
+            If Date.TryParseExact(inputDateString, "dd-MMM-yyyy", Nothing, System.Globalization.DateTimeStyles.None, parsedDate) Then
 
 
                 ' The dd-MMM-yyyy text is parsed, re-formatted with spaces, and the spaces turned

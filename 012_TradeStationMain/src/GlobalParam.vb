@@ -24,6 +24,14 @@ Class GlobalParam
     Public Shared ClearedInSession As Boolean = False
     Public Shared ScripMasterProcess As Boolean = False
     Public Shared iClientType As Integer
+    ''' <summary>
+    ''' The iClientType values the code names: 6 is the reseller terminal that also trades the
+    ''' proprietary accounts, 15 the alias (super) user.
+    ''' </summary>
+    Public Enum ClientType
+        Reseller = 6
+        Aliasuser = 15
+    End Enum
     Public Shared UserRole As UserRole
     Public Shared RoleDescription As String
 

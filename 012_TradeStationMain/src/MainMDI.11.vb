@@ -303,7 +303,7 @@ Partial Public Class MainMDI
     ''' Can be called from any thread. BeginInvoke queues the write on the UI thread and does not
     ''' wait for it.
     ''' </summary>
-    Public Sub WriteSys(ByVal sData As String, ByVal bSelectTab As Boolean, ByVal bShowPopup As Boolean)
+    Public Sub WriteSys(ByVal sData As String, Optional ByVal bSelectTab As Boolean = False, Optional ByVal bShowPopup As Boolean = False)
         Try
             Dim objWriteDelegate As New MainMDI.cbWriteSys(AddressOf WriteSys_NonInvoke)
             BeginInvoke(objWriteDelegate, New Object() {sData, bSelectTab, bShowPopup})
@@ -311,7 +311,6 @@ Partial Public Class MainMDI
             ErrorLog(ex.StackTrace, ex.ToString)
         End Try
     End Sub
-    Delegate Sub cbWriteSys(ByVal sData As String, ByVal bSelectTab As Boolean, ByVal bShowPopup As Boolean)
     Public Sub WriteSys_NonInvoke(ByVal sData As String, ByVal bSelectTab As Boolean, ByVal bShowPopup As Boolean)
         Try
             SyncLock _SyncObj1.SyncRoot
@@ -347,7 +346,7 @@ Partial Public Class MainMDI
     ''' "message|flag" string and are then handled on the UI thread. The message must not contain
     ''' "|", because index 1 is read as the flag.
     ''' </summary>
-    Public Sub ConfirmationsMess(ByVal p_sData As String, ByVal bShowPopup As Boolean)
+    Public Sub ConfirmationsMess(ByVal p_sData As String, Optional ByVal bShowPopup As Boolean = False)
         Try
             ThreadPool.QueueUserWorkItem(New WaitCallback(AddressOf ConfirmationsMess11), p_sData & "|" & bShowPopup)
         Catch ex As Exception

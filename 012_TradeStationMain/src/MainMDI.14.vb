@@ -102,7 +102,6 @@ Partial Public Class MainMDI
 
     Private Sub btnLoginLogout_Click(sender As Object, e As EventArgs)
     End Sub
-    Delegate Function uUpdateIndicesToolbar(IndiceID As Integer, IndiceLtp As Double, IndiceChange As Double, IndicePerChange As Double)
     Public Function UpdateIndicesToolbar(IndiceID As Integer, IndiceLtp As Double, IndiceChange As Double, IndicePerChange As Double) As Boolean
 
         Try

@@ -342,9 +342,6 @@ Partial Public Class MainMDI
 
 #Region "Delegates Decalrations and Implementations"
 
-    Public Delegate Sub cbBcastReceiving(ByVal iTime As UInt32)
-    Delegate Sub dChangeManagerMapping(ByVal ClientCode As String)
-    Delegate Sub dHeaderText(ByVal ClientCode As String)
 #End Region
     Public Sub BcastReceiving(ByVal iTime As UInt32)
         Try
@@ -433,9 +430,9 @@ Partial Public Class MainMDI
 
                 ' Non-client users see the selected client code once one is given. Clients get a
                 ' fixed suffix instead. The lock notice is added last for every role.
-                If UserRole <> UserRole.Client And ClientCode <> "" Then
+                If GlobalParam.UserRole <> UserRole.Client And ClientCode <> "" Then
                     frmMDI.Text += " And  Client Code - " & ClientCode
-                ElseIf UserRole = UserRole.Client Then
+                ElseIf GlobalParam.UserRole = UserRole.Client Then
                     frmMDI.Text += " :: evrera."
                 End If
                 If g_IsLock = True Then

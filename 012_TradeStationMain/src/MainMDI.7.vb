@@ -10,8 +10,6 @@ Imports TradeStationMain.UTPClient
 Partial Public Class MainMDI
     Inherits System.Windows.Forms.Form
 
-    Delegate Sub cbSetIndices()
-    Delegate Sub cbWrite2MsgBoard111(ByVal sMyData As String)
     Sub SaveWindows()
         Dim objArrLit As New ArrayList
         Dim MWArrLit As New ArrayList
@@ -291,7 +289,6 @@ Partial Public Class MainMDI
         End Try
     End Sub
 
-    Delegate Sub uCreateChart(ByVal BytesReq() As Byte)
     ''' <summary>
     ''' Invoke is synchronous, so the calling thread waits until the chart is built. Errors are
     ''' logged on the screen thread and not passed back to it.
@@ -309,7 +306,6 @@ Partial Public Class MainMDI
         End If
     End Sub
 
-    Delegate Sub uCreateLastThreeDayChart(ByVal BytesReq() As Byte)
     Sub CreateLastThreeDayChart(ByVal BytesReq() As Byte)
         If Me.InvokeRequired() Then
             Dim objCreateLastThreeDayChart As New uCreateLastThreeDayChart(AddressOf CreateLastThreeDayChart)
@@ -323,7 +319,6 @@ Partial Public Class MainMDI
         End If
     End Sub
 
-    Delegate Sub uCreatePreviousChart(ByVal BytesReq() As Byte)
     Sub CreatePreviousChart(ByVal BytesReq() As Byte)
         If Me.InvokeRequired() Then
             Dim objCreatePreviousChart As New uCreatePreviousChart(AddressOf CreatePreviousChart)

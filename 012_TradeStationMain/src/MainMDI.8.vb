@@ -279,14 +279,14 @@ Partial Public Class MainMDI
             End If
             ' For clients, the client code is fixed to g_ClientCode and hidden so it cannot be
             ' edited.
-            If UserRole = UserRole.Client Then
+            If GlobalParam.UserRole = UserRole.Client Then
                 frmSuperMultiple.quavotraClientCode.Text = g_ClientCode
                 frmSuperMultiple.quavotraClientCode.Visible = False
                 frmSuperMultiple.lblClientCodeEQ.Visible = False
             End If
             frmSuperMultiple.Show()
 
-            If UserRole = UserRole.Client And blnFirstTimeOrderWindow = True And g_IsTMOCashRegistor = False Then
+            If GlobalParam.UserRole = UserRole.Client And blnFirstTimeOrderWindow = True And g_IsTMOCashRegistor = False Then
 
                 Dim strEncry As String = Encode64(GetDate.ToString("MMM/dd/yyy hh:mm:ss tt"))
                 Dim strEncryReqCode As String = Encode64(g_OrderRequestCode)
@@ -468,7 +468,7 @@ Partial Public Class MainMDI
         Try
             Dim objArrayList As New ArrayList
             ' Super users skip both order-book checks, but the tick time is still advanced below.
-            If UserRole <> Module1.UserRole.SupperUser Then
+            If GlobalParam.UserRole <> Module1.UserRole.SupperUser Then
                 If g_DSOrderHistory.Tables.Count > 0 Then
                     ' Only an existing but empty first table ends the tick here. Leaving at this
                     ' point skips the update at the end, so LastTimerTimeForTimer2 keeps its old

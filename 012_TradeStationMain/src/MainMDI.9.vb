@@ -56,14 +56,13 @@ Partial Public Class MainMDI
     End Sub
 
 
-    Delegate Sub cbShowPopup(bDisplay As Boolean)
 
 
     ''' <summary>
     ''' This always marshals through Invoke, so it can be called from any thread. The caller blocks
     ''' until the UI thread has run ShowPopup_NonInvoke.
     ''' </summary>
-    Public Sub ShowPopup(bDisplay As Boolean)
+    Public Sub ShowPopup(Optional bDisplay As Boolean = False)
 
         Try
 
@@ -85,7 +84,6 @@ Partial Public Class MainMDI
         End Try
 
     End Sub
-    Delegate Sub cUpdateClientMapping(ClientCode As String)
 
     Public Sub UpdateClientMapping(ClientCode As String)
 
@@ -146,7 +144,6 @@ Partial Public Class MainMDI
 
     End Sub
 
-    Delegate Sub cUSetProgressBarSize(Value As Long)
 
     Public Sub SetProgressBarSize(Value As Long)
 
@@ -179,7 +176,6 @@ Partial Public Class MainMDI
         End Try
     End Sub
 
-    Delegate Sub cbDownloadProgress(BytesRead As Long)
 
     Public Sub DownloadProgress(BytesRead As Long)
         Try
@@ -301,7 +297,6 @@ Partial Public Class MainMDI
         End Try
     End Sub
 
-    Delegate Sub cServerNotAvlbMag(ByVal RecvType As ReceiverType, ByVal sMsg As String)
 
     Public Sub ServerNotAvlbMag(ByVal RecvType As ReceiverType, ByVal sMsg As String)
         'Bcast

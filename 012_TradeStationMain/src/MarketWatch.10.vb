@@ -1,7 +1,6 @@
 Partial Public Class MarketWatch
     Inherits System.Windows.Forms.Form
 
-    Public Property Index As Short()
 
 
     Public Sub RequestForRate_VSAT(ByVal DR() As DataRow, ByVal isFoScrip As Boolean)
@@ -171,7 +170,6 @@ Partial Public Class MarketWatch
         End Try
     End Sub
 
-    Private Delegate Sub cpUpdateIndiceScrip(ByVal dLastRate As Double, ByVal dPreviousClose As Double, ByVal RowNo As Integer, ByVal dChange As Double, ByVal dPerCnage As Double, ByVal dtTime As Date)
     Public Sub UpdateIndiceScrip(ByVal dLastRate As Double, ByVal dPreviousClose As Double, ByVal RowNo As Integer, ByVal dChange As Double, ByVal dPerCnage As Double, ByVal dtTime As Date)
         Try
             Dim x As New cpUpdateIndiceScrip(AddressOf UpdateIndiceScrip_NoInvoke)

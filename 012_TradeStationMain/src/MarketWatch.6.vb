@@ -238,7 +238,6 @@ Partial Public Class MarketWatch
     End Sub
 
 
-    Private Delegate Sub cUpdateOpenInt(ByVal iRowNo As Integer, ByVal OpenIntr As UInteger)
 
     Public Sub UpdateOpenInt(ByVal iRowNo As Integer, ByVal OpenIntr As UInteger)
         Try

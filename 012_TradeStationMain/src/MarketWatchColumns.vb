@@ -38,6 +38,20 @@ Public Class MarketWatchColumns
   End Sub
 
   ''' <summary>
+  ''' Lists the columns in array order, checked where column 1 holds "1".
+  ''' </summary>
+  Private Sub PopulateListBox()
+    Try
+      Dim i As Short
+      For i = 0 To ColumnHeaders.GetUpperBound(0)
+        lstColumnName.Items.Add(ColumnHeaders(i, 0), ColumnHeaders(i, 1) = "1")
+      Next
+    Catch ex As Exception
+      Module1.ErrorLog(ex.StackTrace, ex.ToString)
+    End Try
+  End Sub
+
+  ''' <summary>
   ''' Reads the list by the array's row index, so the list must be in the same order as the array
   ''' and have at least as many items.
   ''' </summary>

@@ -6,7 +6,6 @@ Imports C1.Win.C1FlexGrid
 Partial Public Class MarketWatch
     Inherits System.Windows.Forms.Form
 
-    Public Property Index As Short()
 
     Public Sub UpdateBidOffer(iRowNO As Int32, iBidQty As Long, dBidRate As Double, iOffQty As Long, dOffRate As Double, iTotalBidQty As Long, iTotalOffQty As Long, ExchType As Char)
 

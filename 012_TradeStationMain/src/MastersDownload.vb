@@ -205,7 +205,7 @@ Public Class MastersDownload
             End If
             Dim RetVal As Boolean
             ' Returns only when the transfer has ended. Progress events fire during the call.
-            RetVal = m_HttpDnld.Download(frmCaption, strFilename, 90000000UI, True)
+            RetVal = m_HttpDnld.Download(frmCaption, strFilename, 90000000UI)
             Application.DoEvents()
 
             If RetVal = False Then

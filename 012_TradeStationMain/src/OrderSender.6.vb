@@ -132,7 +132,7 @@ Partial Public Class OrderSender
             ' A client login reuses the shared session cookies. Other roles need a cookie stored
             ' for this client in clientReturnSite. Without one the request is sent with no session
             ' cookie.
-            If (UserRole = UserRole.Client) Then
+            If (GlobalParam.UserRole = UserRole.Client) Then
                 request.CookieContainer = CookieToken
             Else
                 If clientReturnSite.ContainsKey(sClientCode) Then
@@ -254,8 +254,8 @@ Partial Public Class OrderSender
             lBrokerOrderID = CLng(GetDataRow(g_DSOrderHistory, sQuery, "")(0).Item("Brokerorderid"))
             'Now For Logging
             Dim dOrderTime As DateTime
-            dOrderTime = DateAdd(DateInterval.Second, OldExchOrderTime, "01/01/1980")
-            Dim ValidTillDate As Object = DateAdd(DateInterval.Second, OldExchOrderTime, "01/01/1980")
+            dOrderTime = DateAdd(DateInterval.Second, OldExchOrderTime, #01/01/1980#)
+            Dim ValidTillDate As Object = DateAdd(DateInterval.Second, OldExchOrderTime, #01/01/1980#)
             Dim sOrdType As String
             Dim bSTOPLossOrder As Boolean = False
             '2-Add or Modify or Cancel
@@ -300,7 +300,7 @@ Partial Public Class OrderSender
             End If
             ' Non-client roles register each client code once and refresh the client list before
             ' sending.
-            If UserRole <> UserRole.Client AndAlso Not client.Contains(sClientCode) Then
+            If GlobalParam.UserRole <> UserRole.Client AndAlso Not client.Contains(sClientCode) Then
                 client.Add(sClientCode)
                 CheckClientlist()
             End If
@@ -349,7 +349,7 @@ Partial Public Class OrderSender
             request.Headers.Add("UserID" + ":" + WebSerMethod.MUserID)
             request.Headers.Add("Password" + ":" + WebSerMethod.MPassword)
             Dim client_ As String = String.Empty
-            If (UserRole = UserRole.Client) Then
+            If (GlobalParam.UserRole = UserRole.Client) Then
                 request.CookieContainer = CookieToken
             Else
                 If clientReturnSite.ContainsKey(sClientCode) Then

@@ -34,7 +34,6 @@ Partial Public Class OrderSender
         Dim Symbol As String
 
         OrderStatus = OrdStatusSent25p
-        CreateAndSend_CommOrderV2Async = False
         Try
             Dim req As New Custom.OrderReqV2
             ' The order time is sent in "/Date(ms)/" form, counting milliseconds since the Unix
@@ -187,7 +186,6 @@ Partial Public Class OrderSender
         Dim OrderStatus As String = ""
         Dim Symbol As String
 
-        CreateAndSend_CashOrderV2Async = False
         OrderStatus = OrdStatusSent25p
         sConfirmation = ""
         Try

@@ -285,4 +285,59 @@ Partial Public Class ScripAdd
         End Try
     End Sub
 
+    ''' <summary>
+    ''' Raises OnScripAdd for the scrip resolved in TxtScripCode: the exchange is the first letter
+    ''' of CmbExch (N, B, M), the type C for equity, U for currency, P for spread contracts and D
+    ''' for other futures and options. Nothing is raised while no scrip is resolved.
+    ''' </summary>
+    Private Sub CmdAdd_Click(ByVal sender As Object, ByVal e As System.EventArgs) Handles CmdAdd.Click
+        Dim Exch, ExchType As String
+        Try
+            If TxtScripCode.Text.Trim = "" Or CmbExch.Text = "" Then Exit Sub
+            Exch = CmbExch.Text.Substring(0, 1).ToUpper
+            Select Case cmbExchType.Text.ToUpper
+                Case "EQUITY"
+                    ExchType = "C"
+                Case "CURRFUT", "CURROPT"
+                    ExchType = "U"
+                Case Else
+                    ExchType = IIf(cmbContractType.SelectedIndex = 1, "P", "D")
+            End Select
+            ' GetScripFullName also sets Symbol and Category from the matched row.
+            Dim FullName As String = GetScripFullName("Exch='" & Exch & "' AND ExchType='" & ExchType & "' AND ScripCode='" & TxtScripCode.Text.Trim & "'").Split("|"c)(0)
+            RaiseEvent OnScripAdd(Exch, ExchType, TxtScripCode.Text.Trim, Symbol, FullName, Category)
+        Catch ex As Exception
+            ErrorLog(ex.StackTrace, ex.ToString)
+        End Try
+    End Sub
+
+    ''' <summary>
+    ''' NSE and BSE futures and options: the code comes from the first matching row (earliest
+    ''' expiry); for options the option types are listed and an empty strike list is filled. An
+    ''' empty expiry list is filled from the same condition.
+    ''' </summary>
+    Private Sub FillDriData(ByVal SQL As String)
+        Try
+            Dim Result() As DataRow = GetDataRow(g_DSScripMaster, SQL, "Expiry Asc")
+            If Result.GetUpperBound(0) >= 0 Then
+                m_bInCondition = True
+                TxtScripCode.Text = CInt(Result(0).Item("ScripCode"))
+                If cmbExchType.Text = "Options" Then
+                    For Each dr As DataRow In Result
+                        If CmbOptionType.Items.IndexOf(Trim(CStr(dr("CPType")))) < 0 And Trim(CStr(dr("CPType"))) <> "XX" Then
+                            CmbOptionType.Items.Add(Trim(CStr(dr("CPType"))))
+                        End If
+                    Next
+                    If CmbStrikeRate.Items.Count = 0 Then FillStrikeRate(SQL)
+                End If
+                m_bInCondition = False
+            End If
+            If CmbExpiry.Items.Count = 0 Then
+                GetDistinctExpiry(SQL)
+            End If
+        Catch ex As Exception
+            ErrorLog(ex.StackTrace, ex.ToString)
+        End Try
+    End Sub
+
 End Class

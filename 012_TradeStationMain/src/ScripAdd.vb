@@ -36,7 +36,7 @@ Partial Public Class ScripAdd
     ''' <summary>
     ''' The $ suffix declares each of these as String.
     ''' </summary>
-    Dim ScripFullName$, Symbol$, Category$
+    Dim ScripFullName$
     Dim m_bInCondition As Boolean = False
     Dim expiry As Integer
     Dim TypedName As String

@@ -168,7 +168,7 @@ Partial Public Class TcpReceiver
                     ' broadcast, two direct, three UDP and four web.
                     If p_MessageSource = ByteResSource.Broadcast Then
                         WMsg.Append(" .")
-                    ElseIf p_MessageSource = ByteResSource.Direct Then
+                    ElseIf p_MessageSource = ByteResSource.InterActive Then
                         WMsg.Append("..")
                     ElseIf p_MessageSource = ByteResSource.UDP Then
                         WMsg.Append("...")
@@ -367,7 +367,7 @@ Partial Public Class TcpReceiver
                     End SyncLock
                     If p_MessageSource = ByteResSource.Broadcast Then
                         WMsg.Append(" .")
-                    ElseIf p_MessageSource = ByteResSource.Direct Then
+                    ElseIf p_MessageSource = ByteResSource.InterActive Then
                         WMsg.Append("..")
                     ElseIf p_MessageSource = ByteResSource.UDP Then
                         WMsg.Append("...")

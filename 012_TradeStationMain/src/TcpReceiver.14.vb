@@ -255,7 +255,7 @@ Partial Public Class TcpReceiver
                 ' no longer match.
                 If p_MessageSource = ByteResSource.Broadcast Then
                     Msg.Append(" .")
-                ElseIf p_MessageSource = ByteResSource.ISE Then
+                ElseIf p_MessageSource = ByteResSource.InterActive Then
                     Msg.Append("..")
                 ElseIf p_MessageSource = ByteResSource.UDP Then
                     Msg.Append("...")

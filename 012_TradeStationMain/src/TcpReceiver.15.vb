@@ -214,7 +214,7 @@ Partial Public Class TcpReceiver
                     ' "....".
                     If (p_MessageSource = ByteResSource.Broadcast) Then
                         ConformationMessage = ConformationMessage & " ."
-                    ElseIf (p_MessageSource = ByteResSource.TCP) Then
+                    ElseIf (p_MessageSource = ByteResSource.InterActive) Then
                         ConformationMessage = ConformationMessage & ".."
                     ElseIf (p_MessageSource = ByteResSource.UDP) Then
                         ConformationMessage = ConformationMessage & "..."
@@ -226,7 +226,7 @@ Partial Public Class TcpReceiver
                     ' four dots.
                     If (p_MessageSource = ByteResSource.Broadcast) Then
                         ConformationMessage = ConformationMessage & " ."
-                    ElseIf (p_MessageSource = ByteResSource.TCP) Then
+                    ElseIf (p_MessageSource = ByteResSource.InterActive) Then
                         ConformationMessage = ConformationMessage & ".."
                     ElseIf (p_MessageSource = ByteResSource.UDP) Then
                         ConformationMessage = ConformationMessage & "..."

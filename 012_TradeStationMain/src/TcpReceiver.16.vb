@@ -103,7 +103,7 @@ Partial Public Class TcpReceiver
                     ' TCP "..", UDP "...", Web "....".
                     If p_MessageSource = ByteResSource.Broadcast Then
                         sConfirmationMsg = sConfirmationMsg + " ."
-                    ElseIf p_MessageSource = ByteResSource.TCP Then
+                    ElseIf p_MessageSource = ByteResSource.InterActive Then
                         sConfirmationMsg = sConfirmationMsg + ".."
                     ElseIf p_MessageSource = ByteResSource.UDP Then
                         sConfirmationMsg = sConfirmationMsg + "..."

@@ -392,7 +392,7 @@ Partial Public Class TcpReceiver
                     ' source came first.
                     If p_Source = ByteResSource.Broadcast Then
                         Msg.Append(" .")
-                    ElseIf p_Source = ByteResSource.TCP Then
+                    ElseIf p_Source = ByteResSource.InterActive Then
                         Msg.Append("..")
                     ElseIf p_Source = ByteResSource.UDP Then
                         Msg.Append("...")

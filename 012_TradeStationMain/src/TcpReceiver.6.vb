@@ -247,7 +247,7 @@ Partial Public Class TcpReceiver
             ' for UDP and "...." for web.
             If p_MessageSource = TcpReceiver.ByteResSource.Broadcast Then
                 strconfTrade = strconfTrade & " ."
-            ElseIf p_MessageSource = TcpReceiver.ByteResSource.TCP Then
+            ElseIf p_MessageSource = TcpReceiver.ByteResSource.InterActive Then
                 strconfTrade = strconfTrade & ".."
 
             ElseIf p_MessageSource = TcpReceiver.ByteResSource.UDP Then
@@ -491,7 +491,7 @@ Partial Public Class TcpReceiver
 
             If p_MessageSource = TcpReceiver.ByteResSource.Broadcast Then
                 strconfTrade = strconfTrade & " ."
-            ElseIf p_MessageSource = TcpReceiver.ByteResSource.TCP Then
+            ElseIf p_MessageSource = TcpReceiver.ByteResSource.InterActive Then
                 strconfTrade = strconfTrade & ".."
 
             ElseIf p_MessageSource = TcpReceiver.ByteResSource.UDP Then

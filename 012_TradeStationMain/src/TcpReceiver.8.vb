@@ -310,7 +310,7 @@ Partial Public Class TcpReceiver
                                 lsPlaceMessage = lsPlaceMessage & " ."
                                 lsPlaceMessageSL = lsPlaceMessageSL & " ."
                                 lsPlaceMessageProfit = lsPlaceMessageProfit & " ."
-                            ElseIf p_MessageSource = ByteResSource.TCP Then
+                            ElseIf p_MessageSource = ByteResSource.InterActive Then
                                 lsPlaceMessage = lsPlaceMessage & ".."
                                 lsPlaceMessageSL = lsPlaceMessageSL & ".."
                                 lsPlaceMessageProfit = lsPlaceMessageProfit & ".."

@@ -268,7 +268,7 @@ Partial Public Class TcpReceiver
                 ' detection.
                 If p_MessageSource = ByteResSource.Broadcast Then
                     strWTUser.Append(" .")
-                ElseIf p_MessageSource = ByteResSource.OtherDB Then
+                ElseIf p_MessageSource = ByteResSource.InterActive Then
                     strWTUser.Append("..")
                 ElseIf p_MessageSource = ByteResSource.UDP Then
                     strWTUser.Append("...")
@@ -470,7 +470,7 @@ Partial Public Class TcpReceiver
 
                 If p_MessageSource = ByteResSource.Broadcast Then
                     strWTUser.Append(" .")
-                ElseIf p_MessageSource = ByteResSource.OtherDB Then
+                ElseIf p_MessageSource = ByteResSource.InterActive Then
                     strWTUser.Append("..")
                 ElseIf p_MessageSource = ByteResSource.UDP Then
                     strWTUser.Append("...")

@@ -414,9 +414,6 @@ Module WebSerMethod
     End Function
 
     Dim frm_SecondFactor As Form
-    Dim sReplyMsg As String
-    Dim IsValidOTP As Boolean
-    Dim m_WebServiceURL As String
 
     Private Sub SecondFactorAuth(ByRef ValidOTP As Boolean, ByRef sMsg As String)
         Try

@@ -371,4 +371,72 @@ Partial Public Class frmBasketOrder
         End Try
     End Sub
 
+    ''' <summary>
+    ''' Puts the basket grid in grpOrderDetails with one column per basket field, in the order of the
+    ''' 19 comma fields of a basket file, so that FillOrderInGridFromFile can fill the cells by
+    ''' position and the sending loop read them by name.
+    ''' </summary>
+    Private Sub CreateOrderGrid()
+        Try
+            grdOrderData.Columns.Clear()
+            For Each sCol As String In New String() {m_ClientCode, m_Exch, m_ExchType, m_ScripCode, m_Name, m_Series, m_OptType, m_Expiry, m_StrikePrice, m_BuySell, m_Rate, m_Qty, m_DiscQty, m_AtMarket, m_WithSL, m_TriggerRate, m_OrderFor, m_Validity, m_ValidityDate}
+                grdOrderData.Columns.Add(sCol, sCol)
+            Next
+            grdOrderData.AllowUserToAddRows = False
+            grdOrderData.SelectionMode = DataGridViewSelectionMode.FullRowSelect
+            grdOrderData.Dock = DockStyle.Fill
+            grpOrderDetails.Controls.Add(grdOrderData)
+        Catch ex As Exception
+            ErrorLog(ex.StackTrace, ex.ToString)
+        End Try
+    End Sub
+
+    ''' <summary>
+    ''' Adds the order on the form as a basket row (exchange and segment as in btnAdd_Click).
+    ''' </summary>
+    Private Sub FillOrderInGrid()
+        Dim sExchType As String = "D"
+        Try
+            If cmbExchType.Text = "Equity" Then
+                sExchType = "C"
+            ElseIf cmbExchType.Text = "CurrFut" Or cmbExchType.Text = "CurrOpt" Then
+                sExchType = "U"
+            ElseIf cmbExch.Text = "NCDEX" And cmbExchType.Text = "" Then
+                sExchType = "X"
+            End If
+            grdOrderData.Rows.Add(quavotraClientCode.Text.Trim.ToUpper, cmbExch.Text.Substring(0, 1), sExchType, txtScripCode.Text.Trim, txtSymbol.Text.Trim, cmbSeries.Text, cmbOptType.Text, cmbExpiry.Text, cmbStrikePrice.Text,
+                                  IIf(cmbBuySell.SelectedIndex = 0, "B", "S"), MyFunc.TextToDouble(txtPrice.Text), CInt(quavotraTotalQty.Value), CInt(MyFunc.TextToDouble(txtDiscQty.Text)),
+                                  IIf(MyFunc.TextToDouble(txtPrice.Text) = 0, "Y", "N"), IIf(cmbOrderType.Text = "SL", "Y", "N"), MyFunc.TextToDouble(txtTriggerPrice.Text), cmbOrderFor.Text.Substring(0, 1), cmbValidity.Text, quavotraValidUpTo.Value.Date)
+            lblOrdCount.Text = "Total orders : " & grdOrderData.Rows.Count
+        Catch ex As Exception
+            ErrorLog(ex.StackTrace, ex.ToString)
+        End Try
+    End Sub
+
+    ''' <summary>
+    ''' Sets the quantity box for the scrip in txtScripCode from its market lot: cash and F&amp;O step
+    ''' by one lot, while on MCX and NCDEX the box counts lots and txtTotalLot shows the quantity.
+    ''' </summary>
+    Private Sub FillOrderDetail()
+        Try
+            If txtScripCode.Text.Trim = "" Then Exit Sub
+            Dim dr() As DataRow = GetDataRow(g_DSScripMaster, "Exch='" & cmbExch.Text.Substring(0, 1) & "' AND ScripCode='" & txtScripCode.Text.Trim & "'", "")
+            If dr.GetUpperBound(0) < 0 Then Exit Sub
+            m_LotSize = Math.Max(1, CInt(dr(0)("mktLot")))
+            If cmbExch.Text.Trim = "MCX" Or cmbExch.Text.Trim = "NCDEX" Then
+                quavotraTotalQty.Minimum = 1
+                quavotraTotalQty.Increment = 1
+                quavotraTotalQty.Value = 1
+                txtTotalLot.Text = m_LotSize
+            Else
+                quavotraTotalQty.Maximum = Math.Max(quavotraTotalQty.Maximum, m_LotSize * 1000)
+                quavotraTotalQty.Minimum = m_LotSize
+                quavotraTotalQty.Increment = m_LotSize
+                quavotraTotalQty.Value = m_LotSize
+            End If
+        Catch ex As Exception
+            ErrorLog(ex.StackTrace, ex.ToString)
+        End Try
+    End Sub
+
 End Class

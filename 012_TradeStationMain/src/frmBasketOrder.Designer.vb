@@ -107,7 +107,7 @@ Partial Class frmBasketOrder
     Friend WithEvents lblBulkOrdrLimit As Label
     Private WithEvents txtTriggerPrice As QUAVOTRA
     Private WithEvents txtPrice As QUAVOTRA
-    Private WithEvents txtSymbol As QUAVOTRA
+    Friend WithEvents txtSymbol As QUAVOTRA
     Friend WithEvents txtDiscQty As QUAVOTRA
     Friend WithEvents lblCount As Label
     Friend WithEvents lblErrorCount As Label

@@ -907,11 +907,11 @@ Public Class frmLoginNew
             Call SendSystemDetails(g_OrderRequestCode, g_mySysInfo.OsName, g_mySysInfo.SystemType, g_mySysInfo.GetLetestFrameworkVersionFromRegistry)
             If GlobalParam.stLogin.ConnectionType = Custom.ClientConnectionTypes.VSAT Then
                 UDPWraper = New UDPWraper.ConnectionModule
-                TCPWraper.CurrentConnectionFor = TcpWraper.ConnectionModule.ConnectionFor.Interactive
+                TCPWraper.CurrentConnectionFor = Global.TcpWraper.ConnectionModule.ConnectionFor.Interactive
                 TCPWraper.MakeConnection("Start", GlobalParam.InteractiveIP, GlobalParam.InteractivePort)
                 MakeMcastConnection(GlobalParam.stLogin.ConnectionType, GlobalParam.BroadVSATIP, GlobalParam.BroadCVSATPort)
             Else
-                TCPWraper.CurrentConnectionFor = TcpWraper.ConnectionModule.ConnectionFor.Broadcast
+                TCPWraper.CurrentConnectionFor = Global.TcpWraper.ConnectionModule.ConnectionFor.Broadcast
                 If g_CMDParameter_Quality <> "" Then
                     If g_CMDParameter_Quality.ToUpper = "QUALITY" Then
                         Dim sin As String
@@ -1328,6 +1328,11 @@ Public Class frmLoginNew
             End If
             Bidder.Module1.g_TLClientCode = g_TLClientCode
             Bidder.GlobalParam.UserRole = GlobalParam.UserRole
+            Bidder.modWindows.UserActionLog = AddressOf UserActionLog
+            Bidder.WebSerMethod.ConnectWevService = AddressOf ConnectWevService
+            Bidder.WebSerMethod.SendOrderOnWeb = AddressOf SendOrderOnWeb
+            Bidder.WebSerMethod.NewEquity = Function() New RealReports.Equity()
+            Bidder.WebSerMethod.NewSecuredHeader = Function() New RealReports.SecuredHeader()
         Catch ex As Exception
             ErrorLog(ex.StackTrace, ex.ToString)
         End Try

@@ -165,7 +165,7 @@ Public NotInheritable Class frmNewChart
                 m_Open = objBcast.Open
                 m_PClose = objBcast.Close
             End If
-            CtlChart1.ChartType = TSChart.ctlChart.eChartType.IntraDayChart
+            CtlChart1.ChartType = TSChart.ctlChart.eChartType.IntraDay
             CtlChart1.Exchange = Exch
             CtlChart1.ScripCode = CLng(Scripcode)
             CtlChart1.Name = Symbol
@@ -213,7 +213,7 @@ Public NotInheritable Class frmNewChart
             ' SecondsFrom01011980, before it reaches AddTick.
             lTime = Functions.MyFunc.SecondsFrom01011980(Functions.MyFunc.SecondsFrom6AMToDt(TickTime, GlobalParam.LoginDt))
             ' Historical charts never receive live ticks.
-            If CtlChart1.ChartType = TSChart.ctlChart.eChartType.IntraDayChart OrElse CtlChart1.ChartType = TSChart.ctlChart.eChartType.LastThreeDayChart Then
+            If CtlChart1.ChartType = TSChart.ctlChart.eChartType.IntraDay OrElse CtlChart1.ChartType = TSChart.ctlChart.eChartType.LastThreeDay Then
                 CtlChart1.AddTick(lTime, LastRate, CDbl(LastQty), High, Low)
             End If
 
@@ -261,11 +261,11 @@ Public NotInheritable Class frmNewChart
                 CtlChart1.ScripSymbol = m_Symbol
                 ' Only intraday and three-day chart types take the bytes. Any other type leaves
                 ' the chart data unchanged.
-                If CtlChart1.ChartType = TSChart.ctlChart.eChartType.IntraDayChart Then
+                If CtlChart1.ChartType = TSChart.ctlChart.eChartType.IntraDay Then
                     CtlChart1.ChartData = ResByte
                     CtlChart1.Open = m_Open
                     CtlChart1.PClose = m_PClose
-                ElseIf CtlChart1.ChartType = TSChart.ctlChart.eChartType.LastThreeDayChart Then
+                ElseIf CtlChart1.ChartType = TSChart.ctlChart.eChartType.LastThreeDay Then
                     CtlChart1.LastThreeDayChartData = ResByte
                     CtlChart1.Open = m_Open
                     CtlChart1.PClose = m_PClose
@@ -285,7 +285,7 @@ Public NotInheritable Class frmNewChart
 
                 ' Candle is applied only when no draw type is chosen yet, so the user's choice is
                 ' kept across reloads.
-                If CtlChart1.ChartDrawType = TSChart.ctlChart.enumChartDrawType.None Then CtlChart1.ChartDrawType = TSChart.ctlChart.enumChartDrawType.CandleChart
+                If CtlChart1.ChartDrawType = TSChart.ctlChart.enumChartDrawType.None Then CtlChart1.ChartDrawType = TSChart.ctlChart.enumChartDrawType.Candle
                 CtlChart1.ShowVolumePanel = True
                 CtlChart1.LoadIntraDayChartNew(True)
                 m_IsChartLoadComplete = True
@@ -315,14 +315,14 @@ Public NotInheritable Class frmNewChart
                 CtlChart1.ExchType = m_ExchType
                 CtlChart1.PClose = 0
 
-                If CtlChart1.ChartDrawType = TSChart.ctlChart.enumChartDrawType.None Then CtlChart1.ChartDrawType = TSChart.ctlChart.enumChartDrawType.CandleChart
+                If CtlChart1.ChartDrawType = TSChart.ctlChart.enumChartDrawType.None Then CtlChart1.ChartDrawType = TSChart.ctlChart.enumChartDrawType.Candle
                 CtlChart1.ShowVolumePanel = True
                 ' ChartType is set both before the loads and after LoadChart, so it ends as
                 ' LastThreeDayChart whatever the loads leave behind.
-                CtlChart1.ChartType = TSChart.ctlChart.eChartType.LastThreeDayChart
+                CtlChart1.ChartType = TSChart.ctlChart.eChartType.LastThreeDay
                 CtlChart1.LoadIntraDayChartNew(True)
-                CtlChart1.LoadChart(True, TSChart.ctlChart.eChartType.LastThreeDayChart)
-                CtlChart1.ChartType = TSChart.ctlChart.eChartType.LastThreeDayChart
+                CtlChart1.LoadChart(True, TSChart.ctlChart.eChartType.LastThreeDay)
+                CtlChart1.ChartType = TSChart.ctlChart.eChartType.LastThreeDay
 
                 WaitSineForChart(False)
             End If
@@ -346,10 +346,10 @@ Public NotInheritable Class frmNewChart
             WaitSineForChart(False)
             CtlChart1.HistoricalChart = ResByte
             CtlChart1.ScripSymbol = m_Symbol
-            If CtlChart1.ChartDrawType = TSChart.ctlChart.enumChartDrawType.None Then CtlChart1.ChartDrawType = TSChart.ctlChart.enumChartDrawType.CandleChart
+            If CtlChart1.ChartDrawType = TSChart.ctlChart.enumChartDrawType.None Then CtlChart1.ChartDrawType = TSChart.ctlChart.enumChartDrawType.Candle
             CtlChart1.ShowVolumePanel = True
             CtlChart1.LoadHistoricalData()
-            CtlChart1.LoadChart(True, TSChart.ctlChart.eChartType.HistoricalChart)
+            CtlChart1.LoadChart(True, TSChart.ctlChart.eChartType.Historical)
             m_IsChartLoadComplete = True
         Catch ex As Exception
             ErrorLog(ex.StackTrace, ex.ToString)
@@ -519,13 +519,13 @@ Public NotInheritable Class frmNewChart
     Private Sub CtlChart1_RequestForChartData(ByVal ChartType As TSChart.ctlChart.eChartType, ByVal Exchange As Char, ByVal ScripCode As Long, ByVal Symbol As String, ByVal ExchType As String) Handles CtlChart1.RequestForChartData
         Try
             WaitSineForChart(True)
-            If ChartType = TSChart.ctlChart.eChartType.HistoricalChart Then
+            If ChartType = TSChart.ctlChart.eChartType.Historical Then
                 OpenHistoricalChart(ScripCode, CStr(Exchange), Symbol, True, ExchType)
-            ElseIf ChartType = TSChart.ctlChart.eChartType.LastThreeDayChart Then
-                ChartType = TSChart.ctlChart.eChartType.LastThreeDayChart
+            ElseIf ChartType = TSChart.ctlChart.eChartType.LastThreeDay Then
+                ChartType = TSChart.ctlChart.eChartType.LastThreeDay
                 ' ChartType is set before CreateByThread queues the bytes, so FillNewChart sends
                 ' them to LastThreeDayChartData rather than ChartData.
-                CtlChart1.ChartType = TSChart.ctlChart.eChartType.LastThreeDayChart
+                CtlChart1.ChartType = TSChart.ctlChart.eChartType.LastThreeDay
 
                 If g_preChartDetail1.ContainsKey(CStr(ScripCode)) = False Then
                     Module1.frmMDI.WriteSys("Last Three Chart Data Request For :" & Symbol, False, False)
@@ -544,9 +544,9 @@ Public NotInheritable Class frmNewChart
                     Dim BytesReq() As Byte
                     BytesReq = g_preChartDetail1.Item(CStr(ScripCode))
                     CreateByThread(BytesReq)
-                    CtlChart1.ChartType = TSChart.ctlChart.eChartType.LastThreeDayChart
+                    CtlChart1.ChartType = TSChart.ctlChart.eChartType.LastThreeDay
                 End If
-            ElseIf ChartType = TSChart.ctlChart.eChartType.IntraDayChart Then
+            ElseIf ChartType = TSChart.ctlChart.eChartType.IntraDay Then
                 OpenMyChart(Exchange, ExchType, ScripCode, Symbol, "")
             End If
         Catch ex As Exception

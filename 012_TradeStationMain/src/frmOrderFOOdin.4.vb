@@ -156,7 +156,7 @@ Partial Public Class frmOrderFOOdin
                             WebSerMethod.OnlySingleOrder = True
                             Dim objOrder As New SlicingFNO
 
-                            Dim t As New System.Threading.Thread(AddressOf objOrder.PlaceFNOOrder)
+                            Dim t As New System.Threading.Thread(AddressOf objOrder.getorderDetailsslicing)
                             t.Start(objVal)
                         Else
 

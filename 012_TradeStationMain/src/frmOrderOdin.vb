@@ -811,7 +811,7 @@ Public Class frmOrderOdin
                 '********End Before Placing Or Modifing Order Check it is doublecliked ******************
                 If order.iRequestType = 0 Or order.iRequestType = 1 Then
                     ' Order warnings are fetched only for place and modify. A cancel skips them.
-                    Dim strOrdWarningRegNo As String
+                    Dim strOrdWarningRegNo As DataSet
                     strOrdWarningRegNo = WebSerMethod.GetOrderWarning(g_ClientCode, order.sExch, "C", order.iScripCode)
                     DisplayOrderWarning(strOrdWarningRegNo, order.sScripName)
                 End If

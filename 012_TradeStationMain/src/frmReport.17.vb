@@ -10,11 +10,6 @@ Partial Class frmReport
 #End Region
 
 
-    Private Property btnSaveHReport As Button
-    Private Property btnUpdateHoldings As Button
-    Private Property btnTransfer As Button
-    Private Property btnSellAuthorize As Button
-    Private Property btnGetRates As Button
     ''' <summary>
     ''' The grid goes onto ActiveTabPage, but the buttons go onto whatever tab is selected after
     ''' TabHoldings is selected.

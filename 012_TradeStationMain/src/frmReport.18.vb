@@ -16,13 +16,6 @@ Partial Public Class frmReport
 
 #End Region
 
-#Region "Holding Control"
-    Dim WithEvents btnSaveOReport, btnSaveTReport, btnSaveHReport, btnSaveNetPReport As Button
-    Dim WithEvents btnModifyOrder, btnCancelOrder As Button
-    Dim WithEvents btnCancelAll, btnSquareOffAll As Button
-    Dim WithEvents btnUpdateHoldings, btnTransfer, btnSellAuthorize As Button
-    Dim WithEvents btnUpdateOrders, btnUpdateTrades, btnUpdateNetPosition As Button
-#End Region
 
     'for holding grid
     Private Sub CreateHoldingGrid()

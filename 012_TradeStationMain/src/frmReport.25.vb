@@ -106,7 +106,7 @@ Partial Public Class frmReport
                 End If
                 ' With the classic window type, nothing opens and no message is shown.
                 If GeneralSetting.WindowType <> eWindowType.Classic Then
-                    OpenOrderWindowForODIN(OrderType.eOrdReq.NEW, iBuySell, sExch, sExchType, CLng(lExcToken), _
+                    OpenOrderWindowForODIN(OrderType.Place, iBuySell, sExch, sExchType, CLng(lExcToken), _
                                            sScripName, sSeries, CDbl(dr.Cells(m_CurrRate).Value), dbCurrRate, i32_Qty, 0, False, _
                                            quavotraClientCode.Text, 0, False, True, sInstType, sExpiryDate, dblStrikeRate, sOptType, _
                                            0, 0, 0, 0, False, 0, True, aftersquare, 0, sCategory, defaultprod, _

@@ -8,14 +8,14 @@ Partial Public Class frmReport
 
 #Region "Methods"
     ''' <summary>
-    ''' Sending shows wait signs on the orders, trades and net positions tabs, and StartForHolding
+    ''' Start shows wait signs on the orders, trades and net positions tabs, and StartForHolding
     ''' shows one on the holdings tab. Any other value closes a sign through CloseWaitSign, and
     ''' errors here are swallowed without logging.
     ''' </summary>
     Public WriteOnly Property WaitSignForOrderTrade() As WaitSignCloseStatus
         Set(ByVal Value As WaitSignCloseStatus)
             Try
-                If Value = WaitSignCloseStatus.Sending Then
+                If Value = WaitSignCloseStatus.Start Then
                     lblOrderWait.BackColor = Color.Gray
                     lblTradeWait.BackColor = Color.Gray
                     lblNetPositionWait.BackColor = Color.Gray

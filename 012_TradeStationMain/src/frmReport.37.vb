@@ -18,7 +18,7 @@ Partial Public Class frmReport
         Try
             ' Only the first match is returned if the list holds duplicate keys; Nothing when none
             ' match.
-            Dim holdingDetail = g_DSHoldingAPI.FirstOrDefault(Function(f) f.Exch = exch AndAlso f.ExchType = exchType AndAlso f.ScripCode = scrip)
+            Dim holdingDetail = g_DSHoldingAPI.FirstOrDefault(Function(f) f.Exch = exch AndAlso f.ExchType = exchType AndAlso If(f.Exch = "B", f.BseCode, f.NseCode) = scrip)
             Return holdingDetail
         Catch ex As Exception
             ' Callers get Nothing here too, so a failed lookup looks the same as a missing

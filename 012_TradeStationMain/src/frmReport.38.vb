@@ -36,6 +36,40 @@ Partial Public Class frmReport
                                                  ByVal LastRate As Double,
                                                  ByVal PrevClose As Double) As Boolean
 
+    ''' <summary>
+    ''' Refills a tab from the books in memory: -1 orders, trades and net position; 0 orders,
+    ''' 1 trades, 2 net position, 4 activity log, 6 and 8 VTT orders, 7 trades into holdings.
+    ''' Other values (margin, holdings) reload only through their own buttons.
+    ''' </summary>
+    Public Sub RefreshSelTab(Optional ByVal nTab As Short = -1)
+        Try
+            If Me.InvokeRequired Then
+                Me.Invoke(New cbRefreshSelTab(AddressOf RefreshSelTab), New Object() {nTab})
+            Else
+                Select Case nTab
+                    Case -1
+                        FillOrderData()
+                        FillTradeData()
+                        FillNetPositionData()
+                    Case 0
+                        FillOrderData()
+                    Case 1
+                        FillTradeData()
+                    Case 2
+                        FillNetPositionData()
+                    Case 4
+                        FillActivityLog()
+                    Case 6, 8
+                        fillorderdataVTTSIP()
+                    Case 7
+                        UpdateTradesInHolding()
+                End Select
+            End If
+        Catch ex As Exception
+            ErrorLog(ex.StackTrace, ex.ToString)
+        End Try
+    End Sub
+
     '--------------Close Wait sign ---
     Public Enum WaitSignCloseStatus
         ''' <summary>
@@ -84,4 +118,18 @@ Public Class TradeBookSummary
     ''' Starts False on every new summary; nothing in this class sets it.
     ''' </summary>
     Public MergeFlag As Boolean = False
+
+    Public Sub New()
+    End Sub
+
+    ''' <summary>
+    ''' Totals one Buy or Sell group of order-history or trade rows (Key.BuySell, g = the rows).
+    ''' </summary>
+    Public Sub New(ByVal grp As Object)
+        BuySell = grp.Key.BuySell
+        For Each dr As DataRow In grp.g
+            TotQty += Val(dr("Qty"))
+            UniqueKey = dr("UniqueKey").ToString
+        Next
+    End Sub
 End Class

@@ -9,8 +9,6 @@ Partial Public Class frmReport
 
 #Region "Private Variables"
 
-    Private Property cmbNetPosType As ComboBox
-    Private Property cmbNetPosSegment As ComboBox
 
     Private Sub FillNetPositionData()
         Dim strFilter As String = ""

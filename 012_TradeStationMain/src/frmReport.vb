@@ -245,23 +245,10 @@ Partial Public Class frmReport
     Private Const m_SegmentCommodity As Short = 4
 
 
-    Private WithEvents cmbOrdReqCodeVTT As System.Windows.Forms.ComboBox
-
-    Private WithEvents cmbTradesExchange As System.Windows.Forms.ComboBox
-    Private WithEvents cmbTradesInstrument As System.Windows.Forms.ComboBox
-    Private WithEvents cmbNetPosExchange As System.Windows.Forms.ComboBox
-    Private WithEvents cmbNetPosInstrument As System.Windows.Forms.ComboBox
-    Private WithEvents cmbHoldingExch As System.Windows.Forms.ComboBox
-    Private WithEvents cmbNetPosType As System.Windows.Forms.ComboBox
-    Private WithEvents cmbNetPosSegment As System.Windows.Forms.ComboBox
-
-    Private WithEvents quavotraClientCode As QUAVOTRA
-    Private WithEvents atbholding As QUAVOTRA
 
 
-    Private WithEvents TxtHistoricalMessage As System.Windows.Forms.RichTextBox
 
-    Private WithEvents lblHelp As System.Windows.Forms.Label
+
     'Margin + Net Position + TRADES
 
     Private m_ClientCode As String

@@ -231,7 +231,6 @@ Partial Module modWindows
         End Try
     End Function
 
-    Public Property TCPWraper As ConnectionModule
     Public Sub RequestForOrderAndTrade(ByVal sClientCode As String, Optional ByVal bIsBulkRequest As Boolean = False)
         Try
             Try

@@ -9,13 +9,12 @@ Imports System.IO
 
 Partial Module modWindows
 
-    Property TCPWraper As TcpWraper.ConnectionModule
 
     ''' <summary>
     ''' bIsStartWaitSign takes precedence, so a start request ignores bIsOrderBook. Nothing happens
     ''' when the report window is not open.
     ''' </summary>
-    Public Sub CloseWaitSignForOdinBooks(ByVal bIsOrderBook As Boolean, ByVal bIsStartWaitSign As Boolean)
+    Public Sub CloseWaitSignForOdinBooks(ByVal bIsOrderBook As Boolean, Optional ByVal bIsStartWaitSign As Boolean = False)
         Try
             If fReports IsNot Nothing Then
                 If bIsStartWaitSign Then
@@ -83,11 +82,11 @@ Partial Module modWindows
 
                     Dim newChart As frmNewChart
                     newChart = DirectCast(M, frmNewChart)
-                    ' Only a line chart for the same scrip code receives the data. A bar chart for
+                    ' Only a historical chart for the same scrip code receives the data. An intraday chart for
                     ' that scrip gets nothing.
-                    If newChart.ScripCode = ScripCode And newChart.CtlChart1.ChartType = TSChart.ctlChart.eChartType.LineChart Then
+                    If newChart.ScripCode = ScripCode And newChart.CtlChart1.ChartType = TSChart.ctlChart.eChartType.Historical Then
                         newChart.FillHistoricalChart(Data)
-                    ElseIf newChart.ScripCode = ScripCode And newChart.CtlChart1.ChartType = TSChart.ctlChart.eChartType.BarChart Then
+                    ElseIf newChart.ScripCode = ScripCode And newChart.CtlChart1.ChartType = TSChart.ctlChart.eChartType.IntraDay Then
                     End If
                 End If
 

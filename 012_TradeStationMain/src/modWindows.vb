@@ -74,7 +74,7 @@ Partial Module modWindows
             End If
             ' On every broadcast (re)connect the connection-type packet is sent first and the
             ' login second, before any scrip or index requests.
-            If StatusType = ConnectionModule.ConnectionStatusType.Connect Then
+            If StatusType = ConnectionModule.ConnectionStatusType.CONNECTED Then
                 frmMDI.WriteSys("Broadcast server connected", False, False)
                 Dim ConType As Custom.ClientConnectionTypeReply
                 ConType.MsgHeader.MsgCd = Custom.MessageCodes.ClientConnectionType
@@ -87,7 +87,7 @@ Partial Module modWindows
                 BytConnectionType = Functions.MyFunc.BuildByteArr(BytConnectionType, ConType)
                 TCPWraper.SendDataToServer(BytConnectionType, "TCPWraper_ConnectionStatus1")
                 TCPWraper.SendDataToServer(GetLoingBytes(ReceiverType.Bcast), "TCPWraper_ConnectionStatus1 Login") 'send login to bcast
-                If TCPWraper.CurrentConnectionFor = ConnectionModule.ConnectionFor.Bcast Then
+                If TCPWraper.CurrentConnectionFor = ConnectionModule.ConnectionFor.BroadCast Then
                     ' This blocks the thread raising the connect event for 1.5 seconds before
                     ' scrips and indices are requested again.
                     Thread.Sleep(1500)
@@ -127,7 +127,7 @@ Partial Module modWindows
     ''' </summary>
     Private Sub TCPWraper_OnConnect(ByVal Description As String, ByVal StatusCode As Integer, ByVal RT As ConnectionModule.ConnectionFor) Handles TCPWraper.OnConnect
         Try
-            If RT = ConnectionModule.ConnectionFor.Bcast Then
+            If RT = ConnectionModule.ConnectionFor.BroadCast Then
                 m_RemoteServerObj.StartServer()
                 ObjExcel = New StockQuote()
             End If
@@ -139,7 +139,7 @@ Partial Module modWindows
         Try
             ' Only the Normal connection goes to the interactive receiver; every other value is
             ' handled as broadcast data.
-            If RT = ConnectionModule.ConnectionFor.Normal Then
+            If RT = ConnectionModule.ConnectionFor.InterActive Then
                 Receiver.ProcessBytesRes(Data, TcpReceiver.ByteResSource.InterActive)
             Else
                 BcastRecv.ProcessBytesRes(Data)
@@ -207,7 +207,7 @@ Partial Module modWindows
         Try
             Dim objMsgBox As New MsgBoxOnThread
             ' Any connection other than Bcast is reported as Normal.
-            If RT = ConnectionModule.ConnectionFor.Bcast Then
+            If RT = ConnectionModule.ConnectionFor.BroadCast Then
                 objMsgBox.RT = ReceiverType.Bcast
             Else
                 objMsgBox.RT = ReceiverType.Normal

@@ -1,6 +1,6 @@
 Imports System.IO
 Imports Functions
-Module Module1
+Public Module Module1
     Public g_AliasCode As Boolean = False
     Public PWDTryCount As Integer = 1
 
@@ -19,6 +19,7 @@ Module Module1
 
     Public MyMess As MyMessage
     Public bSaveMFMarketW As Boolean = False
+    Public g_IsLock As Boolean
 
 #Region "Variables for Define colores"
     Public clr5PRED As Color = Color.FromArgb(255, 5, 27, 173)
@@ -919,7 +920,6 @@ Module Module1
         Dim arr As New ArrayList
         Dim MWAdd As MarketWatchWindow
         Dim arr1 As New ArrayList
-        Dim MWOrderAdd As OrderWindowMW
         Try
             Dim frmMW As frmMarketWatch
 

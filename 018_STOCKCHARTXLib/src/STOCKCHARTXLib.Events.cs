@@ -22,6 +22,8 @@ namespace STOCKCHARTXLib
     {
         void Click();
 
+        void EnumIndicator(int indicatorID, string indicatorName);
+
         void OnChar(int nChar);
 
         void OnKeyUp(int nChar);

@@ -1,7 +1,7 @@
 using System;
 using System.Runtime.InteropServices;
 using System.ComponentModel;
-using AxHost=System.Windows.Forms.AxHost;
+using AxHost=StockChartX.AxHost; // no COM here: the StockChartX stand-in hosts the chart
 
 namespace AxSTOCKCHARTXLib
 {
@@ -1886,7 +1886,7 @@ namespace AxSTOCKCHARTXLib
 		  if (this.ocx==null)
 		    throw(new AxHost.InvalidActiveXStateException("GetYPixel", AxHost.ActiveXInvokeKind.MethodInvoke));
 			int iReturnValue;
-			iReturnValue = (int)ocx.GetYPixel(value);
+			iReturnValue = (int)ocx.GetYPixel(0, value);
 			return iReturnValue;
 		}
 

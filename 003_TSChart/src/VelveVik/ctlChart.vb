@@ -2,19 +2,16 @@ Option Strict Off
 Option Explicit On
 
 Imports TSChart
-Namespace Global.VelveVik
+Namespace Global.TSChart
 Partial Public Class ctlChart
     Inherits System.Windows.Forms.UserControl
     
-    Private ObjChartSetting As ChartSetting
 
     ''' <summary>
     ''' Arguments are the chart type, exchange, scrip code, symbol and exchange type; the host
     ''' answers with the data.
     ''' </summary>
-    Public Event RequestForChartData As RequestForChartDataEventHandler
     Public Event OnError As OnErrorEventHandler
-    Dim MainPanel As Long
 #Region "Scrollbar Event"
 
     Private Sub HScrollBar1_Scroll(ByVal sender As Object, ByVal e As System.Windows.Forms.ScrollEventArgs) Handles HScrollBar1.Scroll
@@ -52,9 +49,9 @@ Partial Public Class ctlChart
             HScrollBar1.Minimum = 0
             ' Option Strict Off converts these quotients to Integer with banker's rounding; a
             ' PanelY2 of 10 gives 0.5, which rounds to a SmallChange of 0.
-            HScrollBar1.SmallChange = StockChartX1.PanelY2(MainPanel) / 20
-            HScrollBar1.LargeChange = StockChartX1.PanelY2(MainPanel) / 10
-            HScrollBar1.Maximum = StockChartX1.PanelY2(MainPanel)
+            HScrollBar1.SmallChange = StockChartX1.get_PanelY2(MainPanel) / 20
+            HScrollBar1.LargeChange = StockChartX1.get_PanelY2(MainPanel) / 10
+            HScrollBar1.Maximum = StockChartX1.get_PanelY2(MainPanel)
             ' WinForms lets Value reach only Maximum - LargeChange + 1, so LargeChange is added to
             ' let the thumb reach the full panel height. With PanelY2 = 400: SmallChange 20,
             ' LargeChange 40, Maximum 440, highest Value 401.
@@ -67,7 +64,6 @@ Partial Public Class ctlChart
 #End Region
 
 #Region "Indicator To Chart"
-    Dim ActiveIndicators As List(Of IndicatorDefination)
     Private Sub frmIndList_DeleteIndicator(ByVal Ind As IndicatorDefination) Handles frmIndList.DeleteIndicator
         Try
             StockChartX1.RemoveSeries(Ind.InstanceName)
@@ -320,7 +316,6 @@ Partial Public Class ctlChart
         End Try
     End Sub
 
-    Private m_IsIndicatorSave As Boolean
     Public Sub ApplyTempIndicatorSetting()
         Try
             m_LocalIndicatorFilePath = m_LIndicatorFPath
@@ -342,7 +337,7 @@ Partial Public Class ctlChart
             Dim ctr As Integer, ictr As Integer
 
             For ictr = 0 To StockChartX1.SeriesCount - 1
-                TmpArray1.Add(StockChartX1.SeriesName(ictr))
+                TmpArray1.Add(StockChartX1.get_SeriesName(ictr))
             Next
 
             If sFileName1 = "" Then
@@ -350,7 +345,7 @@ Partial Public Class ctlChart
             End If
             StockChartX1.LoadGeneralTemplate(sFileName1)
             For ictr = 0 To StockChartX1.SeriesCount - 1
-                TmpArray2.Add(StockChartX1.SeriesName(ictr))
+                TmpArray2.Add(StockChartX1.get_SeriesName(ictr))
             Next
             ' Only series names that were absent before the template loaded are registered, and
             ' only when the total series count grew. IndicatorId stays unset when no study entry
@@ -389,7 +384,7 @@ Partial Public Class ctlChart
             StockChartX1.DownColor = DownColor
             Dim ctr As Integer, bctr As Integer
             For ctr = 0 To StockChartX1.SeriesCount - 1
-                TmpArray1.Add(StockChartX1.SeriesName(ctr))
+                TmpArray1.Add(StockChartX1.get_SeriesName(ctr))
             Next
             For ctr = 0 To TmpArray1.Count - 1
 
@@ -441,8 +436,6 @@ Partial Public Class ctlChart
 
     End Sub
 
-    Dim frmTickList As TickList
-    Dim StopDeQueing As Boolean
     Public Sub StopChartProcessOnClose()
         Try
             ' This only raises the flag; nothing here waits for queued processing to end.
@@ -531,19 +524,9 @@ Partial Public Class ctlChart
         End Try
     End Sub
 
-    Dim alDataReceved As List(Of stTickData)
-    Public LocalChartSetting As Boolean
 
-    Private m_ScripSymbol As String
-    Private m_Exch As Char
-    Private m_ExchType As Char
-    Private m_ChartDrawType As enumChartDrawType
-    Private m_ScripCode As Long
 
-    Friend WithEvents HScrollBar1 As System.Windows.Forms.HScrollBar
-    Friend WithEvents StockChartX1 As AxSTOCKCHARTXLib.AxStockChartX
 
-    Private M_StudyList As ArrayList
 
 End Class
 End Namespace

@@ -196,7 +196,7 @@ Namespace JalriMex
             ' This goes through the shadowed Url setter, so the credential check there runs
             ' against the base class's starting address. The flag is still at its default of False
             ' when that happens.
-            Me.Url = "http://tradeservice.example/JalriMex/Service.asmx"
+            Me.Url = My.Settings.Client_JalriMex_Service
             If (Me.IsLocalFileSystemWebService(Me.Url) = true) Then
                 ' A local file-system address starts with default credentials on. This counts as
                 ' the class's own choice, not the caller's.

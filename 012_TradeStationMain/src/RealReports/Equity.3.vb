@@ -13,7 +13,6 @@ Namespace RealReports
         Inherits System.Web.Services.Protocols.SoapHttpClientProtocol
         
         '''<remarks/>
-        Public Property SecuredHeaderValue As SecuredHeader
         
         Public Event GetOrderConfirmationForMobileCompleted As GetOrderConfirmationForMobileCompletedEventHandler
         

@@ -1,0 +1,95 @@
+''' <summary>
+''' Hands each broadcast update, already stored in alBCastdata by BCastHandler, to the open windows
+''' that show it: market watches, depth windows, the tick list, the indices strip and the messages.
+''' </summary>
+Public Class ShowBcast
+
+    Private Function OpenForms() As Form()
+        If frmMDI Is Nothing Then Return New Form() {}
+        Return frmMDI.MdiChildren
+    End Function
+
+    Private Sub ShowRate(ByVal Token As UInteger, ByVal Exch As Char, ByVal ExchType As Char, ByVal bUseInTickList As Boolean)
+        For Each F As Form In OpenForms()
+            If TypeOf F Is MarketWatch Then CType(F, MarketWatch).UpdateBcastF1(Token, Exch, ExchType)
+        Next
+        If bUseInTickList Then frmMDI.UpdateTickList(Token, Exch, ExchType)
+    End Sub
+
+    Private Sub ShowBidOffer(ByVal Token As UInteger, ByVal Exch As Char, ByVal ExchType As Char)
+        For Each F As Form In OpenForms()
+            If TypeOf F Is MarketWatch Then CType(F, MarketWatch).UpdateBcastBidOffer(Token, Exch, ExchType)
+        Next
+    End Sub
+
+    Private Function DepthFor(ByVal Token As UInteger, ByVal Exch As Byte, ByVal ExchType As Byte) As ArrayList
+        Dim alDepth As New ArrayList
+        For Each F As Form In OpenForms()
+            If TypeOf F Is FrmNewMarketDepth Then
+                With CType(F, FrmNewMarketDepth).MarketDepth
+                    If .TokenNo = CStr(Token) And .Exchange = Chr(Exch) And .ExchType = Chr(ExchType) Then alDepth.Add(CType(F, FrmNewMarketDepth).MarketDepth)
+                End With
+            End If
+        Next
+        Return alDepth
+    End Function
+
+    Public Sub UseBcast_UDP(ByVal objStr As Custom.FullTickData, ByVal objBcastData As BcastData, ByVal objPrevBcastData As BcastData)
+        ShowRate(objStr.Token, Chr(objStr.Exch), Chr(objStr.ExchType), objBcastData.UseInTickList)
+    End Sub
+
+    Public Sub UseBcastBseTL(ByVal objBseTouchLine As MCastTransmit.CashNSE_Trans.BseTouchline, ByVal objBcastData As BcastData)
+        ShowRate(CUInt(objBseTouchLine.Token), Chr(objBseTouchLine.Exch), Chr(objBseTouchLine.ExchType), objBcastData.UseInTickList)
+    End Sub
+
+    Public Sub UseBidOffer1(ByVal objBestBidOff1 As MCastTransmit.CashNSE_Trans.Best1BO)
+        ShowBidOffer(objBestBidOff1.Token, Chr(objBestBidOff1.Exch), Chr(objBestBidOff1.ExchType))
+    End Sub
+
+    Public Sub UseBidOffer1_VSAT(ByVal objBestBidOff1 As MCastTransmit.CashNSE_Trans.Best1BO_VSAT)
+        ShowBidOffer(objBestBidOff1.Token, Chr(objBestBidOff1.Exch), Chr(objBestBidOff1.ExchType))
+    End Sub
+
+    Public Sub ShowBidOff(ByVal objBidOff As MCastTransmit.CashNSE_Trans.CashNSE_BidOffer)
+        For Each objDepth As MarketDepthControl In DepthFor(objBidOff.Token, objBidOff.Exch, objBidOff.ExchType)
+            objDepth.PopulateDataCash(objBidOff)
+        Next
+    End Sub
+
+    Public Sub ShowBidOff_VSAT(ByVal objBidOff As MCastTransmit.CashNSE_Trans.CashNSE_BidOffer_New)
+        For Each objDepth As MarketDepthControl In DepthFor(objBidOff.Token, objBidOff.Exch, objBidOff.ExchType)
+            objDepth.PopulateDataCash_VSAT(objBidOff)
+        Next
+    End Sub
+
+    Public Sub ShowOI(ByVal objOIData As MCastTransmit.CashNSE_Trans.FnoNSE_OI)
+        For Each F As Form In OpenForms()
+            If TypeOf F Is MarketWatch Then
+                Dim iRow As Integer = CType(F, MarketWatch).m_ScripCodes1.IndexOf(CStr(objOIData.Token))
+                If iRow >= 0 Then CType(F, MarketWatch).UpdateOpenInt(iRow + 1, CUInt(objOIData.OpenInterest))
+            End If
+        Next
+        For Each objDepth As MarketDepthControl In DepthFor(objOIData.Token, objOIData.Exch, objOIData.ExchType)
+            objDepth.PopulateDataFNO(objOIData)
+        Next
+    End Sub
+
+    Public Sub ShowIndices(ByVal objIndex As MCastTransmit.Indices_Trans.NSEIndices, ByVal sExch As Char, ByVal sExchType As Char)
+        Dim objData As New IndicesData
+        objData.IndicesID = objIndex.IndexID
+        objData.IndexValue = objIndex.IndexValue / 100
+        objData.ClosingIndex = objIndex.ClosingIndex / 100
+        objData.NoOfUpMove = objIndex.NoOfUpMoves
+        objData.NoOfDownMove = objIndex.NoOfDownMoves
+        objData.tTime = MyFunc.SecondsFrom6AMToDt(objIndex.Time, LoginDt)
+        objData.Change = objData.IndexValue - objData.ClosingIndex
+        If objData.ClosingIndex <> 0 Then objData.PChange = objData.Change / objData.ClosingIndex * 100
+        If Not frmMDI Is Nothing Then frmMDI.UpdateIndices(objData)
+        If Not frmMDI Is Nothing AndAlso Not frmMDI.objAddIndices Is Nothing AndAlso Not frmMDI.objAddIndices.IsDisposed Then frmMDI.objAddIndices.UpdateIndices(objData)
+    End Sub
+
+    Public Sub ShowNSECashGenMsg(ByVal objMsg As MCastTransmit.CashNSE_Trans.CashNSE_GenMsg)
+        If Not frmMsg Is Nothing Then frmMsg.nsecashgenmsg(objMsg.BroadcastMessage)
+    End Sub
+
+End Class

@@ -1,0 +1,79 @@
+''' <summary>
+''' Scheme picker: lists the schemes of g_DSSchemeMaster (NSE/BSE, filtered by the typed text) and
+''' hands the ticked ones to its caller as "SchemeCode,Exch" through AddScheme.
+''' </summary>
+Public Class frmNewScheme
+    Inherits System.Windows.Forms.Form
+
+    Public Event AddScheme(ByVal aSchemeCodes As ArrayList, ByVal Exch As Short)
+
+    Private m_AllowMultiSelect As Boolean = True
+    Private m_sSelectdCodes As New ArrayList
+    Private WithEvents chkNSE As New CheckBox With {.Text = "NSE", .Checked = True, .Location = New Point(8, 8), .Width = 60}
+    Private WithEvents chkBSE As New CheckBox With {.Text = "BSE", .Checked = True, .Location = New Point(72, 8), .Width = 60}
+    Private WithEvents txtCodeName As New TextBox With {.Location = New Point(136, 8), .Width = 200}
+    Private WithEvents Grid1 As New DataGridView With {.Location = New Point(8, 36), .Size = New Size(460, 300), .AllowUserToAddRows = False, .ReadOnly = True, .SelectionMode = DataGridViewSelectionMode.FullRowSelect, .RowHeadersVisible = False}
+    Private WithEvents cmdOk As New Button With {.Text = "&Ok", .Location = New Point(312, 344)}
+    Private WithEvents btnCancel As New Button With {.Text = "&Cancel", .Location = New Point(393, 344)}
+
+    Public Property MultiSelect() As Boolean
+        Set(ByVal Value As Boolean)
+            m_AllowMultiSelect = Value
+            Grid1.MultiSelect = Value
+        End Set
+        Get
+            MultiSelect = m_AllowMultiSelect
+        End Get
+    End Property
+
+    Public Sub New()
+        Me.Text = "Add Scheme"
+        Me.ClientSize = New Size(476, 376)
+        Me.Controls.AddRange(New Control() {chkNSE, chkBSE, txtCodeName, Grid1, cmdOk, btnCancel})
+        Me.AcceptButton = cmdOk
+        Me.CancelButton = btnCancel
+    End Sub
+
+    Public Sub clearBuffer()
+        m_sSelectdCodes.Clear()
+    End Sub
+
+    Private Sub frmNewScheme_Load(ByVal sender As Object, ByVal e As System.EventArgs) Handles Me.Load
+        FillGrid()
+    End Sub
+
+    Private Sub Filter_Changed(ByVal sender As Object, ByVal e As System.EventArgs) Handles chkNSE.CheckedChanged, chkBSE.CheckedChanged, txtCodeName.TextChanged
+        FillGrid()
+    End Sub
+
+    Private Sub FillGrid()
+        Try
+            If g_DSSchemeMaster.Tables.Count = 0 Then Exit Sub
+            Dim sExch As String = IIf(chkNSE.Checked, "'N',", "") & IIf(chkBSE.Checked, "'B',", "") & "''"
+            Dim sText As String = txtCodeName.Text.Replace("'", "''")
+            Dim DV As New DataView(g_DSSchemeMaster.Tables(0))
+            DV.RowFilter = "Exch IN (" & sExch & ") AND (Symbol LIKE '" & sText & "*' OR Name LIKE '*" & sText & "*')"
+            Grid1.DataSource = DV.ToTable(False, "SchemeCode", "Exch", "Symbol", "Name")
+        Catch ex As Exception
+            ErrorLog(ex.StackTrace, ex.ToString)
+        End Try
+    End Sub
+
+    Private Sub cmdOk_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles cmdOk.Click, Grid1.DoubleClick
+        Try
+            For Each r As DataGridViewRow In Grid1.SelectedRows
+                m_sSelectdCodes.Add(r.Cells("SchemeCode").Value & "," & r.Cells("Exch").Value)
+            Next
+            If m_sSelectdCodes.Count > 0 Then
+                RaiseEvent AddScheme(m_sSelectdCodes, 0)
+            End If
+            Me.Hide()
+        Catch ex As Exception
+            ErrorLog(ex.StackTrace, ex.ToString)
+        End Try
+    End Sub
+
+    Private Sub btnCancel_Click(ByVal sender As Object, ByVal e As System.EventArgs) Handles btnCancel.Click
+        Me.Hide()
+    End Sub
+End Class
