@@ -101,20 +101,8 @@ Public Module Module1
             BuildStru = Marshal.PtrToStructure(hangle.AddrOfPinnedObject(), MyType)
             hangle.Free()
         Catch ex As Exception
-            ' Mono cannot marshal a Date field (Tick_Data, EODResponse): read each field at its
-            ' offset instead, a Date as the 8-byte OLE DATE it is sent as.
-            Dim o As ValueType = Activator.CreateInstance(MyType)
-            For Each f As Reflection.FieldInfo In MyType.GetFields(Reflection.BindingFlags.Instance Or Reflection.BindingFlags.Public)
-                Dim off As Integer = Marshal.OffsetOf(MyType, f.Name).ToInt32()
-                If f.FieldType Is GetType(Date) Then
-                    f.SetValue(o, Date.FromOADate(BitConverter.ToDouble(Buff, off)))
-                ElseIf f.FieldType Is GetType(Byte) Then
-                    f.SetValue(o, Buff(off))
-                Else
-                    f.SetValue(o, GetType(BitConverter).GetMethod("To" & f.FieldType.Name, New Type() {GetType(Byte()), GetType(Integer)}).Invoke(Nothing, New Object() {Buff, off}))
-                End If
-            Next
-            Return o
+            ' Mono cannot marshal a Date field (Tick_Data, EODResponse): MyFunc reads it field by field.
+            Return Functions.MyFunc.BuildStru(Buff, MyType)
         End Try
     End Function
 

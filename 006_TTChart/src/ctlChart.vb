@@ -565,17 +565,17 @@ Public Class ctlChart
         Try
             MainPanel = CShort(StockChartX1.AddChartPanel)
 
-            StockChartX1.AddSeries(Me.m_ScripSymbol & ".ltp", SeriesType.UDLine, MainPanel)
-            StockChartX1.AddSeries(Me.m_ScripSymbol & ".high", SeriesType.UDLine, MainPanel)
-            StockChartX1.AddSeries(Me.m_ScripSymbol & ".low", SeriesType.UDLine, MainPanel)
-            StockChartX1.AddSeries(Me.m_ScripSymbol & ".open", SeriesType.UDLine, MainPanel)
-            StockChartX1.AddSeries(Me.m_ScripSymbol & ".close", SeriesType.UDLine, MainPanel)
+            StockChartX1.AddSeries(Me.m_ScripSymbol & ".ltp", SeriesType.stLineChart, MainPanel)
+            StockChartX1.AddSeries(Me.m_ScripSymbol & ".high", SeriesType.stLineChart, MainPanel)
+            StockChartX1.AddSeries(Me.m_ScripSymbol & ".low", SeriesType.stLineChart, MainPanel)
+            StockChartX1.AddSeries(Me.m_ScripSymbol & ".open", SeriesType.stLineChart, MainPanel)
+            StockChartX1.AddSeries(Me.m_ScripSymbol & ".close", SeriesType.stLineChart, MainPanel)
 
             StockChartX1.SetSeriesUpDownColors(Me.m_ScripSymbol & ".ltp", CUInt(RGB(15, 217, 16)), CUInt(RGB(222, 69, 32)))
-            StockChartX1.SeriesColor(Me.m_ScripSymbol & ".high") = ColorTranslator.ToOle(Color.Blue)
-            StockChartX1.SeriesColor(Me.m_ScripSymbol & ".low") = ColorTranslator.ToOle(Color.Blue)
-            StockChartX1.SeriesColor(Me.m_ScripSymbol & ".open") = ColorTranslator.ToOle(Color.Blue)
-            StockChartX1.SeriesColor(Me.m_ScripSymbol & ".close") = ColorTranslator.ToOle(Color.Blue)
+            StockChartX1.set_SeriesColor(Me.m_ScripSymbol & ".high", ColorTranslator.ToOle(Color.Blue))
+            StockChartX1.set_SeriesColor(Me.m_ScripSymbol & ".low", ColorTranslator.ToOle(Color.Blue))
+            StockChartX1.set_SeriesColor(Me.m_ScripSymbol & ".open", ColorTranslator.ToOle(Color.Blue))
+            StockChartX1.set_SeriesColor(Me.m_ScripSymbol & ".close", ColorTranslator.ToOle(Color.Blue))
             ' Without grouping, high, low, open and previous close are flat lines at TickHigh,
             ' TickLow, Open and PClose at every tick's time; with grouping those series are hidden
             ' and carry the bar values instead.
@@ -590,10 +590,10 @@ Public Class ctlChart
                     StockChartX1.AppendValue(Me.m_ScripSymbol & ".close", Me.Data.Item(i).jDate, Me.m_PClose)
                 Next
             Else
-                StockChartX1.SeriesVisible(Me.m_ScripSymbol & ".high") = False
-                StockChartX1.SeriesVisible(Me.m_ScripSymbol & ".low") = False
-                StockChartX1.SeriesVisible(Me.m_ScripSymbol & ".open") = False
-                StockChartX1.SeriesVisible(Me.m_ScripSymbol & ".close") = False
+                StockChartX1.set_SeriesVisible(Me.m_ScripSymbol & ".high", False)
+                StockChartX1.set_SeriesVisible(Me.m_ScripSymbol & ".low", False)
+                StockChartX1.set_SeriesVisible(Me.m_ScripSymbol & ".open", False)
+                StockChartX1.set_SeriesVisible(Me.m_ScripSymbol & ".close", False)
                 Me.DrawOHLCLines()
                 For i = 0 To Me.DataGr.Count - 1
                     StockChartX1.AppendValue(Me.m_ScripSymbol & ".ltp", Me.DataGr.Item(i).jDate, Me.DataGr.Item(i).Close)
@@ -618,10 +618,10 @@ Public Class ctlChart
             MainPanel = CShort(StockChartX1.AddChartPanel)
 
 
-            StockChartX1.AddSeries(Me.m_ScripSymbol & ".open", SeriesType.Candlestick, MainPanel)
-            StockChartX1.AddSeries(Me.m_ScripSymbol & ".high", SeriesType.Candlestick, MainPanel)
-            StockChartX1.AddSeries(Me.m_ScripSymbol & ".low", SeriesType.Candlestick, MainPanel)
-            StockChartX1.AddSeries(Me.m_ScripSymbol & ".close", SeriesType.Candlestick, MainPanel)
+            StockChartX1.AddSeries(Me.m_ScripSymbol & ".open", SeriesType.stCandleChart, MainPanel)
+            StockChartX1.AddSeries(Me.m_ScripSymbol & ".high", SeriesType.stCandleChart, MainPanel)
+            StockChartX1.AddSeries(Me.m_ScripSymbol & ".low", SeriesType.stCandleChart, MainPanel)
+            StockChartX1.AddSeries(Me.m_ScripSymbol & ".close", SeriesType.stCandleChart, MainPanel)
 
             DrawOHLCLines()
             If Me.MyChartInterval = 0 Then
@@ -650,10 +650,10 @@ Public Class ctlChart
             MainPanel = CShort(StockChartX1.AddChartPanel)
 
 
-            StockChartX1.AddSeries(Me.m_ScripSymbol & ".open", SeriesType.HLC, MainPanel)
-            StockChartX1.AddSeries(Me.m_ScripSymbol & ".high", SeriesType.HLC, MainPanel)
-            StockChartX1.AddSeries(Me.m_ScripSymbol & ".low", SeriesType.HLC, MainPanel)
-            StockChartX1.AddSeries(Me.m_ScripSymbol & ".close", SeriesType.HLC, MainPanel)
+            StockChartX1.AddSeries(Me.m_ScripSymbol & ".open", SeriesType.stStockBarChartHLC, MainPanel)
+            StockChartX1.AddSeries(Me.m_ScripSymbol & ".high", SeriesType.stStockBarChartHLC, MainPanel)
+            StockChartX1.AddSeries(Me.m_ScripSymbol & ".low", SeriesType.stStockBarChartHLC, MainPanel)
+            StockChartX1.AddSeries(Me.m_ScripSymbol & ".close", SeriesType.stStockBarChartHLC, MainPanel)
 
             Me.DrawOHLCLines()
             If Me.MyChartInterval = 0 Then
@@ -686,9 +686,9 @@ Public Class ctlChart
                 StockChartX1.RemoveSeries(Me.m_ScripSymbol & ".volume")
             End If
             VolumePanel = CShort(StockChartX1.AddChartPanel)
-            StockChartX1.AddSeries(Me.m_ScripSymbol & ".volume", SeriesType.Volume, CShort(VolumePanel))
-            StockChartX1.SeriesColor(Me.m_ScripSymbol & ".volume") = RGB(0, 102, 221)
-            StockChartX1.SeriesWeight(Me.m_ScripSymbol & ".volume") = 3
+            StockChartX1.AddSeries(Me.m_ScripSymbol & ".volume", SeriesType.stVolumeChart, CShort(VolumePanel))
+            StockChartX1.set_SeriesColor(Me.m_ScripSymbol & ".volume", RGB(0, 102, 221))
+            StockChartX1.set_SeriesWeight(Me.m_ScripSymbol & ".volume", 3)
             If Me.MyChartInterval = 0 Then
                 For i = 0 To Me.Data.Count - 1
                     StockChartX1.AppendValue(Me.m_ScripSymbol & ".volume", Me.Data.Item(i).jDate, Me.Data.Item(i).LTV)
@@ -699,7 +699,7 @@ Public Class ctlChart
                 Next
             End If
             ' Puts the top of panel 1 at 80% of the control height, e.g. 201 for a height of 252.
-            StockChartX1.PanelY1(1) = CInt(StockChartX1.Height * 0.8)
+            StockChartX1.set_PanelY1(1, CInt(StockChartX1.Height * 0.8))
 
         Catch ex As Exception
             MsgBox(ex.ToString)
@@ -900,52 +900,52 @@ Public Class ctlChart
 
     Private Sub EllipseToolStripMenuItem_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles EllipseToolStripMenuItem.Click
         PauseDeQueing = True
-        StockChartX1.DrawLineStudy(StudyType.UDEllipse, CStr(Date.Now()))
+        StockChartX1.DrawLineStudy(StudyType.lsEllipse, CStr(Date.Now()))
     End Sub
 
     Private Sub RectangleToolStripMenuItem_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles RectangleToolStripMenuItem.Click
         PauseDeQueing = True
-        StockChartX1.DrawLineStudy(StudyType.UDRectangle, CStr(Date.Now()))
+        StockChartX1.DrawLineStudy(StudyType.lsRectangle, CStr(Date.Now()))
     End Sub
     Private Sub SpeedLinesToolStripMenuItem_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles SpeedLinesToolStripMenuItem.Click
         PauseDeQueing = True
-        StockChartX1.DrawLineStudy(StudyType.SpeedLines, CStr(Date.Now()))
+        StockChartX1.DrawLineStudy(StudyType.lsSpeedLines, CStr(Date.Now()))
     End Sub
     Private Sub GannFanToolStripMenuItem_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles GannFanToolStripMenuItem.Click
         PauseDeQueing = True
-        StockChartX1.DrawLineStudy(StudyType.GannFan, CStr(Date.Now()))
+        StockChartX1.DrawLineStudy(StudyType.lsGannFan, CStr(Date.Now()))
     End Sub
     Private Sub FibonacciArcsToolStripMenuItem_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles FibonacciArcsToolStripMenuItem.Click
         PauseDeQueing = True
-        StockChartX1.DrawLineStudy(StudyType.FibonacciArcs, CStr(Date.Now()))
+        StockChartX1.DrawLineStudy(StudyType.lsFibonacciArcs, CStr(Date.Now()))
     End Sub
     Private Sub FibonacciFanToolStripMenuItem_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles FibonacciFanToolStripMenuItem.Click
         PauseDeQueing = True
-        StockChartX1.DrawLineStudy(StudyType.FibonacciFan, CStr(Date.Now()))
+        StockChartX1.DrawLineStudy(StudyType.lsFibonacciFan, CStr(Date.Now()))
     End Sub
     Private Sub FibonacciRetracementsToolStripMenuItem_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles FibonacciRetracementsToolStripMenuItem.Click
         PauseDeQueing = True
-        StockChartX1.DrawLineStudy(StudyType.FibonacciRetracements, CStr(Date.Now()))
+        StockChartX1.DrawLineStudy(StudyType.lsFibonacciRetracements, CStr(Date.Now()))
     End Sub
     Private Sub FibonacciTimeZonesToolStripMenuItem_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles FibonacciTimeZonesToolStripMenuItem.Click
         PauseDeQueing = True
-        StockChartX1.DrawLineStudy(StudyType.FibonacciTimeZones, CStr(Date.Now()))
+        StockChartX1.DrawLineStudy(StudyType.lsFibonacciTimeZones, CStr(Date.Now()))
     End Sub
     Private Sub TironeLevelsToolStripMenuItem_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles TironeLevelsToolStripMenuItem.Click
         PauseDeQueing = True
-        StockChartX1.DrawLineStudy(StudyType.TironeLevels, CStr(Date.Now()))
+        StockChartX1.DrawLineStudy(StudyType.lsTironeLevels, CStr(Date.Now()))
     End Sub
     Private Sub QuadrantLinesToolStripMenuItem_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles QuadrantLinesToolStripMenuItem.Click
         PauseDeQueing = True
-        StockChartX1.DrawLineStudy(StudyType.QuadrantLines, CStr(Date.Now()))
+        StockChartX1.DrawLineStudy(StudyType.lsQuadrantLines, CStr(Date.Now()))
     End Sub
     Private Sub RaffRegressionToolStripMenuItem_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles RaffRegressionToolStripMenuItem.Click
         PauseDeQueing = True
-        StockChartX1.DrawLineStudy(StudyType.RaffRegression, CStr(Date.Now()))
+        StockChartX1.DrawLineStudy(StudyType.lsRaffRegression, CStr(Date.Now()))
     End Sub
     Private Sub ErrorChannelsToolStripMenuItem_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles ErrorChannelsToolStripMenuItem.Click
         PauseDeQueing = True
-        StockChartX1.DrawLineStudy(StudyType.ErrorChannels, CStr(Date.Now()))
+        StockChartX1.DrawLineStudy(StudyType.lsErrorChannel, CStr(Date.Now()))
     End Sub
 
     Private Sub DrawSolidRectangleToolStripMenuItem_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles DrawSolidRectangleToolStripMenuItem.Click
@@ -953,7 +953,7 @@ Public Class ctlChart
         PauseDeQueing = True
         ' Fixed name, so every solid rectangle drawn this way carries the same name.
         sName = "Test z-Order Back"
-        StockChartX1.DrawLineStudy(StudyType.UDRectangle, sName)
+        StockChartX1.DrawLineStudy(StudyType.lsRectangle, sName)
     End Sub
 
     Private Sub ZoomInToolStripMenuItem1_Click_1(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles ZoomInToolStripMenuItem1.Click

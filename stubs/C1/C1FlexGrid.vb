@@ -238,6 +238,25 @@ Namespace C1.Win.C1FlexGrid
             End If
             MyBase.OnCellFormatting(e)
         End Sub
+
+        ''' <summary>Draws a cell's text itself, so that it also shows in rows lower than the font
+        ''' with its padding (Mono's DataGridView leaves such cells blank).</summary>
+        Protected Overrides Sub OnCellPainting(ByVal e As DataGridViewCellPaintingEventArgs)
+            MyBase.OnCellPainting(e)
+            If e.Handled OrElse e.RowIndex < 0 OrElse e.ColumnIndex < 0 OrElse Not TypeOf e.FormattedValue Is String Then Return
+            e.Paint(e.CellBounds, e.PaintParts And Not DataGridViewPaintParts.ContentForeground)
+            Dim flags As TextFormatFlags = TextFormatFlags.SingleLine Or TextFormatFlags.EndEllipsis Or TextFormatFlags.VerticalCenter
+            Select Case e.CellStyle.Alignment
+                Case DataGridViewContentAlignment.TopRight, DataGridViewContentAlignment.MiddleRight, DataGridViewContentAlignment.BottomRight
+                    flags = flags Or TextFormatFlags.Right
+                Case DataGridViewContentAlignment.TopCenter, DataGridViewContentAlignment.MiddleCenter, DataGridViewContentAlignment.BottomCenter
+                    flags = flags Or TextFormatFlags.HorizontalCenter
+            End Select
+            Dim selected As Boolean = (e.State And DataGridViewElementStates.Selected) <> 0
+            Dim rc As New Rectangle(e.CellBounds.X + 2, e.CellBounds.Y, e.CellBounds.Width - 5, e.CellBounds.Height - 1)
+            TextRenderer.DrawText(e.Graphics, CStr(e.FormattedValue), e.CellStyle.Font, rc, If(selected, e.CellStyle.SelectionForeColor, e.CellStyle.ForeColor), flags)
+            e.Handled = True
+        End Sub
 #End Region
 
 #Region "Settings"

@@ -119,9 +119,12 @@ namespace StockChartX
         {
             var s = Find(name);
             if (s == null) return;
-            int i = dates.BinarySearch(jDate);
-            if (i < 0) dates.Insert(~i, jDate);
-            s.Values[jDate] = value;
+            lock (dates)   // the hosts append live ticks from a worker thread
+            {
+                int i = dates.BinarySearch(jDate);
+                if (i < 0) dates.Insert(~i, jDate);
+                s.Values[jDate] = value;
+            }
         }
 
         public void EditValue(string name, double jDate, double value) { AppendValue(name, jDate, value); }
@@ -280,6 +283,11 @@ namespace StockChartX
 
         internal void Paint(Graphics g, Size size)
         {
+            lock (dates) PaintLocked(g, size);
+        }
+
+        private void PaintLocked(Graphics g, Size size)
+        {
             g.Clear(Ole(ChartBackColor));
             int right = Math.Max(10, size.Width - RightDrawingSpacePixels);
             int lo = first, hi = LastVisibleRecord;
@@ -308,7 +316,8 @@ namespace StockChartX
                     {
                         double v = min + (max - min) * k / 4;
                         if (YGrid) g.DrawLine(grid, 0, y(v), right, y(v));
-                        g.DrawString(v.ToString(fmt), font, fore, right + 2, y(v) - 6);
+                        string label = v.ToString(fmt);
+                        g.DrawString(label, font, fore, Math.Min(right + 2, size.Width - g.MeasureString(label, font).Width), y(v) - 6);
                     }
                     if (XGrid)
                         for (int k = 1; k < 8; k++) g.DrawLine(grid, right * k / 8, top, right * k / 8, bottom);
@@ -317,7 +326,7 @@ namespace StockChartX
                     foreach (var s in inPanel)
                         DrawSeries(g, s, shown, step, y, bottom);
                     foreach (var t in lastTicks.Where(t => GetPanelBySeriesName(t.Key) == p))
-                        g.DrawString(t.Value.ToString(fmt), font, Brushes.Yellow, right + 2, y(t.Value) - 6);
+                        g.DrawString(t.Value.ToString(fmt), font, Brushes.Yellow, Math.Min(right + 2, size.Width - g.MeasureString(t.Value.ToString(fmt), font).Width), y(t.Value) - 6);
                 }
                 if (shown.Count > 0)
                 {

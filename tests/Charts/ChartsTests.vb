@@ -105,4 +105,26 @@ Public Class ChartsTests
         End Using
     End Sub
 
+    <Fact>
+    Public Sub TSChartLoadsChartDataAndAddsATick()
+        Using form As New Form, chart As New TSChart.ctlChart
+            form.Controls.Add(chart)
+            form.Show()
+            Dim sx = chart.Controls.Find("StockChartX1", True).OfType(Of AxSTOCKCHARTXLib.AxStockChartX).Single
+            chart.ChartType = TSChart.ctlChart.eChartType.IntraDay
+            chart.ScripSymbol = "ABC"
+            chart.SetDefaultSetting()
+            ' One-minute bars close on the first tick a minute after the bar opened.
+            chart.ChartData = Reply(TickBytes(7, #3/2/2026 9:15:00 AM#, 10000, 5), TickBytes(7, #3/2/2026 9:15:30 AM#, 10250, 3),
+                                    TickBytes(7, #3/2/2026 9:16:10 AM#, 9900, 8), TickBytes(7, #3/2/2026 9:16:40 AM#, 9950, 8),
+                                    TickBytes(7, #3/2/2026 9:17:20 AM#, 10010, 2), TickBytes(7, #3/2/2026 9:17:50 AM#, 10020, 2))
+            chart.LoadIntraDayChartNew(True)
+            Assert.Equal(2, sx.RecordCount)
+            chart.AddTick(CUInt((#3/2/2026 9:18:30 AM# - #1/1/1980#).TotalSeconds), 101.5, 4, 102.5, 99)
+            Dim sw = Stopwatch.StartNew
+            While sx.RecordCount = 2 AndAlso sw.ElapsedMilliseconds < 3000 : Application.DoEvents() : End While
+            Assert.Equal(3, sx.RecordCount)
+        End Using
+    End Sub
+
 End Class
