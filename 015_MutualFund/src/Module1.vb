@@ -87,7 +87,7 @@ Public Module Module1
 
 #Region "to read messages from msmq"
     Public g_TotalBytesRecv As Long
-    Public g_StopWatch As New Stopwatch
+    Public g_StopWatch As Stopwatch = Stopwatch.StartNew()
 
 #End Region
 #Region "Define and initialize index variable"
@@ -228,6 +228,7 @@ Public Module Module1
     End Enum
 
     Public Enum OpenWindowOption
+        NULL = 0
         Click = 1
         DoubleClick = 2
         AltClick = 3
@@ -260,8 +261,8 @@ Public Module Module1
         Try
             ' Session time is the login time from GlobalParam plus the time measured by
             ' g_StopWatch, so it does not follow changes to the PC clock. Example: LoginDt
-            ' 10:00:00 and 90 seconds elapsed gives 10:01:30. The stopwatch must be running from
-            ' login, or the time stays at LoginDt.
+            ' 10:00:00 and 90 seconds elapsed gives 10:01:30. The stopwatch starts when the host
+            ' first hands its login values to this module.
             GetDate = DateAdd(DateInterval.Second, g_StopWatch.Elapsed.TotalSeconds, GlobalParam.LoginDt)
         Catch ex As Exception
             ErrorLog(ex.StackTrace, ex.ToString)

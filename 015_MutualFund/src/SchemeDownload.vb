@@ -62,7 +62,7 @@ Public Class SchemeDownload
                 If System.IO.File.Exists(Application.StartupPath & "\" & MFSchemeMaster) Then
                     System.IO.File.Delete(Application.StartupPath & "\" & MFSchemeMaster)
                 End If
-                Dim Downloaded As Boolean = m_HttpDnld.Download("http://downloads.example/Download/TTADVClient/" & MFSchemeMaster, Application.StartupPath & "\" & MFSchemeMaster, 90000000)
+                Dim Downloaded As Boolean = m_HttpDnld.Download(My.Settings.SchemeDownloadURL & MFSchemeMaster, Application.StartupPath & "\" & MFSchemeMaster, 90000000)
                 Application.DoEvents()
                 If Not Downloaded Then
                     MsgBox("Error in downloading master file from server", MsgBoxStyle.Critical, "Online Mutual Fund")
@@ -76,7 +76,7 @@ Public Class SchemeDownload
                 If System.IO.File.Exists(Application.StartupPath & "\" & MasterFile_NSEFO) Then
                     System.IO.File.Delete(Application.StartupPath & "\" & MasterFile_NSEFO)
                 End If
-                Dim Downloaded As Boolean = m_HttpDnld.Download("http://downloads.example/Download/TTADVClient/" & MasterFile_NSEFO, Application.StartupPath & "\" & MasterFile_NSEFO, 90000000)
+                Dim Downloaded As Boolean = m_HttpDnld.Download(My.Settings.SchemeDownloadURL & MasterFile_NSEFO, Application.StartupPath & "\" & MasterFile_NSEFO, 90000000)
                 Application.DoEvents()
                 If Not Downloaded Then
                     MsgBox("Error in downloading master file from server", MsgBoxStyle.Critical)
@@ -91,7 +91,7 @@ Public Class SchemeDownload
                 If System.IO.File.Exists(Application.StartupPath & "\" & MasterFile_BSECash) Then
                     System.IO.File.Delete(Application.StartupPath & "\" & MasterFile_BSECash)
                 End If
-                Dim Downloaded As Boolean = m_HttpDnld.Download("http://downloads.example/Download/TTADVClient/" & MasterFile_BSECash, Application.StartupPath & "\" & MasterFile_BSECash, 90000000)
+                Dim Downloaded As Boolean = m_HttpDnld.Download(My.Settings.SchemeDownloadURL & MasterFile_BSECash, Application.StartupPath & "\" & MasterFile_BSECash, 90000000)
                 Application.DoEvents()
                 If Not Downloaded Then
                     MsgBox("Error in downloading master file from server", MsgBoxStyle.Critical)

@@ -408,7 +408,7 @@ Public Class frmOrderMF
             End If
 
             Dim objorder As New OrderSender
-            Return True
+            Return ValidationMsg = ""
         Catch ex As Exception
             ErrorLog(ex.StackTrace, ex.ToString)
             Return False

@@ -22,7 +22,7 @@ Public Class SecurityQuestionsTests
                         op = "TLSecurityQuestion"
                         Dim sw As New IO.StringWriter
                         ds.WriteXmlSchema(sw) : ds.WriteXml(sw, XmlWriteMode.DiffGram)
-                        res = Regex.Replace(sw.ToString(), "<\?xml[^>]*\?>", "")
+                        res = Regex.Replace(sw.ToString(), "<\?xml[^>]*\?>", "").Replace("<Question>", "<Question xmlns="""">")
                     Else
                         op = "TLSecurityCheck"
                         Dim ok As Boolean = True
@@ -48,10 +48,6 @@ Public Class SecurityQuestionsTests
         Dim t0 As Date = Now
         While Not cond() AndAlso (Now - t0).TotalSeconds < 20
             Application.DoEvents()
-            ' the dialog's message boxes are answered at once
-            For Each f As Form In Application.OpenForms.Cast(Of Form).ToArray()
-                If f.GetType().Name.Contains("MessageBox") Then f.Close()
-            Next
             Threading.Thread.Sleep(20)
         End While
     End Sub
@@ -79,6 +75,15 @@ Public Class SecurityQuestionsTests
         Dim url As String = ""
         Dim svc = StartService(ds, url)
         Dim result As Boolean? = Nothing
+        ' replies come back through the WinForms message loop, as in the program
+        Threading.SynchronizationContext.SetSynchronizationContext(New WindowsFormsSynchronizationContext())
+        ' the dialog's message boxes are answered at once
+        Dim closer As New Timer With {.Interval = 50, .Enabled = True}
+        AddHandler closer.Tick, Sub()
+                                    For Each f As Form In Application.OpenForms.Cast(Of Form).ToArray()
+                                        If f.GetType().Name.Contains("MessageBox") Then f.Close()
+                                    Next
+                                End Sub
         Dim dlg As New ZalteRix.SecurityQuestions
         AddHandler dlg.ValidateClient, Sub(code, ok) result = ok
         dlg.TLVerifiedCli = New Hashtable

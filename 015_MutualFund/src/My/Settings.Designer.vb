@@ -43,10 +43,19 @@ Namespace My
         <Global.System.Configuration.ApplicationScopedSettingAttribute(),  _
          Global.System.Diagnostics.DebuggerNonUserCodeAttribute(),  _
          Global.System.Configuration.SpecialSettingAttribute(Global.System.Configuration.SpecialSetting.WebServiceUrl),  _
-         Global.System.Configuration.DefaultSettingValueAttribute("http://127.0.0.1:8080/MFWeb/Service.asmx")>  _
+         Global.System.Configuration.DefaultSettingValueAttribute("http://127.0.0.1:8090/MFWeb/Service.asmx")>  _
         Public ReadOnly Property MarketWatch_MFWeb_Service() As String
             Get
                 Return CType(Me("MarketWatch_MFWeb_Service"),String)
+            End Get
+        End Property
+        
+        <Global.System.Configuration.ApplicationScopedSettingAttribute(),  _
+         Global.System.Diagnostics.DebuggerNonUserCodeAttribute(),  _
+         Global.System.Configuration.DefaultSettingValueAttribute("http://127.0.0.1:8090/Download/TTADVClient/")>  _
+        Public ReadOnly Property SchemeDownloadURL() As String
+            Get
+                Return CType(Me("SchemeDownloadURL"),String)
             End Get
         End Property
     End Class
