@@ -54,9 +54,9 @@ Public NotInheritable Class SplashScreen2
     Private MessagesFolder As String
 
     Dim WithEvents HttpDnld As New HttpFileTrf
-    Public SupportingFile As String = "https://updates.example/TTAvatar/Download/SupportingFiles4/"
-    Public ExeFile As String = "https://updates.example/TTAvatar/Download/ExeVersion4/"
-    Public m_ScripMasterFiles As String = "https://updates.example/Download/TTADVClient/"
+    Public SupportingFile As String = My.Settings.SupportingFile
+    Public ExeFile As String = My.Settings.ExeFile
+    Public m_ScripMasterFiles As String = My.Settings.ScripMasterFiles
 
 
     Private Sub SplashScreen2_Load(ByVal sender As Object, ByVal e As System.EventArgs) Handles MyBase.Load

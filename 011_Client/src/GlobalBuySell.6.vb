@@ -464,7 +464,7 @@ Partial Public Class GlobalBuySell
             UserActionLog("frmOrderFOOdin", "btnSubmit_Click", g_OrderRequestCode)
             Dim objOrdSndrFOOdin As New Mutual_Fund.OrderSender
             ' On failure, focus returns to the client code and nothing is sent.
-            If Not objOrdSndrFOOdin.IsValidCondition(txtClientCode.Text, ExchangeCodeKey, "M", m_OldOrderNumber, m_RequestType) Then txtClientCode.Focus() : Exit Sub
+            If Not objOrdSndrFOOdin.IsValidCondition(txtClientCode.Text, ExchangeCodeKey, "M", m_OldOrderNumber, m_RequestType, "") Then txtClientCode.Focus() : Exit Sub
 
             ' One shared frmOrderMF is created on first use. It is used here only to validate the
             ' order and to modify or cancel it.
@@ -473,7 +473,7 @@ Partial Public Class GlobalBuySell
             End If
 
             Mutual_Fund.Module1.OrderFOOdinWin.ScripCode = ScripCode
-            If Mutual_Fund.Module1.OrderFOOdinWin.IsValidOrder(m_RequestType, SymbolMF.Text.Trim, Exchange, nudUnit.Text, nudValueLimit.Text, cmbPur_Type.Text, quavotraFolioNumber.Text) Then
+            If Mutual_Fund.Module1.OrderFOOdinWin.IsValidOrder(m_RequestType, SymbolMF.Text.Trim, m_ScripCode, Exchange, nudUnit.Text, nudValueLimit.Text, cmbPur_Type.Text, quavotraFolioNumber.Text, "") Then
                 ' DoEvents lets the disabled button repaint before the modal confirmation opens.
                 ' It also processes any other queued messages.
                 btnPlaceMF.Enabled = False 'disable submit button it will close after order detail recvd
@@ -492,7 +492,7 @@ Partial Public Class GlobalBuySell
                     dfrm_Confirm.IsDuplicateOrder = False
                 End If
 
-                dfrm_Confirm.txtMessage.Text = Mutual_Fund.Module1.OrderConfirmationMessage(Exchange.Substring(0, 1), OrderStr, m_ScripCode, SymbolMF.Text, Functions.MyFunc.TextToDouble(nudUnit.Text), Functions.MyFunc.TextToDouble(NAV.Text), 0L, cmbPur_Type.Text.Trim, quavotraFolioNumber.Text.Trim, nudValueLimit.Text, txtClientCode.Text)
+                dfrm_Confirm.txtMessage.Text = Mutual_Fund.Module1.OrderConfirmationMessage(Exchange.Substring(0, 1), OrderStr, m_ScripCode, SymbolMF.Text, Functions.MyFunc.TextToDouble(nudUnit.Text), Functions.MyFunc.TextToDouble(NAV.Text), 0L, cmbPur_Type.Text.Trim, quavotraFolioNumber.Text.Trim, nudValueLimit.Text, txtClientCode.Text, SymbolMF.Text)
 
 
                 If dfrm_Confirm.ShowDialog = Windows.Forms.DialogResult.OK Then
@@ -511,7 +511,7 @@ Partial Public Class GlobalBuySell
                     End If
 
 
-                    objOrdSndrFOOdin.CreateAndSendFOOrder(txtClientCode.Text, g_OrderRequestCode, Exchange, m_ScripCode, SymbolMF.Text, IIf(m_BuySell = OrderBuySell.BUY, "B", "S"), cmbPur_Type.Text, nudUnit.Text, 0, 0, NAV.Text, nudValueLimit.Text, 0, quavotraFolioNumber.Text, m_RequestType)
+                    objOrdSndrFOOdin.CreateAndSendFOOrder(txtClientCode.Text, g_OrderRequestCode, Exchange, m_ScripCode, SymbolMF.Text, IIf(m_BuySell = OrderBuySell.BUY, "B", "S"), cmbPur_Type.Text, nudUnit.Text, 0, 0, NAV.Text, nudValueLimit.Text, 0, quavotraFolioNumber.Text, m_RequestType, Date.Today, m_ExchOrderTime)
                     If GlobalParam.iClientType = 15 Or GlobalParam.iClientType = 16 Then
                     Else
                     End If

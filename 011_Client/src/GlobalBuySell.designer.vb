@@ -1393,7 +1393,7 @@ Partial Class GlobalBuySell
         Me.SymbolMF.AllowSplChars = False
         Me.SymbolMF.BackColor = System.Drawing.Color.White
         Me.SymbolMF.CaseType = Mutual_Fund.QUAVOTRA.eCase.Mixed
-        Me.SymbolMF.DataType = Mutual_Fund.QUAVOTRA.MyStringType.NEW
+        Me.SymbolMF.DataType = Mutual_Fund.QUAVOTRA.MyStringType.None
         Me.SymbolMF.DecimalPlaces = CType(0, Short)
         Me.SymbolMF.Font = New System.Drawing.Font("Microsoft Sans Serif", 9.75!, System.Drawing.FontStyle.Bold, System.Drawing.GraphicsUnit.Point, CType(0, Byte))
         Me.SymbolMF.ForeColor = System.Drawing.Color.FromArgb(CType(CType(91, Byte), Integer), CType(CType(93, Byte), Integer), CType(CType(92, Byte), Integer))
@@ -1411,7 +1411,7 @@ Partial Class GlobalBuySell
         Me.SeriesMF.AllowSplChars = False
         Me.SeriesMF.BackColor = System.Drawing.Color.White
         Me.SeriesMF.CaseType = Mutual_Fund.QUAVOTRA.eCase.Mixed
-        Me.SeriesMF.DataType = Mutual_Fund.QUAVOTRA.MyStringType.NEW
+        Me.SeriesMF.DataType = Mutual_Fund.QUAVOTRA.MyStringType.None
         Me.SeriesMF.DecimalPlaces = CType(0, Short)
         Me.SeriesMF.ForeColor = System.Drawing.Color.FromArgb(CType(CType(91, Byte), Integer), CType(CType(93, Byte), Integer), CType(CType(92, Byte), Integer))
         Me.SeriesMF.Location = New System.Drawing.Point(327, 51)

@@ -261,7 +261,7 @@ Public Class frmMain
 
             csHead.Font = fnt
 
-            Dim dsTemp As New DataSet
+            Dim dsTemp As DataSet = GetClientData()
 
 
             Dim rowFilterTemp As String
@@ -278,7 +278,7 @@ Public Class frmMain
             CreateGrid()
 
             iDsClients = 0
-            rowFilterTemp = ""
+            rowFilterTemp = "1 = 1"
 
             Dim x As Integer
             Dim iClient As Integer
@@ -372,6 +372,63 @@ Public Class frmMain
             MsgBox(ex.ToString, MsgBoxStyle.OkOnly, Nothing)
         End Try
     End Sub
+    ''' <summary>
+    ''' Reads the manager's clients (Tables(0), with the scrip rates and margins as Tables(1)), the
+    ''' start-of-day holdings and today's trades of those clients, and builds dtClient: one row per
+    ''' client with its start-of-day figures and the real-time ones summed over the scrip rows that
+    ''' CalculateSingle works out.
+    ''' </summary>
+    Private Function GetClientData() As DataSet
+        Dim dsTemp As New DataSet
+        DsClients = DecompressDataSet(wserWire.GetClientsLocalSingleNew(gEmpId), iDsClients)
+        DsBOD = DecompressDataSet(wserWire.GetHoldLocalNew(gEmpId), iDsBOD)
+        DsTrades = DecompressDataSet(wserWire.GetTradeLocalNew(gEmpId), iDsTrades)
+        If DsClients Is Nothing OrElse DsBOD Is Nothing OrElse DsTrades Is Nothing OrElse DsClients.Tables.Count < 2 Then Return dsTemp
+        DsScrip = New DataSet
+        DsScrip.Tables.Add(DsClients.Tables(1).Copy())
+        Dim dtClient As DataTable = dsTemp.Tables.Add("dtClient")
+        dtClient.Columns.Add("ClientCode")
+        dtClient.Columns.Add("Group")
+        For Each sCol As String In New String() {"ALB", "GHV", "ZHV", "SPAN", "NETWORTH", "GHVC", "RecePay", "Real_ALB", "Real_GHV", "Real_THV", "Real_AGHVC", "Real_Networth", "BuyValue", "SellValue", "NetValue", "Real_Span", "OPT Prem", "OPT SpanMrg", "OPT M2M", "M2M", "M2M %", "Nvalue_Times"}
+            dtClient.Columns.Add(sCol, GetType(Double))
+        Next
+        For Each drBOD As DataRow In DsClients.Tables(0).Rows
+            Dim sClient As String = drBOD("ClientCode").ToString.Trim
+            Dim dr As DataRow = dtClient.NewRow
+            For Each sCol As String In New String() {"ClientCode", "Group", "ALB", "GHV", "ZHV", "SPAN", "NETWORTH", "GHVC", "RecePay"}
+                dr(sCol) = drBOD(sCol)
+            Next
+            CalculateSingle(sClient)
+            Dim dSum(7) As Double
+            For Each drScrip As DataRow In DsClientScrip.Tables("dtClientScripSingle").Rows
+                dSum(0) += CDbl(drScrip("RTALB")) : dSum(1) += CDbl(drScrip("RTGHV")) : dSum(2) += CDbl(drScrip("RTTHV")) : dSum(3) += CDbl(drScrip("RTSpan"))
+                dSum(4) += CDbl(drScrip("RTOPTPrem")) : dSum(5) += CDbl(drScrip("RTOPTSp")) : dSum(6) += CDbl(drScrip("RTOPTM2M"))
+                dSum(7) += CDbl(drScrip("M2M"))
+            Next
+            Dim dBuy As Double = 0, dSell As Double = 0
+            For Each drTrade As DataRow In DsTrades.Tables(0).Select(" ClientCode = '" & sClient.Replace("'", "''") & "'")
+                If drTrade("BuySell").ToString.Trim = "B" Then dBuy += CDbl(drTrade("Qty")) * CDbl(drTrade("Rate")) Else dSell += CDbl(drTrade("Qty")) * CDbl(drTrade("Rate"))
+            Next
+            Dim dNW As Double = Math.Abs(CDbl(dr("NETWORTH")))
+            dr("M2M") = dSum(7)
+            dr("Real_ALB") = CDbl(dr("ALB")) + dSum(0)
+            dr("Real_GHV") = dSum(1)
+            dr("Real_THV") = dSum(2)
+            dr("Real_AGHVC") = IIf(dSum(1) = 0, 0, (dSum(1) + dr("Real_ALB")) / dSum(1) * 100)
+            dr("Real_Networth") = dSum(1) + dr("Real_ALB") + dr("SPAN")
+            dr("BuyValue") = dBuy
+            dr("SellValue") = dSell
+            dr("NetValue") = dBuy - dSell
+            dr("Real_Span") = dSum(3)
+            dr("OPT Prem") = dSum(4)
+            dr("OPT SpanMrg") = dSum(5)
+            dr("OPT M2M") = dSum(6)
+            dr("M2M %") = IIf(dNW = 0, 0, dr("M2M") / dNW * 100)
+            dr("Nvalue_Times") = IIf(dNW = 0, 0, Math.Abs(dBuy - dSell) / dNW)
+            dtClient.Rows.Add(dr)
+        Next
+        Return dsTemp
+    End Function
     Public Sub CalcDisplay(ByVal sMsg As String)
         Try
             ' Marshals the update onto the UI thread when called from another thread.
@@ -415,8 +472,8 @@ Public Class frmMain
             Dim dREAL_EXP As Double
             Dim dREALTOTSPAN As Double
 
-            Dim ds As DataSet
-            Dim dsTB As DataSet
+            Dim ds As DataSet = DsBOD
+            Dim dsTB As DataSet = DsTrades
             Dim dsRow() As DataRow
 
             Dim iPos As Integer
@@ -496,8 +553,8 @@ Public Class frmMain
             dNetTraded = 0
             dTotalTradedValue = 0
             dTotalTradedQty = 0
-            DS_Bal = ds.Tables(0).Select
-            ds_Trades = dsTB.Tables(0).Select
+            DS_Bal = ds.Tables(0).Select(sCLientFilter)
+            ds_Trades = dsTB.Tables(0).Select(sCLientFilter)
             ' iPos starts at 2 so that the first holding writes its BSE and NSE codes at indexes 1
             ' and 2, the second at 3 and 4, and so on.
             iPos = 2
@@ -977,7 +1034,7 @@ Public Class frmMain
             For i = 0 To chkLstClientWise.Items.Count - 1
                 sVal &= chkLstClientWise.Items.Item(i).ToString.Trim & ",1," & IIf(chkLstClientWise.GetItemChecked(i) = True, 1, 0) & ";"
             Next
-            WriteToFile(Application.StartupPath & "\Files\Sett.dat", sVal, True)
+            WriteToFile(Application.StartupPath & "\Sett.dat", sVal, True)
         Catch ex As Exception
             MsgBox(ex.ToString, MsgBoxStyle.OkOnly, Nothing)
         End Try

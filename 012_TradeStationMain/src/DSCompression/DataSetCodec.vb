@@ -98,7 +98,7 @@ Public Class DataSetCodec
                     objUnCompressFs.Write(arrayBuffer, 0, intReadByteCount)
                 End If
 
-            Loop While intReadByteCount = intArrayBufferLength
+            Loop While intReadByteCount <> 0
 
         Catch ex As Exception
 

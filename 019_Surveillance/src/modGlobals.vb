@@ -1,0 +1,61 @@
+Imports System.IO
+Imports System.IO.Compression
+Imports System.Runtime.Serialization.Formatters.Binary
+
+''' <summary>
+''' State the surveillance screens share: the manager's login, the back-office service, the
+''' clients already looked up in Wire, the DataSets of the clientwise summary and the open forms.
+''' </summary>
+Public Module modGlobals
+    ''' <summary>Manager login id, set through UserID of any screen; every service call passes it.</summary>
+    Public gEmpId As String = ""
+    Public gEmpName As String = ""
+    ''' <summary>The manager's terminal password, asked again before contact and brokerage details.</summary>
+    Public gPass As String = ""
+
+    Public wserWire As New WebWireSurve.Service
+
+    ''' <summary>Length of the last decompressed reply (the ByRef argument of DecompressDataSet).</summary>
+    Public i_gDsRecePay As Integer
+
+    ''' <summary>Client codes already shown in Wire (also the code box's auto-complete list) and,
+    ''' at the same index, their ClsClient.</summary>
+    Public ClientsCollection As New AutoCompleteStringCollection
+    Public ClientsClsCollection As New List(Of ClsClient)
+
+    ''' <summary>Clientwise summary data: clients (Tables(0)) with their BOD figures, scrip rates and
+    ''' margins, start-of-day holdings and today's trades of all the manager's clients, and the
+    ''' per-scrip table of one client (dtClientScripSingle).</summary>
+    Public DsClients As DataSet
+    Public DsScrip As DataSet
+    Public DsBOD As DataSet
+    Public DsTrades As DataSet
+    Public DsClientScrip As New DataSet
+
+    Public objFrmMain As New frmMain
+    Public objfrmShortClient As New frmShort
+    Public objFmrScripwise As New frmScriptWise
+    Public ObjDiaSingle As New DiaSingle
+
+    ''' <summary>Reads a DataSet the service sent: Deflate of the BinaryFormatter form of the DataSet.
+    ''' Returns Nothing for an empty reply.</summary>
+    Public Function DecompressDataSet(ByVal bytDs As Byte(), ByRef len As Integer) As DataSet
+        If bytDs Is Nothing OrElse bytDs.Length = 0 Then Return Nothing
+        Using cs As New DeflateStream(New MemoryStream(bytDs), CompressionMode.Decompress), ms As New MemoryStream
+            cs.CopyTo(ms)
+            len = CInt(ms.Length)
+            If len = 0 Then Return Nothing
+            ms.Position = 0
+            Return CType(New BinaryFormatter().Deserialize(ms), DataSet)
+        End Using
+    End Function
+
+    ''' <summary>The Sett.dat written when there is none: every summary column visible, in CreateGrid's order.</summary>
+    Public Function DefaultGridSettingStr() As String
+        Dim sVal As String = ""
+        For Each sCol As String In New String() {"ClientCode", "Group", "Alb", "Ghv", "Zhv", "Span", "Networth", "Ghvc", "RecePay", "Real_Alb", "Real_Ghv", "Real_Thv", "Real_Ghvc", "Real_Networth", "BuyValue", "SellValue", "NetValue", "Real_Span", "Opt Prem", "Opt SpanMrg", "Opt M2M", "M2M", "M2M %", "Nval_Times"}
+            sVal &= sCol & ",1,1;"
+        Next
+        Return sVal
+    End Function
+End Module

@@ -1,0 +1,171 @@
+' Stands in for the broker's order server pushing confirmations: it watches orders.csv and
+' trades.csv of the web stand-in (stubs/BrokerServer) and, for each order it sees placed, changed,
+' cancelled or rejected there and each new trade, raises the messages 012's TcpReceiver handles
+' (OrderPlace/Modify/CancelRMS, ...ExchConf, TradeConf). Rows present at start are taken as known.
+Imports System.Reflection
+
+Public Class Confirmations
+    Private ReadOnly m_Dir As String
+    Private ReadOnly m_Market As Market
+    Private ReadOnly m_Orders As New Dictionary(Of String, String)
+    Private ReadOnly m_Trades As New HashSet(Of String)
+    Private m_OrdersStamp, m_TradesStamp As Date
+    Public Event Confirm(ByVal client As String, ByVal msgs As List(Of Byte()))
+
+    Public Sub New(ByVal dir As String, ByVal market As Market)
+        m_Dir = dir : m_Market = market
+        Check(False)
+    End Sub
+
+    ''' <summary>The row of users.csv for a login id, or Nothing.</summary>
+    Public Function User(ByVal loginId As String) As String()
+        Return Rows("users.csv").FirstOrDefault(Function(v) String.Equals(v("LoginId"), Trim(loginId), StringComparison.OrdinalIgnoreCase))?.Values.ToArray
+    End Function
+
+    Public Sub Poll()
+        While True
+            Threading.Thread.Sleep(300)
+            Try
+                Check(True)
+            Catch ex As Exception
+                Program.Log("books not read: " & ex.Message)
+            End Try
+        End While
+    End Sub
+
+    Private Sub Check(ByVal raise As Boolean)
+        Dim f As String = Path.Combine(m_Dir, "orders.csv")
+        If File.Exists(f) AndAlso File.GetLastWriteTime(f) <> m_OrdersStamp Then
+            m_OrdersStamp = File.GetLastWriteTime(f)
+            For Each o As Dictionary(Of String, String) In Rows("orders.csv")
+                Dim state As String = o("Status") & "|" & o("RequestType") & "|" & o("Qty") & "|" & o("Rate")
+                Dim before As String = Nothing
+                If m_Orders.TryGetValue(o("BrokerOrderId"), before) AndAlso before = state Then Continue For
+                m_Orders(o("BrokerOrderId")) = state
+                If raise AndAlso Not (before IsNot Nothing AndAlso o("Status").EndsWith("Executed")) Then Send(o("ClientCode"), OrderMessages(o))
+            Next
+        End If
+        f = Path.Combine(m_Dir, "trades.csv")
+        If File.Exists(f) AndAlso File.GetLastWriteTime(f) <> m_TradesStamp Then
+            m_TradesStamp = File.GetLastWriteTime(f)
+            For Each t As Dictionary(Of String, String) In Rows("trades.csv")
+                If m_Trades.Add(t("ExchangeTradeID")) AndAlso raise Then Send(t("ClientCode"), New List(Of Byte()) From {TradeMessage(t)})
+            Next
+        End If
+    End Sub
+
+    Private Sub Send(ByVal client As String, ByVal msgs As List(Of Byte()))
+        Program.Log("confirmations to " & client & ": " & String.Join(" ", msgs.Select(Function(m) BitConverter.ToUInt16(m, 2))))
+        RaiseEvent Confirm(client, msgs)
+    End Sub
+
+    ''' <summary>RMS reply (status 0, or -1 with the reason for a rejection), then the exchange confirmation.</summary>
+    Private Function OrderMessages(ByVal o As Dictionary(Of String, String)) As List(Of Byte())
+        Dim kind As Integer = "PMC".IndexOf(If(o("RequestType"), "P").PadRight(1)(0))
+        If o("Status") = "Cancelled" Then kind = 2
+        If kind < 0 Then kind = 0
+        Dim rms() As Custom.MessageCodes = {Custom.MessageCodes.OrderPlaceRMS, Custom.MessageCodes.OrderModifyRMS, Custom.MessageCodes.OrderCancelRMS}
+        Dim conf() As Custom.MessageCodes = {Custom.MessageCodes.OrderPlaceExchConf, Custom.MessageCodes.OrderModifyExchConf, Custom.MessageCodes.OrderCancelExchConf}
+        Dim r As Custom.BrokerOrderConfirmation
+        r.MsgHeader.MsgCd = rms(kind)
+        r.MsgHeader.MsgLen = Marshal.SizeOf(r)
+        r.ClientCode = o("ClientCode")
+        r.LocalOrderID = CUShort(Val(o("LocalOrderId")) Mod 65536)
+        r.BrokerOrderID = CUInt(Val(o("BrokerOrderId")))
+        r.ExchOrderID = CULng(Val(o("ExchOrderId")))
+        r.Exch = AscW(o("Exch")(0)) : r.ExchType = AscW(o("ExchType")(0))
+        r.Time = Seconds1980(o("BrokerOrderTime"))
+        Dim rejected As Boolean = o("Status").StartsWith("Rejected")
+        r.Status = If(rejected, -1S, 0S)
+        r.Msg = If(rejected, o("Reason"), o("Status"))
+        Dim msgs As New List(Of Byte()) From {Functions.MyFunc.BuildByteArr(Nothing, r)}
+        If rejected Then Return msgs
+
+        Dim e As Custom.OrderEntryRequest
+        e.MsgHeader.MsgCd = conf(kind)
+        e.MsgHeader.MsgLen = Marshal.SizeOf(e)
+        e.Exch = r.Exch
+        Dim s() As String = Nothing
+        m_Market.Scrips.TryGetValue(o("Exch") & o("ExchType") & o("ScripCode"), s)
+        e.Symbol = If(s IsNot Nothing, s(3), o("ScripName")) : e.ScripName = o("ScripName") : e.Series = If(s IsNot Nothing, s(5), "")
+        e.InstrumentName = If(s IsNot Nothing, s(12), "") : e.OptionType = "" : e.ALIASCode = "" : e.UniqueOrderID = o("UniqueOrderID")
+        e.ClientCode = o("ClientCode") : e.OrderRequestorCode = o("OrderRequesterCode")
+        e.ExchOrderNumber = CLng(Val(o("ExchOrderId")))
+        e.BuySell = If(o("BuySell") = "B", 1S, 2S)
+        e.Volume = CInt(Val(o("Qty"))) : e.TotalVolRemaining = CInt(Val(o("PendingQty")))
+        e.DisclosedVol = CInt(Val(o("DisclosedQty")))
+        e.Price = PriceOf(o, "Rate") : e.TriggerPrice = PriceOf(o, "SLTriggerRate")
+        e.EntryDateTime = CInt(Val(o("ExchOrderTime"))) : e.LastModified = e.EntryDateTime
+        e.OERemarks.ExchType = r.ExchType : e.OERemarks.BrokerOrderID = r.BrokerOrderID
+        e.OERemarks.ScripCode = CUInt(Val(o("ScripCode"))) : e.OERemarks.TerminalID = CUShort(Val(o("TerminalId")) Mod 65536)
+        e.LocalOrderID = r.LocalOrderID : e.AtMarket = o("AtMarket") = "Y"
+        e.LocalOrderDt = If(o("LocalOrderTime") = "", Now, CDate(o("LocalOrderTime")))
+        msgs.Add(Functions.MyFunc.BuildByteArr(Nothing, e))
+        Return msgs
+    End Function
+
+    ''' <summary>TradeConf in the cash layout (CashExchTradeMsg); its fields are private and in network order.</summary>
+    Private Function TradeMessage(ByVal t As Dictionary(Of String, String)) As Byte()
+        Dim s() As String = Nothing
+        m_Market.Scrips.TryGetValue(t("Exch") & t("ExchType") & t("ScripCode"), s)
+        Dim sec As Object = New Interactive.SEC_INFO
+        Poke(sec, "pSymbol", Ascii(If(s IsNot Nothing, s(3), t("ScripName")), 10))
+        Poke(sec, "pSeries", Ascii(If(s IsNot Nothing, s(5), ""), 2))
+        Dim fill As Object = New Interactive.TRADE_FILL
+        Poke(fill, "pResponseOrderNumber", IPAddress.HostToNetworkOrder(BitConverter.DoubleToInt64Bits(Val(t("ExchangeOrderID")))))
+        Poke(fill, "pBrokerID", Ascii("", 5))
+        Poke(fill, "pAccountNum", Ascii(t("ClientCode"), 10))
+        Poke(fill, "pBuySell", IPAddress.HostToNetworkOrder(If(t("BuySell") = "B", 1S, 2S)))
+        Poke(fill, "pOriginalVol", IPAddress.HostToNetworkOrder(CInt(Val(t("OrgQty")))))
+        Poke(fill, "pRemainingVol", IPAddress.HostToNetworkOrder(CInt(Val(t("PendingQty")))))
+        Poke(fill, "pFillNumber", IPAddress.HostToNetworkOrder(CInt(Val(t("ExchangeTradeID")) Mod Integer.MaxValue)))
+        Poke(fill, "pFillQty", IPAddress.HostToNetworkOrder(CInt(Val(t("Qty")))))
+        Poke(fill, "pFillPrice", IPAddress.HostToNetworkOrder(PriceOf(t, "Rate")))
+        Poke(fill, "pPrice", IPAddress.HostToNetworkOrder(PriceOf(t, "Rate")))
+        Poke(fill, "pActivityType", Ascii("", 2))
+        Poke(fill, "pActivityTime", IPAddress.HostToNetworkOrder(CInt(Val(t("ExchangeTradeTime")))))
+        Dim trade As Object = New Interactive.MS_TRADE_CONFIRM
+        Poke(trade, "Fill", fill) : Poke(trade, "SecInfo", sec) : Poke(trade, "pCounterBrokerId", Ascii("", 5))
+        Dim m As Custom.CashExchTradeMsg
+        m.MsgHeader.MsgCd = Custom.MessageCodes.TradeConf
+        m.MsgHeader.MsgLen = Marshal.SizeOf(m)
+        m.Exch = AscW(t("Exch")(0)) : m.ExchType = AscW(t("ExchType")(0))
+        m.TradeData = CType(trade, Interactive.MS_TRADE_CONFIRM)
+        m.OrderFor = AscW(If(t("delvIntra"), "D").PadRight(1)(0))
+        Return Functions.MyFunc.BuildByteArr(Nothing, m)
+    End Function
+
+    Private Shared Sub Poke(ByVal boxed As Object, ByVal field As String, ByVal value As Object)
+        boxed.GetType.GetField(field, BindingFlags.Instance Or BindingFlags.NonPublic Or BindingFlags.Public).SetValue(boxed, value)
+    End Sub
+
+    Private Shared Function Ascii(ByVal s As String, ByVal n As Integer) As Byte()
+        Return Encoding.ASCII.GetBytes(If(s, "").PadRight(n).Substring(0, n))
+    End Function
+
+    Private Function PriceOf(ByVal row As Dictionary(Of String, String), ByVal col As String) As Integer
+        Dim q As New Quote With {.Exch = row("Exch")(0), .ExchType = row("ExchType")(0)}
+        Return q.Paise(CDec(Val(row(col))))
+    End Function
+
+    Private Shared Function Seconds1980(ByVal text As String) As UInteger
+        Dim d As Date
+        If Not Date.TryParse(text, Globalization.CultureInfo.InvariantCulture, Globalization.DateTimeStyles.None, d) Then d = Now
+        Return CUInt(Math.Max(0, (d - New Date(1980, 1, 1)).TotalSeconds))
+    End Function
+
+    ''' <summary>The rows of a CSV of the data folder as column-name/value pairs (missing cells are "").</summary>
+    Private Function Rows(ByVal name As String) As List(Of Dictionary(Of String, String))
+        Dim list As New List(Of Dictionary(Of String, String))
+        Dim lines() As String = File.ReadAllLines(Path.Combine(m_Dir, name))
+        Dim head() As String = lines(0).Split(","c)
+        For Each l As String In lines.Skip(1).Where(Function(x) x.Trim <> "")
+            Dim v() As String = l.Split(","c), d As New Dictionary(Of String, String)
+            For i As Integer = 0 To head.Length - 1
+                d(head(i)) = If(i < v.Length, v(i), "")
+            Next
+            list.Add(d)
+        Next
+        Return list
+    End Function
+End Class

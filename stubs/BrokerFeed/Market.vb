@@ -1,0 +1,198 @@
+' Stands in for the exchange side of the broker's broadcast feed: the market data comes from
+' DATA/ticks.csv (Time,Exch,ExchType,ScripCode,LastRate,LastQty,Bids,Offers,OI,IndexID), played in
+' time order one time-step per interval and then again from the top, over the day's High, Low and
+' Close of prices.csv. Bids and Offers hold up to five "rate:qty" pairs, best first; a row with an
+' IndexID is an index value. Each change is written back as LastRate of prices.csv, so the web
+' stand-in fills orders at the price the feed shows.
+Imports System.Globalization
+
+Public Class Quote
+    Public Exch As Char, ExchType As Char, Token As UInteger, IndexID As Integer = -1
+    Public LastRate, LastQty, TotalQty, High, Low, Open, PClose, Value As Decimal
+    Public Time As UShort
+    Public Bids(4), Offers(4) As KeyValuePair(Of Decimal, Long)
+    Public OI, HiOI, LoOI, PrevOI As UInteger
+
+    Public ReadOnly Property Key As String
+        Get
+            Return Exch & ExchType & Token
+        End Get
+    End Property
+
+    ''' <summary>Rates go out as integers: hundredths, BSE/MCX currency 10^4, NSE currency 10^7.</summary>
+    Public Function Paise(ByVal rate As Decimal) As Integer
+        If ExchType = "U"c Then Return CInt(rate * If(Exch = "N"c, 10000000, 10000))
+        Return CInt(rate * 100)
+    End Function
+
+    ''' <summary>MW_F: the FullTick head with one FullTickData record.</summary>
+    Public Function TouchLine() As Byte()
+        Dim head As Custom.FullTick, rec As Custom.FullTickData
+        head.MsgHeader.MsgCd = Custom.MessageCodes.MW_F
+        head.MsgHeader.MsgLen = Marshal.SizeOf(head) + Marshal.SizeOf(rec)
+        head.RecordCount = 1
+        rec.Exch = AscW(Exch) : rec.ExchType = AscW(ExchType) : rec.Token = Token
+        rec.LastRate = Paise(LastRate) : rec.LastQty = LastQty : rec.TotalQty = TotalQty
+        rec.High = Paise(High) : rec.Low = Paise(Low) : rec.OpenRate = Paise(Open) : rec.PClose = Paise(PClose)
+        rec.AvgRate = If(TotalQty > 0, Paise(Value / TotalQty), 0)
+        rec.Time = Time
+        rec.BidQty = Bids(0).Value : rec.BidRate = Paise(Bids(0).Key)
+        rec.OffQty = Offers(0).Value : rec.OffRate = Paise(Offers(0).Key)
+        For i As Integer = 0 To 4
+            rec.TBidQ += Bids(i).Value : rec.TOffQ += Offers(i).Value
+        Next
+        Return Feed.Join(Functions.MyFunc.BuildByteArr(Nothing, head), Functions.MyFunc.BuildByteArr(Nothing, rec))
+    End Function
+
+    ''' <summary>BidOffer: best five bids (records 0-4) and offers (5-9).</summary>
+    Public Function BestFive() As Byte()
+        Dim rec As MCastTransmit.CashNSE_Trans.CashNSE_BidOffer
+        rec.MsgHeader.MsgCd = Custom.MessageCodes.BidOffer
+        rec.Exch = AscW(Exch) : rec.ExchType = AscW(ExchType) : rec.Token = Token
+        ReDim rec.RecordBuffer(9)
+        For i As Integer = 0 To 4
+            rec.RecordBuffer(i).Price = Paise(Bids(i).Key) : rec.RecordBuffer(i).Quantity = Bids(i).Value
+            rec.RecordBuffer(i).NumberOfOrders = If(Bids(i).Value > 0, 1, 0) : rec.RecordBuffer(i).BbBuySellFlag = 1
+            rec.RecordBuffer(i + 5).Price = Paise(Offers(i).Key) : rec.RecordBuffer(i + 5).Quantity = Offers(i).Value
+            rec.RecordBuffer(i + 5).NumberOfOrders = If(Offers(i).Value > 0, 1, 0) : rec.RecordBuffer(i + 5).BbBuySellFlag = 2
+            rec.TBidQ += Bids(i).Value : rec.TOffQ += Offers(i).Value
+        Next
+        rec.TimeStamp = Time
+        rec.MsgHeader.MsgLen = Marshal.SizeOf(rec)
+        Return Functions.MyFunc.BuildByteArr(Nothing, rec)
+    End Function
+
+    Public Function OpenInterest() As Byte()
+        Dim rec As MCastTransmit.CashNSE_Trans.FnoNSE_OI
+        rec.MsgHeader.MsgCd = Custom.MessageCodes.OI_ScripChangeResponse
+        rec.MsgHeader.MsgLen = Marshal.SizeOf(rec)
+        rec.Exch = AscW(Exch) : rec.ExchType = AscW(ExchType) : rec.Token = Token
+        rec.OpenInterest = OI : rec.DayHiOI = HiOI : rec.DayLoOI = LoOI : rec.PreviousOI = PrevOI
+        Return Functions.MyFunc.BuildByteArr(Nothing, rec)
+    End Function
+
+    ''' <summary>Indices: the index value and close in hundredths.</summary>
+    Public Function IndexValue() As Byte()
+        Dim rec As Custom.Indices_Heap
+        rec.MsgHeader.MsgCd = Custom.MessageCodes.Indices
+        rec.MsgHeader.MsgLen = Marshal.SizeOf(rec)
+        rec.Exch = AscW(Exch) : rec.ExchType = AscW(ExchType)
+        rec.Indices.IndexID = CByte(IndexID) : rec.Indices.Time = Time
+        rec.Indices.IndexValue = CUInt(LastRate * 100) : rec.Indices.ClosingIndex = CUInt(PClose * 100)
+        Return Functions.MyFunc.BuildByteArr(Nothing, rec)
+    End Function
+End Class
+
+Public Class Market
+    Private ReadOnly m_Dir As String
+    Private ReadOnly m_Rows As New List(Of String())
+    Public ReadOnly Quotes As New Dictionary(Of String, Quote)
+    ''' <summary>Names and series of the scrip master, by exchange, type and code.</summary>
+    Public ReadOnly Scrips As New Dictionary(Of String, String())
+    Public Event Ticked(ByVal changed As List(Of Quote))
+
+    Public Sub New(ByVal dir As String)
+        m_Dir = dir
+        For Each v As String() In ReadCsv("scrips.csv")
+            Scrips(v(0) & v(1) & v(2)) = v
+        Next
+        Dim prices As New Dictionary(Of String, String())
+        For Each v As String() In ReadCsv("prices.csv")
+            prices(v(0) & v(1) & v(2)) = v
+        Next
+        For Each v As String() In ReadCsv("ticks.csv")
+            m_Rows.Add(v)
+            Dim q As Quote = Nothing
+            If Quotes.TryGetValue(v(1) & v(2) & v(3), q) Then Continue For
+            q = New Quote With {.Exch = v(1)(0), .ExchType = v(2)(0), .Token = CUInt(v(3)), .IndexID = If(Cell(v, 9) = "", -1, CInt(v(9)))}
+            Dim p() As String = Nothing
+            If prices.TryGetValue(q.Key, p) Then
+                q.LastRate = Num(p(3)) : q.High = Num(Cell(p, 4)) : q.Low = Num(Cell(p, 5)) : q.PClose = Num(Cell(p, 6))
+            Else
+                q.LastRate = Num(v(4)) : q.PClose = q.LastRate
+            End If
+            Quotes(q.Key) = q
+        Next
+    End Sub
+
+    ''' <summary>Plays the rows one time-step per interval, over and over.</summary>
+    Public Sub Play(ByVal interval As Integer)
+        Dim i As Integer = 0
+        While m_Rows.Count > 0
+            Dim changed As New List(Of Quote), time As String = m_Rows(i)(0)
+            SyncLock Quotes
+                While i < m_Rows.Count AndAlso m_Rows(i)(0) = time
+                    changed.Add(Apply(m_Rows(i)))
+                    i += 1
+                End While
+            End SyncLock
+            If i >= m_Rows.Count Then i = 0
+            WritePrices(changed)
+            RaiseEvent Ticked(changed)
+            Threading.Thread.Sleep(interval)
+        End While
+    End Sub
+
+    Private Function Apply(ByVal v() As String) As Quote
+        Dim q As Quote = Quotes(v(1) & v(2) & v(3))
+        q.Time = CUShort(Math.Max(0, (TimeSpan.Parse(v(0), CultureInfo.InvariantCulture) - TimeSpan.FromHours(6)).TotalSeconds))
+        q.LastRate = Num(v(4)) : q.LastQty = Num(Cell(v, 5))
+        If q.Open = 0 Then q.Open = q.LastRate
+        q.High = Math.Max(q.High, q.LastRate)
+        q.Low = If(q.Low = 0, q.LastRate, Math.Min(q.Low, q.LastRate))
+        q.TotalQty += q.LastQty : q.Value += q.LastQty * q.LastRate
+        q.Bids = Depth(Cell(v, 6)) : q.Offers = Depth(Cell(v, 7))
+        If Cell(v, 8) <> "" Then
+            If q.PrevOI = 0 Then q.PrevOI = CUInt(v(8)) : q.LoOI = q.PrevOI
+            q.OI = CUInt(v(8)) : q.HiOI = Math.Max(q.HiOI, q.OI) : q.LoOI = Math.Min(q.LoOI, q.OI)
+        End If
+        Return q
+    End Function
+
+    Private Shared Function Depth(ByVal text As String) As KeyValuePair(Of Decimal, Long)()
+        Dim d(4) As KeyValuePair(Of Decimal, Long)
+        Dim p() As String = text.Split(New Char() {" "c}, StringSplitOptions.RemoveEmptyEntries)
+        For i As Integer = 0 To Math.Min(4, p.Length - 1)
+            d(i) = New KeyValuePair(Of Decimal, Long)(Num(p(i).Split(":"c)(0)), CLng(p(i).Split(":"c)(1)))
+        Next
+        Return d
+    End Function
+
+    ''' <summary>Sets LastRate of the changed scrips in prices.csv (written aside, then moved in).</summary>
+    Private Sub WritePrices(ByVal changed As List(Of Quote))
+        Try
+            Dim f As String = Path.Combine(m_Dir, "prices.csv")
+            If Not File.Exists(f) Then Return
+            Dim lines() As String = File.ReadAllLines(f)
+            For i As Integer = 1 To lines.Length - 1
+                Dim v() As String = lines(i).Split(","c)
+                Dim q As Quote = changed.Find(Function(c) v.Length > 3 AndAlso c.Key = v(0) & v(1) & v(2))
+                If q Is Nothing Then Continue For
+                v(3) = q.LastRate.ToString(CultureInfo.InvariantCulture)
+                lines(i) = String.Join(",", v)
+            Next
+            File.WriteAllLines(f & ".feed", lines)
+            File.Replace(f & ".feed", f, Nothing)
+        Catch ex As Exception
+            Program.Log("prices.csv not written: " & ex.Message)
+        End Try
+    End Sub
+
+    Private Function ReadCsv(ByVal name As String) As List(Of String())
+        Dim rows As New List(Of String())
+        Dim f As String = Path.Combine(m_Dir, name)
+        If Not File.Exists(f) Then Return rows
+        For Each l As String In File.ReadAllLines(f).Skip(1)
+            If l.Trim <> "" Then rows.Add(l.Split(","c))
+        Next
+        Return rows
+    End Function
+
+    Private Shared Function Cell(ByVal v() As String, ByVal i As Integer) As String
+        Return If(i < v.Length, v(i).Trim, "")
+    End Function
+
+    Private Shared Function Num(ByVal s As String) As Decimal
+        Return If(s = "", 0D, Decimal.Parse(s, CultureInfo.InvariantCulture))
+    End Function
+End Class

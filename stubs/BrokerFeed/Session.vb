@@ -1,0 +1,164 @@
+' Stands in for one client link of the broker's feed servers: reads the client's messages by
+' MSG_HEADER.MsgLen and answers them (connection type, login, scrip and index subscriptions,
+' market depth, heartbeat, logoff).
+Public Class Session
+    Private ReadOnly m_Feed As Feed
+    Private ReadOnly m_Tcp As TcpClient
+    Private ReadOnly m_Stream As NetworkStream
+    Public ReadOnly Broadcast As Boolean
+    Public ClientCode As String
+    Public ConnectionType As Custom.ClientConnectionTypes
+    Private ReadOnly m_Scrips As New HashSet(Of String), m_Depth As New HashSet(Of String), m_Indices As New HashSet(Of Integer)
+
+    Public Sub New(ByVal feed As Feed, ByVal tcp As TcpClient, ByVal broadcast As Boolean)
+        m_Feed = feed : m_Tcp = tcp : m_Stream = tcp.GetStream : Me.Broadcast = broadcast
+    End Sub
+
+    Public Sub Run()
+        Try
+            While True
+                Dim head() As Byte = Read(4)
+                If head Is Nothing Then Exit While
+                Dim len As Short = BitConverter.ToInt16(head, 0)
+                If len < 4 Then Exit While
+                Dim rest() As Byte = Read(len - 4)
+                If rest Is Nothing Then Exit While
+                Handle(Feed.Join(head, rest))
+            End While
+        Catch ex As Exception
+            Program.Log("link closed: " & ex.Message)
+        Finally
+            Close()
+        End Try
+    End Sub
+
+    Private Function Read(ByVal n As Integer) As Byte()
+        Dim b(n - 1) As Byte, got As Integer
+        While got < n
+            Dim r As Integer = m_Stream.Read(b, got, n - got)
+            If r <= 0 Then Return Nothing
+            got += r
+        End While
+        Return b
+    End Function
+
+    Public Sub Close()
+        m_Feed.Remove(Me)
+        m_Tcp.Close()
+    End Sub
+
+    Private Sub Handle(ByVal msg() As Byte)
+        Dim code As Custom.MessageCodes = CType(BitConverter.ToUInt16(msg, 2), Custom.MessageCodes)
+        Program.Log("got " & code & " len " & msg.Length)
+        Select Case code
+            Case Custom.MessageCodes.ClientConnectionType
+                ConnectionType = CType(msg(4), Custom.ClientConnectionTypes)
+            Case Custom.MessageCodes.LoginRequest
+                Login(Feed.LoginRequest(msg))
+            Case Custom.MessageCodes.LogOffRequest
+                Dim req As Custom.ClientLogOffRequest = CType(Functions.MyFunc.BuildStru(msg, GetType(Custom.ClientLogOffRequest)), Custom.ClientLogOffRequest)
+                Dim res As Custom.ClientLogOffResponse
+                res.MsgHeader.MsgCd = Custom.MessageCodes.LogOffResponse
+                res.MsgHeader.MsgLen = Marshal.SizeOf(res)
+                res.Msg = "Logged off " & req.ClientCode
+                Send(Functions.MyFunc.BuildByteArr(Nothing, res))
+                Program.Log(req.ClientCode & " logged off")
+                Close()
+            Case Custom.MessageCodes.HeartBeat
+                Send(msg)
+            Case Else
+                If ClientCode Is Nothing Then
+                    Program.Log("message " & code & " before login dropped")
+                    Return
+                End If
+                Subscribe(code, msg)
+        End Select
+    End Sub
+
+    ''' <summary>The client must be in the web stand-in's users.csv; a password, when sent, must match.</summary>
+    Private Sub Login(ByVal req As Custom.ClientLoginRequestEnc)
+        Dim res As Custom.ClientLoginResponse
+        res.MsgHeader.MsgCd = Custom.MessageCodes.LoginResponse
+        res.MsgHeader.MsgLen = Marshal.SizeOf(res)
+        Dim user() As String = m_Feed.Books.User(req.ClientCode)
+        If user Is Nothing OrElse (req.Password <> "" AndAlso req.Password <> user(1)) Then
+            res.Success = 255 : res.Msg = "Invalid client code or password"
+        Else
+            ClientCode = user(0)
+            res.Msg = "Welcome " & user(4)
+            res.ClientType = CUShort(user(2))
+        End If
+        res.ServerDt = Now : res.CleareDt = Today
+        res.LastAccessedTime = CUInt((Now - New Date(1980, 1, 1)).TotalSeconds)
+        res.LastLogin = "" : res.OTPCredentialID = ""
+        res.TCPBcastLocalIP = "127.0.0.1" : res.TCPBcastPublicIP = "127.0.0.1" : res.TCPBCastPort = CUShort(m_Feed.BPort)
+        res.InteractiveLocalIP = "127.0.0.1" : res.InteractivePublicIP = "127.0.0.1" : res.InteractivePort = CUShort(m_Feed.Port)
+        res.UDPBcastIP = "" : res.AllowNSECash = 1 : res.AllowNSEFo = 1 : res.AllowBSECash = 1 : res.AllowMCXComm = 1 : res.AllowNSECurrency = 1
+        Send(Functions.MyFunc.BuildByteArr(Nothing, res))
+        Program.Log(req.ClientCode & If(ClientCode Is Nothing, " refused", " logged in") & " on " & If(Broadcast, "broadcast", "interactive") & " link, connection type " & ConnectionType)
+    End Sub
+
+    Private Sub Subscribe(ByVal code As Custom.MessageCodes, ByVal msg() As Byte)
+        Dim sent As New List(Of Quote)
+        SyncLock m_Feed.Market.Quotes
+            Select Case code
+                Case Custom.MessageCodes.ScripDetailRequest
+                    Dim req As Custom.ScripDetailRequest = CType(Functions.MyFunc.BuildStru(msg, GetType(Custom.ScripDetailRequest)), Custom.ScripDetailRequest)
+                    For i As Integer = 0 To Math.Min(req.NoOfScrips, 100) - 1
+                        Dim k As String = ChrW(req.ScripMktDetails(i).Exch) & ChrW(req.ScripMktDetails(i).ExchType) & req.ScripMktDetails(i).Token
+                        SyncLock m_Scrips
+                            m_Scrips.Add(k)
+                        End SyncLock
+                        If m_Feed.Market.Quotes.ContainsKey(k) Then sent.Add(m_Feed.Market.Quotes(k))
+                    Next
+                    Program.Log(ClientCode & " subscribed " & String.Join(" ", m_Scrips))
+                Case Custom.MessageCodes.Request_MBP_Information
+                    Dim req As Custom.RequestMBPInfo = CType(Functions.MyFunc.BuildStru(msg, GetType(Custom.RequestMBPInfo)), Custom.RequestMBPInfo)
+                    Dim k As String = ChrW(req.Exch) & ChrW(req.ExchType) & req.ScripCode
+                    SyncLock m_Scrips
+                        m_Scrips.Add(k) : m_Depth.Add(k)
+                    End SyncLock
+                    If m_Feed.Market.Quotes.ContainsKey(k) Then sent.Add(m_Feed.Market.Quotes(k))
+                Case Custom.MessageCodes.Indices_AddRequest, Custom.MessageCodes.Indices_RemoveRequest
+                    Dim req As Custom.IndicesRequest = CType(Functions.MyFunc.BuildStru(msg, GetType(Custom.IndicesRequest)), Custom.IndicesRequest)
+                    For i As Integer = 0 To Math.Min(req.NoOfScrips, 50) - 1
+                        Dim id As Integer = CInt(req.IndiceDetail(i).Token)
+                        SyncLock m_Scrips
+                            If code = Custom.MessageCodes.Indices_RemoveRequest Then m_Indices.Remove(id) Else m_Indices.Add(id)
+                        End SyncLock
+                        sent.AddRange(m_Feed.Market.Quotes.Values.Where(Function(q) q.IndexID = id AndAlso code = Custom.MessageCodes.Indices_AddRequest))
+                    Next
+                Case Else
+                    Program.Log(ClientCode & ": message " & code & " taken, nothing to answer")
+            End Select
+        End SyncLock
+        If Broadcast Then SendQuotes(sent)
+    End Sub
+
+    ''' <summary>Sends what this link asked for: touchline and open interest of its scrips, best five
+    ''' where it asked for depth, and its indices. A fresh subscription gets the current values at once.</summary>
+    Public Sub SendQuotes(ByVal quotes As List(Of Quote))
+        For Each q As Quote In quotes
+            SyncLock m_Scrips
+                If q.IndexID >= 0 Then
+                    If m_Indices.Contains(q.IndexID) Then Send(q.IndexValue)
+                ElseIf m_Scrips.Contains(q.Key) Then
+                    Send(q.TouchLine)
+                    If q.OI > 0 Then Send(q.OpenInterest)
+                    If m_Depth.Contains(q.Key) Then Send(q.BestFive)
+                End If
+            End SyncLock
+        Next
+    End Sub
+
+    Public Sub Send(ByVal msg() As Byte)
+        Try
+            Dim frame() As Byte = If(Broadcast, Feed.BroadcastFrame(msg), msg)
+            SyncLock m_Stream
+                m_Stream.Write(frame, 0, frame.Length)
+            End SyncLock
+        Catch ex As Exception
+            Program.Log("send failed: " & ex.Message)
+        End Try
+    End Sub
+End Class

@@ -1,0 +1,125 @@
+' Runs the feed stand-in and the web stand-in in-process on free loopback ports over one fresh data
+' folder, and connects to the feed the way 012 does, through 002's ConnectionModule on the broadcast
+' link: connection type, encrypted login, scrip subscription; orders go through the web stand-in.
+Imports System.Collections.Concurrent
+Imports System.Net.Sockets
+Imports System.Security.Cryptography
+Imports TcpWraper
+
+Public Class BrokerFeedTests
+    Private Shared DataDir As String
+    Private Shared ReadOnly Url As String = StartServers()
+    Private Shared FeedPort As Integer
+
+    Private Shared Function FreePort() As Integer
+        Dim t As New TcpListener(IPAddress.Loopback, 0)
+        t.Start()
+        FreePort = CType(t.LocalEndpoint, IPEndPoint).Port
+        t.Stop()
+    End Function
+
+    Private Shared Function StartServers() As String
+        Dim web As Integer = FreePort()
+        DataDir = Path.Combine(Path.GetTempPath, "BrokerFeedTests" & web)
+        If Directory.Exists(DataDir) Then Directory.Delete(DataDir, True)
+        BrokerServer.Program.Start(web, DataDir)
+        File.WriteAllText(Path.Combine(DataDir, "ticks.csv"), "Time,Exch,ExchType,ScripCode,LastRate,LastQty,Bids,Offers,OI,IndexID" & vbLf & "09:15:00,N,C,1594,1521.00,25,1520.95:300,1521.05:120,," & vbLf)
+        FeedPort = FreePort()
+        Program.Start(FreePort(), FeedPort, DataDir, "239.1.1.1", FreePort(), 200)
+        Return "http://127.0.0.1:" & web
+    End Function
+
+    ''' <summary>A broadcast link as 012 opens it: connection type and login on connect; every message received is queued.</summary>
+    Private Shared Function Connect(ByVal client As String, ByVal password As String, ByVal received As BlockingCollection(Of Byte())) As ConnectionModule
+        Dim c As New ConnectionModule With {.CurrentConnectionFor = ConnectionModule.ConnectionFor.BroadCast}
+        AddHandler c.OnDataIn, Sub(rt, data) received.Add(data)
+        AddHandler c.OnError, Sub(st, msg) File.AppendAllText(Path.Combine(DataDir, "client.log"), msg & vbLf)
+        AddHandler c.ConnectionStatus, Sub(color, status)
+                                           If status <> ConnectionModule.ConnectionStatusType.CONNECTED Then Return
+                                           c.SendDataToServer(New Byte() {6, 0, 45, 1, Custom.ClientConnectionTypes.InternetPublic}, "type")
+                                           c.SendDataToServer(LoginBytes(client, password), "login")
+                                       End Sub
+        c.StartProcessing()
+        c.MakeConnection("test", "127.0.0.1", FeedPort)
+        Return c
+    End Function
+
+    ''' <summary>As 012's GetLoingBytes: ClientLoginRequestEnc, MySecurity.Encrypt, 192 bytes in a ClientLoginRequestWraper.</summary>
+    Private Shared Function LoginBytes(ByVal client As String, ByVal password As String) As Byte()
+        Dim r As New Custom.ClientLoginRequestEnc With {.ClientCode = client, .Password = password, .EmailID = "", .LocalIP = "127.0.0.1", .PublicIP = "127.0.0.1",
+            .HDSerialNumber = "", .MACAddress = "", .MachineID = "", .VersionNo = "1.0", .sMy2PIN = "", .RequestNo = 2, .ConnectionType = Custom.ClientConnectionTypes.InternetPublic}
+        Dim data() As Byte = Functions.MyFunc.BuildByteArr(Nothing, r)
+        Dim enc() As Byte = Crypt(data)
+        ReDim Preserve enc(191)
+        Dim w As New Custom.ClientLoginRequestWraper With {.Data = enc}
+        w.MsgHeader.MsgCd = Custom.MessageCodes.LoginRequest
+        w.MsgHeader.MsgLen = 196
+        Return Functions.MyFunc.BuildByteArr(Nothing, w)
+    End Function
+
+    Private Shared Function Crypt(ByVal d() As Byte) As Byte()
+        Dim a As New RijndaelManaged
+        Return a.CreateEncryptor(Encoding.ASCII.GetBytes("KEY_PLACEHOLDER_24_BYTES"), Encoding.ASCII.GetBytes("IV_PLACEHOLDER16")).TransformFinalBlock(d, 0, d.Length)
+    End Function
+
+    ''' <summary>The first queued message with this code (waiting up to 10 s), or Nothing.</summary>
+    Private Shared Function Await(ByVal received As BlockingCollection(Of Byte()), ByVal code As Custom.MessageCodes, Optional ByVal match As Func(Of Byte(), Boolean) = Nothing) As Byte()
+        Dim m() As Byte = Nothing
+        While received.TryTake(m, 10000)
+            If BitConverter.ToUInt16(m, 2) = code AndAlso (match Is Nothing OrElse match(m)) Then Return m
+        End While
+        Return Nothing
+    End Function
+
+    Private Shared Function Login(ByVal client As String, ByVal password As String, ByVal received As BlockingCollection(Of Byte())) As Custom.ClientLoginResponse
+        Connect(client, password, received)
+        Return CType(Functions.MyFunc.BuildStru(Await(received, Custom.MessageCodes.LoginResponse), GetType(Custom.ClientLoginResponse)), Custom.ClientLoginResponse)
+    End Function
+
+    <Fact>
+    Public Sub LoginReplyComesBackThroughTcpWraper()
+        Dim ok As Custom.ClientLoginResponse = Login("CLIENT1", "Pass@1234", New BlockingCollection(Of Byte()))
+        Assert.Equal(0, CInt(ok.Success))
+        Assert.Equal(1, CInt(ok.ClientType))
+        Assert.Equal(255, CInt(Login("CLIENT1", "Wrong@1234", New BlockingCollection(Of Byte())).Success))
+    End Sub
+
+    <Fact>
+    Public Sub SubscribedScripGetsItsTickFromThePriceFile()
+        Dim received As New BlockingCollection(Of Byte())
+        Dim c As ConnectionModule = Connect("CLIENT2", "", received)
+        Assert.NotNull(Await(received, Custom.MessageCodes.LoginResponse))
+        Dim req As New Custom.ScripDetailRequest With {.NoOfScrips = 1, .DownloadComplete = 1}
+        ReDim req.ScripMktDetails(99)
+        req.ScripMktDetails(0) = New Custom.IndividualScripDetailsReq With {.Exch = AscW("N"c), .ExchType = AscW("C"c), .Token = 1594}
+        req.MsgHeader.MsgCd = Custom.MessageCodes.ScripDetailRequest
+        req.MsgHeader.MsgLen = 812
+        c.SendDataToServer(Functions.MyFunc.BuildByteArr(Nothing, req), "rate")
+        Dim m() As Byte = Await(received, Custom.MessageCodes.MW_F)
+        Dim tick As Custom.FullTickData = CType(Functions.MyFunc.BuildStru(m.Skip(6).ToArray, GetType(Custom.FullTickData)), Custom.FullTickData)
+        Assert.Equal(1594UI, tick.Token)
+        Assert.Equal(152100, tick.LastRate)
+        Assert.Equal(25L, tick.LastQty)
+        Assert.Equal(152095, tick.BidRate)
+        Assert.Equal(CUShort((9.25 - 6) * 3600), tick.Time)
+    End Sub
+
+    <Fact>
+    Public Sub OrderPlacedOnTheWebIsConfirmedOnTheFeed()
+        Dim received As New BlockingCollection(Of Byte())
+        Assert.Equal(0, CInt(Login("CLIENT1", "Pass@1234", received).Success))
+        Dim web As New WebClient
+        web.UploadString(Url & "/AuthenticateService/Service1.svc/V2/GetOTPForLogin", "{""LoginId"":""CLIENT1""}")
+        Dim otp As String = File.ReadAllLines(Path.Combine(DataDir, "BrokerServer.log")).Last(Function(l) l.Contains("OTP for CLIENT1")).Split(" "c).Last
+        web.UploadString(Url & "/AuthenticateService/Service1.svc/V2/LoginViaOTP", "{""body"":{""LoginId"":""CLIENT1"",""OTP"":""" & otp & """,""DOB"":""" & Convert.ToBase64String(Crypt(Encoding.ASCII.GetBytes("19900115"))) & """}}")
+        Dim r As JObject = JObject.Parse(web.UploadString(Url & "/Mob/Service1.svc/V4/OrderRequest", "{""body"":{""ClientCode"":""CLIENT1"",""OrderFor"":""P"",""Exchange"":""N"",""ExchangeType"":""C"",""OrderType"":""B"",""OrderID"":7,""ScripCode"":1594,""Price"":1500.5,""Qty"":2,""AtMarket"":false,""IsIntraday"":false}}"))
+        Dim boid As UInteger = CUInt(r("body")("BrokerOrderID"))
+        Dim rms As Custom.BrokerOrderConfirmation = CType(Functions.MyFunc.BuildStru(Await(received, Custom.MessageCodes.OrderPlaceRMS), GetType(Custom.BrokerOrderConfirmation)), Custom.BrokerOrderConfirmation)
+        Assert.Equal(boid, rms.BrokerOrderID)
+        Assert.Equal(0S, rms.Status)
+        Dim conf As Custom.OrderEntryRequest = CType(Functions.MyFunc.BuildStru(Await(received, Custom.MessageCodes.OrderPlaceExchConf), GetType(Custom.OrderEntryRequest)), Custom.OrderEntryRequest)
+        Assert.Equal(boid, conf.OERemarks.BrokerOrderID)
+        Assert.Equal(150050, conf.Price)
+        Assert.Equal("CLIENT1", conf.ClientCode.Trim)
+    End Sub
+End Class
