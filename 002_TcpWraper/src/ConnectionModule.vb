@@ -424,7 +424,7 @@ Public Class ConnectionModule
                     RaiseEvent OnError(ex.StackTrace, ex.ToString)
                 End Try
             End While
-        Catch ex As Exception
+        Catch ex As Exception When Not TypeOf ex Is ThreadAbortException
             RaiseEvent OnError(ex.StackTrace, ex.ToString)
             MsgBox("BcastReceiver -> DeQueueRecv ->" & ex.ToString)
         End Try

@@ -202,7 +202,7 @@ EndDQ:
                 End If
             Loop
 
-        Catch ex As Exception
+        Catch ex As Exception When Not TypeOf ex Is ThreadAbortException
             RaiseEvent OnError(ex.StackTrace, ex.ToString)
             MsgBox("BcastReceiver -> DeQueueRecv ->" & ex.ToString)
         Finally

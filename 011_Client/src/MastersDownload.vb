@@ -109,7 +109,7 @@ Public Class MastersDownload
                 Application.DoEvents()
                 ''***********  First for New Master **************''
                 Startup = Application.StartupPath & "\" & MasterFile_NSECash
-                strFileName = "http://masters.example/Download/TTADVClient/" & MasterFile_NSECash
+                strFileName = My.Settings.MastersDownloadURL & MasterFile_NSECash
                 FileUpdateType = "UpDateNCScrip"
             End If
 
@@ -118,7 +118,7 @@ Public Class MastersDownload
                 Application.DoEvents()
                 ''***********  First for New Master **************''
                 Startup = Application.StartupPath & "\" & MasterFile_NSEFO
-                strFileName = "http://masters.example/Download/TTADVClient/" & MasterFile_NSEFO
+                strFileName = My.Settings.MastersDownloadURL & MasterFile_NSEFO
                 FileUpdateType = "UpDateNDScrip"
             End If
 
@@ -126,7 +126,7 @@ Public Class MastersDownload
                 Application.DoEvents()
                 ''***********  First for New Master **************''
                 Startup = Application.StartupPath & "\" & MasterFile_BSECash
-                strFileName = "http://masters.example/Download/TTADVClient/" & MasterFile_BSECash
+                strFileName = My.Settings.MastersDownloadURL & MasterFile_BSECash
                 FileUpdateType = "UpDateBCScrip"
             End If
 
@@ -134,7 +134,7 @@ Public Class MastersDownload
                 Application.DoEvents()
                 ''***********  First for New Master **************''
                 Startup = Application.StartupPath & "\" & MasterFile_MCX
-                strFileName = "http://masters.example/Download/TTADVClient/" & MasterFile_MCX
+                strFileName = My.Settings.MastersDownloadURL & MasterFile_MCX
                 FileUpdateType = "UpDateMCXScrip"
             End If
 
@@ -142,7 +142,7 @@ Public Class MastersDownload
                 Application.DoEvents()
                 ''***********  First for New Master **************''
                 Startup = Application.StartupPath & "\" & MasterFile_NCDEX
-                strFileName = "http://masters.example/Download/TTADVClient/" & MasterFile_NCDEX
+                strFileName = My.Settings.MastersDownloadURL & MasterFile_NCDEX
                 FileUpdateType = "UpDateNCDEXScrip"
             End If
 
@@ -150,7 +150,7 @@ Public Class MastersDownload
                 Application.DoEvents()
                 ''***********  First for New Master **************''
                 Startup = Application.StartupPath & "\" & MasterFile_Currency
-                strFileName = "http://masters.example/Download/TTADVClient/" & MasterFile_Currency
+                strFileName = My.Settings.MastersDownloadURL & MasterFile_Currency
                 FileUpdateType = "UpDateCurrencyScrip"
             End If
 
@@ -158,7 +158,7 @@ Public Class MastersDownload
                 Application.DoEvents()
                 ''***********  First for New Master **************''
                 Startup = Application.StartupPath & "\" & MasterFile_MF
-                strFileName = "http://masters.example/Download/TTADVClient/" & MasterFile_MF
+                strFileName = My.Settings.MastersDownloadURL & MasterFile_MF
                 FileUpdateType = "UpDateMutualFund"
             End If
 

@@ -377,7 +377,7 @@ Partial Public Module Module1
             sErrMsg = sErrMsg + ": " + Trim(ClassNameFunctionName) + " ---- " + vbCrLf
             sErrMsg = sErrMsg + ErrMessage + vbCrLf
 
-            Functions.MyFileIO.WriteToFile(g_ErrLog, sErrMsg, False)
+            Functions.MyFileIO.WriteToFile(g_ErrLog & "\ErrLog" & Format(Now, "yyyyMMdd") & ".txt", sErrMsg, False)
 
         Catch ex As Exception
             ErrorLog(ex.StackTrace, ex.ToString)

@@ -66,7 +66,7 @@ Class GlobalParam
     Public Shared AllowCurrency As Boolean
     Public Shared IsAliasOrderAllowed As Boolean = False
     Public Shared ExeDownloadPath As String = "https://updates.example/Tservice/Download/ExeVersion/TradeStationMain.exe" 'Live Path
-    Public Shared SupportingFile As String = "https://updates.example/TTAvatar/Download/SupportingFiles4/"
+    Public Shared SupportingFile As String = My.Settings.SupportingFileURL
     Public Shared MxLocalOrderID As Integer = 0
     ''' <summary>
     ''' Likewise, view rights stay False until set.

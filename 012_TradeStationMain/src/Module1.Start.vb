@@ -17,6 +17,25 @@ Partial Public Module Module1
 #Region "Login and logoff"
 
     ''' <summary>
+    ''' Fills stLogin's MAC address, which the login waits for, on a thread of its own;
+    ''' "NotFound" when the machine reports none.
+    ''' </summary>
+    Public Sub ForMACAddress()
+        Dim th As New Threading.Thread(AddressOf FillMACAddress)
+        th.IsBackground = True
+        th.Start()
+    End Sub
+
+    Public Sub FillMACAddress()
+        Try
+            GlobalParam.stLogin.MACAddress = Functions.MyFunc.MACAddress()
+            If Trim(GlobalParam.stLogin.MACAddress) = "" Then GlobalParam.stLogin.MACAddress = "NotFound"
+        Catch ex As Exception
+            GlobalParam.stLogin.MACAddress = "NotFound"
+        End Try
+    End Sub
+
+    ''' <summary>
     ''' Shows the one login window inside the main window. The first call also starts loading the
     ''' scrip master, which the login waits for (ScripMasterProcess).
     ''' </summary>

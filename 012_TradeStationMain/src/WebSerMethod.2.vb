@@ -13,7 +13,7 @@ Partial Module WebSerMethod
 
             Dim urlLoginWebAPI As New Uri(m_WebServiceURL + "service.asmx")
             Dim MyCookieForloginWebAPI As New Cookie("5paisacookie", g_AuthTokenValueloginWebAPI)
-            MyCookieForloginWebAPI.Domain = ".evrera.com"
+            MyCookieForloginWebAPI.Domain = My.Settings.CookieDomain
             ' The login token cookie must be in the proxy's CookieContainer before the call so the
             ' request carries it. Every TTAdv call here repeats these steps.
             WebRefTTAdv.CookieContainer.Add(urlLoginWebAPI, MyCookieForloginWebAPI)
@@ -46,7 +46,7 @@ Partial Module WebSerMethod
             g_dtLastAccessOfZalbevan = GetDate()
             Dim urlLoginWebAPI As New Uri(m_WebServiceURL + "service.asmx")
             Dim MyCookieForloginWebAPI As New Cookie("5paisacookie", g_AuthTokenValueloginWebAPI)
-            MyCookieForloginWebAPI.Domain = ".evrera.com"
+            MyCookieForloginWebAPI.Domain = My.Settings.CookieDomain
             WebRefTTAdv.CookieContainer.Add(urlLoginWebAPI, MyCookieForloginWebAPI)
 
             Dim xrNode As Xml.XmlElement = WebRefTTAdv.GetCampaigns(sClietCode, slogintype)
@@ -74,7 +74,7 @@ Partial Module WebSerMethod
         Try
             Dim urlLoginWebAPI As New Uri(m_WebServiceURL + "service.asmx")
             Dim MyCookieForloginWebAPI As New Cookie("5paisacookie", g_AuthTokenValueloginWebAPI)
-            MyCookieForloginWebAPI.Domain = ".evrera.com"
+            MyCookieForloginWebAPI.Domain = My.Settings.CookieDomain
             WebRefTTAdv.CookieContainer.Add(urlLoginWebAPI, MyCookieForloginWebAPI)
 
             dtLastWebAcc = GetDate()
@@ -92,7 +92,7 @@ Partial Module WebSerMethod
             g_dtLastAccessOfZalbevan = GetDate()
             Dim urlLoginWebAPI As New Uri(m_WebServiceURL + "service.asmx")
             Dim MyCookieForloginWebAPI As New Cookie("5paisacookie", g_AuthTokenValueloginWebAPI)
-            MyCookieForloginWebAPI.Domain = ".evrera.com"
+            MyCookieForloginWebAPI.Domain = My.Settings.CookieDomain
             WebRefTTAdv.CookieContainer.Add(urlLoginWebAPI, MyCookieForloginWebAPI)
             ' An Async call returns at once. Server errors are reported through its completed
             ' event, not through this Catch.
@@ -106,7 +106,7 @@ Partial Module WebSerMethod
         Try
             Dim urlLoginWebAPI As New Uri(m_WebServiceURL + "service.asmx")
             Dim MyCookieForloginWebAPI As New Cookie("5paisacookie", g_AuthTokenValueloginWebAPI)
-            MyCookieForloginWebAPI.Domain = ".evrera.com"
+            MyCookieForloginWebAPI.Domain = My.Settings.CookieDomain
             WebRefTTAdv.CookieContainer.Add(urlLoginWebAPI, MyCookieForloginWebAPI)
 
             dtLastWebAcc = GetDate()
@@ -168,7 +168,7 @@ Partial Module WebSerMethod
         Try
             Dim urlLoginWebAPI As New Uri(m_WebServiceURL + "service.asmx")
             Dim MyCookieForloginWebAPI As New Cookie("5paisacookie", g_AuthTokenValueloginWebAPI)
-            MyCookieForloginWebAPI.Domain = ".evrera.com"
+            MyCookieForloginWebAPI.Domain = My.Settings.CookieDomain
             WebRefTTAdv.CookieContainer.Add(urlLoginWebAPI, MyCookieForloginWebAPI)
 
             dtLastWebAcc = GetDate()
@@ -277,7 +277,7 @@ Partial Module WebSerMethod
         Try
             Dim urlLoginWebAPI As New Uri(m_WebServiceURL + "service.asmx")
             Dim MyCookieForloginWebAPI As New Cookie("5paisacookie", g_AuthTokenValueloginWebAPI)
-            MyCookieForloginWebAPI.Domain = ".evrera.com"
+            MyCookieForloginWebAPI.Domain = My.Settings.CookieDomain
             WebRefTTAdv.CookieContainer.Add(urlLoginWebAPI, MyCookieForloginWebAPI)
 
             dtLastWebAcc = GetDate()
@@ -327,7 +327,7 @@ Partial Module WebSerMethod
         Try
             Dim urlLoginWebAPI As New Uri(m_WebServiceURL + "service.asmx")
             Dim MyCookieForloginWebAPI As New Cookie("5paisacookie", g_AuthTokenValueloginWebAPI)
-            MyCookieForloginWebAPI.Domain = ".evrera.com"
+            MyCookieForloginWebAPI.Domain = My.Settings.CookieDomain
             WebRefTTAdv.CookieContainer.Add(urlLoginWebAPI, MyCookieForloginWebAPI)
 
             dtLastWebAcc = GetDate()
@@ -353,7 +353,7 @@ Partial Module WebSerMethod
 
             Dim urlLoginWebAPI As New Uri(m_WebServiceURL + "service.asmx")
             Dim MyCookieForloginWebAPI As New Cookie("5paisacookie", g_AuthTokenValueloginWebAPI)
-            MyCookieForloginWebAPI.Domain = ".evrera.com"
+            MyCookieForloginWebAPI.Domain = My.Settings.CookieDomain
             WebRefTTAdv.CookieContainer.Add(urlLoginWebAPI, MyCookieForloginWebAPI)
 
             Return WebRefTTAdv.ForgotPassword_PWDResetNew(sClientCode, iRequestType)
@@ -376,7 +376,7 @@ Partial Module WebSerMethod
 
             Dim urlLoginWebAPI As New Uri(m_WebServiceURL + "service.asmx")
             Dim MyCookieForloginWebAPI As New Cookie("5paisacookie", g_AuthTokenValueloginWebAPI)
-            MyCookieForloginWebAPI.Domain = ".evrera.com"
+            MyCookieForloginWebAPI.Domain = My.Settings.CookieDomain
             WebRefTTAdv.CookieContainer.Add(urlLoginWebAPI, MyCookieForloginWebAPI)
 
             ' Calltype 0 sends the request asynchronously and returns Nothing; the owner code
@@ -415,7 +415,7 @@ Partial Module WebSerMethod
         Try
             Dim urlLoginWebAPI As New Uri(m_WebServiceURL + "service.asmx")
             Dim MyCookieForloginWebAPI As New Cookie("5paisacookie", g_AuthTokenValueloginWebAPI)
-            MyCookieForloginWebAPI.Domain = ".evrera.com"
+            MyCookieForloginWebAPI.Domain = My.Settings.CookieDomain
             WebRefTTAdv.CookieContainer.Add(urlLoginWebAPI, MyCookieForloginWebAPI)
 
             dtLastWebAcc = GetDate()
@@ -445,7 +445,7 @@ Partial Module WebSerMethod
 
             Dim urlLoginWebAPI As New Uri(m_WebServiceURL + "service.asmx")
             Dim MyCookieForloginWebAPI As New Cookie("5paisacookie", g_AuthTokenValueloginWebAPI)
-            MyCookieForloginWebAPI.Domain = ".evrera.com"
+            MyCookieForloginWebAPI.Domain = My.Settings.CookieDomain
             WebRefTTAdv.CookieContainer.Add(urlLoginWebAPI, MyCookieForloginWebAPI)
 
             dtLastWebAcc = GetDate()
@@ -487,7 +487,7 @@ Partial Module WebSerMethod
         Try
             Dim urlLoginWebAPI As New Uri(m_WebServiceURL + "service.asmx")
             Dim MyCookieForloginWebAPI As New Cookie("5paisacookie", g_AuthTokenValueloginWebAPI)
-            MyCookieForloginWebAPI.Domain = ".evrera.com"
+            MyCookieForloginWebAPI.Domain = My.Settings.CookieDomain
             WebRefTTAdv.CookieContainer.Add(urlLoginWebAPI, MyCookieForloginWebAPI)
 
             dtLastWebAcc = GetDate()
@@ -513,7 +513,7 @@ Partial Module WebSerMethod
         Try
             Dim urlLoginWebAPI As New Uri(m_WebServiceURL + "service.asmx")
             Dim MyCookieForloginWebAPI As New Cookie("5paisacookie", g_AuthTokenValueloginWebAPI)
-            MyCookieForloginWebAPI.Domain = ".evrera.com"
+            MyCookieForloginWebAPI.Domain = My.Settings.CookieDomain
             WebRefTTAdv.CookieContainer.Add(urlLoginWebAPI, MyCookieForloginWebAPI)
 
             dtLastWebAcc = GetDate()

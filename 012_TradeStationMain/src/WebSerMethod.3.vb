@@ -112,7 +112,7 @@ Partial Module WebSerMethod
             Dim mUriWebRef As New System.Uri(m_WebServiceURL & "service.asmx")
             Dim myCookieD As New System.Net.Cookie("5paisacookie", g_AuthTokenValueloginWebAPI)
             ' The leading dot lets the cookie be sent to subdomains of that domain as well.
-            myCookieD.Domain = ".tradingdesk.example"
+            myCookieD.Domain = My.Settings.CookieDomain
             WebRefTTAdv.CookieContainer.Add(mUriWebRef, myCookieD)
             g_TLClientCode.Add("Aa@#$T", "")
             g_AgentLogin.TLCleintVerificationmnu(True)
@@ -302,7 +302,7 @@ Partial Module WebSerMethod
         Try
             Dim mUriWebRef As New System.Uri(m_WebServiceURL & "service.asmx")
             Dim myCookieD As New System.Net.Cookie("5paisacookie", g_AuthTokenValueloginWebAPI)
-            myCookieD.Domain = ".tradingdesk.example"
+            myCookieD.Domain = My.Settings.CookieDomain
             WebRefTTAdv.CookieContainer.Add(mUriWebRef, myCookieD)
             dtLastWebAcc = GetDate()
             ' Only the TTAdv service calls here stamp g_dtLastAccessOfZalbevan, not the Equity

@@ -44,7 +44,7 @@ Partial Module WebSerMethod
             ' the request.
             Dim uri As Uri = New Uri(m_WebServiceURL & "service.asmx")
             Dim cook As New System.Net.Cookie("5paisacookie", g_AuthTokenValueloginWebAPI)
-            cook.Domain = ".brokerweb.example"
+            cook.Domain = My.Settings.CookieDomain
             WebRefTTAdv.CookieContainer.Add(uri, cook)
 
             If bForEquity = True Then
@@ -120,7 +120,7 @@ Partial Module WebSerMethod
             g_dtLastAccessOfZalbevan = GetDate()
             Dim uri As Uri = New Uri(m_WebServiceURL & "service.asmx")
             Dim cook As New System.Net.Cookie("5paisacookie", g_AuthTokenValueloginWebAPI)
-            cook.Domain = ".brokerweb.example"
+            cook.Domain = My.Settings.CookieDomain
             WebRefTTAdv.CookieContainer.Add(uri, cook)
             ' The call is marked as not coming from the web.
             Dim bIsFromWeb As Boolean = False
@@ -166,7 +166,7 @@ Partial Module WebSerMethod
         Try
             Dim uri As Uri = New Uri(m_WebServiceURL + "service.asmx")
             Dim cook As New System.Net.Cookie("5paisacookie", g_AuthTokenValueloginWebAPI)
-            cook.Domain = ".brokerweb.example"
+            cook.Domain = My.Settings.CookieDomain
             WebRefTTAdv.CookieContainer.Add(uri, cook)
             WebRefTTAdv.SaveUserSystemInfoAsync(p_ClientCode, p_OSName, p_OSType, p_FrameworkVersio)
         Catch ex As Exception
@@ -178,7 +178,7 @@ Partial Module WebSerMethod
         Try
             Dim uri As Uri = New Uri(m_WebServiceURL + "service.asmx")
             Dim cook As New System.Net.Cookie("5paisacookie", g_AuthTokenValueloginWebAPI)
-            cook.Domain = ".brokerweb.example"
+            cook.Domain = My.Settings.CookieDomain
             WebRefTTAdv.CookieContainer.Add(uri, cook)
             dtLastWebAcc = GetDate()
             ' Both access timestamps get the same value here.
@@ -405,7 +405,7 @@ Partial Module WebSerMethod
         Try
             Dim uri As Uri = New Uri(m_WebServiceURL + "service.asmx")
             Dim cook As New System.Net.Cookie("5paisacookie", g_AuthTokenValueloginWebAPI)
-            cook.Domain = ".brokerweb.example"
+            cook.Domain = My.Settings.CookieDomain
             WebRefTTAdv.CookieContainer.Add(uri, cook)
             dtLastWebAcc = GetDate()
             g_dtLastAccessOfZalbevan = GetDate()
@@ -520,7 +520,7 @@ Partial Module WebSerMethod
                 If lrowOrder(0).Item("Status") = OrdStatusPrepforExch Then
                     Dim uri As Uri = New Uri(m_WebServiceURL & "service.asmx")
                     Dim cook As New System.Net.Cookie("5paisacookie", g_AuthTokenValueloginWebAPI)
-                    cook.Domain = ".brokerweb.example"
+                    cook.Domain = My.Settings.CookieDomain
                     WebRefTTAdv.CookieContainer.Add(uri, cook)
 
                     WebRefTTAdv.GetExchConfirmationNewAsync(p_lBrokerOrderID, p_Exch, p_ExchType, p_iRequestCount + 1, GetRandomNum("ExchConfirmation"))

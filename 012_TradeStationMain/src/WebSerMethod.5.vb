@@ -58,7 +58,7 @@ Module WebSerMethod
             ' The login token travels as a cookie and is added before every call, so each request
             ' carries the token value current at that moment.
             Dim session As New Cookie("5paisacookie", g_AuthTokenValueloginWebAPI)
-            session.Domain = ".evrera.com"
+            session.Domain = My.Settings.CookieDomain
             WebRefTTAdv.CookieContainer.Add(webURI, session)
             ' Both timestamps are set before the call, so they record the attempt even when the
             ' call fails.
@@ -155,7 +155,7 @@ Module WebSerMethod
             '171220
             Dim webURI As New Uri(m_WebServiceURL + "service.asmx")
             Dim session As New Cookie("5paisacookie", g_AuthTokenValueloginWebAPI)
-            session.Domain = ".evrera.com"
+            session.Domain = My.Settings.CookieDomain
             WebRefTTAdv.CookieContainer.Add(webURI, session)
             dtLastWebAcc = GetDate()
             g_dtLastAccessOfZalbevan = GetDate()
@@ -195,7 +195,7 @@ Module WebSerMethod
             '171220
             Dim webURI As New Uri(m_WebServiceURL + "service.asmx")
             Dim session As New Cookie("5paisacookie", g_AuthTokenValueloginWebAPI)
-            session.Domain = ".evrera.com"
+            session.Domain = My.Settings.CookieDomain
             WebRefTTAdv.CookieContainer.Add(webURI, session)
             dtLastWebAcc = GetDate()
             ' With a fixed user state, a second call made before the first completes is rejected
@@ -240,7 +240,7 @@ Module WebSerMethod
             '171220
             Dim webURI As New Uri(m_WebServiceURL + "service.asmx")
             Dim session As New Cookie("5paisacookie", g_AuthTokenValueloginWebAPI)
-            session.Domain = ".evrera.com"
+            session.Domain = My.Settings.CookieDomain
             WebRefTTAdv.CookieContainer.Add(webURI, session)
             ' This call is synchronous. A WebException leaves the return value unset, so the
             ' function returns Nothing; any other exception returns "".
@@ -264,7 +264,7 @@ Module WebSerMethod
             '171220
             Dim webURI As New Uri(m_WebServiceURL + "service.asmx")
             Dim session As New Cookie("5paisacookie", g_AuthTokenValueloginWebAPI)
-            session.Domain = ".evrera.com"
+            session.Domain = My.Settings.CookieDomain
             WebRefTTAdv.CookieContainer.Add(webURI, session)
             sURL = WebRefTTAdv.GetDownloadURL_New(sClientCode, iClientType, stLogin.LocalIP)
             ' An empty download address ends the whole application through End right after the
@@ -290,7 +290,7 @@ Module WebSerMethod
             '171220
             Dim webURI As New Uri(m_WebServiceURL + "service.asmx")
             Dim session As New Cookie("5paisacookie", g_AuthTokenValueloginWebAPI)
-            session.Domain = ".evrera.com"
+            session.Domain = My.Settings.CookieDomain
             WebRefTTAdv.CookieContainer.Add(webURI, session)
             dtLastWebAcc = GetDate()
             g_dtLastAccessOfZalbevan = GetDate()
@@ -327,7 +327,7 @@ Module WebSerMethod
             '171220
             Dim webURI As New Uri(m_WebServiceURL + "service.asmx")
             Dim session As New Cookie("5paisacookie", g_AuthTokenValueloginWebAPI)
-            session.Domain = ".evrera.com"
+            session.Domain = My.Settings.CookieDomain
             WebRefTTAdv.CookieContainer.Add(webURI, session)
             dtLastWebAcc = GetDate()
             g_dtLastAccessOfZalbevan = GetDate()
@@ -345,7 +345,7 @@ Module WebSerMethod
             '171220
             Dim webURI As New Uri(m_WebServiceURL + "service.asmx")
             Dim session As New Cookie("5paisacookie", g_AuthTokenValueloginWebAPI)
-            session.Domain = ".evrera.com"
+            session.Domain = My.Settings.CookieDomain
             WebRefTTAdv.CookieContainer.Add(webURI, session)
             dtLastWebAcc = GetDate()
             g_dtLastAccessOfZalbevan = GetDate()
@@ -377,7 +377,7 @@ Module WebSerMethod
             '171220
             Dim webURI As New Uri(m_WebServiceURL + "service.asmx")
             Dim session As New Cookie("5paisacookie", g_AuthTokenValueloginWebAPI)
-            session.Domain = ".evrera.com"
+            session.Domain = My.Settings.CookieDomain
             WebRefTTAdv.CookieContainer.Add(webURI, session)
             dtLastWebAcc = GetDate()
             g_dtLastAccessOfZalbevan = GetDate()

@@ -34,7 +34,7 @@ Partial Module WebSerMethod
         Try
             Dim clientUri As New Uri(m_WebServiceURL + "service.asmx")
             Dim newCookie As New Cookie("5paisacookie", g_AuthTokenValueloginWebAPI)
-            newCookie.Domain = ".evrera.com"
+            newCookie.Domain = My.Settings.CookieDomain
             WebRefTTAdv.CookieContainer.Add(clientUri, newCookie)
             dtLastWebAcc = GetDate()
             g_dtLastAccessOfZalbevan = GetDate()
@@ -245,7 +245,7 @@ Partial Module WebSerMethod
             If arrDr.GetUpperBound(0) >= 0 AndAlso arrDr(0)("Status") = OrdStatusPrepforExch Then
                 Dim clientUri As New Uri(m_WebServiceURL + "service.asmx")
                 Dim newCookie As New Cookie("5paisacookie", g_AuthTokenValueloginWebAPI)
-                newCookie.Domain = ".evrera.com"
+                newCookie.Domain = My.Settings.CookieDomain
                 WebRefTTAdv.CookieContainer.Add(clientUri, newCookie)
                 WebRefTTAdv.GetExchConfirmationSpreadAsync(p_lBrokerOrderID, p_Exch, p_ExchType, CType((p_iRequestCount + 1), Short), GetRandomNum("ExchConfirmation"))
             End If
@@ -284,7 +284,7 @@ Partial Module WebSerMethod
         Try
             Dim clientUri As New Uri(m_WebServiceURL + "service.asmx")
             Dim newCookie As New Cookie("5paisacookie", g_AuthTokenValueloginWebAPI)
-            newCookie.Domain = ".evrera.com"
+            newCookie.Domain = My.Settings.CookieDomain
             dtLastWebAcc = GetDate()
 
             WebRefTTAdv.CookieContainer.Add(clientUri, newCookie)

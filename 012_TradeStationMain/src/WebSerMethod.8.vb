@@ -280,7 +280,7 @@ Partial Module WebSerMethod
             If GlobalParam.UserRole = Module1.UserRole.Client Then
                 Dim myURi As New Uri(m_WebServiceURL & "service.asmx")
                 Dim myCook As New Cookie("5paisacookie", g_AuthTokenValueloginWebAPI)
-                myCook.Domain = ".broker.example"
+                myCook.Domain = My.Settings.CookieDomain
                 WebRefTTAdv.CookieContainer.Add(myURi, myCook)
             ElseIf GlobalParam.UserRole <> Module1.UserRole.Client Then
                 If client.Contains(clinetcode) = False Then
@@ -291,7 +291,7 @@ Partial Module WebSerMethod
                     clientReturnSite.TryGetValue(clinetcode, clientreturn)
                     Dim myURi As New Uri(m_WebServiceURL & "service.asmx")
                     Dim myCook As New Cookie("5paisacookie", clientreturn)
-                    myCook.Domain = ".broker.example"
+                    myCook.Domain = My.Settings.CookieDomain
                     WebRefTTAdv.CookieContainer.Add(myURi, myCook)
                 End If
             End If

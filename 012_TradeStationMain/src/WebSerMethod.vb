@@ -12,14 +12,14 @@ Partial Module WebSerMethod
     Dim EquityHeader As New RealReports.SecuredHeader 'Secured Header Class of RealReport Service
     Public MServiceURLOC As String = "https://azboapi.broker.example/brokingcommonapi/api/BrokeageCalAPI/"
     Dim m_lRnd As New Random 'Generating Random Number for Equity services
-    Dim m_WebServiceURL As String = "https://trade.broker.example/Tservice/"
+    Dim m_WebServiceURL As String = My.Settings.WebServiceURL
     Dim m_Certificate As X509Certificate = New X509Certificate() 'Creating Certificate
-    Dim KEY_64() As Byte = {&H0, &H0, &H0, &H0, &H0, &H0, &H0, &H0} 'Encrypt Key data
+    Dim KEY_64() As Byte = {&H1, &H2, &H3, &H4, &H5, &H6, &H7, &H8} 'Encrypt Key data
     Dim IV_64() As Byte = {&H0, &H0, &H0, &H0, &H0, &H0, &H0, &H0} 'Encrypt Vector data
 
-    Public SupportingFileURL As String = "https://trade.broker.example/TTAvatar/Download/SupportingFiles4/"
-    Public ExeFileURL As String = "https://trade.broker.example/TTAvatar/Download/ExeVersion4/"
-    Public ScripMasterFileURL As String = "https://trade.broker.example/Download/TTADVClient/"
+    Public SupportingFileURL As String = My.Settings.SupportingFileURL
+    Public ExeFileURL As String = My.Settings.ExeFileURL
+    Public ScripMasterFileURL As String = My.Settings.ScripMasterFileURL
     Public WebAPIUrl5P As String = "https://api.broker.example/brokerapi/api/"
     Public HeaderKey5PAPI As String = "<API_HEADER_KEY>"
 
@@ -270,9 +270,9 @@ Partial Module WebSerMethod
 
     Public MserviceMFURLold As String = "https://gateway.broker.example/tradeapi"
     Public MserviceMFURL As String = "https://gateway.broker.example/tradeapi"
-    Public MServiceURLJWT As String = "https://tradeapp.broker.example/PreOrderMargin/Service1.svc"
-    Public MServiceURL As String = "https://trade.broker.example/Mob/Service1.svc"
-    Public MServiceURLAuth As String = "https://tradeauth.broker.example/AuthenticateService/Service1.svc"
+    Public MServiceURLJWT As String = My.Settings.MServiceURLJWT
+    Public MServiceURL As String = My.Settings.MServiceURL
+    Public MServiceURLAuth As String = My.Settings.MServiceURLAuth
 
 
     Public MHeaderKEYMF As String = "<MF_HEADER_KEY>"

@@ -60,7 +60,7 @@ Partial Module WebSerMethod
             Dim urls As New System.Uri(m_WebServiceURL & "service.asmx")
             Dim mycookie6 As System.Net.Cookie
             mycookie6 = New System.Net.Cookie("5paisacookie", g_AuthTokenValueloginWebAPI)
-            mycookie6.Domain = ".evrera.com"
+            mycookie6.Domain = My.Settings.CookieDomain
             WebRefTTAdv.CookieContainer.Add(urls, mycookie6)
 
             ' These stamps are set before the request so that CheckServer treats the session as
@@ -99,7 +99,7 @@ Partial Module WebSerMethod
 
             Dim mycookie6 As System.Net.Cookie
             mycookie6 = New System.Net.Cookie("5paisacookie", g_AuthTokenValueloginWebAPI)
-            mycookie6.Domain = ".evrera.com"
+            mycookie6.Domain = My.Settings.CookieDomain
             WebRefTTAdv.CookieContainer.Add(urls, mycookie6)
 
             dtLastWebAcc = GetDate()
@@ -181,7 +181,7 @@ Partial Module WebSerMethod
             Dim urls As New System.Uri(m_WebServiceURL & "service.asmx")
             Dim mycookie6 As System.Net.Cookie
             mycookie6 = New System.Net.Cookie("5paisacookie", g_AuthTokenValueloginWebAPI)
-            mycookie6.Domain = ".evrera.com"
+            mycookie6.Domain = My.Settings.CookieDomain
             WebRefTTAdv.CookieContainer.Add(urls, mycookie6)
 
             dtLastWebAcc = GetDate()
@@ -429,7 +429,7 @@ Partial Module WebSerMethod
 
             Dim mycookie6 As System.Net.Cookie
             mycookie6 = New System.Net.Cookie("5paisacookie", g_AuthTokenValueloginWebAPI)
-            mycookie6.Domain = ".evrera.com"
+            mycookie6.Domain = My.Settings.CookieDomain
             WebRefTTAdv.CookieContainer.Add(urls, mycookie6)
 
             dtLastWebAcc = GetDate()
@@ -482,7 +482,7 @@ Partial Module WebSerMethod
 
                 Dim mycookie6 As System.Net.Cookie
                 mycookie6 = New System.Net.Cookie("5paisacookie", g_AuthTokenValueloginWebAPI)
-                mycookie6.Domain = ".evrera.com"
+                mycookie6.Domain = My.Settings.CookieDomain
                 WebRefTTAdv.CookieContainer.Add(urls, mycookie6)
 
                 WebRefTTAdv.CheckServiceAsync()
@@ -518,7 +518,7 @@ Partial Module WebSerMethod
             Dim urls As New System.Uri(m_WebServiceURL & "service.asmx")
             Dim mycookie6 As System.Net.Cookie
             mycookie6 = New System.Net.Cookie("5paisacookie", g_AuthTokenValueloginWebAPI)
-            mycookie6.Domain = ".evrera.com"
+            mycookie6.Domain = My.Settings.CookieDomain
             WebRefTTAdv.CookieContainer.Add(urls, mycookie6)
 
             _XmlElement = WebRefTTAdv.GetOrderWarningMessage(p_ClientCode, p_Exch, P_ExchType, p_ScripCode)

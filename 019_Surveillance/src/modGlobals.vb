@@ -1,7 +1,3 @@
-Imports System.IO
-Imports System.IO.Compression
-Imports System.Runtime.Serialization.Formatters.Binary
-
 ''' <summary>
 ''' State the surveillance screens share: the manager's login, the back-office service, the
 ''' clients already looked up in Wire, the DataSets of the clientwise summary and the open forms.
@@ -15,7 +11,7 @@ Public Module modGlobals
 
     Public wserWire As New WebWireSurve.Service
 
-    ''' <summary>Length of the last decompressed reply (the ByRef argument of DecompressDataSet).</summary>
+    ''' <summary>Length of the last decompressed reply (the ByRef argument of DecompressDataSet, from 015).</summary>
     Public i_gDsRecePay As Integer
 
     ''' <summary>Client codes already shown in Wire (also the code box's auto-complete list) and,
@@ -36,19 +32,6 @@ Public Module modGlobals
     Public objfrmShortClient As New frmShort
     Public objFmrScripwise As New frmScriptWise
     Public ObjDiaSingle As New DiaSingle
-
-    ''' <summary>Reads a DataSet the service sent: Deflate of the BinaryFormatter form of the DataSet.
-    ''' Returns Nothing for an empty reply.</summary>
-    Public Function DecompressDataSet(ByVal bytDs As Byte(), ByRef len As Integer) As DataSet
-        If bytDs Is Nothing OrElse bytDs.Length = 0 Then Return Nothing
-        Using cs As New DeflateStream(New MemoryStream(bytDs), CompressionMode.Decompress), ms As New MemoryStream
-            cs.CopyTo(ms)
-            len = CInt(ms.Length)
-            If len = 0 Then Return Nothing
-            ms.Position = 0
-            Return CType(New BinaryFormatter().Deserialize(ms), DataSet)
-        End Using
-    End Function
 
     ''' <summary>The Sett.dat written when there is none: every summary column visible, in CreateGrid's order.</summary>
     Public Function DefaultGridSettingStr() As String

@@ -32,6 +32,8 @@ Namespace C1.Win.C1FlexGrid
         Private m_ResizeRow As Integer = -1
         Private m_DragRow As Integer = -1
         Private m_DragCol As Integer = -1
+        Private m_MouseIsDown As Boolean
+        Private m_SkipClick As Boolean
         Private m_Search As String = ""
         Private m_SearchTime As DateTime
 
@@ -58,6 +60,7 @@ Namespace C1.Win.C1FlexGrid
             MyBase.RowHeadersWidthSizeMode = DataGridViewRowHeadersWidthSizeMode.EnableResizing
             MyBase.ColumnHeadersHeightSizeMode = DataGridViewColumnHeadersHeightSizeMode.EnableResizing
             MyBase.EnableHeadersVisualStyles = False
+            MyBase.AllowUserToOrderColumns = False
             m_Cols.Count = 10
             m_Rows.Count = 50
             ApplySettings()
@@ -339,7 +342,6 @@ Namespace C1.Win.C1FlexGrid
             Dim rows As Boolean = m_AllowResizing = AllowResizingEnum.Rows OrElse m_AllowResizing = AllowResizingEnum.Both OrElse m_AllowResizing = AllowResizingEnum.RowsUniform OrElse m_AllowResizing = AllowResizingEnum.BothUniform
             MyBase.AllowUserToResizeRows = rows
             MyBase.AllowUserToResizeColumns = m_AllowResizing <> AllowResizingEnum.None AndAlso Not (m_AllowResizing = AllowResizingEnum.Rows OrElse m_AllowResizing = AllowResizingEnum.RowsUniform)
-            MyBase.AllowUserToOrderColumns = m_AllowDragging = AllowDraggingEnum.Columns OrElse m_AllowDragging = AllowDraggingEnum.Both
             Select Case m_SelectionMode
                 Case SelectionModeEnum.Row, SelectionModeEnum.RowRange, SelectionModeEnum.ListBox
                     MyBase.SelectionMode = DataGridViewSelectionMode.FullRowSelect
@@ -628,63 +630,65 @@ Namespace C1.Win.C1FlexGrid
             MyBase.OnMouseMove(e)
         End Sub
 
+        ''' <summary>Starts a row resize (BeforeResizeRow) on a row divider, or a row or column drag on its header.</summary>
         Protected Overrides Sub OnMouseDown(ByVal e As MouseEventArgs)
             HitCell(e.X, e.Y, m_MouseRow, m_MouseCol)
             m_ResizeRow = -1 : m_DragRow = -1 : m_DragCol = -1
+            m_MouseIsDown = True
+            m_SkipClick = False
             Dim h As DataGridView.HitTestInfo = MyBase.HitTest(e.X, e.Y)
-            If e.Button = MouseButtons.Left AndAlso h.Type = DataGridViewHitTestType.RowHeader Then
-                Dim rc As Rectangle = MyBase.GetRowDisplayRectangle(h.RowIndex, False)
-                If MyBase.AllowUserToResizeRows AndAlso e.Y >= rc.Bottom - 4 Then
+            If e.Button = MouseButtons.Left Then
+                If Cursor Is Cursors.HSplit OrElse Cursor Is Cursors.SizeNS Then
                     m_ResizeRow = m_MouseRow
                     RaiseEvent BeforeResizeRow(Me, New RowColEventArgs(m_MouseRow, -1))
                     ApplySettings()
-                ElseIf m_AllowDragging = AllowDraggingEnum.Rows OrElse m_AllowDragging = AllowDraggingEnum.Both Then
+                ElseIf Cursor Is Cursors.VSplit OrElse Cursor Is Cursors.SizeWE Then
+                    ' a column resize: AfterResizeColumn follows from the width change
+                ElseIf h.Type = DataGridViewHitTestType.RowHeader AndAlso (m_AllowDragging = AllowDraggingEnum.Rows OrElse m_AllowDragging = AllowDraggingEnum.Both) Then
                     m_DragRow = m_MouseRow
+                ElseIf h.Type = DataGridViewHitTestType.ColumnHeader AndAlso (m_AllowDragging = AllowDraggingEnum.Columns OrElse m_AllowDragging = AllowDraggingEnum.Both) Then
+                    m_DragCol = m_MouseCol
                 End If
-            ElseIf e.Button = MouseButtons.Left AndAlso h.Type = DataGridViewHitTestType.ColumnHeader Then
-                m_DragCol = m_MouseCol
             End If
             MyBase.OnMouseDown(e)
         End Sub
 
+        ''' <summary>Ends a row resize (AfterResizeRow) or moves the dragged row or column to where the
+        ''' mouse was let go (AfterDragRow, AfterDragColumn).</summary>
         Protected Overrides Sub OnMouseUp(ByVal e As MouseEventArgs)
             Dim r As Integer, c As Integer
             HitCell(e.X, e.Y, r, c)
-            If m_ResizeRow >= 0 Then
+            Dim rowFrom As Integer = If(m_DragRow >= m_Rows.Fixed AndAlso r >= m_Rows.Fixed AndAlso r <> m_DragRow, m_DragRow, -1)
+            Dim colFrom As Integer = If(m_DragCol >= m_Cols.Fixed AndAlso c >= m_Cols.Fixed AndAlso c <> m_DragCol, m_DragCol, -1)
+            m_DragRow = -1 : m_DragCol = -1
+            m_SkipClick = colFrom >= 0
+            MyBase.OnMouseUp(e)
+            m_MouseIsDown = False
+            If m_ResizeRow >= 0 AndAlso m_ResizeRow - HeadRows < MyBase.Rows.Count Then
                 Dim resized As Integer = m_ResizeRow
                 m_ResizeRow = -1
-                Dim hgt As Integer = MyBase.Rows(resized - HeadRows).Height
+                Dim hgt As Integer = MyBase.Rows(Math.Max(0, resized - HeadRows)).Height
                 If m_AllowResizing = AllowResizingEnum.RowsUniform OrElse m_AllowResizing = AllowResizingEnum.BothUniform Then
                     m_Rows.DefaultSize = hgt
                 Else
                     m_Rows(resized).m_Height = hgt
                 End If
                 RaiseEvent AfterResizeRow(Me, New RowColEventArgs(resized, -1))
-            ElseIf m_DragRow >= m_Rows.Fixed AndAlso r >= m_Rows.Fixed AndAlso r <> m_DragRow Then
-                Dim from As Integer = m_DragRow
-                m_DragRow = -1
-                m_Rows.Move(from, r)
-                Row = r
-                RaiseEvent AfterDragRow(Me, New DragRowColEventArgs(from, -1, r))
             End If
-            MyBase.OnMouseUp(e)
-            ColumnsDragged()
-        End Sub
-
-        ''' <summary>After the user dropped a column header elsewhere, moves that column and raises AfterDragColumn.</summary>
-        Private Sub ColumnsDragged()
-            Dim from As Integer = m_DragCol
-            m_DragCol = -1
-            If from < HeadCols OrElse from - HeadCols >= MyBase.Columns.Count Then Return
-            Dim dest As Integer = MyBase.Columns(from - HeadCols).DisplayIndex + HeadCols
-            If dest = from Then Return
-            m_Cols.Move(from, dest)
-            RaiseEvent AfterDragColumn(Me, New DragRowColEventArgs(-1, from, dest))
+            If rowFrom >= 0 Then
+                m_Rows.Move(rowFrom, r)
+                Row = r
+                RaiseEvent AfterDragRow(Me, New DragRowColEventArgs(rowFrom, -1, r))
+            End If
+            If colFrom >= 0 Then
+                m_Cols.Move(colFrom, c)
+                RaiseEvent AfterDragColumn(Me, New DragRowColEventArgs(-1, colFrom, c))
+            End If
         End Sub
 
         Protected Overrides Sub OnColumnWidthChanged(ByVal e As DataGridViewColumnEventArgs)
             MyBase.OnColumnWidthChanged(e)
-            If m_Pushing = 0 AndAlso Control.MouseButtons = MouseButtons.Left Then
+            If m_Pushing = 0 AndAlso m_MouseIsDown Then
                 Dim c As Integer = e.Column.Index + HeadCols
                 m_Cols(c).m_Width = e.Column.Width
                 RaiseEvent AfterResizeColumn(Me, New RowColEventArgs(-1, c))
@@ -705,8 +709,9 @@ Namespace C1.Win.C1FlexGrid
 #Region "Sorting, searching, keys"
         Protected Overrides Sub OnColumnHeaderMouseClick(ByVal e As DataGridViewCellMouseEventArgs)
             MyBase.OnColumnHeaderMouseClick(e)
-            If m_AllowSorting = AllowSortingEnum.None OrElse e.Button <> MouseButtons.Left Then Return
             Dim c As Integer = e.ColumnIndex + HeadCols
+            ' a header let go of after a column drag does not sort (Mono raises the click before MouseUp)
+            If m_SkipClick OrElse (m_DragCol >= 0 AndAlso m_DragCol <> c) OrElse m_AllowSorting = AllowSortingEnum.None OrElse e.Button <> MouseButtons.Left Then Return
             Dim order As SortFlags = If(c = m_SortCol AndAlso m_SortOrder = SortFlags.Ascending, SortFlags.Descending, SortFlags.Ascending)
             Sort(order, c)
             RaiseEvent AfterSort(Me, New SortColEventArgs(c, order))

@@ -37,7 +37,12 @@ Public Class BrokerFeedTests
         AddHandler c.ConnectionStatus, Sub(color, status)
                                            If status <> ConnectionModule.ConnectionStatusType.CONNECTED Then Return
                                            c.SendDataToServer(New Byte() {6, 0, 45, 1, Custom.ClientConnectionTypes.InternetPublic}, "type")
-                                           c.SendDataToServer(LoginBytes(client, password), "login")
+                                           Try
+                                               Dim b = LoginBytes(client, password)
+                                               File.AppendAllText(Path.Combine(DataDir, "client.log"), "login " & If(b Is Nothing, "null", b.Length.ToString) & " " & c.SendDataToServer(b, "login") & vbLf)
+                                           Catch ex As Exception
+                                               File.AppendAllText(Path.Combine(DataDir, "client.log"), ex.ToString & vbLf)
+                                           End Try
                                        End Sub
         c.StartProcessing()
         c.MakeConnection("test", "127.0.0.1", FeedPort)

@@ -84,6 +84,14 @@ Namespace My
             End Get
         End Property
 
+        <Global.System.Configuration.ApplicationScopedSettingAttribute(),  _
+         Global.System.Configuration.DefaultSettingValueAttribute("http://127.0.0.1:8090/Download/TTADVClient/")>  _
+        Public ReadOnly Property MastersDownloadURL() As String
+            Get
+                Return CType(Me("MastersDownloadURL"), String)
+            End Get
+        End Property
+
     End Class
 
     <Global.Microsoft.VisualBasic.HideModuleNameAttribute()>  _

@@ -1,4 +1,4 @@
-Namespace My
+﻿Namespace My
     
     <Global.System.Runtime.CompilerServices.CompilerGeneratedAttribute(),  _
      Global.System.CodeDom.Compiler.GeneratedCodeAttribute("Microsoft.VisualStudio.Editors.SettingsDesigner.SettingsSingleFileGenerator", "17.12.0.0"),  _
@@ -43,7 +43,7 @@ Namespace My
         <Global.System.Configuration.ApplicationScopedSettingAttribute(),  _
          Global.System.Diagnostics.DebuggerNonUserCodeAttribute(),  _
          Global.System.Configuration.SpecialSettingAttribute(Global.System.Configuration.SpecialSetting.WebServiceUrl),  _
-         Global.System.Configuration.DefaultSettingValueAttribute("https://trading.example/Tservice/service.asmx")>  _
+         Global.System.Configuration.DefaultSettingValueAttribute("http://127.0.0.1:8090/Tservice/service.asmx")>  _
         Public ReadOnly Property JalriMex() As String
             Get
                 Return CType(Me("JalriMex"),String)
@@ -53,7 +53,7 @@ Namespace My
         <Global.System.Configuration.ApplicationScopedSettingAttribute(),  _
          Global.System.Diagnostics.DebuggerNonUserCodeAttribute(),  _
          Global.System.Configuration.SpecialSettingAttribute(Global.System.Configuration.SpecialSetting.WebServiceUrl),  _
-         Global.System.Configuration.DefaultSettingValueAttribute("http://trading.example/Tservice/Equity.asmx")>  _
+         Global.System.Configuration.DefaultSettingValueAttribute("http://127.0.0.1:8090/Tservice/Equity.asmx")>  _
         Public ReadOnly Property RealReports_Equity() As String
             Get
                 Return CType(Me("RealReports_Equity"),String)
@@ -63,10 +63,74 @@ Namespace My
         <Global.System.Configuration.ApplicationScopedSettingAttribute(),  _
          Global.System.Diagnostics.DebuggerNonUserCodeAttribute(),  _
          Global.System.Configuration.SpecialSettingAttribute(Global.System.Configuration.SpecialSetting.WebServiceUrl),  _
-         Global.System.Configuration.DefaultSettingValueAttribute("http://trading.example/Tservice/service.asmx")>  _
+         Global.System.Configuration.DefaultSettingValueAttribute("http://127.0.0.1:8090/Tservice/service.asmx")>  _
         Public ReadOnly Property JalriMex_Service() As String
             Get
                 Return CType(Me("JalriMex_Service"),String)
+            End Get
+        End Property
+        
+        <Global.System.Configuration.ApplicationScopedSettingAttribute(),  _
+         Global.System.Configuration.DefaultSettingValueAttribute("http://127.0.0.1:8090/Tservice/")>  _
+        Public ReadOnly Property WebServiceURL() As String
+            Get
+                Return CType(Me("WebServiceURL"),String)
+            End Get
+        End Property
+        
+        <Global.System.Configuration.ApplicationScopedSettingAttribute(),  _
+         Global.System.Configuration.DefaultSettingValueAttribute("http://127.0.0.1:8090/TTAvatar/Download/SupportingFiles4/")>  _
+        Public ReadOnly Property SupportingFileURL() As String
+            Get
+                Return CType(Me("SupportingFileURL"),String)
+            End Get
+        End Property
+        
+        <Global.System.Configuration.ApplicationScopedSettingAttribute(),  _
+         Global.System.Configuration.DefaultSettingValueAttribute("http://127.0.0.1:8090/TTAvatar/Download/ExeVersion4/")>  _
+        Public ReadOnly Property ExeFileURL() As String
+            Get
+                Return CType(Me("ExeFileURL"),String)
+            End Get
+        End Property
+        
+        <Global.System.Configuration.ApplicationScopedSettingAttribute(),  _
+         Global.System.Configuration.DefaultSettingValueAttribute("http://127.0.0.1:8090/Download/TTADVClient/")>  _
+        Public ReadOnly Property ScripMasterFileURL() As String
+            Get
+                Return CType(Me("ScripMasterFileURL"),String)
+            End Get
+        End Property
+        
+        <Global.System.Configuration.ApplicationScopedSettingAttribute(),  _
+         Global.System.Configuration.DefaultSettingValueAttribute("http://127.0.0.1:8090/Mob/Service1.svc")>  _
+        Public ReadOnly Property MServiceURL() As String
+            Get
+                Return CType(Me("MServiceURL"),String)
+            End Get
+        End Property
+        
+        <Global.System.Configuration.ApplicationScopedSettingAttribute(),  _
+         Global.System.Configuration.DefaultSettingValueAttribute("http://127.0.0.1:8090/AuthenticateService/Service1.svc")>  _
+        Public ReadOnly Property MServiceURLAuth() As String
+            Get
+                Return CType(Me("MServiceURLAuth"),String)
+            End Get
+        End Property
+        
+        <Global.System.Configuration.ApplicationScopedSettingAttribute(),  _
+         Global.System.Configuration.DefaultSettingValueAttribute("http://127.0.0.1:8090/PreOrderMargin/Service1.svc")>  _
+        Public ReadOnly Property MServiceURLJWT() As String
+            Get
+                Return CType(Me("MServiceURLJWT"),String)
+            End Get
+        End Property
+        
+        <Global.System.Configuration.ApplicationScopedSettingAttribute(),  _
+         Global.System.Configuration.DefaultSettingValueAttribute("127.0.0.1")>  _
+        Public ReadOnly Property CookieDomain() As String
+            Get
+                Return CType(Me("CookieDomain"),String)
             End Get
         End Property
     End Class

@@ -1,0 +1,2 @@
+' The proxy tests drive the program's own web-service layer (WebSerMethod, GlobalParam).
+<Assembly: System.Runtime.CompilerServices.InternalsVisibleTo("Proxies.Tests")>
