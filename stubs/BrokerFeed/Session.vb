@@ -23,7 +23,9 @@ Public Class Session
                 If len < 4 Then Exit While
                 Dim rest() As Byte = Read(len - 4)
                 If rest Is Nothing Then Exit While
+                Program.Log("read " & len)
                 Handle(Feed.Join(head, rest))
+                Program.Log("handled " & len)
             End While
         Catch ex As Exception
             Program.Log("link closed: " & ex.Message)
