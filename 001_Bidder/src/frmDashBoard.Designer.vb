@@ -138,6 +138,7 @@ Partial Class frmDashBoard
         Me.dgMarketWatch.Location = New System.Drawing.Point(3, 16)
         Me.dgMarketWatch.MultiSelect = False
         Me.dgMarketWatch.Name = "dgMarketWatch"
+        Me.dgMarketWatch.ContextMenuStrip = Me.CMS
         Me.dgMarketWatch.ReadOnly = True
         DataGridViewCellStyle3.Alignment = System.Windows.Forms.DataGridViewContentAlignment.MiddleLeft
         DataGridViewCellStyle3.BackColor = System.Drawing.SystemColors.Control

@@ -283,7 +283,7 @@ Public Class frmDashBoard
                 quavotraScripSymbol.Text = dgOrdBook.Cells(m_OFSSymbol).Value
                 If Action = OrderChangeStatus.Place Or Action = OrderChangeStatus.Modify Then
                     If FetchOFSCategories() Then
-                        _DR_OFS_SymbolCategory = DS_OFSCategories.Tables(0).Select("Symbol= '" & dgOrdBook.Cells(m_OFSSymbol).Value & "' AND Exch = '" & dgOrdBook.Cells(m_Exch_MW).Value & "' AND ExchType = '" & dgOrdBook.Cells(m_ExchType_MW).Value & "'")
+                        _DR_OFS_SymbolCategory = DS_OFSCategories.Tables(0).Select("Symbol= '" & dgOrdBook.Cells(m_OFSSymbol).Value & "' AND Exch = '" & dgOrdBook.Cells(m_Exch).Value & "' AND ExchType = '" & dgOrdBook.Cells(m_ExchType).Value & "'")
                         If _DR_OFS_SymbolCategory.GetUpperBound(0) >= 0 Then
                             cmbCategory.Items.Clear()
                             For i As Integer = 0 To _DR_OFS_SymbolCategory.Length - 1
@@ -365,9 +365,9 @@ Public Class frmDashBoard
             modWindows.UserActionLog(Me.Name, System.Reflection.MethodInfo.GetCurrentMethod.Name, g_OrderRequestCode)
             If _key = Keys.Delete Then
                 FillBidWindowFromOrdBook(OrderChangeStatus.Cancel)
-            ElseIf _key = Keys.Shift And _key = Keys.F2 Then
+            ElseIf _key = (Keys.Shift Or Keys.F2) Then
                 FillBidWindowFromOrdBook(OrderChangeStatus.Modify)
-            ElseIf _key = Keys.Shift And _key = Keys.F1 Then
+            ElseIf _key = (Keys.Shift Or Keys.F1) Then
                 FillBidWindowFromOrdBook(OrderChangeStatus.Cancel)
             ElseIf _key = Keys.F1 And Not _key = Keys.Shift And Not _key = Keys.Alt And Not _key = Keys.ControlKey Then
                 FillBidWindowFromOrdBook(OrderChangeStatus.Place)
@@ -1022,6 +1022,7 @@ Public Class frmDashBoard
                 m_SendingToBELDAVEXStatus, "", m_ExchOrderId, ORDR_Packet.ExchOrderNumber)
             End If
 
+            ORDR_Packet.MsgHeader.MsgLen = Runtime.InteropServices.Marshal.SizeOf(ORDR_Packet)
             g_EqtOFSOrdPacket = Functions.MyFunc.BuildByteArr(g_EqtOFSOrdPacket, ORDR_Packet)
             WebSerMethod.SendOrderOnWeb(g_EqtOFSOrdPacket, ORDR_Packet.UCC, False, CInt(Rnd()), True)
 

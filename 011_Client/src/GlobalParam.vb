@@ -48,7 +48,7 @@ Friend Class GlobalParam
     Public Shared IsPublicOrLocalIP As Int16 = 0 'Path Choose 0 Public 1 Local 
 
     Public Shared ExeDownloadPath As String = "http://downloads.example/download/TTAdvClient/TTmanager.exe"
-    Public Shared SupportingFile As String = "http://downloads.example/download/SupportingFiles/"
+    Public Shared SupportingFile As String = My.Settings.SupportingFile
 
     Public Shared AppLoginStatus As Boolean = False
 

@@ -87,7 +87,7 @@ Partial Public Module Module1
         Dim sDllVersion As String = ""
 
         Dim sVersionNo As String
-        Dim aryFiles() As String = New String(13) {"tasdk.dll", "C1.Common.dll", "C1.Win.C1FlexGrid.dll", "MachineID.dll", "Surveillance.dll", "ReadMSMQ.dll", "MyChart.dll", g_BellFileName, g_WaitSign, g_Functions, g_TCPConnection, g_MutualFund, g_MFLibrary, g_TCPWraper}
+        Dim aryFiles() As String = New String(10) {"tasdk.dll", "C1.Win.dll", "Surveillance.dll", "ReadMSMQ.dll", "MyChart.dll", g_BellFileName, g_WaitSign, g_Functions, g_TCPConnection, g_MutualFund, g_TCPWraper}
 
         Try
 

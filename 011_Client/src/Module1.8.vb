@@ -10,7 +10,7 @@ Partial Public Module Module1
             ' Deleting first means a failed download leaves no stale file behind. File.Delete does
             ' not fail when the file is already missing.
             System.IO.File.Delete(FGroupHeaderMaster)
-            blnStatus = HttpDnld.Download("http://portal.example/download/GroupHeaderMaster.xml", FGroupHeaderMaster, 90000000UI)
+            blnStatus = HttpDnld.Download(My.Settings.DefaultGroupURL & "GroupHeaderMaster.xml", FGroupHeaderMaster, 90000000UI)
             If blnStatus = False Then
                 MsgBox("Error in downloading master file from server", MsgBoxStyle.Critical, "Trader Terminal")
                 ' A failed download stops here, before the group datasets are reloaded, so files
@@ -22,7 +22,7 @@ Partial Public Module Module1
             End If
 
             System.IO.File.Delete(FGroupMaster)
-            blnStatus = HttpDnld.Download("http://portal.example/download/GroupMaster.xml", FGroupMaster, 90000000UI)
+            blnStatus = HttpDnld.Download(My.Settings.DefaultGroupURL & "GroupMaster.xml", FGroupMaster, 90000000UI)
             If blnStatus = False Then
                 MsgBox("Error in downloading master file from server", MsgBoxStyle.Critical, "Trader Terminal")
                 Exit Sub
@@ -32,7 +32,7 @@ Partial Public Module Module1
             End If
 
             System.IO.File.Delete(FGroupDetails)
-            blnStatus = HttpDnld.Download("http://portal.example/download/GroupDetails.xml", FGroupDetails, 90000000UI)
+            blnStatus = HttpDnld.Download(My.Settings.DefaultGroupURL & "GroupDetails.xml", FGroupDetails, 90000000UI)
             If blnStatus = False Then
                 MsgBox("Error in downloading master file from server", MsgBoxStyle.Critical, "Trader Terminal")
                 Exit Sub

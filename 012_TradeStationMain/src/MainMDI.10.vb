@@ -442,6 +442,15 @@ Partial Public Class MainMDI
         End Try
     End Sub
 
+    Private Sub mnuSTTCertificate_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles mnuSTTCertificate.Click, mnuSTTCertificateAcc.Click
+        Try
+            OpenWebLinks("https://reports.brokerage.example/myaccount/frmSTTDetails.aspx?", mnuSTTCertificateAcc.Name, mnuSTTCertificateAcc.Text, True, False)
+            mnuSTTCertificate.Enabled = False
+        Catch ex As Exception
+            ErrorLog(ex.StackTrace, ex.ToString)
+        End Try
+    End Sub
+
 #End Region
 #Region "IPO MenuItem"
     Private Sub mnuIPO_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles mnuIPO.Click

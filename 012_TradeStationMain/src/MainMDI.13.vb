@@ -533,4 +533,75 @@ Partial Public Class MainMDI
             ErrorLog(ex.StackTrace, ex.ToString())
         End Try
     End Sub
+    ''' <summary>
+    ''' Market depth and the combined snap window open for the scrip selected in the active market
+    ''' watch, through that window's own menu items.
+    ''' </summary>
+    Private Sub mnuMarketDepth_Click(sender As Object, e As EventArgs) Handles mnuMarketDepth.Click, tsmMarketDepth.Click
+        Try
+            If ActiveMdiChild IsNot Nothing AndAlso ActiveMdiChild.Name.ToUpper = "MarketWatch".ToUpper Then
+                CType(ActiveMdiChild, MarketWatch).mnuMarketDepth.PerformClick()
+            End If
+        Catch ex As Exception
+            ErrorLog(ex.StackTrace, ex.ToString())
+        End Try
+    End Sub
+    Private Sub mnuCombinedSnapWindow_Click(sender As Object, e As EventArgs) Handles mnuCombinedSnapWindow.Click, ToolStripMenuItem5.Click
+        Try
+            If ActiveMdiChild IsNot Nothing AndAlso ActiveMdiChild.Name.ToUpper = "MarketWatch".ToUpper Then
+                CType(ActiveMdiChild, MarketWatch).mnuCombinedSnapWindow.PerformClick()
+            End If
+        Catch ex As Exception
+            ErrorLog(ex.StackTrace, ex.ToString())
+        End Try
+    End Sub
+    ''' <summary>
+    ''' Opens the spread order window for the spread contract (exchange type P) selected in the
+    ''' active market watch.
+    ''' </summary>
+    Private Sub SpreadOrderToolStripMenuItem_Click(sender As Object, e As EventArgs) Handles SpreadOrderToolStripMenuItem.Click
+        Try
+            UserActionLog("MainMDI", "SpreadOrderToolStripMenuItem_Click", g_OrderRequestCode)
+            If ActiveMdiChild Is Nothing OrElse ActiveMdiChild.Name.ToUpper <> "MarketWatch".ToUpper Then Exit Sub
+            With CType(ActiveMdiChild, MarketWatch).Grid
+                If .Selection.r1 <= 0 OrElse .Rows(.Selection.r1).Item("Exch Type") <> "P" Then Exit Sub
+                OpenSpreadOrderWindow(0, 0, CLng(.Rows(.Selection.r1).Item("Token")), CStr(.Rows(.Selection.r1).Item("Exch")), g_ClientCode, 0, 0, 0, 0, 0, 0)
+            End With
+        Catch ex As Exception
+            ErrorLog(ex.StackTrace, ex.ToString())
+        End Try
+    End Sub
+    Private Sub mnuSpreadOrdBook_Click(sender As Object, e As EventArgs) Handles mnuSpreadOrdBook.Click
+        Try
+            g_LastKPressTime = GetDate()
+            If frmSpreadOrdBook Is Nothing Then
+                frmSpreadOrdBook = New frmSpreadOrderBook
+            End If
+            frmSpreadOrdBook.MdiParent = Me
+            frmSpreadOrdBook.Show()
+            frmSpreadOrdBook.Activate()
+        Catch ex As Exception
+            ErrorLog(ex.StackTrace, ex.ToString())
+        End Try
+    End Sub
+    Private Sub mnuAgentLogin_Click(sender As Object, e As EventArgs) Handles mnuAgentLogin.Click
+        OpenAgentLoginWin()
+    End Sub
+    Private Sub mnuAgentLogout_Click(sender As Object, e As EventArgs) Handles mnuAgentLogout.Click
+        Try
+            If g_AgentLogin IsNot Nothing Then g_AgentLogin.AgentLogout()
+        Catch ex As Exception
+            ErrorLog(ex.StackTrace, ex.ToString())
+        End Try
+    End Sub
+    ''' <summary>
+    ''' Asks the caller's security questions; the item is enabled while an agent has a call.
+    ''' </summary>
+    Private Sub TLClientVerification_Click(sender As Object, e As EventArgs) Handles TLClientVerification.Click
+        Try
+            If g_AgentLogin IsNot Nothing Then g_AgentLogin.SecurityQuestion()
+        Catch ex As Exception
+            ErrorLog(ex.StackTrace, ex.ToString())
+        End Try
+    End Sub
 End Class

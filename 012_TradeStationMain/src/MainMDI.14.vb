@@ -14,6 +14,7 @@ Partial Public Class MainMDI
             ' none exists.
             If m_frmOFS Is Nothing Then
                 m_frmOFS = New Bidder.frmDashBoard
+                AddHandler m_frmOFS.OFSOrderConfirmation, AddressOf OFSOrderConfirmation
             End If
 
             ' MdiParent must be set before Show so the dashboard opens inside this window.
@@ -336,12 +337,25 @@ Partial Public Class MainMDI
             Call ErrorLog(ex.StackTrace, ex.ToString)
         End Try
     End Sub
+    ''' <summary>
+    ''' An OFS bid's confirmation is shown and written to the message board with its client code,
+    ''' as the mutual-fund order confirmations are.
+    ''' </summary>
+    Private Sub OFSOrderConfirmation(ByVal sMessage As String, ByVal ClientCode As String)
+        Try
+            ConfirmationsMess(sMessage, False)
+            Write2MsgBoard(sMessage, ClientCode)
+        Catch ex As Exception
+            ErrorLog(ex.StackTrace, ex.ToString)
+        End Try
+    End Sub
     Private Sub mnuOfferforSell_Click(sender As Object, e As EventArgs) Handles mnuOfferforSell.Click
         Try
             UserActionLog("MainMDI", "mnuMFMarketWatch_Click", g_OrderRequestCode)
             g_LastKPressTime = GetDate()
             If m_frmOFS Is Nothing Then
                 m_frmOFS = New Bidder.frmDashBoard
+                AddHandler m_frmOFS.OFSOrderConfirmation, AddressOf OFSOrderConfirmation
             End If
 
             m_frmOFS.MdiParent = Me

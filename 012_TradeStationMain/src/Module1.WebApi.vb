@@ -45,7 +45,9 @@ Partial Public Module Module1
     ''' Sends the slices of a sliced order together.
     ''' </summary>
     Public Function BulkorderAPI(ByVal lstOrders As List(Of Custom.OrderReqBulkData)) As Custom.OrderResponsetBulk
-        Dim objReq As New With {.head = NewReqHeader("BulkOrderRequest"), .body = New With {.ClientCode = g_ClientCode, .OrderRequesterCode = g_OrderRequestCode, .BulkOrderData = lstOrders}}
+        Dim objReq As New Custom.OrderRequestBulk
+        objReq.head = NewReqHeader("5PBulkOrdReq")
+        objReq.body.ClientCode = g_ClientCode : objReq.body.AppSource = AppSource.ODIN_WEB : objReq.body.OrderRequestData = lstOrders
         Return PostJson(Of Custom.OrderResponsetBulk)(WebSerMethod.MServiceURL & "/V1/BulkOrderRequest", objReq)
     End Function
 

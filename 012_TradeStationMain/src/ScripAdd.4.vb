@@ -503,5 +503,68 @@ Partial Public Class ScripAdd
         End Try
     End Sub
 #End Region
+#Region "Cash, F&O and NSE currency"
+    Private Sub TxtScripName_KeyDown(sender As Object, e As KeyEventArgs) Handles TxtScripNameCash.KeyDown, TxtScripNameBse.KeyDown, TxtDerivScripName.KeyDown, txtBSEDeriv.KeyDown, TxtScriNameCurr.KeyDown
+        Try
+            If e.KeyCode = Keys.Enter Then
+                TxtScripName_LostFocus(sender, e)
+                CmdAdd_Click(sender, e)
+                CType(sender, TextBox).SelectAll()
+            End If
+        Catch ex As Exception
+            ErrorLog(ex.StackTrace, ex.ToString)
+        End Try
+    End Sub
+
+    ''' <summary>
+    ''' Looks up the typed name in the scrip master of the selected exchange: a cash name fills the
+    ''' series list, a futures or options name the expiries (and option types), a currency name its
+    ''' expiries. The code of the first match goes to TxtScripCode.
+    ''' </summary>
+    Private Sub TxtScripName_LostFocus(sender As Object, e As EventArgs) Handles TxtScripNameCash.LostFocus, TxtScripNameBse.LostFocus, TxtDerivScripName.LostFocus, txtBSEDeriv.LostFocus, TxtScriNameCurr.LostFocus
+        Dim txtName As TextBox = CType(sender, TextBox)
+        Dim bOptions As Boolean = cmbExchType.Text.ToUpper = "OPTIONS" Or cmbExchType.Text.ToUpper = "CURROPT"
+        Try
+            If txtName.Text.Trim = TypedName Then Exit Sub
+            CmbExpiry.DataSource = Nothing
+            CmbExpiry.Items.Clear()
+            CmbSeries.Items.Clear()
+            TxtScripCode.Text = ""
+            If txtName.Text.Trim = "" Then Exit Sub
+            m_bInCondition = True
+            If bOptions Then CmbOptionType.Items.Clear()
+            If sender Is TxtScripNameCash Or sender Is TxtScripNameBse Then
+                FillEquityDataOnMDI(CreateEquityCondition1(1, CmbExch.Text.Substring(0, 1), 0, txtName.Text.Trim, ""))
+                If CmbSeries.Items.Count > 0 Then CmbSeries.SelectedIndex = 0
+            ElseIf sender Is TxtScriNameCurr Then
+                FillCurrencyData(CreateCurrencyCondition(1, "", txtName.Text.Trim, "", 0, ""))
+            Else
+                FillDriData(CreateDerivativeCondition(CmbExch.Text.Substring(0, 1), IIf(bOptions, 8, 7), "", txtName.Text.Trim, "", 0, ""))
+            End If
+            If CallingFromMDnChart = False Then
+                selectIndex()
+            End If
+            If bOptions And CmbOptionType.Items.Count > 0 Then
+                CmbOptionType.SelectedIndex = 0
+                FillExpiryAndStrikeRate()
+            End If
+            TypedName = txtName.Text.Trim
+            m_bInCondition = False
+        Catch ex As Exception
+            CallingFromMDnChart = False
+            ErrorLog(ex.StackTrace, ex.ToString)
+        End Try
+    End Sub
+
+    Private Sub TxtScripName_TextChanged(sender As Object, e As EventArgs) Handles TxtScripNameCash.TextChanged, TxtScripNameBse.TextChanged, TxtDerivScripName.TextChanged, txtBSEDeriv.TextChanged, TxtScriNameCurr.TextChanged
+        Try
+            LblMsg.Text = ""
+            If m_bInCondition = True Then Exit Sub
+            TxtScripCode.Text = ""
+        Catch ex As Exception
+            ErrorLog(ex.StackTrace, ex.ToString)
+        End Try
+    End Sub
+#End Region
 
 End Class

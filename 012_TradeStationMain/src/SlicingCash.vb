@@ -110,7 +110,7 @@ ByVal Qty As Long, ByVal DisQty As Long, ByVal order As Custom.CashorderDetails)
     End Function
     ''' <summary>
     ''' Orders for "S", and "C" orders that are not new, go through ModifySLProfitOrders. Other
-    ''' orders are sent here only for client users, which also bumps the slice counter.
+    ''' orders of a client are queued for the bulk call (bumping the slice counter); a dealer's go out one by one.
     ''' </summary>
     Private Function SendOrder(ByVal LocalOrderID As Long, ByVal bIsDuplicateOrder As Boolean, ByVal sUniqueOrderID As String, ByVal Qty As Long,
                                ByVal DisQty As Long, ByVal buysell As String, ByVal order As Custom.CashorderDetails) As Boolean
@@ -142,6 +142,8 @@ ByVal Qty As Long, ByVal DisQty As Long, ByVal order As Custom.CashorderDetails)
                 ' Must stay in step with the queued bulk entries, or the bulk submit never fires.
                 m_ordercountcash += 1
                 order1.CreateAndSend_CashOrderV2Slicing(order.sClientCode, order.iRequestType, buysell, order.sScripName, Qty + order.lOldTradedQty, order.dOldOrderNumber, order.lOldOrderVolume, order.lOldTradedQty, order.dExchOrderTime, order.sExch, order.sSeries, DisQty, order.bAtMarket, order.dCurrentRate, order.dTriggerRate, order.bIOC, order.bGTC, order.bStopLoss, order.iScripCode, order.AfterHours, LocalOrderID, False, bIsDuplicateOrder, order.bProCli, order.lTerminalID, IIf(order.sOrderFor = "S", "S", order.sOrderFor), order.bHasOrderTypeChange, order.p_sALIASCode, order.SLTriggered, sUniqueOrderID, order.p_dtOrderValidUpTo)
+            Else
+                order1.CreateAndSend_CashOrder(c, order.iRequestType, buysell, order.sScripName, tQty, order.dOldOrderNumber, order.lOldOrderVolume, order.lOldTradedQty, order.dExchOrderTime, order.sExch, order.sSeries, DisQty, order.bAtMarket, Rate, order.dTriggerRate, order.bIOC, order.bGTC, order.bStopLoss, order.iScripCode, order.AfterHours, LocalOrderID, False, bIsDuplicateOrder, order.bProCli, order.lTerminalID, order.sOrderFor, order.bHasOrderTypeChange, order.p_sALIASCode, order.SLTriggered, sUniqueOrderID, order.p_dtOrderValidUpTo)
             End If
 
         Catch ex As Exception

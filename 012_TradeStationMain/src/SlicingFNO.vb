@@ -125,7 +125,7 @@ Public Class SlicingFNO
     End Function
     ''' <summary>
     ''' Orders for "S", and "C" orders that are not new, go through ModifySLProfitOrders. Other
-    ''' orders are sent only for client users, and each one is counted for the bulk submit.
+    ''' orders of a client are queued and counted for the bulk submit; a dealer's go out one by one.
     ''' </summary>
     Private Function SendOrder(ByVal LocalOrderID As Long, ByVal bIsDuplicateOrder As Boolean, ByVal sUniqueOrderID As String, ByVal Qty As Long, ByVal buysell As String, ByVal order As Custom.FOorderDetails) As Boolean
         Dim afterhrs As Boolean = False
@@ -144,6 +144,8 @@ Public Class SlicingFNO
             ElseIf GlobalParam.UserRole = Module1.UserRole.Client Then
                 m_ordercountFNO += 1
                 order1.CreateAndSend_FOOrderV2Slicing(order.sClientCode, order.iRequestType, buysell, order.sSymbol, tQty, order.dOldOrderNumber, order.iOldOrderVolume, order.iOldTradedQty, order.lExchOrderTime, order.sExch, "D", order.sInstrument, order.lExpiryDt, order.dStrikePrice, order.sOptionType, order.bAtMarket, order.dLimitRate, order.dTriggerRate, order.bIOC, order.bStopLoss, order.iScripCode, order.sAfterHours, LocalOrderID, False, bIsDuplicateOrder, order.bProCli, order.lTerminalID, order.p_sALIASCode, order.SLTriggered, sUniqueOrderID, order.sOrdProduct, 0)
+            Else
+                order1.CreateAndSend_FOOrder(c, order.iRequestType, buysell, order.sSymbol, tQty, order.dOldOrderNumber, order.iOldOrderVolume, order.iOldTradedQty, order.lExchOrderTime, order.sExch, "D", order.sInstrument, order.lExpiryDt, order.dStrikePrice, order.sOptionType, order.bAtMarket, order.dLimitRate, order.dTriggerRate, order.bIOC, order.bStopLoss, order.iScripCode, order.sAfterHours, LocalOrderID, False, bIsDuplicateOrder, order.bProCli, order.lTerminalID, order.p_sALIASCode, order.SLTriggered, sUniqueOrderID, order.sOrdProduct, 0)
             End If
         Catch ex As Exception
             ErrorLog(ex.StackTrace, ex.ToString)

@@ -559,4 +559,23 @@ Partial Module WebSerMethod
             ErrorLog(ex.StackTrace, ex.ToString())
         End Try
     End Sub
+
+    ''' <summary>
+    ''' The reply holds one flag per facility, comma-separated in VSAT_Block_Req order ("N" = open);
+    ''' an empty reply leaves every facility open.
+    ''' </summary>
+    Private Sub webRefReports_GetVSAT_BlockRequestCompleted(ByVal sender As Object, ByVal e As GetVSAT_BlockRequestCompletedEventArgs) Handles webRefReports.GetVSAT_BlockRequestCompleted
+        Try
+            Dim arrData() As String = Split(e.Result, ",")
+            Dim oFlags As Object = VSAT_Block_Req_Flag
+            For Each eReq As VSAT_Block_Req In [Enum].GetValues(GetType(VSAT_Block_Req))
+                CallByName(oFlags, eReq.ToString, CallType.Let, If(e.Result = "", "N", arrData(eReq)))
+            Next
+            VSAT_Block_Req_Flag = CType(oFlags, VSAT_Block_Request)
+        Catch webEx As System.Reflection.TargetInvocationException
+            ErrorLog(webEx.StackTrace, webEx.ToString())
+        Catch ex As Exception
+            ErrorLog(ex.StackTrace, ex.ToString())
+        End Try
+    End Sub
 End Module

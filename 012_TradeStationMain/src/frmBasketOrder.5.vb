@@ -339,4 +339,86 @@ Partial Public Class frmBasketOrder
             ErrorLog(ex.StackTrace, ex.ToString)
         End Try
     End Sub
+
+    Private Sub btnBrowse_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles btnBrowse.Click
+        Try
+            OpenFileDlg.FileName = ""
+            OpenFileDlg.Filter = "Text File (*.txt)|*.txt|CSV File (*.csv)|*.csv"
+            If OpenFileDlg.ShowDialog() = DialogResult.OK Then
+                txtUploadFile.Text = OpenFileDlg.FileName
+                FillOrderInGridFromFile()
+            End If
+        Catch ex As Exception
+            ErrorLog(ex.StackTrace, ex.ToString)
+        End Try
+    End Sub
+
+    ''' <summary>
+    ''' Saves the basket as a basket file, one order of 19 comma fields a line, which Browse reads
+    ''' back.
+    ''' </summary>
+    Private Sub btnExport_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles btnExport.Click
+        Dim sData As New System.Text.StringBuilder
+        Try
+            If grdOrderData.Rows.Count = 0 Then
+                MsgBox("There is no order to export.")
+                Exit Sub
+            End If
+            SaveFileDlg.FileName = ""
+            SaveFileDlg.Filter = "Text File (*.txt)|*.txt"
+            If SaveFileDlg.ShowDialog() <> DialogResult.OK Then Exit Sub
+            For Each dgRow As DataGridViewRow In grdOrderData.Rows
+                sData.Append(String.Join(",", dgRow.Cells.Cast(Of DataGridViewCell).Select(Function(c) CStr(c.Value))) & vbCrLf)
+            Next
+            If WriteToFile(SaveFileDlg.FileName, sData.ToString, True) = False Then
+                MsgBox("Unable to write data into file", MsgBoxStyle.Information, "Trade Station")
+            End If
+        Catch ex As Exception
+            ErrorLog(ex.StackTrace, ex.ToString)
+        End Try
+    End Sub
+
+    ''' <summary>
+    ''' VTD and GTD orders carry the Valid Upto date, from the next day on; every other validity
+    ''' carries today. IOC orders carry no disclosed quantity.
+    ''' </summary>
+    Private Sub cmbValidity_SelectedIndexChanged(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles cmbValidity.SelectedIndexChanged
+        Try
+            If cmbValidity.Text = "VTD" Or cmbValidity.Text = "GTD" Then
+                Label19.Enabled = True
+                quavotraValidUpTo.Enabled = True
+                quavotraValidUpTo.Value = DateAdd(DateInterval.Day, 1, GetDate())
+            Else
+                Label19.Enabled = False
+                quavotraValidUpTo.Enabled = False
+                quavotraValidUpTo.Value = GetDate()
+            End If
+            If cmbValidity.Text = "IOC" Then txtDiscQty.Text = "0"
+            txtDiscQty.Enabled = cmbValidity.Text <> "IOC"
+        Catch ex As Exception
+            ErrorLog(ex.StackTrace, ex.ToString)
+        End Try
+    End Sub
+
+    ''' <summary>
+    ''' On MCX and NCDEX the disclosed box counts lots, and txtDiscLot shows their quantity.
+    ''' </summary>
+    Private Sub txtDiscQty_TextChanged(ByVal sender As Object, ByVal e As System.EventArgs) Handles txtDiscQty.TextChanged
+        Try
+            If cmbExch.Text.Trim = "MCX" Or cmbExch.Text.Trim = "NCDEX" Then
+                txtDiscLot.Text = MyFunc.TextToDouble(txtDiscQty.Text) * m_LotSize
+            End If
+        Catch ex As Exception
+            ErrorLog(ex.StackTrace, ex.ToString)
+        End Try
+    End Sub
+
+    Private Sub txtDiscLot_GotFocus(ByVal sender As Object, ByVal e As System.EventArgs) Handles txtDiscLot.GotFocus
+        Try
+            ' Selects the shown quantity so that it can be copied at once.
+            txtDiscLot.Select(0, txtDiscLot.Text.Trim.Length)
+        Catch ex As Exception
+            ErrorLog(ex.StackTrace, ex.ToString)
+        End Try
+    End Sub
 End Class

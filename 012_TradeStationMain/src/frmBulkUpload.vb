@@ -490,8 +490,8 @@ Public Class frmBulkUpload
     Private Sub btnSend_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles btnSend.Click
         Dim objReader As IO.StreamReader
         Dim line() As String
-        Dim sUploadFilePath As String = System.Windows.Forms.Application.StartupPath & "\Logs\UploadFile" & Format(GetDate(), "yyyymmddhhmmss") & ".txt"
-        Dim sErrorFilePath As String = System.Windows.Forms.Application.StartupPath & "\Logs\UploadErrFile" & Format(GetDate(), "yyyymmddhhmmss") & ".txt"
+        Dim sUploadFilePath As String = System.Windows.Forms.Application.StartupPath & "\Logs\UploadFile" & Format(GetDate(), "yyyyMMddHHmmss") & ".txt"
+        Dim sErrorFilePath As String = System.Windows.Forms.Application.StartupPath & "\Logs\UploadErrFile" & Format(GetDate(), "yyyyMMddHHmmss") & ".txt"
         Dim sRow As String = ""
         Dim sMessage As String = ""
         Dim iRowCounter As Integer = 0
@@ -772,8 +772,8 @@ k_Last:
             bIsIOC = False
             sMessage = ""
 
-            Dim sUploadFilePath As String = System.Windows.Forms.Application.StartupPath & "\Logs\CreateUpload" & Format(GetDate(), "yyyymmddhhmmss") & ".txt"
-            Dim sErrorFilePath As String = System.Windows.Forms.Application.StartupPath & "\Logs\CreateUploadErr" & Format(GetDate(), "yyyymmddhhmmss") & ".txt"
+            Dim sUploadFilePath As String = System.Windows.Forms.Application.StartupPath & "\Logs\CreateUpload" & Format(GetDate(), "yyyyMMddHHmmss") & ".txt"
+            Dim sErrorFilePath As String = System.Windows.Forms.Application.StartupPath & "\Logs\CreateUploadErr" & Format(GetDate(), "yyyyMMddHHmmss") & ".txt"
 
             ' Orders are sent from the file just saved, not from the grid, so the sent log and the
             ' saved file hold the same text.

@@ -281,7 +281,7 @@ Partial Public Class frmOrderFOOdin
             End If
             ' Only m_Exch = "M" reaches the Else branch, which hides the margin panel and shrinks
             ' the window to 175.
-            If (m_sOrderFor <> "S" Or m_sOrderFor <> "C") AndAlso m_Exch <> "M" Then
+            If (m_sOrderFor <> "S" And m_sOrderFor <> "C") AndAlso m_Exch <> "M" Then
                 Me.TableLayoutPanel1.Visible = True
                 Me.lblrefresh.Visible = True
                 Me.lblavailablemargin.Visible = True

@@ -20,7 +20,7 @@ Partial Public Class frmOrderFOOdin
             frmMDI.ChangeManagerMapping(quavotraClientCode.Text.Trim)
             ' For exchange M the handler returns before touching the labels, so they keep the last
             ' shown figures.
-            If Not (m_sOrderFor <> "S" Or m_sOrderFor <> "C") Or (m_Exch = "M") Then Exit Function
+            If Not (m_sOrderFor <> "S" And m_sOrderFor <> "C") Or (m_Exch = "M") Then Exit Function
             If nudQty.Text <> "" And GlobalParam.UserRole <> UserRole.Client And quavotraClientCode.Text <> "" Then
 
                 ' The quantity text is converted to a number for this comparison. Non-numeric text
@@ -57,7 +57,7 @@ Partial Public Class frmOrderFOOdin
     Private Async Function nudQty_LostFocusAsync(sender As System.Object, e As System.EventArgs) As Task Handles nudQty.LostFocus
 
         Try
-            If Not (m_sOrderFor <> "S" Or m_sOrderFor <> "C") Or (m_Exch = "M") Then Exit Function
+            If Not (m_sOrderFor <> "S" And m_sOrderFor <> "C") Or (m_Exch = "M") Then Exit Function
             ' Client users get a check without a client code, while other roles need one, as in
             ' the branch below.
             If nudQty.Text <> "" And GlobalParam.UserRole = UserRole.Client Then
@@ -105,7 +105,7 @@ Partial Public Class frmOrderFOOdin
 
     Private Async Function quavotraLimitPrice_LostFocusAsync(sender As System.Object, e As System.EventArgs) As Task Handles quavotraLimitPrice.LostFocus
         Try
-            If Not (m_sOrderFor <> "S" Or m_sOrderFor <> "C") Or (m_Exch = "M") Then Exit Function
+            If Not (m_sOrderFor <> "S" And m_sOrderFor <> "C") Or (m_Exch = "M") Then Exit Function
             If nudQty.Text <> "" And GlobalParam.UserRole = UserRole.Client Then
 
                 If nudQty.Text = 0 Then

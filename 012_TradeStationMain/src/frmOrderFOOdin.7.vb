@@ -18,7 +18,7 @@ Partial Public Class frmOrderFOOdin
 
             ' Nothing below runs when m_Exch is "M", so both margin labels keep whatever they last
             ' showed for that exchange.
-            If (m_sOrderFor <> "S" Or m_sOrderFor <> "C") AndAlso m_Exch <> "M" Then
+            If (m_sOrderFor <> "S" And m_sOrderFor <> "C") AndAlso m_Exch <> "M" Then
                 If nudQty.Text <> "" And GlobalParam.UserRole = UserRole.Client Then
 
 

@@ -1545,7 +1545,7 @@ GORT:
                 End If
             End If
 
-            If m_sOrderFor <> "S" Or m_sOrderFor <> "C" Then
+            If m_sOrderFor <> "S" And m_sOrderFor <> "C" Then
                 If Not m_Exch = "M" Then
                     Dim strOrderFor As String = "D"
                     Dim p_bAtMarket As Boolean = IIf(TextToDouble(quavotraPrice.Text) = 0, True, False)
@@ -1605,7 +1605,7 @@ GORT:
             UserActionLog("frmOrderOdin", "quavotraClientCode_LostFocus", quavotraClientCode.Text)
             frmMDI.ChangeManagerMapping(quavotraClientCode.Text.Trim)
 
-            If m_sOrderFor <> "S" Or m_sOrderFor <> "C" Then
+            If m_sOrderFor <> "S" And m_sOrderFor <> "C" Then
                 If Not m_Exch = "M" Then
                     Dim strOrderFor As String = "D"
                     Dim p_bAtMarket As Boolean = IIf(TextToDouble(quavotraPrice.Text) = 0, True, False)
@@ -1664,7 +1664,7 @@ GORT:
 
 
             Dim strOrderFor As String = "D"
-            If m_sOrderFor <> "S" Or m_sOrderFor <> "C" Then
+            If m_sOrderFor <> "S" And m_sOrderFor <> "C" Then
                 If Not m_Exch = "M" Then
                     Dim p_bAtMarket As Boolean = IIf(TextToDouble(quavotraPrice.Text) = 0, True, False)
 
@@ -1757,7 +1757,7 @@ GORT:
             ElseIf cmbOrderFor.Text.Substring(0, 1) = "I" Then
                 strOrderFor = "I"
             End If
-            If m_sOrderFor <> "S" Or m_sOrderFor <> "C" Then
+            If m_sOrderFor <> "S" And m_sOrderFor <> "C" Then
                 If quavotraTotalQty.Text <> "" And GlobalParam.UserRole = UserRole.Client Then
 
 
@@ -1833,7 +1833,7 @@ GORT:
 
 
             Dim strOrderFor As String = "D"
-            If m_sOrderFor <> "S" Or m_sOrderFor <> "C" Then
+            If m_sOrderFor <> "S" And m_sOrderFor <> "C" Then
                 If Not m_Exch = "M" Then
                     Dim p_bAtMarket As Boolean = IIf(TextToDouble(quavotraPrice.Text) = 0, True, False)
 

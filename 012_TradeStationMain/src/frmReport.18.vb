@@ -457,4 +457,49 @@ Partial Public Class frmReport
             ErrorLog(ex.StackTrace, ex.ToString)
         End Try
     End Sub
+
+    ''' <summary>
+    ''' Builds every tab (each builder selects its own tab), then shows the books already in
+    ''' memory; the fills wait for IsLoadComplete, so they run only once the grids exist.
+    ''' </summary>
+    Private Sub frmReport_Load(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles MyBase.Load
+        Try
+            UpdateMappClientInfo(g_ClientCode)
+            IsLoadComplete = False
+            CreateOrderGrid()
+            CreateTradesGrid()
+            CreateNetPositionGrid()
+            CreateMarginGrid()
+            CreateMarginGridForComm()
+            CreateActivityLogGrid()
+            CreateHoldingGridNewAPI()
+            CreateOrderGridVTTandSIP()
+            IsLoadComplete = True
+
+            FillOrderData()
+            FillTradeData()
+            FillNetPositionData()
+            OtherSetting()
+            quavotraClientCode.Text = g_ClientCode
+        Catch ex As Exception
+            ErrorLog(ex.StackTrace, ex.ToString)
+        End Try
+    End Sub
+
+    ''' <summary>
+    ''' Escape closes the order detail box first and hides the window on the next press.
+    ''' </summary>
+    Private Sub frmReport_KeyDown(ByVal sender As Object, ByVal e As System.Windows.Forms.KeyEventArgs) Handles Me.KeyDown
+        Try
+            If e.KeyCode = Keys.Escape Then
+                If grbOrderDetail.Visible = True Then
+                    grbOrderDetail.Visible = False
+                Else
+                    Me.Hide()
+                End If
+            End If
+        Catch ex As Exception
+            ErrorLog(ex.StackTrace, ex.ToString)
+        End Try
+    End Sub
 End Class

@@ -106,6 +106,13 @@ Partial Public Class frmReport
 
         End Try
     End Sub
+    Private Sub btnCancelOrder_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles btnCancelOrder.Click
+        Try
+            OpenOrderWindowTT5(OrderChangeStatus.Cancel)
+        Catch ex As Exception
+            ErrorLog(ex.StackTrace, ex.ToString)
+        End Try
+    End Sub
     Private Sub btnCancelAll_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles btnCancelAll.Click
 
 

@@ -213,6 +213,10 @@ Public Class MyFunc
 
             Return Buff
         Catch ex As Exception
+            ' Mono cannot marshal a structure holding a Date (the order packets): write it field by field.
+            Buff = New Byte(System.Runtime.InteropServices.Marshal.SizeOf(MyType) - 1) {}
+            WriteFields(MyType, Buff, 0)
+            Return Buff
         End Try
     End Function
 
@@ -226,16 +230,8 @@ Public Class MyFunc
 
             Return packet
         Catch ex As Exception
-            ' Mono cannot marshal a Date field (Tick_Data, EODResponse): read each field at its
-            ' offset instead, a Date as the 8-byte OLE DATE it is sent as.
-            Dim o As ValueType = Activator.CreateInstance(MyType)
-            For Each f As Reflection.FieldInfo In MyType.GetFields()
-                Dim off As Integer = System.Runtime.InteropServices.Marshal.OffsetOf(MyType, f.Name).ToInt32()
-                Dim t As Type = If(f.FieldType Is GetType(Date), GetType(Double), f.FieldType)
-                Dim v As Object = If(t Is GetType(Byte), Buff(off), GetType(BitConverter).GetMethod("To" & t.Name, {GetType(Byte()), GetType(Integer)}).Invoke(Nothing, {Buff, off}))
-                f.SetValue(o, If(f.FieldType Is GetType(Date), Date.FromOADate(v), v))
-            Next
-            Return o
+            ' Mono cannot marshal a structure holding a Date (Tick_Data, EODResponse): read it field by field.
+            Return ReadFields(Buff, 0, MyType)
         End Try
     End Function
 

@@ -42,7 +42,11 @@ Public Class Confirmations
                 Dim before As String = Nothing
                 If m_Orders.TryGetValue(o("BrokerOrderId"), before) AndAlso before = state Then Continue For
                 m_Orders(o("BrokerOrderId")) = state
-                If raise AndAlso Not (before IsNot Nothing AndAlso o("Status").EndsWith("Executed")) Then Send(o("ClientCode"), OrderMessages(o))
+                If raise AndAlso Not (before IsNot Nothing AndAlso o("Status").EndsWith("Executed")) Then
+                    For Each code As String In {o("ClientCode"), o("OrderRequesterCode")}.Where(Function(c) c <> "").Distinct
+                        Send(code, OrderMessages(o))
+                    Next
+                End If
             Next
         End If
         f = Path.Combine(m_Dir, "trades.csv")
@@ -83,7 +87,6 @@ Public Class Confirmations
 
         Dim e As Custom.OrderEntryRequest
         e.MsgHeader.MsgCd = conf(kind)
-        e.MsgHeader.MsgLen = Marshal.SizeOf(e)
         e.Exch = r.Exch
         Dim s() As String = Nothing
         m_Market.Scrips.TryGetValue(o("Exch") & o("ExchType") & o("ScripCode"), s)
@@ -100,18 +103,21 @@ Public Class Confirmations
         e.OERemarks.ScripCode = CUInt(Val(o("ScripCode"))) : e.OERemarks.TerminalID = CUShort(Val(o("TerminalId")) Mod 65536)
         e.LocalOrderID = r.LocalOrderID : e.AtMarket = o("AtMarket") = "Y"
         e.LocalOrderDt = If(o("LocalOrderTime") = "", Now, CDate(o("LocalOrderTime")))
-        msgs.Add(Functions.MyFunc.BuildByteArr(Nothing, e))
+        Dim bytes() As Byte = Layout.Bytes(e)
+        BitConverter.GetBytes(CShort(bytes.Length)).CopyTo(bytes, 0)
+        msgs.Add(bytes)
         Return msgs
     End Function
 
-    ''' <summary>TradeConf in the cash layout (CashExchTradeMsg); its fields are private and in network order.</summary>
+    ''' <summary>TradeConf in the cash layout (CashExchTradeMsg); its fields are private and in network
+    ''' order, so they are set on boxed copies (held As ValueType, which VB does not copy on assignment).</summary>
     Private Function TradeMessage(ByVal t As Dictionary(Of String, String)) As Byte()
         Dim s() As String = Nothing
         m_Market.Scrips.TryGetValue(t("Exch") & t("ExchType") & t("ScripCode"), s)
-        Dim sec As Object = New Interactive.SEC_INFO
+        Dim sec As ValueType = New Interactive.SEC_INFO
         Poke(sec, "pSymbol", Ascii(If(s IsNot Nothing, s(3), t("ScripName")), 10))
         Poke(sec, "pSeries", Ascii(If(s IsNot Nothing, s(5), ""), 2))
-        Dim fill As Object = New Interactive.TRADE_FILL
+        Dim fill As ValueType = New Interactive.TRADE_FILL
         Poke(fill, "pResponseOrderNumber", IPAddress.HostToNetworkOrder(BitConverter.DoubleToInt64Bits(Val(t("ExchangeOrderID")))))
         Poke(fill, "pBrokerID", Ascii("", 5))
         Poke(fill, "pAccountNum", Ascii(t("ClientCode"), 10))
@@ -124,7 +130,7 @@ Public Class Confirmations
         Poke(fill, "pPrice", IPAddress.HostToNetworkOrder(PriceOf(t, "Rate")))
         Poke(fill, "pActivityType", Ascii("", 2))
         Poke(fill, "pActivityTime", IPAddress.HostToNetworkOrder(CInt(Val(t("ExchangeTradeTime")))))
-        Dim trade As Object = New Interactive.MS_TRADE_CONFIRM
+        Dim trade As ValueType = New Interactive.MS_TRADE_CONFIRM
         Poke(trade, "Fill", fill) : Poke(trade, "SecInfo", sec) : Poke(trade, "pCounterBrokerId", Ascii("", 5))
         Dim m As Custom.CashExchTradeMsg
         m.MsgHeader.MsgCd = Custom.MessageCodes.TradeConf
@@ -135,7 +141,7 @@ Public Class Confirmations
         Return Functions.MyFunc.BuildByteArr(Nothing, m)
     End Function
 
-    Private Shared Sub Poke(ByVal boxed As Object, ByVal field As String, ByVal value As Object)
+    Private Shared Sub Poke(ByVal boxed As ValueType, ByVal field As String, ByVal value As Object)
         boxed.GetType.GetField(field, BindingFlags.Instance Or BindingFlags.NonPublic Or BindingFlags.Public).SetValue(boxed, value)
     End Sub
 

@@ -10,9 +10,8 @@ Imports System.Threading
 
 Public Class Feed
     Private ReadOnly m_Clients As New List(Of Session)
-    Private ReadOnly m_Listeners As New List(Of TcpListener)
     Private ReadOnly m_Udp As Socket
-    Private ReadOnly m_Group As IPEndPoint
+    Public ReadOnly Group As IPEndPoint
     Public ReadOnly Port, BPort As Integer
     Public WithEvents Market As Market
     Public WithEvents Books As Confirmations
@@ -21,7 +20,7 @@ Public Class Feed
         Me.Port = port : Me.BPort = bport
         Market = New Market(dir)
         Books = New Confirmations(dir, Market)
-        m_Group = New IPEndPoint(IPAddress.Parse(group), mport)
+        Me.Group = New IPEndPoint(IPAddress.Parse(group), mport)
         m_Udp = New Socket(AddressFamily.InterNetwork, SocketType.Dgram, ProtocolType.Udp)
         m_Udp.SetSocketOption(SocketOptionLevel.IP, SocketOptionName.MulticastTimeToLive, 0)
         m_Udp.SetSocketOption(SocketOptionLevel.IP, SocketOptionName.MulticastLoopback, True)
@@ -34,7 +33,6 @@ Public Class Feed
     Private Sub Listen(ByVal p As Integer, ByVal broadcast As Boolean)
         Dim l As New TcpListener(IPAddress.Loopback, p)
         l.Start()
-        m_Listeners.Add(l)
         Background(Sub()
                        While True
                            Dim s As New Session(Me, l.AcceptTcpClient, broadcast)
@@ -44,15 +42,6 @@ Public Class Feed
                            Background(AddressOf s.Run)
                        End While
                    End Sub)
-    End Sub
-
-    Public Sub [Stop]()
-        For Each l As TcpListener In m_Listeners
-            l.Stop()
-        Next
-        For Each s As Session In Sessions()
-            s.Close()
-        Next
     End Sub
 
     Private Shared Sub Background(ByVal work As ThreadStart)
@@ -93,7 +82,7 @@ Public Class Feed
             If s.Broadcast Then s.SendQuotes(changed)
         Next
         Try
-            m_Udp.SendTo(Multicast(all), m_Group)
+            m_Udp.SendTo(Multicast(all), Group)
         Catch ex As Exception
             Program.Log("multicast: " & ex.Message)
         End Try

@@ -9,6 +9,7 @@ Public Class Session
     Public ClientCode As String
     Public ConnectionType As Custom.ClientConnectionTypes
     Private ReadOnly m_Scrips As New HashSet(Of String), m_Depth As New HashSet(Of String), m_Indices As New HashSet(Of Integer)
+    Private m_Closed As Boolean
 
     Public Sub New(ByVal feed As Feed, ByVal tcp As TcpClient, ByVal broadcast As Boolean)
         m_Feed = feed : m_Tcp = tcp : m_Stream = tcp.GetStream : Me.Broadcast = broadcast
@@ -23,12 +24,10 @@ Public Class Session
                 If len < 4 Then Exit While
                 Dim rest() As Byte = Read(len - 4)
                 If rest Is Nothing Then Exit While
-                Program.Log("read " & len)
                 Handle(Feed.Join(head, rest))
-                Program.Log("handled " & len)
             End While
         Catch ex As Exception
-            Program.Log("link closed: " & ex.Message)
+            If Not m_Closed Then Program.Log("link closed: " & ex.Message)
         Finally
             Close()
         End Try
@@ -45,13 +44,13 @@ Public Class Session
     End Function
 
     Public Sub Close()
+        m_Closed = True
         m_Feed.Remove(Me)
         m_Tcp.Close()
     End Sub
 
     Private Sub Handle(ByVal msg() As Byte)
         Dim code As Custom.MessageCodes = CType(BitConverter.ToUInt16(msg, 2), Custom.MessageCodes)
-        Program.Log("got " & code & " len " & msg.Length)
         Select Case code
             Case Custom.MessageCodes.ClientConnectionType
                 ConnectionType = CType(msg(4), Custom.ClientConnectionTypes)
@@ -81,7 +80,6 @@ Public Class Session
     Private Sub Login(ByVal req As Custom.ClientLoginRequestEnc)
         Dim res As Custom.ClientLoginResponse
         res.MsgHeader.MsgCd = Custom.MessageCodes.LoginResponse
-        res.MsgHeader.MsgLen = Marshal.SizeOf(res)
         Dim user() As String = m_Feed.Books.User(req.ClientCode)
         If user Is Nothing OrElse (req.Password <> "" AndAlso req.Password <> user(1)) Then
             res.Success = 255 : res.Msg = "Invalid client code or password"
@@ -95,8 +93,11 @@ Public Class Session
         res.LastLogin = "" : res.OTPCredentialID = ""
         res.TCPBcastLocalIP = "127.0.0.1" : res.TCPBcastPublicIP = "127.0.0.1" : res.TCPBCastPort = CUShort(m_Feed.BPort)
         res.InteractiveLocalIP = "127.0.0.1" : res.InteractivePublicIP = "127.0.0.1" : res.InteractivePort = CUShort(m_Feed.Port)
-        res.UDPBcastIP = "" : res.AllowNSECash = 1 : res.AllowNSEFo = 1 : res.AllowBSECash = 1 : res.AllowMCXComm = 1 : res.AllowNSECurrency = 1
-        Send(Functions.MyFunc.BuildByteArr(Nothing, res))
+        res.UDPBcastIP = m_Feed.Group.Address.ToString : res.UDPBCastPort = CUShort(m_Feed.Group.Port)
+        res.AllowNSECash = 1 : res.AllowNSEFo = 1 : res.AllowBSECash = 1 : res.AllowMCXComm = 1 : res.AllowNSECurrency = 1
+        Dim bytes() As Byte = Layout.Bytes(res)
+        BitConverter.GetBytes(CShort(bytes.Length)).CopyTo(bytes, 0)
+        Send(bytes)
         Program.Log(req.ClientCode & If(ClientCode Is Nothing, " refused", " logged in") & " on " & If(Broadcast, "broadcast", "interactive") & " link, connection type " & ConnectionType)
     End Sub
 

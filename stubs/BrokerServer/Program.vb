@@ -65,7 +65,9 @@ Public Class Program
                 type = "text/xml; charset=utf-8"
                 Dim reply As String = SoapApi.Handle(pathText, text, status)
                 body = Encoding.UTF8.GetBytes(reply)
-            ElseIf svc >= 0 Then
+            ElseIf svc >= 0 OrElse c.Request.HttpMethod = "POST" Then
+                ' a POST outside .svc (the brokerage calculator of MServiceURLOC) is dispatched on its last part
+                If svc < 0 Then svc = pathText.LastIndexOf("/"c) - 4
                 type = "application/json; charset=utf-8"
                 Dim cookies As New List(Of String)
                 Dim reply As String = RestApi.Handle(pathText.Substring(svc + 4), text, c.Request.Headers, cookies, status)

@@ -36,6 +36,19 @@ Public Class RestApi
                 Dim sc As DataRow = D.FindScrip(S(b, "Exch"), S(b, "ExchType"), CLng(Val(S(b, "ScripCode"))))
                 Dim fo As Boolean = sc IsNot Nothing AndAlso CStr(sc("ExchType")) <> "C"
                 Return Reply(0, New JObject From {{"status", 0}, {"Message", "Success"}, {"SliceEnable", If(fo, "Y", "N")}, {"Qtylimit", If(fo, 20 * CInt(sc("MktLot")), 0)}, {"Slot", ""}})
+            Case "/v2/smoorderrequest" : Return SmoOrder(b)
+            Case "/v1/modifysmoorder" : Return ModifySmoOrder(b)
+            Case "/v1/bulkorderrequest"
+                Dim a As New JArray
+                For Each o As JObject In If(TryCast(b("OrderRequestData"), JArray), New JArray)
+                    a.Add(JObject.Parse(OrderRequest(o))("body"))
+                Next
+                Return Reply(0, New JObject From {{"Message", a.Count & " orders"}, {"OrderResponseData", a}})
+            Case "/othercharges" : Return OtherCharges(b)
+            Case "/getmarginplusstatus"
+                Dim u As DataRow = D.FindUser(S(b, "ClientCode"))
+                Dim mtf As Boolean = u IsNot Nothing AndAlso u.Table.Columns.Contains("MTF") AndAlso CStr(u("MTF") & "") = "Y"
+                Return Reply(0, New JObject From {{"MTFOpted", If(mtf, "YES", "NO")}, {"Status", If(u Is Nothing, 1, 0)}, {"Message", If(u Is Nothing, "Invalid client", "Success")}, {"UpdatedDate", Now.Date}, {"DeactivationInProgress", False}})
             Case "/v1/clientloginrequest" : Return ClientLogin(If(tok.Type = JTokenType.String, CStr(tok), S(b, "ClientCode")), cookies)
             Case "/forgotpassword_otpgeneration" : Return ForgotOtp(b)
             Case "/forgotpassword_otpauthentication" : Return ForgotOtpCheck(b)
@@ -203,6 +216,65 @@ Public Class RestApi
         Return Reply(0, New JObject From {{"ClientCode", client}, {"LocalOrderID", CInt(Val(S(b, "OrderID")))}, {"BrokerOrderID", If(o Is Nothing, 0, CInt(o("BrokerOrderId")))},
             {"ExchOrderID", If(o Is Nothing, "0", CStr(o("ExchOrderId")))}, {"ExchType", S(b, "ExchangeType")}, {"Exch", S(b, "Exchange")}, {"RMSResponseCode", If(ok, 0, -1)},
             {"Status", If(ok, 0, -1)}, {"Message", msg}, {"Time", Now}, {"ScripCode", CInt(Val(S(b, "ScripCode")))}, {"AvlbMgn", m(2)}, {"AddReqMgn", 0}})
+    End Function
+
+    ''' <summary>Bracket (OrderFor S) or cover (C) order: the entry order, then its stop-loss leg
+    ''' and (bracket only) its profit leg on the other side, as intraday orders of the book.
+    ''' RequestType M/C changes or cancels the entry order. The reply is SMOOrderResponcev1.</summary>
+    Private Shared Function SmoOrder(ByVal b As JObject) As String
+        Dim client As String = S(b, "ClientCode").ToUpper
+        If Not D.HasSession(client) AndAlso Not D.HasSession(S(b, "OrderRequesterCode")) Then Return Reply(1, New JObject From {{"RMSStatus", 1}, {"Message", "Session expired"}})
+        Dim exch As String = S(b, "Exch"), exchType As String = S(b, "ExchType"), code As Long = CLng(Val(S(b, "ScripCode")))
+        Dim bs As String = Left(S(b, "BuySell").ToUpper, 1), other As String = If(bs = "B", "S", "B")
+        Dim qty As Integer = CInt(Val(S(b, "Qty"))), rt As String = If(S(b, "RequestType") = "", "P", S(b, "RequestType").ToUpper)
+        Dim msg As String = "", m2 As String = "", m3 As String = ""
+        Dim entry As DataRow = D.PlaceOrder(client, S(b, "OrderRequesterCode"), rt, exch, exchType, code, bs, qty, CInt(Val(S(b, "DisQty"))), CDec(Val(S(b, "LimitPriceInitialOrder"))),
+                                            S(b, "AtMarket").ToLower = "true", CDec(Val(S(b, "TriggerPriceInitialOrder"))) > 0, CDec(Val(S(b, "TriggerPriceInitialOrder"))), True, CInt(Val(S(b, "LocalOrderIDNormal"))), S(b, "UniqueOrderIDNormal"), S(b, "ExchOrderId"), 0, msg)
+        Dim ok As Boolean = msg = "Order placed" OrElse msg = "Order modified" OrElse msg = "Order cancelled"
+        Dim sl As DataRow = Nothing, profit As DataRow = Nothing
+        If ok AndAlso rt = "P" Then
+            sl = D.PlaceOrder(client, S(b, "OrderRequesterCode"), "P", exch, exchType, code, other, qty, 0, CDec(Val(S(b, "LimitPriceForSL"))), CDec(Val(S(b, "LimitPriceForSL"))) = 0, True, CDec(Val(S(b, "TriggerPriceForSL"))), True, CInt(Val(S(b, "LocalOrderIDSL"))), S(b, "UniqueOrderIDSL"), "", 0, m2)
+            If S(b, "OrderFor").ToUpper = "S" Then profit = D.PlaceOrder(client, S(b, "OrderRequesterCode"), "P", exch, exchType, code, other, qty, 0, CDec(Val(S(b, "LimitPriceProfitOrder"))), False, False, 0, True, CInt(Val(S(b, "LocalOrderIDLimit"))), S(b, "UniqueOrderIDLimit"), "", 0, m3)
+        End If
+        Return Reply(0, New JObject From {{"ClientCode", client}, {"Exch", exch}, {"ExchType", exchType}, {"RMSStatus", If(ok, 0, 1)}, {"RMSResponseCode", If(ok, 0, -1)}, {"Message", msg},
+            {"LocalOrderIDNormal", CInt(Val(S(b, "LocalOrderIDNormal")))}, {"LocalOrderIDSL", CInt(Val(S(b, "LocalOrderIDSL")))}, {"LocalOrderIDProfit", CInt(Val(S(b, "LocalOrderIDLimit")))},
+            {"BrokerOrderIDNormal", If(entry Is Nothing, 0, CInt(entry("BrokerOrderId")))}, {"BrokerOrderIDSL", If(sl Is Nothing, 0, CInt(sl("BrokerOrderId")))}, {"BrokerOrderIDProfit", If(profit Is Nothing, 0, CInt(profit("BrokerOrderId")))},
+            {"ExchOrderID", If(entry Is Nothing, 0L, CLng(Val(entry("ExchOrderId"))))}, {"Time", CLng((Now - New Date(1980, 1, 1)).TotalSeconds)},
+            {"FirstOrderPrice", CInt(Val(S(b, "LimitPriceInitialOrder")) * 100)}, {"SLOrderPrice", CInt(Val(S(b, "LimitPriceForSL")) * 100)}, {"SLOrderTriggerPrice", CInt(Val(S(b, "TriggerPriceForSL")) * 100)},
+            {"ProfitPrice", CInt(Val(S(b, "LimitPriceProfitOrder")) * 100)}, {"TrailingSL", CInt(Val(S(b, "TrailingSL")))}})
+    End Function
+
+    ''' <summary>Modify (OrderFor M) or cancel (C) of one leg of a bracket/cover order, found by its
+    ''' exchange order id; the reply is ModifySMOOrderRes.</summary>
+    Private Shared Function ModifySmoOrder(ByVal b As JObject) As String
+        Dim client As String = S(b, "ClientCode").ToUpper
+        If Not D.HasSession(client) AndAlso Not D.HasSession(S(b, "OrderRequesterCode")) Then Return Reply(1, New JObject From {{"Status", 1}, {"Message", "Session expired"}})
+        Dim msg As String = ""
+        Dim o As DataRow = D.PlaceOrder(client, S(b, "OrderRequesterCode"), S(b, "OrderFor").ToUpper, S(b, "Exchange"), S(b, "ExchangeType"), CLng(Val(S(b, "ScripCode"))), S(b, "OrderType"), CInt(Val(S(b, "Qty"))), 0,
+                                        CDec(Val(S(b, "Price"))), S(b, "AtMarket").ToLower = "true", S(b, "IsStopLossOrder").ToLower = "true", CDec(Val(S(b, "StopLossPrice"))), True, CInt(Val(S(b, "OrderID"))), "", S(b, "ExchOrderID"), 0, msg)
+        Dim ok As Boolean = msg = "Order modified" OrElse msg = "Order cancelled"
+        Return Reply(0, New JObject From {{"ClientCode", client}, {"LocalOrderID", CInt(Val(S(b, "OrderID")))}, {"BrokerOrderID", If(o Is Nothing, 0, CInt(o("BrokerOrderId")))}, {"ExchOrderID", If(o Is Nothing, 0L, CLng(Val(o("ExchOrderId"))))},
+            {"Exch", S(b, "Exchange")}, {"ExchType", S(b, "ExchangeType")}, {"RMSResponseCode", If(ok, 0, -1)}, {"Status", If(ok, 0, -1)}, {"Message", msg}, {"Time", Now}, {"ScripCode", CInt(Val(S(b, "ScripCode")))}})
+    End Function
+
+    ''' <summary>The brokerage calculator (OtherChargesRes, no head): brokerage 0.03% capped at 20
+    ''' per side (cash delivery free), STT, exchange, SEBI, stamp duty and 18% GST on the turnover.</summary>
+    Private Shared Function OtherCharges(ByVal b As JObject) As String
+        Dim qty As Decimal = CDec(Val(S(b, "quantity"))), buy As Decimal = CDec(Val(S(b, "buyPrice"))), sell As Decimal = CDec(Val(S(b, "sellPrice")))
+        Dim sc As DataRow = D.Scrips.Select("Exch='" & Left(S(b, "Exchange").ToUpper, 1).Replace("'", "") & "' AND ScripCode='" & CLng(Val(S(b, "ScripCode"))) & "'").FirstOrDefault
+        Dim cash As Boolean = S(b, "product").ToUpper = "CASH"
+        ' cash quantities are shares, derivative ones are lots
+        Dim mult As Decimal = If(cash OrElse sc Is Nothing, 1D, CDec(sc("MktLot")) * CDec(sc("Multiplier")))
+        Dim turnover As Decimal = qty * mult * (buy + sell)
+        Dim delivery As Boolean = cash AndAlso Not S(b, "mode").ToUpper.StartsWith("I")
+        Dim brokerage As Decimal = If(delivery, 0D, Math.Min(20D, qty * mult * buy * 0.0003D) + Math.Min(20D, qty * mult * sell * 0.0003D))
+        Dim stt As Decimal = If(delivery, turnover * 0.001D, qty * mult * sell * 0.00025D)
+        Dim exchCharge As Decimal = turnover * 0.0000297D, sebi As Decimal = turnover * 0.000001D
+        Dim stamp As Decimal = qty * mult * buy * If(delivery, 0.00015D, 0.00003D)
+        Dim gst As Decimal = (brokerage + exchCharge + sebi) * 0.18D
+        Dim r As Func(Of Decimal, Decimal) = Function(x) Math.Round(x, 2)
+        Return JsonOut(New JObject From {{"StatusCode", 200}, {"StatusMessage", "Success"}, {"data", New JArray From {New JObject From {{"Turnover", r(turnover)}, {"Brokerage", r(brokerage)}, {"STT", r(stt)},
+            {"ExhangeTrnxCharge", r(exchCharge)}, {"ClearingCharges", 0}, {"StampDuty", r(stamp)}, {"GST", r(gst)}, {"SEBICharges", r(sebi)}, {"TotalCharges", r(brokerage + stt + exchCharge + sebi + stamp + gst)}}}}})
     End Function
 
     Private Shared Function PreOrderMargin(ByVal b As JObject) As String

@@ -238,7 +238,13 @@ Public Class SoapApi
                 IO.File.WriteAllText(Path.Combine(dir, Path.GetFileName(p(1))), p(0))
                 Return True
             Case "BulkOrderCount" : Return If(CInt(p(0)) = 5, 10, 50)
-            Case "GetOrderWarningMessage" : Return New XmlResult(New DataSet)
+            Case "GetOrderWarningMessage"
+                ' the exchange's notes on a scrip (surveillance stage, ASM/GSM, ...) from warnings.csv
+                Dim t As DataTable = Table("Table", "Message")
+                For Each w As DataRow In D.Warnings.Select("Exch='" & p(1).Replace("'", "") & "' AND ExchType='" & p(2).Replace("'", "") & "' AND ScripCode='" & CLng(Val(p(3))) & "'")
+                    t.Rows.Add(w("Message"))
+                Next
+                Dim ds As New DataSet : ds.Tables.Add(t) : Return New XmlResult(ds)
             Case "GetClientDPDetail"
                 Dim u As DataRow = D.FindUser(p(0))
                 If u Is Nothing Then Return "You are not authorized"

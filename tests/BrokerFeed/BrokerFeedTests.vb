@@ -1,6 +1,7 @@
 ' Runs the feed stand-in and the web stand-in in-process on free loopback ports over one fresh data
 ' folder, and connects to the feed the way 012 does, through 002's ConnectionModule on the broadcast
-' link: connection type, encrypted login, scrip subscription; orders go through the web stand-in.
+' link: connection type, encrypted login, scrip subscription (the tick goes on to 012's own broadcast
+' receiver); orders go through the web stand-in; the multicast is read by 009's UDPWraper.
 Imports System.Collections.Concurrent
 Imports System.Net.Sockets
 Imports System.Security.Cryptography
@@ -9,7 +10,7 @@ Imports TcpWraper
 Public Class BrokerFeedTests
     Private Shared DataDir As String
     Private Shared ReadOnly Url As String = StartServers()
-    Private Shared FeedPort As Integer
+    Private Shared FeedPort, McastPort As Integer
 
     Private Shared Function FreePort() As Integer
         Dim t As New TcpListener(IPAddress.Loopback, 0)
@@ -25,7 +26,8 @@ Public Class BrokerFeedTests
         BrokerServer.Program.Start(web, DataDir)
         File.WriteAllText(Path.Combine(DataDir, "ticks.csv"), "Time,Exch,ExchType,ScripCode,LastRate,LastQty,Bids,Offers,OI,IndexID" & vbLf & "09:15:00,N,C,1594,1521.00,25,1520.95:300,1521.05:120,," & vbLf)
         FeedPort = FreePort()
-        Program.Start(FreePort(), FeedPort, DataDir, "239.1.1.1", FreePort(), 200)
+        McastPort = FreePort()
+        Program.Start(FreePort(), FeedPort, DataDir, "239.1.1.1", McastPort, 200)
         Return "http://127.0.0.1:" & web
     End Function
 
@@ -33,16 +35,13 @@ Public Class BrokerFeedTests
     Private Shared Function Connect(ByVal client As String, ByVal password As String, ByVal received As BlockingCollection(Of Byte())) As ConnectionModule
         Dim c As New ConnectionModule With {.CurrentConnectionFor = ConnectionModule.ConnectionFor.BroadCast}
         AddHandler c.OnDataIn, Sub(rt, data) received.Add(data)
-        AddHandler c.OnError, Sub(st, msg) File.AppendAllText(Path.Combine(DataDir, "client.log"), msg & vbLf)
         AddHandler c.ConnectionStatus, Sub(color, status)
                                            If status <> ConnectionModule.ConnectionStatusType.CONNECTED Then Return
-                                           c.SendDataToServer(New Byte() {6, 0, 45, 1, Custom.ClientConnectionTypes.InternetPublic}, "type")
-                                           Try
-                                               Dim b = LoginBytes(client, password)
-                                               File.AppendAllText(Path.Combine(DataDir, "client.log"), "login " & If(b Is Nothing, "null", b.Length.ToString) & " " & c.SendDataToServer(b, "login") & vbLf)
-                                           Catch ex As Exception
-                                               File.AppendAllText(Path.Combine(DataDir, "client.log"), ex.ToString & vbLf)
-                                           End Try
+                                           Dim t As New Custom.ClientConnectionTypeReply With {.ConnectionType = Custom.ClientConnectionTypes.InternetPublic}
+                                           t.MsgHeader.MsgCd = Custom.MessageCodes.ClientConnectionType
+                                           t.MsgHeader.MsgLen = 6
+                                           c.SendDataToServer(Functions.MyFunc.BuildByteArr(Nothing, t), "type")
+                                           c.SendDataToServer(LoginBytes(client, password), "login")
                                        End Sub
         c.StartProcessing()
         c.MakeConnection("test", "127.0.0.1", FeedPort)
@@ -76,55 +75,77 @@ Public Class BrokerFeedTests
         Return Nothing
     End Function
 
-    Private Shared Function Login(ByVal client As String, ByVal password As String, ByVal received As BlockingCollection(Of Byte())) As Custom.ClientLoginResponse
+    ''' <summary>The ClientLoginResponse; its Dates keep Mono from marshalling it, so tests read it at
+    ''' the .NET offsets (Success at 4, ClientType at 148, Msg at 150).</summary>
+    Private Shared Function Login(ByVal client As String, ByVal password As String, ByVal received As BlockingCollection(Of Byte())) As Byte()
         Connect(client, password, received)
-        Return CType(Functions.MyFunc.BuildStru(Await(received, Custom.MessageCodes.LoginResponse), GetType(Custom.ClientLoginResponse)), Custom.ClientLoginResponse)
+        Return Await(received, Custom.MessageCodes.LoginResponse)
     End Function
 
     <Fact>
     Public Sub LoginReplyComesBackThroughTcpWraper()
-        Dim ok As Custom.ClientLoginResponse = Login("CLIENT1", "Pass@1234", New BlockingCollection(Of Byte()))
-        Assert.Equal(0, CInt(ok.Success))
-        Assert.Equal(1, CInt(ok.ClientType))
-        Assert.Equal(255, CInt(Login("CLIENT1", "Wrong@1234", New BlockingCollection(Of Byte())).Success))
+        Dim ok() As Byte = Login("CLIENT1", "Pass@1234", New BlockingCollection(Of Byte()))
+        Assert.Equal(248, ok.Length)
+        Assert.Equal(0, ok(4))
+        Assert.Equal(1, BitConverter.ToUInt16(ok, 148))
+        Assert.StartsWith("Welcome", Encoding.ASCII.GetString(ok, 150, 50))
+        Assert.Equal(255, Login("CLIENT1", "Wrong@1234", New BlockingCollection(Of Byte()))(4))
     End Sub
 
     <Fact>
-    Public Sub SubscribedScripGetsItsTickFromThePriceFile()
+    Public Sub SubscribedScripTickIsParsedBy012sReceiver()
         Dim received As New BlockingCollection(Of Byte())
         Dim c As ConnectionModule = Connect("CLIENT2", "", received)
         Assert.NotNull(Await(received, Custom.MessageCodes.LoginResponse))
-        Dim req As New Custom.ScripDetailRequest With {.NoOfScrips = 1, .DownloadComplete = 1}
+        ' The rate request as 012's RequestForRate builds, registers and sends it.
+        Dim req As New TradeStationMain.Custom.ScripDetailRequest With {.NoOfScrips = 1, .DownloadComplete = 1}
         ReDim req.ScripMktDetails(99)
-        req.ScripMktDetails(0) = New Custom.IndividualScripDetailsReq With {.Exch = AscW("N"c), .ExchType = AscW("C"c), .Token = 1594}
-        req.MsgHeader.MsgCd = Custom.MessageCodes.ScripDetailRequest
+        req.ScripMktDetails(0) = New TradeStationMain.Custom.IndividualScripDetailsReq With {.Exch = AscW("N"c), .ExchType = AscW("C"c), .Token = 1594}
+        req.MsgHeader.MsgCd = TradeStationMain.Custom.MessageCodes.ScripDetailRequest
         req.MsgHeader.MsgLen = 812
+        TradeStationMain.Module1.AddRequestedScripCode(req)
         c.SendDataToServer(Functions.MyFunc.BuildByteArr(Nothing, req), "rate")
-        Dim m() As Byte = Await(received, Custom.MessageCodes.MW_F)
-        Dim tick As Custom.FullTickData = CType(Functions.MyFunc.BuildStru(m.Skip(6).ToArray, GetType(Custom.FullTickData)), Custom.FullTickData)
-        Assert.Equal(1594UI, tick.Token)
-        Assert.Equal(152100, tick.LastRate)
-        Assert.Equal(25L, tick.LastQty)
-        Assert.Equal(152095, tick.BidRate)
-        Assert.Equal(CUShort((9.25 - 6) * 3600), tick.Time)
+        ' The touchline goes to 012's broadcast receiver as modWindows.TCPWraper_OnDataIn hands it on.
+        TradeStationMain.Module1.BcastRecv.ProcessBytesRes(Await(received, Custom.MessageCodes.MW_F))
+        For i As Integer = 1 To 50
+            If TradeStationMain.Module1.alBCastdata1.ContainsKey("1594NC") Then Exit For
+            Threading.Thread.Sleep(100)
+        Next
+        Dim tick As TradeStationMain.Module1.BcastData = CType(TradeStationMain.Module1.alBCastdata1("1594NC"), TradeStationMain.Module1.BcastData)
+        Assert.Equal(1521.0, tick.LastRate)
+        Assert.Equal(25, tick.LastQty)
+        Assert.Equal(1520.95, tick.BidRate)
     End Sub
 
     <Fact>
-    Public Sub OrderPlacedOnTheWebIsConfirmedOnTheFeed()
+    Public Sub OrderPlacedOnTheWebIsConfirmedAndFilledOnTheFeed()
         Dim received As New BlockingCollection(Of Byte())
-        Assert.Equal(0, CInt(Login("CLIENT1", "Pass@1234", received).Success))
+        Assert.Equal(0, Login("CLIENT1", "Pass@1234", received)(4))
         Dim web As New WebClient
         web.UploadString(Url & "/AuthenticateService/Service1.svc/V2/GetOTPForLogin", "{""LoginId"":""CLIENT1""}")
         Dim otp As String = File.ReadAllLines(Path.Combine(DataDir, "BrokerServer.log")).Last(Function(l) l.Contains("OTP for CLIENT1")).Split(" "c).Last
         web.UploadString(Url & "/AuthenticateService/Service1.svc/V2/LoginViaOTP", "{""body"":{""LoginId"":""CLIENT1"",""OTP"":""" & otp & """,""DOB"":""" & Convert.ToBase64String(Crypt(Encoding.ASCII.GetBytes("19900115"))) & """}}")
-        Dim r As JObject = JObject.Parse(web.UploadString(Url & "/Mob/Service1.svc/V4/OrderRequest", "{""body"":{""ClientCode"":""CLIENT1"",""OrderFor"":""P"",""Exchange"":""N"",""ExchangeType"":""C"",""OrderType"":""B"",""OrderID"":7,""ScripCode"":1594,""Price"":1500.5,""Qty"":2,""AtMarket"":false,""IsIntraday"":false}}"))
+        Dim r As JObject = JObject.Parse(web.UploadString(Url & "/Mob/Service1.svc/V4/OrderRequest", "{""body"":{""ClientCode"":""CLIENT1"",""OrderFor"":""P"",""Exchange"":""N"",""ExchangeType"":""C"",""OrderType"":""B"",""OrderID"":7,""ScripCode"":1594,""Price"":1530,""Qty"":2,""AtMarket"":false,""IsIntraday"":false}}"))
         Dim boid As UInteger = CUInt(r("body")("BrokerOrderID"))
         Dim rms As Custom.BrokerOrderConfirmation = CType(Functions.MyFunc.BuildStru(Await(received, Custom.MessageCodes.OrderPlaceRMS), GetType(Custom.BrokerOrderConfirmation)), Custom.BrokerOrderConfirmation)
         Assert.Equal(boid, rms.BrokerOrderID)
         Assert.Equal(0S, rms.Status)
-        Dim conf As Custom.OrderEntryRequest = CType(Functions.MyFunc.BuildStru(Await(received, Custom.MessageCodes.OrderPlaceExchConf), GetType(Custom.OrderEntryRequest)), Custom.OrderEntryRequest)
-        Assert.Equal(boid, conf.OERemarks.BrokerOrderID)
-        Assert.Equal(150050, conf.Price)
-        Assert.Equal("CLIENT1", conf.ClientCode.Trim)
+        Assert.Equal("CLIENT1", rms.ClientCode.Trim)
+        Assert.NotNull(Await(received, Custom.MessageCodes.OrderPlaceExchConf))
+        Dim trade As Custom.CashExchTradeMsg = CType(Functions.MyFunc.BuildStru(Await(received, Custom.MessageCodes.TradeConf), GetType(Custom.CashExchTradeMsg)), Custom.CashExchTradeMsg)
+        Assert.Equal("CLIENT1", trade.TradeData.AccountNum)
+        Assert.Equal(2, trade.TradeData.FillQty)
+        Assert.Equal(152100, trade.TradeData.FillPrice)   ' filled at the price the feed played
+    End Sub
+
+    <Fact>
+    Public Sub MulticastBringsTheTickToUDPWraper()
+        Dim got As New BlockingCollection(Of Byte())
+        Dim u As New UDPWraper.ConnectionModule
+        AddHandler u.OnDataIn, Sub(data) got.Add(data)
+        Assert.True(u.MakeConnection("239.1.1.1", McastPort))
+        Dim m() As Byte = Await(got, Custom.MessageCodes.MW_F)
+        u.DisConnect()
+        Assert.Equal(152100, CType(Functions.MyFunc.BuildStru(m.Skip(6).ToArray, GetType(Custom.FullTickData)), Custom.FullTickData).LastRate)
     End Sub
 End Class

@@ -19,6 +19,33 @@ Public Class FunctionsTests
         Assert.Equal(26US, back.MsgCd)
     End Sub
 
+    ' Shaped like the order packets: a fixed run of bytes behind a property, and a Date.
+    Public Structure Packet
+        Public MsgLen As Short
+        <Runtime.InteropServices.MarshalAs(Runtime.InteropServices.UnmanagedType.ByValArray, SizeConst:=4)> Private pCode() As Byte
+        Public OrderDt As Date
+        Public Qty As Integer
+        Public Property Code As String
+            Get
+                Return Text.Encoding.ASCII.GetString(pCode)
+            End Get
+            Set(value As String)
+                pCode = Text.Encoding.ASCII.GetBytes(value)
+            End Set
+        End Property
+    End Structure
+
+    <Fact>
+    Public Sub StructureWithADateRoundTripsThroughBytes()
+        Dim p As New Packet With {.MsgLen = 24, .Code = "AB12", .OrderDt = #3/4/2026 9:15:00 AM#, .Qty = 75}
+        Dim bytes() As Byte = MyFunc.BuildByteArr(Nothing, p)
+        Assert.Equal(24, bytes.Length)
+        Assert.Equal(#3/4/2026 9:15:00 AM#.ToOADate(), BitConverter.ToDouble(bytes, 8))
+        Dim back As Packet = MyFunc.BuildStru(bytes, GetType(Packet))
+        Assert.Equal({"AB12", "75", "24"}, {back.Code, CStr(back.Qty), CStr(back.MsgLen)})
+        Assert.Equal(p.OrderDt, back.OrderDt)
+    End Sub
+
     <Fact>
     Public Sub DateConversionsCountFromTheirBases()
         Assert.Equal(#1/2/1980#, MyFunc.SecondsFrom1980ToDt(86400))

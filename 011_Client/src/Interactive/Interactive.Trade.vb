@@ -116,6 +116,14 @@ Namespace Interactive
                 SetBit(11, Value)
             End Set
         End Property
+        Public Property MIT() As Boolean
+            Get
+                Return GetBit(12)
+            End Get
+            Set(ByVal Value As Boolean)
+                SetBit(12, Value)
+            End Set
+        End Property
     End Structure
 
     <StructLayout(LayoutKind.Sequential, Pack:=2)> _
@@ -161,7 +169,6 @@ Namespace InteractiveFNO
     <StructLayout(LayoutKind.Sequential, Pack:=2)> _
     Public Structure ST_ORDER_FLAGS_FNO
         Private pFlags As Interactive.ST_ORDER_FLAGS
-        Private pMIT As Byte
         Public Property MF() As Boolean
             Get
                 Return pFlags.MF
@@ -260,10 +267,10 @@ Namespace InteractiveFNO
         End Property
         Public Property MIT() As Boolean
             Get
-                Return pMIT <> 0
+                Return pFlags.MIT
             End Get
             Set(ByVal Value As Boolean)
-                pMIT = CByte(IIf(Value, 1, 0))
+                pFlags.MIT = Value
             End Set
         End Property
     End Structure

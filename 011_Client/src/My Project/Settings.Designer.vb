@@ -92,6 +92,22 @@ Namespace My
             End Get
         End Property
 
+        <Global.System.Configuration.ApplicationScopedSettingAttribute(),  _
+         Global.System.Configuration.DefaultSettingValueAttribute("http://127.0.0.1:8090/TTAvatar/Download/SupportingFiles4/")>  _
+        Public ReadOnly Property SupportingFile() As String
+            Get
+                Return CType(Me("SupportingFile"), String)
+            End Get
+        End Property
+
+        <Global.System.Configuration.ApplicationScopedSettingAttribute(),  _
+         Global.System.Configuration.DefaultSettingValueAttribute("http://127.0.0.1:8090/download/")>  _
+        Public ReadOnly Property DefaultGroupURL() As String
+            Get
+                Return CType(Me("DefaultGroupURL"), String)
+            End Get
+        End Property
+
     End Class
 
     <Global.Microsoft.VisualBasic.HideModuleNameAttribute()>  _

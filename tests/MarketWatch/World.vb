@@ -1,0 +1,108 @@
+Imports System.IO
+Imports System.Reflection
+
+<Assembly: CollectionBehavior(DisableTestParallelization:=True)>
+
+' The program as it stands after a client login: main window, the scrip master of the broker
+' stand-in (downloaded and read by the program's ReadMasters), and helpers to reach handlers.
+Friend Module World
+    Friend ReadOnly Dir As String = Start()
+
+    Private Function Start() As String
+        Dim t As New Net.Sockets.TcpListener(Net.IPAddress.Loopback, 0)
+        t.Start()
+        Dim port As Integer = CType(t.LocalEndpoint, Net.IPEndPoint).Port
+        t.Stop()
+        Dim sDir As String = Path.Combine(Path.GetTempPath, "MarketWatchTests" & port)
+        BrokerServer.Program.Start(port, sDir)
+        Dim names() As String = {"NseCash", "NseFO", "BseCash", "BseFO", "Currency", "MDCommFNO", "BseCurrency"}
+        For Each n As String In names
+            Dim gz As String = Path.Combine(sDir, "ScripMaster" & n & ".gz")
+            Assert.True(New Functions.HttpFileTrf().Download("http://127.0.0.1:" & port & "/Download/TTADVClient/ScripMaster" & n & ".gz", gz, 90000000))
+            Using z As New Compression.GZipStream(File.OpenRead(gz), Compression.CompressionMode.Decompress), f As FileStream = File.Create(Path.ChangeExtension(gz, ".bin"))
+                z.CopyTo(f)
+            End Using
+        Next
+        g_OrderRequestCode = "CLIENT1"
+        Type.GetType("TradeStationMain.GlobalParam, TradeStationMain").GetField("UserRole").SetValue(Nothing, UserRole.Client)
+        g_ClientCode = "CLIENT1"
+        GenSetting(1)
+        GenMWSetting()
+        frmMDI = New MainMDI
+        frmMDI.Show()
+        Pump(Function() GlobalParam_ScripMasterProcess())
+        Dim p() As String = names.Select(Function(n) Path.Combine(sDir, "ScripMaster" & n & ".bin")).ToArray
+        Assert.True(ReadMasters(p(0), p(1), p(2), p(4), p(5), "", False, p(3), p(6)))
+        Return sDir
+    End Function
+
+    ''' <summary>Runs a handler (private or not) of a form or object by name.</summary>
+    Friend Function Run(ByVal target As Object, ByVal name As String, ParamArray args() As Object) As Object
+        Dim m As MethodInfo = target.GetType.GetMethods(BindingFlags.Instance Or BindingFlags.Public Or BindingFlags.NonPublic).First(Function(x) x.Name = name AndAlso x.GetParameters.Length = args.Length)
+        Return m.Invoke(target, args)
+    End Function
+
+    Friend Function Click(ByVal target As Object, ByVal name As String) As Object
+        Return Run(target, name, target, EventArgs.Empty)
+    End Function
+
+    Friend Function Field(ByVal target As Object, ByVal name As String) As Object
+        Dim t As Type = target.GetType
+        Do
+            Dim f As FieldInfo = t.GetField(name, BindingFlags.Instance Or BindingFlags.Public Or BindingFlags.NonPublic)
+            If f IsNot Nothing Then Return f.GetValue(target)
+            t = t.BaseType
+        Loop
+    End Function
+
+    ''' <summary>Lets the window thread work until the condition holds (or 5 s pass).</summary>
+    Friend Function Pump(ByVal until As Func(Of Boolean)) As Boolean
+        Dim t As Date = Now.AddSeconds(5)
+        While Not until() AndAlso Now < t
+            Application.DoEvents()
+            Threading.Thread.Sleep(10)
+        End While
+        Return until()
+    End Function
+
+    ''' <summary>A new market watch as the F4 handler opens it.</summary>
+    Friend Function NewWatch() As MarketWatch
+        Click(frmMDI, "MnuMarketWatch_Click")
+        Return frmMarketWatch
+    End Function
+
+    Friend Function Rows(ByVal mw As MarketWatch) As List(Of String)
+        Dim l As New List(Of String)
+        For i As Integer = Grid(mw).Rows.Fixed To Grid(mw).Rows.Count - 1
+            l.Add(CStr(Grid(mw).Rows(i)(MarketWatch.cSYMBOL)))
+        Next
+        Return l
+    End Function
+
+    Friend Function Scrips(ParamArray codes() As String) As ArrayList
+        Return New ArrayList(codes)
+    End Function
+
+    Friend Sub NoErrors()
+        Dim errs As String = String.Join(vbLf, g_ErrorLog25.Cast(Of String))
+        g_ErrorLog25.Clear()
+        Assert.True(errs = "", errs)
+    End Sub
+End Module
+
+Friend Module Access
+    Friend Function Grid(ByVal mw As Object) As C1.Win.C1FlexGrid.C1FlexGrid
+        Return Prop(mw, "Grid")
+    End Function
+
+    ''' <summary>A Friend control or property of a form.</summary>
+    Friend Function Prop(ByVal target As Object, ByVal name As String) As Object
+        Return target.GetType.GetProperty(name, Reflection.BindingFlags.Instance Or Reflection.BindingFlags.Public Or Reflection.BindingFlags.NonPublic).GetValue(target)
+    End Function
+End Module
+
+Friend Module Globals
+    Friend Function GlobalParam_ScripMasterProcess() As Boolean
+        Return Type.GetType("TradeStationMain.GlobalParam, TradeStationMain").GetField("ScripMasterProcess").GetValue(Nothing)
+    End Function
+End Module

@@ -1,0 +1,91 @@
+Imports System.IO
+Imports System.Reflection
+
+<Assembly: CollectionBehavior(DisableTestParallelization:=True)>
+
+' The program after CLIENT1's password login against the broker stand-in: main window, scrip
+' master read by the program's ReadMasters, and helpers that answer the order dialogs.
+Friend Module Desk
+    Friend Url As String
+    Friend ReadOnly Dir As String = Start()
+
+    Private Function Start() As String
+        Dim t As New Net.Sockets.TcpListener(Net.IPAddress.Loopback, 0)
+        t.Start()
+        Dim port As Integer = CType(t.LocalEndpoint, Net.IPEndPoint).Port
+        t.Stop()
+        Dim sDir As String = Path.Combine(Path.GetTempPath, "OrdersTests" & port)
+        BrokerServer.Program.Start(port, sDir)
+        Url = "http://127.0.0.1:" & port
+        TradeStationMain.My.MySettings.Default("WebServiceURL") = Url & "/Tservice/"
+        WebSerMethod.WebRefTTAdv = New JalriMex.Service With {.Url = Url & "/Tservice/service.asmx", .CookieContainer = New Net.CookieContainer}
+        WebSerMethod.webRefReports = New RealReports.Equity With {.Url = Url & "/Tservice/Equity.asmx", .CookieContainer = New Net.CookieContainer}
+        WebSerMethod.MServiceURL = Url & "/Mob/Service1.svc"
+        WebSerMethod.MServiceURLJWT = Url & "/PreOrderMargin/Service1.svc"
+        WebSerMethod.MServiceURLOC = Url & "/brokingcommonapi/api/BrokeageCalAPI/"
+        AppUserRights.AppRights.MyLoginVia = AppUserRights.AppRights.LoginVia.TTPRO
+        Dim names() As String = {"NseCash", "NseFO", "BseCash", "BseFO", "Currency", "MDCommFNO", "BseCurrency"}
+        For Each n As String In names
+            Using z As New Compression.GZipStream(New Net.WebClient().OpenRead(Url & "/Download/TTADVClient/ScripMaster" & n & ".gz"), Compression.CompressionMode.Decompress), f As FileStream = File.Create(Path.Combine(sDir, n & ".bin"))
+                z.CopyTo(f)
+            End Using
+        Next
+        Login("CLIENT1", "Pass@1234")
+        frmMDI = New MainMDI
+        Dim h As IntPtr = frmMDI.Handle
+        Dim p() As String = names.Select(Function(n) Path.Combine(sDir, n & ".bin")).ToArray
+        Assert.True(ReadMasters(p(0), p(1), p(2), p(4), p(5), "", False, p(3), p(6)))
+        frmMDI.FillScripDataInHash()
+        Pump(Function() g_ScripInHash.Count >= g_DSScripMaster.Tables(0).Rows.Count)
+        frmMDI.Show()
+        Return sDir
+    End Function
+
+    Friend Sub Login(ByVal sUser As String, ByVal sPassword As String)
+        GlobalParam.stLogin.EmailID = sUser
+        GlobalParam.stLogin.ClientCode = ""
+        GlobalParam.stLogin.Password = sPassword
+        GlobalParam.stLogin.MACAddress = "NotFound"
+        WebSerMethod.GetLoginResponce(GetLoingBytes(1), "")
+        g_ClientCode = sUser : g_OrderRequestCode = sUser
+        GlobalParam.UserRole = UserRole.Client
+    End Sub
+
+    Friend Function Run(ByVal target As Object, ByVal name As String, ParamArray args() As Object) As Object
+        Dim m As MethodInfo = target.GetType.GetMethods(BindingFlags.Instance Or BindingFlags.Public Or BindingFlags.NonPublic).First(Function(x) x.Name = name AndAlso x.GetParameters.Length = args.Length)
+        Return m.Invoke(target, args)
+    End Function
+
+    ''' <summary>Clicks a button handler, answering OK to every dialog the click opens.</summary>
+    Friend Sub Submit(ByVal target As Form, ByVal handler As String)
+        Dim tm As New Timer With {.Interval = 50}
+        AddHandler tm.Tick, Sub()
+                                For Each f As Form In Application.OpenForms.Cast(Of Form).ToArray
+                                    If f.Modal Then f.DialogResult = DialogResult.OK
+                                Next
+                            End Sub
+        tm.Start()
+        Run(target, handler, target, EventArgs.Empty)
+        tm.Stop()
+    End Sub
+
+    Friend Function Pump(ByVal until As Func(Of Boolean)) As Boolean
+        Dim t As Date = Now.AddSeconds(5)
+        While Not until() AndAlso Now < t
+            Application.DoEvents()
+            Threading.Thread.Sleep(10)
+        End While
+        Return until()
+    End Function
+
+    ''' <summary>The stand-in's book: the client's orders of a scrip, newest last.</summary>
+    Friend Function Book(ByVal code As Long) As DataRow()
+        Return BrokerServer.Program.Data.Orders.Select("ClientCode='" & g_ClientCode & "' AND ScripCode=" & code, "BrokerOrderId")
+    End Function
+
+    Friend Function Errors() As String
+        Dim s As String = String.Join(vbLf, g_ErrorLog25.Cast(Of String))
+        g_ErrorLog25.Clear()
+        Return s
+    End Function
+End Module
