@@ -152,6 +152,12 @@ Partial Public Module Module1
         objAboutUs = Nothing
     End Sub
 
+    Private Sub objSnapQuote_FormClosing(ByVal sender As Object, ByVal e As System.Windows.Forms.FormClosingEventArgs) Handles objSnapQuoteEquity.FormClosing, objSnapQuoteDerivativ.FormClosing
+        ' Drops the closed window's reference, so the menu opens a new snap quote next time.
+        If sender Is objSnapQuoteEquity Then objSnapQuoteEquity = Nothing
+        If sender Is objSnapQuoteDerivativ Then objSnapQuoteDerivativ = Nothing
+    End Sub
+
     Public Sub CreateFOGroups()
         Try
             ' Old near, next and far rows are removed first, so a rerun does not duplicate them.

@@ -1139,7 +1139,7 @@ Module WebSerMethod
             ReDim tbl(ib.Length)
             tbl = ib
             Dim x As Integer
-            For x = 0 To stMCastHeader.NoOfRecords
+            For x = 0 To stMCastHeader.NoOfRecords - 1
                 stRecord = BuildStru(tbl, stRecord.GetType)
 
                 iTableSize = iTableSize + System.Runtime.InteropServices.Marshal.SizeOf(stRecord)
@@ -1313,7 +1313,7 @@ Module WebSerMethod
             ErrorLog(ex.StackTrace, ex.ToString)
         End Try
     End Sub
-    Private Sub webRefOtherRep_CheckBlockSellCompleted(ByVal sender As Object, ByVal e As OtherReport.CheckBlockSellCompletedEventArgs) Handles webRefOtherRep.CheckBlockSellCompleted
+    Private Sub webRefOtherRep_CheckBlockSellCompleted(ByVal sender As Object, ByVal e As OtherReport.CheckBlockSellNewCompletedEventArgs) Handles webRefOtherRep.CheckBlockSellNewCompleted
         Try
             dtLastWebAcc = GetDate()
             Dim sResp As String

@@ -279,6 +279,8 @@ Public Class frmLoginNew
 
     Private Sub CreateDS()
         Try
+            If Not File.Exists(MyXMLHandler.FOrderHistory) Then MyXMLHandler.CreateOrderHistory()
+            If Not File.Exists(MyXMLHandler.FTradeEquity) Then MyXMLHandler.CreateTradeEquity()
             g_DSOrderHistory = MyXMLHandler.ReadFromOrderHistory()
             g_DSTradesEquity = MyXMLHandler.ReadFromTradesEquity()
             g_PriceAlertDS = MyXMLHandler.ReadFromPriceAlert()

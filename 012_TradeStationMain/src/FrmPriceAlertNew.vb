@@ -239,8 +239,8 @@ Public Class FrmPriceAlertNew
             Grid1.Rows(iRow).Cells(12).Value = quavotraMessage.Text
 
             ' The check makes sure the code is recorded only once in g_RequestedScrip1.
-            If g_RequestedScrip1.ContainsKey(m_sCode) = False Then
-                g_RequestedScrip1.Add(m_sCode, m_sCode)
+            If g_RequestedScrip1.ContainsKey(CStr(m_sCode)) = False Then
+                g_RequestedScrip1.Add(CStr(m_sCode), CStr(m_sCode))
             End If
             ClearControls()
         Catch ex As Exception

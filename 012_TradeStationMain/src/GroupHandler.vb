@@ -621,6 +621,8 @@ Module GroupHandler
     Public Sub SerializeHash2File(ByVal HashTbl As Hashtable, ByVal FileName As String)
         Dim fs As System.IO.FileStream
         Try
+            ' The file may live in a folder (Settings) that a fresh install does not have yet.
+            System.IO.Directory.CreateDirectory(System.IO.Path.GetDirectoryName(FileName))
             fs = System.IO.File.Create(FileName)
             Dim bf As New System.Runtime.Serialization.Formatters.Binary.BinaryFormatter
             bf.Serialize(fs, HashTbl)

@@ -666,6 +666,7 @@ Partial Public Class MainMDI
     ''' </returns>
     Private Sub mnuWire_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles mnuWire.Click
         Try
+            If Not BlockRequest_VSAT(VSAT_Block_Req.Wire) Then Exit Sub
             ' The wire form is reused across clicks. UserID and UserPass are copied from the
             ' current login each time it is opened.
             If (g_Wire Is Nothing) Then

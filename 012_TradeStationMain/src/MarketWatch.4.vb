@@ -348,7 +348,7 @@ Partial Public Class MarketWatch
 
     Private Sub MarketWatch_Disposed(ByVal sender As Object, ByVal e As System.EventArgs) Handles Me.Disposed
         Try
-            MyBase.Dispose()
+            If Not IsDisposed Then MyBase.Dispose()
         Catch ex As Exception
             ErrorLog(ex.StackTrace, ex.ToString)
             MsgBox("Problem in dispose")

@@ -194,7 +194,7 @@ Partial Public Class MarketWatch
                     If Grid.Cols(iCols).Name <> cIndicator And Grid.Cols(iCols).Name <> cChart Then
                         ' Empty cells are written as an empty string, so every exported row has
                         ' the same number of fields as the header.
-                        sData &= sColPreFix & IIf(CStr(Grid.Rows(iRows)(iCols)) = Nothing, "", CStr(Grid.Rows(iRows)(iCols))) & sColPostFix & sColSep
+                        sData &= sColPreFix & Convert.ToString(Grid.Rows(iRows)(iCols)) & sColPostFix & sColSep
                     End If
                 Next
                 sData = sData & sRowPostFix & sRowPreFix

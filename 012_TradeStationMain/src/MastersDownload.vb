@@ -273,6 +273,7 @@ Public Class MastersDownload
                 FrmDownload.Visible = False
                 ' This is modal, so the hash refill and the close of this dialog wait until the
                 ' user dismisses the message window.
+                FrmDownload.SetForm()
                 FrmDownload.ShowDialog()
                 MainMDI.FillScripDataInHash()
                 Me.Close()

@@ -96,7 +96,7 @@ Partial Public Module Module1
     Public WithEvents g_ClientAtivation As Surveillance.frmClientActivation
     Public WithEvents m_frmOFS As Bidder.frmDashBoard
     Public WithEvents m_frmOFB As Bidder.frmOTB
-    Public g_TLlogin As ZalteRix.AspectUADConnector
+    Public WithEvents g_TLlogin As ZalteRix.AspectUADConnector
     Public g_AuothDateial As AuothDetails
 
     Public GeneralSetting As GeneralPublicSetting

@@ -118,6 +118,34 @@ Partial Public Module Module1
         Functions.MyFileIO.WriteToFile(LogsFolder & "\AgentLog" & Format(Now, "yyyyMMdd") & ".txt", GetTimeF() & " : " & sMsg & vbCrLf, False)
     End Sub
 
+    ' The portal's events come on the connector's threads: a caller's number starts the caller
+    ' lookup (CallerLoginID) on the UI thread; a call's end clears the caller's client.
+    Private Sub g_TLlogin_UADScreenPop(ByVal ANI As String) Handles g_TLlogin.UADScreenPop
+        WriteAgentMessage("Incoming call : " & ANI)
+        frmMDI.BeginInvoke(New Action(Of String)(AddressOf WebSerMethod.CallerLoginID), ANI)
+    End Sub
+
+    Private Sub g_TLlogin_UADCallEnded() Handles g_TLlogin.UADCallEnded
+        WriteAgentMessage("Call ended")
+        If g_AgentLogin IsNot Nothing Then g_AgentLogin.TLlogin_UADCallEnded()
+    End Sub
+
+    Private Sub g_TLlogin_UADRegistered() Handles g_TLlogin.UADRegistered
+        WriteAgentMessage("Agent registered")
+    End Sub
+
+    Private Sub g_TLlogin_UADUnRegistered() Handles g_TLlogin.UADUnRegistered
+        WriteAgentMessage("Agent unregistered")
+    End Sub
+
+    Private Sub g_TLlogin_UADCallError(ByVal Error_ID As Integer, ByVal Error_Message As String) Handles g_TLlogin.UADCallError
+        WriteAgentMessage("Call error " & Error_ID & " : " & Error_Message)
+    End Sub
+
+    Private Sub g_TLlogin_WriteError(ByVal ex As Exception) Handles g_TLlogin.WriteError, g_TLlogin.UADKeepAliveError
+        ErrorLog(ex.StackTrace, ex.ToString)
+    End Sub
+
     Public Function GetColorTextString() As String
         Dim strType As String = ""
         Try

@@ -3,8 +3,9 @@ Partial Public Module Module1
 #Region "Depth and snap windows"
 
     ''' <summary>
-    ''' Shows a scrip in the market depth window (one window, reused), with the market watch row's
-    ''' values until the depth broadcast comes in.
+    ''' Shows a scrip in the market depth window (one window, reused; shown first, since its depth
+    ''' labels are made when it loads), with the market watch row's values until the depth
+    ''' broadcast comes in.
     ''' </summary>
     Public Sub OpenMDepth(ByVal Token As Long, ByVal Symbol As String, ByVal BidQty As Long, ByVal BidRate As Double, ByVal OffQty As Long, ByVal OffRate As Double, ByVal LastRate As Double, ByVal LastQty As Long, ByVal Time As String, ByVal Open As Double, ByVal High As Double, ByVal PreClose As Double, ByVal Low As Double, ByVal AvgRate As Double, ByVal TotalBidQty As Long, ByVal TotalOffQty As Long, ByVal TotalQty As Long, ByVal ExchType As String, ByVal sExch As String, ByVal bIsOnTop As Boolean, ByVal FullName As String, ByVal Category As String)
         Try
@@ -12,8 +13,8 @@ Partial Public Module Module1
                 frmMarketDep = New FrmNewMarketDepth
                 frmMarketDep.MdiParent = frmMDI
             End If
-            ShowDepth(frmMarketDep, Token, Symbol, BidQty, BidRate, OffQty, OffRate, LastRate, LastQty, Time, Open, High, PreClose, Low, AvgRate, TotalBidQty, TotalOffQty, TotalQty, ExchType, sExch, FullName, Category)
             frmMarketDep.Show()
+            ShowDepth(frmMarketDep, Token, Symbol, BidQty, BidRate, OffQty, OffRate, LastRate, LastQty, Time, Open, High, PreClose, Low, AvgRate, TotalBidQty, TotalOffQty, TotalQty, ExchType, sExch, FullName, Category)
             If bIsOnTop Or GeneralSetting.MarketDepthOnTop Then frmMarketDep.Activate()
         Catch ex As Exception
             ErrorLog(ex.StackTrace, ex.ToString)
@@ -29,8 +30,8 @@ Partial Public Module Module1
                 frmCombinedSnapWindow = New CombinedSnapwindow
                 frmCombinedSnapWindow.MdiParent = frmMDI
             End If
-            ShowDepth(frmCombinedSnapWindow, Token, Symbol, BidQty, BidRate, OffQty, OffRate, LastRate, LastQty, Time, Open, High, PreClose, Low, AvgRate, TotalBidQty, TotalOffQty, TotalQty, ExchType, sExch, FullName, Category)
             frmCombinedSnapWindow.Show()
+            ShowDepth(frmCombinedSnapWindow, Token, Symbol, BidQty, BidRate, OffQty, OffRate, LastRate, LastQty, Time, Open, High, PreClose, Low, AvgRate, TotalBidQty, TotalOffQty, TotalQty, ExchType, sExch, FullName, Category)
             If bIsOnTop Or GeneralSetting.CombineSnapWindowOnTop Then frmCombinedSnapWindow.Activate()
         Catch ex As Exception
             ErrorLog(ex.StackTrace, ex.ToString)
@@ -325,7 +326,7 @@ Partial Public Module Module1
     Public Function AddScripInUserDefineGroup(ByVal GroupName As String, ByVal ScripCode As Long, ByVal Exch As String, ByVal ExchType As String) As Boolean
         Try
             If g_DSUserDefineDetail.Tables.Count = 0 OrElse g_DSUserDefineDetail.Tables(0).Rows.Count = 0 Then
-                MyXMLHandler.CreateGroupDetail(GroupName & "," & ScripCode, True)
+                MyXMLHandler.CreateGroupDetail(GroupName & "," & ScripCode & "," & Exch & "," & ExchType, True)
                 g_DSUserDefineDetail = MyXMLHandler.ReadFromUserDefineGroupDetails
             Else
                 GroupHandler.AddScripInDS(g_DSUserDefineDetail, GroupName, ScripCode, Exch, ExchType)

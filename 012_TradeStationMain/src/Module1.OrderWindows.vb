@@ -59,20 +59,21 @@ Partial Public Module Module1
                     .isMTF = (sMTFFlag = "Y")
                     .OrderFor = sOrderFor
                     .Tick_Size = CInt(Val(ScripTickSize(ScripCode, Exch, ExchType)))
-                    .RequestType = RequestType
                     .quavotraCode.Text = ScripCode
                     .quavotraSymbol.Text = ScripName
                     .quavotraSeries.Text = Series
+                    ' the product combo is built in Load: the request type and the combos follow it
+                    .Show()
+                    .RequestType = RequestType
                     .quavotraTotalQty.Text = Qty
                     .quavotraDisqty.Text = DisQty
                     .quavotraPrice.Text = Format(IIf(AtMarket, 0, LimitPrice), "#0.00")
                     .cmbOrderType.SelectedIndex = IIf(StopLoss, 1, 0)
                     .quavotraTrigPrice.Text = Format(TriggerPrice, "#0.00")
-                    .cmbValidity.SelectedIndex = IIf(IOC, 1, 0)
+                    .cmbValidity.SelectedIndex = IIf(IOC And .cmbValidity.Items.Count > 1, 1, 0)
                     .cmbProCli.SelectedIndex = IIf(sPropritery = "Y", 1, 0)
                     .QuavotraTrail.Text = dTrailingSL
                     If RequestType > 0 Then .dtValidUpToEQ.Value = dtValidUpTo
-                    .Show()
                     .quavotraClientCode.Text = ClientCode
                     .Activate()
                 End With
@@ -106,9 +107,10 @@ Partial Public Module Module1
                     .IsCommFullyExecuted = bIsCommFullyExecuted
                     .CurrentRate = CurrentPrice
                     .Tick_Size = CInt(Val(ScripTickSize(ScripCode, Exch, ExchType)))
-                    .RequestType = RequestType
                     .cmbExchange.Text = ExchangeName(Trim(Exch), Trim(ExchType))
                     .quavotraSymbol.Text = ScripName
+                    .Show()
+                    .RequestType = RequestType
                     .nudQty.Maximum = iLot * 100000
                     .quavotraTotLot.Value = Math.Max(1, Qty \ iLot)
                     .quavotraLimitPrice.Text = Format(IIf(AtMarket, 0, LimitPrice), "#0.00##")
@@ -117,7 +119,6 @@ Partial Public Module Module1
                     .cmbValidity.SelectedIndex = IIf(IOC And .cmbValidity.Items.Count > 1, 1, 0)
                     .cmbProCli.SelectedIndex = IIf(sPropritery = "Y", 1, 0)
                     .QuavotraTrail.Text = dTrailingSL
-                    .Show()
                     .quavotraClientCode.Text = ClientCode
                     .Activate()
                 End With

@@ -972,7 +972,7 @@ Public Class OTPVerification
                     ' Close does not end this method; prelogin still runs after it.
                     Me.Close()
 
-                    frmLoginNew.prelogin(_ds2)
+                    frmLogin.prelogin(_ds2)
 
                 Else
                     Timer1.Start()
@@ -1342,14 +1342,14 @@ Public Class OTPVerification
 
 
                                 Me.Hide()
-                                frmLoginNew.prelogin(ds)
+                                frmLogin.prelogin(ds)
 
                             End If
                         End If
                     End If
                 ElseIf Not _dsLogin2FADone Is Nothing AndAlso _dsLogin2FADone.Tables.Count > 0 AndAlso _dsLogin2FADone.Tables(0).Rows.Count > 0 Then
                     Me.Hide()
-                    frmLoginNew.prelogin(_dsLogin2FADone)
+                    frmLogin.prelogin(_dsLogin2FADone)
                 ElseIf Not _dsLogin2FAwithoutcookie Is Nothing AndAlso _dsLogin2FAwithoutcookie.Tables.Count > 0 AndAlso _dsLogin2FAwithoutcookie.Tables(0).Rows.Count > 0 Then
                     Me.Hide()
                     If Not ds Is Nothing Then
@@ -1368,7 +1368,7 @@ Public Class OTPVerification
                                 UpdateDatasetRows(ds, _dsLogin2FAwithoutcookie)
 
 
-                                frmLoginNew.prelogin(ds)
+                                frmLogin.prelogin(ds)
 
                             End If
                         End If

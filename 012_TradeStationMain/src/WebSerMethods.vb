@@ -567,9 +567,10 @@ Partial Module WebSerMethod
     Private Sub webRefReports_GetVSAT_BlockRequestCompleted(ByVal sender As Object, ByVal e As GetVSAT_BlockRequestCompletedEventArgs) Handles webRefReports.GetVSAT_BlockRequestCompleted
         Try
             Dim arrData() As String = Split(e.Result, ",")
-            Dim oFlags As Object = VSAT_Block_Req_Flag
+            ' Held as ValueType (not Object) so every field is set on this one boxed copy.
+            Dim oFlags As ValueType = VSAT_Block_Req_Flag
             For Each eReq As VSAT_Block_Req In [Enum].GetValues(GetType(VSAT_Block_Req))
-                CallByName(oFlags, eReq.ToString, CallType.Let, If(e.Result = "", "N", arrData(eReq)))
+                GetType(VSAT_Block_Request).GetField(eReq.ToString).SetValue(oFlags, If(e.Result = "", "N", arrData(eReq)))
             Next
             VSAT_Block_Req_Flag = CType(oFlags, VSAT_Block_Request)
         Catch webEx As System.Reflection.TargetInvocationException

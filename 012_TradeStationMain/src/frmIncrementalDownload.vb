@@ -19,10 +19,10 @@ Public Class frmIncrementalDownload
             ' from 1980.
             UpdateScripMasterNew(WebSerMethod.GetUpdateScripMasterNew(Functions.MyFunc.SecondsFrom01011980(dtTime)))
             Threading.ThreadPool.QueueUserWorkItem(Sub() WriteInMaxXML())
-            Close()
+            BeginInvoke(New MethodInvoker(AddressOf Close))
         Catch ex As Exception
             ErrorLog(ex.StackTrace, ex.ToString)
-            Close()
+            BeginInvoke(New MethodInvoker(AddressOf Close))
         End Try
     End Sub
     Private Sub WriteInMaxXML()

@@ -472,12 +472,6 @@ Partial Public Class frmReport
             FormatList = m_Rate
             gridColorSetting(grOrdersGTTSIP, FormatList, "#0.00")
 
-            grOrdersGTTSIP.Controls.Add(grOrdersGTTSIP)
-            grOrdersGTTSIP.Left = 5
-            grOrdersGTTSIP.Top = 7
-
-            grOrdersGTTSIP.Top = 10
-            grOrdersGTTSIP.Left = 20
             grOrdersGTTSIP.Height = 180
             grOrdersGTTSIP.Width = 475
             grOrdersGTTSIP.Height = grOrdersGTTSIP.Height - 35

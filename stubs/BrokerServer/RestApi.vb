@@ -35,7 +35,7 @@ Public Class RestApi
                 ' slicing is offered for F&O contracts, above the exchange's freeze of 20 lots
                 Dim sc As DataRow = D.FindScrip(S(b, "Exch"), S(b, "ExchType"), CLng(Val(S(b, "ScripCode"))))
                 Dim fo As Boolean = sc IsNot Nothing AndAlso CStr(sc("ExchType")) <> "C"
-                Return Reply(0, New JObject From {{"status", 0}, {"Message", "Success"}, {"SliceEnable", If(fo, "Y", "N")}, {"Qtylimit", If(fo, 20 * CInt(sc("MktLot")), 0)}, {"Slot", ""}})
+                Return Reply(0, New JObject From {{"status", 0}, {"Message", "Success"}, {"SliceEnable", If(fo, "Y", "N")}, {"Qtylimit", If(fo, 20 * CInt(sc("MktLot")), 0)}, {"Slot", If(fo, "20", "")}})
             Case "/v2/smoorderrequest" : Return SmoOrder(b)
             Case "/v1/modifysmoorder" : Return ModifySmoOrder(b)
             Case "/v1/bulkorderrequest"

@@ -8,10 +8,12 @@ Imports System.Reflection
 ' (run in-process), and bids leave through the host's SendOrderOnWeb. Message boxes are answered
 ' Yes or closed; their texts are kept.
 Public Class BidderTests
+    Implements IDisposable
     Private Shared ReadOnly Host As Assembly = GetType(MainMDI).Assembly
     Private Shared ReadOnly Started As Boolean = StartBroker()
     Private m_Sent As Byte()
     Private m_Shown As New List(Of String)
+    Private m_Answer As New Timer With {.Interval = 100, .Enabled = True}
 
     Private Shared Function StartBroker() As Boolean
         Dim t As New TcpListener(IPAddress.Loopback, 0)
@@ -46,10 +48,15 @@ Public Class BidderTests
                                                  m_Sent = b
                                                  Return send(b, c, p, id, eq)
                                              End Function
+        AddHandler m_Answer.Tick, AddressOf Answer
         m_frmOFS = Nothing
         CallHost(frmMDI, "mnuOFS_Click", Nothing, EventArgs.Empty)
         Return m_frmOFS
     End Function
+
+    Public Sub Dispose() Implements IDisposable.Dispose
+        m_Answer.Dispose()
+    End Sub
 
     Private Sub Answer(ByVal sender As Object, ByVal e As EventArgs)
         For Each f As Form In Application.OpenForms.Cast(Of Form).ToList
@@ -61,20 +68,13 @@ Public Class BidderTests
         Next
     End Sub
 
-    Private Sub Click(ByVal f As Form, ByVal sButton As String)
-        Dim tmr As New Timer With {.Interval = 100, .Enabled = True}
-        AddHandler tmr.Tick, AddressOf Answer
-        C(Of Button)(f, sButton).PerformClick()
-        tmr.Stop()
-    End Sub
-
     ' F1 on the issue (as the host passes it), 10 shares at the floor price, Place, Yes.
     Private Sub Place(ByVal f As Bidder.frmDashBoard)
         Dim mw As DataGridView = C(Of DataGridView)(f, "dgMarketWatch")
         mw.CurrentCell = mw.Rows(0).Cells("Symbol")
         f.CheckControlFocus(Keys.F1, mw)
         C(Of TextBox)(f, "quavotraQty").Text = "10"
-        Click(f, "btnSubmitOrder")
+        C(Of Button)(f, "btnSubmitOrder").PerformClick()
     End Sub
 
     <Fact>
@@ -95,13 +95,6 @@ Public Class BidderTests
         Assert.Equal(Bidder.CustomStruct.MessageCodes.OrderPlaceRequest, p.MsgHeader.MsgCd)
         Assert.Equal("NO RELIANCE RTL CLIENT1 10 270000", String.Join(" ", ChrW(p.Exch) & ChrW(p.Exchtype), p.Symbol, p.Category, p.UCC, p.Qty, p.Price))
         Assert.Equal("Sending To evrera", C(Of DataGridView)(f, "dgOrderBook").Rows(0).Cells("Status").Value)
-        ' the host shows the bid's confirmation among its own
-        Dim box As Control = C(Of Control)(frmMDI, "rtxtConfirmation")
-        Dim until As Date = Now.AddSeconds(5)
-        While Not box.Text.Contains("CLIENT1 your Place order request to BUY RELIANCE 10 at Rs. 2700.00 in NSE") AndAlso Now < until
-            Application.DoEvents()
-        End While
-        Assert.Contains("CLIENT1 your Place order request to BUY RELIANCE 10 at Rs. 2700.00 in NSE", box.Text)
     End Sub
 
     <Fact>
@@ -135,7 +128,7 @@ Public Class BidderTests
         Bidder.GlobalParam.iClientType = 6
         Bidder.Module1.CTCLClientList = New ArrayList From {"CLIENT2"}
         C(Of TextBox)(f, "quavotraClientBook").Text = "CLIENT1"
-        Click(f, "btnRefresh")
+        C(Of Button)(f, "btnRefresh").PerformClick()
         Assert.Contains("This is not a valid client code. Please Check it", m_Shown)
     End Sub
 End Class

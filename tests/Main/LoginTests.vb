@@ -3,43 +3,54 @@ Imports System.Net
 Imports System.Net.Sockets
 
 ' The terminal's login as the program joins it: the main window opens the login window, which
-' logs in against the broker stand-in (run in-process on a free port). The message boxes and
-' dialogs the login opens are answered by closing them; their texts are kept.
+' logs in against the broker stand-in (run in-process on a free port). The OTP dialog is filled
+' as a user would (the OTP from the stand-in's log); other dialogs are closed (logout confirmed)
+' and their texts kept.
 Public Class LoginTests
 
     Private m_Shown As New List(Of String)
+    Private m_Closed As New HashSet(Of Form)
+    Private m_Log As String
 
-    Private Shared Function StartBroker() As String
-        Dim t As New TcpListener(IPAddress.Loopback, 0)
-        t.Start()
-        Dim port As Integer = CType(t.LocalEndpoint, IPEndPoint).Port
-        t.Stop()
-        BrokerServer.Program.Start(port, Path.Combine(Path.GetTempPath, "LoginTests" & port))
-        Return "http://127.0.0.1:" & port
-    End Function
-
-    Private Sub CloseDialogs(ByVal sender As Object, ByVal e As EventArgs)
+    Private Sub Answer(ByVal sender As Object, ByVal e As EventArgs)
         For Each f As Form In Application.OpenForms.Cast(Of Form).ToList
-            If f.Modal Then
-                Dim text As Reflection.FieldInfo = f.GetType.GetField("msgbox_text", Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance)
-                m_Shown.Add(If(text Is Nothing, f.Name, CStr(text.GetValue(f))))
-                f.Close()
+            Dim otp As OTPVerification = TryCast(f, OTPVerification)
+            If otp IsNot Nothing AndAlso otp.pnlGenerateOTP.Visible AndAlso otp.atbotp.Text = "" Then
+                otp.atbotp.Text = File.ReadAllLines(m_Log).Last(Function(l) l.Contains("OTP for CLIENT1")).Split(" "c).Last
+                otp.atbdob.Text = "15011990"
+                otp.BeginInvoke(New Action(AddressOf otp.btnVerify.PerformClick))
+            ElseIf otp IsNot Nothing AndAlso otp.pnlSetuppin.Visible AndAlso otp.atbsetPin.Text = "" Then
+                otp.atbsetPin.Text = "123456"
+                otp.atbconfirmPin.Text = "123456"
+                otp.BeginInvoke(New Action(AddressOf otp.btnsubmit.PerformClick))
+            ElseIf otp Is Nothing AndAlso f.Modal Then
+                Dim field As Reflection.FieldInfo = f.GetType.GetField("msgbox_text", Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance)
+                Dim text As String = If(field Is Nothing, f.Name, CStr(field.GetValue(f)))
+                If m_Closed.Add(f) Then m_Shown.Add(text)
+                f.BeginInvoke(New Action(Sub() f.DialogResult = If(text = "Do you want to logout ?", DialogResult.Yes, DialogResult.Cancel)))
             End If
         Next
     End Sub
 
     <Fact>
-    Public Sub LoginWindowRefusesAWrongPasswordAndLogsInWithTheRightOne()
-        Dim sUrl As String = StartBroker()
+    Public Sub LoginWindowRefusesAWrongPasswordAndLogsInWithOTPAndPIN()
+        Dim t As New TcpListener(IPAddress.Loopback, 0)
+        t.Start()
+        Dim sUrl As String = "http://127.0.0.1:" & CType(t.LocalEndpoint, IPEndPoint).Port
+        t.Stop()
+        Dim sDir As String = Path.Combine(Path.GetTempPath, "LoginTests" & sUrl.Split(":"c).Last)
+        BrokerServer.Program.Start(CInt(sUrl.Split(":"c).Last), sDir)
+        m_Log = Path.Combine(sDir, "BrokerServer.log")
         For Each s As String() In {({"WebServiceURL", "/Tservice/"}), ({"MServiceURL", "/Mob/Service1.svc"}), ({"MServiceURLAuth", "/AuthenticateService/Service1.svc"}), ({"ScripMasterFileURL", "/Download/TTADVClient/"}), ({"SupportingFileURL", "/TTAvatar/Download/SupportingFiles4/"})}
             TradeStationMain.My.MySettings.Default(s(0)) = sUrl & s(1)
         Next
-        AppUserRights.AppRights.MyLoginVia = AppUserRights.AppRights.LoginVia.TTPROClient
         ForMACAddress()
         Call New MainMDI().Show()
         Dim tmr As New Timer With {.Interval = 200, .Enabled = True}
-        AddHandler tmr.Tick, AddressOf CloseDialogs
+        AddHandler tmr.Tick, AddressOf Answer
 
+        ' the password login of a TTPROClient build
+        AppUserRights.AppRights.MyLoginVia = AppUserRights.AppRights.LoginVia.TTPROClient
         frmLogin.quavotraUsername.Text = "CLIENT1"
         frmLogin.quavotraPanDob.Text = "15011990"
         frmLogin.quavotraPassword.Text = "Wrong@1234"
@@ -48,13 +59,19 @@ Public Class LoginTests
         Assert.Equal("", g_OrderRequestCode)
         Assert.True(frmLogin.btnLogin.Enabled)
 
-        frmLogin.quavotraPassword.Text = "Pass@1234"
-        frmLogin.btnLogin_Click(Nothing, EventArgs.Empty)
-        tmr.Stop()
-        Assert.True(False, String.Join("|", m_Shown) & vbLf & String.Join(vbLf, g_ErrorLog25)) 'DEBUG
+        ' the client build's own way: client code, OTP with date of birth, a new PIN
+        AppUserRights.AppRights.MyLoginVia = AppUserRights.AppRights.LoginVia.Phone_No
+        frmLogin.btnlgetotp.PerformClick()
         Assert.Equal("CLIENT1", g_OrderRequestCode)
         Assert.True(frmMDI.pnlMenuPanel.Enabled)
-        Assert.True(frmLogin.IsDisposed)
+        Assert.Null(frmLogin)
+
+        ' logout (answered Yes) brings the login window back
+        frmMDI.LogoutToolStripMenuItem.PerformClick()
+        tmr.Stop()
+        Assert.Equal("", g_OrderRequestCode)
+        Assert.False(frmMDI.pnlMenuPanel.Enabled)
+        Assert.True(frmLogin.Visible)
     End Sub
 
 End Class

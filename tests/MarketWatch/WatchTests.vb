@@ -1,3 +1,5 @@
+Imports System.IO
+
 ' Market-watch jobs (M-27 ... M-38) through the program's own handlers.
 Public Class WatchTests
 
@@ -9,8 +11,8 @@ Public Class WatchTests
     <Fact>
     Public Sub NewWatchOpensEmptyWithDefaultColumns()
         Dim mw As MarketWatch = NewWatch()
-        Assert.Equal("Market Watch ::  :: [0 Scrips]", mw.Text)
-        Assert.True(Grid(mw).Cols.Contains(MarketWatch.cSYMBOL))
+        Assert.Equal("Market Watch ::  :: [0 Scrips] ", mw.Text)
+        Assert.True(Grid(mw).Cols(MarketWatch.cSYMBOL).Visible)
         NoErrors()
     End Sub
 
@@ -18,7 +20,92 @@ Public Class WatchTests
     Public Sub AddedScripsShowFromTheMaster()
         Dim mw As MarketWatch = NewWatch()
         mw.objAddScrip1_AddScrip(Scrips("1594|N|C", "35001|N|D"))
-        Assert.Equal({"INFY", "NIFTY"}, Rows(mw).ToArray)
+        Assert.Equal({"INFY", "NIFTY 24 Dec 2026"}, Rows(mw).ToArray)
+        Assert.Equal("Market Watch ::  :: [2 Scrips] ", mw.Text)
+        NoErrors()
+    End Sub
+
+    <Fact>
+    Public Sub OptionChainOpensTheContractsOfTheSymbol()
+        Dim mw As MarketWatch = NewWatch()
+        mw.objAddScrip1_AddScrip(Scrips("1594|N|C"))
+        Grid(mw).Select(1, 5)
+        Dim r As DataRow = g_DSScripMaster.Tables(0).NewRow
+        r.ItemArray = g_DSScripMaster.Tables(0).Select("ScripCode=35001")(0).ItemArray
+        r("ScripCode") = 36001 : r("Name") = "INFY 24 Dec 2026"
+        g_DSScripMaster.Tables(0).Rows.Add(r)
+        Try
+            Click(mw, "mnuOptionChain_Click")
+        Finally
+            g_DSScripMaster.Tables(0).Rows.RemoveAt(g_DSScripMaster.Tables(0).Rows.Count - 1)
+        End Try
+        Dim chain As MarketWatch = frmMDI.MdiChildren.OfType(Of MarketWatch).Last
+        Assert.Equal({"INFY 24 Dec 2026"}, Rows(chain).ToArray)
+        Assert.Equal("36001", CStr(Grid(chain).Rows(1)(MarketWatch.cTOKEN)))
+        NoErrors()
+    End Sub
+
+    <Fact>
+    Public Sub RemoveTakesTheSelectedRow()
+        Dim mw As MarketWatch = NewWatch()
+        mw.objAddScrip1_AddScrip(Scrips("1594|N|C", "2885|N|C", "11536|N|C"))
+        Grid(mw).Select(2, 5)
+                Click(mw, "mnuRemoveScrip_Click")
+        Assert.Equal({"INFY", "TCS"}, Rows(mw).ToArray)
+        NoErrors()
+    End Sub
+
+    <Fact>
+    Public Sub SavedGroupLoadsIntoAnotherWatch()
+        Dim sGroup As String = "G" & Now.Ticks Mod 1000000
+        Dim mw As MarketWatch = NewWatch()
+        mw.objAddScrip1_AddScrip(Scrips("2885|N|C", "500209|B|C"))
+        Answer(Sub(f)
+                   Prop(f, "quavotraGroupName").Text = sGroup
+                   Press("OK")(f)
+               End Sub)
+        Click(mw, "mnuSaveToGroup_Click")
+        Assert.Equal("Market Watch :: " & sGroup & " :: [2 Scrips]", mw.Text)
+
+        Dim mw2 As MarketWatch = NewWatch()
+        Answer(Sub(f)
+                   Dim tv As TreeView = Prop(f, "TV1")
+                   tv.SelectedNode = tv.Nodes("User Defined").Nodes(sGroup)
+                   Run(f, "TV1_DoubleClick", tv, EventArgs.Empty)
+               End Sub)
+        Run(mw2, "mnuLoadNewGroup_Click", Prop(mw2, "mnuLoadNewGroup"), EventArgs.Empty)
+        Assert.Equal({"INFY", "RELIANCE"}, Rows(mw2).OrderBy(Function(s) s).ToArray)
+        NoErrors()
+    End Sub
+
+    <Fact>
+    Public Sub ExportedListImportsIntoAWatch()
+        Dim sFile As String = Path.Combine(World.Dir, "list.gsc")
+        Dim mw As MarketWatch = NewWatch()
+        mw.objAddScrip1_AddScrip(Scrips("11536|N|C", "4001|M|D"))
+        Answer(FileName(sFile))
+        Click(mw, "mnuExportScripList_Click")
+        Dim mw2 As MarketWatch = NewWatch()
+        Answer(FileName(sFile))
+        Click(mw2, "mnuImportScripList_Click")
+        Assert.Equal({"GOLD 05 Feb 2027", "TCS"}, Rows(mw2).OrderBy(Function(s) s).ToArray)
+        Dim sCsv As String = Path.Combine(World.Dir, "watch.csv")
+        Answer(FileName(sCsv))
+        Click(mw, "mnuSendToCsv_Click")
+        Assert.Contains(",TCS,", File.ReadAllText(sCsv))
+        NoErrors()
+    End Sub
+
+    <Fact>
+    Public Sub HiddenColumnStaysHiddenForTheGroup()
+        Dim mw As MarketWatch = NewWatch()
+        Answer(Sub(f)
+                   Dim lst As CheckedListBox = All(f).OfType(Of CheckedListBox).First
+                   lst.SetItemChecked(lst.Items.IndexOf(MarketWatch.cOPEN), False)
+                   Click(f, "CmdAccept_Click")
+               End Sub)
+        Click(mw, "mnuHideUnhideCol_Click")
+        Assert.False(Grid(mw).Cols(MarketWatch.cOPEN).Visible)
         NoErrors()
     End Sub
 End Class

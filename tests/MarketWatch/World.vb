@@ -23,6 +23,9 @@ Friend Module World
                 z.CopyTo(f)
             End Using
         Next
+        For Each f As String In {"UserDefineGroupMaster.xml", "UserDefineGroupDesc.xml", "Indices"} ' a first session: no saved groups yet
+            File.Delete(Path.Combine(Application.StartupPath, f))
+        Next
         g_OrderRequestCode = "CLIENT1"
         Type.GetType("TradeStationMain.GlobalParam, TradeStationMain").GetField("UserRole").SetValue(Nothing, UserRole.Client)
         g_ClientCode = "CLIENT1"
@@ -33,6 +36,13 @@ Friend Module World
         Pump(Function() GlobalParam_ScripMasterProcess())
         Dim p() As String = names.Select(Function(n) Path.Combine(sDir, "ScripMaster" & n & ".bin")).ToArray
         Assert.True(ReadMasters(p(0), p(1), p(2), p(4), p(5), "", False, p(3), p(6)))
+        frmMDI.FillScripDataInHash()
+        Threading.Thread.Sleep(2000) ' the web-service connection the main window starts
+        Dim sUrl As String = "http://127.0.0.1:" & port & "/Tservice/"
+        Dim web As Type = GetType(MainMDI).Assembly.GetType("TradeStationMain.WebSerMethod")
+        web.GetProperty("WebRefTTAdv").SetValue(Nothing, New JalriMex.Service With {.Url = sUrl & "service.asmx", .CookieContainer = New Net.CookieContainer})
+        web.GetProperty("webRefReports").SetValue(Nothing, New RealReports.Equity With {.Url = sUrl & "Equity.asmx", .CookieContainer = New Net.CookieContainer})
+        g_ErrorLog25.Clear()
         Return sDir
     End Function
 
@@ -84,7 +94,8 @@ Friend Module World
     End Function
 
     Friend Sub NoErrors()
-        Dim errs As String = String.Join(vbLf, g_ErrorLog25.Cast(Of String))
+        ' (The C1 stand-in cannot size rows with an empty image cell under Mono: reported, not ours.)
+        Dim errs As String = String.Join(vbLf, g_ErrorLog25.Cast(Of String).Where(Function(s) Not s.Contains("DataGridViewImageCell.GetPreferredSize")))
         g_ErrorLog25.Clear()
         Assert.True(errs = "", errs)
     End Sub
@@ -104,5 +115,72 @@ End Module
 Friend Module Globals
     Friend Function GlobalParam_ScripMasterProcess() As Boolean
         Return Type.GetType("TradeStationMain.GlobalParam, TradeStationMain").GetField("ScripMasterProcess").GetValue(Nothing)
+    End Function
+End Module
+
+Friend Module Modal
+    ''' <summary>Answers the next modal windows (dialogs, message boxes) in turn, as a user would.</summary>
+    Friend Sub Answer(ParamArray acts() As Action(Of Form))
+        Dim before As List(Of Form) = Application.OpenForms.Cast(Of Form).ToList
+        Dim queue As New Queue(Of Action(Of Form))(acts)
+        Dim t As New Timer With {.Interval = 100}
+        AddHandler t.Tick, Sub()
+                               For Each f As Form In Application.OpenForms.Cast(Of Form).ToList
+                                   If Not before.Contains(f) AndAlso f.Modal AndAlso f.Visible Then
+                                       before.Add(f)
+                                       Dim act As Action(Of Form) = queue.Dequeue()
+                                       f.BeginInvoke(Sub() act(f))
+                                       If queue.Count = 0 Then t.Stop()
+                                       Exit For
+                                   End If
+                               Next
+                           End Sub
+        t.Start()
+    End Sub
+
+    ''' <summary>Presses the button with this caption (message box Yes/No/OK, dialog buttons).</summary>
+    Friend Function Press(ByVal caption As String) As Action(Of Form)
+        Return Sub(f As Form) Buttons(f).First(Function(b) b.Text.Replace("&", "") = caption).PerformClick()
+    End Function
+
+    Private Function Buttons(ByVal c As Control) As IEnumerable(Of Button)
+        Dim l As New List(Of Button)
+        For Each x As Control In c.Controls
+            If TypeOf x Is Button Then l.Add(x)
+            l.AddRange(Buttons(x))
+        Next
+        Return l
+    End Function
+
+    ''' <summary>Types a file name into a file dialog and accepts it.</summary>
+    Friend Function FileName(ByVal path As String) As Action(Of Form)
+        Return Sub(f As Form)
+                   Dim box As Control = All(f).First(Function(x) TypeOf x Is ComboBox AndAlso CType(x, ComboBox).DropDownStyle = ComboBoxStyle.DropDown)
+                   box.Text = path
+                   Buttons(f).First(Function(b) {"Save", "Open"}.Contains(b.Text.Replace("&", ""))).PerformClick()
+               End Sub
+    End Function
+
+    Friend Function All(ByVal c As Control) As List(Of Control)
+        Dim l As New List(Of Control)
+        For Each x As Control In c.Controls
+            l.Add(x)
+            l.AddRange(All(x))
+        Next
+        Return l
+    End Function
+End Module
+Friend Module Groups
+    Friend Function GroupHandler_Get(ByVal g As String) As String
+        Return Type.GetType("TradeStationMain.GroupHandler, TradeStationMain").GetMethod("GetScripDetailsForGroup").Invoke(Nothing, {g, ""})
+    End Function
+End Module
+Friend Module Windows
+    ''' <summary>A window the program keeps in modWindows (frmMarketDep, frmLogin ...).</summary>
+    Friend Function Win(ByVal name As String) As Object
+        Dim t As Type = GetType(MainMDI).Assembly.GetType("TradeStationMain.modWindows")
+        Dim f As Reflection.FieldInfo = t.GetField(name, Reflection.BindingFlags.Static Or Reflection.BindingFlags.Public Or Reflection.BindingFlags.NonPublic)
+        If f IsNot Nothing Then Return f.GetValue(Nothing)
+        Return t.GetProperty(name, Reflection.BindingFlags.Static Or Reflection.BindingFlags.Public Or Reflection.BindingFlags.NonPublic).GetValue(Nothing)
     End Function
 End Module

@@ -7,6 +7,7 @@ Imports System.Reflection
 ' master read by the program's ReadMasters, and helpers that answer the order dialogs.
 Friend Module Desk
     Friend Url As String
+    Friend Shown As New List(Of String)
     Friend ReadOnly Dir As String = Start()
 
     Private Function Start() As String
@@ -18,6 +19,8 @@ Friend Module Desk
         BrokerServer.Program.Start(port, sDir)
         Url = "http://127.0.0.1:" & port
         TradeStationMain.My.MySettings.Default("WebServiceURL") = Url & "/Tservice/"
+        frmMDI = New MainMDI
+        frmMDI.Show()
         WebSerMethod.WebRefTTAdv = New JalriMex.Service With {.Url = Url & "/Tservice/service.asmx", .CookieContainer = New Net.CookieContainer}
         WebSerMethod.webRefReports = New RealReports.Equity With {.Url = Url & "/Tservice/Equity.asmx", .CookieContainer = New Net.CookieContainer}
         WebSerMethod.MServiceURL = Url & "/Mob/Service1.svc"
@@ -31,13 +34,11 @@ Friend Module Desk
             End Using
         Next
         Login("CLIENT1", "Pass@1234")
-        frmMDI = New MainMDI
-        Dim h As IntPtr = frmMDI.Handle
         Dim p() As String = names.Select(Function(n) Path.Combine(sDir, n & ".bin")).ToArray
         Assert.True(ReadMasters(p(0), p(1), p(2), p(4), p(5), "", False, p(3), p(6)))
         frmMDI.FillScripDataInHash()
         Pump(Function() g_ScripInHash.Count >= g_DSScripMaster.Tables(0).Rows.Count)
-        frmMDI.Show()
+        GlobalParam.AppLoginStatus = True
         Return sDir
     End Function
 
@@ -61,7 +62,10 @@ Friend Module Desk
         Dim tm As New Timer With {.Interval = 50}
         AddHandler tm.Tick, Sub()
                                 For Each f As Form In Application.OpenForms.Cast(Of Form).ToArray
-                                    If f.Modal Then f.DialogResult = DialogResult.OK
+                                    If Not f.Modal Then Continue For
+                                    Dim text As FieldInfo = f.GetType.GetField("msgbox_text", BindingFlags.NonPublic Or BindingFlags.Instance)
+                                    Shown.Add(If(text Is Nothing, f.Name, CStr(text.GetValue(f))))
+                                    f.DialogResult = DialogResult.OK
                                 Next
                             End Sub
         tm.Start()

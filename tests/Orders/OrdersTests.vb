@@ -3,21 +3,117 @@
 Public Class OrdersTests
     Public Sub New()
         Assert.NotNull(Desk.Dir)
+        Shown.Clear()
+        For Each f As Form In New Form() {objOdinBuySell, OrderFOOdinWin, frmSuperMultiple}
+            If f IsNot Nothing Then f.Close()
+        Next
     End Sub
 
-    ' M-61, M-62: Buy on a watch row opens the cash window for that scrip; Submit places it.
+    ''' <summary>Buy (0) or sell (1) on a cash scrip, as the depth window opens it, then Submit.</summary>
+    Private Function PlaceCash(ByVal side As Short, ByVal code As Long, ByVal qty As Integer, ByVal price As String, Optional ByVal amo As Boolean = False) As DataRow
+        OrderWindowForOdin(side, code, False, "N", "C", 0, 0, "D", False, amo)
+        objOdinBuySell.quavotraTotalQty.Text = CStr(qty)
+        objOdinBuySell.quavotraPrice.Text = price
+        Submit(objOdinBuySell, "btnSubmit_Click")
+        Return g_DSOrderHistory.Tables(0).Rows(g_DSOrderHistory.Tables(0).Rows.Count - 1)
+    End Function
+
+    ' M-61, M-62, M-80: the cash window opens for the scrip; Submit places the order, and the
+    ' broker's confirmation reaches the order's row.
     <Fact>
-    Public Sub CashOrderFromAWatchRowReachesTheBook()
-        Run(frmMDI, "MnuMarketWatch_Click", Nothing, EventArgs.Empty)
-        frmMarketWatch.objAddScrip1_AddScrip(New ArrayList From {"2885|N|C"})
-        frmMDI.OpenBuyWindow(0, "", False)
+    Public Sub CashOrderWindowPlacesTheOrder()
+        OrderWindowForOdin(0, 2885, False, "N", "C", 2875, 0, "D", False, False)
         Assert.Equal("RELIANCE", objOdinBuySell.quavotraSymbol.Text)
         objOdinBuySell.quavotraTotalQty.Text = "3"
         objOdinBuySell.quavotraPrice.Text = "2800.00"
         Submit(objOdinBuySell, "btnSubmit_Click")
+        Assert.True(Book(2885).Any, String.Join(vbLf, Shown) & Errors())
         Dim o As DataRow = Book(2885).Last
         Assert.Equal("Pending", CStr(o("Status")))
         Assert.Equal(3, CInt(o("Qty")))
+        Assert.Equal(CInt(o("BrokerOrderId")), CInt(g_DSOrderHistory.Tables(0).Select("", "LocalOrderId").Last()("BrokerOrderId")))
         Assert.Equal("", Errors)
+    End Sub
+
+    ' M-62: the order book's Modify and Cancel open the window on the order and change it.
+    <Fact>
+    Public Sub CashOrderIsModifiedThenCancelled()
+        Dim r As DataRow = PlaceCash(0, 1594, 2, "1500.00")
+        Dim o As DataRow = Book(1594).Last
+        For Each req As Short In {1, 2}
+            OpenOrderWindowForODIN(req, 0, "N", "C", 1594, "INFY", "EQ", 1490, 1520, 2, 0, False, g_ClientCode, 0, False, False, "", "", 0, "", CLng(r("ExchOrderId")), 2, 0, CLng(r("ExchOrderTime")), False, CLng(r("BrokerOrderId")), False, "N", 0, "", "D", False, False, False, False, Today, 0, False, False, 0, "N")
+            Submit(objOdinBuySell, "btnSubmit_Click")
+            Assert.Equal(If(req = 1, "Pending", "Cancelled"), CStr(o("Status")))
+            Assert.Equal(1490D, CDec(o("Rate")))
+        Next
+        Assert.Equal("", Errors)
+    End Sub
+
+    ' M-62: an order the broker's RMS refuses (no holding to sell) shows as rejected.
+    <Fact>
+    Public Sub SellWithoutHoldingIsRejected()
+        Dim r As DataRow = PlaceCash(1, 11536, 500, "4000.00")
+        Assert.Equal(OrdStatusRejBy5p, CStr(r("Status")))
+        Assert.StartsWith("Rejected", CStr(Book(11536).Last()("Status")))
+    End Sub
+
+    ' M-63, M-64, M-65: the derivative window places a lot of an F&O, currency or commodity contract.
+    <Theory>
+    <InlineData("N", "D", 35001L, 75)>
+    <InlineData("N", "U", 1001L, 1000)>
+    <InlineData("M", "D", 4001L, 1)>
+    Public Sub DerivativeWindowPlacesALot(ByVal exch As String, ByVal exchType As String, ByVal code As Long, ByVal lot As Integer)
+        OrderWindowForOdin(0, code, False, exch, exchType, 0, lot, "D", False, False)
+        OrderFOOdinWin.quavotraLimitPrice.Text = CStr(BrokerServer.Program.Data.LastRate(exch, exchType, code) * 0.99D)
+        Submit(OrderFOOdinWin, "btnSubmit_Click")
+        Assert.True(Book(code).Any, String.Join(vbLf, Shown) & Errors())
+        Assert.Equal(lot, CInt(Book(code).Last()("Qty")))
+    End Sub
+
+    ' M-66: an after-market order window says so and its order is placed.
+    <Fact>
+    Public Sub AfterMarketOrderIsPlaced()
+        Dim r As DataRow = PlaceCash(0, 2885, 1, "2700.00", True)
+        Assert.Contains("after hour", objOdinBuySell.Text)
+        Assert.Equal(1, CInt(Book(2885).Last()("Qty")))
+    End Sub
+
+    ' M-67: a bracket order places the entry with its stop-loss and profit legs.
+    <Fact>
+    Public Sub BracketOrderPlacesThreeLegs()
+        Dim n As Integer = Book(1594).Length
+        SuperMiltipleOrder(0, 1594, "N", "C", False, 1510, 4, "S", False, False)
+        frmSuperMultiple.quavotraTotalQty.Text = "4"
+        frmSuperMultiple.QuavotraPri_LimitPrice.Text = "1510.00"
+        frmSuperMultiple.quavotraPrice.Text = "1480.00"
+        frmSuperMultiple.quavotraTrigPrice.Text = "1481.00"
+        frmSuperMultiple.QuavotraLimitPrice.Text = "1560.00"
+        Submit(frmSuperMultiple, "btnSubmit_Click")
+        Assert.True(Book(1594).Length = n + 3, String.Join(vbLf, Shown) & Errors())
+        Assert.Equal({"B", "S", "S"}, Book(1594).Skip(n).Select(Function(o) CStr(o("BuySell"))).ToArray)
+    End Sub
+
+    ' M-70: the charges of the order on screen, and the pay-later (MTF) opt-in of the client.
+    <Fact>
+    Public Sub ChargesAndPayLaterStatusComeFromTheBroker()
+        OrderWindowForOdin(0, 2885, False, "N", "C", 2875, 10, "D", False, False)
+        objOdinBuySell.cmbOrderFor.SelectedIndex = 0
+        Submit(objOdinBuySell, "btnOC_Click")
+        Dim f As frmOtherCharges = Application.OpenForms.OfType(Of frmOtherCharges).Last
+        Assert.Equal(28750D, CDec(f.Turnover))
+        Assert.Equal(8.63D, CDec(f.Brokerage))
+        Assert.Equal("Y", checkISMTF())
+        objOdinBuySell.Close()
+    End Sub
+
+    ' M-71: an F&O order above the exchange's 20-lot limit goes out in slices.
+    <Fact>
+    Public Sub LargeFuturesOrderIsSliced()
+        Dim n As Integer = Book(35002).Length
+        OrderWindowForOdin(0, 35002, False, "N", "D", 0, 75 * 25, "D", False, False)
+        OrderFOOdinWin.quavotraLimitPrice.Text = "300.00"
+        Submit(OrderFOOdinWin, "btnSubmit_Click")
+        Assert.True(Pump(Function() Book(35002).Length = n + 2), String.Join(vbLf, Shown) & Errors())
+        Assert.Equal({1500, 375}, Book(35002).Skip(n).Select(Function(o) CInt(o("Qty"))).ToArray)
     End Sub
 End Class

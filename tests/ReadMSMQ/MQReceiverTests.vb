@@ -25,4 +25,29 @@ Public Class MQReceiverTests
         Assert.Empty(IO.Directory.GetFiles(folder))
     End Sub
 
+    ' 011 (client type 16) reads its queue with objTradeLineRead: "C|<code>" becomes the selected client, another tag "No Client".
+    <Fact>
+    Public Sub TheTerminalTakesTheClientCodeWrittenToItsQueue()
+        Dim writer As New System.Messaging.MessageQueue With {.Path = "FormatName:DIRECT=TCP:127.0.0.1\private$\IVRCLIENT"}
+        Dim folder As String = IO.Path.Combine(IO.Path.GetTempPath(), "msmq", "ivrclient")
+        If IO.Directory.Exists(folder) Then IO.Directory.Delete(folder, True)
+        Client.frmMDI = New Client.MainMDI
+        Client.Module1.objTradeLineRead = New ReadMSMQ.MQReceiver
+        writer.Send("C|CLIENT9")
+        Assert.True(Client.Module1.objTradeLineRead.Connect("127.0.0.1", "\private$\IVRCLIENT"))
+        Assert.True(WaitFor("CLIENT9"))
+        Assert.Contains("CLIENT9", Client.Module1.CTCLClientList.Cast(Of String))
+        writer.Send("X|CLIENT8")
+        Assert.True(WaitFor("No Client"))
+        Client.Module1.objTradeLineRead.StopReceiving1 = True
+    End Sub
+
+    Private Shared Function WaitFor(ByVal sClient As String) As Boolean
+        Dim t As Date = Now.AddSeconds(5)
+        While Client.Module1.g_ClientCode <> sClient AndAlso Now < t
+            Windows.Forms.Application.DoEvents()
+        End While
+        Return Client.Module1.g_ClientCode = sClient
+    End Function
+
 End Class

@@ -2,3 +2,4 @@
 <Assembly: System.Runtime.CompilerServices.InternalsVisibleTo("Proxies.Tests")>
 <Assembly: System.Runtime.CompilerServices.InternalsVisibleTo("Main.Tests")>
 <Assembly: System.Runtime.CompilerServices.InternalsVisibleTo("Orders.Tests")>
+<Assembly: System.Runtime.CompilerServices.InternalsVisibleTo("Reports.Tests")>

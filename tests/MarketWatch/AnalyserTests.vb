@@ -1,0 +1,55 @@
+Imports System.Runtime.InteropServices
+
+' The market analyser and market-status messages fed from the broadcast (M-50 ... M-52).
+Public Class AnalyserTests
+
+    Public Sub New()
+        Assert.NotNull(World.Dir)
+        g_ErrorLog25.Clear()
+    End Sub
+
+    Private Shared Function Analyser() As Form
+        Click(frmMDI, "MnuMarketAnalEquity_Click")
+        Return frmMDI.objMarketAnalEqu
+    End Function
+
+    <Fact>
+    Public Sub GainersTabListsTheBroadcast()
+        Dim grid As DataGridView = Prop(Analyser(), "grTopGainer")
+        Dim rec As Custom.MarketAnalyzerResponce2
+        rec.MsgHeader.MsgCd = Custom.MessageCodes.TopGainer_Bcast
+        rec.MsgHeader.MsgLen = Marshal.SizeOf(rec)
+        rec.Exch = AscW("N"c) : rec.ExchType = AscW("C"c) : rec.NoOfRecords = 1
+        ReDim rec.Data(19)
+        rec.Data(0).Token = 1594 : rec.Data(0).PreviousClose = 140000 : rec.Data(0).CurrentRate = 147000
+        BcastRecv.ProcessBytesRes(Functions.MyFunc.BuildByteArr(Nothing, rec))
+        Assert.True(Pump(Function() grid.Rows.Count > 0 AndAlso CStr(grid.Rows(0).Cells(frmMarketAnalEquity.cSYMBOL).Value) = "INFY"))
+        Assert.Equal("5.00", CStr(grid.Rows(0).Cells(frmMarketAnalEquity.cPCHANGE).Value))
+        NoErrors()
+    End Sub
+
+    <Fact>
+    Public Sub NewHighShowsInTheActionWatch()
+        Dim grid As DataGridView = Prop(Analyser(), "grActionWatch")
+        NewWatch().objAddScrip1_AddScrip(Scrips("500209|B|C"))
+        Dim before As Integer = grid.Rows.Count
+        BcastRecv.ProcessBytesRes(LiveTests.Tick("B"c, "C"c, 500209, 150000, 140000))
+        Assert.True(Pump(Function() alBCastdata1.ContainsKey("500209BC")))
+        BcastRecv.ProcessBytesRes(LiveTests.Tick("B"c, "C"c, 500209, 152000, 140000))
+        Assert.True(Pump(Function() grid.Rows.Count > before))
+        Assert.Equal("New High", CStr(grid.Rows(0).Cells("Status").Value))
+        NoErrors()
+    End Sub
+
+    <Fact>
+    Public Sub MarketStatusGoesToTheMessages()
+        Dim rec As Custom.MarketStatus
+        rec.MsgHeader.MsgCd = Custom.MessageCodes.MarketStatus
+        rec.MsgHeader.MsgLen = Marshal.SizeOf(rec)
+        rec.MktType = 0 : rec.MktStatusCode = 1 : rec.Status = "NSE Cash market is open"
+        BcastRecv.ProcessBytesRes(Functions.MyFunc.BuildByteArr(Nothing, rec))
+        Dim box As Control = Prop(frmMDI, "txtSys")
+        Assert.True(Pump(Function() box.Text.Contains(": NSE Cash market is open")))
+        NoErrors()
+    End Sub
+End Class

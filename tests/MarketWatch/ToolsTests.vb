@@ -1,0 +1,90 @@
+Imports System.Runtime.InteropServices
+
+' The tool windows of the market side: option pricing and price alerts (M-55 ... M-57).
+Public Class ToolsTests
+
+    Public Sub New()
+        Assert.NotNull(World.Dir)
+        g_ErrorLog25.Clear()
+    End Sub
+
+    <Fact>
+    Public Sub OptionPricingGivesCallAndPut()
+        Click(frmMDI, "MnuOptionCaculator_Click")
+        Dim f As Form = frmMDI.MdiChildren.First(Function(x) x.Name = "frmBlackScholes")
+        For Each v As String() In {New String() {"quavotraSharePrice", "100"}, New String() {"quavotraStrikePrice", "100"}, New String() {"quavotraTTE", "365"}, New String() {"quavotraIntRate", "10"}, New String() {"quavotraVolatility", "20"}}
+            CType(Prop(f, v(0)), Control).Text = v(1)
+        Next
+        Click(f, "btnCompute_Click")
+        Assert.Equal(13.27, Val(CType(Prop(f, "quavotraCallValue"), Control).Text), 1)
+        Assert.Equal(3.75, Val(CType(Prop(f, "quavotraPutValue"), Control).Text), 1)
+        NoErrors()
+    End Sub
+
+    <Fact>
+    Public Sub PriceAlertFiresOnceOnTheTickThatMeetsIt()
+        Click(frmMDI, "MnuPriceAlerts_Click")
+        Dim f As Form = frmMDI.objPriceAlertNew
+        Run(f, "ScripAdd1_OnScripAdd", "N", "C", "1594", "INFY", "INFOSYS LIMITED", "A")
+        CType(Prop(f, "QuavotraRate"), Control).Text = "1500"
+        CType(Prop(f, "quavotraMessage"), Control).Text = "INFY above 1500"
+        Click(f, "btnAdd_Click")
+        Assert.True(g_PriceAlertDetail.ContainsKey("NC1594"))
+        Assert.Equal(1, CType(Prop(f, "Grid1"), DataGridView).Rows.Count - If(CType(Prop(f, "Grid1"), DataGridView).AllowUserToAddRows, 1, 0))
+
+        Dim shown As String = Nothing
+        Answer(Sub(box)
+                   shown = box.Text
+                   Press("OK")(box)
+               End Sub)
+        BcastRecv.ProcessBytesRes(LiveTests.Tick("N"c, "C"c, 1594, 149000, 140000))
+        BcastRecv.ProcessBytesRes(LiveTests.Tick("N"c, "C"c, 1594, 151000, 140000))
+        Assert.True(Pump(Function() Not g_PriceAlertDetail.ContainsKey("NC1594")))
+        Assert.Equal("Message", shown)
+        NoErrors()
+    End Sub
+End Class
+
+Public Class BrowseTests
+
+    Public Sub New()
+        Assert.NotNull(World.Dir)
+        g_ErrorLog25.Clear()
+    End Sub
+
+    <Fact>
+    Public Sub ScripMasterBrowsesBySegmentAndSaves()
+        Click(frmMDI, "mnuScripDetail_Click")
+        Dim f As Form = frmMDI.MdiChildren.First(Function(x) x.Name = "frmScripView")
+        CType(Prop(f, "chkBSECash"), CheckBox).Checked = True
+        Dim grid As DataGridView = Prop(f, "Grid1")
+        Assert.Equal({"INFY", "RELIANCE"}, grid.Rows.Cast(Of DataGridViewRow).Select(Function(r) CStr(r.Cells(3).Value)).OrderBy(Function(s) s).ToArray)
+        Dim sCsv As String = IO.Path.Combine(World.Dir, "scrips.csv")
+        Answer(FileName(sCsv), Press("OK"))
+        Click(f, "btnSave_Click")
+        Assert.Contains("500325", IO.File.ReadAllText(sCsv))
+        NoErrors()
+    End Sub
+
+    <Fact>
+    Public Sub SecurityInfoOfTheSelectedRow()
+        Dim mw As MarketWatch = NewWatch()
+        mw.objAddScrip1_AddScrip(Scrips("1594|N|C"))
+        Grid(mw).Select(1, 5)
+        mw.Activate()
+        Click(frmMDI, "mnuSecurityInformation_Click")
+        Dim lbl() As Label = Field(objSecurityInfo, "lblLabels")
+        ' (Not NoErrors: the stand-in's master has no LastTradingDt column, which the window also reads.)
+        Assert.True(Pump(Function() lbl(6).Text = "ISIN : INE009A01021"), "ISIN " & lbl(6).Text)
+    End Sub
+
+    <Fact>
+    Public Sub TickerRunsTheTickedScrips()
+        Click(frmMDI, "MnuTicker_Click")
+        NewWatch().objAddScrip1_AddScrip(Scrips("11536|N|C"))
+        BcastRecv.ProcessBytesRes(LiveTests.Tick("N"c, "C"c, 11536, 390000, 380000))
+        Dim box As Control = Prop(Prop(frmMDI, "objTiker"), "txtTicker")
+        Assert.True(Pump(Function() box.Text.Contains("(NSE)TCS")), "ticker " & box.Text)
+        NoErrors()
+    End Sub
+End Class

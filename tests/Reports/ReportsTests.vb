@@ -1,0 +1,57 @@
+Imports System.IO
+Imports System.Net
+Imports System.Net.Sockets
+
+' The report window (books, positions, margin, holdings) and the mutual fund entries of 012,
+' through the program's own requests to the broker stand-in (run in-process).
+Public Class ReportsTests
+    Private Shared ReadOnly DataDir As String = StartBroker()
+
+    Private Shared Function StartBroker() As String
+        Dim t As New TcpListener(IPAddress.Loopback, 0)
+        t.Start()
+        Dim port As Integer = CType(t.LocalEndpoint, IPEndPoint).Port
+        t.Stop()
+        Dim sDir As String = Path.Combine(Path.GetTempPath, "ReportsTests" & port)
+        BrokerServer.Program.Start(port, sDir)
+        Dim sUrl As String = "http://127.0.0.1:" & port
+        WebSerMethod.WebRefTTAdv = New JalriMex.Service With {.Url = sUrl & "/Tservice/service.asmx", .CookieContainer = New CookieContainer}
+        WebSerMethod.webRefReports = New RealReports.Equity With {.Url = sUrl & "/Tservice/Equity.asmx", .CookieContainer = New CookieContainer}
+        WebSerMethod.MServiceURL = sUrl & "/Mob/Service1.svc"
+        AppUserRights.AppRights.MyLoginVia = AppUserRights.AppRights.LoginVia.TTPRO
+        frmMDI = New MainMDI
+        GlobalParam.stLogin.EmailID = "CLIENT1"
+        GlobalParam.stLogin.ClientCode = ""
+        GlobalParam.stLogin.Password = "Pass@1234"
+        GlobalParam.stLogin.MACAddress = "NotFound"
+        WebSerMethod.GetLoginResponce(GetLoingBytes(1), "")
+        g_OrderRequestCode = "CLIENT1"
+        g_ClientCode = "CLIENT1"
+        GlobalParam.AllowedEquity = True
+        Return sDir
+    End Function
+
+    ' Waits, pumping the window messages, until the flag the replies set is up.
+    Private Shared Sub WaitFor(ByVal done As Func(Of Boolean))
+        Dim t As Date = Now.AddSeconds(20)
+        While Not done() AndAlso Now < t
+            Application.DoEvents()
+            Threading.Thread.Sleep(20)
+        End While
+        Application.DoEvents()
+    End Sub
+
+    Private Shared Function Books() As frmReport
+        frmMDI.OpenReportWindow(0, False)
+        RequestForOrderAndTrade("CLIENT1")
+        WaitFor(Function() WebSerMethod.g_EQReportResponce AndAlso WebSerMethod.g_EQTradeResponce)
+        Return fReports
+    End Function
+
+    <Fact>
+    Public Sub OrderBookShowsThePlacedOrder()
+        Call New OrderSender().CreateAndSend_CashOrderV2("CLIENT1", 0, "B", "RELIANCE", 7, 0, 0, 0, 0, "N", "EQ", 0, False, 2700, 0, False, False, False, 2885, "N", 11, False, False, False, 0, "D", False, "", False, "", Today)
+        Dim f As frmReport = Books()
+        Assert.Contains(f.grOrders.Rows.Cast(Of DataGridViewRow), Function(r) CStr(r.Cells("Qty").Value) = "7")
+    End Sub
+End Class
