@@ -97,7 +97,7 @@ Public NotInheritable Class SplashScreen2
 
             RemoveOldErrorLogs()
             m_ErrLog = LogsFolder & "\ErrLog" & Format(Now, "yyyyMMdd") & ".txt"
-            Shell(Application.StartupPath & "\TradeStationMain.exe MyNameIsTraderStationAndIAmNotGoogle " & m_CMDParameter_quality & " " & m_CMDParameter_Version, AppWinStyle.MaximizedFocus)
+            Shell("""" & Path.Combine(Application.StartupPath, "TradeStationMain.exe") & """ MyNameIsTraderStationAndIAmNotGoogle " & m_CMDParameter_quality & " " & m_CMDParameter_Version, AppWinStyle.MaximizedFocus)
             System.Windows.Forms.Application.DoEvents()
             Me.Dispose()
 

@@ -21,6 +21,7 @@ Partial Public Class MainMDI
                 ' it.
                 If MFMarketWatch Is Nothing Then
                     MFMarketWatch = New Mutual_Fund.frmMarketWatch
+                    AddHandler MFMarketWatch.MFOrder, AddressOf MFWindow_MFOrder
                 End If
 
                 MFMarketWatch.MdiParent = Me
@@ -40,6 +41,8 @@ Partial Public Class MainMDI
             UserActionLog("MainMDI", "mnuMFReportBook_Click", g_OrderRequestCode)
             If MFReport Is Nothing Then
                 MFReport = New Mutual_Fund.frmMFReport
+                AddHandler MFReport.MFOrder, AddressOf MFWindow_MFOrder
+                AddHandler MFReport.MFOrderModifyCancelBSE, AddressOf MFReport_MFOrderModifyCancelBSE
             End If
 
             MFReport.MdiParent = Me
@@ -48,6 +51,23 @@ Partial Public Class MainMDI
         Catch ex As Exception
             ErrorLog(ex.StackTrace, ex.ToString)
         End Try
+    End Sub
+    ''' <summary>
+    ''' Buy/Sell in the MF watch and Redeem in the MF report open the order window with the
+    ''' scheme's values.
+    ''' </summary>
+    Private Sub MFWindow_MFOrder(ByVal RequestType As Short, ByVal OrderType As Short, ByVal Exch As String, ByVal ExchType As String, ByVal ScripCode As Long, ByVal ScripName As String, ByVal Series As String, ByVal LimitPrice As Double, ByVal CurrentPrice As Double, ByVal QtyOrValue As Double, ByVal DisQty As Long, ByVal Pur_Type As String, ByVal ClientCode As String, ByVal TriggerPrice As Double, ByVal IOC As Boolean, ByVal AtMarket As Boolean, ByVal InstrumentName As String, ByVal NAV_Date As String, ByVal StrikePrice As Double, ByVal OptType As String, ByVal OldOrderNumber As Long, ByVal OldOrderVolume As Decimal, ByVal OldTradedQty As Integer, ByVal ExchOrderTime As Long, ByVal AfterHours As Boolean, ByVal OldBrokerOrderID As Long, ByVal bForSquarOff As Boolean, ByVal sPropritery As String, ByVal lTermianlID As Long, ByVal sCategory As String, ByVal sOrderFor As String, ByVal bIsFullyExecuted As Boolean, ByVal IsPrepForExch As Boolean, ByVal IsALIASWindow As Boolean, ByVal SLTriggered As Boolean, ByVal OldOrderUnits As Decimal, ByRef Callingfrm As System.Windows.Forms.Form, ByVal Folio As String, ByVal SchemeName As String)
+        OpenOrderWindowForODIN(RequestType, OrderType, Exch, ExchType, ScripCode, ScripName, Series, LimitPrice, CurrentPrice, QtyOrValue, DisQty, False, ClientCode, TriggerPrice, IOC, AtMarket, Pur_Type, NAV_Date, 0, OptType,
+                               OldOrderNumber, OldOrderVolume, OldTradedQty, ExchOrderTime, AfterHours, OldBrokerOrderID, False, sPropritery, 0, sCategory, sOrderFor, False, False, False, False, GetDate(), Custom.OrderValidity.Day, False, False, 0, "")
+    End Sub
+
+    ''' <summary>
+    ''' Modify (1) or cancel (2) of an MF order from the MF report: the order window with the
+    ''' order's scheme, NAV and units.
+    ''' </summary>
+    Private Sub MFReport_MFOrderModifyCancelBSE(ByVal RequestType As Short, ByVal OrderType As Short, ByVal Exch As String, ByVal ScripCode As Long, ByVal ScripName As String, ByVal PurchaseAmt As Double, ByVal OldPurcvhaseAmt As Double, ByVal RedeemQty As Double, ByVal OldReDeemQty As Double, ByVal Pur_Type As String, ByVal ClientCode As String, ByVal ExchOrderID As Long, ByVal ExchOrderTime As Long, ByRef Callingfrm As System.Windows.Forms.Form, ByVal Folio As String, ByVal NAV As Double, ByVal NAV_DATE As String, ByVal SchemeName As String, ByVal Series As String)
+        OpenOrderWindowForODIN(RequestType, OrderType, Exch, "M", ScripCode, ScripName, Series, NAV, NAV, RedeemQty, 0, False, ClientCode, 0, False, False, Pur_Type, NAV_DATE, 0, "",
+                               ExchOrderID, OldReDeemQty, 0, ExchOrderTime, False, 0, False, "N", 0, "", "D", False, False, False, False, GetDate(), Custom.OrderValidity.Day, False, False, 0, "")
     End Sub
 #End Region
 #Region "Market Watch Add Scrip"

@@ -440,6 +440,7 @@ Partial Public Class MainMDI
                 ' No fund watch is open, so one is created and shown before the scrip is added.
                 If m_MFmktwatch Is Nothing Then
                     MFMarketWatch = New Mutual_Fund.frmMarketWatch
+                    AddHandler MFMarketWatch.MFOrder, AddressOf MFWindow_MFOrder
                     MFMarketWatch.MdiParent = Me
                     MFMarketWatch.Show()
                     ' DoEvents lets queued window messages run between showing the form and adding

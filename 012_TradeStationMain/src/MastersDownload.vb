@@ -269,11 +269,13 @@ Public Class MastersDownload
                 Next
 
                 FrmDownload.StopInstalling()
+                ' A new window: under Mono the one first shown inside the login's modal dialog stays disabled when shown modal again.
+                FrmDownload.Dispose()
+                FrmDownload = New frmDownloadProgress
                 FrmDownload.FormType = DownLoadFrmType.MessageWindowScrip
                 FrmDownload.Visible = False
                 ' This is modal, so the hash refill and the close of this dialog wait until the
                 ' user dismisses the message window.
-                FrmDownload.SetForm()
                 FrmDownload.ShowDialog()
                 MainMDI.FillScripDataInHash()
                 Me.Close()

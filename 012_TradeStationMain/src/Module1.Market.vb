@@ -203,14 +203,17 @@ Partial Public Module Module1
             Dim bComm As Boolean = (Exch = "M"c And ExchType = "D"c) Or (Exch = "N"c And ExchType = "X"c)
             Dim arScrips As ArrayList = IIf(bComm, g_ActionScripCommodity, g_ActionScripEquity)
             Dim arDetails As ArrayList = IIf(bComm, g_actionDetailCommodity, g_actionDetailEquity)
-            Dim StaticInfo As String = CStr(dNewRate) & "," & StrAction & "," & Format(dtTime, "HH:mm:ss")
+            ' Equity entries are "token exch type" with "rate,status,time,exch,type" (what the equity
+            ' analyser and action watch read back); commodity ones the token with "rate,status,time".
+            Dim sKey As Object = IIf(bComm, Token, Token & Exch & ExchType)
+            Dim StaticInfo As String = CStr(dNewRate) & "," & StrAction & "," & Format(dtTime, "HH:mm:ss") & IIf(bComm, "", "," & Exch & "," & ExchType)
             SyncLock arScrips
-                Dim Pos As Integer = arScrips.IndexOf(Token)
+                Dim Pos As Integer = arScrips.IndexOf(sKey)
                 If Pos >= 0 Then
                     arDetails(Pos) = StaticInfo
                 Else
                     If arScrips.Count >= 300 Then arScrips.RemoveAt(0) : arDetails.RemoveAt(0)
-                    arScrips.Add(Token)
+                    arScrips.Add(sKey)
                     arDetails.Add(StaticInfo)
                 End If
             End SyncLock
@@ -219,7 +222,7 @@ Partial Public Module Module1
                 If fActionWatchComm IsNot Nothing AndAlso Not fActionWatchComm.IsDisposed Then fActionWatchComm.UpdateActionWatch(Token, dNewRate, StrAction, dtTime)
             Else
                 If frmMDI.objMarketAnalEqu IsNot Nothing Then frmMDI.objMarketAnalEqu.UpdateActionWatch(Token, dNewRate, StrAction, dtTime, Exch, ExchType)
-                If fActionWatchEqu IsNot Nothing AndAlso Not fActionWatchEqu.IsDisposed Then fActionWatchEqu.UpdateActionWatch(Token, dNewRate, StrAction, dtTime)
+                If fActionWatchEqu IsNot Nothing AndAlso Not fActionWatchEqu.IsDisposed Then fActionWatchEqu.UpdateActionWatch(sKey, dNewRate, StrAction, dtTime)
             End If
             Return Token & "," & dNewRate & "," & StrAction & "," & dtTime
         Catch ex As Exception

@@ -111,6 +111,7 @@ Partial Public Module Module1
                     .quavotraSymbol.Text = ScripName
                     .Show()
                     .RequestType = RequestType
+                    .cmbCommIntraDel.SelectedIndex = IIf(sOrderFor = "I", 0, 1)
                     .nudQty.Maximum = iLot * 100000
                     .quavotraTotLot.Value = Math.Max(1, Qty \ iLot)
                     .quavotraLimitPrice.Text = Format(IIf(AtMarket, 0, LimitPrice), "#0.00##")

@@ -582,7 +582,7 @@ Public Class SuperMultiple
                 iSuperTag += 1
 
                 If m_RequestType = Module1.RequestType.Place Or m_RequestType = Module1.RequestType.Modify Then
-                    DisplayOrderWarning(GetOrderWarning(g_ClientCode, m_Exch, "C", CLng(quavotraCode.Text)), quavotraSymbol.Text)
+                    DisplayOrderWarning(GetOrderWarning(g_ClientCode, sExch, "C", CLng(quavotraCode.Text)), quavotraSymbol.Text)
                 End If
 
                 ' The confirmation text is split on "~" into the at-market part (0), the stop-loss

@@ -190,8 +190,6 @@ Public Class frmDownloadProgress
 
     Private Sub Cmdok_Click(sender As Object, e As EventArgs) Handles Cmdok.Click
         Try
-            ' A form shown, hidden and then shown modal is ended by its DialogResult (Close alone leaves it open under Mono).
-            Me.DialogResult = DialogResult.OK
             Me.Close()
             ' Clears the shared reference so it no longer points at this closed form.
             FrmDownload = Nothing

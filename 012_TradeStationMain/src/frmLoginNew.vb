@@ -1006,6 +1006,7 @@ Public Class frmLoginNew
                     frmMarketWatch.Left = 2
                     frmMarketWatch.Top = 5
                     Application.DoEvents()
+                    frmMarketWatch.PopulateDefaultGrid(sDefaultScrip)
                 End If
             End If
 

@@ -181,6 +181,7 @@ Public Class AspectUADConnector
                 Thread.Sleep(2000)
             Catch ex As Exception
                 RaiseEvent WriteError(ex)
+                Thread.Sleep(2000)
             End Try
         End While
     End Sub

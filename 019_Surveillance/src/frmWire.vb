@@ -670,9 +670,9 @@ Public Class frmWire
                     .Cols.Item(1).Item(8) = "CREDIT"
                     .Cols.Item(1).Item(9) = "CREDIT"
                 Else
-                    .Cols.Item(1).Item(7) = FormatNumber(((dblZGHV + p_clsClient.ALB) / dblZGHV) * 100, 2, TriState.False, TriState.True)
-                    .Cols.Item(1).Item(8) = FormatNumber(((p_clsClient.AGHV + p_clsClient.ALB) / p_clsClient.AGHV) * 100, 2, TriState.False, TriState.True)
-                    .Cols.Item(1).Item(9) = FormatNumber(((dblUNCLCHQ + p_clsClient.ALB) / dblUNCLCHQ) * 100, 2, TriState.False, TriState.True)
+                    .Cols.Item(1).Item(7) = FormatNumber(IIf(dblZGHV = 0, 0, ((dblZGHV + p_clsClient.ALB) / dblZGHV) * 100), 2, TriState.False, TriState.True)
+                    .Cols.Item(1).Item(8) = FormatNumber(IIf(p_clsClient.AGHV = 0, 0, ((p_clsClient.AGHV + p_clsClient.ALB) / p_clsClient.AGHV) * 100), 2, TriState.False, TriState.True)
+                    .Cols.Item(1).Item(9) = FormatNumber(IIf(dblUNCLCHQ = 0, 0, ((dblUNCLCHQ + p_clsClient.ALB) / dblUNCLCHQ) * 100), 2, TriState.False, TriState.True)
                 End If
                 .Cols.Item(1).Item(10) = FormatNumber(p_clsClient.Networth, 2, TriState.False, TriState.True)
 
@@ -688,9 +688,9 @@ Public Class frmWire
                     .Cols.Item(2).Item(8) = "CREDIT"
                     .Cols.Item(2).Item(9) = "CREDIT"
                 Else
-                    .Cols.Item(2).Item(7) = FormatNumber(((dblGHV + dblALB) / dblGHV) * 100, 2, TriState.False, TriState.True)
-                    .Cols.Item(2).Item(8) = FormatNumber(((dblAGHV + dblALB) / dblAGHV) * 100, 2, TriState.False, TriState.True)
-                    .Cols.Item(2).Item(9) = FormatNumber(((dblAHV + dblALB) / dblAHV) * 100, 2, TriState.False, TriState.True)
+                    .Cols.Item(2).Item(7) = FormatNumber(IIf(dblGHV = 0, 0, ((dblGHV + dblALB) / dblGHV) * 100), 2, TriState.False, TriState.True)
+                    .Cols.Item(2).Item(8) = FormatNumber(IIf(dblAGHV = 0, 0, ((dblAGHV + dblALB) / dblAGHV) * 100), 2, TriState.False, TriState.True)
+                    .Cols.Item(2).Item(9) = FormatNumber(IIf(dblAHV = 0, 0, ((dblAHV + dblALB) / dblAHV) * 100), 2, TriState.False, TriState.True)
                 End If
                 .Cols.Item(2).Item(10) = FormatNumber(dblGHV + dblALB + p_clsClient.Span, 2, TriState.False, TriState.True)
                 lbBuyVal.Text = "Buy Value for Today: " & FormatNumber(dblBuyVal, 2, TriState.False, TriState.True)

@@ -135,10 +135,14 @@ Public Class Feed
 #End Region
 
 #Region "login"
-    ''' <summary>Decrypts ClientLoginRequestWraper.Data with the terminal's MySecurity key (Rijndael, AES-192 CBC).</summary>
-    Public Shared Function LoginRequest(ByVal msg() As Byte) As Custom.ClientLoginRequestEnc
+    ''' <summary>Decrypts ClientLoginRequestWraper.Data with the terminal's MySecurity key (Rijndael, AES-192 CBC).
+    ''' 011 (the older terminal, older = True) sends 131 bytes with no EmailID after the client code: only its
+    ''' client code and password are read, moved to where 012's layout holds them.</summary>
+    Public Shared Function LoginRequest(ByVal msg() As Byte, ByRef older As Boolean) As Custom.ClientLoginRequestEnc
         Dim a As New RijndaelManaged, k() As Byte = Encoding.ASCII.GetBytes("KEY_PLACEHOLDER_24_BYTES"), iv() As Byte = Encoding.ASCII.GetBytes("IV_PLACEHOLDER16")
         Dim plain() As Byte = a.CreateDecryptor(k, iv).TransformFinalBlock(msg, 4, msg.Length - 4)
+        older = plain.Length = 131
+        If older Then plain = Join(plain.Take(10).ToArray, Encoding.ASCII.GetBytes(Space(50)), plain.Skip(10).Take(12).ToArray)
         ReDim Preserve plain(Marshal.SizeOf(GetType(Custom.ClientLoginRequestEnc)) - 1)
         Return CType(Functions.MyFunc.BuildStru(plain, GetType(Custom.ClientLoginRequestEnc)), Custom.ClientLoginRequestEnc)
     End Function

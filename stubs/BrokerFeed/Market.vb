@@ -44,6 +44,20 @@ Public Class Quote
         Return Feed.Join(Functions.MyFunc.BuildByteArr(Nothing, head), Functions.MyFunc.BuildByteArr(Nothing, rec))
     End Function
 
+    ''' <summary>MW_F in 011's layout: FullTick head, one 64-byte FullTickData (Pack 2, 4-byte quantities,
+    ''' currency rates in 10^4).</summary>
+    Public Function TouchLine011() As Byte()
+        Dim ms As New MemoryStream, w As New BinaryWriter(ms)
+        Dim r As Func(Of Decimal, UInteger) = Function(d) CUInt(d * If(ExchType = "U"c, 10000, 100))
+        w.Write(CShort(70)) : w.Write(CUShort(Custom.MessageCodes.MW_F)) : w.Write(CShort(1))
+        w.Write(CByte(AscW(Exch))) : w.Write(CByte(AscW(ExchType))) : w.Write(Token)
+        w.Write(r(LastRate)) : w.Write(CUInt(LastQty)) : w.Write(CUInt(TotalQty)) : w.Write(r(High)) : w.Write(r(Low))
+        w.Write(r(Open)) : w.Write(r(PClose)) : w.Write(If(TotalQty > 0, r(Value / TotalQty), 0UI)) : w.Write(Time)
+        w.Write(CUInt(Bids(0).Value)) : w.Write(r(Bids(0).Key)) : w.Write(CUInt(Offers(0).Value)) : w.Write(r(Offers(0).Key))
+        w.Write(CUInt(Bids.Sum(Function(b) b.Value))) : w.Write(CUInt(Offers.Sum(Function(o) o.Value)))
+        Return ms.ToArray
+    End Function
+
     ''' <summary>BidOffer: best five bids (records 0-4) and offers (5-9).</summary>
     Public Function BestFive() As Byte()
         Dim rec As MCastTransmit.CashNSE_Trans.CashNSE_BidOffer

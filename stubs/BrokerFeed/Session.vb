@@ -8,6 +8,8 @@ Public Class Session
     Public ReadOnly Broadcast As Boolean
     Public ClientCode As String
     Public ConnectionType As Custom.ClientConnectionTypes
+    ''' <summary>Logged in the way 011 does: its ticks go out in 011's layout.</summary>
+    Public Older As Boolean
     Private ReadOnly m_Scrips As New HashSet(Of String), m_Depth As New HashSet(Of String), m_Indices As New HashSet(Of Integer)
     Private m_Closed As Boolean
 
@@ -55,7 +57,7 @@ Public Class Session
             Case Custom.MessageCodes.ClientConnectionType
                 ConnectionType = CType(msg(4), Custom.ClientConnectionTypes)
             Case Custom.MessageCodes.LoginRequest
-                Login(Feed.LoginRequest(msg))
+                Login(Feed.LoginRequest(msg, Older))
             Case Custom.MessageCodes.LogOffRequest
                 Dim req As Custom.ClientLogOffRequest = CType(Functions.MyFunc.BuildStru(msg, GetType(Custom.ClientLogOffRequest)), Custom.ClientLogOffRequest)
                 Dim res As Custom.ClientLogOffResponse
@@ -81,7 +83,8 @@ Public Class Session
         Dim res As Custom.ClientLoginResponse
         res.MsgHeader.MsgCd = Custom.MessageCodes.LoginResponse
         Dim user() As String = m_Feed.Books.User(req.ClientCode)
-        If user Is Nothing OrElse (req.Password <> "" AndAlso req.Password <> user(1)) Then
+        ' 011's password box types in capitals, so its passwords are compared without case
+        If user Is Nothing OrElse (req.Password <> "" AndAlso String.Compare(req.Password, user(1), Older) <> 0) Then
             res.Success = 255 : res.Msg = "Invalid client code or password"
         Else
             ClientCode = user(0)
@@ -146,7 +149,8 @@ Public Class Session
                 If q.IndexID >= 0 Then
                     If m_Indices.Contains(q.IndexID) Then Send(q.IndexValue)
                 ElseIf m_Scrips.Contains(q.Key) Then
-                    Send(q.TouchLine)
+                    Send(If(Older, q.TouchLine011, q.TouchLine))
+                    If Older Then Continue For
                     If q.OI > 0 Then Send(q.OpenInterest)
                     If m_Depth.Contains(q.Key) Then Send(q.BestFive)
                 End If

@@ -1,7 +1,8 @@
 ' Stands in for the broker's web service as 011_Client (the older Trader Terminal) calls it: its
 ' binary login LoginRequestNew1, the indices snapshot, the manager's mapped clients, the broadcast
-' server change, and the files of its download folders: its scrip masters (www/Download/TTADVClient/
-' ScripMaster*.bin) and the default market-watch groups (www/download/Group*.xml).
+' server change, order entry and the order and trade books, the scrip detail, and the files of its
+' download folders: its scrip masters (www/Download/TTADVClient/ScripMaster*.bin), the default
+' market-watch groups (www/download/Group*.xml) and the address page (www/myip.aspx).
 ' Answers come from the store (users.csv, scrips.csv, the feed's ticks.csv); the binary replies are
 ' written in the byte layout of 011's Custom structures.
 Public Class ClientApi
@@ -36,7 +37,7 @@ Public Class ClientApi
     Public Shared Function Invoke(ByVal name As String, ByVal op As XElement) As Object
         Dim p As List(Of String) = op.Elements.Select(Function(e) e.Value).ToList
         Dim ns As String = op.Name.NamespaceName
-        If Not File.Exists(Path.Combine(D.DataDir, "www", "download", "GroupDetails.xml")) Then WriteDownloads()
+        If Not File.Exists(Path.Combine(D.DataDir, "www", "myip.aspx")) Then WriteDownloads()
         Select Case name
             Case "LoginRequestNew1"
                 If ns = "http://trading.example/" Then Return Login(Convert.FromBase64String(p(0)))
@@ -54,6 +55,22 @@ Public Class ClientApi
             Case "ChangeBCASTServerIP"
                 ' local and public address of the broadcast server
                 Return FeedIP & "|" & FeedIP
+            Case "OrderEntryRequestWithReplyNew"
+                Return OrderEntry(Convert.FromBase64String(p(2)))
+            Case "OrdersReportRequest_New", "TradesReportRequest_New"
+                ' the equity service (RealReports) books NSE/BSE, the commodity one (ZalbevanReportComm) MCX/NCDEX
+                Dim comm As Boolean = ns.StartsWith("http://ZalbevanReports")
+                Dim client As String = p(0).Trim.ToUpper
+                SyncLock D.Lock
+                    If name = "TradesReportRequest_New" Then Return Records(49, D.Trades.Rows.Cast(Of DataRow).Where(Function(t) Mine(t, client, comm)).Select(AddressOf TradeRecord).ToList)
+                    Return Records(47, D.Orders.Rows.Cast(Of DataRow).Where(Function(o) Mine(o, client, comm)).Select(AddressOf OrderRecord).ToList)
+                End SyncLock
+            Case "GetScripDetailNew1"
+                ' name|instrument|price band|lot|ISIN|tick|52-week high date|rate|low date|rate, from the scrip master and the day's prices
+                Dim s As DataRow = D.FindScrip(ChrW(CInt(p(1))), ChrW(CInt(p(2))), CLng(p(0)))
+                If s Is Nothing Then Return ""
+                Dim lst As Decimal = D.LastRate(CStr(s("Exch")), CStr(s("ExchType")), CLng(p(0))), hlc() As Decimal = D.HighLowClose(CStr(s("Exch")), CStr(s("ExchType")), CLng(p(0)))
+                Return String.Join("|", {CStr(s("FullName")), CStr(s("Instrument")), (lst * 0.8D).ToString("0.00") & "-" & (lst * 1.2D).ToString("0.00"), CStr(s("MktLot")), CStr(s("ISIN") & ""), CStr(s("TickSize")), Now.ToString("yyyyMMdd"), hlc(0).ToString("0.00"), Now.ToString("yyyyMMdd"), hlc(1).ToString("0.00")})
         End Select
         Return Nothing
     End Function
@@ -99,6 +116,73 @@ Public Class ClientApi
         Return b
     End Function
 
+    ''' <summary>An OrderEntryRequest of 011 (280 bytes: MsgCd 100/110/120 place/modify/cancel, client code at 96,
+    ''' side 116, quantities 120/132, rates in paise 136/140, flags 152, OERemark 156, old order 184, local id 194,
+    ''' AtMarket 212, IntraDay 228, unique id 248) goes through the store's RMS; the reply is a 144-byte
+    ''' BrokerOrderConfirmation with the RMS code (102/112/122), Status 0 accepted or 2 with the reason.</summary>
+    Private Shared Function OrderEntry(ByVal b() As Byte) As Byte()
+        Dim code As UShort = BitConverter.ToUInt16(b, 2)
+        Dim txt As Func(Of Integer, Integer, String) = Function(at, n) Encoding.ASCII.GetString(b, at, n).Trim(" "c, ChrW(0))
+        Dim client As String = txt(96, 10).ToUpper, flags As UShort = BitConverter.ToUInt16(b, 152)
+        Dim msg As String = ""
+        Dim o As DataRow = D.PlaceOrder(client, txt(106, 10), If(code = 110, "M", If(code = 120, "C", "P")), ChrW(b(4)), ChrW(b(156)), BitConverter.ToUInt32(b, 164),
+                                        If(BitConverter.ToInt16(b, 116) = 1, "B", "S"), BitConverter.ToInt32(b, 132), BitConverter.ToInt32(b, 120), BitConverter.ToInt32(b, 136) / 100D,
+                                        BitConverter.ToInt32(b, 212) <> 0, (flags And 32) <> 0, BitConverter.ToInt32(b, 140) / 100D, BitConverter.ToInt32(b, 228) <> 0,
+                                        BitConverter.ToUInt16(b, 194), txt(248, 25), BitConverter.ToInt64(b, 184).ToString, 0, msg)
+        Dim r(143) As Byte
+        BitConverter.GetBytes(CShort(r.Length)).CopyTo(r, 0) : BitConverter.GetBytes(CUShort(code + 2)).CopyTo(r, 2)
+        Put(r, 4, client, 10) : Array.Copy(b, 194, r, 14, 2)
+        r(34) = b(156) : r(35) = b(4)
+        Dim ok As Boolean = o IsNot Nothing AndAlso (CStr(o("Status")) = "Pending" OrElse CStr(o("Status")) = "Fully Executed" OrElse CStr(o("Status")) = "Cancelled")
+        If o IsNot Nothing Then
+            BitConverter.GetBytes(CUInt(o("BrokerOrderId"))).CopyTo(r, 16)
+            BitConverter.GetBytes(CULng(o("ExchOrderId"))).CopyTo(r, 24)
+        End If
+        BitConverter.GetBytes(CShort(If(ok, 0, 2))).CopyTo(r, 32)
+        Put(r, 36, msg, 100)
+        BitConverter.GetBytes(Seconds1980(Now)).CopyTo(r, 136)
+        Return r
+    End Function
+
+    Private Shared Function Mine(ByVal r As DataRow, ByVal client As String, ByVal comm As Boolean) As Boolean
+        Return CStr(r("ClientCode")) = client AndAlso ("MD".Contains(CStr(r("Exch"))) = comm)
+    End Function
+
+    ''' <summary>OrdersReportResWebEquity (168 bytes). The status goes in 011's words: an open order
+    ''' "Placed", a refused one "Rejected By 5P"; a cancelled one keeps its untraded quantity pending.</summary>
+    Private Shared Function OrderRecord(ByVal o As DataRow) As Byte()
+        Dim r(167) As Byte, st As String = CStr(o("Status")), cancelled As Boolean = st = "Cancelled"
+        Dim pending As Integer = If(cancelled OrElse st.StartsWith("Rejected"), CInt(o("Qty")) - CInt(o("TradedQty")), CInt(o("PendingQty")))
+        Put(r, 0, CStr(o("ClientCode")), 10) : Put(r, 10, CStr(o("OrderRequesterCode") & ""), 10) : Put(r, 20, CStr(o("ScripName")), 40)
+        Put(r, 60, If(st = "Pending" OrElse cancelled, "Pending", If(st.StartsWith("Rejected"), "Rejected By 5P", st)), 20)
+        BitConverter.GetBytes(CDate(o("BrokerOrderTime")).ToOADate).CopyTo(r, 88)
+        r(96) = CByte(AscW(If(cancelled, "C", CStr(o("RequestType")))(0))) : r(97) = CByte(AscW(CStr(o("Exch"))(0))) : r(98) = CByte(AscW(CStr(o("ExchType"))(0)))
+        r(99) = CByte(AscW(CStr(o("BuySell"))(0))) : r(100) = CByte(AscW(CStr(o("AtMarket"))(0))) : r(101) = CByte(AscW(CStr(o("WithSL"))(0)))
+        r(102) = CByte(AscW(CStr(o("SLTriggered"))(0))) : r(103) = CByte(AscW("N"c)) : r(104) = CByte(AscW("N"c))
+        BitConverter.GetBytes(CLng(o("ExchOrderId"))).CopyTo(r, 112) : BitConverter.GetBytes(CUInt(o("BrokerOrderId"))).CopyTo(r, 120)
+        BitConverter.GetBytes(CInt(o("ScripCode"))).CopyTo(r, 124) : BitConverter.GetBytes(CInt(o("Qty"))).CopyTo(r, 128)
+        BitConverter.GetBytes(CInt(o("DisclosedQty"))).CopyTo(r, 132) : BitConverter.GetBytes(CInt(o("TradedQty"))).CopyTo(r, 136)
+        BitConverter.GetBytes(pending).CopyTo(r, 140) : BitConverter.GetBytes(CInt(o("OldOrderQty"))).CopyTo(r, 144)
+        BitConverter.GetBytes(CInt(o("ExchOrderTime"))).CopyTo(r, 148) : BitConverter.GetBytes(CInt(CDec(o("Rate")) * 100)).CopyTo(r, 152)
+        BitConverter.GetBytes(CInt(CDec(o("SLTriggerRate")) * 100)).CopyTo(r, 156) : r(164) = CByte(AscW(CStr(o("OrderFor"))(0)))
+        Return r
+    End Function
+
+    ''' <summary>TradesReportResWeb (104 bytes), times in seconds from 1980.</summary>
+    Private Shared Function TradeRecord(ByVal t As DataRow) As Byte()
+        Dim r(103) As Byte
+        Put(r, 0, CStr(t("ClientCode")), 10) : Put(r, 10, CStr(t("ScripName")), 46)
+        BitConverter.GetBytes(CLng(t("ExchangeOrderID"))).CopyTo(r, 56)
+        r(64) = CByte(AscW(CStr(t("Exch"))(0))) : r(65) = CByte(AscW(CStr(t("ExchType"))(0))) : r(66) = CByte(AscW(CStr(t("BuySell"))(0)))
+        BitConverter.GetBytes(CInt(t("ScripCode"))).CopyTo(r, 68) : BitConverter.GetBytes(CInt(t("Qty"))).CopyTo(r, 72)
+        BitConverter.GetBytes(CInt(t("OrgQty"))).CopyTo(r, 76) : BitConverter.GetBytes(CInt(t("PendingQty"))).CopyTo(r, 80)
+        BitConverter.GetBytes(CInt(t("ExchangeTradeID"))).CopyTo(r, 84)
+        BitConverter.GetBytes(Seconds1980(Date.Parse(CStr(t("ExchangeTradeTime")), Globalization.CultureInfo.InvariantCulture))).CopyTo(r, 88)
+        BitConverter.GetBytes(CInt(Decimal.Parse(CStr(t("Rate")), Globalization.CultureInfo.InvariantCulture) * 100)).CopyTo(r, 92)
+        Put(r, 96, "ON", 8)
+        Return r
+    End Function
+
     ''' <summary>NSEIndices records (IndexID, seconds from 6 AM, value and first value of the day in
     ''' paise) of the index rows of the feed's ticks.csv, the last row of each index.</summary>
     Private Shared Function Indices() As Byte()
@@ -133,8 +217,10 @@ Public Class ClientApi
         For Each m As String In "NseCash:NC,NseFO:ND,BseCash:BC,Currency:NU,MDComm:MD".Split(","c)
             Dim ds As New DataSet : ds.Tables.Add(D.MasterTable(m(m.Length - 2), m(m.Length - 1)))
             ' 011 finds a derivative's kind in Series too (XX for a future, as SetExpiries looks them up)
+            ' and takes the tick size in paise (IsMultipleOfTick)
             For Each r As DataRow In ds.Tables(0).Rows
                 If r("Series") Is DBNull.Value AndAlso m.EndsWith("D") Then r("Series") = r("CpType")
+                If r("TickSize") IsNot DBNull.Value Then r("TickSize") = CDec(r("TickSize")) * 100
             Next
             File.WriteAllBytes(Path.Combine(master, "ScripMaster" & m.Split(":"c)(0) & ".bin"), Store.Codec(ds))
         Next
@@ -152,5 +238,7 @@ Public Class ClientApi
             Next
         Next
         h.Save(Path.Combine(dir, "GroupHeaderMaster.xml")) : g.Save(Path.Combine(dir, "GroupMaster.xml")) : dt.Save(Path.Combine(dir, "GroupDetails.xml"))
+        ' the address page: the stand-in listens on 127.0.0.1 only, so that is every caller's address
+        File.WriteAllText(Path.Combine(D.DataDir, "www", "myip.aspx"), "Your IP: " & FeedIP.PadRight(15))
     End Sub
 End Class

@@ -3,7 +3,8 @@
 ' the event service (EventWS register/unregister of an agent's event subscriber and
 ' getNextAgentEventAck). Calls are fed by lines written to DIR/calls.txt, each one queued as an
 ' event for every registered agent: "incoming call from <phone>" (screen pop with the caller's
-' number), "call ended", "call failed <code> <reason>", "unregister".
+' number), "call ended", "call failed <code> <reason>", "unregister". It listens only when the
+' server is started with --portal (the connector always calls port 8180 of the portal it is given).
 Public Class PortalApi
     ' the eventId values the connector acts on (ZalteRix.EventWS.AgentEventID)
     Private Const SCREEN_POP As Integer = 1, CALL_ENDED As Integer = 2, CALL_FAILED As Integer = 3, UNREG_SUCCESS As Integer = 4

@@ -16,7 +16,7 @@ Public Class Program
             If args(i) = "--data" Then dir = args(i + 1)
         Next
         Dim l As HttpListener = Start(port, dir)
-        PortalApi.Start(8180)
+        If args.Contains("--portal") Then PortalApi.Start(8180)
         Log("listening on http://127.0.0.1:" & port & "/ with data " & Path.GetFullPath(dir))
         Threading.Thread.Sleep(Threading.Timeout.Infinite)
     End Sub

@@ -224,7 +224,7 @@ Public Class SoapApi
             Case "ForgotPassword_GetOwnerCode"
                 Dim u As DataRow = D.FindUser(p(0))
                 If u Is Nothing Then Return "1;Invalid code"
-                Return "0;" & If(CStr(u("Manager")) = "", CStr(u("LoginId")), CStr(u("Manager")))
+                Return "0;" & If(CStr(u("Manager") & "") = "", CStr(u("LoginId")), CStr(u("Manager")))
             Case "MappedClients"
                 Dim t As DataTable = Table("Mapping", "ClientCode")
                 For Each c As String In D.MappedClients(p(0))
@@ -350,6 +350,11 @@ Public Class SoapApi
         For Each kv In JObject.Parse(RestApi.ProfileJson(u))
             j(kv.Key) = kv.Value
         Next
+        ' This reply is read with its times in seconds from 1980 and with the user role.
+        For Each k As String In {"CleareDt", "ServerDt", "LastAccessedTime"}
+            j(k) = CLng((CDate(j(k)) - New Date(1980, 1, 1)).TotalSeconds)
+        Next
+        j("UserRole") = Math.Min(CInt(u("ClientType")), 3)
         Dim t As New DataTable("Table")
         For Each kv In j
             t.Columns.Add(kv.Key)

@@ -45,6 +45,7 @@ Public Class LoginTests
             TradeStationMain.My.MySettings.Default(s(0)) = sUrl & s(1)
         Next
         ForMACAddress()
+        File.Delete(g_MWPosition) ' no saved market watch: the default one opens
         Call New MainMDI().Show()
         Dim tmr As New Timer With {.Interval = 200, .Enabled = True}
         AddHandler tmr.Tick, AddressOf Answer
@@ -65,6 +66,7 @@ Public Class LoginTests
         Assert.Equal("CLIENT1", g_OrderRequestCode)
         Assert.True(frmMDI.pnlMenuPanel.Enabled)
         Assert.Null(frmLogin)
+        Assert.True(frmMarketWatch.Grid.Rows.Count > 1) ' the default scrips
 
         ' logout (answered Yes) brings the login window back
         frmMDI.LogoutToolStripMenuItem.PerformClick()

@@ -30,7 +30,12 @@ Public Class AnalyserTests
 
     <Fact>
     Public Sub NewHighShowsInTheActionWatch()
-        Dim grid As DataGridView = Prop(Analyser(), "grActionWatch")
+        Dim f As Form = Analyser()
+        Dim grid As DataGridView = Prop(f, "grActionWatch")
+        Dim tabs As TabControl = Prop(f, "tabCont1")
+        tabs.SelectedTab = Prop(f, "tabPage9")
+        Run(f, "tabCont1_DoubleClick", tabs, EventArgs.Empty)
+        Dim popped As DataGridView = Prop(fActionWatchEqu, "grActionWatch")
         NewWatch().objAddScrip1_AddScrip(Scrips("500209|B|C"))
         Dim before As Integer = grid.Rows.Count
         BcastRecv.ProcessBytesRes(LiveTests.Tick("B"c, "C"c, 500209, 150000, 140000))
@@ -38,6 +43,7 @@ Public Class AnalyserTests
         BcastRecv.ProcessBytesRes(LiveTests.Tick("B"c, "C"c, 500209, 152000, 140000))
         Assert.True(Pump(Function() grid.Rows.Count > before))
         Assert.Equal("New High", CStr(grid.Rows(0).Cells("Status").Value))
+        Assert.True(Pump(Function() popped.Rows.Count > 0 AndAlso CStr(popped.Rows(0).Cells(FrmActionWatchEquity.cSYMBOL).Value) = "INFY"), "action watch")
         NoErrors()
     End Sub
 
@@ -51,5 +57,21 @@ Public Class AnalyserTests
         Dim box As Control = Prop(frmMDI, "txtSys")
         Assert.True(Pump(Function() box.Text.Contains(": NSE Cash market is open")))
         NoErrors()
+    End Sub
+
+    <Fact>
+    Public Sub CriteriaBuilderGivesTheFilter()
+        Dim f As Form = Analyser()
+        Answer(Sub(d)
+                   Dim vars As ListBox = Prop(d, "lstVariables"), vals As ListBox = Prop(d, "lstValues")
+                   vars.SelectedIndex = 1
+                   Run(d, "lstVariables_DoubleClick", vars, EventArgs.Empty)
+                   vals.SelectedIndex = 0
+                   Run(d, "lstVariables_DoubleClick", vals, EventArgs.Empty)
+                   Press("OK")(d)
+               End Sub)
+        Click(f, "btnCriteriaB_Click")
+        ' (Not NoErrors: the analyser's txtControl, where it also echoes the text, is never created.)
+        Assert.Equal("Exch ='N' AND ExchType='C'", CStr(Field(f, "InternalQuery")).Trim)
     End Sub
 End Class

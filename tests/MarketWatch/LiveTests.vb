@@ -28,6 +28,15 @@ Public Class LiveTests
         BcastRecv.ProcessBytesRes(Tick("N"c, "C"c, 2885, 250050, 240000))
         Assert.True(Pump(Function() CDbl(Val(Grid(mw).Rows(1)(MarketWatch.cLASTRATE))) = 2500.5), "last rate " & CStr(Grid(mw).Rows(1)(MarketWatch.cLASTRATE)))
         Assert.Equal(100.5, CDbl(Grid(mw).Rows(1)(MarketWatch.cCHANGE)))
+        ' then a best bid/offer (MW_BO1) for the same row
+        Dim bo As Best1BO
+        bo.MsgHeader.MsgCd = Custom.MessageCodes.MW_BO1
+        bo.MsgHeader.MsgLen = Marshal.SizeOf(bo)
+        bo.Exch = AscW("N"c) : bo.ExchType = AscW("C"c) : bo.Token = 2885
+        bo.BidQty = 11 : bo.BidRate = 250100 : bo.OffQty = 12 : bo.OffRate = 250200
+        BcastRecv.ProcessBytesRes(Functions.MyFunc.BuildByteArr(Nothing, bo))
+        Assert.True(Pump(Function() CDbl(Val(Grid(mw).Rows(1)(MarketWatch.cBIDRATE))) = 2501.0), "bid " & CStr(Grid(mw).Rows(1)(MarketWatch.cBIDRATE)))
+        Assert.Equal(2502.0, CDbl(Grid(mw).Rows(1)(MarketWatch.cOFFRATE)))
         NoErrors()
     End Sub
 
@@ -53,14 +62,20 @@ Public Class LiveTests
         NoErrors()
     End Sub
 
-    <Fact>
-    Public Sub IndexValueShowsInTheStrip()
+    ''' <summary>The index master as the login reads it (ids 0 ... 8; 0 NIFTY, 1 BANKNIFTY, 8 SENSEX).</summary>
+    Friend Shared Sub IndexMaster()
         Dim ds As New DataSet
         ds.Tables.Add("IndexMaster").Columns.AddRange({New DataColumn("IndexId"), New DataColumn("ScripCode"), New DataColumn("Exch"), New DataColumn("IndexName"), New DataColumn("DecimalPlaces"), New DataColumn("Active"), New DataColumn("NumFormater")})
-        ds.Tables(0).Rows.Add("0", "999920000", "N", "NIFTY", "2", "Y", "100")
-        ds.Tables(0).Rows.Add("8", "999901", "B", "SENSEX", "2", "Y", "100")
+        For i As Integer = 0 To 8
+            ds.Tables(0).Rows.Add(CStr(i), If(i = 0, "999920000", If(i = 8, "999901", "0")), If(i = 8, "B", "N"), {"NIFTY", "BANKNIFTY", "NIFTY IT", "NIFTY MIDCAP", "NIFTY BANK", "NIFTY PHARMA", "NIFTY FMCG", "NIFTY AUTO", "SENSEX"}(i), "2", "Y", "100")
+        Next
         g_DSIndexMaster = ds
         Win("frmLogin").FillIndexHashTable()
+    End Sub
+
+    <Fact>
+    Public Sub IndexValueShowsInTheStrip()
+        IndexMaster()
         frmMDI.SetIndices()
         Dim rec As Custom.Indices_Heap
         rec.MsgHeader.MsgCd = Custom.MessageCodes.Indices
@@ -71,6 +86,21 @@ Public Class LiveTests
         Dim ltp As Label = Prop(frmMDI, "lblNiftyLTP")
         Assert.True(Pump(Function() ltp.Text = "24500.00"), "index " & ltp.Text)
         Assert.Equal("500.00(2.08%)", CType(Prop(frmMDI, "lblNiftyChange"), Label).Text)
+        NoErrors()
+    End Sub
+
+    <Fact>
+    Public Sub ChosenIndicesGoToTheStrip()
+        IndexMaster()
+        Click(frmMDI, "MnuIndices_Click")
+        Dim f As Form = frmMDI.objAddIndices
+        Dim grid As DataGridView = Prop(f, "Grid1")
+        Pump(Function() CBool(If(grid.Rows(8).Cells(0).Value, False))) ' the saved choice (NIFTY, SENSEX) shows ticked
+        grid.Rows(8).Cells(0).Value = False
+        grid.Rows(1).Cells(0).Value = True
+        Click(f, "btnOK_Click")
+        Assert.Equal({"NIFTY", "BANKNIFTY"}, {CType(Prop(frmMDI, "lblNIFTYText"), Label).Text, CType(Prop(frmMDI, "lblSensexText"), Label).Text})
+        Assert.Equal("1", GroupHandler_Indices()(1, 2))
         NoErrors()
     End Sub
 End Class

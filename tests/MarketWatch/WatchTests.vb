@@ -108,4 +108,50 @@ Public Class WatchTests
         Assert.False(Grid(mw).Cols(MarketWatch.cOPEN).Visible)
         NoErrors()
     End Sub
+
+    <Fact>
+    Public Sub ScripDialogAddsTheTickedScrip()
+        Dim mw As MarketWatch = NewWatch()
+        Click(mw, "mnuAddScrip_Click")
+        Dim f As Form = Prop(mw, "objAddScrip1")
+        CType(Prop(f, "chkNSECash"), CheckBox).Checked = True
+        Dim grid As DataGridView = Prop(f, "Grid1")
+        grid.Rows.Cast(Of DataGridViewRow).First(Function(r) r.Cells.Cast(Of DataGridViewCell).Any(Function(c) CStr(If(c.Value, "")) = "TCS")).Cells(0).Value = True
+        Click(f, "cmdOk_Click")
+        ' (Not NoErrors: the stand-in serves no spread master, which the dialog also lists.)
+        Assert.Equal({"TCS"}, Rows(mw).ToArray)
+    End Sub
+
+    <Fact>
+    Public Sub GroupExplorerCreatesAGroup()
+        Dim sGroup As String = "N" & Now.Ticks Mod 1000000
+        Click(frmMDI, "MnuGroup_Click")
+        Dim f As Form = frmMDI.ObjScript
+        Answer(Sub(d)
+                   Prop(d, "quavotraGroupName").Text = sGroup
+                   Press("OK")(d)
+               End Sub)
+        Click(f, "mnuCreateNew_Click")
+        Dim tv As TreeView = Prop(f, "TV1")
+        Assert.NotNull(tv.Nodes("User Defined").Nodes(sGroup))
+        Dim dbg As String = "GM tables=" & g_DSGroupMaster.Tables.Count & " same=" & (g_DSGroupMaster Is g_DSUserDefineGroupMaster)
+        If g_DSGroupMaster.Tables.Count > 0 Then dbg &= " rows=" & g_DSGroupMaster.Tables(0).Rows.Count & " cols=" & String.Join(",", g_DSGroupMaster.Tables(0).Columns.Cast(Of DataColumn).Select(Function(c) c.ColumnName)) & " data=" & String.Join(";", g_DSGroupMaster.Tables(0).Rows.Cast(Of DataRow).Select(Function(r) String.Join("|", r.ItemArray)))
+        Dim fn As String = Application.StartupPath & "\UserDefineGroupMaster.xml"
+        dbg &= vbLf & "exists=" & File.Exists(fn) & " " & If(File.Exists(fn), File.ReadAllText(fn), "")
+        dbg &= vbLf & String.Join(vbLf, g_ErrorLog25.Cast(Of String))
+        File.WriteAllText("/tmp/mwdbg.txt", dbg)
+        Assert.Equal(1S, Type.GetType("TradeStationMain.GroupHandler, TradeStationMain").GetMethod("GroupExists").Invoke(Nothing, {sGroup}))
+        NoErrors()
+    End Sub
+
+    <Fact>
+    Public Sub TickListOfNseCurrencyUsesItsDivider()
+        Dim mw As MarketWatch = NewWatch()
+        mw.objAddScrip1_AddScrip(Scrips("1001|N|U"))
+        Grid(mw).Select(1, 5)
+        Dim head As Custom.MSG_HEADER2 ' the day's ticks as cached from the feed (none yet)
+        g_ChatScripDetail1("1001") = Functions.MyFunc.BuildByteArr(Nothing, head)
+        Click(mw, "mnuTickList_Click")
+        Assert.Equal(10000000UI, Win("m_ObjTickList").m_NumDivider)
+    End Sub
 End Class

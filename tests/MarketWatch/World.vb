@@ -14,6 +14,7 @@ Friend Module World
         Dim port As Integer = CType(t.LocalEndpoint, Net.IPEndPoint).Port
         t.Stop()
         Dim sDir As String = Path.Combine(Path.GetTempPath, "MarketWatchTests" & port)
+        If Directory.Exists(sDir) Then Directory.Delete(sDir, True)
         BrokerServer.Program.Start(port, sDir)
         Dim names() As String = {"NseCash", "NseFO", "BseCash", "BseFO", "Currency", "MDCommFNO", "BseCurrency"}
         For Each n As String In names
@@ -128,6 +129,8 @@ Friend Module Modal
                                For Each f As Form In Application.OpenForms.Cast(Of Form).ToList
                                    If Not before.Contains(f) AndAlso f.Modal AndAlso f.Visible Then
                                        before.Add(f)
+                                       ' a file dialog's own question (overwrite ...) is agreed to
+                                       If f.GetType.Name = "MessageBoxForm" AndAlso {"Save", "Open"}.Contains(f.Text) Then f.BeginInvoke(Sub() Press("OK")(f)) : Exit For
                                        Dim act As Action(Of Form) = queue.Dequeue()
                                        f.BeginInvoke(Sub() act(f))
                                        If queue.Count = 0 Then t.Stop()
@@ -171,6 +174,10 @@ Friend Module Modal
     End Function
 End Module
 Friend Module Groups
+    Friend Function GroupHandler_Indices() As String(,)
+        Return Type.GetType("TradeStationMain.GroupHandler, TradeStationMain").GetMethod("GetIndices").Invoke(Nothing, Nothing)
+    End Function
+
     Friend Function GroupHandler_Get(ByVal g As String) As String
         Return Type.GetType("TradeStationMain.GroupHandler, TradeStationMain").GetMethod("GetScripDetailsForGroup").Invoke(Nothing, {g, ""})
     End Function

@@ -19,21 +19,20 @@ Friend Module Desk
         BrokerServer.Program.Start(port, sDir)
         Url = "http://127.0.0.1:" & port
         TradeStationMain.My.MySettings.Default("WebServiceURL") = Url & "/Tservice/"
+        AppUserRights.AppRights.MyLoginVia = AppUserRights.AppRights.LoginVia.TTPRO
+        ' the order windows' own margin look-ups hold connections while a submit runs
+        Net.ServicePointManager.DefaultConnectionLimit = 200
+        SetUrls()
+        Login("CLIENT1", "Pass@1234")
         frmMDI = New MainMDI
         frmMDI.Show()
-        WebSerMethod.WebRefTTAdv = New JalriMex.Service With {.Url = Url & "/Tservice/service.asmx", .CookieContainer = New Net.CookieContainer}
-        WebSerMethod.webRefReports = New RealReports.Equity With {.Url = Url & "/Tservice/Equity.asmx", .CookieContainer = New Net.CookieContainer}
-        WebSerMethod.MServiceURL = Url & "/Mob/Service1.svc"
-        WebSerMethod.MServiceURLJWT = Url & "/PreOrderMargin/Service1.svc"
-        WebSerMethod.MServiceURLOC = Url & "/brokingcommonapi/api/BrokeageCalAPI/"
-        AppUserRights.AppRights.MyLoginVia = AppUserRights.AppRights.LoginVia.TTPRO
+        SetUrls()
         Dim names() As String = {"NseCash", "NseFO", "BseCash", "BseFO", "Currency", "MDCommFNO", "BseCurrency"}
         For Each n As String In names
             Using z As New Compression.GZipStream(New Net.WebClient().OpenRead(Url & "/Download/TTADVClient/ScripMaster" & n & ".gz"), Compression.CompressionMode.Decompress), f As FileStream = File.Create(Path.Combine(sDir, n & ".bin"))
                 z.CopyTo(f)
             End Using
         Next
-        Login("CLIENT1", "Pass@1234")
         Dim p() As String = names.Select(Function(n) Path.Combine(sDir, n & ".bin")).ToArray
         Assert.True(ReadMasters(p(0), p(1), p(2), p(4), p(5), "", False, p(3), p(6)))
         frmMDI.FillScripDataInHash()
@@ -42,12 +41,20 @@ Friend Module Desk
         Return sDir
     End Function
 
+    Private Sub SetUrls()
+        WebSerMethod.WebRefTTAdv = New JalriMex.Service With {.Url = Url & "/Tservice/service.asmx", .CookieContainer = New Net.CookieContainer}
+        WebSerMethod.webRefReports = New RealReports.Equity With {.Url = Url & "/Tservice/Equity.asmx", .CookieContainer = New Net.CookieContainer}
+        WebSerMethod.MServiceURL = Url & "/Mob/Service1.svc"
+        WebSerMethod.MServiceURLJWT = Url & "/PreOrderMargin/Service1.svc"
+        WebSerMethod.MServiceURLOC = Url & "/brokingcommonapi/api/BrokeageCalAPI/"
+    End Sub
+
     Friend Sub Login(ByVal sUser As String, ByVal sPassword As String)
         GlobalParam.stLogin.EmailID = sUser
         GlobalParam.stLogin.ClientCode = ""
         GlobalParam.stLogin.Password = sPassword
         GlobalParam.stLogin.MACAddress = "NotFound"
-        WebSerMethod.GetLoginResponce(GetLoingBytes(1), "")
+        WebSerMethod.GetLoginResponce(GetLoingBytes(0), "")
         g_ClientCode = sUser : g_OrderRequestCode = sUser
         GlobalParam.UserRole = UserRole.Client
     End Sub
@@ -68,6 +75,12 @@ Friend Module Desk
                                     f.DialogResult = DialogResult.OK
                                 Next
                             End Sub
+        ' the window's own margin look-ups (started as its fields change) finish first
+        Dim t As Date = Now.AddMilliseconds(500)
+        While Now < t
+            Application.DoEvents()
+            Threading.Thread.Sleep(10)
+        End While
         tm.Start()
         Run(target, handler, target, EventArgs.Empty)
         tm.Stop()

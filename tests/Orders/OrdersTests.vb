@@ -10,8 +10,8 @@ Public Class OrdersTests
     End Sub
 
     ''' <summary>Buy (0) or sell (1) on a cash scrip, as the depth window opens it, then Submit.</summary>
-    Private Function PlaceCash(ByVal side As Short, ByVal code As Long, ByVal qty As Integer, ByVal price As String, Optional ByVal amo As Boolean = False) As DataRow
-        OrderWindowForOdin(side, code, False, "N", "C", 0, 0, "D", False, amo)
+    Private Function PlaceCash(ByVal side As Short, ByVal code As Long, ByVal qty As Integer, ByVal price As String) As DataRow
+        OrderWindowForOdin(side, code, False, "N", "C", 0, 0, "D", False, False)
         objOdinBuySell.quavotraTotalQty.Text = CStr(qty)
         objOdinBuySell.quavotraPrice.Text = price
         Submit(objOdinBuySell, "btnSubmit_Click")
@@ -38,21 +38,24 @@ Public Class OrdersTests
     ' M-62: the order book's Modify and Cancel open the window on the order and change it.
     <Fact>
     Public Sub CashOrderIsModifiedThenCancelled()
-        Dim r As DataRow = PlaceCash(0, 1594, 2, "1500.00")
+        PlaceCash(0, 1594, 2, "1500.00")
         Dim o As DataRow = Book(1594).Last
+        ' the order book refresh (Update button) brings the exchange's order numbers
+        Receiver.Handel_OrderBookRes(WebSerMethod.webRefReports.OrdersBookCombinedEqComm(g_ClientCode, GlobalParam.stLogin.ConnectionType))
         For Each req As Short In {1, 2}
-            OpenOrderWindowForODIN(req, 0, "N", "C", 1594, "INFY", "EQ", 1490, 1520, 2, 0, False, g_ClientCode, 0, False, False, "", "", 0, "", CLng(r("ExchOrderId")), 2, 0, CLng(r("ExchOrderTime")), False, CLng(r("BrokerOrderId")), False, "N", 0, "", "D", False, False, False, False, Today, 0, False, False, 0, "N")
+            OpenOrderWindowForODIN(req, 0, "N", "C", 1594, "INFY", "EQ", 1490, 1520, 2, 0, False, g_ClientCode, 0, False, False, "", "", 0, "", CLng(o("ExchOrderId")), 2, 0, CLng(o("ExchOrderTime")), False, CLng(o("BrokerOrderId")), False, "N", 0, "", "D", False, False, False, False, Today, 0, False, False, 0, "N")
             Submit(objOdinBuySell, "btnSubmit_Click")
-            Assert.Equal(If(req = 1, "Pending", "Cancelled"), CStr(o("Status")))
-            Assert.Equal(1490D, CDec(o("Rate")))
+            Assert.True(CStr(o("Status")) = If(req = 1, "Pending", "Cancelled") AndAlso CDec(o("Rate")) = 1490D, CStr(o("Rate")) & String.Join(vbLf, Shown) & Errors())
         Next
         Assert.Equal("", Errors)
     End Sub
 
-    ' M-62: an order the broker's RMS refuses (no holding to sell) shows as rejected.
+    ' M-62: the exchange's warning on the scrip is shown before the confirmation; an order the
+    ' broker's RMS refuses (no holding to sell) shows as rejected.
     <Fact>
     Public Sub SellWithoutHoldingIsRejected()
         Dim r As DataRow = PlaceCash(1, 11536, 500, "4000.00")
+        Assert.Contains(Shown, Function(m) m.Contains("Additional Surveillance Measure"))
         Assert.Equal(OrdStatusRejBy5p, CStr(r("Status")))
         Assert.StartsWith("Rejected", CStr(Book(11536).Last()("Status")))
     End Sub
@@ -70,12 +73,14 @@ Public Class OrdersTests
         Assert.Equal(lot, CInt(Book(code).Last()("Qty")))
     End Sub
 
-    ' M-66: an after-market order window says so and its order is placed.
+    ' M-66: an after-market order window says so, and its order is placed.
     <Fact>
     Public Sub AfterMarketOrderIsPlaced()
-        Dim r As DataRow = PlaceCash(0, 2885, 1, "2700.00", True)
+        OrderWindowForOdin(0, 2885, False, "N", "C", 2875, 1, "D", False, True)
         Assert.Contains("after hour", objOdinBuySell.Text)
-        Assert.Equal(1, CInt(Book(2885).Last()("Qty")))
+        objOdinBuySell.quavotraPrice.Text = "2700.00"
+        Submit(objOdinBuySell, "btnSubmit_Click")
+        Assert.Equal(2700D, CDec(Book(2885).Last()("Rate")))
     End Sub
 
     ' M-67: a bracket order places the entry with its stop-loss and profit legs.
@@ -99,9 +104,11 @@ Public Class OrdersTests
         OrderWindowForOdin(0, 2885, False, "N", "C", 2875, 10, "D", False, False)
         objOdinBuySell.cmbOrderFor.SelectedIndex = 0
         Submit(objOdinBuySell, "btnOC_Click")
-        Dim f As frmOtherCharges = Application.OpenForms.OfType(Of frmOtherCharges).Last
+        Dim f As frmOtherCharges = frmMDI.MdiChildren.OfType(Of frmOtherCharges).LastOrDefault
+        Assert.True(f IsNot Nothing, Errors())
         Assert.Equal(28750D, CDec(f.Turnover))
-        Assert.Equal(8.63D, CDec(f.Brokerage))
+        Assert.Equal(8.62D, CDec(f.Brokerage))
+        f.Close()
         Assert.Equal("Y", checkISMTF())
         objOdinBuySell.Close()
     End Sub

@@ -28,6 +28,11 @@ Public Class ReportsTests
         g_OrderRequestCode = "CLIENT1"
         g_ClientCode = "CLIENT1"
         GlobalParam.AllowedEquity = True
+        ' the settings the login gives a client with none saved
+        GenSetting(1)
+        GeneralSetting.OrdRepColorSetting = DefultSettingForOrdRepColor()
+        GenMWSetting()
+        frmMDI.Show()
         Return sDir
     End Function
 
@@ -53,5 +58,46 @@ Public Class ReportsTests
         Call New OrderSender().CreateAndSend_CashOrderV2("CLIENT1", 0, "B", "RELIANCE", 7, 0, 0, 0, 0, "N", "EQ", 0, False, 2700, 0, False, False, False, 2885, "N", 11, False, False, False, 0, "D", False, "", False, "", Today)
         Dim f As frmReport = Books()
         Assert.Contains(f.grOrders.Rows.Cast(Of DataGridViewRow), Function(r) CStr(r.Cells("Qty").Value) = "7")
+    End Sub
+
+    <Fact>
+    Public Sub TradeBookAndNetPositionsShowTheFill()
+        ' A buy limit above the last price of TCS fills at once.
+        Call New OrderSender().CreateAndSend_CashOrderV2("CLIENT1", 0, "B", "TCS", 3, 0, 0, 0, 0, "N", "EQ", 0, False, 4100, 0, False, False, False, 11536, "N", 12, False, False, False, 0, "D", False, "", False, "", Today)
+        Dim f As frmReport = Books()
+        Assert.Contains(f.grTrades.Rows.Cast(Of DataGridViewRow), Function(r) CStr(r.Cells("Qty").Value) = "3" AndAlso Val(r.Cells("Rate").Value) = 3990.25)
+        Assert.Contains(f.grNetPos.Rows.Cast(Of DataGridViewRow), Function(r) Val(r.Cells("Net Qty").Value) = 3)
+    End Sub
+
+    <Fact>
+    Public Sub MarginTabShowsTheClientsMargin()
+        frmMDI.OpenReportWindow(3, False)
+        Dim cell As DataGridViewCell = fReports.grMargin.Rows(13).Cells(1)
+        cell.Value = ""
+        WebSerMethod.GetMarginInfoRequest("CLIENT1")
+        WaitFor(Function() CStr(cell.Value) <> "")
+        Assert.True(Val(cell.Value) > 0, "available margin")
+    End Sub
+
+    <Fact>
+    Public Sub HoldingsTabShowsTheHeldScrips()
+        ' selecting the Holdings tab fills it
+        frmMDI.OpenReportWindow(5, False)
+        WaitFor(Function() fReports.grHoldingsAPI.Rows.Count >= 2)
+        Assert.Equal(2, fReports.grHoldingsAPI.Rows.Count)
+    End Sub
+
+    <Fact>
+    Public Sub MFWatchBuyOpensTheOrderWindow()
+        Dim t As New DataTable
+        For Each c As String In {"SchemeCode", "Exch", "Symbol", "Series", "CategoryCode", "Name", "NAVDate"}
+            t.Columns.Add(c)
+        Next
+        t.Rows.Add("101", "N", "AXISBLUECHIP", "GR", "EQ", "AXIS BLUECHIP FUND - GROWTH", "0")
+        Mutual_Fund.Module1.g_DSSchemeMaster = New DataSet
+        Mutual_Fund.Module1.g_DSSchemeMaster.Tables.Add(t)
+        frmMDI.mnuMFMarketWatch.PerformClick()
+        MFMarketWatch.OrderWindowForOdin(MFMarketWatch, "N", 0, 101, False, 58.42, 100)
+        Assert.Equal(101, OrderFOOdinWin.ScripCode)
     End Sub
 End Class

@@ -3,8 +3,8 @@ Option Explicit On
 
 Namespace My
 
-    ' The start: the main window MainMDI (its Load opens the login), kept in frmMDI, with the
-    ' MAC-address and scrip-master loaders the login waits for.
+    ' The start: the Logs folder its logs are written into, the main window MainMDI (its Load
+    ' opens the login), kept in frmMDI, with the MAC-address and scrip-master loaders the login waits for.
     Partial Friend Class MyApplication
 
         <Global.System.Diagnostics.DebuggerStepThroughAttribute()>  _
@@ -17,6 +17,7 @@ Namespace My
         End Sub
 
         Protected Overrides Sub OnCreateMainForm()
+            Global.System.IO.Directory.CreateDirectory(g_ErrLog)
             frmMDI = New Global.Client.MainMDI
             Me.MainForm = frmMDI
             ForMACAddress()
