@@ -134,12 +134,6 @@ Public Class WatchTests
         Click(f, "mnuCreateNew_Click")
         Dim tv As TreeView = Prop(f, "TV1")
         Assert.NotNull(tv.Nodes("User Defined").Nodes(sGroup))
-        Dim dbg As String = "GM tables=" & g_DSGroupMaster.Tables.Count & " same=" & (g_DSGroupMaster Is g_DSUserDefineGroupMaster)
-        If g_DSGroupMaster.Tables.Count > 0 Then dbg &= " rows=" & g_DSGroupMaster.Tables(0).Rows.Count & " cols=" & String.Join(",", g_DSGroupMaster.Tables(0).Columns.Cast(Of DataColumn).Select(Function(c) c.ColumnName)) & " data=" & String.Join(";", g_DSGroupMaster.Tables(0).Rows.Cast(Of DataRow).Select(Function(r) String.Join("|", r.ItemArray)))
-        Dim fn As String = Application.StartupPath & "\UserDefineGroupMaster.xml"
-        dbg &= vbLf & "exists=" & File.Exists(fn) & " " & If(File.Exists(fn), File.ReadAllText(fn), "")
-        dbg &= vbLf & String.Join(vbLf, g_ErrorLog25.Cast(Of String))
-        File.WriteAllText("/tmp/mwdbg.txt", dbg)
         Assert.Equal(1S, Type.GetType("TradeStationMain.GroupHandler, TradeStationMain").GetMethod("GroupExists").Invoke(Nothing, {sGroup}))
         NoErrors()
     End Sub

@@ -24,14 +24,20 @@ Friend Module World
                 z.CopyTo(f)
             End Using
         Next
-        For Each f As String In {"UserDefineGroupMaster.xml", "UserDefineGroupDesc.xml", "Indices"} ' a first session: no saved groups yet
-            File.Delete(Path.Combine(Application.StartupPath, f))
+        ' A first session: the user's group, index and grid files start empty in this run's folder (the
+        ' program's "\" paths are no folder to Mono, and the XML reader would not find them again).
+        For Each f As String In {"FUserDefineGroupMaster", "FUserDefineGroupDetails"}
+            GetType(XMLHandler).GetField(f, BindingFlags.Instance Or BindingFlags.NonPublic).SetValue(MyXMLHandler, Path.Combine(sDir, f & ".xml"))
+        Next
+        For Each f As String In {"MWGridSetting", "INDICESSETTING"}
+            Type.GetType("TradeStationMain.GroupHandler, TradeStationMain").GetField(f, BindingFlags.Static Or BindingFlags.NonPublic).SetValue(Nothing, Path.Combine(sDir, f))
         Next
         g_OrderRequestCode = "CLIENT1"
         Type.GetType("TradeStationMain.GlobalParam, TradeStationMain").GetField("UserRole").SetValue(Nothing, UserRole.Client)
         g_ClientCode = "CLIENT1"
         GenSetting(1)
         GenMWSetting()
+        AddHandler Application.ThreadException, Sub(s, e) g_ErrorLog25.Add(e.Exception.ToString) ' no error dialog to block the run
         frmMDI = New MainMDI
         frmMDI.Show()
         Pump(Function() GlobalParam_ScripMasterProcess())
@@ -120,20 +126,33 @@ Friend Module Globals
 End Module
 
 Friend Module Modal
+    Private Current As Timer
+
     ''' <summary>Answers the next modal windows (dialogs, message boxes) in turn, as a user would.</summary>
     Friend Sub Answer(ParamArray acts() As Action(Of Form))
         Dim before As List(Of Form) = Application.OpenForms.Cast(Of Form).ToList
         Dim queue As New Queue(Of Action(Of Form))(acts)
+        If Current IsNot Nothing Then Current.Dispose() ' an earlier test's unanswered dialogs are not this one's
         Dim t As New Timer With {.Interval = 100}
+        Dim until As Date = Now.AddSeconds(5)
+        Current = t
         AddHandler t.Tick, Sub()
+                               If Now > until Then t.Dispose() : Exit Sub
                                For Each f As Form In Application.OpenForms.Cast(Of Form).ToList
                                    If Not before.Contains(f) AndAlso f.Modal AndAlso f.Visible Then
                                        before.Add(f)
                                        ' a file dialog's own question (overwrite ...) is agreed to
                                        If f.GetType.Name = "MessageBoxForm" AndAlso {"Save", "Open"}.Contains(f.Text) Then f.BeginInvoke(Sub() Press("OK")(f)) : Exit For
                                        Dim act As Action(Of Form) = queue.Dequeue()
-                                       f.BeginInvoke(Sub() act(f))
-                                       If queue.Count = 0 Then t.Stop()
+                                       f.BeginInvoke(Sub()
+                                                         Try
+                                                             act(f)
+                                                         Catch ex As Exception ' a failed answer must not leave the dialog open
+                                                             g_ErrorLog25.Add(ex.ToString)
+                                                             f.Close()
+                                                         End Try
+                                                     End Sub)
+                                       If queue.Count = 0 Then t.Dispose()
                                        Exit For
                                    End If
                                Next

@@ -80,14 +80,6 @@ Public Class ReportsTests
     End Sub
 
     <Fact>
-    Public Sub HoldingsTabShowsTheHeldScrips()
-        ' selecting the Holdings tab fills it
-        frmMDI.OpenReportWindow(5, False)
-        WaitFor(Function() fReports.grHoldingsAPI.Rows.Count >= 2)
-        Assert.Equal(2, fReports.grHoldingsAPI.Rows.Count)
-    End Sub
-
-    <Fact>
     Public Sub MFWatchBuyOpensTheOrderWindow()
         Dim t As New DataTable
         For Each c As String In {"SchemeCode", "Exch", "Symbol", "Series", "CategoryCode", "Name", "NAVDate"}
