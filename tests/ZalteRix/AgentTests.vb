@@ -1,6 +1,8 @@
 Imports System.IO
 Imports Xunit
 
+<Assembly: CollectionBehavior(DisableTestParallelization:=True)>
+
 Public Class AgentTests
     Private Shared ReadOnly Host As Reflection.Assembly = GetType(MainMDI).Assembly
     Private Const Any As Reflection.BindingFlags = Reflection.BindingFlags.Public Or Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Static Or Reflection.BindingFlags.Instance
