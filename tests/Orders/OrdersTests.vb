@@ -123,4 +123,16 @@ Public Class OrdersTests
         Assert.True(Pump(Function() Book(35002).Length = n + 2), String.Join(vbLf, Shown) & Errors())
         Assert.Equal({1500, 375}, Book(35002).Skip(n).Select(Function(o) CInt(o("Qty"))).ToArray)
     End Sub
+
+    ' M-61: a dealer's cash order goes out as 012's binary OrderPacket through SendOrderOnWeb
+    ' (PlaceOrderNew) and lands in the broker's book through its RMS.
+    <Fact>
+    Public Sub DealerOrderPacketReachesTheBook()
+        Dim n As Integer = Book(1594).Length
+        Dim o As New OrderSender
+        o.CreateAndSend_CashOrder(g_ClientCode, 0, "BUY", "INFY", 2, 0, 0, 0, 0, "N", "EQ", 0, False, 1495, 0, False, False, False, 1594, "N", 7001, False, False, False, 0, "D", False, "", False, "DLR7001", Today)
+        Assert.True(Pump(Function() Book(1594).Length = n + 1), String.Join(vbLf, Shown) & Errors())
+        Dim b As DataRow = Book(1594).Last
+        Assert.Equal({"Pending", "B", "2", "1495"}, {CStr(b("Status")), CStr(b("BuySell")), CStr(b("Qty")), CDec(b("Rate")).ToString("0")})
+    End Sub
 End Class

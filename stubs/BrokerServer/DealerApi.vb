@@ -1,0 +1,112 @@
+' Stands in for the broker's dealer order entry of service.asmx: the binary order packets that
+' 012's order senders and 001's OFS bids hand to WebSerMethod.SendOrderOnWeb (PlaceOrderNew,
+' PlaceOrdersV1) and the exchange confirmation it asks for afterwards (GetExchConfirmationNew).
+' The packets are read at the offsets of 012's OrderPacket (184 bytes), OrderPacketLatest (208)
+' and 001's OFSOrderPacket (152); the order goes through the store's RMS and book; the reply is
+' the BrokerOrderConfirmation (or ...Latest) record 012's receiver reads.
+Public Class DealerApi
+    Private Shared ReadOnly Property D As Store
+        Get
+            Return Program.Data
+        End Get
+    End Property
+
+    Private Shared Sub Put(ByVal b() As Byte, ByVal offset As Integer, ByVal text As String, ByVal length As Integer)
+        Encoding.ASCII.GetBytes(text.PadRight(length).Substring(0, length)).CopyTo(b, offset)
+    End Sub
+
+    ''' <summary>Answers a dealer order method, or returns Nothing when the name is not one of them.</summary>
+    Public Shared Function Invoke(ByVal name As String, ByVal op As XElement) As Object
+        Dim p As List(Of String) = op.Elements.Select(Function(e) e.Value).ToList
+        Select Case name
+            Case "PlaceOrderNew", "PlaceOrdersV1"
+                Return PlaceOrder(p(0).ToUpper, CInt(Val(p(1))), Convert.FromBase64String(p(2)))
+            Case "GetExchConfirmationNew"
+                Return ExchConfirmation(CLng(Val(p(0))), ChrW(CInt(Val(p(1)))), ChrW(CInt(Val(p(2)))), CShort(Val(p(3))))
+        End Select
+        Return Nothing
+    End Function
+
+    ''' <summary>MsgCd 100/110/120 place/modify/cancel; the reply code is the request's + 2
+    ''' (10201/11201/12201 for the Latest packet), Status 0 accepted or 2 with the reason.</summary>
+    Private Shared Function PlaceOrder(ByVal client As String, ByVal localId As Integer, ByVal b() As Byte) As Byte()
+        Dim txt As Func(Of Integer, Integer, String) = Function(i, n) Encoding.ASCII.GetString(b, i, n).Trim(" "c, ChrW(0))
+        Dim code As UShort = BitConverter.ToUInt16(b, 2)
+        Dim orderFor As String = If(code = 110, "M", If(code = 120, "C", "P"))
+        Dim latest As Boolean = b.Length >= 208, ofs As Boolean = b.Length = 152
+        Dim exch As String = ChrW(b(4)), exchType As String = ChrW(b(5)), scrip As Long = BitConverter.ToUInt32(b, 8)
+        Dim requester As String, side As String, qty, disQty As Integer, price, slRate As Decimal
+        Dim atMarket, withSL, intraday As Boolean, uniqueId, oldOrder As String
+        If ofs Then
+            ' an OFS bid buys the symbol's cash scrip at its price (0: at the cut-off)
+            Dim sym As String = txt(12, 30)
+            Dim s As DataRow = D.Scrips.Rows.Cast(Of DataRow).FirstOrDefault(Function(x) CStr(x("Exch")) = exch AndAlso CStr(x("ExchType")) = "C" AndAlso CStr(x("Name")) = sym)
+            exchType = "C" : scrip = If(s Is Nothing, 0, CLng(s("ScripCode")))
+            client = txt(57, 10).ToUpper : requester = txt(77, 10) : side = "B"
+            qty = BitConverter.ToInt32(b, 140) : price = BitConverter.ToInt32(b, 88) / 100D : atMarket = price = 0
+            uniqueId = txt(92, 25) : oldOrder = BitConverter.ToInt64(b, 120).ToString
+        Else
+            Dim factor As Decimal = If(exch = "M" AndAlso exchType = "U", 10000D, 100D)
+            requester = txt(22, 10) : side = If(BitConverter.ToInt16(b, 32) = 1, "B", "S")
+            disQty = BitConverter.ToInt32(b, 36) : qty = BitConverter.ToInt32(b, 48)
+            price = BitConverter.ToInt32(b, 52) / factor : slRate = BitConverter.ToInt32(b, 56) / factor
+            withSL = (b(60) And 128) <> 0 : atMarket = (b(61) And 1) <> 0
+            intraday = b(If(latest, 160, 136)) <> 0 : uniqueId = txt(If(latest, 176, 152), 25)
+            oldOrder = If(latest, txt(88, 20), BitConverter.ToInt64(b, 88).ToString)
+        End If
+        Dim msg As String = ""
+        Dim o As DataRow = Nothing
+        If D.HasSession(client) OrElse D.HasSession(requester) Then
+            o = D.PlaceOrder(client, requester, orderFor, exch, exchType, scrip, side, qty, disQty, price, atMarket, withSL, slRate, intraday, localId, uniqueId, oldOrder, 0, msg)
+        Else
+            msg = "Session expired"
+        End If
+        Dim ok As Boolean = o IsNot Nothing AndAlso If(orderFor = "P", Not CStr(o("Status")).StartsWith("Rejected"), msg = "Order modified" OrElse msg = "Order cancelled")
+        Dim r(If(latest, 147, 143)) As Byte, at As Integer = If(latest, 40, 32)
+        BitConverter.GetBytes(CShort(r.Length)).CopyTo(r, 0)
+        BitConverter.GetBytes(CUShort(If(latest, (code + 2) * 100 + 1, code + 2))).CopyTo(r, 2)
+        Put(r, 4, client, 10) : BitConverter.GetBytes(CUShort(localId And &HFFFF)).CopyTo(r, 14)
+        If o IsNot Nothing Then
+            BitConverter.GetBytes(CUInt(o("BrokerOrderId"))).CopyTo(r, 16)
+            If latest Then Put(r, 20, CStr(o("ExchOrderId")), 20) Else BitConverter.GetBytes(CULng(o("ExchOrderId"))).CopyTo(r, 24)
+        End If
+        BitConverter.GetBytes(CShort(If(ok, 0, 2))).CopyTo(r, at)
+        r(at + 2) = CByte(AscW(exchType)) : r(at + 3) = b(4)
+        Put(r, at + 4, msg, 100)
+        BitConverter.GetBytes(CUInt(Math.Max(0, (Now - New Date(1980, 1, 1)).TotalSeconds))).CopyTo(r, at + 104)
+        Return r
+    End Function
+
+    ''' <summary>The exchange's confirmation of a booked order: 012's OrderEntryRequest (280 bytes,
+    ''' MsgCd 2073/2074/2075 for place/modify/cancel). An order not on the exchange yet gets the
+    ''' 8-byte GetExchConfirmation back, so the terminal asks again.</summary>
+    Private Shared Function ExchConfirmation(ByVal brokerId As Long, ByVal exch As Char, ByVal exchType As Char, ByVal count As Short) As Byte()
+        Dim o As DataRow = D.Orders.Rows.Cast(Of DataRow).FirstOrDefault(Function(x) CLng(x("BrokerOrderId")) = brokerId AndAlso CStr(x("Exch")) = exch AndAlso CStr(x("ExchType")) = exchType)
+        If o Is Nothing OrElse CStr(o("ExchOrderId")) = "0" Then
+            Dim q(7) As Byte
+            BitConverter.GetBytes(CUInt(brokerId)).CopyTo(q, 0) : BitConverter.GetBytes(CUShort(count)).CopyTo(q, 4)
+            q(6) = CByte(AscW(exch)) : q(7) = CByte(AscW(exchType))
+            Return q
+        End If
+        Dim r(279) As Byte
+        BitConverter.GetBytes(CShort(r.Length)).CopyTo(r, 0)
+        BitConverter.GetBytes(CUShort(If(CStr(o("RequestType")) = "M", 2074, If(CStr(o("RequestType")) = "C", 2075, 2073)))).CopyTo(r, 2)
+        r(4) = CByte(AscW(exch)) : Put(r, 5, CStr(o("ScripName")), 10) : Put(r, 15, CStr(o("ScripName")), 50)
+        BitConverter.GetBytes(CLng(o("ExchOrderId"))).CopyTo(r, 88)
+        Put(r, 96, CStr(o("ClientCode")), 10) : Put(r, 106, CStr(o("OrderRequesterCode") & ""), 10)
+        BitConverter.GetBytes(CShort(If(CStr(o("BuySell")) = "B", 1, 2))).CopyTo(r, 116)
+        BitConverter.GetBytes(CInt(o("DisclosedQty"))).CopyTo(r, 120) : BitConverter.GetBytes(CInt(o("DisclosedQty"))).CopyTo(r, 124)
+        BitConverter.GetBytes(CInt(o("PendingQty"))).CopyTo(r, 128) : BitConverter.GetBytes(CInt(o("Qty"))).CopyTo(r, 132)
+        BitConverter.GetBytes(CInt(CDec(o("Rate")) * 100)).CopyTo(r, 136) : BitConverter.GetBytes(CInt(CDec(o("SLTriggerRate")) * 100)).CopyTo(r, 140)
+        BitConverter.GetBytes(CInt(o("ExchOrderTime"))).CopyTo(r, 144) : BitConverter.GetBytes(CInt(o("ExchOrderTime"))).CopyTo(r, 148)
+        r(152) = CByte(If(CStr(o("WithSL")) = "Y", 128, 0) Or 16) : r(153) = CByte(If(CStr(o("AtMarket")) = "Y", 1, 0))
+        r(156) = CByte(AscW(exchType)) : BitConverter.GetBytes(CUInt(o("BrokerOrderId"))).CopyTo(r, 160)
+        BitConverter.GetBytes(CUInt(o("ScripCode"))).CopyTo(r, 164)
+        BitConverter.GetBytes(CInt(o("OldOrderQty"))).CopyTo(r, 172) : BitConverter.GetBytes(CInt(o("TradedQty"))).CopyTo(r, 176)
+        BitConverter.GetBytes(CUShort(CInt(o("LocalOrderId")) And &HFFFF)).CopyTo(r, 194)
+        BitConverter.GetBytes(CDate(o("LocalOrderTime")).ToOADate).CopyTo(r, 200)
+        r(212) = CByte(If(CStr(o("AtMarket")) = "Y", 1, 0)) : r(228) = CByte(If(CStr(o("OrderFor")) = "I", 1, 0))
+        Put(r, 248, CStr(o("UniqueOrderID") & ""), 25)
+        Return r
+    End Function
+End Class
