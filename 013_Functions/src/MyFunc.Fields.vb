@@ -20,6 +20,8 @@ Partial Public Class MyFunc
                 f.SetValue(o, arr)
             ElseIf f.FieldType Is GetType(String) Then
                 f.SetValue(o, System.Text.Encoding.Default.GetString(Buff, off, FixedSize(f)).Split(ChrW(0))(0))
+            ElseIf OneByte(f) Then
+                f.SetValue(o, If(f.FieldType.IsEnum, [Enum].ToObject(f.FieldType, Buff(off)), CObj(Buff(off) <> 0)))
             Else
                 f.SetValue(o, ReadValue(Buff, off, f.FieldType))
             End If
@@ -52,6 +54,8 @@ Partial Public Class MyFunc
             ElseIf f.FieldType Is GetType(String) Then
                 Dim b() As Byte = System.Text.Encoding.Default.GetBytes(CStr(v))
                 Array.Copy(b, 0, Buff, off, Math.Min(b.Length, FixedSize(f)))
+            ElseIf OneByte(f) Then
+                Buff(off) = CByte(If(TypeOf v Is Boolean, If(CBool(v), 1, 0), Convert.ToInt64(v)) And &HFF)
             Else
                 WriteValue(v, Buff, off)
             End If
@@ -78,6 +82,12 @@ Partial Public Class MyFunc
         End If
         Array.Copy(b, 0, Buff, Offset, b.Length)
     End Sub
+
+    ''' <summary>An enum or Boolean field marshalled as I1 or U1 takes one byte.</summary>
+    Private Shared Function OneByte(ByVal f As Reflection.FieldInfo) As Boolean
+        Dim attr As MarshalAsAttribute = CType(Attribute.GetCustomAttribute(f, GetType(MarshalAsAttribute)), MarshalAsAttribute)
+        Return (f.FieldType.IsEnum OrElse f.FieldType Is GetType(Boolean)) AndAlso attr IsNot Nothing AndAlso (attr.Value = UnmanagedType.I1 OrElse attr.Value = UnmanagedType.U1)
+    End Function
 
     ''' <summary>Bytes a ByValArray or ByValTStr field takes: its SizeConst times its element's size.</summary>
     Private Shared Function FixedSize(ByVal f As Reflection.FieldInfo) As Integer

@@ -103,7 +103,7 @@ Public Class Confirmations
         e.OERemarks.ScripCode = CUInt(Val(o("ScripCode"))) : e.OERemarks.TerminalID = CUShort(Val(o("TerminalId")) Mod 65536)
         e.LocalOrderID = r.LocalOrderID : e.AtMarket = o("AtMarket") = "Y"
         e.LocalOrderDt = If(o("LocalOrderTime") = "", Now, CDate(o("LocalOrderTime")))
-        Dim bytes() As Byte = Layout.Bytes(e)
+        Dim bytes() As Byte = Functions.MyFunc.BuildByteArr(Nothing, e)
         BitConverter.GetBytes(CShort(bytes.Length)).CopyTo(bytes, 0)
         msgs.Add(bytes)
         Return msgs

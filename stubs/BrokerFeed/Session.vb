@@ -98,7 +98,7 @@ Public Class Session
         res.InteractiveLocalIP = "127.0.0.1" : res.InteractivePublicIP = "127.0.0.1" : res.InteractivePort = CUShort(m_Feed.Port)
         res.UDPBcastIP = m_Feed.Group.Address.ToString : res.UDPBCastPort = CUShort(m_Feed.Group.Port)
         res.AllowNSECash = 1 : res.AllowNSEFo = 1 : res.AllowBSECash = 1 : res.AllowMCXComm = 1 : res.AllowNSECurrency = 1
-        Dim bytes() As Byte = Layout.Bytes(res)
+        Dim bytes() As Byte = Functions.MyFunc.BuildByteArr(Nothing, res)
         BitConverter.GetBytes(CShort(bytes.Length)).CopyTo(bytes, 0)
         Send(bytes)
         Program.Log(req.ClientCode & If(ClientCode Is Nothing, " refused", " logged in") & " on " & If(Broadcast, "broadcast", "interactive") & " link, connection type " & ConnectionType)
