@@ -161,6 +161,7 @@ Partial Public Class OrderSender
             Dim enc As System.Text.Encoding = System.Text.Encoding.GetEncoding(1252)
             Dim loResponseStream As New StreamReader(response.GetResponseStream(), enc)
             Dim lcHtml As String = loResponseStream.ReadToEnd()
+            response.Close()
             Dim ser As New JavaScriptSerializer
             Dim objs As Object
             objs = ser.Deserialize(Of SMOOrderResponcev1)(lcHtml)
@@ -371,6 +372,7 @@ Partial Public Class OrderSender
             Dim enc As System.Text.Encoding = System.Text.Encoding.GetEncoding(1252)
             Dim loResponseStream As New StreamReader(response.GetResponseStream(), enc)
             Dim lcHtml As String = loResponseStream.ReadToEnd()
+            response.Close()
             Dim ser As New JavaScriptSerializer
             Dim objs As Object
             objs = ser.Deserialize(Of ModifySMOOrderRes)(lcHtml)

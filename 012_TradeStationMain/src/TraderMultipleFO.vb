@@ -1886,6 +1886,7 @@ Public Class TraderMultipleFO
             Dim enc As Encoding = System.Text.Encoding.GetEncoding(1252)
 
             Dim result As String = New StreamReader(response.GetResponseStream(), enc).ReadToEnd
+            response.Close()
 
             Dim js1 As New JavaScriptSerializer
             Dim AllowTMOOptionScripRes As Custom.AllowTMOOptionScripRes = js1.Deserialize(Of Custom.AllowTMOOptionScripRes)(result)

@@ -233,6 +233,7 @@ Partial Module WebSerMethod
             Dim responseStream As Stream = response.GetResponseStream()
             Dim responseStreamReader As New StreamReader(responseStream, enc)
             Dim responseString As String = responseStreamReader.ReadToEnd()
+            response.Close()
 
             'Response Of JSON Convert into Object
             Dim objJson As New JavaScriptSerializer
@@ -332,6 +333,7 @@ Partial Module WebSerMethod
             Dim responseStream As Stream = response.GetResponseStream()
             Dim responseStreamReader As New StreamReader(responseStream, enc)
             Dim responseString As String = responseStreamReader.ReadToEnd()
+            response.Close()
             Dim objJson As New JavaScriptSerializer
             Dim myResData As Custom.DownloadURLRes = objJson.Deserialize(Of Custom.DownloadURLRes)(responseString)
             If Not myResData Is Nothing AndAlso myResData.head.status = 0 AndAlso myResData.body.Status = 0 Then
@@ -409,6 +411,7 @@ Login_Session:
             Dim responseStream As Stream = response.GetResponseStream()
             Dim responseStreamReader As New StreamReader(responseStream, enc)
             Dim responseString As String = responseStreamReader.ReadToEnd()
+            response.Close()
 
             'Response Of JSON Convert into Object
             Dim objJson As New JavaScriptSerializer
