@@ -32,18 +32,18 @@ Partial Public Class OrderSender
 
             ' Any request type other than place, modify or cancel leaves OrderFor, ExchOrderID and
             ' TradedQty unset, and the confirmation text starts empty.
-            If iRequestType = Custom.MessageCodes.OrderPlaceRequest Then
+            If iRequestType = 0 Then
                 objOrdReq.body.OrderFor = "P"
                 objOrdReq.body.ExchOrderID = CStr(0)
                 objOrdReq.body.TradedQty = 0
                 sConfirmMsg = "your Place order request to " & sBuySell & " " & sSymbol.Trim & " " & lQty
-            ElseIf iRequestType = Custom.MessageCodes.OrderModifyRequest Then
+            ElseIf iRequestType = 1 Then
                 objOrdReq.body.OrderFor = "M"
                 objOrdReq.body.ExchOrderID = CStr(dOldOrderNumber)
                 objOrdReq.body.TradedQty = iOldTradedQty
                 sConfirmMsg = "your modify order request To " & sBuySell & " " & sSymbol.Trim & " " & lQty
 
-            ElseIf iRequestType = Custom.MessageCodes.OrderCancelRequest Then
+            ElseIf iRequestType = 2 Then
                 objOrdReq.body.OrderFor = "C"
                 objOrdReq.body.ExchOrderID = CStr(dOldOrderNumber)
                 objOrdReq.body.TradedQty = iOldTradedQty
@@ -333,20 +333,20 @@ Partial Public Class OrderSender
             ' Same "/Date(ms)/" form as the futures request, built from GetDate().
             objOrdReq.body.OrderDateTime = "/Date(" & Convert.ToInt64((GetDate() - CDate("1970-01-01")).TotalMilliseconds()) & ")/"
 
-            If iRequestType = Custom.MessageCodes.OrderPlaceRequest Then
+            If iRequestType = 0 Then
                 objOrdReq.body.OrderFor = "P"
                 objOrdReq.body.ExchOrderID = CStr(0)
                 objOrdReq.body.TradedQty = 0
                 ' sSymbol is not trimmed on entry here, so it is trimmed where it enters the
                 ' confirmation text.
                 sConfirmMsg = "your Place order request to " & sBuySell & " " & sSymbol.Trim & " " & lQty
-            ElseIf iRequestType = Custom.MessageCodes.OrderModifyRequest Then
+            ElseIf iRequestType = 1 Then
                 objOrdReq.body.OrderFor = "M"
                 objOrdReq.body.ExchOrderID = CStr(dOldOrderNumber)
                 objOrdReq.body.TradedQty = iOldTradedQty
                 sConfirmMsg = "your modify order request To " & sBuySell & " " & sSymbol.Trim & " " & lQty
 
-            ElseIf iRequestType = Custom.MessageCodes.OrderCancelRequest Then
+            ElseIf iRequestType = 2 Then
                 objOrdReq.body.OrderFor = "C"
                 objOrdReq.body.ExchOrderID = CStr(dOldOrderNumber)
                 objOrdReq.body.TradedQty = iOldTradedQty
