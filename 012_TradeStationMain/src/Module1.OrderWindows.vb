@@ -244,14 +244,15 @@ Partial Public Module Module1
                     .Tick_Size = CShort(Val(ScripTickSize(ScripCode, Exch, ExchType)))
                     .RequestType = RequestType
                     .cmbTypeFo.SelectedIndex = IIf(Trim(OptType) = "" Or Trim(OptType) = "XX", 0, 1)
+                    ' the contract's expiry, option type and lot come from the window's own look-up of
+                    ' its full name, as when the name is typed
+                    .CheckFlag = True
                     .quavotraSymbolFO.Text = ScripName
+                    .quavotraSymbolFO_LostFocus(Nothing, EventArgs.Empty)
                     .ScripCode = ScripCode
                     .StrikePrice = StrikePrice
                     .MarketLot = iLot
                     .quavotraInstrumentFO.Text = InstrumentName
-                    .cmbExpiryFO.Text = Expiry
-                    .cmbOptTypeFO.Text = OptType
-                    .cmbStrikePriceFO.Text = StrikePrice
                     .ExchangeMD = Trim(Exch) : .ExchTypeMD = Trim(ExchType) : .SymbolMd = ScripName : .TokenNoMd = ScripCode
                     .cmbTotalQty.Minimum = iLot
                     .cmbTotalQty.Maximum = iLot * 1000

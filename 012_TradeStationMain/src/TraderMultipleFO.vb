@@ -539,7 +539,7 @@ Public Class TraderMultipleFO
             sSql = sSql & "ScripCode='" & ScripCode & "' AND Exch='" & Exch & "'"
             Dim dr() As DataRow = GetDataRow(g_DSScripMaster, sSql, "")
             If dr.Length > 0 Then
-                Dim Series As String = dr(0)("Series")
+                Dim Series As String = dr(0)("Series").ToString
                 ExchType = dr(0)("ExchType")
             End If
 
@@ -1256,7 +1256,7 @@ Public Class TraderMultipleFO
         End Try
     End Sub
 
-    Private Sub quavotraSymbolFO_LostFocus(ByVal sender As Object, ByVal e As System.EventArgs) Handles quavotraSymbolFO.LostFocus
+    Friend Sub quavotraSymbolFO_LostFocus(ByVal sender As Object, ByVal e As System.EventArgs) Handles quavotraSymbolFO.LostFocus
         Try
 
             Dim sSqlFO As String = ""
