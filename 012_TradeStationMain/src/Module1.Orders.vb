@@ -344,15 +344,16 @@ Partial Public Module Module1
     End Function
 
     ''' <summary>
-    ''' A smart (bracket) order as three texts joined by "~": the main order, its stop-loss leg and
-    ''' its profit leg, both legs on the other side.
+    ''' A smart (bracket) order as three texts joined by "~": the main order (at LimitPrice with
+    ''' trigger TriggerPrice, at market when LimitPrice is 0), its stop-loss leg (SLPrice, trigger
+    ''' SLTriggerPrice) and its profit leg (ProfitPrice), both legs on the other side.
     ''' </summary>
-    Function SMOrderConfirmationMessage(ByVal Exch As String, ByVal ExchType As String, ByVal BuySell As String, ByVal ScripCode As Long, ByVal Symbol As String, ByVal Qty As Long, ByVal Price As Double, ByVal SLPrice As Double, ByVal ProfitPrice As Double, ByVal AtMarket As Boolean, ByVal OldTradedQty As Long, ByVal CurrentRate As Double, ByVal OrderFor As String, ByVal SLTriggerPrice As Double, ByVal TrailingSL As Double, ByVal ProfitTriggerPrice As Double) As String
+    Function SMOrderConfirmationMessage(ByVal Exch As String, ByVal ExchType As String, ByVal BuySell As String, ByVal ScripCode As Long, ByVal Symbol As String, ByVal Qty As Long, ByVal SLPrice As Double, ByVal SLTriggerPrice As Double, ByVal ProfitPrice As Double, ByVal SLAtMarket As Boolean, ByVal OldTradedQty As Long, ByVal CurrentRate As Double, ByVal OrderType As String, ByVal TriggerPrice As Double, ByVal TrailingSL As Double, ByVal LimitPrice As Double) As String
         Dim sOther As String = IIf(UCase(BuySell) = "BUY", "SELL", "BUY")
-        Dim sMain As String = OrderConfirmationMessage(Exch, ExchType, BuySell, ScripCode, Symbol, Qty, Price, 0, AtMarket, OldTradedQty, CurrentRate, OrderFor)
-        Dim sSL As String = OrderConfirmationMessage(Exch, ExchType, sOther, ScripCode, Symbol, Qty, SLPrice, SLTriggerPrice, SLPrice = 0, 0, 0, OrderFor)
+        Dim sMain As String = OrderConfirmationMessage(Exch, ExchType, BuySell, ScripCode, Symbol, Qty, LimitPrice, TriggerPrice, LimitPrice = 0, OldTradedQty, IIf(LimitPrice = 0, CurrentRate, LimitPrice), OrderType)
+        Dim sSL As String = OrderConfirmationMessage(Exch, ExchType, sOther, ScripCode, Symbol, Qty, SLPrice, SLTriggerPrice, SLAtMarket, 0, 0, "")
         If TrailingSL > 0 Then sSL = sSL & vbNewLine & "Trailing SL    : " & Format(TrailingSL, "#,##0.00##")
-        Dim sProfit As String = OrderConfirmationMessage(Exch, ExchType, sOther, ScripCode, Symbol, Qty, ProfitPrice, ProfitTriggerPrice, ProfitPrice = 0, 0, 0, OrderFor)
+        Dim sProfit As String = OrderConfirmationMessage(Exch, ExchType, sOther, ScripCode, Symbol, Qty, ProfitPrice, 0, ProfitPrice = 0, 0, 0, "")
         Return sMain & "~" & sSL & "~" & sProfit
     End Function
 
