@@ -10,7 +10,7 @@ Partial Module WebSerMethod
     ''' </summary>
     Dim ServiceHeader As New JalriMex.SecuredHeader 'Secured Header Class of TTAdv Service
     Dim EquityHeader As New RealReports.SecuredHeader 'Secured Header Class of RealReport Service
-    Public MServiceURLOC As String = "https://azboapi.broker.example/brokingcommonapi/api/BrokeageCalAPI/"
+    Public MServiceURLOC As String = My.Settings.MServiceURLOC
     Dim m_lRnd As New Random 'Generating Random Number for Equity services
     Dim m_WebServiceURL As String = My.Settings.WebServiceURL
     Dim m_Certificate As X509Certificate = New X509Certificate() 'Creating Certificate
