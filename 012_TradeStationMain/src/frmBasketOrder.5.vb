@@ -274,6 +274,7 @@ Partial Public Class frmBasketOrder
             cmbOptType.Text = ""
             cmbStrikePrice.Text = ""
             quavotraClientCode.Text = ""
+            FillClients()
             txtPrice.Text = ""
             txtTriggerPrice.Text = ""
 
