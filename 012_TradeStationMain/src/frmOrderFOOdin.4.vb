@@ -124,7 +124,7 @@ Partial Public Class frmOrderFOOdin
                     Dim lclquantityF As Long = objVal.lQty
 
                     If (SliceEnable = True AndAlso lclquantityF > Qtylimit AndAlso objVal.sExchType = "D") Then
-                        If MessageBox.Show(Me, "Order quantity is greater than single order quantity specified by FOorderDetails.sExch. Hence order will be divided in multiple orders. Please refer FAQ. Do you want to continue your order?", "", MessageBoxButtons.OKCancel, MessageBoxIcon.Warning) <> Windows.Forms.DialogResult.OK Then
+                        If MessageBox.Show(Me, "Order quantity is greater than single order quantity specified by " & objVal.sExch & ". Hence order will be divided in multiple orders. Please refer FAQ. Do you want to continue your order?", "", MessageBoxButtons.OKCancel, MessageBoxIcon.Warning) <> Windows.Forms.DialogResult.OK Then
                             btnSubmit.Enabled = True
                             Exit Sub
                         End If
