@@ -39,6 +39,8 @@ Partial Public Module Module1
                     .MdiParent = frmMDI
                     .pLeft = g_OrderWindowPos.Left
                     .pTop = g_OrderWindowPos.Top
+                    ' the title is built when BuySell is set, from the after-hours flag
+                    .AfterHours = IIf(AfterHours, "Y", "N")
                     .BuySell = (OrderType = 0)
                     .Exchange = Trim(Exch)
                     .ExchType = "C"
@@ -52,7 +54,6 @@ Partial Public Module Module1
                     .OldOrderVolume = OldOrderVolume
                     .OldTradedQty = OldTradedQty
                     .ExchOrderTime = ExchOrderTime
-                    .AfterHours = IIf(AfterHours, "Y", "N")
                     .IsFullyExecuted = bIsFullyExecuted
                     .IsModifyOrCancel = (RequestType > 0)
                     .CurrentRate = CurrentPrice
