@@ -75,15 +75,16 @@ Partial Public Module Module1
 
     ''' <summary>
     ''' The filter shared by the derivative builders: exchange, name prefix, then whatever of expiry
-    ''' (seconds from 1980, or a date), strike and call/put type is given. A caller in arFut keeps
-    ''' futures only, one in arOpt options only; "XX" as type means futures. "" when no name.
+    ''' (seconds from 1980, 0 for none, or a date), strike and call/put type is given. A caller in
+    ''' arFut keeps futures only, one in arOpt options only; "XX" as type means futures. "" when no
+    ''' name.
     ''' </summary>
     Private Function DerivCondition(ByVal Exch As String, ByVal ExchType As String, ByVal Caller As Short, ByVal ScripName As String, ByVal Expiry As Object, ByVal StrikeRate As Double, ByVal sOptionType As String, ByVal arFut As Short(), ByVal arOpt As Short()) As String
         Try
             If Trim(ScripName) = "" Then Return ""
             Dim sCond As String = "Exch='" & Exch & "' AND ExchType='" & ExchType & "' AND [Name] like '" & Quoted(ScripName) & IIf(Caller = 5 And ExchType = "D", " %'", "%'")
             Dim sExpiry As String = IIf(Expiry Is Nothing OrElse IsDBNull(Expiry), "", Trim(CStr(Expiry)))
-            If IsNumeric(sExpiry) Then
+            If IsNumeric(sExpiry) AndAlso CLng(sExpiry) > 0 Then
                 sCond &= " AND Expiry='" & CLng(sExpiry) & "'"
             ElseIf IsDate(sExpiry) Then
                 sCond &= " AND Expiry='" & Functions.MyFunc.SecondsFrom01011980(CDate(sExpiry & " 11:59:59 PM")) & "'"
