@@ -210,7 +210,8 @@ Public Class RestApi
         Dim orderFor As String = S(b, "OrderFor").ToUpper
         Dim o As DataRow = D.PlaceOrder(client, S(b, "OrderRequesterCode"), orderFor, S(b, "Exchange"), S(b, "ExchangeType"), CLng(Val(S(b, "ScripCode"))), S(b, "OrderType"),
                                         CInt(Val(S(b, "Qty"))), CInt(Val(S(b, "DisQty"))), CDec(Val(S(b, "Price"))), S(b, "AtMarket").ToLower = "true", S(b, "IsStopLossOrder").ToLower = "true",
-                                        CDec(Val(S(b, "StopLossPrice"))), S(b, "IsIntraday").ToLower = "true", CInt(Val(S(b, "OrderID"))), S(b, "RemoteOrderID"), S(b, "ExchOrderID"), CInt(Val(S(b, "iOrderValidity"))), msg)
+                                        CDec(Val(S(b, "StopLossPrice"))), S(b, "IsIntraday").ToLower = "true", CInt(Val(S(b, "OrderID"))), S(b, "RemoteOrderID"), S(b, "ExchOrderID"), CInt(Val(S(b, "iOrderValidity"))), msg,
+                                        S(b, "AHPlaced"), S(b, "MTFFlag"))
         Dim ok As Boolean = o IsNot Nothing AndAlso If(orderFor = "P", Not CStr(o("Status")).StartsWith("Rejected"), msg = "Order modified" OrElse msg = "Order cancelled")
         Dim m() As Decimal = D.Margin(client)
         Return Reply(0, New JObject From {{"ClientCode", client}, {"LocalOrderID", CInt(Val(S(b, "OrderID")))}, {"BrokerOrderID", If(o Is Nothing, 0, CInt(o("BrokerOrderId")))},
@@ -264,7 +265,7 @@ Public Class RestApi
         Dim sc As DataRow = D.Scrips.Select("Exch='" & Left(S(b, "Exchange").ToUpper, 1).Replace("'", "") & "' AND ScripCode='" & CLng(Val(S(b, "ScripCode"))) & "'").FirstOrDefault
         Dim cash As Boolean = S(b, "product").ToUpper = "CASH"
         ' cash quantities are shares, derivative ones are lots
-        Dim mult As Decimal = If(cash OrElse sc Is Nothing, 1D, CDec(sc("MktLot")) * CDec(sc("Multiplier")))
+        Dim mult As Decimal = If(cash OrElse sc Is Nothing, 1D, CDec(sc("MktLot")) * If(CStr(sc("ExchType")) = "U", 1D, CDec(sc("Multiplier"))))
         Dim turnover As Decimal = qty * mult * (buy + sell)
         Dim delivery As Boolean = cash AndAlso Not S(b, "mode").ToUpper.StartsWith("I")
         Dim brokerage As Decimal = If(delivery, 0D, Math.Min(20D, qty * mult * buy * 0.0003D) + Math.Min(20D, qty * mult * sell * 0.0003D))
@@ -281,9 +282,10 @@ Public Class RestApi
         Dim client As String = S(b, "ClientCode").ToUpper
         If Not D.HasSession(client) Then Return Reply(0, New JObject From {{"Status", 9}, {"Message", "Token expired"}})
         Dim sc As DataRow = D.FindScrip(S(b, "Exch"), S(b, "ExchType"), CLng(Val(S(b, "ScripCode"))))
-        Dim price As Decimal = CDec(Val(S(b, "Price")))
+        Dim price As Decimal = CDec(Val(S(b, "LimitRate")))
         If price = 0 AndAlso sc IsNot Nothing Then price = D.LastRate(S(b, "Exch"), S(b, "ExchType"), CLng(Val(S(b, "ScripCode"))))
-        Dim need As Decimal = CDec(Val(S(b, "Qty"))) * price * If(sc Is Nothing, 1D, CDec(sc("Multiplier")))
+        ' currency quantities come in units, the others' multiplier turns lots into units
+        Dim need As Decimal = CDec(Val(S(b, "Volume"))) * price * If(sc Is Nothing OrElse S(b, "ExchType") = "U", 1D, CDec(sc("Multiplier")))
         Dim m() As Decimal = D.Margin(client)
         Return Reply(0, New JObject From {{"Status", 0}, {"Message", "Success"}, {"ReqMargin", need}, {"AvlbMargin", m(2)}, {"AvlbMarginCash", m(2)}})
     End Function

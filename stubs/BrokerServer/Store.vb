@@ -362,7 +362,8 @@ Public Class Store
 
     Private Function Mult(ByVal o As DataRow) As Decimal
         Dim s As DataRow = FindScrip(CStr(o("Exch")), CStr(o("ExchType")), CLng(o("ScripCode")))
-        Return If(s Is Nothing OrElse s("Multiplier") Is DBNull.Value, 1D, CDec(s("Multiplier")))
+        ' currency quantities come in units, the others' multiplier turns lots into units
+        Return If(s Is Nothing OrElse s("Multiplier") Is DBNull.Value OrElse CStr(o("ExchType")) = "U", 1D, CDec(s("Multiplier")))
     End Function
 
     Private Function OrderPrice(ByVal o As DataRow) As Decimal
@@ -391,7 +392,8 @@ Public Class Store
     Public Function PlaceOrder(ByVal client As String, ByVal requester As String, ByVal orderFor As String, ByVal exch As String, ByVal exchType As String,
                                ByVal code As Long, ByVal buySell As String, ByVal qty As Integer, ByVal disQty As Integer, ByVal price As Decimal,
                                ByVal atMarket As Boolean, ByVal withSL As Boolean, ByVal slRate As Decimal, ByVal intraday As Boolean,
-                               ByVal localId As Integer, ByVal uniqueId As String, ByVal exchOrderId As String, ByVal validity As Integer, ByRef message As String) As DataRow
+                               ByVal localId As Integer, ByVal uniqueId As String, ByVal exchOrderId As String, ByVal validity As Integer, ByRef message As String,
+                               Optional ByVal afterHours As String = "N", Optional ByVal mtf As String = "N") As DataRow
         SyncLock Lock
             buySell = If(buySell Is Nothing, "", buySell.Trim.ToUpper.Substring(0, Math.Min(1, buySell.Trim.Length)))
             Dim o As DataRow
@@ -422,8 +424,8 @@ Public Class Store
                 o("ScripName") = If(s Is Nothing, "", CStr(s("Name"))) : o("BuySell") = buySell : o("Qty") = qty : o("DisclosedQty") = disQty
                 o("Rate") = price : o("AtMarket") = If(atMarket, "Y", "N") : o("WithSL") = If(withSL, "Y", "N") : o("SLTriggerRate") = slRate
                 o("SLTriggered") = "N" : o("TradedQty") = 0 : o("PendingQty") = qty : o("OldOrderQty") = 0 : o("ExchOrderId") = "0" : o("ExchOrderTime") = 0
-                o("AfterHours") = "N" : o("AHProcess") = "N" : o("PropriteryOrd") = "N" : o("TerminalId") = 0 : o("OrderFor") = If(intraday, "I", "D")
-                o("UniqueOrderID") = uniqueId : o("OrderValidity") = validity : o("UniqueKey") = CStr(o("BrokerOrderId")) : o("MTFFlag") = "N"
+                o("AfterHours") = If(afterHours = "Y", "Y", "N") : o("AHProcess") = "N" : o("PropriteryOrd") = "N" : o("TerminalId") = 0 : o("OrderFor") = If(intraday, "I", "D")
+                o("UniqueOrderID") = uniqueId : o("OrderValidity") = validity : o("UniqueKey") = CStr(o("BrokerOrderId")) : o("MTFFlag") = If(mtf = "Y", "Y", "N")
                 Dim lst As Decimal = LastRate(exch, exchType, code)
                 Dim reason As String = ""
                 If s Is Nothing Then
