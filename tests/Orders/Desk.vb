@@ -19,11 +19,12 @@ Friend Module Desk
         BrokerServer.Program.Start(port, sDir)
         Url = "http://127.0.0.1:" & port
         TradeStationMain.My.MySettings.Default("WebServiceURL") = Url & "/Tservice/"
+        TradeStationMain.My.MySettings.Default("MServiceURLOC") = Url & "/brokingcommonapi/api/BrokeageCalAPI/"
         AppUserRights.AppRights.MyLoginVia = AppUserRights.AppRights.LoginVia.TTPRO
-        ' the order windows' own margin look-ups hold connections while a submit runs
-        Net.ServicePointManager.DefaultConnectionLimit = 200
         SetUrls()
         Login("CLIENT1", "Pass@1234")
+        ' a first login's default settings, as OnLoginDone makes them
+        GenSetting(GlobalParam.iClientType)
         frmMDI = New MainMDI
         frmMDI.Show()
         SetUrls()
@@ -46,7 +47,6 @@ Friend Module Desk
         WebSerMethod.webRefReports = New RealReports.Equity With {.Url = Url & "/Tservice/Equity.asmx", .CookieContainer = New Net.CookieContainer}
         WebSerMethod.MServiceURL = Url & "/Mob/Service1.svc"
         WebSerMethod.MServiceURLJWT = Url & "/PreOrderMargin/Service1.svc"
-        WebSerMethod.MServiceURLOC = Url & "/brokingcommonapi/api/BrokeageCalAPI/"
     End Sub
 
     Friend Sub Login(ByVal sUser As String, ByVal sPassword As String)
@@ -56,12 +56,21 @@ Friend Module Desk
         GlobalParam.stLogin.MACAddress = "NotFound"
         WebSerMethod.GetLoginResponce(GetLoingBytes(0), "")
         g_ClientCode = sUser : g_OrderRequestCode = sUser
-        GlobalParam.UserRole = UserRole.Client
+        GlobalParam.UserRole = UserRole.Client : GlobalParam.iClientType = 1
     End Sub
 
     Friend Function Run(ByVal target As Object, ByVal name As String, ParamArray args() As Object) As Object
         Dim m As MethodInfo = target.GetType.GetMethods(BindingFlags.Instance Or BindingFlags.Public Or BindingFlags.NonPublic).First(Function(x) x.Name = name AndAlso x.GetParameters.Length = args.Length)
         Return m.Invoke(target, args)
+    End Function
+
+    Friend Function Field(ByVal target As Object, ByVal name As String) As Object
+        Return target.GetType.GetProperty(name, BindingFlags.Instance Or BindingFlags.Public Or BindingFlags.NonPublic).GetValue(target)
+    End Function
+
+    ''' <summary>The texts of a dialog's text boxes, joined by "~".</summary>
+    Private Function Texts(ByVal c As Control) As String
+        Return String.Join("~", c.Controls.Cast(Of Control).Select(Function(x) If(TypeOf x Is TextBoxBase, x.Text, Texts(x))).Where(Function(t) t <> ""))
     End Function
 
     ''' <summary>Clicks a button handler, answering OK to every dialog the click opens.</summary>
@@ -71,7 +80,7 @@ Friend Module Desk
                                 For Each f As Form In Application.OpenForms.Cast(Of Form).ToArray
                                     If Not f.Modal Then Continue For
                                     Dim text As FieldInfo = f.GetType.GetField("msgbox_text", BindingFlags.NonPublic Or BindingFlags.Instance)
-                                    Shown.Add(If(text Is Nothing, f.Name, CStr(text.GetValue(f))))
+                                    Shown.Add(If(text Is Nothing, f.Name & ":" & Texts(f), CStr(text.GetValue(f))))
                                     f.DialogResult = DialogResult.OK
                                 Next
                             End Sub

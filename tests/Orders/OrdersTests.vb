@@ -73,17 +73,80 @@ Public Class OrdersTests
         Assert.Equal(lot, CInt(Book(code).Last()("Qty")))
     End Sub
 
-    ' M-66: an after-market order window says so, and its order is placed.
+    ' M-62, M-64: five order windows opened one after another each get their required margin
+    ' from the broker (the look-up closes its reply, so the two connections a host allows stay
+    ' free), computed from the quantity and price sent; a currency lot counts in units.
+    <Fact>
+    Public Sub FiveOrderWindowsGetTheirMargins()
+        For i As Integer = 1 To 5
+            Dim qty As Integer = i
+            OrderWindowForOdin(0, 1594, False, "N", "C", 1500, qty, "D", False, False)
+            Assert.Equal(1500.0 * qty, RequiredMargin("C", 1594, 1500, qty))
+        Next
+        Assert.Equal(84750.0, RequiredMargin("U", 1001, 84.75, 1000))
+    End Sub
+
+    ''' <summary>The required margin an order window's look-up gets (failing when none comes).</summary>
+    Private Function RequiredMargin(ByVal exchType As String, ByVal code As Integer, ByVal price As Double, ByVal qty As Long) As Double
+        Dim t As Task(Of Custom.OrdPreMarginCalculationV2Res) = Task.Run(Function() WebSerMethod.MarginRequired("N", exchType, code, "0", "B", "N", price, qty, 0, "D"c, "0", "N"c))
+        Assert.True(t.Wait(20000), "the margin look-up got no answer")
+        Return t.Result.body.ReqMargin
+    End Function
+
+    ''' <summary>Opens the derivative window on a book order to modify (1) or cancel (2) it at a
+    ''' price, as the order book does, and submits it.</summary>
+    Private Sub ChangeDerivative(ByVal req As Short, ByVal o As DataRow, ByVal price As String)
+        Dim exch As String = CStr(o("Exch")), exchType As String = CStr(o("ExchType")), code As Long = CLng(o("ScripCode"))
+        Dim s As ScripMasterForHashTbl = CType(g_ScripInHash(exch & exchType & code), ScripMasterForHashTbl)
+        Dim sExpiry As String = Format(Functions.MyFunc.SecondsFrom1980ToDt(CUInt(Val(s.Expiry))), "dd/MMM/yyyy")
+        OpenOrderWindowForODIN(req, 1, exch, exchType, code, s.Name, "", CDbl(price), CDbl(price), CLng(o("Qty")), 0, False, g_ClientCode, 0, False, False, getInstrumentType(code, exch, exchType), sExpiry, 0, "XX",
+                               CLng(o("ExchOrderId")), CInt(o("Qty")), 0, CLng(o("ExchOrderTime")), False, CLng(o("BrokerOrderId")), False, "N", 0, "", "D", False, False, False, False, Today, 0, False, False, 0, "N")
+        Submit(OrderFOOdinWin, "btnSubmit_Click")
+    End Sub
+
+    ' M-63, M-64, M-82: an F&O and a currency order are placed, modified and cancelled as such;
+    ' a buy above the client's margin (a currency lot counted in units) comes back rejected with
+    ' the broker's reason.
+    <Theory>
+    <InlineData("D", 35001L, "24900.00", "24950.00", 1)>
+    <InlineData("U", 1001L, "85.5000", "85.5500", 6)>
+    Public Sub DerivativeOrderIsModifiedCancelledOrRejected(ByVal exchType As String, ByVal code As Long, ByVal price As String, ByVal newPrice As String, ByVal lotsAboveMargin As Integer)
+        Dim lot As Long = GetLotSize(code, "N", exchType)
+        OrderWindowForOdin(1, code, False, "N", exchType, 0, lot, "D", False, False)
+        OrderFOOdinWin.quavotraLimitPrice.Text = price
+        Submit(OrderFOOdinWin, "btnSubmit_Click")
+        Dim o As DataRow = Book(code).Last
+        Assert.True(CStr(o("Status")) = "Pending", CStr(o("Status")) & String.Join(vbLf, Shown) & Errors())
+        ChangeDerivative(1, o, newPrice)
+        Assert.True(CStr(o("Status")) = "Pending" AndAlso CDec(o("Rate")) = CDec(newPrice), CStr(o("Status")) & CStr(o("Rate")) & Errors())
+        ChangeDerivative(2, o, newPrice)
+        Assert.Equal("Cancelled", CStr(o("Status")))
+
+        OrderWindowForOdin(0, code, False, "N", exchType, 0, lot * lotsAboveMargin, "D", False, False)
+        OrderFOOdinWin.quavotraLimitPrice.Text = price
+        Submit(OrderFOOdinWin, "btnSubmit_Click")
+        Dim r As DataRow = g_DSOrderHistory.Tables(0).Rows(g_DSOrderHistory.Tables(0).Rows.Count - 1)
+        Assert.Equal(OrdStatusRejBy5p, CStr(r("Status")))
+        Assert.StartsWith("Insufficient margin: required " & (lot * lotsAboveMargin * CDec(price)).ToString("0.00"), CStr(r("Reason")))
+        Assert.Contains(g_arrConQueue.Cast(Of String), Function(m) m.Contains("Insufficient margin"))
+    End Sub
+
+    ' M-66: an after-market order window says so (a normal one does not), and its order is
+    ' placed, flagged as after hours in the broker's book.
     <Fact>
     Public Sub AfterMarketOrderIsPlaced()
+        OrderWindowForOdin(0, 2885, False, "N", "C", 2875, 1, "D", False, False)
+        Assert.DoesNotContain("after hour", objOdinBuySell.Text)
+        objOdinBuySell.Close()
         OrderWindowForOdin(0, 2885, False, "N", "C", 2875, 1, "D", False, True)
         Assert.Contains("after hour", objOdinBuySell.Text)
         objOdinBuySell.quavotraPrice.Text = "2700.00"
         Submit(objOdinBuySell, "btnSubmit_Click")
-        Assert.Equal(2700D, CDec(Book(2885).Last()("Rate")))
+        Assert.Equal({"2700", "Y"}, {CDec(Book(2885).Last()("Rate")).ToString("0"), CStr(Book(2885).Last()("AfterHours"))})
     End Sub
 
-    ' M-67: a bracket order places the entry with its stop-loss and profit legs.
+    ' M-67: a bracket order places the entry with its stop-loss and profit legs; the
+    ' confirmation names each leg's own prices.
     <Fact>
     Public Sub BracketOrderPlacesThreeLegs()
         Dim n As Integer = Book(1594).Length
@@ -96,9 +159,31 @@ Public Class OrdersTests
         Submit(frmSuperMultiple, "btnSubmit_Click")
         Assert.True(Book(1594).Length = n + 3, String.Join(vbLf, Shown) & Errors())
         Assert.Equal({"B", "S", "S"}, Book(1594).Skip(n).Select(Function(o) CStr(o("BuySell"))).ToArray)
+        Dim legs() As String = Shown.First(Function(m) m.StartsWith("frmSMConfirmation")).Split("~"c)
+        Assert.Contains(legs, Function(l) l.Contains("BUY") AndAlso l.Contains("Price (Rs.)    : 1,510.00"))
+        Assert.Contains(legs, Function(l) l.Contains("Price (Rs.)    : 1,480.00") AndAlso l.Contains("Trigger Pr(Rs) : 1,481.00"))
+        Assert.Contains(legs, Function(l) l.Contains("Price (Rs.)    : 1,560.00") AndAlso Not l.Contains("Trigger"))
     End Sub
 
-    ' M-70: the charges of the order on screen, and the pay-later (MTF) opt-in of the client.
+    ' M-69: a bracket order on a futures contract opens with the contract's expiry and lot, and
+    ' places the entry with its stop-loss and profit legs.
+    <Fact>
+    Public Sub FuturesBracketOrderPlacesItsLegs()
+        Dim n As Integer = Book(35001).Length
+        SuperMiltipleOrder(1, 35001, "N", "D", False, 24900, 75, "S", False, False)
+        Dim w As TraderMultipleFO = frmTradeMultiplefo
+        Assert.Equal({"24Dec2026", "75"}, {w.cmbExpiryFO.Text, w.cmbTotalQty.Text})
+        w.atbpri_limitprice.Text = "24900.00"
+        w.quavotraPrice.Text = "25110.00"
+        w.quavotraTrigPrice.Text = "25100.00"
+        w.QuavotraLimitPrice.Text = "24000.00"
+        Submit(w, "btnSubmit_Click")
+        Assert.True(Book(35001).Length = n + 3, String.Join(vbLf, Shown) & Errors())
+        Assert.Equal({"S", "B", "B"}, Book(35001).Skip(n).Select(Function(o) CStr(o("BuySell"))).ToArray)
+    End Sub
+
+    ' M-70: the charges of the order on screen (from the brokerage calculator the settings name),
+    ' the pay-later (MTF) opt-in of the client, and a pay-later order booked as MTF.
     <Fact>
     Public Sub ChargesAndPayLaterStatusComeFromTheBroker()
         OrderWindowForOdin(0, 2885, False, "N", "C", 2875, 10, "D", False, False)
@@ -110,7 +195,52 @@ Public Class OrdersTests
         Assert.Equal(8.62D, CDec(f.Brokerage))
         f.Close()
         Assert.Equal("Y", checkISMTF())
-        objOdinBuySell.Close()
+        objOdinBuySell.chkMTF.Checked = True
+        objOdinBuySell.quavotraPrice.Text = "2800.00"
+        Submit(objOdinBuySell, "btnSubmit_Click")
+        Assert.Equal("Y", CStr(Book(2885).Last()("MTFFlag")))
+    End Sub
+
+    ' M-73: a second basket is built after the first is placed: the client's own code is filled
+    ' in again (a client cannot type one), so Add takes the next order.
+    <Fact>
+    Public Sub SecondBasketIsBuiltAfterPlace()
+        Dim f As New frmBasketOrder With {.MdiParent = frmMDI}
+        f.Show()
+        Dim grid As DataGridView = CType(Field(f, "grdOrderData"), DataGridView)
+        Dim n As Integer = Book(1594).Length
+        For Each handler As String In {"btnAdd_Click", "btnPlace_Click", "btnAdd_Click"}
+            If handler = "btnAdd_Click" Then
+                f.txtSymbol.Text = "INFY"
+                Run(f, "txtSymbol_LostFocus1", f.txtSymbol, EventArgs.Empty)
+                f.quavotraTotalQty.Value = 1
+                CType(Field(f, "txtPrice"), Control).Text = "1500.00"
+            End If
+            Submit(f, handler)
+        Next
+        Assert.True(Pump(Function() Book(1594).Length = n + 1), String.Join(vbLf, Shown) & Errors())
+        Assert.Equal(1, grid.Rows.Cast(Of DataGridViewRow).Count(Function(r) Not r.IsNewRow))
+        Assert.DoesNotContain(Shown, Function(m) m.Contains("client code"))
+        f.Close()
+    End Sub
+
+    ' M-30: MCX > Futures > GOLD in the scrip bar lists the contract's expiry, and Add hands the
+    ' contract to the watch.
+    <Fact>
+    Public Sub GoldFutureIsAddedFromTheScripBar()
+        Dim sa As ScripAdd = frmMDI.ScripAdd1
+        sa.Visible = True
+        Dim added() As String = Nothing
+        Dim h As ScripAdd.OnScripAddEventHandler = Sub(x, y, code, sym, full, cat) added = {x, y, code}
+        AddHandler sa.OnScripAdd, h
+        sa.CmbExch.SelectedItem = "MCX"
+        sa.cmbExchType.SelectedItem = "Futures"
+        sa.TxtScripNameComm.Text = "GOLD"
+        Run(sa, "TxtScripNameComm_LostFocus", sa.TxtScripNameComm, EventArgs.Empty)
+        Assert.Equal("05Feb2027", sa.CmbExpiry.Text)
+        Run(sa, "CmdAdd_Click", sa.CmdAdd, EventArgs.Empty)
+        RemoveHandler sa.OnScripAdd, h
+        Assert.Equal({"M", "D", "4001"}, added)
     End Sub
 
     ' M-71: an F&O order above the exchange's 20-lot limit goes out in slices.
@@ -122,6 +252,7 @@ Public Class OrdersTests
         Submit(OrderFOOdinWin, "btnSubmit_Click")
         Assert.True(Pump(Function() Book(35002).Length = n + 2), String.Join(vbLf, Shown) & Errors())
         Assert.Equal({1500, 375}, Book(35002).Skip(n).Select(Function(o) CInt(o("Qty"))).ToArray)
+        Assert.Contains(Shown, Function(m) m.Contains("single order quantity specified by N."))
     End Sub
 
     ' M-61: a dealer's cash order goes out as 012's binary OrderPacket through SendOrderOnWeb
