@@ -99,6 +99,42 @@ Public Class frmDashBoard
         End Get
     End Property
 
+#Region "Market"
+    ' What differs between the OFS market and the OTB market (frmOTB overrides these): the issues
+    ' and the book it asks for, the side of a bid, and the bid and confirmation layouts.
+
+    Protected Overridable Property MarketOpen() As Boolean
+        Get
+            Return _IsMarketOpen
+        End Get
+        Set(ByVal value As Boolean)
+            _IsMarketOpen = value
+        End Set
+    End Property
+
+    Protected Overridable Function ScripMaster(ByVal WebServ As Object) As Xml.XmlElement
+        Return WebServ.OFSScripMaster
+    End Function
+
+    Protected Overridable Function OrdersBook(ByVal WebServ As Object, ByVal ClientCode As String) As Xml.XmlElement
+        Return WebServ.OFSOrdersBook(ClientCode)
+    End Function
+
+    Protected Overridable ReadOnly Property BidSide() As String
+        Get
+            Return "BUY"
+        End Get
+    End Property
+
+    Protected Overridable Function BidBytes(ByVal Packet As CustomStruct.OFSOrderPacket) As Byte()
+        Return Functions.MyFunc.BuildByteArr(Nothing, Packet)
+    End Function
+
+    Protected Overridable Function ReadConfirmation(ByVal BytesRes() As Byte) As CustomStruct.OFSBrokerConfirmation
+        Return CType(Functions.MyFunc.BuildStru(BytesRes, GetType(CustomStruct.OFSBrokerConfirmation)), CustomStruct.OFSBrokerConfirmation)
+    End Function
+#End Region
+
 #Region "Common Controls Events"
 
     Private Sub btnClose_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles btnClose.Click
@@ -631,25 +667,25 @@ Public Class frmDashBoard
             header.Password = Encryption("<service-password>")
             WebServ.SecuredHeaderValue = header
 
-            DS = Convert_XML_DS(WebServ.OFSScripMaster)
+            DS = Convert_XML_DS(ScripMaster(WebServ))
 
             If DS IsNot Nothing AndAlso DS.Tables.Count > 0 Then
                 If DS.Tables(0).Rows.Count > 0 Then
-                    _IsMarketOpen = True
+                    MarketOpen = True
                     FillMarketWatch(DS)
                 Else
-                    _IsMarketOpen = False
+                    MarketOpen = False
                     Return False
                 End If
             Else
-                _IsMarketOpen = False
+                MarketOpen = False
                 Return False
             End If
 
             Return True
         Catch ex As Exception
             ErrorLog(Me.Name & " : FetchOFSScrips : ", ex.ToString)
-            _IsMarketOpen = False
+            MarketOpen = False
         End Try
     End Function
 
@@ -712,7 +748,7 @@ Public Class frmDashBoard
             header.Password = Encryption("<service-password>")
             WebServ.SecuredHeaderValue = header
 
-            DS = Convert_XML_DS(WebServ.OFSOrdersBook(ClientCode))
+            DS = Convert_XML_DS(OrdersBook(WebServ, ClientCode))
 
             If DS IsNot Nothing AndAlso DS.Tables.Count > 0 Then
                 If DS.Tables(0).Rows.Count > 0 Then
@@ -1006,7 +1042,7 @@ Public Class frmDashBoard
             ORDR_Packet.UCC = quavotraClientCode.Text.Trim.ToUpper
             ORDR_Packet.UniqueOrderID = ORDR_Packet.UCC & Now.Millisecond
 
-            sMessage = ORDR_Packet.UCC & " your " & strAction & " order request to BUY " & ORDR_Packet.Symbol & " " & ORDR_Packet.Qty & " at Rs. " & Format(ORDR_Packet.Price / 100, "#0.00")
+            sMessage = ORDR_Packet.UCC & " your " & strAction & " order request to " & BidSide & " " & ORDR_Packet.Symbol & " " & ORDR_Packet.Qty & " at Rs. " & Format(ORDR_Packet.Price / 100, "#0.00")
             sMessage = sMessage & " in " & cmbExchange.SelectedItem.ToString & " is Sending to evrera"
 
             RaiseEvent OFSOrderConfirmation(sMessage, ORDR_Packet.UCC)
@@ -1023,7 +1059,7 @@ Public Class frmDashBoard
             End If
 
             ORDR_Packet.MsgHeader.MsgLen = Runtime.InteropServices.Marshal.SizeOf(ORDR_Packet)
-            g_EqtOFSOrdPacket = Functions.MyFunc.BuildByteArr(g_EqtOFSOrdPacket, ORDR_Packet)
+            g_EqtOFSOrdPacket = BidBytes(ORDR_Packet)
             WebSerMethod.SendOrderOnWeb(g_EqtOFSOrdPacket, ORDR_Packet.UCC, False, CInt(Rnd()), True)
 
             EnableDisable(True)
@@ -1050,7 +1086,7 @@ Public Class frmDashBoard
                 Exit Sub
             End If
 
-            CnfmPkt = CType(Functions.MyFunc.BuildStru(BytesRes, CnfmPkt.GetType), CustomStruct.OFSBrokerConfirmation)
+            CnfmPkt = ReadConfirmation(BytesRes)
 
             If CnfmPkt.MsgHeader.MsgCd = CustomStruct.MessageCodes.OrderError Then
                 RaiseEvent OFSOrderConfirmation(CnfmPkt.Msg, CnfmPkt.UCC)
@@ -1075,7 +1111,7 @@ Public Class frmDashBoard
                 strID = CnfmPkt.ExchOrderID
             End If
 
-            strMessage = strMessage & "order request to BUY " & CnfmPkt.Symbol & " " & CnfmPkt.Qty & " at Rs. " & CnfmPkt.Price / 100 & " "
+            strMessage = strMessage & "order request to " & BidSide & " " & CnfmPkt.Symbol & " " & CnfmPkt.Qty & " at Rs. " & CnfmPkt.Price / 100 & " "
 
             If CnfmPkt.Status < 0 Then
                 strMessage = strMessage & CnfmPkt.Msg & " evrera OrderID is " & CnfmPkt.BrokerOrderID
@@ -1332,7 +1368,7 @@ Public Class frmDashBoard
                 .Cells(m_ScripCode).Value = CType(ScripCode, Long)
                 .Cells(m_OFSSymbol).Value = ScripName
                 .Cells(m_MarginUsed).Value = 0
-                .Cells(m_Category).Value = _Catgory
+                .Cells(m_Category).Value = IIf(_Catgory = "", .Cells(m_Category).Value, _Catgory)
                 .Cells(m_CutOff).Value = CutOff
                 .Cells(m_Quantity).Value = CType(Qty, Long)
                 .Cells(m_Price).Value = Format(Price / 100, "#0.00")

@@ -258,7 +258,8 @@ Public Class BCastHandler
                     Receiver.ProcessBytesRes(BytesRes, TcpReceiver.ByteResSource.Broadcast)
 
 
-                Case Custom.MessageCodes.OFS_PlaceOrderResponse, Custom.MessageCodes.OFS_ModifyOrderResponse, Custom.MessageCodes.OFS_CancelOrderResponse
+                Case Custom.MessageCodes.OFS_PlaceOrderResponse, Custom.MessageCodes.OFS_ModifyOrderResponse, Custom.MessageCodes.OFS_CancelOrderResponse,
+                     Custom.MessageCodes.OrderAdd_Response_OTB, Custom.MessageCodes.OrderMod_Response_OTB, Custom.MessageCodes.OrderCancel_Response_OTB
                     Receiver.Handel_OFS_OrderExchConf(BytesRes, TcpReceiver.ByteResSource.Broadcast)
 
 

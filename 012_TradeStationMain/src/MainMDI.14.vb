@@ -321,6 +321,7 @@ Partial Public Class MainMDI
             ' close it if the OTB market has no open issues.
             If m_frmOFB Is Nothing Then
                 m_frmOFB = New Bidder.frmOTB
+                AddHandler m_frmOFB.OFSOrderConfirmation, AddressOf OFSOrderConfirmation
             End If
 
             m_frmOFB.MdiParent = Me

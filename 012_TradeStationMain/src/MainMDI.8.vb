@@ -233,6 +233,10 @@ Partial Public Class MainMDI
                 If OrderType = 0 Then
                     m_frmOFS.CheckControlFocus(Keys.F1, m_frmOFS.ActiveControl)
                 End If
+            ElseIf frm.Name.ToUpper = "frmOTB".ToUpper Then
+                If OrderType = 0 Then
+                    m_frmOFB.CheckControlFocus(Keys.F1, m_frmOFB.ActiveControl)
+                End If
             End If
             If blnOpenOrder Then
                 OrderWindowForOdin(OrderType, ltoken, p_bIsALIASWindow, cExch, cExchType, dRate, 0, OrderScopType, False, AHOrder)

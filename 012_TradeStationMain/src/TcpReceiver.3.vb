@@ -411,6 +411,31 @@ Partial Public Class TcpReceiver
     End Function
 
     ''' <summary>
+    ''' An OFS or OTB bid is answered by the RMS under the order codes (place, modify, cancel) in the
+    ''' bid's own confirmation layout: OFSBrokerConfirmation, whose exchange type is the OFS "O", or
+    ''' OTBBrokerConfirmation, told from an order's BrokerOrderConfirmation by the length in the
+    ''' header. It goes to its dashboard (dropped when none is open); False for any other reply.
+    ''' </summary>
+    Public Function Handel_OFS_RMSConf(ByVal BytesRes() As Byte) As Boolean
+        Dim msgHead As MSG_HEADER
+        Try
+            msgHead = BuildStru(BytesRes, msgHead.GetType)
+
+            If msgHead.MsgLen = Marshal.SizeOf(GetType(Bidder.CustomStruct.OFSBrokerConfirmation)) AndAlso BytesRes(5) = Asc("O") Then
+                If Not m_frmOFS Is Nothing Then m_frmOFS.RMSConfirmationReceived(BytesRes)
+                Return True
+            ElseIf msgHead.MsgLen = Marshal.SizeOf(GetType(Bidder.CustomStruct.OTBBrokerConfirmation)) Then
+                If Not m_frmOFB Is Nothing Then m_frmOFB.RMSConfirmationReceived(BytesRes)
+                Return True
+            End If
+
+        Catch ex As Exception
+            ErrorLog(ex.StackTrace, ex.ToString)
+        End Try
+        Return False
+    End Function
+
+    ''' <summary>
     ''' Passes OFS and buyback responses to their open windows; with no window open the response is
     ''' dropped. Always returns 0.
     ''' </summary>

@@ -43,7 +43,7 @@ Partial Public Class TcpReceiver
                     Handel_LogOffResponse(BytesRes)
 
                 Case Custom.MessageCodes.OrderPlaceRMS
-                    g_GenOrderId = Handel_OrderPlaceRMS(BytesRes, OrderType.Place, p_ByteSource)
+                    If Not Handel_OFS_RMSConf(BytesRes) Then g_GenOrderId = Handel_OrderPlaceRMS(BytesRes, OrderType.Place, p_ByteSource)
                 Case Custom.MessageCodes.OrderError
                     g_GenOrderId = Handel_OrderError(BytesRes)
 
@@ -65,14 +65,14 @@ Partial Public Class TcpReceiver
                     Handel_OrderPlaceExchReject(BytesRes, p_ByteSource)
 
                 Case Custom.MessageCodes.OrderModifyRMS
-                    g_GenOrderId = Handel_OrderPlaceRMS(BytesRes, OrderType.Modify, p_ByteSource)
+                    If Not Handel_OFS_RMSConf(BytesRes) Then g_GenOrderId = Handel_OrderPlaceRMS(BytesRes, OrderType.Modify, p_ByteSource)
                 Case Custom.MessageCodes.OrderModifyExchConf
                     g_GenOrderId = Handel_OrderModifyExchConf(BytesRes, p_ByteSource)
                 Case Custom.MessageCodes.OrderModifyExchReject
                     g_GenOrderId = Handel_OrderModifyExchReject(BytesRes, p_ByteSource)
 
                 Case Custom.MessageCodes.OrderCancelRMS
-                    g_GenOrderId = Handel_OrderPlaceRMS(BytesRes, OrderType.Cancel, p_ByteSource)
+                    If Not Handel_OFS_RMSConf(BytesRes) Then g_GenOrderId = Handel_OrderPlaceRMS(BytesRes, OrderType.Cancel, p_ByteSource)
                 Case Custom.MessageCodes.OrderCancelExchConf
                     g_GenOrderId = Handel_OrderCancelExchConf(BytesRes, p_ByteSource)
                 Case Custom.MessageCodes.OrderCancelExchReject
@@ -107,7 +107,8 @@ Partial Public Class TcpReceiver
                 Case Custom.MessageCodes.SP_ORDER_CONFIRMATION, Custom.MessageCodes.SP_ORDER_CXL_REJ_OUT, Custom.MessageCodes.SP_ORDER_CXL_CONFIRMATION, Custom.MessageCodes.SP_ORDER_MOD_REJ_OUT, Custom.MessageCodes.SP_ORDER_MOD_CON_OUT, Custom.MessageCodes.SP_ORDER_ERROR
                     g_GenOrderId = Handel_SpreadOrderExchConf(BytesRes, p_ByteSource)
 
-                Case Custom.MessageCodes.OFS_PlaceOrderResponse, Custom.MessageCodes.OFS_ModifyOrderResponse, Custom.MessageCodes.OFS_CancelOrderResponse
+                Case Custom.MessageCodes.OFS_PlaceOrderResponse, Custom.MessageCodes.OFS_ModifyOrderResponse, Custom.MessageCodes.OFS_CancelOrderResponse,
+                     Custom.MessageCodes.OrderAdd_Response_OTB, Custom.MessageCodes.OrderMod_Response_OTB, Custom.MessageCodes.OrderCancel_Response_OTB
                     Call Handel_OFS_OrderExchConf(BytesRes, p_ByteSource)
                 Case Custom.MessageCodes.OrderPlaceRMSLatest, Custom.MessageCodes.OrderModifyRMSLatest, Custom.MessageCodes.OrderCancelRMSLatest
                     g_GenOrderId = Handel_OrderPlaceRMSComm(BytesRes, OrderType.Place, p_ByteSource)

@@ -1,7 +1,8 @@
 ' Stands in for the broker's order server pushing confirmations: it watches orders.csv and
 ' trades.csv of the web stand-in (stubs/BrokerServer) and, for each order it sees placed, changed,
 ' cancelled or rejected there and each new trade, raises the messages 012's TcpReceiver handles
-' (OrderPlace/Modify/CancelRMS, ...ExchConf, TradeConf). Rows present at start are taken as known.
+' (OrderPlace/Modify/CancelRMS, ...ExchConf, TradeConf), and the exchange's replies to the OFS and
+' OTB bids of bids.csv. Rows present at start are taken as known.
 Imports System.Reflection
 
 Public Class Confirmations
@@ -9,7 +10,8 @@ Public Class Confirmations
     Private ReadOnly m_Market As Market
     Private ReadOnly m_Orders As New Dictionary(Of String, String)
     Private ReadOnly m_Trades As New HashSet(Of String)
-    Private m_OrdersStamp, m_TradesStamp As Date
+    Private ReadOnly m_Bids As New Dictionary(Of String, String)
+    Private m_OrdersStamp, m_TradesStamp, m_BidsStamp As Date
     Public Event Confirm(ByVal client As String, ByVal msgs As List(Of Byte()))
 
     Public Sub New(ByVal dir As String, ByVal market As Market)
@@ -47,6 +49,16 @@ Public Class Confirmations
                         Send(code, OrderMessages(o))
                     Next
                 End If
+            Next
+        End If
+        f = Path.Combine(m_Dir, "bids.csv")
+        If File.Exists(f) AndAlso File.GetLastWriteTime(f) <> m_BidsStamp Then
+            m_BidsStamp = File.GetLastWriteTime(f)
+            For Each b As Dictionary(Of String, String) In Rows("bids.csv")
+                Dim state As String = b("Status") & "|" & b("Qty") & "|" & b("Rate"), before As String = Nothing
+                If m_Bids.TryGetValue(b("Market") & b("BrokerOrderID"), before) AndAlso before = state Then Continue For
+                m_Bids(b("Market") & b("BrokerOrderID")) = state
+                If raise Then Send(b("ClientCode"), New List(Of Byte()) From {BidMessage(b)})
             Next
         End If
         f = Path.Combine(m_Dir, "trades.csv")
@@ -107,6 +119,22 @@ Public Class Confirmations
         BitConverter.GetBytes(CShort(bytes.Length)).CopyTo(bytes, 0)
         msgs.Add(bytes)
         Return msgs
+    End Function
+
+    ''' <summary>The exchange's reply to an OFS or OTB bid of bids.csv (001's OFS_OrderDetails, 400
+    ''' bytes of text fields): 7015/7016/7017 for an OFS bid placed, modified or cancelled, 7115/7116/7117 for OTB.</summary>
+    Private Function BidMessage(ByVal b As Dictionary(Of String, String)) As Byte()
+        Dim kind As Integer = "PMC".IndexOf(b("RequestType"))
+        Dim r(399) As Byte
+        Dim put As Action(Of Integer, String, Integer) = Sub(i, text, n) Ascii(text, n).CopyTo(r, i)
+        BitConverter.GetBytes(CShort(r.Length)).CopyTo(r, 0)
+        BitConverter.GetBytes(CUShort(If(b("Market") = "T", 7115, 7015) + kind)).CopyTo(r, 2)
+        put(4, b("Exch"), 1) : put(5, b("ScripName"), 10) : put(15, b("Category"), 5) : put(36, b("ClientCode"), 11)
+        put(59, b("Qty"), 11) : put(70, CStr(CInt(Val(b("Rate")) * 100)), 7) : put(77, "0", 1) : put(78, b("BrokerOrderID"), 16)
+        put(94, b("OrderRequesterCode"), 15) : put(109, b("ExchOrderID"), 16) : put(125, b("ExchOrderTime"), 19)
+        put(144, "NMD".Substring(kind, 1), 1) : put(145, "N", 1) : put(146, "0", 3)
+        put(149, b("ClientCode") & " your bid " & b("ExchOrderID") & " for " & b("ScripName") & " " & b("Qty") & " at Rs. " & b("Rate") & " is " & b("Status") & " at the exchange", 250)
+        Return r
     End Function
 
     ''' <summary>TradeConf in the cash layout (CashExchTradeMsg); its fields are private and in network

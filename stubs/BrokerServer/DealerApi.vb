@@ -1,9 +1,10 @@
 ' Stands in for the broker's dealer order entry of service.asmx: the binary order packets that
 ' 012's order senders and 001's OFS bids hand to WebSerMethod.SendOrderOnWeb (PlaceOrderNew,
 ' PlaceOrdersV1) and the exchange confirmation it asks for afterwards (GetExchConfirmationNew).
-' The packets are read at the offsets of 012's OrderPacket (184 bytes), OrderPacketLatest (208)
-' and 001's OFSOrderPacket (152); the order goes through the store's RMS and book; the reply is
-' the BrokerOrderConfirmation (or ...Latest) record 012's receiver reads.
+' The packets are read at the offsets of 012's OrderPacket (184 bytes) and OrderPacketLatest (208);
+' the order goes through the store's RMS and book; the reply is the BrokerOrderConfirmation (or
+' ...Latest) record 012's receiver reads. 001's OFS and OTB bids (OFSOrderPacket, OTBOrderPacket)
+' are booked in bids.csv and answered in their own confirmation layouts.
 Public Class DealerApi
     Private Shared ReadOnly Property D As Store
         Get
@@ -33,27 +34,18 @@ Public Class DealerApi
         Dim txt As Func(Of Integer, Integer, String) = Function(i, n) Encoding.ASCII.GetString(b, i, n).Trim(" "c, ChrW(0))
         Dim code As UShort = BitConverter.ToUInt16(b, 2)
         Dim orderFor As String = If(code = 110, "M", If(code = 120, "C", "P"))
-        Dim latest As Boolean = b.Length >= 208, ofs As Boolean = b.Length = 152
+        If b.Length = 152 OrElse b.Length = 176 Then Return Bid(b)
+        Dim latest As Boolean = b.Length >= 208
         Dim exch As String = ChrW(b(4)), exchType As String = ChrW(b(5)), scrip As Long = BitConverter.ToUInt32(b, 8)
         Dim requester As String, side As String, qty, disQty As Integer, price, slRate As Decimal
         Dim atMarket, withSL, intraday As Boolean, uniqueId, oldOrder As String
-        If ofs Then
-            ' an OFS bid buys the symbol's cash scrip at its price (0: at the cut-off)
-            Dim sym As String = txt(12, 30)
-            Dim s As DataRow = D.Scrips.Rows.Cast(Of DataRow).FirstOrDefault(Function(x) CStr(x("Exch")) = exch AndAlso CStr(x("ExchType")) = "C" AndAlso CStr(x("Name")) = sym)
-            exchType = "C" : scrip = If(s Is Nothing, 0, CLng(s("ScripCode")))
-            client = txt(57, 10).ToUpper : requester = txt(77, 10) : side = "B"
-            qty = BitConverter.ToInt32(b, 140) : price = BitConverter.ToInt32(b, 88) / 100D : atMarket = price = 0
-            uniqueId = txt(92, 25) : oldOrder = BitConverter.ToInt64(b, 120).ToString
-        Else
-            Dim factor As Decimal = If(exch = "M" AndAlso exchType = "U", 10000D, 100D)
-            requester = txt(22, 10) : side = If(BitConverter.ToInt16(b, 32) = 1, "B", "S")
-            disQty = BitConverter.ToInt32(b, 36) : qty = BitConverter.ToInt32(b, 48)
-            price = BitConverter.ToInt32(b, 52) / factor : slRate = BitConverter.ToInt32(b, 56) / factor
-            withSL = (b(60) And 128) <> 0 : atMarket = (b(61) And 1) <> 0
-            intraday = b(If(latest, 160, 136)) <> 0 : uniqueId = txt(If(latest, 176, 152), 25)
-            oldOrder = If(latest, txt(88, 20), BitConverter.ToInt64(b, 88).ToString)
-        End If
+        Dim factor As Decimal = If(exch = "M" AndAlso exchType = "U", 10000D, 100D)
+        requester = txt(22, 10) : side = If(BitConverter.ToInt16(b, 32) = 1, "B", "S")
+        disQty = BitConverter.ToInt32(b, 36) : qty = BitConverter.ToInt32(b, 48)
+        price = BitConverter.ToInt32(b, 52) / factor : slRate = BitConverter.ToInt32(b, 56) / factor
+        withSL = (b(60) And 128) <> 0 : atMarket = (b(61) And 1) <> 0
+        intraday = b(If(latest, 160, 136)) <> 0 : uniqueId = txt(If(latest, 176, 152), 25)
+        oldOrder = If(latest, txt(88, 20), BitConverter.ToInt64(b, 88).ToString)
         Dim msg As String = ""
         Dim o As DataRow = Nothing
         If D.HasSession(client) OrElse D.HasSession(requester) Then
@@ -75,6 +67,94 @@ Public Class DealerApi
         Put(r, at + 4, msg, 100)
         BitConverter.GetBytes(CUInt(Math.Max(0, (Now - New Date(1980, 1, 1)).TotalSeconds))).CopyTo(r, at + 104)
         Return r
+    End Function
+
+    ''' <summary>The OFS and OTB bids, kept in bids.csv (Market O or T), in the columns of the dashboard's book.</summary>
+    Public Shared ReadOnly Property Bids As DataTable
+        Get
+            If m_Bids Is Nothing Then
+                m_Bids = New DataTable("Table")
+                For Each c As String In "Market,ClientCode,OrderRequesterCode,BrokerOrderID,RequestType,Exch,ExchType,ScripCode,ScripName,Margin,Category,CutOff,Qty,Rate,OldOrderQty,ExchOrderID,ExchOrderTime,Status,UniqueID".Split(","c)
+                    m_Bids.Columns.Add(c)
+                Next
+                Dim f As String = Path.Combine(D.DataDir, "bids.csv")
+                If File.Exists(f) Then
+                    For Each l As String In File.ReadAllLines(f).Skip(1).Where(Function(x) x.Trim <> "")
+                        m_Bids.Rows.Add(l.Split(","c).Take(m_Bids.Columns.Count).ToArray)
+                    Next
+                End If
+            End If
+            Return m_Bids
+        End Get
+    End Property
+    Private Shared m_Bids As DataTable
+
+    ''' <summary>An OFS bid (001's OFSOrderPacket, 152 bytes) or an OTB tender (OTBOrderPacket, 176):
+    ''' checked against the open issue of ofs.csv / otb.csv (quantity, price and tick; funds for a
+    ''' bid, the holding for a tender) and booked; the exchange takes it at once (bid id; status
+    ''' Pending, Modified, Cancelled). The reply is the OFSBrokerConfirmation (248 bytes) or
+    ''' OTBBrokerConfirmation (272) with the request's code + 2, Status 0, or -1 and the reason.</summary>
+    Private Shared Function Bid(ByVal b() As Byte) As Byte()
+        Dim txt As Func(Of Integer, Integer, String) = Function(i, n) Encoding.ASCII.GetString(b, i, n).Trim(" "c, ChrW(0))
+        Dim ofs As Boolean = b.Length = 152, code As UShort = BitConverter.ToUInt16(b, 2)
+        Dim exch As String = ChrW(b(4)), sym As String = txt(If(ofs, 12, 13), 30), cat As String = txt(If(ofs, 42, 166), 5)
+        Dim client As String = txt(If(ofs, 57, 43), 10).ToUpper, requester As String = txt(If(ofs, 77, 53), 10)
+        Dim price As Integer = BitConverter.ToInt32(b, If(ofs, 88, 64)), qty As Integer = BitConverter.ToInt32(b, If(ofs, 140, 112))
+        Dim uniqueId As String = txt(If(ofs, 92, 68), 25), brokerId As Long = BitConverter.ToInt64(b, If(ofs, 128, 104))
+        Dim msg As String = ""
+        Dim o As DataRow = Nothing
+        SyncLock D.Lock
+            Dim issue As DataRow = SoapApi.OpenIssues(If(ofs, "ofs.csv", "otb.csv")).Rows.Cast(Of DataRow).FirstOrDefault(Function(x) CStr(x("Exch")) = exch AndAlso CStr(x("Symbol")) = sym AndAlso CStr(x("Category")) = cat)
+            Dim dec As Func(Of String, Decimal) = Function(c) Decimal.Parse(CStr(issue(c)), Globalization.CultureInfo.InvariantCulture)
+            If code <> 100 Then o = Bids.Rows.Cast(Of DataRow).FirstOrDefault(Function(x) CLng(x("BrokerOrderID")) = brokerId AndAlso CStr(x("ClientCode")) = client)
+            If Not D.HasSession(client) AndAlso Not D.HasSession(requester) Then
+                msg = "Session expired"
+            ElseIf code <> 100 AndAlso (o Is Nothing OrElse (CStr(o("Status")) <> "Pending" AndAlso CStr(o("Status")) <> "Modified")) Then
+                msg = If(o Is Nothing, "Bid not found", "Bid is already " & CStr(o("Status")))
+            ElseIf issue Is Nothing Then
+                msg = "No open issue " & sym & " " & cat
+            ElseIf code <> 120 AndAlso (qty < dec("MinBidQty") OrElse qty > dec("MaxBidQty") OrElse qty Mod dec("TradingLot") <> 0) Then
+                msg = "Quantity must be " & CStr(issue("MinBidQty")) & " to " & CStr(issue("MaxBidQty")) & " in lots of " & CStr(issue("TradingLot"))
+            ElseIf code <> 120 AndAlso (price < dec("FloorPrice") * 100 OrElse price Mod dec("TickSize") <> 0) Then
+                msg = "Price must be at least " & CStr(issue("FloorPrice")) & " in ticks of " & dec("TickSize") / 100
+            ElseIf code <> 120 AndAlso ofs AndAlso qty * price / 100D > D.Margin(client)(2) Then
+                msg = "Insufficient funds for the 100% upfront margin"
+            ElseIf code <> 120 AndAlso Not ofs AndAlso qty > HeldQty(client, exch, sym) Then
+                msg = "Tendered quantity exceeds the holding"
+            End If
+            If msg = "" Then
+                If code = 100 Then
+                    Dim id As Integer = Bids.Rows.Count + 1
+                    o = Bids.Rows.Add(If(ofs, "O", "T"), client, requester, id, "P", exch, "O", issue("ScripCode"), sym, "0", cat, If(price = 0, "Y", "N"), 0, 0, 0, 8800000000L + id, "", "", uniqueId)
+                End If
+                o("OldOrderQty") = o("Qty") : o("RequestType") = If(code = 100, "P", If(code = 110, "M", "C"))
+                If code <> 120 Then o("Qty") = qty : o("Rate") = (price / 100D).ToString("0.00", Globalization.CultureInfo.InvariantCulture)
+                o("Status") = If(code = 100, "Pending", If(code = 110, "Modified", "Cancelled"))
+                o("ExchOrderTime") = Now.ToString("yyyy-MM-ddTHH:mm:ss")
+                D.WriteCsv("bids.csv", Bids)
+                msg = "Bid " & CStr(o("Status"))
+            End If
+            Program.Log(If(ofs, "OFS", "OTB") & " bid " & code & " " & client & " " & sym & " " & qty & "@" & price / 100D & ": " & msg)
+        End SyncLock
+        Dim r(If(ofs, 247, 271)) As Byte, at As Integer = If(ofs, 112, 88)
+        BitConverter.GetBytes(CShort(r.Length)).CopyTo(r, 0) : BitConverter.GetBytes(CUShort(code + 2)).CopyTo(r, 2)
+        If ofs Then
+            Array.Copy(b, 4, r, 4, 83) : Put(r, 87, uniqueId, 25)
+        Else
+            Array.Copy(b, 4, r, 4, 59) : Put(r, 63, uniqueId, 25) : Array.Copy(b, 116, r, 220, 50)
+        End If
+        If o IsNot Nothing Then BitConverter.GetBytes(CLng(o("BrokerOrderID"))).CopyTo(r, at) : BitConverter.GetBytes(CLng(o("ExchOrderID"))).CopyTo(r, at + 8)
+        BitConverter.GetBytes(If(msg.StartsWith("Bid "), 0, -1)).CopyTo(r, at + 16)
+        BitConverter.GetBytes(qty).CopyTo(r, at + 20) : BitConverter.GetBytes(price).CopyTo(r, at + 24)
+        Put(r, at + 28, msg, 100)
+        BitConverter.GetBytes(CUInt(Math.Max(0, (Now - New Date(1980, 1, 1)).TotalSeconds))).CopyTo(r, at + 128)
+        Return r
+    End Function
+
+    ''' <summary>Shares of the symbol's cash scrip the client holds on the exchange.</summary>
+    Private Shared Function HeldQty(ByVal client As String, ByVal exch As String, ByVal sym As String) As Integer
+        Dim s As DataRow = D.Scrips.Rows.Cast(Of DataRow).FirstOrDefault(Function(x) CStr(x("Exch")) = exch AndAlso CStr(x("ExchType")) = "C" AndAlso CStr(x("Name")) = sym)
+        Return If(s Is Nothing, 0, D.HeldQty(client, exch, "C", CLng(s("ScripCode"))))
     End Function
 
     ''' <summary>The exchange's confirmation of a booked order: 012's OrderEntryRequest (280 bytes,

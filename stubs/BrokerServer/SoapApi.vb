@@ -179,29 +179,27 @@ Public Class SoapApi
                 t.Rows.Add(pp, 2 * pp - hlc(1), pp + hlc(0) - hlc(1), 2 * pp - hlc(0), pp - hlc(0) + hlc(1))
                 Dim ds As New DataSet : ds.Tables.Add(t) : Return New XmlResult(ds)
 
-            ' ---- OFS issues (001 Bidder): ofs.csv, open from IssueOpenDays to IssueCloseDays around today ----
-            Case "OFSScripMaster", "OFSCategories"
-                Dim src As DataTable = ReadOfs()
-                Dim t As DataTable = src.Clone
-                t.Columns.Remove("IssueOpenDays") : t.Columns.Remove("IssueCloseDays")
-                t.Columns.Add("IssueOpenDT") : t.Columns.Add("IssueCloseDT")
-                For Each r As DataRow In src.Rows
-                    Dim opens As Date = Now.Date.AddDays(CInt(r("IssueOpenDays"))), closes As Date = Now.Date.AddDays(CInt(r("IssueCloseDays"))).AddHours(15.5)
-                    If Now < opens OrElse Now > closes Then Continue For
-                    If name = "OFSScripMaster" AndAlso t.Select("ScripCode='" & CStr(r("ScripCode")) & "'").Length > 0 Then Continue For
-                    Dim n As DataRow = t.NewRow
-                    For Each c As DataColumn In src.Columns
-                        If t.Columns.Contains(c.ColumnName) Then n(c.ColumnName) = r(c)
-                    Next
-                    n("IssueOpenDT") = opens.ToString("yyyy-MM-ddTHH:mm:ss") : n("IssueCloseDT") = closes.ToString("yyyy-MM-ddTHH:mm:ss")
-                    t.Rows.Add(n)
+            ' ---- OFS and OTB issues (001 Bidder): ofs.csv and otb.csv, open from IssueOpenDays to IssueCloseDays around today ----
+            Case "OFSScripMaster", "OTBScripMaster"
+                Dim t As DataTable = OpenIssues(If(name = "OFSScripMaster", "ofs.csv", "otb.csv"))
+                For Each r As DataRow In t.Select()
+                    If t.Select("ScripCode='" & CStr(r("ScripCode")) & "'")(0) IsNot r Then t.Rows.Remove(r)
                 Next
-                If name = "OFSScripMaster" Then t.Columns.Remove("Category")
+                t.Columns.Remove("Category")
                 Dim ds As New DataSet : ds.Tables.Add(t) : Return New XmlResult(ds)
-            Case "OFSOrdersBook"
-                ' bids come as binary order packets through PlaceOrderNew, which this stand-in does not take yet
-                Dim ds As New DataSet : ds.Tables.Add(Table("Table", "ClientCode,OrderRequesterCode,BrokerOrderID,RequestType,Exchg,ExchgType,Scrip_Code,Scrip_Name,Margin,Category,CutOff,Qty,Rate,OldOrderQty,ExchOrderID,ExchOrderTime,Status,UniqueID"))
-                Return New XmlResult(ds)
+            Case "OFSCategories"
+                Dim t As DataTable = OpenIssues("ofs.csv")
+                t.Merge(OpenIssues("otb.csv"))
+                Dim ds As New DataSet : ds.Tables.Add(t) : Return New XmlResult(ds)
+            Case "OFSOrdersBook", "OTBOrdersBook"
+                ' the client's bids as DealerApi booked them from the dashboard's bid packets
+                Dim t As DataTable = DealerApi.Bids.Clone
+                SyncLock D.Lock
+                    For Each r As DataRow In DealerApi.Bids.Rows
+                        If CStr(r("ClientCode")) = p(0).Trim.ToUpper AndAlso CStr(r("Market")) = If(name = "OFSOrdersBook", "O", "T") Then t.ImportRow(r)
+                    Next
+                End SyncLock
+                Dim ds As New DataSet : ds.Tables.Add(t) : Return New XmlResult(ds)
             ' ---- JalriMex service.asmx ----
             Case "LoginRequestXMLAuth", "LoginRequestXMLAuthClient" : Return PasswordLogin(Convert.FromBase64String(p(0)))
             Case "PasswordChange" : Return PasswordChange(Convert.FromBase64String(p(0)))
@@ -503,17 +501,24 @@ Public Class SoapApi
         Return ms.ToArray
     End Function
 
-    Private Shared Function ReadOfs() As DataTable
+    ''' <summary>The issues of ofs.csv or otb.csv open now (one row per category), with their opening
+    ''' and closing times.</summary>
+    Public Shared Function OpenIssues(ByVal file As String) As DataTable
         Dim t As New DataTable("Table")
-        Dim f As String = Path.Combine(D.DataDir, "ofs.csv")
+        Dim f As String = Path.Combine(D.DataDir, file)
         If Not IO.File.Exists(f) Then Return t
         Dim lines() As String = IO.File.ReadAllLines(f)
         For Each h As String In lines(0).Split(","c)
             t.Columns.Add(h)
         Next
+        t.Columns.Add("IssueOpenDT") : t.Columns.Add("IssueCloseDT")
         For Each l As String In lines.Skip(1).Where(Function(x) x.Trim <> "")
-            t.Rows.Add(l.Split(","c).Take(t.Columns.Count).ToArray)
+            Dim r As DataRow = t.Rows.Add(l.Split(","c).Take(t.Columns.Count - 2).ToArray)
+            Dim opens As Date = Now.Date.AddDays(CInt(r("IssueOpenDays"))), closes As Date = Now.Date.AddDays(CInt(r("IssueCloseDays"))).AddHours(15.5)
+            If Now < opens OrElse Now > closes Then t.Rows.Remove(r) : Continue For
+            r("IssueOpenDT") = opens.ToString("yyyy-MM-ddTHH:mm:ss") : r("IssueCloseDT") = closes.ToString("yyyy-MM-ddTHH:mm:ss")
         Next
+        t.Columns.Remove("IssueOpenDays") : t.Columns.Remove("IssueCloseDays")
         Return t
     End Function
 

@@ -26,7 +26,18 @@ Public Class BidderTests
         settings("WebServiceURL") = "http://127.0.0.1:" & port & "/Tservice/"
         frmMDI = New MainMDI
         frmMDI.Show()
+        BrokerServer.Program.Data.OpenSession(BrokerServer.Program.Data.FindUser("CLIENT1"))
         Return True
+    End Function
+
+    ''' <summary>Waits, pumping the window messages, until the condition holds (20 s at most).</summary>
+    Private Shared Function Pump(ByVal until As Func(Of Boolean)) As Boolean
+        Dim t As Date = Now.AddSeconds(20)
+        While Not until() AndAlso Now < t
+            Application.DoEvents()
+            Threading.Thread.Sleep(10)
+        End While
+        Return until()
     End Function
 
     Private Shared Sub CallHost(ByVal o As Object, ByVal sMethod As String, ParamArray args() As Object)
@@ -37,8 +48,8 @@ Public Class BidderTests
         Return CType(f.Controls.Find(sName, True)(0), T)
     End Function
 
-    ' CLIENT1 logged in, as far as the dashboard sees it; then Offer For Sale from the host's menu.
-    Private Function Open() As Bidder.frmDashBoard
+    ' CLIENT1 logged in, as far as the dashboard sees it; then Offer For Sale (or Offer To Buy) from the host's menu.
+    Private Function Open(Optional ByVal sMenu As String = "mnuOFS_Click") As Bidder.frmDashBoard
         g_OrderRequestCode = "CLIENT1"
         Host.GetType("TradeStationMain.GlobalParam").GetField("UserRole").SetValue(Nothing, Module1.UserRole.Client)
         Host.GetType("TradeStationMain.GlobalParam").GetField("iClientType").SetValue(Nothing, 1)
@@ -50,8 +61,9 @@ Public Class BidderTests
                                              End Function
         AddHandler m_Answer.Tick, AddressOf Answer
         m_frmOFS = Nothing
-        CallHost(frmMDI, "mnuOFS_Click", Nothing, EventArgs.Empty)
-        Return m_frmOFS
+        m_frmOFB = Nothing
+        CallHost(frmMDI, sMenu, Nothing, EventArgs.Empty)
+        Return If(m_frmOFB, m_frmOFS)
     End Function
 
     Public Sub Dispose() Implements IDisposable.Dispose
@@ -97,16 +109,21 @@ Public Class BidderTests
         Assert.Equal("Sending To evrera", C(Of DataGridView)(f, "dgOrderBook").Rows(0).Cells("Status").Value)
     End Sub
 
-    <Fact>
-    Public Sub ExchangeReplyThroughTheHostMarksTheBidPending()
-        Dim f As Bidder.frmDashBoard = Open()
+    ' The exchange's reply to a bid (OFS_OrderDetails, code 7015 for OFS, 7115 for OTB) on the
+    ' interactive link, after the RMS has given the bid its broker order id.
+    <Theory>
+    <InlineData("mnuOFS_Click", 7015)>
+    <InlineData("mnuOTB_Click", 7115)>
+    Public Sub ExchangeReplyThroughTheHostMarksTheBidPending(ByVal sMenu As String, ByVal iCode As Integer)
+        Dim f As Bidder.frmDashBoard = Open(sMenu)
         Place(f)
-        Dim r As New Bidder.CustomStruct.OFS_OrderDetails
-        r.MsgHeader.MsgCd = 7015 ' OFS_PlaceOrderResponse
-        r.Exch = "N" : r.ScripID = "RELIANCE" : r.Category = "RTL" : r.UCC = "CLIENT1" : r.Quantity = "10" : r.Rate = "270000"
-        r.BrokerOrderID = "0" : r.BidID = "5001" : r.ActionCode = "N" : r.ErrorCode = "0" : r.Message = "Bid accepted"
-        Receiver.ProcessBytesRes(Functions.MyFunc.BuildByteArr(Nothing, r), TcpReceiver.ByteResSource.InterActive)
         Dim row As DataGridViewRow = C(Of DataGridView)(f, "dgOrderBook").Rows(0)
+        Assert.True(Pump(Function() CInt(row.Cells("BrokerOrderID").Value) <> 0))
+        Dim r As New Bidder.CustomStruct.OFS_OrderDetails
+        r.MsgHeader.MsgCd = iCode
+        r.Exch = "N" : r.ScripID = C(Of DataGridView)(f, "dgMarketWatch").Rows(0).Cells("Symbol").Value : r.Category = row.Cells("Category").Value : r.UCC = "CLIENT1" : r.Quantity = "10" : r.Rate = "270000"
+        r.BrokerOrderID = row.Cells("BrokerOrderID").Value : r.BidID = "5001" : r.ActionCode = "N" : r.ErrorCode = "0" : r.Message = "Bid accepted"
+        Receiver.ProcessBytesRes(Functions.MyFunc.BuildByteArr(Nothing, r), TcpReceiver.ByteResSource.InterActive)
         Assert.Equal("Pending", row.Cells("Status").Value)
         Assert.Equal(5001L, row.Cells("ExchOrderID").Value)
     End Sub
@@ -120,6 +137,61 @@ Public Class BidderTests
         f.CheckControlFocus(Keys.Shift Or Keys.F2, ob)
         Assert.Equal("&Modify", C(Of Button)(f, "btnSubmitOrder").Text)
         Assert.Equal("10", C(Of TextBox)(f, "quavotraQty").Text)
+    End Sub
+
+    ''' <summary>Places the bid, waits for its RMS reply and refreshes the book from the stand-in.</summary>
+    Private Function PlaceAndRefresh(ByVal f As Bidder.frmDashBoard) As DataGridView
+        Place(f)
+        Dim ob As DataGridView = C(Of DataGridView)(f, "dgOrderBook")
+        Assert.True(Pump(Function() CStr(ob.Rows(0).Cells("Status").Value) <> "Sending To evrera"))
+        Assert.Equal("Waiting in Q on Exch Link", ob.Rows(0).Cells("Status").Value)
+        Dim id As Object = ob.Rows(0).Cells("BrokerOrderID").Value
+        Assert.NotEqual(0, CInt(id))
+        C(Of Button)(f, "btnRefresh").PerformClick()
+        Assert.Equal(id, ob.Rows(0).Cells("BrokerOrderID").Value)
+        Return ob
+    End Function
+
+    <Fact>
+    Public Sub RefreshListsTheBookedBid()
+        Dim f As Bidder.frmDashBoard = Open()
+        Dim ob As DataGridView = PlaceAndRefresh(f)
+        Assert.Equal("Total Orders: " & ob.RowCount, C(Of Label)(f, "lblOrderCount").Text)
+        Assert.Equal({"Pending", "10", "2700.00"}, {ob.Rows(0).Cells("Status").Value, CStr(ob.Rows(0).Cells("Qty").Value), ob.Rows(0).Cells("Rate").Value})
+    End Sub
+
+    ' Shift+F2 on the bid, 20 shares, Modify; then Delete cancels it: both go out with the bid's
+    ' ids, and the refreshed book shows what the stand-in made of them.
+    <Fact>
+    Public Sub BidIsModifiedThenCancelledWithItsIds()
+        Dim f As Bidder.frmDashBoard = Open()
+        Dim ob As DataGridView = PlaceAndRefresh(f)
+        Dim p As Bidder.CustomStruct.OFSOrderPacket
+        For Each sKey As Keys In {Keys.Shift Or Keys.F2, Keys.Delete}
+            ob.CurrentCell = ob.Rows(0).Cells("ClientCode")
+            f.CheckControlFocus(sKey, ob)
+            If sKey <> Keys.Delete Then
+                C(Of TextBox)(f, "quavotraQty").Text = "20"
+                C(Of Button)(f, "btnSubmitOrder").PerformClick()
+            End If
+            p = Functions.MyFunc.BuildStru(m_Sent, GetType(Bidder.CustomStruct.OFSOrderPacket))
+            Assert.Equal({CLng(ob.Rows(0).Cells("BrokerOrderID").Value), CLng(ob.Rows(0).Cells("ExchOrderID").Value)}, {p.BrokerOrderID, p.ExchOrderNumber})
+            Assert.True(Pump(Function() CStr(ob.Rows(0).Cells("Status").Value) = "Waiting in Q on Exch Link"))
+            C(Of Button)(f, "btnRefresh").PerformClick()
+            Assert.Equal({If(sKey = Keys.Delete, "Cancelled", "Modified"), "20"}, {ob.Rows(0).Cells("Status").Value, CStr(ob.Rows(0).Cells("Qty").Value)})
+        Next
+    End Sub
+
+    ' Offer To Buy from the host's menu: the open OTB issue, and a bid on it (CLIENT1 holds 40 INFY)
+    ' sent in the OTB layout and listed in the OTB book.
+    <Fact>
+    Public Sub OfferToBuyTakesABidOnItsOpenIssue()
+        Dim f As Bidder.frmDashBoard = Open("mnuOTB_Click")
+        Assert.True(Bidder.OFBMktStatus)
+        Assert.Equal("INFY", C(Of DataGridView)(f, "dgMarketWatch").Rows(0).Cells("Symbol").Value)
+        Dim ob As DataGridView = PlaceAndRefresh(f)
+        Assert.Equal(176, m_Sent.Length)
+        Assert.Equal({"INFY", "Pending", "10", "1800.00"}, {ob.Rows(0).Cells("Symbol").Value, ob.Rows(0).Cells("Status").Value, CStr(ob.Rows(0).Cells("Qty").Value), ob.Rows(0).Cells("Rate").Value})
     End Sub
 
     <Fact>
