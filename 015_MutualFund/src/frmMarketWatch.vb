@@ -363,14 +363,6 @@ Public Class frmMarketWatch
         End Try
     End Sub
 
-    Private Sub MarketWatch_Disposed(ByVal sender As Object, ByVal e As System.EventArgs) Handles Me.Disposed
-        Try
-            MyBase.Dispose()
-        Catch ex As Exception
-            MsgBox("Problem in dispose")
-        End Try
-    End Sub
-
     Private Sub MarketWatch_FormClosing(ByVal sender As Object, ByVal e As System.Windows.Forms.FormClosingEventArgs) Handles Me.FormClosing
 
         ' The window layout is captured before saving, on every close reason.

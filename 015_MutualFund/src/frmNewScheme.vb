@@ -67,13 +67,14 @@ Public Class frmNewScheme
             If m_sSelectdCodes.Count > 0 Then
                 RaiseEvent AddScheme(m_sSelectdCodes, 0)
             End If
-            Me.Hide()
+            ' Hide ends ShowDialog only under .NET; a modal picker is closed instead.
+            If Me.Modal Then Me.Close() Else Me.Hide()
         Catch ex As Exception
             ErrorLog(ex.StackTrace, ex.ToString)
         End Try
     End Sub
 
     Private Sub btnCancel_Click(ByVal sender As Object, ByVal e As System.EventArgs) Handles btnCancel.Click
-        Me.Hide()
+        If Me.Modal Then Me.Close() Else Me.Hide()
     End Sub
 End Class
