@@ -511,7 +511,7 @@ Partial Public Class GlobalBuySell
                     End If
 
 
-                    objOrdSndrFOOdin.CreateAndSendFOOrder(txtClientCode.Text, g_OrderRequestCode, Exchange, m_ScripCode, SymbolMF.Text, IIf(m_BuySell = OrderBuySell.BUY, "B", "S"), cmbPur_Type.Text, nudUnit.Text, 0, 0, NAV.Text, nudValueLimit.Text, 0, quavotraFolioNumber.Text, m_RequestType, Date.Today, m_ExchOrderTime)
+                    objOrdSndrFOOdin.CreateAndSendFOOrder(txtClientCode.Text, g_OrderRequestCode, Exchange, m_ScripCode, SymbolMF.Text, IIf(m_BuySell = OrderBuySell.BUY, "B", "S"), cmbPur_Type.Text, nudUnit.Text, m_OldOrderNumber, m_OldTradedQty, NAV.Text, nudValueLimit.Text, m_OldOrderVolume, quavotraFolioNumber.Text, m_RequestType, Date.Today, m_ExchOrderTime)
                     If GlobalParam.iClientType = 15 Or GlobalParam.iClientType = 16 Then
                     Else
                     End If

@@ -153,7 +153,7 @@ Partial Public Module Module1
         End Try
     End Sub
 
-    Private Sub MFMarketWatch_MFOrder(ByVal RequestType As Short, ByVal OrderType As Short, ByVal Exch As String, ByVal ExchType As String, ByVal ScripCode As Long, ByVal ScripName As String, ByVal Series As String, ByVal LimitPrice As Double, ByVal CurrentPrice As Double, ByVal QtyOrValue As Long, ByVal DisQty As Long, ByVal Pur_Type As String, ByVal ClientCode As String, ByVal TriggerPrice As Double, ByVal IOC As Boolean, ByVal AtMarket As Boolean, ByVal InstrumentName As String, ByVal NAV_Date As String, ByVal StrikePrice As Double, ByVal OptType As String, ByVal OldOrderNumber As Long, ByVal OldOrderVolume As Decimal, ByVal OldTradedQty As Integer, ByVal ExchOrderTime As Long, ByVal AfterHours As Boolean, ByVal OldBrokerOrderID As Long, ByVal bForSquarOff As Boolean, ByVal sPropritery As String, ByVal lTermianlID As Long, ByVal sCategory As String, ByVal sOrderFor As String, ByVal bIsFullyExecuted As Boolean, ByVal IsPrepForExch As Boolean, ByVal IsALIASWindow As Boolean, ByVal SLTriggered As Boolean, ByVal OldOrderUnits As Decimal, ByRef Callingfrm As System.Windows.Forms.Form, ByVal Folio As String, ByVal SchemeName As String) Handles MFMarketWatch.MFOrder
+    Private Sub MFMarketWatch_MFOrder(ByVal RequestType As Short, ByVal OrderType As Short, ByVal Exch As String, ByVal ExchType As String, ByVal ScripCode As Long, ByVal ScripName As String, ByVal Series As String, ByVal LimitPrice As Double, ByVal CurrentPrice As Double, ByVal QtyOrValue As Long, ByVal DisQty As Long, ByVal Pur_Type As String, ByVal ClientCode As String, ByVal TriggerPrice As Double, ByVal IOC As Boolean, ByVal AtMarket As Boolean, ByVal InstrumentName As String, ByVal NAV_Date As String, ByVal StrikePrice As Double, ByVal OptType As String, ByVal OldOrderNumber As Long, ByVal OldOrderVolume As Decimal, ByVal OldTradedQty As Integer, ByVal ExchOrderTime As Long, ByVal AfterHours As Boolean, ByVal OldBrokerOrderID As Long, ByVal bForSquarOff As Boolean, ByVal sPropritery As String, ByVal lTermianlID As Long, ByVal sCategory As String, ByVal sOrderFor As String, ByVal bIsFullyExecuted As Boolean, ByVal IsPrepForExch As Boolean, ByVal IsALIASWindow As Boolean, ByVal SLTriggered As Boolean, ByVal OldOrderUnits As Decimal, ByRef Callingfrm As System.Windows.Forms.Form, ByVal Folio As String, ByVal SchemeName As String) Handles MFMarketWatch.MFOrder, MFReport.MFOrder
         Try
             ' Several incoming values are not forwarded, including InstrumentName, StrikePrice,
             ' lTermianlID, bForSquarOff, Callingfrm and Folio. Fixed False or 0 values are passed
@@ -174,18 +174,21 @@ Partial Public Module Module1
     End Sub
 
 
-    Private Sub MFReport_MFOrderModifyCancel(ByVal RequestType As Short, ByVal OrderType As Short, ByVal Exch As String, ByVal ExchType As String, ByVal ScripCode As Long, ByVal ScripName As String, ByVal Series As String, ByVal LimitPrice As Double, ByVal CurrentPrice As Double, ByVal QtyOrValue As Long, ByVal DisQty As Long, ByVal Pur_Type As String, ByVal ClientCode As String, ByVal TriggerPrice As Double, ByVal IOC As Boolean, ByVal AtMarket As Boolean, ByVal InstrumentName As String, ByVal NAV_Date As String, ByVal StrikePrice As Double, ByVal OptType As String, ByVal OldOrderNumber As Long, ByVal OldOrderVolume As Decimal, ByVal OldTradedQty As Integer, ByVal ExchOrderTime As Long, ByVal AfterHours As Boolean, ByVal OldBrokerOrderID As Long, ByVal bForSquarOff As Boolean, ByVal sPropritery As String, ByVal lTermianlID As Long, ByVal sCategory As String, ByVal sOrderFor As String, ByVal bIsFullyExecuted As Boolean, ByVal IsPrepForExch As Boolean, ByVal IsALIASWindow As Boolean, ByVal SLTriggered As Boolean, ByVal OldOrderUnits As Decimal, ByRef Callingfrm As System.Windows.Forms.Form, ByVal Folio As String, ByVal SchemeName As String) Handles MFReport.MFOrderModifyCancel
-        ' This makes the same forwarding call as MFMarketWatch_MFOrder but has no Try block, so an
-        ' exception propagates to whatever raised MFOrderModifyCancel.
+    ''' <summary>
+    ''' Modify (1) or cancel (2) of an MF order from the MF report: the order window with the order's
+    ''' scheme, NAV, amount and units, and its exchange order id and time.
+    ''' </summary>
+    Private Sub MFReport_MFOrderModifyCancel(ByVal RequestType As Short, ByVal OrderType As Short, ByVal Exch As String, ByVal ScripCode As Long, ByVal ScripName As String, ByVal PurchaseAmt As Double, ByVal OldPurcvhaseAmt As Double, ByVal RedeemQty As Double, ByVal OldReDeemQty As Double, ByVal Pur_Type As String, ByVal ClientCode As String, ByVal ExchOrderID As Long, ByVal ExchOrderTime As Long, ByRef Callingfrm As System.Windows.Forms.Form, ByVal Folio As String, ByVal NAV As Double, ByVal NAV_DATE As String, ByVal SchemeName As String, ByVal Series As String) Handles MFReport.MFOrderModifyCancelBSE
+        ' This has no Try block, so an exception propagates to whatever raised the event.
         OpenOrderWindowODIN_EQ_Deriv_Curr(RequestType, OrderType, _
-                                    Exch, ExchType, ScripCode, ScripName, _
-                                     Series, LimitPrice, CurrentPrice, QtyOrValue, _
-                                    DisQty, False, ClientCode, TriggerPrice, _
-                                    IOC, AtMarket, _
-                                    Pur_Type, NAV_Date, 0, OptType, _
-                                    OldOrderNumber, OldOrderVolume, _
-                                    OldTradedQty, ExchOrderTime, AfterHours, OldBrokerOrderID, False, sPropritery, _
-                                    0, sCategory, sOrderFor, False, False, False, _
+                                    Exch, "M", ScripCode, ScripName, _
+                                     Series, NAV, NAV, RedeemQty, _
+                                    0, False, ClientCode, 0, _
+                                    False, False, _
+                                    Pur_Type, NAV_DATE, 0, "", _
+                                    ExchOrderID, PurchaseAmt, _
+                                    RedeemQty, ExchOrderTime, False, 0, False, "N", _
+                                    0, "", "D", False, False, False, _
                                     False)
 
     End Sub

@@ -1,7 +1,8 @@
 ' Stands in for the broker's mutual-fund web service (MFWeb Service.asmx of 015 Mutual_Fund):
-' the scheme master and NAVs of schemes.csv, MF orders kept in mforders.csv (confirmed by the
-' exchange at the NAV on the second confirmation poll), holdings from mfholdings.csv plus
-' confirmed orders. Replies are DataSetCodec bytes (Deflate of a binary-formatted DataSet).
+' the scheme master and NAVs of schemes.csv, MF orders kept in mforders.csv (pending until the
+' first confirmation poll, then placed on the exchange, where they can be modified or cancelled
+' until they are allotted at the NAV on a later day), holdings from mfholdings.csv plus allotted
+' orders. Replies are DataSetCodec bytes (Deflate of a binary-formatted DataSet).
 Public Class MfApi
     Private Shared ReadOnly Property D As Store
         Get
@@ -41,6 +42,14 @@ Public Class MfApi
             o.Columns.Add(c)
         Next
         m_Orders = Csv("mforders.csv", o)
+        ' orders placed on an earlier day are allotted at the NAV: units for a purchase, amount for a redemption
+        For Each r As DataRow In m_Orders.Rows
+            If (CStr(r("Status")) = "Placed" OrElse CStr(r("Status")) = "Modified") AndAlso CLng(r("NavDate")) < NavDate() Then
+                Dim nav As Decimal = Dec(r("NAV"))
+                If CStr(r("BuySell")) = "B" Then r("Units") = Math.Round(Dec(r("Amount")) / nav, 3).ToString(Globalization.CultureInfo.InvariantCulture) Else r("Amount") = Math.Round(Dec(r("Units")) * nav, 2).ToString(Globalization.CultureInfo.InvariantCulture)
+                r("Status") = "Confirmed"
+            End If
+        Next
         Dim m As New DataTable("Table")
         For Each c As String In "SchemeCode:I,Exch,CategoryCode,Symbol,Series,Name,ISIN,NavDate:L,BuyNAVPrice:D,SellNAVPrice:D,MinSubscrFresh:D,MinSubscrAddl:D,MinSellUnits:D".Split(","c)
             Dim p() As String = c.Split(":"c)
@@ -75,7 +84,7 @@ Public Class MfApi
     ''' <summary>Amount of the client's MF purchases not yet paid from the ledger.</summary>
     Public Shared Function BuyAmount(ByVal client As String) As Decimal
         If m_Orders Is Nothing Then Return 0
-        Return m_Orders.Rows.Cast(Of DataRow).Where(Function(r) CStr(r("ClientCode")) = client AndAlso CStr(r("BuySell")) = "B" AndAlso (CStr(r("Status")) = "Pending" OrElse CStr(r("Status")) = "Confirmed")).Sum(Function(r) Dec(r("Amount")))
+        Return m_Orders.Rows.Cast(Of DataRow).Where(Function(r) CStr(r("ClientCode")) = client AndAlso CStr(r("BuySell")) = "B" AndAlso CStr(r("Status")) <> "Cancelled" AndAlso CStr(r("Status")) <> "Rejected").Sum(Function(r) Dec(r("Amount")))
     End Function
 
     Private Shared Function HeldUnits(ByVal client As String, ByVal code As String, ByVal exch As String) As Decimal
@@ -117,7 +126,12 @@ Public Class MfApi
                     Next
                     Dim ds As New DataSet : ds.Tables.Add(t) : Return Store.Codec(ds)
                 Case "GetOrderBook"
+                    ' the reply's codes, ids, times and amounts are numbers
                     Dim t As DataTable = m_Orders.Clone
+                    For Each c As DataColumn In t.Columns
+                        If ",SchemeCode,QtyDecIndicator,ValDecIndicator,BrokerOrderID,ExchOrderID,NavDate,ExchOrderTime,".Contains("," & c.ColumnName & ",") Then c.DataType = GetType(Long)
+                        If ",Units,NAV,Amount,OldOrderAmount,OldOrderUnits,".Contains("," & c.ColumnName & ",") Then c.DataType = GetType(Decimal)
+                    Next
                     For Each r As DataRow In m_Orders.Rows
                         If CStr(r("ClientCode")) = A(op, "sClientCode").Trim.ToUpper Then t.ImportRow(r)
                     Next
@@ -125,14 +139,14 @@ Public Class MfApi
                 Case "GetHoldingReport"
                     Dim client As String = A(op, "sClientCode").Trim.ToUpper
                     Dim t As New DataTable("Holding")
-                    For Each c As String In "NSESchemeCode,BSESchemeCode,NSESymbol,BSESymbol,NSESeries,BSESeries,schemename,units,currentnav,currentvalue,ISIN".Split(","c)
-                        t.Columns.Add(c)
+                    For Each c As String In "NSESchemeCode:I,BSESchemeCode:I,NSESymbol,BSESymbol,NSESeries,BSESeries,schemename,units:D,currentnav:D,currentvalue:D,ISIN".Split(","c)
+                        t.Columns.Add(c.Split(":"c)(0), If(c.EndsWith(":I"), GetType(Integer), If(c.EndsWith(":D"), GetType(Decimal), GetType(String))))
                     Next
                     For Each s As DataRow In m_Schemes.Rows
                         Dim u As Decimal = HeldUnits(client, CStr(s("SchemeCode")), CStr(s("Exch")))
                         If u <= 0 Then Continue For
                         Dim n As Boolean = CStr(s("Exch")) = "N"
-                        t.Rows.Add(If(n, s("SchemeCode"), ""), If(n, "", s("SchemeCode")), If(n, s("Symbol"), ""), If(n, "", s("Symbol")), If(n, s("Series"), ""), If(n, "", s("Series")), s("Name"), u, Dec(s("NAV")), Math.Round(u * Dec(s("NAV")), 2), s("ISIN"))
+                        t.Rows.Add(If(n, s("SchemeCode"), 0), If(n, 0, s("SchemeCode")), If(n, s("Symbol"), ""), If(n, "", s("Symbol")), If(n, s("Series"), ""), If(n, "", s("Series")), s("Name"), u, Dec(s("NAV")), Math.Round(u * Dec(s("NAV")), 2), s("ISIN"))
                     Next
                     Dim ds As New DataSet : ds.Tables.Add(t) : Return Store.Codec(ds)
                 Case "PlaceOrder", "PlaceOrder_New", "PlaceOrderNSE_MF", "PlaceOrderNSE_MF_New" : Return Place(op)
@@ -149,12 +163,12 @@ Public Class MfApi
         If kind = "M" OrElse kind = "C" Then
             Dim o As DataRow = m_Orders.Rows.Cast(Of DataRow).FirstOrDefault(Function(r) CStr(r("ClientCode")) = client AndAlso (CStr(r("ExchOrderID")) = A(op, "OrderNum") OrElse CStr(r("BrokerOrderID")) = A(op, "OrderNum")))
             If o Is Nothing Then Return Reply(1, "Order not found", "0")
-            If CStr(o("Status")) <> "Pending" Then Return Reply(1, "Order is already " & CStr(o("Status")), CStr(o("BrokerOrderID")))
+            If CStr(o("Status")) <> "Placed" AndAlso CStr(o("Status")) <> "Modified" Then Return Reply(1, "Order is already " & CStr(o("Status")), CStr(o("BrokerOrderID")))
             o("RequestType") = kind : o("OldOrderAmount") = o("Amount") : o("OldOrderUnits") = o("Units")
             If kind = "C" Then
                 o("Status") = "Cancelled"
             Else
-                o("Amount") = Dec(A(op, "PurchasAmount")) : o("Units") = Dec(A(op, "RedeemQty"))
+                o("Amount") = Dec(A(op, "PurchasAmount")) : o("Units") = Dec(A(op, "RedeemQty")) : o("Status") = "Modified"
             End If
             Save()
             Return Reply(0, If(kind = "C", "Order cancelled", "Order modified"), CStr(o("BrokerOrderID")))
@@ -175,14 +189,14 @@ Public Class MfApi
         Dim id As Integer = m_Orders.Rows.Count + 1
         m_Orders.Rows.Add(client, A(op, "sOrderRequesterCode"), id, A(op, "iSchemeCode"), A(op, "sExch").Substring(0, 1), A(op, "sSymbol"), If(s Is Nothing, "", s("Name")), bs, "3",
                           units.ToString(Globalization.CultureInfo.InvariantCulture), If(s Is Nothing, "0", CStr(s("NAV"))), If(reason = "", "Pending", "Rejected"), "2", amount.ToString(Globalization.CultureInfo.InvariantCulture),
-                          A(op, "sPurchaseType"), A(op, "FolioNo"), "P", "0", NavDate(), "0", "0", "0", reason)
+                          Left(A(op, "sPurchaseType"), 1), A(op, "FolioNo"), "P", "0", NavDate(), "0", "0", "0", reason)
         Save()
         Program.Log("MF order " & id & " " & client & " " & bs & " " & A(op, "iSchemeCode") & ": " & If(reason = "", "Pending", reason))
         Return Reply(If(reason = "", 0, 1), If(reason = "", "Order accepted", reason), id.ToString)
     End Function
 
-    ''' <summary>Exchange confirmation: "" (ask again) on the first poll, then the order is confirmed at
-    ''' the scheme's NAV (units for a purchase, amount for a redemption).</summary>
+    ''' <summary>Exchange confirmation: the first poll places a pending order on the exchange (its
+    ''' exchange order id and time); the reply tells the order's state.</summary>
     Private Shared Function Confirm(ByVal id As String, ByVal count As Integer) As Object
         Dim o As DataRow = m_Orders.Rows.Cast(Of DataRow).FirstOrDefault(Function(r) CStr(r("BrokerOrderID")) = id)
         Dim t As New DataTable(If(o Is Nothing, "GEResult", "Table"))
@@ -192,10 +206,8 @@ Public Class MfApi
         If o Is Nothing Then
             t.Rows.Add("", 1, "No such order")
         Else
-            If CStr(o("Status")) = "Pending" AndAlso count >= 2 Then
-                Dim nav As Decimal = Dec(o("NAV"))
-                If CStr(o("BuySell")) = "B" Then o("Units") = Math.Round(Dec(o("Amount")) / nav, 3).ToString(Globalization.CultureInfo.InvariantCulture) Else o("Amount") = Math.Round(Dec(o("Units")) * nav, 2).ToString(Globalization.CultureInfo.InvariantCulture)
-                o("Status") = "Confirmed" : o("ExchOrderID") = (2200000000L + CLng(o("BrokerOrderID"))).ToString : o("ExchOrderTime") = CLng((Now - New Date(1980, 1, 1)).TotalSeconds).ToString
+            If CStr(o("Status")) = "Pending" AndAlso count >= 1 Then
+                o("Status") = "Placed" : o("ExchOrderID") = (2200000000L + CLng(o("BrokerOrderID"))).ToString : o("ExchOrderTime") = CLng((Now - New Date(1980, 1, 1)).TotalSeconds).ToString
                 Save()
             End If
             Dim msg As String = If(CStr(o("Status")) = "Pending", "", "Order " & CStr(o("BrokerOrderID")) & " " & CStr(o("Status")) & ": " & CStr(o("Units")) & " units of " & CStr(o("Symbol")) & " at NAV " & CStr(o("NAV")))

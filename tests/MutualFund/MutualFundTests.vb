@@ -1,6 +1,7 @@
 Imports Xunit
 Imports Mutual_Fund
 
+<Collection("Mutual_Fund.Module1")>
 Public Class MutualFundTests
 
     ' A scheme master of one NSE scheme, as SchemeMasterMF.bin holds it.
@@ -72,6 +73,140 @@ Public Class MutualFundTests
         Assert.Equal("12.5000", row.Cells("Units").Value)
         Assert.Equal("NSE", row.Cells("Exchange").Value)
         rpt.Dispose()
+    End Sub
+End Class
+
+' The MF windows against the broker stand-in (run in-process), joined as the hosts join the library at login.
+<Collection("Mutual_Fund.Module1")>
+Public Class MutualFundStandInTests
+
+    Private Shared ReadOnly Master As DataSet = StartBroker()
+
+    Private Shared Function StartBroker() As DataSet
+        Dim t As New Net.Sockets.TcpListener(Net.IPAddress.Loopback, 0)
+        t.Start()
+        Dim port As Integer = CType(t.LocalEndpoint, Net.IPEndPoint).Port
+        t.Stop()
+        BrokerServer.Program.Start(port, IO.Path.Combine(IO.Path.GetTempPath, "MutualFundTests" & port))
+        BrokerServer.Program.Data.OpenSession(BrokerServer.Program.Data.FindUser("CLIENT1"))
+        Dim web As Object = GetType(Module1).Assembly.GetType("Mutual_Fund.WebSerMethod").GetProperty("WebRefMF").GetValue(Nothing)
+        web.Url = "http://127.0.0.1:" & port & "/MFWeb/Service.asmx"
+        Dim bytes() As Byte = New Net.WebClient().DownloadData("http://127.0.0.1:" & port & "/Download/TTADVClient/SchemeMasterMF.bin")
+        Module1.MyMess = New MyMessage
+        Return DSCompression.DataSetCodec.DecompressDataSet(bytes, bytes.Length)
+    End Function
+
+    ''' <summary>Waits, pumping the window messages, until the condition holds (30 s at most).</summary>
+    Private Shared Function Pump(ByVal until As Func(Of Boolean), Optional ByVal iSeconds As Integer = 30) As Boolean
+        Dim t As Date = Now.AddSeconds(iSeconds)
+        While Not until() AndAlso Now < t
+            Application.DoEvents()
+            Threading.Thread.Sleep(20)
+        End While
+        Return until()
+    End Function
+
+    Private Shared Sub Click(ByVal f As Form, ByVal sHandler As String)
+        f.GetType.GetMethod(sHandler, Reflection.BindingFlags.Public Or Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance).Invoke(f, {f, EventArgs.Empty})
+    End Sub
+
+    ''' <summary>CLIENT1 logged in, with the stand-in's scheme master; the MF report book open.</summary>
+    Private Shared Function Report() As frmMFReport
+        Module1.g_DSSchemeMaster = Master
+        Module1.g_ClientCode = "CLIENT1" : Module1.g_OrderRequestCode = "CLIENT1"
+        GlobalParam.iClientType = 1
+        Dim rpt As New frmMFReport
+        rpt.Show()
+        Module1.ShowMFReport11(rpt)
+        rpt.quavotraClientCode.Text = "CLIENT1"
+        Return rpt
+    End Function
+
+    ' Holding > Update: the stand-in's reply for CLIENT1 (250.5 units of an NSE scheme that has no
+    ' BSE code) fills the holdings with its values.
+    <Fact>
+    Public Sub HoldingUpdateListsTheHoldingWithItsValue()
+        Using rpt As frmMFReport = Report()
+            Click(rpt, "btnUpdateHoldings_Click")
+            Assert.Equal(1, rpt.grHoldings.Rows.Count)
+            Dim row As DataGridViewRow = rpt.grHoldings.Rows(0)
+            Assert.Equal({101L, 0L}, {row.Cells("NSE Code").Value, row.Cells("BSE Code").Value})
+            Assert.Equal({"250.5000", "58.4200", "14634.2100"}, {row.Cells("Units").Value, row.Cells("Current NAV").Value, row.Cells("Current Value").Value})
+        End Using
+    End Sub
+
+    ''' <summary>The host's order window for a modify or cancel: the order's values, 1000 more to
+    ''' invest, sent with the order's exchange id.</summary>
+    Private Sub Host_MFOrderModifyCancelBSE(ByVal RequestType As Short, ByVal OrderType As Short, ByVal Exch As String, ByVal ScripCode As Long, ByVal ScripName As String, ByVal PurchaseAmt As Double, ByVal OldPurcvhaseAmt As Double, ByVal RedeemQty As Double, ByVal OldReDeemQty As Double, ByVal Pur_Type As String, ByVal ClientCode As String, ByVal ExchOrderID As Long, ByVal ExchOrderTime As Long, ByRef Callingfrm As Form, ByVal Folio As String, ByVal NAV As Double, ByVal NAV_DATE As String, ByVal SchemeName As String, ByVal Series As String)
+        Call New OrderSender().CreateAndSendFOOrder(ClientCode, "CLIENT1", Exch, ScripCode, ScripName, "B", Pur_Type, RedeemQty, ExchOrderID, OldReDeemQty, NAV, PurchaseAmt + 1000, OldPurcvhaseAmt, Folio, RequestType, Date.Today, ExchOrderTime)
+    End Sub
+
+    ' A purchase is placed on the exchange at the first confirmation poll; Modify and Cancel in the
+    ' report then hand the host the order's exchange id, and the host's requests (as its order
+    ' window sends them) modify and cancel it; the refreshed book shows the order's values.
+    <Fact>
+    Public Sub PlacedOrderIsModifiedThenCancelled()
+        Using rpt As frmMFReport = Report()
+            Dim sender As New OrderSender
+            AddHandler rpt.MFOrderModifyCancelBSE, AddressOf Host_MFOrderModifyCancelBSE
+            sender.CreateAndSendFOOrder("CLIENT1", "CLIENT1", "NSE", 102, "HDFCLIQUID", "B", "Fresh", 0, 0, 0, 4890.1234, 6000, 0, "0", 0, Date.Today, 0)
+            Dim row As DataGridViewRow = rpt.grOrders.Rows(0)
+            Assert.True(Pump(Function() CStr(row.Cells("Status").Value) = OrdStatusConfByExch))
+            For Each sButton As String In {"btnModifyOrder_Click", "btnCancelOrder_Click"}
+                rpt.grOrders.CurrentCell = row.Cells(0)
+                Click(rpt, sButton)
+                Dim sWant As String = If(sButton.Contains("Modify"), "Modified", OrdStatusCanceled)
+                Assert.True(Pump(Function() CStr(row.Cells("Status").Value) = sWant), CStr(row.Cells("Status").Value))
+            Next
+            Assert.Equal("7000.0000", row.Cells("Amount").Value)
+            ' Orders > Refresh: the book's row with the values the stand-in keeps
+            rpt.grOrders.Rows.Clear()
+            Click(rpt, "btnUpdateNetPosition_Click")
+            Assert.True(Pump(Function() rpt.grOrders.RowCount = 1))
+            row = rpt.grOrders.Rows(0)
+            Assert.Equal({"HDFCLIQUID", "0.000", "4890.1234", "7000.00", OrdStatusCanceled}, {row.Cells("Symbol").Value, row.Cells("Units").Value, row.Cells("Current NAV").Value, row.Cells("Amount").Value, row.Cells("Status").Value})
+        End Using
+    End Sub
+
+    ' Add Scheme in the MF watch: the picker's OK adds the scheme and ends the modal picker, leaving
+    ' the watch usable (a picker still up 10 s later is closed by force and counted); closing the
+    ' watch then disposes it without a message.
+    <Fact>
+    Public Sub AddSchemeEndsThePickerAndTheWatchClosesQuietly()
+        Report().Dispose()
+        Dim mw As New frmMarketWatch
+        mw.Show()
+        Dim shown As New List(Of String)
+        Dim dtPicked As Date = Date.MaxValue, bForced As Boolean
+        Dim tm As New Timer With {.Interval = 100}
+        AddHandler tm.Tick, Sub()
+                                For Each f As Form In Application.OpenForms.Cast(Of Form).ToList
+                                    If TypeOf f Is frmNewScheme AndAlso dtPicked = Date.MaxValue AndAlso f.Visible Then
+                                        Dim g As DataGridView = f.Controls.OfType(Of DataGridView).First
+                                        Dim r As DataGridViewRow = g.Rows.Cast(Of DataGridViewRow).First(Function(x) CStr(x.Cells("SchemeCode").Value) = "102")
+                                        g.CurrentCell = r.Cells(0) : r.Selected = True
+                                        dtPicked = Now
+                                        f.GetType.GetMethod("cmdOk_Click", Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance).Invoke(f, {g, EventArgs.Empty})
+                                    ElseIf TypeOf f Is frmNewScheme AndAlso Now > dtPicked.AddSeconds(10) Then
+                                        bForced = True : f.Close()
+                                    ElseIf f.Modal AndAlso Not TypeOf f Is frmNewScheme Then
+                                        shown.Add(CStr(f.GetType.GetField("msgbox_text", Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance)?.GetValue(f)))
+                                        f.Close()
+                                    End If
+                                Next
+                            End Sub
+        tm.Start()
+        Try
+            mw.GetType.GetMethod("mnuAddScrip_Click", Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance).Invoke(mw, {Nothing, EventArgs.Empty})
+            Assert.False(bForced)
+            Assert.True(mw.Enabled)
+            Assert.Equal(2, CType(mw.Controls.Find("Grid", True)(0), C1.Win.C1FlexGrid.C1FlexGrid).Rows.Count)
+            mw.Close()
+            Assert.True(Pump(Function() mw.IsDisposed))
+            Assert.DoesNotContain("Problem in dispose", shown)
+        Finally
+            tm.Dispose()
+        End Try
     End Sub
 
 End Class
