@@ -719,6 +719,12 @@ Public Class frmWire
             sKey = "htmlfile\shell\open\command"
             strIntExpLoc = sKey.Substring(0, 1)
             objRegKey = Registry.ClassesRoot.OpenSubKey(sKey, False)
+            ' With no browser registered for html files, the address goes to the system's own
+            ' handler, as the terminal opens its other outside pages.
+            If objRegKey Is Nothing Then
+                Process.Start(sURL.Trim)
+                Exit Sub
+            End If
             strIntExpLoc = CType(objRegKey.GetValue(Nothing, Nothing), String)
             strIntExpLoc = strIntExpLoc.Substring(1, strIntExpLoc.Length - 1)
             strIntExpLoc = strIntExpLoc.Substring(0, strIntExpLoc.IndexOf(""""))

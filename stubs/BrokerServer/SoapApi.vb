@@ -433,7 +433,7 @@ Public Class SoapApi
         Dim ds As New DataSet : ds.Tables.Add(t) : Return ds
     End Function
 
-    ''' <summary>Clients of the manager whose delivery sells exceed what they hold (or their holdings).</summary>
+    ''' <summary>The manager's clients' net delivery sales of the day (or their start-of-day holdings).</summary>
     Private Shared Function ShortClients(ByVal emp As String, ByVal holdings As Boolean) As DataTable
         Dim t As DataTable = If(holdings, Typed("Hold", "ClientCode,NSECode,BSECode", "BodQty"), Typed("Short", "ClientCode,ScripCode,ScripName,Exch", "Qty,Value,Networth"))
         For Each c As String In D.MappedClients(emp)
@@ -443,10 +443,11 @@ Public Class SoapApi
                 Next
                 Continue For
             End If
+            ' the day's net sales of delivery: Qty is the quantity sold (negative), held against the BodQty above by the terminal
             For Each r As DataRow In D.Positions(c).Rows
                 If CStr(r("ExchType")) <> "C" OrElse CStr(r("delvIntra")) <> "D" Then Continue For
-                Dim held As Integer = D.HeldQty(c, CStr(r("Exch")), "C", CLng(r("ScripCode")))
-                If held < 0 Then t.Rows.Add(c, CStr(r("ScripCode")), CStr(r("ScripName")), CStr(r("Exch")), CDbl(held), held * CDbl(r("LTP")), CDbl(D.Margin(c)(2)))
+                Dim sold As Double = CDbl(r("NetQty"))
+                If sold < 0 Then t.Rows.Add(c, CStr(r("ScripCode")), CStr(r("ScripName")), CStr(r("Exch")), sold, sold * CDbl(r("LTP")), CDbl(D.Margin(c)(2)))
             Next
         Next
         Return t
