@@ -18,6 +18,7 @@ Public Class frmLoginNew
     Private m_OTPCredentialID As String
     Private m_IsFormLoading As Boolean = True
     Private m_GroupLoad As Boolean = False
+    Private m_bDayFirstLogin As Boolean
     Private Delegate Sub cpPopulateMW()
 
     Private Sub frmLoginNew_Disposed(ByVal sender As Object, ByVal e As System.EventArgs) Handles Me.Disposed
@@ -709,13 +710,11 @@ Public Class frmLoginNew
                 End If
 
                 Module1.MainMdi.pnlMenuPanel.Enabled = True
+                m_bDayFirstLogin = CDate(drCurrentRow("LastAccessedTime")).Date < Date.Now.Date
                 OnIntractiveConnect()
                 UserActionLog("Assembly", "Version", My.Application.Info.Version.ToString)
                 If GlobalParam.UserRole = Module1.UserRole.Client And g_IsNONPOAClient Then
                     GetNonPoaDPHolding(g_ClientCode)
-                End If
-                If CDate(drCurrentRow("LastAccessedTime")).Date < Date.Now.Date Then
-                    AutoDownloadMaster()
                 End If
             ElseIf drCurrentRow("Status") = -1 Then
                 DisplayMessage(drCurrentRow("Msg"), "Logon failed")
@@ -1099,6 +1098,11 @@ Public Class frmLoginNew
             Do While ScripMasterProcess = False
                 Threading.Thread.Sleep(100)
             Loop
+            ' The day's first login, or no scrip master beside the terminal (a fresh folder): the
+            ' masters are downloaded before the default scrips are looked up in them.
+            If m_bDayFirstLogin OrElse g_DSScripMaster.Tables.Count = 0 OrElse g_DSScripMaster.Tables(0).Rows.Count = 0 Then
+                AutoDownloadMaster()
+            End If
 
             If g_DSScripMaster.Tables.Count > 0 Then
                 If g_DSScripMaster.Tables(0).Rows.Count > 0 Then

@@ -46,6 +46,9 @@ Public Class LoginTests
         Next
         ForMACAddress()
         File.Delete(g_MWPosition) ' no saved market watch: the default one opens
+        For Each f As String In Directory.GetFiles(Application.StartupPath, "ScripMaster*") ' nor a scrip master: a fresh folder
+            File.Delete(f)
+        Next
         Call New MainMDI().Show()
         Dim tmr As New Timer With {.Interval = 200, .Enabled = True}
         AddHandler tmr.Tick, AddressOf Answer
