@@ -579,6 +579,8 @@ Module GroupHandler
         ' so a caller that returns True afterwards has not proved the file was written.
         Dim fs As System.IO.FileStream
         Try
+            ' The file may live in a folder (Settings) that a fresh install does not have yet.
+            System.IO.Directory.CreateDirectory(System.IO.Path.GetDirectoryName(FileName))
             fs = System.IO.File.Create(FileName)
             Dim bf As New System.Runtime.Serialization.Formatters.Binary.BinaryFormatter
             bf.Serialize(fs, ArrList)

@@ -32,6 +32,7 @@ Friend Module World
         For Each f As String In {"MWGridSetting", "INDICESSETTING"}
             Type.GetType("TradeStationMain.GroupHandler, TradeStationMain").GetField(f, BindingFlags.Static Or BindingFlags.NonPublic).SetValue(Nothing, Path.Combine(sDir, f))
         Next
+        g_gridcolPositions = Path.Combine(sDir, "Settings", "GridColPositions.gsc") ' (no Settings folder yet, as on a fresh install)
         g_OrderRequestCode = "CLIENT1"
         Type.GetType("TradeStationMain.GlobalParam, TradeStationMain").GetField("UserRole").SetValue(Nothing, UserRole.Client)
         g_ClientCode = "CLIENT1"
@@ -44,9 +45,13 @@ Friend Module World
         Dim p() As String = names.Select(Function(n) Path.Combine(sDir, "ScripMaster" & n & ".bin")).ToArray
         Assert.True(ReadMasters(p(0), p(1), p(2), p(4), p(5), "", False, p(3), p(6)))
         frmMDI.FillScripDataInHash()
-        Threading.Thread.Sleep(2000) ' the web-service connection the main window starts
-        Dim sUrl As String = "http://127.0.0.1:" & port & "/Tservice/"
         Dim web As Type = GetType(MainMDI).Assembly.GetType("TradeStationMain.WebSerMethod")
+        ' what the main and login windows start on threads of their own: the scrip lookup, the
+        ' web-service connection (its last step adds the certificate) and the groups
+        Assert.True(Pump(Function() g_ScripInHash.Count >= g_DSScripMaster.Tables(0).Rows.Count), "scrip lookup")
+        Assert.True(Pump(Function() web.GetProperty("WebRefTTAdv").GetValue(Nothing) IsNot Nothing AndAlso web.GetProperty("WebRefTTAdv").GetValue(Nothing).ClientCertificates.Count > 0), "web-service connection")
+        Assert.True(Pump(Function() Field(Win("frmLogin"), "m_GroupLoad")), "groups")
+        Dim sUrl As String = "http://127.0.0.1:" & port & "/Tservice/"
         web.GetProperty("WebRefTTAdv").SetValue(Nothing, New JalriMex.Service With {.Url = sUrl & "service.asmx", .CookieContainer = New Net.CookieContainer})
         web.GetProperty("webRefReports").SetValue(Nothing, New RealReports.Equity With {.Url = sUrl & "Equity.asmx", .CookieContainer = New Net.CookieContainer})
         g_ErrorLog25.Clear()
@@ -72,9 +77,9 @@ Friend Module World
         Loop
     End Function
 
-    ''' <summary>Lets the window thread work until the condition holds (or 5 s pass).</summary>
+    ''' <summary>Lets the window thread work until the condition holds (or a minute passes).</summary>
     Friend Function Pump(ByVal until As Func(Of Boolean)) As Boolean
-        Dim t As Date = Now.AddSeconds(5)
+        Dim t As Date = Now.AddSeconds(60)
         While Not until() AndAlso Now < t
             Application.DoEvents()
             Threading.Thread.Sleep(10)
@@ -134,7 +139,7 @@ Friend Module Modal
         Dim queue As New Queue(Of Action(Of Form))(acts)
         If Current IsNot Nothing Then Current.Dispose() ' an earlier test's unanswered dialogs are not this one's
         Dim t As New Timer With {.Interval = 100}
-        Dim until As Date = Now.AddSeconds(5)
+        Dim until As Date = Now.AddSeconds(60)
         Current = t
         AddHandler t.Tick, Sub()
                                If Now > until Then t.Dispose() : Exit Sub
