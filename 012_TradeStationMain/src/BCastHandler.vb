@@ -51,24 +51,25 @@ Public Class BCastHandler
     Dim m_BCastTopScrip As Byte()
 
     ''' <summary>
-    ''' Handles at most one queued packet per wake-up, then resets the event. After every 10 passes
-    ''' it sleeps 100 ms.
+    ''' On each wake-up resets the event, then handles every queued packet (a packet queued after
+    ''' the reset sets it again). After every 10 passes it sleeps 100 ms.
     ''' </summary>
     Private Sub DequeueOtherPacket()
         Try
             Dim i As Long
             While (True)
                 manualResetEventBcast.WaitOne()
+                manualResetEventBcast.Reset()
                 ' Errors from a single packet are swallowed so the loop keeps running. An error
                 ' outside this block ends the thread.
                 Try
-                    If m_OtherData.Count > 0 Then
+                    Do While m_OtherData.Count > 0
                         Dim packet As Byte() = m_OtherData.Item(0)
                         If m_OtherData.Count > 0 Then
                             m_OtherData.RemoveAt(0)
                         End If
                         ProcessBytesResOthers(packet)
-                    End If
+                    Loop
                 Catch ex As Exception
                 End Try
 
@@ -78,7 +79,6 @@ Public Class BCastHandler
                     i = 0
                     Thread.Sleep(100)
                 End If
-                manualResetEventBcast.Reset()
             End While
         Catch ex As System.Exception
             ErrorLog(ex.StackTrace, ex.ToString())
@@ -265,8 +265,8 @@ Public Class BCastHandler
                 ' Any other code goes to the background queue. Codes that ProcessBytesResOthers
                 ' does not list are dropped there.
                 Case Else
-                    manualResetEventBcast.Set()
                     m_OtherData.Add(BytesRes)
+                    manualResetEventBcast.Set()
             End Select
         Catch ex As System.Exception
             ErrorLog(ex.StackTrace, ex.ToString())
