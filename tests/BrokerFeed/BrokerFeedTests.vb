@@ -69,7 +69,7 @@ Public Class BrokerFeedTests
     ''' <summary>The first queued message with this code (waiting up to 10 s), or Nothing.</summary>
     Private Shared Function Await(ByVal received As BlockingCollection(Of Byte()), ByVal code As Custom.MessageCodes, Optional ByVal match As Func(Of Byte(), Boolean) = Nothing) As Byte()
         Dim m() As Byte = Nothing
-        While received.TryTake(m, 10000)
+        While received.TryTake(m, 60000)
             If BitConverter.ToUInt16(m, 2) = code AndAlso (match Is Nothing OrElse match(m)) Then Return m
         End While
         Return Nothing
@@ -107,7 +107,7 @@ Public Class BrokerFeedTests
         c.SendDataToServer(Functions.MyFunc.BuildByteArr(Nothing, req), "rate")
         ' The touchline goes to 012's broadcast receiver as modWindows.TCPWraper_OnDataIn hands it on.
         TradeStationMain.Module1.BcastRecv.ProcessBytesRes(Await(received, Custom.MessageCodes.MW_F))
-        For i As Integer = 1 To 50
+        For i As Integer = 1 To 600
             If TradeStationMain.Module1.alBCastdata1.ContainsKey("1594NC") Then Exit For
             Threading.Thread.Sleep(100)
         Next

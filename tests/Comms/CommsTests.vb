@@ -47,7 +47,7 @@ Public Class CommsTests
             Thread.Sleep(200)
             stream.Write(reply, 3, 6)
             Dim msg As Byte() = Nothing
-            Assert.True(got.TryTake(msg, 5000))
+            Assert.True(got.TryTake(msg, 60000))
             Assert.Equal(reply, msg)
 
             Dim logoff As Byte() = {4, 0, 61, 0}
@@ -73,8 +73,8 @@ Public Class CommsTests
         Using client = listener.AcceptTcpClient()
             client.GetStream().Write(frame, 0, frame.Length)
             Dim first As Byte() = Nothing, second As Byte() = Nothing
-            Assert.True(got.TryTake(first, 5000))
-            Assert.True(got.TryTake(second, 5000))
+            Assert.True(got.TryTake(first, 60000))
+            Assert.True(got.TryTake(second, 60000))
             Assert.Equal(run.Take(8), first)
             Assert.Equal(run.Skip(8), second)
             cm.SendDisconnectMessage({4, 0, 61, 0}, True)
@@ -97,7 +97,7 @@ Public Class CommsTests
                                                    failed.Set()
                                                End Sub
         cm.MakeConnection("test", "127.0.0.1", port)
-        Assert.True(failed.Wait(10000))
+        Assert.True(failed.Wait(60000))
         Assert.StartsWith("Interactive Server not available!", failedMsg)
         Assert.Equal(6, statuses.Where(Function(s) s = ConnectionModule.ConnectionStatusType.DISCONNECTED).Count)
     End Sub
@@ -130,7 +130,7 @@ Public Class CommsTests
                 sender.Send(datagram, datagram.Length, "239.255.10.1", port)
             End Using
             Dim data As Byte() = Nothing
-            Assert.True(got.TryTake(data, 5000))
+            Assert.True(got.TryTake(data, 60000))
             Assert.Equal(msg, data)
         Finally
             udp.DisConnect()

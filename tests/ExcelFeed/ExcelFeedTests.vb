@@ -5,9 +5,9 @@ Public Class ExcelFeedTests
 
     Private Class Notify
         Implements IRTDUpdateEvent
-        Public ReadOnly Notified As New Threading.AutoResetEvent(False)
+        Public Notified As Integer ' records the feed has brought (one notice a record)
         Public Sub UpdateNotify() Implements IRTDUpdateEvent.UpdateNotify
-            Notified.Set()
+            Threading.Interlocked.Increment(Notified)
         End Sub
         Public Property HeartbeatInterval As Integer Implements IRTDUpdateEvent.HeartbeatInterval
         Public Sub Disconnect() Implements IRTDUpdateEvent.Disconnect
@@ -17,6 +17,15 @@ Public Class ExcelFeedTests
     Private Shared Function Tick(ByVal server As RemoteServer.Class1, ByVal token As String, ByVal last As Double) As Boolean
         server.UpdateFeed(token, last, 100, "N"c, "C"c, 10, 500, last + 1, 99, 100, 100.5, 5, last - 0.05, 7, last + 0.05, "10:15:00")
         Return True
+    End Function
+
+    ''' <summary>Waits (a minute at most) until the feed has brought this many records.</summary>
+    Private Shared Function Brought(ByVal callback As Notify, ByVal n As Integer) As Boolean
+        Dim t As Date = Now.AddSeconds(60)
+        While callback.Notified < n AndAlso Now < t
+            Threading.Thread.Sleep(20)
+        End While
+        Return callback.Notified >= n
     End Function
 
     Private Shared Function Cells(ByVal rtd As IRtdServer) As Dictionary(Of Integer, Object)
@@ -40,8 +49,7 @@ Public Class ExcelFeedTests
         rtd.ConnectData(2, New Object() {"2885NCH"}, True)
         Tick(server, "2885NC", 101.25)
         Tick(server, "11536NC", 3500)
-        Assert.True(callback.Notified.WaitOne(5000))
-        Threading.Thread.Sleep(700)
+        Assert.True(Brought(callback, 2))
         ' A key the feed brought before any cell asked for it.
         rtd.ConnectData(3, New Object() {"11536NCL"}, True)
         Dim found = Cells(rtd)
@@ -51,7 +59,7 @@ Public Class ExcelFeedTests
 
         rtd.DisconnectData(2)
         Tick(server, "2885NC", 102)
-        Threading.Thread.Sleep(1200)
+        Assert.True(Brought(callback, 3))
         found = Cells(rtd)
         Assert.Equal("102", CStr(found(1)))
         Assert.False(found.ContainsKey(2))

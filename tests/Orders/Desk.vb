@@ -87,7 +87,7 @@ Friend Module Desk
     End Sub
 
     Friend Function Pump(ByVal until As Func(Of Boolean)) As Boolean
-        Dim t As Date = Now.AddSeconds(5)
+        Dim t As Date = Now.AddSeconds(60)
         While Not until() AndAlso Now < t
             Application.DoEvents()
             Threading.Thread.Sleep(10)

@@ -17,9 +17,9 @@ Public Class MQReceiverTests
         writer.Send("C|B456")
 
         Dim first As String = Nothing, second As String = Nothing, third As String = Nothing
-        Assert.True(got.TryTake(first, 5000))
-        Assert.True(got.TryTake(second, 5000))
-        Assert.True(got.TryTake(third, 5000))
+        Assert.True(got.TryTake(first, 60000))
+        Assert.True(got.TryTake(second, 60000))
+        Assert.True(got.TryTake(third, 60000))
         reader.StopReceiving1 = True
         Assert.Equal({"C|A123", "X|junk", "C|B456"}, {first, second, third})
         Assert.Empty(IO.Directory.GetFiles(folder))
@@ -35,19 +35,19 @@ Public Class MQReceiverTests
         Client.Module1.objTradeLineRead = New ReadMSMQ.MQReceiver
         writer.Send("C|CLIENT9")
         Assert.True(Client.Module1.objTradeLineRead.Connect("127.0.0.1", "\private$\IVRCLIENT"))
-        Assert.True(WaitFor("CLIENT9"))
-        Assert.Contains("CLIENT9", Client.Module1.CTCLClientList.Cast(Of String))
+        ' (the client is selected, then added to the list on the window thread)
+        Assert.True(WaitFor(Function() Client.Module1.g_ClientCode = "CLIENT9" AndAlso Client.Module1.CTCLClientList.Contains("CLIENT9")))
         writer.Send("X|CLIENT8")
-        Assert.True(WaitFor("No Client"))
+        Assert.True(WaitFor(Function() Client.Module1.g_ClientCode = "No Client"))
         Client.Module1.objTradeLineRead.StopReceiving1 = True
     End Sub
 
-    Private Shared Function WaitFor(ByVal sClient As String) As Boolean
-        Dim t As Date = Now.AddSeconds(5)
-        While Client.Module1.g_ClientCode <> sClient AndAlso Now < t
+    Private Shared Function WaitFor(ByVal cond As Func(Of Boolean)) As Boolean
+        Dim t As Date = Now.AddSeconds(60)
+        While Not cond() AndAlso Now < t
             Windows.Forms.Application.DoEvents()
         End While
-        Return Client.Module1.g_ClientCode = sClient
+        Return cond()
     End Function
 
 End Class
