@@ -75,12 +75,6 @@ Friend Module Desk
                                     f.DialogResult = DialogResult.OK
                                 Next
                             End Sub
-        ' the window's own margin look-ups (started as its fields change) finish first
-        Dim t As Date = Now.AddMilliseconds(500)
-        While Now < t
-            Application.DoEvents()
-            Threading.Thread.Sleep(10)
-        End While
         tm.Start()
         Run(target, handler, target, EventArgs.Empty)
         tm.Stop()
