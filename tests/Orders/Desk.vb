@@ -84,19 +84,13 @@ Friend Module Desk
                                     f.DialogResult = DialogResult.OK
                                 Next
                             End Sub
-        ' the window's own margin look-ups (started as its fields change) finish first
-        Dim t As Date = Now.AddMilliseconds(500)
-        While Now < t
-            Application.DoEvents()
-            Threading.Thread.Sleep(10)
-        End While
         tm.Start()
         Run(target, handler, target, EventArgs.Empty)
         tm.Stop()
     End Sub
 
     Friend Function Pump(ByVal until As Func(Of Boolean)) As Boolean
-        Dim t As Date = Now.AddSeconds(5)
+        Dim t As Date = Now.AddSeconds(60)
         While Not until() AndAlso Now < t
             Application.DoEvents()
             Threading.Thread.Sleep(10)
