@@ -132,6 +132,7 @@ Public Class SoapApi
         If mf IsNot Nothing Then Return If(TypeOf mf Is DataSet, New XmlResult(CType(mf, DataSet)), mf)
         Dim surv As Object = SurvApi.Invoke(name, op) : If surv IsNot Nothing Then Return surv
         Dim client As Object = ClientApi.Invoke(name, op) : If client IsNot Nothing Then Return client
+        Dim chart As Object = ChartApi.Invoke(name, op) : If chart IsNot Nothing Then Return If(TypeOf chart Is DataSet, New XmlResult(CType(chart, DataSet)), chart)
         Dim dealer As Object = DealerApi.Invoke(name, op) : If dealer IsNot Nothing Then Return dealer
         Select Case name
             ' ---- RealReports Equity.asmx ----
