@@ -1112,8 +1112,8 @@ Public Class ctlChart
     End Sub
 
     ''' <summary>
-    ''' Folds one live tick into DataGr. DataGr must already hold at least one bar, because the last
-    ''' bar is read unconditionally.
+    ''' Folds one live tick into DataGr. While DataGr holds no bar yet (every tick so far within the
+    ''' first interval), the tick opens one.
     ''' </summary>
     Private Sub GroupIncrementalData(ByVal p_TData As stTickData, ByVal Interval As Integer)
         Dim stGrp As stGroupedData
@@ -1131,14 +1131,16 @@ Public Class ctlChart
             End If
             dblNewTick = Date.Parse(StockChartX1.FromJulianDate(p_TData.jDate))
             I = Me.DataGr.Count - 1
-            dtCurr = Date.Parse(StockChartX1.FromJulianDate(Me.DataGr.Item(I).jDate))
-            dtNext = DateAdd(DateInterval.Second, Interval, dtCurr)
-            dblPrevBarClose = Me.DataGr.Item(I).jDate
-            dblNextBarClose = StockChartX1.ToJulianDateEx(dtNext.Year, dtNext.Month, dtNext.Day, dtNext.Hour, dtNext.Minute, dtNext.Second, dtNext.Millisecond)
+            If I >= 0 Then
+                dtCurr = Date.Parse(StockChartX1.FromJulianDate(Me.DataGr.Item(I).jDate))
+                dtNext = DateAdd(DateInterval.Second, Interval, dtCurr)
+                dblPrevBarClose = Me.DataGr.Item(I).jDate
+                dblNextBarClose = StockChartX1.ToJulianDateEx(dtNext.Year, dtNext.Month, dtNext.Day, dtNext.Hour, dtNext.Minute, dtNext.Second, dtNext.Millisecond)
+            End If
             ' The open bar covers times after the last bar's stamp up to that stamp plus Interval.
             ' With a last bar at 09:16:05 and Interval 60, a tick at 09:16:50 updates that bar,
             ' one at 09:17:10 starts a new bar, and one at or before 09:16:05 is dropped.
-            If p_TData.jDate > dblPrevBarClose And p_TData.jDate <= dblNextBarClose Then
+            If I >= 0 AndAlso p_TData.jDate > dblPrevBarClose And p_TData.jDate <= dblNextBarClose Then
                 'update high, low and close of the current grouped bar
                 stGrp = Me.DataGr.Item(I)
                 If stGrp.High < p_TData.LTP Then
@@ -1151,7 +1153,7 @@ Public Class ctlChart
                 ' Item on a List of structures returns a copy, so the changed bar has to be
                 ' written back by index.
                 Me.DataGr.Item(I) = stGrp
-            ElseIf p_TData.jDate > dblNextBarClose Then
+            ElseIf I < 0 OrElse p_TData.jDate > dblNextBarClose Then
                 'insert new grouped data
                 stGrp.Open = p_TData.LTP
                 stGrp.Close = p_TData.LTP

@@ -9,9 +9,25 @@ Public Class ShowBcast
         Return frmMDI.MdiChildren
     End Function
 
+    ''' <summary>
+    ''' A trade of the scrip goes on as a tick to its open intraday chart and to the chart strip of a
+    ''' watch that shows it, once the strip has its data (its chart takes ticks only after LoadData).
+    ''' </summary>
+    Private Sub ShowTickInChart(ByVal F As Form, ByVal Token As UInteger, ByVal Exch As Char, ByVal ExchType As Char)
+        Dim i As Integer = alBCastScripCodes.IndexOf(Token & Exch & ExchType)
+        If i < 0 Then Exit Sub
+        Dim objBcast As BcastData = alBCastdata(i)
+        If TypeOf F Is MyChart.frmChart AndAlso CType(F, MyChart.frmChart).ChartType = 1 AndAlso CType(F, MyChart.frmChart).ScripToken = Token Then
+            frmMDI.UpdateChart(F, Token, CType(F, MyChart.frmChart).Symbol, objBcast.Time, objBcast.LastRate, objBcast.LastQty, objBcast.AvgRate, "", objBcast.High, objBcast.Low)
+        ElseIf TypeOf F Is MarketWatch AndAlso CType(F, MarketWatch).m_ChartToken = Token AndAlso CType(F, MarketWatch).m_ChartDataFill Then
+            CType(F, MarketWatch).UpdateNewChart(MyFunc.SecondsFrom6AM(MyFunc.SecondsFromMidNight(objBcast.Time)), objBcast.LastRate, objBcast.LastQty)
+        End If
+    End Sub
+
     Private Sub ShowRate(ByVal Token As UInteger, ByVal Exch As Char, ByVal ExchType As Char, ByVal bUseInTickList As Boolean)
         For Each F As Form In OpenForms()
             If TypeOf F Is MarketWatch Then CType(F, MarketWatch).UpdateBcastF1(Token, Exch, ExchType)
+            If bUseInTickList Then ShowTickInChart(F, Token, Exch, ExchType)
         Next
         If bUseInTickList Then frmMDI.UpdateTickList(Token, Exch, ExchType)
     End Sub

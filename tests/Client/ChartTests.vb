@@ -1,0 +1,83 @@
+Imports System.Net
+Imports System.Net.Sockets
+
+' 011's globals (its main window, its web proxies) and the stand-in's data folder are one per process,
+' so the test classes of this assembly run one after another.
+<Assembly: CollectionBehavior(DisableTestParallelization:=True)>
+
+' 011's charts against the web stand-in (run in-process): the intraday chart from the day's ticks of
+' ticks.csv, the history chart from the daily bars of eod.csv, and a broadcast tick that moves the
+' open intraday chart.
+Public Class ChartTests
+
+    ' Waits for the condition. A message box the terminal opens meanwhile (its "check your internet
+    ' connection" after a failed call) is closed when the time is up, so the test fails, not hangs.
+    Private Shared Function Wait(ByVal done As Func(Of Boolean)) As Boolean
+        Dim dtEnd As Date = Now.AddSeconds(20)
+        Using tmr As New Threading.Timer(Sub(o) CloseDialogs(), Nothing, 21000, 1000)
+            While Not done() AndAlso Now < dtEnd
+                Application.DoEvents()
+                Threading.Thread.Sleep(20)
+            End While
+        End Using
+        Return done()
+    End Function
+
+    Private Shared Sub CloseDialogs()
+        For Each f As Form In Application.OpenForms.Cast(Of Form).ToList
+            If f.Modal Then f.BeginInvoke(New MethodInvoker(AddressOf f.Close))
+        Next
+    End Sub
+
+    ' Opens the intraday chart of INFY as Enter on its watch row does; the stand-in's reply fills it.
+    Private Shared Function IntradayChart() As MyChart.frmChart
+        Dim t As New TcpListener(IPAddress.Loopback, 0)
+        t.Start()
+        Dim iPort As Integer = CType(t.LocalEndpoint, IPEndPoint).Port
+        t.Stop()
+        Dim sDir As String = IO.Path.Combine(IO.Path.GetTempPath, "ChartTests" & iPort)
+        BrokerServer.Program.Start(iPort, sDir)
+        IO.File.WriteAllText(IO.Path.Combine(sDir, "ticks.csv"), "Time,Exch,ExchType,ScripCode,LastRate,LastQty,Bids,Offers,OI,IndexID" & vbLf &
+                             "09:15:00,N,C,1594,1521.00,25,,,," & vbLf & "09:15:01,N,C,2885,2876.20,10,,,," & vbLf & "09:15:02,N,C,1594,1522.10,60,,,," & vbLf)
+        WebSerMethod.webRefReports = New RealReports.Service With {.Url = "http://127.0.0.1:" & iPort & "/RealReports/Service.asmx"}
+        If frmMDI Is Nothing Then frmMDI = New MainMDI
+        frmMsg = New frmMessages
+        ' no chart open and nothing cached from an earlier test
+        For Each f As Form In frmMDI.MdiChildren
+            f.Close()
+        Next
+        g_ChatScripCode.Clear() : g_ChatScripDetail.Clear() : g_EODScripCode.Clear() : g_EODDetail.Clear()
+        ' the replies are handed to the main window's thread, the test's own
+        Assert.NotEqual(IntPtr.Zero, frmMDI.Handle)
+        GlobalParam.LoginDt = Now
+        Module1.OpenIntradayChart(False, 1594, "INFY", 1514.42, "N", "C", 1521)
+        Dim chart As MyChart.frmChart = CType(MyChart.frmChart.ActiveChartList(MyChart.frmChart.ActiveChartList.Count - 1), MyChart.frmChart)
+        Wait(Function() chart.Text.StartsWith("[1594]INFY 1522.10 / 60"))
+        Return chart
+    End Function
+
+    <Fact>
+    Public Sub IntradayAndHistoryChartsDrawTheStandInsTicksAndDailyBars()
+        Assert.StartsWith("[1594]INFY 1522.10 / 60 - 09:15:02 AM", IntradayChart().Text)
+        Module1.OpenHistoricalChart(1594, "N", "INFY", False)
+        Wait(Function() MyChart.frmChart.ActiveHisChartList.Count > 0 AndAlso CType(MyChart.frmChart.ActiveHisChartList(0), MyChart.frmChart).Text.Contains("[EOD]"))
+        ' the last daily bar of eod.csv: close 1514.42, quantity 737226
+        Assert.Contains("- 1514.42 (737226) [EOD]", CType(MyChart.frmChart.ActiveHisChartList(0), MyChart.frmChart).Text)
+    End Sub
+
+    <Fact>
+    Public Sub ABroadcastTradeMovesTheOpenIntradayChart()
+        Dim chart As MyChart.frmChart = IntradayChart()
+        ' a trade as BCastHandler stores and hands it on
+        Dim stTick As New Custom.FullTickData With {.Exch = AscW("N"c), .ExchType = AscW("C"c), .Token = 1594, .LastRate = 152475, .LastQty = 7, .Time = 3 * 3600 + 16 * 60}
+        Dim stData As New BcastData With {.Exch = "N"c, .ExchType = "C"c, .Token = 1594, .LastRate = 1524.75, .LastQty = 7, .AvgRate = 1522, .High = 1524.75, .Low = 1521,
+                                         .Time = Functions.MyFunc.SecondsFrom6AMToDt(stTick.Time, GlobalParam.LoginDt), .UseInTickList = True}
+        Dim iAt As Integer = alBCastScripCodes.IndexOf("1594NC")
+        If iAt < 0 Then alBCastScripCodes.Add("1594NC") : alBCastdata.Add(stData) Else alBCastdata(iAt) = stData
+        Dim objShow As New ShowBcast
+        objShow.UseBcast_UDP(stTick, stData, stData)
+        Wait(Function() chart.Text.Contains("1524.75 / 7"))
+        Assert.StartsWith("[1594]INFY 1524.75 / 7", chart.Text)
+    End Sub
+
+End Class
