@@ -64,7 +64,7 @@ Partial Public Class frmChart
 
     Private Sub mnuSave_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles mnuSave.Click
         Try
-            Save.Filter = "Bitmap Files|*.bmp"
+            Save.Filter = "JPEG Files|*.jpg"
             ' Clearing FileName first lets a cancelled dialog be detected by an empty name,
             ' because the ShowDialog result is not checked.
             Save.FileName = ""
@@ -106,7 +106,7 @@ Partial Public Class frmChart
 
                 picTMP.Image = grImg
 
-                picTMP.Image.Save(Save.FileName, System.Drawing.Imaging.ImageFormat.Bmp)
+                picTMP.Image.Save(Save.FileName, System.Drawing.Imaging.ImageFormat.Jpeg)
                 MsgBox("Image " + Save.FileName + " saved.", MsgBoxStyle.Information)
             End If
         Catch ex As Exception

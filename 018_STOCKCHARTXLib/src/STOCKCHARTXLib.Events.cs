@@ -24,6 +24,8 @@ namespace STOCKCHARTXLib
 
         void EnumIndicator(int indicatorID, string indicatorName);
 
+        void HideDialog();
+
         void OnChar(int nChar);
 
         void OnKeyUp(int nChar);

@@ -171,6 +171,11 @@ namespace AxSTOCKCHARTXLib
 			this.parent.RaiseOnEnumIndicator(this.parent, new _DStockChartXEvents_EnumIndicatorEvent(indicatorID, indicatorName));
 		}
 
+		public virtual void HideDialog()
+		{
+			this.parent.RaiseOnHideDialog(this.parent, EventArgs.Empty);
+		}
+
 		public virtual void OnChar(int nChar)
 		{
 			this.parent.RaiseOnOnChar(this.parent, new _DStockChartXEvents_OnCharEvent(nChar));

@@ -1,5 +1,6 @@
 // Stand-in for the StockChartX chart (StockChartX.ocx): keeps the panels, series, values and
-// settings it is given and draws them plainly with System.Drawing. It computes no indicators.
+// settings it is given and draws them plainly with System.Drawing. It computes the indicators it
+// offers from the price series (Symbol.close, .high and .low).
 using System;
 using System.Collections.Generic;
 using System.Drawing;
@@ -23,6 +24,7 @@ namespace StockChartX
             public int Weight = 1;
             public uint? Up, Down;
             public Indicator? Indicator;
+            public string Owner;   // the indicator a further line (Bollinger's bands, MACD's signal) belongs to
             public readonly Dictionary<double, double> Values = new Dictionary<double, double>();
         }
 
@@ -129,7 +131,7 @@ namespace StockChartX
 
         public void EditValue(string name, double jDate, double value) { AppendValue(name, jDate, value); }
 
-        public void RemoveSeries(string name) { series.RemoveAll(s => string.Equals(s.Name, name, StringComparison.OrdinalIgnoreCase)); }
+        public void RemoveSeries(string name) { series.RemoveAll(s => string.Equals(s.Name, name, StringComparison.OrdinalIgnoreCase) || string.Equals(s.Owner, name, StringComparison.OrdinalIgnoreCase)); }
 
         public void RemoveAllSeries() { series.Clear(); dates.Clear(); panels = 0; first = 1; visible = 0; }
 
@@ -158,23 +160,153 @@ namespace StockChartX
 
         public void AddHorizontalLine(int panel, double value) { hLines.Add(new KeyValuePair<int, double>(panel, value)); }
 
-        // Indicators are kept as empty series: the stand-in computes none.
+        // The indicators this stand-in computes, each with fixed parameters: period 14, Bollinger Bands
+        // 20 records and 2 standard deviations, MACD 12 and 26 with a 9-record signal.
+        private static readonly Indicator[] Computed =
+        {
+            Indicator.indSimpleMovingAverage, Indicator.indExponentialMovingAverage, Indicator.indWeightedMovingAverage,
+            Indicator.indBollingerBands, Indicator.indTypicalPrice, Indicator.indWeightedClose, Indicator.indRelativeStrengthIndex,
+            Indicator.indMACD, Indicator.indMomentumOscillator, Indicator.indPriceROC, Indicator.indWilliamsPctR, Indicator.indStandardDeviation
+        };
+
+        private static readonly int[] Palette = { 0x00FFFF, 0xFFFF00, 0xFF00FF, 0x0080FF, 0x80FF80 };
+
+        // An indicator is a series computed from the price series. The control asks for its parameters
+        // in a dialog and raises HideDialog when that closes; the stand-in keeps its fixed parameters,
+        // so the dialog closes as soon as the call has returned.
         public bool AddIndicatorSeries(Indicator type, string key, int panel, bool userParams)
         {
             AddSeries(key, SeriesType.stLineChart, panel);
-            Find(key).Indicator = type;
+            var s = Find(key);
+            s.Indicator = type;
+            s.Color = Palette[series.Count(x => x.Indicator != null) % Palette.Length];
+            Recalculate();
+            if (userParams)
+            {
+                Action hide = () => { if (Sink != null) Sink.HideDialog(); };
+                if (host.IsHandleCreated) host.BeginInvoke(hide); else hide();
+            }
             return true;
         }
 
         public int GetIndicatorCountByType(Indicator type) { return series.Count(s => s.Indicator == type); }
 
-        public void RecalculateIndicators() { }
+        public void RecalculateIndicators() { Recalculate(); }
 
-        // Offers every Indicator by its name in words, "indSimpleMovingAverage" as "Simple Moving Average".
+        // Offers the computed indicators by their names in words, "indSimpleMovingAverage" as "Simple Moving Average".
         public void EnumIndicators()
         {
-            foreach (Indicator i in Enum.GetValues(typeof(Indicator)))
+            foreach (Indicator i in Computed)
                 if (Sink != null) Sink.EnumIndicator((int)i, System.Text.RegularExpressions.Regex.Replace(i.ToString().Substring(3), "(?<=[a-z])(?=[A-Z])", " "));
+        }
+
+        private void Recalculate()
+        {
+            lock (dates)
+            {
+                var close = Find(Symbol + ".close") ?? series.FirstOrDefault(s => s.Indicator == null && s.Name.EndsWith(".close", StringComparison.OrdinalIgnoreCase));
+                if (close == null) return;
+                var days = dates.Where(close.Values.ContainsKey).ToList();
+                double[] c = days.Select(d => close.Values[d]).ToArray();
+                string prefix = close.Name.Substring(0, close.Name.Length - 5);
+                double[] h = Column(prefix + "high", days, c), l = Column(prefix + "low", days, c);
+                foreach (var s in series.Where(x => x.Indicator != null).ToList())
+                    foreach (var line in Compute(s.Indicator.Value, c, h, l))
+                    {
+                        var target = line.Key == "" ? s : Find(s.Name + line.Key);
+                        if (target == null)
+                            series.Add(target = new Series { Name = s.Name + line.Key, Type = SeriesType.stLineChart, Panel = s.Panel, Color = s.Color, Owner = s.Name });
+                        target.Values.Clear();
+                        for (int i = 0; i < days.Count; i++)
+                            if (!double.IsNaN(line.Value[i])) target.Values[days[i]] = line.Value[i];
+                    }
+            }
+        }
+
+        private double[] Column(string name, List<double> days, double[] fallback)
+        {
+            var s = Find(name);
+            return days.Select((d, i) => s != null && s.Values.ContainsKey(d) ? s.Values[d] : fallback[i]).ToArray();
+        }
+
+        // The lines of an indicator: "" is the indicator's own series, any other key a further line.
+        private static Dictionary<string, double[]> Compute(Indicator type, double[] c, double[] h, double[] l)
+        {
+            const int n = 14;
+            var lines = new Dictionary<string, double[]>();
+            switch (type)
+            {
+                case Indicator.indSimpleMovingAverage: lines[""] = Sma(c, n); break;
+                case Indicator.indExponentialMovingAverage: lines[""] = Ema(c, n); break;
+                case Indicator.indWeightedMovingAverage:
+                    lines[""] = Window(c, n, w => w.Select((v, i) => v * (i + 1)).Sum() / (n * (n + 1) / 2.0));
+                    break;
+                case Indicator.indBollingerBands:
+                    var mid = Sma(c, 20);
+                    var sd = Window(c, 20, StdDev);
+                    lines[""] = mid;
+                    lines[" Top"] = mid.Select((m, i) => m + 2 * sd[i]).ToArray();
+                    lines[" Bottom"] = mid.Select((m, i) => m - 2 * sd[i]).ToArray();
+                    break;
+                case Indicator.indTypicalPrice: lines[""] = c.Select((v, i) => (h[i] + l[i] + v) / 3).ToArray(); break;
+                case Indicator.indWeightedClose: lines[""] = c.Select((v, i) => (h[i] + l[i] + 2 * v) / 4).ToArray(); break;
+                case Indicator.indRelativeStrengthIndex: lines[""] = Rsi(c, n); break;
+                case Indicator.indMACD:
+                    var ema12 = Ema(c, 12);
+                    var macd = Ema(c, 26).Select((e, i) => ema12[i] - e).ToArray();
+                    lines[""] = macd;
+                    lines[" Signal"] = Ema(macd, 9);
+                    break;
+                case Indicator.indMomentumOscillator: lines[""] = c.Select((v, i) => i < n ? double.NaN : v / c[i - n] * 100).ToArray(); break;
+                case Indicator.indPriceROC: lines[""] = c.Select((v, i) => i < n ? double.NaN : (v - c[i - n]) / c[i - n] * 100).ToArray(); break;
+                case Indicator.indWilliamsPctR:
+                    var hh = Window(h, n, w => w.Max());
+                    var ll = Window(l, n, w => w.Min());
+                    lines[""] = c.Select((v, i) => hh[i] == ll[i] ? double.NaN : (hh[i] - v) / (hh[i] - ll[i]) * -100).ToArray();
+                    break;
+                case Indicator.indStandardDeviation: lines[""] = Window(c, n, StdDev); break;
+            }
+            return lines;
+        }
+
+        // f over each window of the last n values (NaN before the first full one).
+        private static double[] Window(double[] x, int n, Func<double[], double> f)
+        {
+            return x.Select((v, i) => i < n - 1 ? double.NaN : f(x.Skip(i - n + 1).Take(n).ToArray())).ToArray();
+        }
+
+        private static double[] Sma(double[] x, int n) { return Window(x, n, w => w.Average()); }
+
+        private static double StdDev(double[] w)
+        {
+            double m = w.Average();
+            return Math.Sqrt(w.Sum(v => (v - m) * (v - m)) / w.Length);
+        }
+
+        // Started with the average of the first n values that are not NaN, then smoothed by 2 / (n + 1).
+        private static double[] Ema(double[] x, int n)
+        {
+            var r = x.Select(v => double.NaN).ToArray();
+            int f = Array.FindIndex(x, v => !double.IsNaN(v));
+            if (f < 0 || f + n > x.Length) return r;
+            r[f + n - 1] = x.Skip(f).Take(n).Average();
+            for (int i = f + n; i < x.Length; i++) r[i] = r[i - 1] + (x[i] - r[i - 1]) * 2 / (n + 1);
+            return r;
+        }
+
+        // Wilder's: average gain and loss of the first n changes, then smoothed by 1 / n.
+        private static double[] Rsi(double[] x, int n)
+        {
+            var r = x.Select(v => double.NaN).ToArray();
+            double up = 0, down = 0;
+            for (int i = 1; i < x.Length; i++)
+            {
+                double d = x[i] - x[i - 1];
+                if (i <= n) { up += Math.Max(d, 0) / n; down += Math.Max(-d, 0) / n; }
+                else { up = (up * (n - 1) + Math.Max(d, 0)) / n; down = (down * (n - 1) + Math.Max(-d, 0)) / n; }
+                if (i >= n) r[i] = down == 0 ? 100 : 100 - 100 / (1 + up / down);
+            }
+            return r;
         }
 
         public void EnumPriceStyles() { }
@@ -229,7 +361,7 @@ namespace StockChartX
             if (zoom) Sink.Zoom(); else Sink.Scroll();
         }
 
-        public void Update() { host.Invalidate(); }
+        public void Update() { Recalculate(); host.Invalidate(); }
 
         // Julian days: days since noon, 1 January 4713 BC.
         public double ToJulianDateEx(int year, int month, int day, int hour, int minute, int second, int millisecond)

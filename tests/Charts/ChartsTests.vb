@@ -127,4 +127,37 @@ Public Class ChartsTests
         End Using
     End Sub
 
+    <Fact>
+    Public Sub TSChartDrawsAMovingAverageFromItsMenuAndKeepsTakingTicks()
+        Using form As New Form, chart As New TSChart.ctlChart
+            form.Controls.Add(chart)
+            form.Show()
+            Dim sx = chart.Controls.Find("StockChartX1", True).OfType(Of AxSTOCKCHARTXLib.AxStockChartX).Single
+            chart.ChartType = TSChart.ctlChart.eChartType.IntraDay
+            chart.ScripSymbol = "ABC"
+            chart.SetDefaultSetting()
+            ' forty ticks half a minute apart: twenty one-minute bars
+            chart.ChartData = Reply(Enumerable.Range(0, 40).Select(Function(i) TickBytes(7, #3/2/2026 9:15:00 AM#.AddSeconds(30 * i), CUInt(10000 + 40 * (i Mod 9)), 5)).ToArray)
+            chart.LoadIntraDayChartNew(True)
+            Dim picture = Function()
+                              Dim bmp As New Bitmap(sx.Width, sx.Height)
+                              sx.DrawToBitmap(bmp, New Rectangle(0, 0, sx.Width, sx.Height))
+                              Dim ms As New IO.MemoryStream
+                              bmp.Save(ms, Imaging.ImageFormat.Png)
+                              Return Convert.ToBase64String(ms.ToArray)
+                          End Function
+            Dim before As String = picture()
+            Dim indicators = CType(chart.ContextMenuStrip.Items.Cast(Of ToolStripItem).Single(Function(m) m.Text = "Indicators"), ToolStripMenuItem)
+            indicators.DropDownItems.Cast(Of ToolStripItem).Single(Function(m) m.Text = "Simple Moving Average").PerformClick()
+            Application.DoEvents()
+            Assert.NotEqual(before, picture())
+            ' live ticks go on once the indicator's dialog is done
+            Dim records As Integer = sx.RecordCount
+            chart.AddTick(CUInt((#3/2/2026 9:36:30 AM# - #1/1/1980#).TotalSeconds), 101.5, 4, 101.5, 101.5)
+            Dim sw = Stopwatch.StartNew
+            While sx.RecordCount = records AndAlso sw.ElapsedMilliseconds < 5000 : Application.DoEvents() : End While
+            Assert.Equal(records + 1, sx.RecordCount)
+        End Using
+    End Sub
+
 End Class
