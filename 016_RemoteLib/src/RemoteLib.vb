@@ -11,6 +11,13 @@ Public Class RemoteLib
 
     Public Event LibCalled As LibCalledEventHandler
 
+    ''' <summary>
+    ''' No lease: the published object lives as long as the terminal that publishes it, however long
+    ''' no client calls it.
+    ''' </summary>
+    Public Overrides Function InitializeLifetimeService() As Object
+        Return Nothing
+    End Function
 
     Public Function UpdateData() As String
 
