@@ -77,11 +77,13 @@ Public Class GroupExplore
     End Property
 
     ''' <summary>
-    ''' Closing is always cancelled and the form hidden. The instance, its tree and its selection
-    ''' survive, and Load runs only on the first show.
+    ''' The window shown from the main menu is hidden instead of closed, so the instance, its tree
+    ''' and its selection survive and Load runs only on the first show. The modal copy of a market
+    ''' watch (Load / Append from Group) closes, which ends its ShowDialog.
     ''' </summary>
     Private Sub GroupExplore_FormClosing(ByVal sender As Object, ByVal e As System.Windows.Forms.FormClosingEventArgs) Handles Me.FormClosing
         Try
+            If Me.Modal Then Exit Sub
             e.Cancel = True
             Me.Hide()
         Catch ex As Exception
@@ -397,7 +399,7 @@ Public Class GroupExplore
                 ' Make sure that child window is a child of group's parent group not the main group
                 CurrentActiveMDIWindow.ParentGroupName = TV1.SelectedNode.Parent.Text
                 CurrentActiveMDIWindow.Show()
-                ' Close goes through FormClosing, which hides the form instead of closing it.
+                ' Close goes through FormClosing, which hides the main menu's window and closes a modal one.
                 If lFoundPrevious = True Then Me.Close()
             End If
 

@@ -10,10 +10,10 @@ Module GroupHandler
     Public Function AddGroup(ByVal GroupName As String, ByVal Description As String, ByVal Scope As String) As Boolean
         Try
             AddNewUserDefineGroup(GroupName, Scope)
-            ' With no tables loaded yet, the user-defined master is taken over. Both variables
-            ' then refer to the same DataSet, so later changes through either are shared.
+            ' With no tables loaded yet, a copy of the user-defined master is taken over (the
+            ' next group is added to each, as AddScrip keeps its own copy of the details).
             If g_DSGroupMaster.Tables.Count <= 0 Then
-                g_DSGroupMaster = g_DSUserDefineGroupMaster
+                g_DSGroupMaster = g_DSUserDefineGroupMaster.Copy
             Else
                 ' False keeps AddGroupInDS from writing the group master XML here. Header ID "0"
                 ' marks a user-created group.
@@ -35,7 +35,7 @@ Module GroupHandler
             dr("CreateDate") = GetDate()
             dr("Scope") = Scope
             DS.Tables(0).Rows.Add(dr)
-            g_DSGroupMaster.Tables(0).AcceptChanges()
+            DS.Tables(0).AcceptChanges()
             ' The group master XML is written only for user-defined groups. Otherwise the new row
             ' lives in memory only.
             If bUserDefineGroup = True Then  'Changed for Signal Group Addition

@@ -1118,6 +1118,10 @@ Public Class frmLoginNew
             g_DSGroupDetails = MyXMLHandler.ReadFromGroupDetails
             g_DSUserDefineGroupMaster = MyXMLHandler.ReadFromUserDefineGroupMaster
             g_DSUserDefineDetail = MyXMLHandler.ReadFromUserDefineGroupDetails
+            ' The user's own groups join the predefined ones (taken over when there are none), as
+            ' GroupHandler.AddGroup and AddScrip join a new group and its scrips.
+            If g_DSGroupMaster.Tables.Count = 0 Then g_DSGroupMaster = g_DSUserDefineGroupMaster.Copy Else g_DSGroupMaster.Merge(g_DSUserDefineGroupMaster)
+            If g_DSGroupDetails.Tables.Count = 0 Then g_DSGroupDetails = g_DSUserDefineDetail.Copy Else g_DSGroupDetails.Merge(g_DSUserDefineDetail)
             m_GroupLoad = True
 
         Catch ex As Exception
