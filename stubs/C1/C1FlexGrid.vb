@@ -653,6 +653,13 @@ Namespace C1.Win.C1FlexGrid
             MyBase.OnMouseDown(e)
         End Sub
 
+        ''' <summary>The grid keeps the keyboard focus a click gave it: a Click handler that activates the
+        ''' grid's window (as a market watch's does) moves it, under Mono, to the window's first control.</summary>
+        Protected Overrides Sub OnClick(ByVal e As EventArgs)
+            MyBase.OnClick(e)
+            If Not Focused AndAlso CanFocus Then Focus()
+        End Sub
+
         ''' <summary>Ends a row resize (AfterResizeRow) or moves the dragged row or column to where the
         ''' mouse was let go (AfterDragRow, AfterDragColumn).</summary>
         Protected Overrides Sub OnMouseUp(ByVal e As MouseEventArgs)
@@ -766,6 +773,23 @@ Namespace C1.Win.C1FlexGrid
                 Return True
             End If
             Return MyBase.ProcessDataGridViewKey(e)
+        End Function
+
+        ''' <summary>The shortcut keys of the grid's context menu (and its submenus) click their enabled
+        ''' item while the grid has the focus, as they do on Windows; Mono's WinForms runs only the
+        ''' shortcuts of menu bars.</summary>
+        Protected Overrides Function ProcessCmdKey(ByRef msg As Message, ByVal keyData As Keys) As Boolean
+            If ContextMenuStrip IsNot Nothing AndAlso ClickShortcut(ContextMenuStrip.Items, keyData) Then Return True
+            Return MyBase.ProcessCmdKey(msg, keyData)
+        End Function
+
+        Private Shared Function ClickShortcut(ByVal items As ToolStripItemCollection, ByVal keyData As Keys) As Boolean
+            For Each it As ToolStripMenuItem In items.OfType(Of ToolStripMenuItem)()
+                If Not it.Enabled Then Continue For
+                If it.ShortcutKeys = keyData AndAlso it.DropDownItems.Count = 0 Then it.PerformClick() : Return True
+                If ClickShortcut(it.DropDownItems, keyData) Then Return True
+            Next
+            Return False
         End Function
 #End Region
 
