@@ -224,7 +224,7 @@ Public Class FrmNewMarketDepth
                     Me.Splitter.Panel2Collapsed = False
                 End If
             Else
-                frmMarketDep.Panel3.Visible = False
+                Me.Panel3.Visible = False
                 ' This branch sizes from the splitter's current collapsed state, not from
                 ' ISExtended.
                 If (Me.Splitter.Panel2Collapsed = True) Then

@@ -167,7 +167,7 @@ L:
                 ' Same trigger check as MarketDepth, against the combined snap window setting.
                 If .CombinedSnapWindow <> OpenFrom Then Exit Sub
                 With Grid.Rows(iRow)
-                    OpenCombineSnapWindow(.Item(cTOKEN), .Item(cSERIES), .Item(cSYMBOL), .Item(cBIDQTY), .Item(cBIDRATE), .Item(cOFFQTY), .Item(cOFFRATE), _
+                    OpenCombineSnapWindow(.Item(cTOKEN), .Item(cSERIES) & "", .Item(cSYMBOL), .Item(cBIDQTY), .Item(cBIDRATE), .Item(cOFFQTY), .Item(cOFFRATE), _
                         .Item(cLASTRATE), .Item(cLASTQTY), .Item(cTIME), .Item(cOPEN), .Item(cHIGH), .Item(cPRCLOSE), .Item(cLOW), _
                         .Item(cWAVGRATE), .Item(cTotalBidQty), .Item(cTotalOffQty), .Item(cTOTQTY), .Item(cEXCHTYPE), _
                         .Item(cEXCH), bIsOnTop, .Item(cSCRIPNAME), .Item(cCATEGORY))
