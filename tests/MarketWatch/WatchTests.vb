@@ -75,6 +75,77 @@ Public Class WatchTests
                End Sub)
         Run(mw2, "mnuLoadNewGroup_Click", Prop(mw2, "mnuLoadNewGroup"), EventArgs.Empty)
         Assert.Equal({"INFY", "RELIANCE"}, Rows(mw2).OrderBy(Function(s) s).ToArray)
+        Assert.True(frmMDI.Enabled, "the main window takes input again after the group explorer")
+        NoErrors()
+    End Sub
+
+    <Fact>
+    Public Sub GroupsSavedOverSessionsAreListedOnceAndLoad()
+        Dim login As Object = Win("frmLogin")
+        Dim files() As Reflection.FieldInfo = {"FUserDefineGroupMaster", "FUserDefineGroupDetails"}.Select(Function(n) GetType(XMLHandler).GetField(n, Reflection.BindingFlags.Instance Or Reflection.BindingFlags.NonPublic)).ToArray
+        Dim before() As Object = files.Select(Function(f) f.GetValue(MyXMLHandler)).ToArray
+        Dim save As Action(Of String, String) = Sub(g, scrip)
+                                                    Dim mw As MarketWatch = NewWatch()
+                                                    mw.objAddScrip1_AddScrip(Scrips(scrip))
+                                                    Answer(Sub(f)
+                                                               Prop(f, "quavotraGroupName").Text = g
+                                                               Press("OK")(f)
+                                                           End Sub)
+                                                    Click(mw, "mnuSaveToGroup_Click")
+                                                End Sub
+        Try
+            For Each f As Reflection.FieldInfo In files ' a user with no groups yet on a machine with no predefined ones
+                f.SetValue(MyXMLHandler, IO.Path.Combine(World.Dir, "S" & Now.Ticks & f.Name & ".xml"))
+            Next
+            Run(login, "Create_DS_Group") ' the first login reads the saved groups
+            For Each g As String In {"SA", "SB", "SC"}
+                save(g, "1594|N|C")
+            Next
+            Run(login, "Create_DS_Group") ' a new login
+            save("SD", "11536|N|C")
+            Run(login, "Create_DS_Group") ' the next one
+            Dim mw2 As MarketWatch = NewWatch()
+            Dim listed As String = Nothing
+            Answer(Sub(f)
+                       Dim tv As TreeView = Prop(f, "TV1")
+                       listed = String.Join(",", tv.Nodes("User Defined").Nodes.Cast(Of TreeNode).Select(Function(n) n.Text))
+                       tv.SelectedNode = tv.Nodes("User Defined").Nodes("SD")
+                       If tv.SelectedNode Is Nothing Then f.Close() Else Run(f, "TV1_DoubleClick", tv, EventArgs.Empty)
+                   End Sub)
+            Run(mw2, "mnuLoadNewGroup_Click", Prop(mw2, "mnuLoadNewGroup"), EventArgs.Empty)
+            Assert.Equal("SA,SB,SC,SD", listed)
+            Assert.Equal({"TCS"}, Rows(mw2).ToArray)
+        Finally
+            For i As Integer = 0 To 1
+                files(i).SetValue(MyXMLHandler, before(i))
+            Next
+            Run(login, "Create_DS_Group")
+        End Try
+        NoErrors()
+    End Sub
+
+    <Fact>
+    Public Sub DeleteKeyRemovesTheSelectedRow()
+        Dim mw As MarketWatch = NewWatch()
+        mw.objAddScrip1_AddScrip(Scrips("1594|N|C", "2885|N|C", "11536|N|C"))
+        Grid(mw).Select(2, 5)
+        Grid(mw).Focus()
+        Run(Grid(mw), "OnClick", EventArgs.Empty) ' the click on the row (the watch's Click handler activates its window)
+        ' the key as the window loop hands it to the control with the focus
+        Dim focused As Control = All(mw).Single(Function(c) c.Focused)
+        focused.PreProcessControlMessage(Message.Create(focused.Handle, &H100, New IntPtr(Keys.Delete), IntPtr.Zero))
+        Assert.Equal({"INFY", "TCS"}, Rows(mw).ToArray)
+        NoErrors()
+    End Sub
+
+    <Fact>
+    Public Sub CombinedSnapOfAnFORowOpens()
+        Dim mw As MarketWatch = NewWatch()
+        mw.objAddScrip1_AddScrip(Scrips("35001|N|D"))
+        Grid(mw).Select(1, 5)
+        Click(mw, "mnuCombinedSnapWindow_Click")
+        Assert.NotNull(Win("frmCombinedSnapWindow"))
+        Assert.Equal("35001", CStr(Win("frmCombinedSnapWindow").TokenNo))
         NoErrors()
     End Sub
 
