@@ -208,7 +208,8 @@ Public Class SoapApi
             Case "CheckDLLsVersionForManager" : Return VersionFlags(p(0))
             Case "AllMarketStatus"
                 Dim j As JObject = JObject.Parse(RestApi.Handle("/MarketStatus", "", New Specialized.NameValueCollection, New List(Of String), 200))
-                Return String.Join(vbCrLf, j("body")("Data").Select(Function(x) CStr(x("Exch")) & CStr(x("ExchType")) & " : " & If(CStr(x("ExchOpen")) = "Y", "Open", "Closed")))
+                ' "Exch,ExchType,Y|" (open) or "...,N|" per segment, as frmMarketStatus reads it
+                Return String.Concat(j("body")("Data").Select(Function(x) CStr(x("Exch")) & "," & CStr(x("ExchType")) & "," & CStr(x("ExchOpen")) & "|"))
             Case "GetClientSubscriptiondetails" : Return "U|P"
             Case "GetCampaigns" : Return New XmlResult(New DataSet)
             Case "DefultScrips"
@@ -256,7 +257,22 @@ Public Class SoapApi
             Case "GetDownloadURL_New" : Return "/TTAvatar/Download/ExeVersion4/"
             Case "HOCallRequestNew1" : Return New WithOut With {.Value = New Byte() {}, .Name = "bIsCompress", .OutValue = False}
             Case "GetIndiceValue" : Return New Byte() {}
-            Case "GetIndices" : Return New XmlResult(New DataSet)
+            Case "GetIndices"
+                ' the index master of indices.csv: an index the feed's ticks.csv plays is active, under
+                ' the scrip code it is played with; values go out in hundredths (NumFormater 100)
+                Dim played As New Dictionary(Of String, String)
+                Dim f As String = Path.Combine(D.DataDir, "ticks.csv")
+                If IO.File.Exists(f) Then
+                    For Each v As String() In IO.File.ReadAllLines(f).Skip(1).Select(Function(l) l.Split(","c))
+                        If v.Length > 9 AndAlso v(9).Trim <> "" Then played(v(9).Trim) = v(3)
+                    Next
+                End If
+                Dim t As DataTable = Table("IndexMaster", "IndexId,ScripCode,Exch,IndexName,DecimalPlaces,Active,NumFormater")
+                For Each r As DataRow In D.Indices.Rows
+                    Dim id As String = CStr(r("IndexId"))
+                    t.Rows.Add(id, If(played.ContainsKey(id), played(id), "0"), r("Exch"), r("IndexName"), "2", If(played.ContainsKey(id), "Y", "N"), "100")
+                Next
+                Dim ds As New DataSet : ds.Tables.Add(t) : Return New XmlResult(ds)
             Case "LogOut"
                 D.CloseSession(p(0).Trim.ToUpper) : Return 1
             Case "GetClientCode"

@@ -13,6 +13,7 @@ Public Class Store
     Public Scrips As DataTable
     Public Holdings As DataTable
     Public Warnings As DataTable ' order warnings per scrip (warnings.csv)
+    Public Indices As DataTable ' the exchanges' indices by the id the feed plays them under (indices.csv)
     Public Orders As DataTable   ' the terminal's "Order" schema (XMLHandler.getOrderHistoryDs)
     Public Trades As DataTable   ' the terminal's "Trade" schema (XMLHandler.getTradesEquityDS)
     Public Pins As DataTable
@@ -41,6 +42,7 @@ Public Class Store
         Holdings = ReadCsv("holdings.csv", Nothing)
         Warnings = ReadCsv("warnings.csv", New DataTable("Warnings"))
         If Warnings.Columns.Count = 0 Then Warnings.Columns.Add("Exch") : Warnings.Columns.Add("ExchType") : Warnings.Columns.Add("ScripCode") : Warnings.Columns.Add("Message")
+        Indices = ReadCsv("indices.csv", Nothing)
         Pins = ReadCsv("pins.csv", New DataTable("Pins"))
         If Pins.Columns.Count = 0 Then Pins.Columns.Add("LoginId") : Pins.Columns.Add("Pin")
         Orders = ReadCsv("orders.csv", OrderTable())

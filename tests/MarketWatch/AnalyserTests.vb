@@ -60,6 +60,24 @@ Public Class AnalyserTests
     End Sub
 
     <Fact>
+    Public Sub StatusWindowShowsTheServersSegments()
+        Dim box As Boolean = False
+        Answer(Sub(f) ' a reply the window cannot read shows itself raw in a message box
+                   box = True
+                   Press("OK")(f)
+               End Sub)
+        Dim win As New frmMarketStatus
+        Run(win, "frmMarketStatus_Load", win, EventArgs.Empty) ' as its ShowDialog from Market > User rights loads it
+        Dim shown As String = String.Join(",", {"lblNSECash", "NSEFO", "BSE", "lblBSEDeri", "lblMCXClose", "lblNSECurr"}.Select(Function(n) CType(Prop(win, n), Label).Text))
+        win.Dispose()
+        Dim segs As Newtonsoft.Json.Linq.JToken = Newtonsoft.Json.Linq.JObject.Parse(BrokerServer.RestApi.Handle("/MarketStatus", "", New Specialized.NameValueCollection, New List(Of String), 200))("body")("Data")
+        Dim want As String = String.Join(",", {"NC", "ND", "BC", "BD", "MD", "NU"}.Select(Function(k) If(CStr(segs.Single(Function(x) CStr(x("Exch")) & CStr(x("ExchType")) = k)("ExchOpen")) = "Y", "Open", "Close")))
+        Assert.False(box, "raw reply in a message box")
+        Assert.Equal(want, shown)
+        NoErrors()
+    End Sub
+
+    <Fact>
     Public Sub CriteriaBuilderGivesTheFilter()
         Dim f As Form = Analyser()
         Answer(Sub(d)

@@ -90,6 +90,20 @@ Public Class LiveTests
     End Sub
 
     <Fact>
+    Public Sub IndexMasterOfTheServiceListsTheFeedsIndices()
+        ' the feed plays NIFTY (id 0) and SENSEX (id 8); the day's first login has no index master yet
+        IO.File.WriteAllLines(IO.Path.Combine(World.Dir, "ticks.csv"), {"Time,Exch,ExchType,ScripCode,LastRate,LastQty,Bids,Offers,OI,IndexID", "09:15:00,N,C,999920000,24162.40,0,,,,0", "09:15:00,B,C,999901,79840.15,0,,,,8"})
+        FIndexMaster = IO.Path.Combine(World.Dir, "IndexMaster.xml")
+        IO.File.Delete(FIndexMaster)
+        Run(Win("frmLogin"), "CreateDSIndexMaster")
+        Click(frmMDI, "MnuIndices_Click")
+        Dim grid As DataGridView = Prop(frmMDI.objAddIndices, "Grid1")
+        Assert.Equal({"NIFTY", "SENSEX"}, grid.Rows.Cast(Of DataGridViewRow).Where(Function(r) r.Visible AndAlso Not r.IsNewRow).Select(Function(r) CStr(r.Cells(1).Value)).ToArray)
+        Assert.Equal("999901", CType(g_HashIndexId("8"), IndexMasterHash).ScripCode)
+        NoErrors()
+    End Sub
+
+    <Fact>
     Public Sub ChosenIndicesGoToTheStrip()
         IndexMaster()
         Click(frmMDI, "MnuIndices_Click")
