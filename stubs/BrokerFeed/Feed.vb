@@ -79,7 +79,7 @@ Public Class Feed
             End If
         Next
         For Each s As Session In Sessions()
-            If s.Broadcast Then s.SendQuotes(changed)
+            If s.Broadcast Then s.SendQuotes(changed) : s.SendAnalyser(changed)
         Next
         Try
             m_Udp.SendTo(Multicast(all), Group)

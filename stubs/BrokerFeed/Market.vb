@@ -129,6 +129,43 @@ Public Class Market
         Next
     End Sub
 
+    ''' <summary>The market analyser's lists of one segment from the quotes played so far, twenty
+    ''' scrips at most each: top traded (75, by total quantity), gainers (77) and losers (79, by per
+    ''' cent change against the close). A list with no scrip in it is not sent.</summary>
+    Public Function Analyser(ByVal exch As Char, ByVal exchType As Char) As List(Of Byte())
+        Dim msgs As New List(Of Byte())
+        SyncLock Quotes
+            Dim qs As List(Of Quote) = Quotes.Values.Where(Function(q) q.IndexID < 0 AndAlso q.Exch = exch AndAlso q.ExchType = exchType AndAlso q.PClose > 0).ToList
+            Dim top As List(Of Quote) = qs.Where(Function(q) q.TotalQty > 0).OrderByDescending(Function(q) q.TotalQty).Take(20).ToList
+            If top.Count > 0 Then
+                Dim rec As Custom.MarketAnalyzerResponce1
+                rec.MsgHeader.MsgCd = Custom.MessageCodes.TopTraded_Bcast
+                rec.MsgHeader.MsgLen = Marshal.SizeOf(rec)
+                rec.Exch = AscW(exch) : rec.ExchType = AscW(exchType) : rec.NoOfRecords = CShort(top.Count)
+                ReDim rec.Data(19)
+                For i As Integer = 0 To top.Count - 1
+                    rec.Data(i).Token = top(i).Token : rec.Data(i).LastTradedPrice = CUInt(top(i).Paise(top(i).LastRate)) : rec.Data(i).QtyOrValue = CUInt(top(i).TotalQty)
+                Next
+                msgs.Add(Functions.MyFunc.BuildByteArr(Nothing, rec))
+            End If
+            For Each gain As Boolean In {True, False}
+                Dim l As List(Of Quote) = qs.Where(Function(q) If(gain, q.LastRate > q.PClose, q.LastRate < q.PClose)).OrderByDescending(Function(q) Math.Abs((q.LastRate - q.PClose) / q.PClose)).Take(20).ToList
+                If l.Count = 0 Then Continue For
+                Dim rec As Custom.MarketAnalyzerResponce2
+                rec.MsgHeader.MsgCd = If(gain, Custom.MessageCodes.TopGainer_Bcast, Custom.MessageCodes.TopLoser_Bcast)
+                rec.MsgHeader.MsgLen = Marshal.SizeOf(rec)
+                rec.Exch = AscW(exch) : rec.ExchType = AscW(exchType) : rec.NoOfRecords = CShort(l.Count)
+                ReDim rec.Data(19)
+                For i As Integer = 0 To l.Count - 1
+                    rec.Data(i).Token = l(i).Token : rec.Data(i).Change = l(i).Paise(l(i).LastRate - l(i).PClose)
+                    rec.Data(i).PreviousClose = CUInt(l(i).Paise(l(i).PClose)) : rec.Data(i).CurrentRate = CUInt(l(i).Paise(l(i).LastRate))
+                Next
+                msgs.Add(Functions.MyFunc.BuildByteArr(Nothing, rec))
+            Next
+        End SyncLock
+        Return msgs
+    End Function
+
     ''' <summary>Plays the rows one time-step per interval, over and over.</summary>
     Public Sub Play(ByVal interval As Integer)
         Dim i As Integer = 0

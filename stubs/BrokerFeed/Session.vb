@@ -12,6 +12,8 @@ Public Class Session
     Public Older As Boolean
     Private ReadOnly m_Scrips As New HashSet(Of String), m_Depth As New HashSet(Of String), m_Indices As New HashSet(Of Integer)
     Private m_Closed As Boolean
+    ''' <summary>Asked for the market analyser's broadcasts (72, until 73).</summary>
+    Private m_Analyser As Boolean
 
     Public Sub New(ByVal feed As Feed, ByVal tcp As TcpClient, ByVal broadcast As Boolean)
         m_Feed = feed : m_Tcp = tcp : m_Stream = tcp.GetStream : Me.Broadcast = broadcast
@@ -134,11 +136,25 @@ Public Class Session
                         End SyncLock
                         sent.AddRange(m_Feed.Market.Quotes.Values.Where(Function(q) q.IndexID = id AndAlso code = Custom.MessageCodes.Indices_AddRequest))
                     Next
+                Case Custom.MessageCodes.StartAnalyzerBcast, Custom.MessageCodes.StopAnalyzerBcast
+                    m_Analyser = code = Custom.MessageCodes.StartAnalyzerBcast
+                    sent.AddRange(m_Feed.Market.Quotes.Values.Where(Function(q) m_Analyser AndAlso q.IndexID < 0))
                 Case Else
                     Program.Log(ClientCode & ": message " & code & " taken, nothing to answer")
             End Select
         End SyncLock
-        If Broadcast Then SendQuotes(sent)
+        If Broadcast Then SendQuotes(sent) : SendAnalyser(sent)
+    End Sub
+
+    ''' <summary>The analyser's lists of the segments of these quotes, to a link that asked for them (012's
+    ''' layout; 011's analyser records differ and are not written).</summary>
+    Public Sub SendAnalyser(ByVal quotes As List(Of Quote))
+        If Not m_Analyser OrElse Older Then Return
+        For Each seg As Quote In quotes.Where(Function(q) q.IndexID < 0).GroupBy(Function(q) q.Exch & q.ExchType).Select(Function(g) g.First)
+            For Each m As Byte() In m_Feed.Market.Analyser(seg.Exch, seg.ExchType)
+                Send(m)
+            Next
+        Next
     End Sub
 
     ''' <summary>Sends what this link asked for: touchline and open interest of its scrips, best five
