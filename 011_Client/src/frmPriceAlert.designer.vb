@@ -134,7 +134,7 @@ Partial Class frmPriceAlert
         Me.Grid1.Name = "Grid1"
         Me.Grid1.ReadOnly = True
         Me.Grid1.RowHeadersVisible = False
-        Me.Grid1.RowTemplate.Height = 16
+        Me.Grid1.RowTemplate.Height = 18
         Me.Grid1.Size = New System.Drawing.Size(560, 177)
         Me.Grid1.TabIndex = 11
         '

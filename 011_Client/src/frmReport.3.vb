@@ -189,8 +189,8 @@ Partial Public Class frmReport
                 .Width = TabCtrl.Width - 10
                 .Anchor = CType((AnchorStyles.Top Or AnchorStyles.Bottom Or AnchorStyles.Left Or AnchorStyles.Right), System.Windows.Forms.AnchorStyles)
                 ' The holdings grid keeps its default row height. All other grids get compact
-                ' 16-pixel rows.
-                If Not Ctrl.Equals(grHoldings) Then .RowTemplate.Height = 16
+                ' 18-pixel rows.
+                If Not Ctrl.Equals(grHoldings) Then .RowTemplate.Height = 18
                 ' Existing columns are always removed. Only the order and net-position grids get
                 ' the four leading columns here, and the holdings, margin and commodity holdings
                 ' grids are left with none.

@@ -27,7 +27,7 @@ Partial Public Class frmReport
             grOrderDetail.AllowUserToDeleteRows = False
             grOrderDetail.AllowUserToResizeRows = False
             grOrderDetail.RowHeadersVisible = False
-            grOrderDetail.RowTemplate.Height = 16
+            grOrderDetail.RowTemplate.Height = 18
 
             btnCloseOrderDetail.Text = "&Close"
 

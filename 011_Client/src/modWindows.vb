@@ -1165,7 +1165,7 @@ Module modWindows
                 .AllowUserToResizeRows = False
                 .RowHeadersVisible = False
                 .Anchor = AnchorStyles.Top + AnchorStyles.Bottom + AnchorStyles.Right + AnchorStyles.Left
-                .RowTemplate.Height = 16
+                .RowTemplate.Height = 18
                 .Left = 5
                 .Top = 50
             End With

@@ -263,7 +263,7 @@ Partial Public Class frmReport
                 End If
                 ' The holdings grids keep their default row height.
                 If Not (Ctrl.Equals(Me.grHoldings) Or Ctrl.Equals(Me.grHoldingsComm) Or Ctrl.Equals(Me.grHoldingsNonPOA)) Then   ' ## Dec 2012 - controll height for Holdings grid ##
-                    .RowTemplate.Height = 16
+                    .RowTemplate.Height = 18
                 End If
 
                 .Columns.Clear()

@@ -458,7 +458,7 @@ Partial Public Class frmReport
             grOrdersGTTSIP.RowHeadersVisible = False
             ' The template height applies only to rows created afterwards, so it must be set
             ' before any rows are added.
-            grOrdersGTTSIP.RowTemplate.Height = 16
+            grOrdersGTTSIP.RowTemplate.Height = 18
 
             grOrdersGTTSIP.Columns.Add(m_Name, m_Name)
             grOrdersGTTSIP.Columns.Add(m_BuySell, m_BuySell)
@@ -499,7 +499,7 @@ Partial Public Class frmReport
             grOrderDetail.AllowUserToResizeRows = False
             grOrderDetail.RowHeadersVisible = False
             ' Must be set before rows are added; existing rows keep their old height.
-            grOrderDetail.RowTemplate.Height = 16
+            grOrderDetail.RowTemplate.Height = 18
             btnCloseOrderDetail.Text = "&Close"
             grOrderDetail.Columns.Add(m_ScripCode, m_ScripCode)
             grOrderDetail.Columns.Add(m_Name, m_Name)

@@ -469,7 +469,7 @@ Partial Module modWindows
             Grid.AllowUserToResizeRows = False
             Grid.RowHeadersVisible = False
             Grid.Anchor = AnchorStyles.Bottom Or AnchorStyles.Left Or AnchorStyles.Right Or AnchorStyles.Top
-            Grid.RowTemplate.Height = 16
+            Grid.RowTemplate.Height = 18
             Grid.Left = 1
             Grid.Top = 27
         Catch ex As Exception

@@ -383,9 +383,9 @@ Partial Public Class frmMFReport
                 .Height = TabCtrl.Height - 80
                 .Width = TabCtrl.Width - 10
                 .Anchor = AnchorStyles.Top Or AnchorStyles.Bottom Or AnchorStyles.Left Or AnchorStyles.Right
-                ' Holdings keep the default row height; every other grid uses 16 px rows.
+                ' Holdings keep the default row height; every other grid uses 18 px rows.
                 If Ctrl.Equals(grHoldings) = False Then
-                    .RowTemplate.Height = 16
+                    .RowTemplate.Height = 18
                 End If
                 .Columns.Clear()
                 ' Every grid except holdings and margin starts with Exch, Scheme Code, Symbol and
