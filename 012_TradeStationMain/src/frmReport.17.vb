@@ -255,18 +255,16 @@ Partial Class frmReport
                             ' has no items and no value, because ColExchange defines none.
                             If account.Exch = "N" Then
 
-                                Dim dgvNSE As New DataGridViewComboBoxCell
+                                Dim dgvNSE As DataGridViewComboBoxCell = grHoldingsAPI.Rows(iLoop).Cells(m_Exchange)
                                 dgvNSE.Items.Add("NSE")
                                 dgvNSE.Items.Add("BSE")
                                 dgvNSE.Value = "NSE"
-                                grHoldingsAPI.Rows(iLoop).Cells(m_Exchange) = dgvNSE
 
                             ElseIf account.Exch = "B" Then
-                                Dim dgvBSE As New DataGridViewComboBoxCell
+                                Dim dgvBSE As DataGridViewComboBoxCell = grHoldingsAPI.Rows(iLoop).Cells(m_Exchange)
                                 dgvBSE.Items.Add("BSE")
                                 dgvBSE.Items.Add("NSE")
                                 dgvBSE.Value = "BSE"
-                                grHoldingsAPI.Rows(iLoop).Cells(m_Exchange) = dgvBSE
 
                             End If
 
