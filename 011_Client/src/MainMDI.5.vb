@@ -284,20 +284,11 @@ Partial Public Class MainMDI
         Try
 
 
-            Dim iStart As Integer = 0
-            Dim iEnd As Integer = 0
+            ' Keeps the newest five lines once there are more than eight: the text from the sixth
+            ' line on goes, through the box's selection (the raw RTF differs between builds).
             If rtxtOrderMess.Lines.Length > 8 Then
-                Dim rtfText As String = rtxtOrderMess.Rtf.Trim
-                iStart = rtfText.IndexOf(rtxtOrderMess.Lines(5).Trim) - 5
-                iEnd = rtfText.Length - 46
-                If iStart < 0 Then
-                    Exit Sub
-                End If
-
-                Dim sData As String = rtfText.Substring(0, iStart - 1)
-                rtfText = rtfText.Substring(iEnd)
-
-                rtxtOrderMess.Rtf = sData & rtfText
+                rtxtOrderMess.Select(rtxtOrderMess.GetFirstCharIndexFromLine(5), rtxtOrderMess.TextLength)
+                rtxtOrderMess.SelectedText = ""
             End If
         Catch ex As Exception
             ErrorLog(ex.StackTrace, ex.ToString)
@@ -305,83 +296,23 @@ Partial Public Class MainMDI
     End Sub
 
     ''' <summary>
-    ''' Inserts each new line at the top of the board, first adding a colour table if the RTF has
-    ''' none. \cf1 and \cf2 index that table; \cf0 is the default colour.
+    ''' Writes each new line at the top of the board through the box's selection (the raw RTF
+    ''' differs between RichTextBox builds): BUY lines in green, SELL lines in red (a line holding
+    ''' both words counts as BUY), others in the box's own colour.
     ''' </summary>
     Private Sub UpdateConfirmation(ByVal sMessage As String)
-
-        Dim sRtf As String = rtxtOrderMess.Rtf
-        Dim iInsertpos As Integer
-        Dim iStartPos As Integer
-        Dim iendPos As Integer
-
-
-        Static iTChatNo As Integer = 0
-
-
-
-        iInsertpos = sRtf.IndexOf("\colortbl")
-        iStartPos = 0
-
-        Dim oMessageFont As New Font("Arial", 10, FontStyle.Regular)
-
         Try
-            If iInsertpos = -1 Then
-                iendPos = sRtf.IndexOf("\rtf")
-                iInsertpos = sRtf.IndexOf("}}", iendPos)
-                If iInsertpos = -1 Then iInsertpos = sRtf.IndexOf("}", iendPos) - 1
-                sRtf = sRtf.Insert(iInsertpos + 2, "{\colortbl ;" & GetColorTextString() & "}")
-
-                sRtf = sRtf.Remove(sRtf.LastIndexOf("\par"), 4)
-                iStartPos = sRtf.LastIndexOf("}")
-                ' Captures the font size once, taking five characters from "\fs", for example
-                ' "\fs20", which is 10 points in RTF half-points. Later lines reuse it so they
-                ' match.
-                If m_sfsize = "" Then m_sfsize = sRtf.Substring(sRtf.IndexOf("\fs"), 5)
-
-                sRtf = sRtf.Insert(iStartPos, "\cf1 " & sMessage & " \cf2 \par")
+            rtxtOrderMess.Select(0, 0)
+            If sMessage.IndexOf(" BUY ") >= 0 Then
+                rtxtOrderMess.SelectionColor = Color.Green
+            ElseIf sMessage.IndexOf(" SELL ") >= 0 Then
+                rtxtOrderMess.SelectionColor = Color.Red
             Else
-
-                ' After a plain (non-BUY/SELL) message the top line starts with \cf0, so the first
-                ' line's text marks the top rather than the first \cf1.
-                If iTChatNo = 1 Then
-                    iStartPos = sRtf.IndexOf(rtxtOrderMess.Lines(0))
-                Else
-                    iStartPos = sRtf.IndexOf("\cf1")
-                End If
-
-
-                ' m_ichg flips the BUY/SELL colour pair. Starting at 0, a SELL uses \cf2 and sets
-                ' it to 1, so the next BUY uses \cf2 and sets it back to 0.
-                If sMessage.IndexOf(" BUY ") >= 0 Then
-                    If m_ichg = 0 Then
-                        sRtf = sRtf.Insert(iStartPos, "\cf1 " & m_sfsize & " " & sMessage & _
-                                           IIf(iTChatNo <> 0, "\cf0", " \cf2 ") & " \par ")
-                    Else
-                        sRtf = sRtf.Insert(iStartPos, "\cf2 " & m_sfsize & " " & sMessage & _
-                                           IIf(iTChatNo <> 0, "\cf0", " \cf1 ") & " \par ")
-                        m_ichg = 0
-                    End If
-                    iTChatNo = 0
-                ElseIf sMessage.IndexOf(" SELL ") >= 0 Then
-                    If m_ichg = 0 Then
-                        sRtf = sRtf.Insert(iStartPos, "\cf2 " & m_sfsize & " " & sMessage & _
-                                           IIf(iTChatNo <> 0, "\cf0", " \cf1 ") & "\par ")
-                        m_ichg = 1
-                    Else
-                        sRtf = sRtf.Insert(iStartPos, "\cf1 " & m_sfsize & " " & sMessage & _
-                                           IIf(iTChatNo <> 0, "\cf0", " \cf2 ") & "\par ")
-                    End If
-                    iTChatNo = 0
-                Else
-                    ' Messages with neither " BUY " nor " SELL " use the default colour and set
-                    ' iTChatNo to 1 for the next insert.
-                    sRtf = sRtf.Insert(iStartPos, "\cf0 " & m_sfsize & " " & sMessage & "\cf0 \par ")
-                    iTChatNo = 1
-                End If
+                rtxtOrderMess.SelectionColor = rtxtOrderMess.ForeColor
             End If
-
-            rtxtOrderMess.Rtf = sRtf
+            rtxtOrderMess.SelectedText = sMessage & vbLf
+            ' Mono repaints only the new line; the lines it pushed down are drawn again here.
+            rtxtOrderMess.Invalidate()
         Catch ex As Exception
             ErrorLog(ex.StackTrace, ex.ToString)
         End Try

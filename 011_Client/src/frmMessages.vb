@@ -3,7 +3,6 @@ Imports Functions.MyFileIO
 
 
 Public Class frmMessages
-    Private sfsize As String = ""
     Public wbNewUpdates As System.Windows.Forms.WebBrowser
     Private DataTrf(0) As Byte
 
@@ -141,85 +140,23 @@ Public Class frmMessages
     End Sub
 
     ''' <summary>
-    ''' Prepends one confirmation line to the RTF by editing its markup directly. Lines are inserted
-    ''' before the current top line, so the newest is first. cf1 and cf2 are entries 1 and 2 of the
-    ''' colour table, and cf0 is the default colour. Pos and Chk are Static, so they keep their
-    ''' values between calls for the life of this form.
+    ''' Writes each confirmation line at the top, newest first, through the box's selection (the
+    ''' raw RTF differs between RichTextBox builds): BUY lines in green, SELL lines in red (a line
+    ''' holding both words counts as BUY), others in the box's own colour.
     ''' </summary>
     Private Sub FillSystemMessages(ByVal sMessage As String)
         Try
-            Static Pos As Integer = 0
-            Static Chk As Integer = 0
-            Dim sOldMess As String
-
-            Dim i, j, StartPos As Integer
-            StartPos = 0
-            sOldMess = rtxtConfirmation.Rtf
-            j = 0
-            i = sOldMess.IndexOf("\colortbl")
-
-            ' This path runs when the box has no colour table yet, as on the first call from Load.
-            ' It adds a table built from GetColorTextString and writes the message after the last
-            ' closing brace. Every later call takes the Else branch.
-            If i = -1 Then
-                Dim InsertPos As Integer = sOldMess.IndexOf("\rtf")
-                Dim InsertPos2 As Integer = sOldMess.IndexOf("}}", InsertPos)
-
-                If InsertPos2 = -1 Then InsertPos2 = sOldMess.IndexOf("}", InsertPos) - 1
-
-                sOldMess = sOldMess.Insert(InsertPos2 + 2, "{\colortbl ;" & GetColorTextString() & "}")
-                sOldMess = sOldMess.Remove(sOldMess.LastIndexOf("\par"), 4)
-
-                StartPos = sOldMess.LastIndexOf("}")
-
-                If sfsize = "" Then
-                    ' Keeps the first font-size control word, always 5 characters (for example
-                    ' "\fs18"). It is captured once and repeated in front of every later line so
-                    ' new lines keep the same size.
-                    sfsize = sOldMess.Substring(sOldMess.IndexOf("\fs"), 5)
-                End If
-
-                sOldMess = sOldMess.Insert(StartPos, "\cf1 " & sMessage & " " & "\cf2 \par")
-                rtxtConfirmation.Rtf = sOldMess
-
+            rtxtConfirmation.Select(0, 0)
+            If sMessage.IndexOf(" BUY ") >= 0 Then
+                rtxtConfirmation.SelectionColor = Color.Green
+            ElseIf sMessage.IndexOf(" SELL ") >= 0 Then
+                rtxtConfirmation.SelectionColor = Color.Red
             Else
-                ' A plain line is written with \cf0, so searching for "\cf1" would land on an
-                ' older line. After a plain line, the top is found by its text instead.
-                If Chk = 1 Then
-                    StartPos = sOldMess.IndexOf(rtxtConfirmation.Lines(0))
-                Else
-                    StartPos = sOldMess.IndexOf("\cf1")
-                End If
-                ' " BUY " and " SELL " need a space on both sides. A message that starts or ends
-                ' with the word falls through to the plain, uncoloured branch.
-                If sMessage.IndexOf(" BUY ") >= 0 Then
-                    ' Colour rule: BUY with Pos 0 uses cf1; BUY with Pos 1 uses cf2 and resets Pos
-                    ' to 0. SELL with Pos 0 uses cf2 and sets Pos to 1; SELL with Pos 1 uses cf1.
-                    If Pos = 0 Then
-                        ' The trailing colour word sets the colour of the text that follows, which
-                        ' is the older line below. After a plain line (Chk 1) it is \cf0.
-                        sOldMess = sOldMess.Insert(StartPos, "\cf1 " & sfsize & " " & sMessage & IIf(Chk = 0, " \cf2 ", "\cf0") & " \par ")
-                    Else
-                        sOldMess = sOldMess.Insert(StartPos, "\cf2 " & sfsize & " " & sMessage & IIf(Chk = 0, " \cf1 ", "\cf0") & " \par ")
-                        Pos = 0
-                    End If
-                    Chk = 0
-                ElseIf sMessage.IndexOf(" SELL ") >= 0 Then
-                    If Pos = 0 Then
-                        sOldMess = sOldMess.Insert(StartPos, "\cf2 " & sfsize & " " & sMessage & IIf(Chk = 0, " \cf1 ", "\cf0") & "\par ")
-                        Pos = 1
-                    Else
-                        sOldMess = sOldMess.Insert(StartPos, "\cf1 " & sfsize & " " & sMessage & IIf(Chk = 0, " \cf2 ", "\cf0") & "\par ")
-
-                    End If
-                    Chk = 0
-                Else
-                    sOldMess = sOldMess.Insert(StartPos, "\cf0 " & sfsize & " " & sMessage & "\cf0 \par ")
-                    Chk = 1
-                End If
-                rtxtConfirmation.Rtf = sOldMess
+                rtxtConfirmation.SelectionColor = rtxtConfirmation.ForeColor
             End If
-
+            rtxtConfirmation.SelectedText = sMessage & vbLf
+            ' Mono repaints only the new line; the lines it pushed down are drawn again here.
+            rtxtConfirmation.Invalidate()
         Catch ex As Exception
             ErrorLog(ex.StackTrace, ex.ToString)
         End Try

@@ -452,106 +452,27 @@ Partial Public Class MainMDI
     End Sub
 
     ''' <summary>
-    ''' Colours each confirmation line. The colour table comes from GetColorTextString, \cf1 and
-    ''' \cf2 are its first two entries, and \cf0 is the default colour.
+    ''' Writes each confirmation line at the top, newest first, through the box's selection (the
+    ''' raw RTF differs between RichTextBox builds): BUY lines in green and SELL lines in red, the
+    ''' colours of GetColorTextString, the earlier word deciding when both appear; other lines in
+    ''' the box's own colour.
     ''' </summary>
     Private Sub FillSystemMessages(ByVal sMessage As String)
         Try
-            ' Static locals keep their values between calls on this form, so the colour state and
-            ' the captured font size carry over from one message to the next.
-            Static LastBuySell As Integer
-            Static sfsize As String
-            Dim istart As Integer = 0
-            Dim sRtf As String = rtxtConfirmation.Rtf
-            ' This branch runs when the box has no colour table yet. One is added, and the message
-            ' is appended rather than inserted at the top.
-            If sRtf.IndexOf("\colortbl") = -1 Then
-                Dim imid As Integer
-                Dim iBracestart As Integer
-                iBracestart = sRtf.IndexOf("\rtf")
-                ' The colour table goes right after the first "}}" following \rtf. With no "}}",
-                ' the single "}" position is shifted back one so that imid + 2 still lands just
-                ' after it.
-                imid = sRtf.IndexOf("}}", iBracestart)
-                If imid = -1 Then imid = sRtf.IndexOf("}", iBracestart) - 1
-                sRtf = sRtf.Insert(imid + 2, "{\colortbl ;" & GetColorTextString() & "}") 'Insert your colortbl where u want
-                ' Drops the trailing empty paragraph so the first message is not preceded by a
-                ' blank line.
-                sRtf = sRtf.Remove(sRtf.LastIndexOf("\par"), 4)
-                istart = sRtf.LastIndexOf("}")
-                If sfsize = "" Then
-                    ' Captures the font size control once, five characters such as "\fs17", and
-                    ' reuses it for every later line.
-                    sfsize = sRtf.Substring(sRtf.IndexOf("\fs"), 5)
-                End If
-
-                sRtf = sRtf.Insert(istart, "\cf1 " & sMessage & " \cf2 " & "\par")
-                rtxtConfirmation.Rtf = sRtf
+            Dim iBuy As Integer = sMessage.IndexOf(" BUY ")
+            Dim iSell As Integer = sMessage.IndexOf(" SELL ")
+            rtxtConfirmation.Select(0, 0)
+            If iBuy >= 0 AndAlso (iSell < 0 OrElse iBuy < iSell) Then
+                rtxtConfirmation.SelectionColor = Color.Green
+            ElseIf iSell >= 0 Then
+                rtxtConfirmation.SelectionColor = Color.Red
             Else
-                Static lfk As Integer
-                ' lfk is 1 when the previous message was neutral. That line starts with \cf0, not
-                ' \cf1, so the insert point is found by the text of the first visible line
-                ' instead.
-                If lfk = 1 Then
-                    istart = sRtf.IndexOf(rtxtConfirmation.Lines(0))
-                Else
-                    istart = sRtf.IndexOf("\cf1")
-                End If
-                Dim iBuy As Integer = sMessage.IndexOf(" BUY ")
-                Dim iSell As Integer = sMessage.IndexOf(" SELL ")
-                ' In this branch at most one of " BUY " and " SELL " is present. When both are
-                ' present, the else branch lets the earlier one decide.
-                If iSell < 0 Or iBuy < 0 Then
-                    If sMessage.IndexOf(" BUY ") >= 0 Then
-                        ' LastBuySell chooses between \cf1 and \cf2. A SELL sets it to 1, and the
-                        ' next BUY uses \cf2 and resets it to 0. The code written after the
-                        ' message sets the colour of the text that follows. After a neutral line
-                        ' that text has no colour code of its own, so \cf0 is written.
-                        If LastBuySell = 0 Then
-                            sRtf = sRtf.Insert(istart, "\cf1 " & sfsize & " " & sMessage & IIf(lfk <> 0, "\cf0", " \cf2 ") & " \par ")
-                        Else
-                            sRtf = sRtf.Insert(istart, "\cf2 " & sfsize & " " & sMessage & IIf(lfk <> 0, "\cf0", " \cf1 ") & " \par ")
-                            LastBuySell = 0
-                        End If
-                        lfk = 0
-                    ElseIf sMessage.IndexOf(" SELL ") >= 0 Then
-                        If LastBuySell = 0 Then
-                            sRtf = sRtf.Insert(istart, "\cf2 " & sfsize & " " & sMessage & IIf(lfk <> 0, "\cf0", " \cf1 ") & "\par ")
-                            LastBuySell = 1
-                        Else
-                            sRtf = sRtf.Insert(istart, "\cf1 " & sfsize & " " & sMessage & IIf(lfk <> 0, "\cf0", " \cf2 ") & "\par ")
-                        End If
-                        lfk = 0
-                    Else
-                        sRtf = sRtf.Insert(istart, "\cf0 " & sfsize & " " & sMessage & "\cf0 \par ")
-                        lfk = 1
-                    End If
-                Else
-                    If (iBuy < iSell) Then
-                        If LastBuySell = 0 Then
-                            sRtf = sRtf.Insert(istart, "\cf1 " & sfsize & " " & sMessage & IIf(lfk <> 0, "\cf0", " \cf2 ") & " \par ")
-                        Else
-                            sRtf = sRtf.Insert(istart, "\cf2 " & sfsize & " " & sMessage & IIf(lfk <> 0, "\cf0", " \cf1 ") & " \par ")
-                            LastBuySell = 0
-                        End If
-                        lfk = 0
-                    ElseIf (iBuy > iSell) Then
-                        If LastBuySell = 0 Then
-                            sRtf = sRtf.Insert(istart, "\cf2 " & sfsize & " " & sMessage & IIf(lfk <> 0, "\cf0", " \cf1 ") & "\par ")
-                            LastBuySell = 1
-                        Else
-                            sRtf = sRtf.Insert(istart, "\cf1 " & sfsize & " " & sMessage & IIf(lfk <> 0, "\cf0", " \cf2 ") & "\par ")
-                        End If
-                        lfk = 0
-                    Else
-                        sRtf = sRtf.Insert(istart, "\cf0 " & sfsize & " " & sMessage & "\cf0 \par ")
-                        lfk = 1
-                    End If
-                End If
-                rtxtConfirmation.Rtf = sRtf
-
-                C1DockingTab1.SlideShowPage(TbConfirmation)
+                rtxtConfirmation.SelectionColor = rtxtConfirmation.ForeColor
             End If
+            rtxtConfirmation.SelectedText = sMessage & vbLf
+            ' Mono repaints only the new line; the lines it pushed down are drawn again here.
+            rtxtConfirmation.Invalidate()
+            C1DockingTab1.SlideShowPage(TbConfirmation)
         Catch ex As Exception
             ErrorLog(ex.StackTrace, ex.ToString)
         End Try

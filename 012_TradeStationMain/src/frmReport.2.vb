@@ -38,7 +38,6 @@ Partial Public Class frmReport
     Private m_HoldingBtnStatus As Integer = 70
     Private m_getRatebtnStatus As Integer = 70
     Private m_MarginbtnStatus As Integer = 30
-    Private m_ichg As Integer = 0
     ''' <summary>
     ''' WithEvents binds any Handles clauses to whichever grid the field holds, so assigning a new
     ''' grid moves those handlers to it. grTrades, grNetPos and the other plain grid fields need

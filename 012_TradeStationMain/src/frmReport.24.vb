@@ -210,11 +210,6 @@ Partial Public Class frmReport
             Dim sSql As String = "ClientCode='" & Replace(m_ClientCode, "'", "''") & "'"
             drr = GetDataRow(g_DSActivityLog, sSql, "")
             TxtHistoricalMessage.Clear()
-            ' Resetting the colour toggle makes each reload start with the same BUY/SELL colour
-            ' pairing.
-            m_ichg = 0
-            ' The box was just cleared and has no colour table, so "Start" goes through the branch
-            ' that inserts one before real entries arrive.
             UpdateActivitylog("Start")
             ' GetUpperBound(0) is -1 for an empty match, so no lines follow "Start".
             If drr.GetUpperBound(0) >= 0 Then
@@ -237,8 +232,8 @@ Partial Public Class frmReport
         Try
 
 
-            ' An empty box has no colour table yet, so it is seeded with "Start" even when the
-            ' message belongs to another client.
+            ' An empty box is seeded with "Start" even when the message belongs to another
+            ' client.
             If TxtHistoricalMessage.Text = "" Then UpdateActivitylog("Start")
             If g_ClientCode = sClientCode Then UpdateActivitylog(sMessage)
         Catch ex As Exception
@@ -246,79 +241,23 @@ Partial Public Class frmReport
         End Try
     End Sub
     ''' <summary>
-    ''' Edits the raw RTF directly. The first call adds a colour table and a base line. Later calls
-    ''' insert each entry above the existing ones, so the newest is on top.
+    ''' Writes each entry above the existing ones, so the newest is on top, through the box's
+    ''' selection (the raw RTF differs between RichTextBox builds): BUY entries in green, SELL
+    ''' entries in red (a message holding both words counts as BUY), others in the box's colour.
     ''' </summary>
     Private Sub UpdateActivitylog(ByVal sMessage As String)
-        Dim sStr As String
-        Dim intIndex As Integer
-        sStr = Me.TxtHistoricalMessage.Rtf
-        ' Kept between calls: 1 means the top entry is a plain message, 0 means it is BUY or SELL.
-        Static intStart As Int32 = 0
-        Dim intFirstIndex As Int32
-        intFirstIndex = sStr.IndexOf("\colortbl")
-        intIndex = 0
-        Dim ftCourier As New Font("Arial", 10, FontStyle.Regular)
         Try
-            If intFirstIndex = -1 Then
-                Dim i As Int32 = sStr.IndexOf("\rtf")
-                ' Without "}}" the insert point is set one before the first "}" so that j + 2
-                ' lands just after it. For example, "}" at 40 gives j = 39 and an insert at 41.
-                Dim j As Int32 = sStr.IndexOf("}}", i)
-                If j = -1 Then
-                    j = sStr.IndexOf("}", i) - 1
-                End If
-                sStr = sStr.Insert(j + 2, "{\colortbl ;" & GetColorTextString() & "}")
-                sStr = sStr.Remove(sStr.LastIndexOf("\par"), 4)
-                intIndex = sStr.LastIndexOf("}")
-
-                If sfsize = "" Then
-
-                    ' Captured once while empty, five characters such as "\fs20". The same size
-                    ' token prefixes every later entry.
-                    sfsize = sStr.Substring(sStr.IndexOf("\fs"), 5)
-
-                End If
-
-                sStr = sStr.Insert(intIndex, "\cf1 " & sMessage & " \cf2 " & "\par")
-                TxtHistoricalMessage.Rtf = sStr
+            TxtHistoricalMessage.Select(0, 0)
+            If sMessage.IndexOf(" BUY ") >= 0 Then
+                TxtHistoricalMessage.SelectionColor = Color.Green
+            ElseIf sMessage.IndexOf(" SELL ") >= 0 Then
+                TxtHistoricalMessage.SelectionColor = Color.Red
             Else
-                ' After a plain entry, the new text goes before that line's text. Otherwise it
-                ' goes before the first "\cf1".
-                If intStart = 1 Then
-                    intIndex = sStr.IndexOf(TxtHistoricalMessage.Lines(0))
-                Else
-                    intIndex = sStr.IndexOf("\cf" & "1")
-                End If
-                ' Matching is case-sensitive and needs surrounding spaces. A message holding both
-                ' words is treated as BUY.
-                If sMessage.IndexOf(" BUY ") >= 0 Then
-                    ' m_ichg swaps the two colours. A SELL while 0 takes \cf2 and sets 1, and the
-                    ' next BUY then takes \cf2 and resets it. The trailing \cf word recolours the
-                    ' text after the insert point so the earlier top line keeps its colour.
-                    If m_ichg = 0 Then
-                        sStr = sStr.Insert(intIndex, "\cf1 " & sfsize & " " & sMessage + CStr(IIf(intStart = 0, " \cf2 ", "\cf0")) + " \par ")
-                    Else
-                        sStr = sStr.Insert(intIndex, "\cf2 " & sfsize & " " & sMessage + CStr(IIf(intStart = 0, " \cf1 ", "\cf0")) + " \par ")
-                        m_ichg = 0
-                    End If
-                    intStart = 0
-                ElseIf sMessage.IndexOf(" SELL ") >= 0 Then
-                    If m_ichg = 0 Then
-                        sStr = sStr.Insert(intIndex, "\cf2 " & sfsize & " " & sMessage + CStr(IIf(intStart = 0, " \cf1 ", "\cf0")) + "\par ")
-                        m_ichg = 1
-                    Else
-                        sStr = sStr.Insert(intIndex, "\cf1 " & sfsize & " " & sMessage + CStr(IIf(intStart = 0, " \cf2 ", "\cf0")) + "\par ")
-                    End If
-                    intStart = 0
-                Else
-                    ' Plain messages use the default colour and set intStart so the next insert
-                    ' lands before this line.
-                    sStr = sStr.Insert(intIndex, "\cf0 " & sfsize & " " & sMessage & "\cf0 \par ")
-                    intStart = 1
-                End If
-                TxtHistoricalMessage.Rtf = sStr
+                TxtHistoricalMessage.SelectionColor = TxtHistoricalMessage.ForeColor
             End If
+            TxtHistoricalMessage.SelectedText = sMessage & vbLf
+            ' Mono repaints only the new line; the lines it pushed down are drawn again here.
+            TxtHistoricalMessage.Invalidate()
         Catch ex As Exception
             ErrorLog(ex.StackTrace, ex.ToString)
         End Try
