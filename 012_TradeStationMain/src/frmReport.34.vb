@@ -218,10 +218,11 @@ Partial Public Class frmReport
                 ' Any other exchange value leaves all three outputs unchanged.
                 If SelectedExch = "NSE" Then
                     ' The first character of the key is ignored here; the exchange letter comes
-                    ' from SelectedExch.
-                    Exch = "N" : ExchType = ScripKey.Substring(1, 1) : ScripCode = ScripKey.Substring(2)
+                    ' from SelectedExch. A net position's key holds both codes, "NC22/BC500": NSE
+                    ' takes the part before "/", BSE the part after it.
+                    Exch = "N" : ExchType = ScripKey.Substring(1, 1) : ScripCode = ScripKey.Split("/"c)(0).Substring(2)
                 ElseIf SelectedExch = "BSE" Then
-                    Exch = "B" : ExchType = ScripKey.Substring(1, 1) : ScripCode = ScripKey.Substring(2)
+                    Exch = "B" : ExchType = ScripKey.Substring(1, 1) : ScripCode = ScripKey.Split("/"c).Last.Substring(2)
                 ElseIf SelectedExch = "MCX" Then
                     ' MCX always maps to type "D", whatever the second character of the key is.
                     Exch = "M" : ExchType = "D" : ScripCode = ScripKey.Substring(2)
