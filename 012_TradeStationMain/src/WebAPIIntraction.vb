@@ -95,21 +95,21 @@ Public Class WebAPIIntraction
         Dim ResultData As String
         ' Each segment is trimmed but not URL-escaped, so the values are placed into the path
         ' exactly as given.
-        Dim url As String = "https://ordercore.tradingservice.example/Core/Order/V2/OrderHistory/" & ClientCode.Trim & "/" & Exch.Trim & "/" & ExchType.Trim & "/" & ExchOrderID.Trim
+        Dim url As String = WebSerMethod.MServiceURLOrderCore & "/Core/Order/V2/OrderHistory/" & ClientCode.Trim & "/" & Exch.Trim & "/" & ExchType.Trim & "/" & ExchOrderID.Trim
 
         Dim cookieContainer As New CookieContainer()
 
         Dim request As HttpWebRequest = HttpWebRequest.Create(url)
         request.Method = "GET"
-        request.Headers.Add("UserID", "YOUR_USER_ID")
-        request.Headers.Add("Password", "YOUR_PASSWORD")
+        request.Headers.Add("UserID", WebSerMethod.MUserID)
+        request.Headers.Add("Password", WebSerMethod.MPassword)
         request.Headers.Add("Authorization", $"Bearer {g_AuthTokenValueloginJWT}")
         request.CookieContainer = cookieContainer
 
         ' The session cookie is only sent to hosts matching this domain, so it must match the host
         ' in the URL above.
         Dim c1 As New Cookie("5paisacookie", g_AuthTokenValueloginWebAPI)
-        c1.Domain = "tradingservice.example"
+        c1.Domain = My.Settings.CookieDomain
         cookieContainer.Add(c1)
 
         Try

@@ -271,6 +271,7 @@ Partial Module WebSerMethod
     Public MserviceMFURLold As String = "https://gateway.broker.example/tradeapi"
     Public MserviceMFURL As String = "https://gateway.broker.example/tradeapi"
     Public MServiceURLJWT As String = My.Settings.MServiceURLJWT
+    Public MServiceURLOrderCore As String = My.Settings.MServiceURLOrderCore
     Public MServiceURL As String = My.Settings.MServiceURL
     Public MServiceURLAuth As String = My.Settings.MServiceURLAuth
 
