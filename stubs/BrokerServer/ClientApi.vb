@@ -177,7 +177,7 @@ Public Class ClientApi
         BitConverter.GetBytes(CInt(t("ScripCode"))).CopyTo(r, 68) : BitConverter.GetBytes(CInt(t("Qty"))).CopyTo(r, 72)
         BitConverter.GetBytes(CInt(t("OrgQty"))).CopyTo(r, 76) : BitConverter.GetBytes(CInt(t("PendingQty"))).CopyTo(r, 80)
         BitConverter.GetBytes(CInt(t("ExchangeTradeID"))).CopyTo(r, 84)
-        BitConverter.GetBytes(Seconds1980(Date.Parse(CStr(t("ExchangeTradeTime")), Globalization.CultureInfo.InvariantCulture))).CopyTo(r, 88)
+        BitConverter.GetBytes(CUInt(t("ExchangeTradeTime"))).CopyTo(r, 88)
         BitConverter.GetBytes(CInt(Decimal.Parse(CStr(t("Rate")), Globalization.CultureInfo.InvariantCulture) * 100)).CopyTo(r, 92)
         Put(r, 96, "ON", 8)
         Return r

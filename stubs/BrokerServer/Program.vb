@@ -66,6 +66,10 @@ Public Class Program
                 type = "text/xml; charset=utf-8"
                 Dim reply As String = SoapApi.Handle(pathText, text, status)
                 body = Encoding.UTF8.GetBytes(reply)
+            ElseIf pathText.StartsWith("/Core/Order/", StringComparison.OrdinalIgnoreCase) Then
+                ' the order core service (012 MServiceURLOrderCore), answered on its path
+                type = "application/json; charset=utf-8"
+                body = Encoding.UTF8.GetBytes(RestApi.OrderHistory(pathText, status))
             ElseIf svc >= 0 OrElse c.Request.HttpMethod = "POST" Then
                 ' a POST outside .svc (the brokerage calculator of MServiceURLOC) is dispatched on its last part
                 If svc < 0 Then svc = pathText.LastIndexOf("/"c) - 4

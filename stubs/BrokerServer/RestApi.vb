@@ -25,6 +25,9 @@ Public Class RestApi
             Case "/v4/setuserpin", "/v3/setuserpin" : Return SetPin(b)
             Case "/v1/userpinverificationwithclientcodegettoken", "/v2/userpinverificationwithclientc" : Return VerifyPin(b, cookies)
             Case "/v4/orderrequest" : Return OrderRequest(b)
+            Case "/v1/positionconversion" : Return PositionConversion(b)
+            Case "/v1/getvttorder" : Return VttOrders(b)
+            Case "/v10/netpositionnetwise", "/v7/netpositiondaywise" : Return NetPositions(b)
             Case "/v2/preordmargincalculation", "/v1/preordmargincalculation" : Return PreOrderMargin(b)
             Case "/marketstatus" : Return MarketStatus()
             Case "/getclienttoken" : Return ClientToken(b)
@@ -297,6 +300,77 @@ Public Class RestApi
             a.Add(New JObject From {{"Exch", seg(0).ToString}, {"ExchType", seg(1).ToString}, {"ExchOpen", If(open, "Y", "N")}})
         Next
         Return Reply(0, New JObject From {{"Status", 0}, {"Message", "Success"}, {"Data", a}})
+    End Function
+
+    ''' <summary>PositionConvertReq: NewQty of the client's day position moves from OldProduct to
+    ''' NewProduct (D/I); the reply body carries Status and Message.</summary>
+    Private Shared Function PositionConversion(ByVal b As JObject) As String
+        Dim client As String = S(b, "ClientCode").ToUpper
+        If Not D.HasSession(client) AndAlso Not D.HasSession(S(b, "OrderRequesterCode")) Then Return Reply(1, New JObject From {{"Status", 1}, {"Message", "Session expired"}})
+        Dim msg As String = D.ConvertPosition(client, S(b, "Exch"), S(b, "Exchtype"), CLng(Val(S(b, "ScripCode"))), S(b, "OldProduct").ToUpper, S(b, "NewProduct").ToUpper, S(b, "BuySell").ToUpper, CInt(Val(S(b, "NewQty"))))
+        Return Reply(0, New JObject From {{"Status", If(msg = "Position converted", 0, 1)}, {"Message", msg}})
+    End Function
+
+    ''' <summary>NetPositionNetWiseV10Res / NetPositionDetailNetWiseV7Res: the client's positions of
+    ''' the day per scrip and product, with the profit booked on the closed quantity and the
+    ''' mark-to-market of the open one at the last price.</summary>
+    Private Shared Function NetPositions(ByVal b As JObject) As String
+        Dim client As String = S(b, "ClientCode").ToUpper
+        If Not D.HasSession(client) Then Return Reply(1, New JObject From {{"Status", 1}, {"Message", "Session expired"}})
+        Dim a As New JArray
+        For Each r As DataRow In D.Positions(client).Rows
+            Dim booked As Decimal = Math.Round(Math.Min(CDec(r("BuyQty")), CDec(r("SellQty"))) * (CDec(r("SellAvgRate")) - CDec(r("BuyAvgRate"))), 2)
+            a.Add(New JObject From {{"MTFFLag", "N"}, {"Exch", CStr(r("Exch"))}, {"ExchType", CStr(r("ExchType"))}, {"ScripCode", CInt(r("ScripCode"))}, {"ScripName", CStr(r("ScripName"))},
+                {"BuyQty", CInt(r("BuyQty"))}, {"BuyAvgRate", CDec(r("BuyAvgRate"))}, {"BuyValue", CDec(r("BuyValue"))}, {"SellQty", CInt(r("SellQty"))}, {"SellAvgRate", CDec(r("SellAvgRate"))},
+                {"SellValue", CDec(r("SellValue"))}, {"NetQty", CInt(r("NetQty"))}, {"BookedPL", booked}, {"LTP", CDec(r("LTP"))}, {"OrderFor", CStr(r("delvIntra"))}, {"BodQty", 0},
+                {"PreviousClose", D.HighLowClose(CStr(r("Exch")), CStr(r("ExchType")), CLng(r("ScripCode")))(2)}, {"MTOM", CDec(r("MTOM")) - booked}, {"Multiplier", 1}, {"AvgRate", 0}})
+        Next
+        Return Reply(0, New JObject From {{"Status", 0}, {"Message", "Success"}, {"NetPositionDetail", a}, {"MTFNetPositionDetail", New JArray}})
+    End Function
+
+    ''' <summary>GetVTTOrderRes: the client's orders that stay till a date or till cancelled
+    ''' (validity GTD 1, GTC 2, VTD 5), each as its initial leg.</summary>
+    Private Shared Function VttOrders(ByVal b As JObject) As String
+        Dim client As String = S(b, "ClientCode").ToUpper
+        If Not D.HasSession(client) Then Return Reply(1, New JObject From {{"Status", 1}, {"Message", "Session expired"}})
+        Dim a As New JArray
+        SyncLock D.Lock
+            For Each o As DataRow In D.Orders.Rows
+                If CStr(o("ClientCode")) <> client OrElse o("OrderValidity") Is DBNull.Value OrElse Not {1, 2, 5}.Contains(CInt(o("OrderValidity"))) Then Continue For
+                Dim st As String = CStr(o("Status"))
+                a.Add(New JObject From {{"VTTOrderId", CStr(o("BrokerOrderId"))}, {"Exch", CStr(o("Exch"))}, {"ExchType", CStr(o("ExchType"))}, {"ScripCode", CInt(o("ScripCode"))}, {"Symbol", CStr(o("ScripName"))},
+                    {"InitialLimitPrice", CDec(o("Rate"))}, {"StopLossLimitPrice", 0}, {"InitialTriggerPrice", CDec(o("SLTriggerRate"))}, {"StopLossTriggerPrice", 0}, {"ProfitLimitPrice", 0}, {"ProfitTriggerPrice", "0"},
+                    {"IsInitialTriggered", If(CInt(o("TradedQty")) > 0, "Y", "N")}, {"IsSLTrigrered", "N"}, {"IsProfitTrigrered", "N"}, {"BuySell", If(CStr(o("BuySell")) = "B", "1", "2")}, {"MatchingCondition", ""},
+                    {"Quantity", CInt(o("Qty"))}, {"InitialStatus", If(st = "Cancelled", "C", If(CStr(o("RequestType")) = "M", "M", "P"))}, {"SLStatus", "N"}, {"ProfitStatus", "N"}, {"CreatedOn", CDate(o("LocalOrderTime"))},
+                    {"InitialTriggerTime", CDate(o("BrokerOrderTime"))}, {"SLTriggerTime", CDate(o("BrokerOrderTime"))}, {"ProfitTriggerTime", CDate(o("BrokerOrderTime"))},
+                    {"InitialOrderStatus", st}, {"SLOrderStatus", ""}, {"ProfitOrderStatus", ""}})
+            Next
+        End SyncLock
+        Return Reply(0, New JObject From {{"Status", 0}, {"Message", "Success"}, {"ClientCode", client}, {"VTTOrderData", a}})
+    End Function
+
+    ''' <summary>The order core's GET .../Core/Order/V2/OrderHistory/{client}/{exch}/{type}/{exchOrderId}
+    ''' (OrderHistoryV2Res): every state the order went through, newest first.</summary>
+    Public Shared Function OrderHistory(ByVal pathText As String, ByRef status As Integer) As String
+        Dim p() As String = pathText.Split("/"c).Reverse.Take(4).Reverse.ToArray
+        Dim client As String = p(0).ToUpper
+        If Not D.HasSession(client) Then status = 401 : Return Reply(1, New JObject From {{"Status", 1}, {"Message", "Session expired"}})
+        Dim a As New JArray
+        SyncLock D.Lock
+            Dim states As List(Of DataRow) = D.History.Rows.Cast(Of DataRow).Where(Function(o) CStr(o("ClientCode")) = client AndAlso CStr(o("Exch")) = p(1) AndAlso CStr(o("ExchType")) = p(2) AndAlso CStr(o("ExchOrderId")) = p(3)).ToList
+            states.Reverse()
+            For Each o As DataRow In states
+                a.Add(New JObject From {{"RequestType", CStr(o("RequestType"))}, {"BrokerOrderId", CInt(o("BrokerOrderId"))}, {"BrokerOrderTime", CDate(o("BrokerOrderTime"))}, {"Exch", CStr(o("Exch"))},
+                    {"ExchType", CStr(o("ExchType"))}, {"ScripCode", CInt(o("ScripCode"))}, {"ScripName", CStr(o("ScripName"))}, {"BuySell", CStr(o("BuySell"))}, {"Qty", CInt(o("Qty"))}, {"Rate", CDec(o("Rate"))},
+                    {"AtMarket", CStr(o("AtMarket"))}, {"WithSL", CStr(o("WithSL"))}, {"SLTriggerRate", CDec(o("SLTriggerRate"))}, {"SLTriggered", CStr(o("SLTriggered"))}, {"ExchOrderID", CLng(o("ExchOrderId"))},
+                    {"ExchOrderTime", New Date(1980, 1, 1).AddSeconds(CInt(o("ExchOrderTime")))}, {"OrderStatus", CStr(o("Status"))}, {"AfterHours", CStr(o("AfterHours"))}, {"AHProcess", CStr(o("AHProcess"))},
+                    {"OldorderQty", CInt(o("OldOrderQty"))}, {"TradedQty", CInt(o("TradedQty"))}, {"PendingQty", CInt(o("PendingQty"))}, {"OrderRequesterCode", CStr(o("OrderRequesterCode") & "")},
+                    {"DisClosedQty", CInt(o("DisclosedQty"))}, {"TerminalId", CInt(o("TerminalId"))}, {"DelvIntra", CStr(o("OrderFor"))}, {"OrderValidity", CInt(o("OrderValidity"))}, {"OrderValidUpto", ""},
+                    {"Reason", CStr(o("Reason") & "")}, {"SMOSLLimitRate", CDec(o("SMOSLLimitRate"))}, {"SMOSLTriggerRate", CDec(o("SMOSLTriggerRate"))}, {"SMOProfitRate", CDec(o("SMOProfitRate"))},
+                    {"SMOTrailingSL", CDec(o("SMOTrailingSL"))}, {"IsMTF", CStr(o("MTFFlag"))}})
+            Next
+        End SyncLock
+        Return Reply(0, New JObject From {{"Status", If(a.Count = 0, 1, 0)}, {"Message", If(a.Count = 0, "No history for this order", "Success")}, {"OrderHistoryDetails", a}})
     End Function
 
     Private Shared Function ClientToken(ByVal b As JObject) As String

@@ -497,7 +497,7 @@ Public Class SoapApi
             b.Write(CShort(If(CStr(t("BuySell")) = "B", 1, 2))) : b.Write(CInt(t("Qty")))
             b.Write(CInt(Decimal.Parse(CStr(t("Rate")), Globalization.CultureInfo.InvariantCulture) * scale)) : b.Write(CInt(t("OrgQty"))) : b.Write(CInt(t("PendingQty")))
             b.Write(0) : b.Write(CLng(t("ExchangeOrderID"))) : b.Write(CInt(t("ExchangeTradeID")))
-            b.Write(CInt((Date.Parse(CStr(t("ExchangeTradeTime")), Globalization.CultureInfo.InvariantCulture) - New Date(1980, 1, 1)).TotalSeconds)) : b.Write(CByte(AscW(CStr(t("delvIntra")))))
+            b.Write(CInt(t("ExchangeTradeTime"))) : b.Write(CByte(AscW(CStr(t("delvIntra")))))
             w.Write(rec)
         Next
         Return ms.ToArray

@@ -15,6 +15,7 @@ Public Class Store
     Public Warnings As DataTable ' order warnings per scrip (warnings.csv)
     Public Orders As DataTable   ' the terminal's "Order" schema (XMLHandler.getOrderHistoryDs)
     Public Trades As DataTable   ' the terminal's "Trade" schema (XMLHandler.getTradesEquityDS)
+    Public ReadOnly History As DataTable = OrderTable() ' each state an order went through, oldest first
     Public Pins As DataTable
     Private Prices As New Dictionary(Of String, Decimal)
     Private PriceRows As New Dictionary(Of String, DataRow)
@@ -424,6 +425,7 @@ Public Class Store
                 o("SLTriggered") = "N" : o("TradedQty") = 0 : o("PendingQty") = qty : o("OldOrderQty") = 0 : o("ExchOrderId") = "0" : o("ExchOrderTime") = 0
                 o("AfterHours") = "N" : o("AHProcess") = "N" : o("PropriteryOrd") = "N" : o("TerminalId") = 0 : o("OrderFor") = If(intraday, "I", "D")
                 o("UniqueOrderID") = uniqueId : o("OrderValidity") = validity : o("UniqueKey") = CStr(o("BrokerOrderId")) : o("MTFFlag") = "N"
+                o("SMOSLLimitRate") = 0 : o("SMOProfitRate") = 0 : o("SMOSLTriggerRate") = 0 : o("SMOTrailingSL") = 0
                 Dim lst As Decimal = LastRate(exch, exchType, code)
                 Dim reason As String = ""
                 If s Is Nothing Then
@@ -449,6 +451,7 @@ Public Class Store
                 End If
                 Orders.Rows.Add(o)
             End If
+            History.ImportRow(o)
             Program.Log("order " & CStr(o("BrokerOrderId")) & " " & orderFor & " " & client & " " & buySell & " " & CStr(o("Qty")) & " " & exch & exchType & code & " @" & If(atMarket, "MKT", CStr(price)) & ": " & message)
             MatchOrders()
             SaveBooks()
@@ -483,17 +486,45 @@ Public Class Store
                 t("ClientCode") = o("ClientCode") : t("Exch") = o("Exch") : t("ExchType") = o("ExchType") : t("ScripCode") = CStr(o("ScripCode"))
                 t("ScripName") = o("ScripName") : t("BuySell") = o("BuySell") : t("Qty") = CStr(q) : t("Rate") = lst.ToString(Globalization.CultureInfo.InvariantCulture)
                 t("OrgQty") = CStr(o("Qty")) : t("PendingQty") = "0" : t("ExchangeOrderID") = o("ExchOrderId")
-                t("ExchangeTradeID") = (5000000 + Trades.Rows.Count + 1).ToString : t("ExchangeTradeTime") = Now.ToString("yyyy-MM-ddTHH:mm:ss")
-                t("TradeType") = "N" : t("delvIntra") = o("OrderFor") : t("Multiplier") = Mult(o).ToString(Globalization.CultureInfo.InvariantCulture)
-                t("UniqueKey") = t("ExchangeTradeID") : t("MTFFlag") = o("MTFFlag")
+                t("ExchangeTradeID") = (5000000 + Trades.Rows.Count + 1).ToString : t("ExchangeTradeTime") = CStr(CInt((Now - New Date(1980, 1, 1)).TotalSeconds))
+                t("TradeType") = "ON" : t("delvIntra") = o("OrderFor") : t("Multiplier") = Mult(o).ToString(Globalization.CultureInfo.InvariantCulture)
+                ' the key the terminal gives a trade (TcpReceiver.UpdateTradeData): expiry, option type,
+                ' strike and ISIN, which joins a scrip's NSE and BSE trades in one net position
+                Dim sc As DataRow = FindScrip(CStr(o("Exch")), CStr(o("ExchType")), CLng(o("ScripCode")))
+                t("UniqueKey") = If(sc Is Nothing, t("ExchangeTradeID"), New Date(1980, 1, 1).AddSeconds(CLng(sc("Expiry"))).ToString("yyyyMMdd") & CStr(sc("CpType")) & CStr(sc("StrikeRate")) & CStr(sc("ISIN") & ""))
+                t("MTFFlag") = o("MTFFlag")
                 Trades.Rows.Add(t)
                 o("TradedQty") = CInt(o("TradedQty")) + q : o("PendingQty") = 0 : o("Status") = "Fully Executed" : o("Rate") = lst
+                History.ImportRow(o)
                 Program.Log("trade " & CStr(t("ExchangeTradeID")) & " order " & CStr(o("BrokerOrderId")) & " " & q & " @" & lst)
                 changed = True
             Next
             If changed Then SaveBooks()
         End SyncLock
     End Sub
+
+    ''' <summary>Moves qty of a client's day position on one side from one product to the other
+    ''' (D/I): its trades are marked with the new product, the last one split when only part of it
+    ''' moves. Returns the message for the terminal.</summary>
+    Public Function ConvertPosition(ByVal client As String, ByVal exch As String, ByVal exchType As String, ByVal code As Long, ByVal fromProduct As String, ByVal toProduct As String, ByVal buySell As String, ByVal qty As Integer) As String
+        SyncLock Lock
+            Dim rows As List(Of DataRow) = Trades.Rows.Cast(Of DataRow).Where(Function(t) CStr(t("ClientCode")) = client AndAlso CStr(t("Exch")) = exch AndAlso CStr(t("ExchType")) = exchType AndAlso CLng(t("ScripCode")) = code AndAlso CStr(t("BuySell")) = buySell AndAlso CStr(t("delvIntra")) = fromProduct).ToList
+            If qty <= 0 OrElse fromProduct = toProduct OrElse rows.Sum(Function(t) CInt(t("Qty"))) < qty Then Return "No position of " & qty & " to convert"
+            Dim left As Integer = qty
+            For Each t As DataRow In rows
+                If left = 0 Then Exit For
+                If CInt(t("Qty")) > left Then
+                    Dim rest As DataRow = Trades.NewRow
+                    rest.ItemArray = t.ItemArray : rest("Qty") = CStr(CInt(t("Qty")) - left) : Trades.Rows.Add(rest)
+                    t("Qty") = CStr(left)
+                End If
+                t("delvIntra") = toProduct : left -= CInt(t("Qty"))
+            Next
+            Program.Log("conversion " & client & " " & buySell & " " & qty & " " & exch & exchType & code & " " & fromProduct & " -> " & toProduct)
+            SaveBooks()
+            Return "Position converted"
+        End SyncLock
+    End Function
 
     ''' <summary>Net position per scrip of a client from the day's trades.</summary>
     Public Function Positions(ByVal client As String) As DataTable
