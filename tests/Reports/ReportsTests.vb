@@ -18,7 +18,10 @@ Public Class ReportsTests
         WebSerMethod.WebRefTTAdv = New JalriMex.Service With {.Url = sUrl & "/Tservice/service.asmx", .CookieContainer = New CookieContainer}
         WebSerMethod.webRefReports = New RealReports.Equity With {.Url = sUrl & "/Tservice/Equity.asmx", .CookieContainer = New CookieContainer}
         WebSerMethod.MServiceURL = sUrl & "/Mob/Service1.svc"
+        WebSerMethod.MServiceURLOrderCore = sUrl
         AppUserRights.AppRights.MyLoginVia = AppUserRights.AppRights.LoginVia.TTPRO
+        ' a window that fails to paint brings no error dialog or exit question to block the run
+        AddHandler Application.ThreadException, Sub(s, e) Console.WriteLine(e.Exception)
         frmMDI = New MainMDI
         GlobalParam.stLogin.EmailID = "CLIENT1"
         GlobalParam.stLogin.ClientCode = ""
@@ -33,6 +36,17 @@ Public Class ReportsTests
         GeneralSetting.OrdRepColorSetting = DefultSettingForOrdRepColor()
         GenMWSetting()
         frmMDI.Show()
+        ' the scrip master the login reads from the download site
+        Dim bins As New List(Of String)
+        For Each n As String In {"NseCash", "NseFO", "BseCash", "Currency", "MDCommFNO", "BseFO", "BseCurrency"}
+            bins.Add(Path.Combine(sDir, n & ".bin"))
+            Using z As New Compression.GZipStream(File.OpenRead(Path.Combine(sDir, "www", "Download", "TTADVClient", "ScripMaster" & n & ".gz")), Compression.CompressionMode.Decompress), f As FileStream = File.Create(bins.Last)
+                z.CopyTo(f)
+            End Using
+        Next
+        ReadMasters(bins(0), bins(1), bins(2), bins(3), bins(4), "", False, bins(5), bins(6))
+        frmMDI.FillScripDataInHash()
+        WaitFor(Function() g_ScripInHash.Count > 0)
         Return sDir
     End Function
 
@@ -67,6 +81,120 @@ Public Class ReportsTests
         Dim f As frmReport = Books()
         Assert.Contains(f.grTrades.Rows.Cast(Of DataGridViewRow), Function(r) CStr(r.Cells("Qty").Value) = "3" AndAlso Val(r.Cells("Rate").Value) = 3990.25)
         Assert.Contains(f.grNetPos.Rows.Cast(Of DataGridViewRow), Function(r) Val(r.Cells("Net Qty").Value) = 3)
+    End Sub
+
+    ' A limit order of CLIENT1 through the order window's sender; bGTC is the window's VTD choice.
+    Private Shared Sub PlaceOrder(ByVal sBuySell As String, ByVal sSymbol As String, ByVal iCode As Integer, ByVal lQty As Long, ByVal dRate As Double, Optional ByVal bGTC As Boolean = False)
+        Call New OrderSender().CreateAndSend_CashOrderV2("CLIENT1", 0, sBuySell, sSymbol, lQty, 0, 0, 0, 0, "N", "EQ", 0, False, dRate, 0, False, bGTC, False, iCode, "N", 11, False, False, False, 0, "D", False, "", False, "", Today)
+    End Sub
+
+    ' Pixels of a cell, as the grid paints it, that differ from the cell's background: its text.
+    Private Shared Function Ink(ByVal g As DataGridView, ByVal iCol As Integer, ByVal iRow As Integer) As Integer
+        Dim r As Rectangle = g.GetCellDisplayRectangle(iCol, iRow, False)
+        Dim bmp As New Bitmap(g.Width, g.Height)
+        g.DrawToBitmap(bmp, New Rectangle(0, 0, g.Width, g.Height))
+        Dim n As Integer = 0
+        For x As Integer = r.Left + 1 To r.Right - 2
+            For y As Integer = r.Top + 1 To r.Bottom - 2
+                If bmp.GetPixel(x, y) <> bmp.GetPixel(r.Left + 1, r.Top + 1) Then n += 1
+            Next
+        Next
+        Return n
+    End Function
+
+    ' Mono draws no cell text in rows lower than the font needs (16 px): the order book, the
+    ' analyser's action watch and the MF order book show their values.
+    <Fact>
+    Public Sub BookGridsDrawTheirText()
+        PlaceOrder("B", "RELIANCE", 2885, 4, 2700)
+        Dim f As frmReport = Books()
+        Dim row As DataGridViewRow = f.grOrders.Rows.Cast(Of DataGridViewRow).First(Function(r) CStr(r.Cells("Qty").Value) = "4")
+        Assert.True(Ink(f.grOrders, f.grOrders.Columns("Qty").Index, row.Index) > 0, "order book")
+        frmMDI.MnuMarketAnalEquity.PerformClick()
+        Dim aw As DataGridView = frmMDI.objMarketAnalEqu.grActionWatch
+        aw.Rows.Add("N", "C", "2885", "RELIANCE", "High", "2876.20", "10:01:02")
+        Assert.True(Ink(aw, 3, aw.Rows.Count - 1) > 0, "action watch")
+        frmMDI.ToolStripMenuItem8.PerformClick() ' Mutual Fund > Order Book
+        MFReport.AddRecord("N"c, 101, "AXISBLUECHIP", "AXIS BLUECHIP FUND", "B"c, 10, 58.42, 584.2, "F"c, "", "P"c)
+        Assert.True(Ink(MFReport.grOrders, 2, 0) > 0, "MF order book")
+    End Sub
+
+    ' Holdings (F12): each row's exchange choice stays in its own cell and the grid paints it.
+    <Fact>
+    Public Sub HoldingsTabShowsTheHoldings()
+        frmMDI.OpenReportWindow(5, False)
+        fReports.FillholdingAPI("CLIENT1")
+        Dim g As DataGridView = fReports.grHoldingsAPI
+        Dim row As DataGridViewRow = g.Rows.Cast(Of DataGridViewRow).First(Function(r) CStr(r.Cells("Name").Value) = "INFY")
+        Assert.Equal("NSE", CStr(row.Cells("Exchange").Value))
+        Assert.Equal("C", CStr(row.Cells("Exch Type").Value))
+        Assert.True(Ink(g, g.Columns("Exchange").Index, row.Index) > 0)
+    End Sub
+
+    ' Order and trade confirmations and a rejection reach the Confirmations tab, newest first,
+    ' and the Activity Log.
+    <Fact>
+    Public Sub ConfirmationsAndActivityLogListTheMessages()
+        Dim msgs() As String = {"CLIENT1 your place order request to BUY TCS 3 at Rs. 3991.10 is confirmed by exchange.",
+                                "Trade confirmation for CLIENT1 to BUY TCS 3 (0/3) at Rs 3,991.00",
+                                "CLIENT1 your place order request to SELL TCS 100 at Rs. 3990.90 Insufficient holding to sell"}
+        frmMDI.OpenReportWindow(4, False)
+        For Each m As String In msgs
+            frmMDI.ConfirmationsMess11_NonInvoke(m & "|False")
+            frmMDI.Write2MsgBoard111_NonInvoke(m & "|CLIENT1")
+        Next
+        For i As Integer = 0 To 2
+            Assert.EndsWith(msgs(2 - i), frmMDI.rtxtConfirmation.Lines(i))
+            Assert.EndsWith(msgs(2 - i), fReports.TxtHistoricalMessage.Lines(i))
+        Next
+    End Sub
+
+    ' Every row of the order and trade books is filled, not only the first.
+    <Fact>
+    Public Sub BooksFillEveryRow()
+        PlaceOrder("B", "RELIANCE", 2885, 2, 2900)
+        PlaceOrder("B", "INFY", 1594, 5, 1400)
+        Dim f As frmReport = Books()
+        For Each q As String In {"2", "5"}
+            Assert.Contains(f.grOrders.Rows.Cast(Of DataGridViewRow), Function(r) CStr(r.Cells("Qty").Value) = q AndAlso CStr(r.Cells("Status").Value) <> "")
+        Next
+        Assert.All(f.grTrades.Rows.Cast(Of DataGridViewRow), Sub(r) Assert.Equal(Today, CDate(r.Cells("Trade Time").Value).Date))
+    End Sub
+
+    ' A scrip bought on NSE and BSE is one net position, keyed "NC2885/BC500325"; a live rate of
+    ' the exchange it shows reaches its row and its MTM.
+    <Fact>
+    Public Sub NetPositionTakesTheLiveRate()
+        PlaceOrder("B", "RELIANCE", 2885, 1, 2900)
+        Call New OrderSender().CreateAndSend_CashOrderV2("CLIENT1", 0, "B", "RELIANCE", 1, 0, 0, 0, 0, "B", "A", 0, False, 2900, 0, False, False, False, 500325, "N", 13, False, False, False, 0, "D", False, "", False, "", Today)
+        Dim f As frmReport = Books()
+        Dim row As DataGridViewRow = f.grNetPos.Rows.Cast(Of DataGridViewRow).First(Function(r) CStr(r.Cells("Name").Value) = "RELIANCE")
+        Assert.Equal("NSE", CStr(row.Cells("Exchange").Value))
+        f.UpdatecurrentRate(2885, "N"c, "C"c, 2890.5, 2863.5)
+        Assert.Equal(2890.5, Val(row.Cells("Current Rate").Value))
+        Assert.Equal((2890.5 - Val(row.Cells("Avg Buy Rate").Value)) * Val(row.Cells("Net Qty").Value), Val(row.Cells("MtmPL").Value), 2)
+    End Sub
+
+    ' The Expand cell of an executed order lists its earlier state under it.
+    <Fact>
+    Public Sub ExpandListsTheOrderHistory()
+        PlaceOrder("B", "INFY", 1594, 9, 1600)
+        Dim f As frmReport = Books()
+        Dim row As DataGridViewRow = f.grOrders.Rows.Cast(Of DataGridViewRow).First(Function(r) CStr(r.Cells("Qty").Value) = "9")
+        f.grOrders.CurrentCell = row.Cells("Expand")
+        GetType(DataGridView).GetMethod("OnCellClick", Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance).Invoke(f.grOrders, {New DataGridViewCellEventArgs(row.Cells("Expand").ColumnIndex, row.Index)})
+        Dim state As DataGridViewRow = f.grOrders.Rows(row.Index + 1)
+        Assert.Equal(row.Cells("Exchange OrderID").Value.ToString, state.Cells("Exchange OrderID").Value.ToString)
+        Assert.Equal("Pending", CStr(state.Cells("Status").Value))
+    End Sub
+
+    ' The VTT tab lists an order placed with the window's VTD (good till date) validity.
+    <Fact>
+    Public Sub VttTabListsTheGttOrder()
+        PlaceOrder("B", "INFY", 1594, 6, 1450, True)
+        frmMDI.OpenReportWindow(6, False)
+        fReports.RefreshSelTab(6)
+        Assert.Contains(fReports.grOrdersGTTSIP.Rows.Cast(Of DataGridViewRow), Function(r) CStr(r.Cells("Qty").Value) = "6" AndAlso CStr(r.Cells("Status").Value) = "Pending")
     End Sub
 
     <Fact>

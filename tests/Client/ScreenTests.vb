@@ -1,0 +1,57 @@
+' What 011 puts on screen under Mono: its message board and confirmations box (RichTextBox)
+' and a grid set up by its GridSetting (the action watch).
+Partial Public Class ClientTests
+
+    ' Pixels of a cell, as the grid paints it, that differ from the cell's background: its text.
+    Private Shared Function Ink(ByVal g As DataGridView, ByVal iCol As Integer, ByVal iRow As Integer) As Integer
+        Dim r As Rectangle = g.GetCellDisplayRectangle(iCol, iRow, False)
+        Dim bmp As New Bitmap(g.Width, g.Height)
+        g.DrawToBitmap(bmp, New Rectangle(0, 0, g.Width, g.Height))
+        Dim n As Integer = 0
+        For x As Integer = r.Left + 1 To r.Right - 2
+            For y As Integer = r.Top + 1 To r.Bottom - 2
+                If bmp.GetPixel(x, y) <> bmp.GetPixel(r.Left + 1, r.Top + 1) Then n += 1
+            Next
+        Next
+        Return n
+    End Function
+
+    <Fact>
+    Public Sub MessagesAndActionWatchShowOnScreen()
+        If frmMDI Is Nothing Then frmMDI = New MainMDI
+        frmMsg = New frmMessages
+        frmMDI.Show()
+        Dim msgs() As String = {"CLIENT1 your order to BUY INFY 5 at 1521.40 is confirmed", "CLIENT1 your order to SELL TCS 3 at 3990.90 is confirmed", "CLIENT1 your order to SELL TCS 100 is rejected: Insufficient holding"}
+        For Each m As String In msgs
+            frmMsg.ConfirmationsMess(m, False, False)
+        Next
+        For i As Integer = 0 To 2
+            Assert.EndsWith(msgs(2 - i), frmMsg.rtxtConfirmation.Lines(i))
+        Next
+        ' The board, newest first, keeps its last lines once it holds more than eight, each whole.
+        Dim board As New List(Of String)
+        For k As Integer = 1 To 12
+            board.Insert(0, If(k > 9, msgs(k - 10), "CLIENT1 your order " & k & " is pending"))
+            frmMDI.Write2MsgBoard(board(0), True, 0, "CLIENT1")
+        Next
+        Dim lines() As String = frmMDI.rtxtOrderMess.Lines
+        For i As Integer = 0 To lines.Length - 2
+            Assert.EndsWith(board(i), lines(i))
+        Next
+        Assert.Equal("", lines.Last)
+
+        Dim dt As New DataTable("ScripMaster")
+        For Each c As String In {"ScripCode", "Exch", "ExchType", "Name"}
+            dt.Columns.Add(c)
+        Next
+        dt.Rows.Add("1594", "N", "C", "INFY")
+        Module1.g_DSScripMaster = New DataSet
+        Module1.g_DSScripMaster.Tables.Add(dt)
+        GenSetting(1)
+        Dim aw As New frmActionWatch With {.MdiParent = frmMDI}
+        aw.Show()
+        aw.UpdateActionWatch(1594, 1521.0, "New High", Now)
+        Assert.True(Ink(aw.grActionWatch, aw.grActionWatch.Columns(frmActionWatch.cSYMBOL).Index, 0) > 0)
+        aw.Close()
+    End Sub
+End Class
