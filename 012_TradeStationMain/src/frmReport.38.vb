@@ -123,12 +123,18 @@ Public Class TradeBookSummary
     End Sub
 
     ''' <summary>
-    ''' Totals one Buy or Sell group of order-history or trade rows (Key.BuySell, g = the rows).
+    ''' Totals one Buy or Sell group of order-history or trade rows (Key.BuySell, g = the rows) as
+    ''' the other holding summaries do: orders count only OrderFor "D" (a RequestType "C" order its
+    ''' TradedQty), trades only "Delivery".
     ''' </summary>
     Public Sub New(ByVal grp As Object)
         BuySell = grp.Key.BuySell
         For Each dr As DataRow In grp.g
-            TotQty += Val(dr("Qty"))
+            If dr.Table.Columns.Contains("OrderFor") Then
+                TotQty += CInt(IIf(dr("OrderFor") = "D", IIf(dr("RequestType") = "C", dr("TradedQty"), dr("Qty")), 0))
+            Else
+                TotQty += CInt(IIf(dr("DelvIntra") = "Delivery", dr("Qty"), 0))
+            End If
             UniqueKey = dr("UniqueKey").ToString
         Next
     End Sub

@@ -111,6 +111,12 @@ Public Class SoapApi
                 If clients.Contains(CStr(r("ClientCode"))) Then t.ImportRow(r)
             Next
         End SyncLock
+        ' a trade's product goes in the words 012 reads from its trade book (Delivery, Intraday)
+        If t.Columns.Contains("delvIntra") Then
+            For Each r As DataRow In t.Select("delvIntra IN ('D','I')")
+                r("delvIntra") = If(CStr(r("delvIntra")) = "D", "Delivery", "Intraday")
+            Next
+        End If
         Return t
     End Function
 

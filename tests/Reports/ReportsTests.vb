@@ -69,6 +69,30 @@ Public Class ReportsTests
         Assert.Contains(f.grNetPos.Rows.Cast(Of DataGridViewRow), Function(r) Val(r.Cells("Net Qty").Value) = 3)
     End Sub
 
+    ' FrmReport.31 IntradayScripNotInHolding, the holdings grid's row of a scrip bought today and
+    ' not held: of a delivery buy of 4 and an intraday buy of 2 that fill and a delivery buy of 5
+    ' that is cancelled, only the delivery order and trade count (TradeBookSummary).
+    <Fact>
+    Public Sub HoldingsRowOfTodaysBuysCountsDeliveryOnly()
+        For Each o As Object() In {New Object() {4, 1600, "D"}, New Object() {2, 1600, "I"}, New Object() {5, 1400, "D"}}
+            Call New OrderSender().CreateAndSend_CashOrderV2("CLIENT1", 0, "B", "INFY", o(0), 0, 0, 0, 0, "N", "EQ", 0, False, o(1), 0, False, False, False, 1594, "N", 13, False, False, False, 0, o(2), False, "", False, "", Today)
+        Next
+        Dim p As DataRow = BrokerServer.Program.Data.Orders.Select("ScripCode=1594 AND Status='Pending'")(0)
+        Call New OrderSender().CreateAndSend_CashOrderV2("CLIENT1", 2, "B", "INFY", 5, p("ExchOrderId"), 5, 0, p("ExchOrderTime"), "N", "EQ", 0, False, 1400, 0, False, False, False, 1594, "N", 13, False, False, False, 0, "D", False, "", False, "", Today)
+        Dim f As frmReport = Books()
+        Dim tabs As TabControl = f.GetType.GetProperty("TabCtrl", Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance).GetValue(f)
+        Try
+            ' the grid's own builder and filler, which no menu of 012 calls
+            f.GetType.GetMethod("CreateHoldingGrid", Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance).Invoke(f, Nothing)
+            f.FillHoldingGrid()
+        Finally
+            ' the builder selected the Holdings tab, whose API grid Mono can't paint yet
+            tabs.SelectedIndex = 0
+        End Try
+        Dim r As DataGridViewRow = f.grHoldings.Rows.Cast(Of DataGridViewRow).Single(Function(x) CStr(x.Cells("Scrip Code").Value) = "1594")
+        Assert.Equal({"4/4", "4"}, {CStr(r.Cells("Traded/Total Bought Qty").Value), CStr(r.Cells("Qty To Sell").Value)})
+    End Sub
+
     <Fact>
     Public Sub MarginTabShowsTheClientsMargin()
         frmMDI.OpenReportWindow(3, False)
