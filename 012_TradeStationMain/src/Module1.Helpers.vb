@@ -352,23 +352,15 @@ Partial Public Module Module1
     End Function
 
     ''' <summary>
-    ''' FUTIDX, FUTSTK, OPTIDX, OPTSTK, CURRFUT or CURROPT for a derivative; "" for cash or an
-    ''' unknown scrip. Without an exchange the scrip is looked up by its code alone.
+    ''' FUTIDX, FUTSTK, OPTIDX, OPTSTK, CURRFUT or CURROPT for a derivative, from the scrip bar's
+    ''' ScripAdd.getInstrumentType; "" for cash or an unknown scrip. Without an exchange the scrip is
+    ''' looked up by its code alone.
     ''' </summary>
     Public Function getInstrumentType(ByVal ScripCode As Long, Optional ByVal Exch As String = "", Optional ByVal ExchType As String = "") As String
         Try
             Dim m_ScripMaster As ScripMasterForHashTbl = ScripFromHash(ScripCode, Exch, ExchType)
             If m_ScripMaster Is Nothing Then Return ""
-            Dim bFuture As Boolean = Trim(m_ScripMaster.CpType) = "XX" And Val(m_ScripMaster.StrikeRate) = 0
-            Select Case Trim(m_ScripMaster.Exchtype)
-                Case "D"
-                    Dim ScripName As String = Split(Trim(m_ScripMaster.Name), " ")(0).ToUpper
-                    Dim bIndex As Boolean = (ScripName = "NIFTY" Or ScripName = "CNXIT" Or ScripName = "BANKNIFTY" Or ScripName = "JUNIOR" Or ScripName = "MINIFTY")
-                    Return IIf(bFuture, "FUT", "OPT") & IIf(bIndex, "IDX", "STK")
-                Case "U"
-                    If m_ScripMaster.Instrument Is Nothing Then Return ""
-                    Return IIf(bFuture, "CURRFUT", "CURROPT")
-            End Select
+            Return frmMDI.ScripAdd1.getInstrumentType(ScripCode, m_ScripMaster.Exch, m_ScripMaster.Exchtype)
         Catch ex As Exception
             ErrorLog(ex.StackTrace, ex.ToString)
         End Try
