@@ -3,17 +3,6 @@
 ''' the last loaded chart (objChart) over the range.
 ''' </summary>
 Public Class frmCustomPeriod
-    Inherits System.Windows.Forms.Form
-
-    Private dtFrom As New DateTimePicker With {.Location = New Point(12, 12)}
-    Private dtTo As New DateTimePicker With {.Location = New Point(12, 40)}
-    Private WithEvents cmdOK As New Button With {.Text = "OK", .Location = New Point(12, 70)}
-
-    Public Sub New()
-        Text = "Custom Period"
-        ClientSize = New Size(230, 105)
-        Controls.AddRange(New Control() {dtFrom, dtTo, cmdOK})
-    End Sub
 
     Private Sub cmdOK_Click(ByVal sender As Object, ByVal e As System.EventArgs) Handles cmdOK.Click
         If DateDiff(DateInterval.DayOfYear, dtFrom.Value, dtTo.Value) < 2 Then

@@ -3,23 +3,6 @@
 ''' servers, the web server's address as WhatISMyIP reports it through ShowIISIP).
 ''' </summary>
 Public Class frmAboutUs
-    Inherits System.Windows.Forms.Form
-
-    Private ReadOnly lblInfo As New Label With {.Dock = DockStyle.Fill, .Padding = New Padding(10)}
-    Private ReadOnly lblIISServer As New Label With {.Dock = DockStyle.Bottom, .Height = 24, .Padding = New Padding(10, 0, 0, 0), .Text = "IIS IP           : "}
-    Private WithEvents btnOK As New Button With {.Text = "OK", .Dock = DockStyle.Bottom}
-
-    Public Sub New()
-        Me.Name = "frmAboutUs"
-        Me.Text = "About Trade Station"
-        Me.FormBorderStyle = FormBorderStyle.FixedDialog
-        Me.MaximizeBox = False
-        Me.MinimizeBox = False
-        Me.Size = New Size(420, 260)
-        Controls.Add(lblInfo)
-        Controls.Add(lblIISServer)
-        Controls.Add(btnOK)
-    End Sub
 
     Private Sub frmAboutUs_Load(ByVal sender As Object, ByVal e As EventArgs) Handles MyBase.Load
         Try

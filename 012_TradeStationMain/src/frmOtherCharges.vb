@@ -3,7 +3,6 @@
 ''' taxes and fees as the brokerage calculator returned them, and their total.
 ''' </summary>
 Public Class frmOtherCharges
-    Inherits System.Windows.Forms.Form
 
     Public Turnover As Double
     Public Brokerage As Double
@@ -14,18 +13,6 @@ Public Class frmOtherCharges
     Public GST As Double
     Public SEBICharges As Double
     Public TotalCharges As Double
-
-    Private ReadOnly grdCharges As New DataGridView With {.Dock = DockStyle.Fill, .ReadOnly = True, .AllowUserToAddRows = False, .RowHeadersVisible = False, .AutoSizeColumnsMode = DataGridViewAutoSizeColumnsMode.Fill}
-
-    Public Sub New()
-        Me.Name = "frmOtherCharges"
-        Me.Text = "Other Charges"
-        Me.Size = New Size(320, 330)
-        grdCharges.Columns.Add("Charge", "Charge")
-        grdCharges.Columns.Add("Amount", "Amount (Rs.)")
-        grdCharges.Columns(1).DefaultCellStyle.Alignment = DataGridViewContentAlignment.MiddleRight
-        Controls.Add(grdCharges)
-    End Sub
 
     Private Sub frmOtherCharges_Load(ByVal sender As Object, ByVal e As EventArgs) Handles MyBase.Load
         Try

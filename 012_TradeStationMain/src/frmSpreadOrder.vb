@@ -4,7 +4,6 @@
 ''' nearest futures; those of an existing order come from its spread order details.
 ''' </summary>
 Public Class frmSpreadOrder
-    Inherits System.Windows.Forms.Form
 
     Public RequestType As Short
     Public ScripCode As Long
@@ -14,24 +13,9 @@ Public Class frmSpreadOrder
     Public ExchOrderTime As Integer
     Public BrokerOrderID As Long
 
-    Private ReadOnly lblScrip As New Label With {.AutoSize = True, .Location = New Point(10, 12)}
-    Private ReadOnly cmbSide As New ComboBox With {.DropDownStyle = ComboBoxStyle.DropDownList, .Location = New Point(10, 40), .Width = 90}
-    Private ReadOnly txtClientCode As New TextBox With {.Location = New Point(110, 40), .Width = 90, .CharacterCasing = CharacterCasing.Upper}
-    Private ReadOnly nudQty As New NumericUpDown With {.Location = New Point(210, 40), .Width = 80, .Maximum = 100000000}
-    Private ReadOnly txtPriceDiff As New TextBox With {.Location = New Point(300, 40), .Width = 70, .Text = "0.00"}
-    Private ReadOnly chkIOC As New CheckBox With {.Text = "IOC", .Location = New Point(380, 40), .AutoSize = True}
-    Private WithEvents btnSubmit As New Button With {.Text = "Place", .Location = New Point(210, 75)}
-    Private WithEvents btnClose As New Button With {.Text = "Close", .Location = New Point(295, 75)}
-
     Public Sub New()
-        Me.Name = "frmSpreadOrder"
-        Me.Text = "Spread Order"
-        Me.Size = New Size(460, 145)
-        cmbSide.Items.AddRange(New Object() {"Buy-Sell", "Sell-Buy"})
+        InitializeComponent()
         cmbSide.SelectedIndex = 0
-        Controls.AddRange(New Control() {lblScrip, cmbSide, txtClientCode, nudQty, txtPriceDiff, chkIOC, btnSubmit, btnClose})
-        AcceptButton = btnSubmit
-        CancelButton = btnClose
     End Sub
 
     ''' <summary>

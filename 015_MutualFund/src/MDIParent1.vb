@@ -3,11 +3,4 @@
 ''' MdiChildren, ActiveMdiChild and its bounds.
 ''' </summary>
 Public Class MDIParent1
-    Inherits System.Windows.Forms.Form
-
-    Public Sub New()
-        Me.IsMdiContainer = True
-        Me.Text = "Online Mutual Fund"
-        Me.WindowState = FormWindowState.Maximized
-    End Sub
 End Class

@@ -3,18 +3,11 @@
 ''' hands the ticked ones to its caller as "SchemeCode,Exch" through AddScheme.
 ''' </summary>
 Public Class frmNewScheme
-    Inherits System.Windows.Forms.Form
 
     Public Event AddScheme(ByVal aSchemeCodes As ArrayList, ByVal Exch As Short)
 
     Private m_AllowMultiSelect As Boolean = True
     Private m_sSelectdCodes As New ArrayList
-    Private WithEvents chkNSE As New CheckBox With {.Text = "NSE", .Checked = True, .Location = New Point(8, 8), .Width = 60}
-    Private WithEvents chkBSE As New CheckBox With {.Text = "BSE", .Checked = True, .Location = New Point(72, 8), .Width = 60}
-    Private WithEvents txtCodeName As New TextBox With {.Location = New Point(136, 8), .Width = 200}
-    Private WithEvents Grid1 As New DataGridView With {.Location = New Point(8, 36), .Size = New Size(460, 300), .AllowUserToAddRows = False, .ReadOnly = True, .SelectionMode = DataGridViewSelectionMode.FullRowSelect, .RowHeadersVisible = False}
-    Private WithEvents cmdOk As New Button With {.Text = "&Ok", .Location = New Point(312, 344)}
-    Private WithEvents btnCancel As New Button With {.Text = "&Cancel", .Location = New Point(393, 344)}
 
     Public Property MultiSelect() As Boolean
         Set(ByVal Value As Boolean)
@@ -25,14 +18,6 @@ Public Class frmNewScheme
             MultiSelect = m_AllowMultiSelect
         End Get
     End Property
-
-    Public Sub New()
-        Me.Text = "Add Scheme"
-        Me.ClientSize = New Size(476, 376)
-        Me.Controls.AddRange(New Control() {chkNSE, chkBSE, txtCodeName, Grid1, cmdOk, btnCancel})
-        Me.AcceptButton = cmdOk
-        Me.CancelButton = btnCancel
-    End Sub
 
     Public Sub clearBuffer()
         m_sSelectdCodes.Clear()

@@ -3,17 +3,6 @@
 ''' that the back office holds (ClientActiData), one grid row per record, on opening and on Refresh.
 ''' </summary>
 Public Class frmClientActivation
-    Inherits System.Windows.Forms.Form
-
-    Friend WithEvents btnRefresh As New Button With {.Text = "&Refresh", .Location = New Point(2, 2)}
-    Friend WithEvents lbStatus As New Label With {.Location = New Point(90, 7), .AutoSize = True}
-    Friend WithEvents Grid As New C1.Win.C1FlexGrid.C1FlexGrid With {.Location = New Point(2, 30), .Size = New Size(680, 400), .Anchor = AnchorStyles.Top Or AnchorStyles.Left Or AnchorStyles.Right Or AnchorStyles.Bottom, .AllowEditing = False}
-
-    Public Sub New()
-        Text = "Survelliance : Client Activation"
-        ClientSize = New Size(686, 434)
-        Controls.AddRange(New Control() {btnRefresh, lbStatus, Grid})
-    End Sub
 
     Public Property UserID() As String
         Get
