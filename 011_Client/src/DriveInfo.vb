@@ -20,6 +20,7 @@ Public Class DriveInfo
                     iDisk += 1
                 Next
             Catch ex As Exception
+                ErrorLog(ex.StackTrace, ex.ToString)
             End Try
             Return Nothing
         End Get

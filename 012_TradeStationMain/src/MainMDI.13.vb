@@ -585,7 +585,11 @@ Partial Public Class MainMDI
         End Try
     End Sub
     Private Sub mnuAgentLogin_Click(sender As Object, e As EventArgs) Handles mnuAgentLogin.Click
-        OpenAgentLoginWin()
+        Try
+            OpenAgentLoginWin()
+        Catch ex As Exception
+            ErrorLog(ex.StackTrace, ex.ToString())
+        End Try
     End Sub
     Private Sub mnuAgentLogout_Click(sender As Object, e As EventArgs) Handles mnuAgentLogout.Click
         Try

@@ -44,7 +44,7 @@ Partial Public Module Module1
 
     Public Function DispMsg(ByVal sMsg As String, ByVal objQUAVOTRA As Control) As Boolean
         Try
-            MsgBox(sMsg, MsgBoxStyle.Exclamation, "Trader Terminal")
+            MsgBox(sMsg, MsgBoxStyle.Exclamation, "Trade Station")
             objQUAVOTRA.Focus()
         Catch ex As Exception
             ErrorLog(ex.StackTrace, ex.ToString)
@@ -416,7 +416,7 @@ Partial Public Module Module1
             If (iClientType = 6 And ClientCode = g_PropriteryIDEQ) Then Return True
             If (iClientType = 6 Or iClientType = 5) Then
                 If CTCLClientList.IndexOf(ClientCode.Trim) < 0 Then
-                    If bDisplayMessage Then MsgBox(sMsg & "This is not a valid client code. Please Check it", MsgBoxStyle.Information, "Trader Terminal")
+                    If bDisplayMessage Then MsgBox(sMsg & "This is not a valid client code. Please Check it", MsgBoxStyle.Information, "Trade Station")
                     Return False
                 End If
             ElseIf (iClientType = 15 Or iClientType = 16 Or iClientType = 14) Then
@@ -471,7 +471,7 @@ Partial Public Module Module1
     Public Function IsVSATClient() As Boolean
         Try
             If GlobalParam.stLogin.ConnectionType = Custom.ClientConnectionTypes.VSAT Then
-                MsgBox("Since you are VSat Client,You can not change your server.", MsgBoxStyle.Information, "Trader Terminal")
+                MsgBox("Since you are VSat Client,You can not change your server.", MsgBoxStyle.Information, "Trade Station")
                 Return True
             End If
         Catch ex As Exception
@@ -488,13 +488,13 @@ Partial Public Module Module1
             If GlobalParam.stLogin.ConnectionType <> Custom.ClientConnectionTypes.VSAT Then Return True
             Dim sFlag As String = CallByName(VSAT_Block_Req_Flag, p_iFlag.ToString, CallType.Get)
             If sFlag <> "N" Then
-                MsgBox("This facility is blocked for VSAT users during market hours", MsgBoxStyle.Critical, "Trader Terminal")
+                MsgBox("This facility is blocked for VSAT users during market hours", MsgBoxStyle.Critical, "Trade Station")
                 Return False
             End If
             Return True
         Catch ex As Exception
             Call ErrorLog(ex.StackTrace, ex.ToString)
-            MsgBox("This facility is blocked for VSAT users during market hours - (Error)", MsgBoxStyle.Critical, "Trader Terminal")
+            MsgBox("This facility is blocked for VSAT users during market hours - (Error)", MsgBoxStyle.Critical, "Trade Station")
             Return False
         End Try
     End Function

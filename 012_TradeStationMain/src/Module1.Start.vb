@@ -313,17 +313,18 @@ Partial Public Module Module1
     ''' The house calls, market news and message files of the message board, read on a pool thread.
     ''' </summary>
     Public Sub FiilMessageOnThread()
-        Threading.ThreadPool.QueueUserWorkItem(
-            Sub()
-                Dim arFiles() As String = {g_HoEquityCalls, g_MarketNews, g_HoCommodityCalls, g_HoCurrencyCalls}
-                For iType As Integer = 0 To arFiles.GetUpperBound(0)
-                    Try
-                        If IO.File.Exists(arFiles(iType)) Then frmMDI.FillMessages(iType, New System.Text.StringBuilder(IO.File.ReadAllText(arFiles(iType))))
-                    Catch ex As Exception
-                        ErrorLog(ex.StackTrace, ex.ToString)
-                    End Try
-                Next
-            End Sub)
+        Threading.ThreadPool.QueueUserWorkItem(AddressOf FillMessageFiles)
+    End Sub
+
+    Private Sub FillMessageFiles(ByVal state As Object)
+        Dim arFiles() As String = {g_HoEquityCalls, g_MarketNews, g_HoCommodityCalls, g_HoCurrencyCalls}
+        For iType As Integer = 0 To arFiles.GetUpperBound(0)
+            Try
+                If IO.File.Exists(arFiles(iType)) Then frmMDI.FillMessages(iType, New System.Text.StringBuilder(IO.File.ReadAllText(arFiles(iType))))
+            Catch ex As Exception
+                ErrorLog(ex.StackTrace, ex.ToString)
+            End Try
+        Next
     End Sub
 
     ''' <summary>
