@@ -92,10 +92,10 @@ Module WebSerMethod
             If bResultByte Is Nothing = False Then
                 If e.bIsCompress Then bResultByte = Decompress(bResultByte)
                 Receiver.Handel_TradesResportRes(bResultByte, True)
-                frmMsg.WriteSys("TradeEquity Download Complete and is being processed.... Please wait.", False, False)
+                frmMsg.WriteSys("TradeEquity Download Complete and is being processed.... Please wait.")
             Else
                 bCloseWaitSign = True
-                frmMsg.WriteSys("TradeEquity Download Complete. No trade found", False, False)
+                frmMsg.WriteSys("TradeEquity Download Complete. No trade found")
             End If
         Catch ex As System.Reflection.TargetInvocationException
             bCloseWaitSign = True
@@ -136,10 +136,10 @@ Module WebSerMethod
             If bResultByte Is Nothing = False Then
                 If e.bIsCompress Then bResultByte = Decompress(bResultByte)
                 Receiver.Handel_TradesResportRes(bResultByte, False)
-                frmMsg.WriteSys("TradeCommodity Download Complete and is being processed.... Please wait.", False, False)
+                frmMsg.WriteSys("TradeCommodity Download Complete and is being processed.... Please wait.")
             Else
                 bCloseWaitSign = True
-                frmMsg.WriteSys("TradeCommodity Download Complete. No trade found", False, False)
+                frmMsg.WriteSys("TradeCommodity Download Complete. No trade found")
             End If
         Catch ex As System.Reflection.TargetInvocationException
             bCloseWaitSign = True
@@ -278,10 +278,10 @@ Module WebSerMethod
             If bResByte Is Nothing = False Then
                 If e.bIsCompress Then bResByte = Decompress(bResByte)
                 Receiver.Handel_OrderReportRes(bResByte, True)
-                frmMsg.WriteSys("Equity Orders Detail Download Complete and is being processed.... Please wait.", False, False)
+                frmMsg.WriteSys("Equity Orders Detail Download Complete and is being processed.... Please wait.")
             Else
                 bCloseWaitSign = True
-                frmMsg.WriteSys("Equity Orders Detail Download Complete - No order found", False, False)
+                frmMsg.WriteSys("Equity Orders Detail Download Complete - No order found")
             End If
         Catch ex As System.Reflection.TargetInvocationException
             bCloseWaitSign = True
@@ -319,10 +319,10 @@ Module WebSerMethod
             If bResByte Is Nothing = False Then
                 If e.bIsCompress Then bResByte = Decompress(bResByte)
                 Receiver.Handel_OrderReportRes(bResByte, False)
-                frmMsg.WriteSys("Commodity Orders Detail Download Complete and is being processed.... Please wait.", False, False)
+                frmMsg.WriteSys("Commodity Orders Detail Download Complete and is being processed.... Please wait.")
             Else
                 bCloseWaitSign = True
-                frmMsg.WriteSys("Commodity Orders Detail Download Complete - No order found", False, False)
+                frmMsg.WriteSys("Commodity Orders Detail Download Complete - No order found")
             End If
         Catch ex As System.Reflection.TargetInvocationException
             bCloseWaitSign = True
@@ -561,11 +561,11 @@ Module WebSerMethod
             Dim bResByte() As Byte = e.Result
             If bResByte Is Nothing = False Then
                 If e.bIsCompress Then bResByte = Decompress(bResByte)
-                frmMsg.WriteSys("Holding detail download complete.", False, False)
+                frmMsg.WriteSys("Holding detail download complete.")
                 Receiver.Handel_HoldingResponseWeb(bResByte)
             Else
                 bCloseWaitSign = True
-                frmMsg.WriteSys("No holding for this ID", False, False)
+                frmMsg.WriteSys("No holding for this ID")
             End If
 
         Catch ex As System.Reflection.TargetInvocationException
@@ -587,11 +587,11 @@ Module WebSerMethod
             Dim bResByte() As Byte = e.Result
             If bResByte Is Nothing = False Then
                 If e.bIsCompress Then bResByte = Decompress(bResByte)
-                frmMsg.WriteSys("Holding detail download complete for commodity.", False, False)
+                frmMsg.WriteSys("Holding detail download complete for commodity.")
                 Receiver.Handel_CommHoldingResponseWeb(bResByte)
             Else
                 bCloseWaitSign = True
-                frmMsg.WriteSys("No holding in commodity for this ID", False, False)
+                frmMsg.WriteSys("No holding in commodity for this ID")
             End If
 
         Catch ex As System.Reflection.TargetInvocationException
@@ -838,7 +838,7 @@ Module WebSerMethod
             SendXmittedOrderOnWeb = True
         Catch ex As System.Net.WebException
             frmMDI.Write2MsgBoard("Due to connection fail, Application not able to place this order", True, 1, "")
-            frmMsg.ConfirmationsMess("Due to connection fail, Application not able to place this order", False, False)
+            frmMsg.ConfirmationsMess("Due to connection fail, Application not able to place this order")
             WebDownMess(ex.Message)
             ErrorLog(ex.StackTrace, ex.ToString)
             SendXmittedOrderOnWeb = False
@@ -858,7 +858,7 @@ Module WebSerMethod
             ErrorLog(ex.StackTrace, ex.ToString)
             WebDownMess(ex.Message)
             frmMDI.Write2MsgBoard("Due to connection fail, Application not able to place this order", True, 1, "")
-            frmMsg.ConfirmationsMess("Due to connection fail, Application not able to place this order", False, False)
+            frmMsg.ConfirmationsMess("Due to connection fail, Application not able to place this order")
         Catch ex As Exception
             ErrorLog(ex.StackTrace, ex.ToString)
         End Try
@@ -955,7 +955,7 @@ Module WebSerMethod
             Else
                 bCloseWaitSign = True
             End If
-            frmMsg.WriteSys("Orders Detail For All Client Download Complete", False, False)
+            frmMsg.WriteSys("Orders Detail For All Client Download Complete")
         Catch ex As System.Reflection.TargetInvocationException
             bCloseWaitSign = True
             ErrorLog(ex.StackTrace, ex.ToString)
@@ -995,7 +995,7 @@ Module WebSerMethod
             Else
                 bCloseWaitSign = True
             End If
-            frmMsg.WriteSys("Orders Detail Of Commodity For All Client Download Complete", False, False)
+            frmMsg.WriteSys("Orders Detail Of Commodity For All Client Download Complete")
         Catch ex As System.Reflection.TargetInvocationException
             bCloseWaitSign = True
             ErrorLog(ex.StackTrace, ex.ToString)
@@ -1039,7 +1039,7 @@ Module WebSerMethod
             Else
                 bCloseWaitSign = True
             End If
-            frmMsg.WriteSys("TradeEquity Download Complete", False, False)
+            frmMsg.WriteSys("TradeEquity Download Complete")
         Catch ex As System.Reflection.TargetInvocationException
             bCloseWaitSign = True
             ErrorLog(ex.StackTrace, ex.ToString)
@@ -1080,7 +1080,7 @@ Module WebSerMethod
             Else
                 bCloseWaitSign = True
             End If
-            frmMsg.WriteSys("TradeCommodity Download Complete", False, False)
+            frmMsg.WriteSys("TradeCommodity Download Complete")
         Catch ex As System.Reflection.TargetInvocationException
             bCloseWaitSign = True
             ErrorLog(ex.StackTrace, ex.ToString)
@@ -1319,7 +1319,7 @@ Module WebSerMethod
             Dim sResp As String
             If e.Result <> "" Then
                 sResp = e.Result
-                frmMsg.WriteSys(sResp, False, False)
+                frmMsg.WriteSys(sResp)
                 MsgBox(sResp)
             End If
         Catch ex As System.Reflection.TargetInvocationException

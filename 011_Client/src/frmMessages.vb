@@ -40,7 +40,7 @@ Public Class frmMessages
         End Set
     End Property
 
-    Public Sub WriteSys(ByVal sData As String, ByVal bSelectTab As Boolean, ByVal bShowPopup As Boolean)
+    Public Sub WriteSys(ByVal sData As String, Optional ByVal bSelectTab As Boolean = False, Optional ByVal bShowPopup As Boolean = False)
         Try
             ' Calls from other threads are marshalled to the UI thread before any control is
             ' touched. Any exception is swallowed.
@@ -86,7 +86,7 @@ Public Class frmMessages
     End Sub
 
     Private Delegate Sub cbConfirmationsMess(ByVal sData As String, ByVal bSelectTab As Boolean, ByVal bShowPopup As Boolean)
-    Public Sub ConfirmationsMess(ByVal sData As String, ByVal bSelectTab As Boolean, ByVal bShowPopup As Boolean)
+    Public Sub ConfirmationsMess(ByVal sData As String, Optional ByVal bSelectTab As Boolean = False, Optional ByVal bShowPopup As Boolean = False)
         Try
             If Me.InvokeRequired = True Then
                 Dim d As New cbWriteSys(AddressOf ConfirmationsMess)
