@@ -199,27 +199,33 @@ Public Class ReportsTests
 
     ' FrmReport.31 IntradayScripNotInHolding, the holdings grid's row of a scrip bought today and
     ' not held: of a delivery buy of 4 and an intraday buy of 2 that fill and a delivery buy of 5
-    ' that is cancelled, only the delivery order and trade count (TradeBookSummary).
+    ' that is cancelled, only the delivery order and trade count (TradeBookSummary). Other tests
+    ' trade TCS too, so the row is read before and after.
     <Fact>
     Public Sub HoldingsRowOfTodaysBuysCountsDeliveryOnly()
-        For Each o As Object() In {New Object() {4, 1600, "D"}, New Object() {2, 1600, "I"}, New Object() {5, 1400, "D"}}
-            Call New OrderSender().CreateAndSend_CashOrderV2("CLIENT1", 0, "B", "INFY", o(0), 0, 0, 0, 0, "N", "EQ", 0, False, o(1), 0, False, False, False, 1594, "N", 13, False, False, False, 0, o(2), False, "", False, "", Today)
+        Dim before() As Long = HoldingRow("11536")
+        For Each o As Object() In {New Object() {4, 4100, "D"}, New Object() {2, 4100, "I"}, New Object() {5, 3800, "D"}}
+            Call New OrderSender().CreateAndSend_CashOrderV2("CLIENT1", 0, "B", "TCS", o(0), 0, 0, 0, 0, "N", "EQ", 0, False, o(1), 0, False, False, False, 11536, "N", 13, False, False, False, 0, o(2), False, "", False, "", Today)
         Next
-        Dim p As DataRow = BrokerServer.Program.Data.Orders.Select("ScripCode=1594 AND Status='Pending'")(0)
-        Call New OrderSender().CreateAndSend_CashOrderV2("CLIENT1", 2, "B", "INFY", 5, p("ExchOrderId"), 5, 0, p("ExchOrderTime"), "N", "EQ", 0, False, 1400, 0, False, False, False, 1594, "N", 13, False, False, False, 0, "D", False, "", False, "", Today)
+        Dim p As DataRow = BrokerServer.Program.Data.Orders.Select("ScripCode=11536 AND Status='Pending'")(0)
+        Call New OrderSender().CreateAndSend_CashOrderV2("CLIENT1", 2, "B", "TCS", 5, p("ExchOrderId"), 5, 0, p("ExchOrderTime"), "N", "EQ", 0, False, 3800, 0, False, False, False, 11536, "N", 13, False, False, False, 0, "D", False, "", False, "", Today)
+        Dim after() As Long = HoldingRow("11536")
+        Assert.Equal({4L, 4L, 4L}, {after(0) - before(0), after(1) - before(1), after(2) - before(2)})
+    End Sub
+
+    ' Traded and total bought quantities and the quantity to sell of a scrip's row in the holdings
+    ' grid, as the grid's own builder and filler (which no menu of 012 calls) make it; 0 without a row.
+    Private Shared Function HoldingRow(ByVal sCode As String) As Long()
         Dim f As frmReport = Books()
         Dim tabs As TabControl = f.GetType.GetProperty("TabCtrl", Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance).GetValue(f)
-        Try
-            ' the grid's own builder and filler, which no menu of 012 calls
-            f.GetType.GetMethod("CreateHoldingGrid", Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance).Invoke(f, Nothing)
-            f.FillHoldingGrid()
-        Finally
-            ' the builder selected the Holdings tab, whose API grid Mono can't paint yet
-            tabs.SelectedIndex = 0
-        End Try
-        Dim r As DataGridViewRow = f.grHoldings.Rows.Cast(Of DataGridViewRow).Single(Function(x) CStr(x.Cells("Scrip Code").Value) = "1594")
-        Assert.Equal({"4/4", "4"}, {CStr(r.Cells("Traded/Total Bought Qty").Value), CStr(r.Cells("Qty To Sell").Value)})
-    End Sub
+        f.GetType.GetMethod("CreateHoldingGrid", Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance).Invoke(f, Nothing)
+        f.FillHoldingGrid()
+        tabs.SelectedIndex = 0 ' the builder selected the Holdings tab
+        Dim r As DataGridViewRow = f.grHoldings.Rows.Cast(Of DataGridViewRow).SingleOrDefault(Function(x) CStr(x.Cells("Scrip Code").Value) = sCode)
+        If r Is Nothing Then Return {0, 0, 0}
+        Dim q() As String = CStr(r.Cells("Traded/Total Bought Qty").Value).Split("/"c)
+        Return {CLng(q(0)), CLng(q(1)), CLng(r.Cells("Qty To Sell").Value)}
+    End Function
 
     <Fact>
     Public Sub MarginTabShowsTheClientsMargin()
