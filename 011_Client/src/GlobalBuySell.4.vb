@@ -214,7 +214,7 @@ Partial Public Class GlobalBuySell
                         ''For Place Order
                         SavePlaceOrder1(iLocalOrderID, Functions.MyFunc.TextToDouble(quavotraLimitPriceFO.Text) = 0, cmbOrderTypeFO.Text = "SL", m_ScripCode, "P",
                                 quavotraSymbolFO.Text, IIf(m_BuySell = OrderBuySell.BUY, "BUY", "SELL"), CLng(Functions.MyFunc.TextToDouble(CStr(nudQtyFO.Value))),
-                                Functions.MyFunc.TextToDouble(quavotraLimitPriceFO.Text), Functions.MyFunc.TextToDouble(quavotraTriggerPriceFO.Text), "D", 0, "N",
+                                Functions.MyFunc.TextToDouble(quavotraLimitPriceFO.Text), Functions.MyFunc.TextToDouble(quavotraTriggerPriceFO.Text), IIf(m_ExchType1 = enumExchType.Currency, "U", "D"), 0, "N",
                                 cmbProCliFO.SelectedIndex = 1, "D", sUniqueOrderID, Custom.OrderValidity.Day, GetDate())
                     Else
                         ''For Modify and Cancel Order
@@ -286,7 +286,7 @@ Partial Public Class GlobalBuySell
             ' request type, and the exchange send is skipped.
             If m_PreForExch = False Then
                 objOrderSender = New OrderSender
-                Return objOrderSender.CreateAndSendFOOrder(m_RequestType, IIf(m_BuySell = OrderBuySell.BUY, "BUY", "SELL"), quavotraSymbolFO.Text, lPreviousQty, m_OldOrderNumber, m_OldOrderVolume, m_OldTradedQty, m_ExchOrderTime, Exch, "D", quavotraInstrumentFO.Text, lExpiryDt, Functions.MyFunc.TextToDouble(cmbStrikePriceFO.Text), m_OptionType, Functions.MyFunc.TextToDouble(quavotraLimitPriceFO.Text) = 0, Functions.MyFunc.TextToDouble(quavotraLimitPriceFO.Text), Functions.MyFunc.TextToDouble(quavotraTriggerPriceFO.Text), cmbValidityFO.Text = "IOC", cmbOrderTypeFO.Text = "SL", m_ScripCode, m_AfterHours, LocalOrderID, False, bIsDuplicateOrder, bIsProCli, m_lTerminalID, quavotraAliasCode.Text.Trim, m_bSLTriggered, sUniqueOrderID)
+                Return objOrderSender.CreateAndSendFOOrder(m_RequestType, IIf(m_BuySell = OrderBuySell.BUY, "BUY", "SELL"), quavotraSymbolFO.Text, lPreviousQty, m_OldOrderNumber, m_OldOrderVolume, m_OldTradedQty, m_ExchOrderTime, Exch, IIf(m_ExchType1 = enumExchType.Currency, "U", "D"), quavotraInstrumentFO.Text, lExpiryDt, Functions.MyFunc.TextToDouble(cmbStrikePriceFO.Text), m_OptionType, Functions.MyFunc.TextToDouble(quavotraLimitPriceFO.Text) = 0, Functions.MyFunc.TextToDouble(quavotraLimitPriceFO.Text), Functions.MyFunc.TextToDouble(quavotraTriggerPriceFO.Text), cmbValidityFO.Text = "IOC", cmbOrderTypeFO.Text = "SL", m_ScripCode, m_AfterHours, LocalOrderID, False, bIsDuplicateOrder, bIsProCli, m_lTerminalID, quavotraAliasCode.Text.Trim, m_bSLTriggered, sUniqueOrderID)
             Else
                 objOrderSender = New OrderSender
                 Return objOrderSender.CancelPreForExch(LocalOrderID, m_OldBrokerOrderID, IIf(m_BuySell = OrderBuySell.BUY, "BUY", "SELL"), quavotraSymbolFO.Text, lPreviousQty, Functions.MyFunc.TextToDouble(quavotraLimitPriceFO.Text) = 0, Functions.MyFunc.TextToDouble(quavotraLimitPriceFO.Text), cmbOrderTypeFO.Text = "SL", Functions.MyFunc.TextToDouble(quavotraTriggerPriceFO.Text), sUniqueOrderID)

@@ -89,7 +89,7 @@ Partial Public Module Module1
 
                     .OrderType = OrderType
                     ' An empty OptType selects index 1 and any other value index 2; the currency,
-                    ' mutual fund and cash branches use 3, 5 and 0.
+                    ' mutual fund and cash branches use 4, 5 and 0.
                     .ExchType.SelectedIndex = IIf(OptType = "", 1, 2)
                     .cmbOptTypeFO.Text = OptType
                     .quavotraInstrumentFO.Text = InstrumentName
@@ -208,7 +208,9 @@ Partial Public Module Module1
                     .Height = 315
                     .Width = 800
 
-                    .ExchType.SelectedIndex = 3
+                    ' Currency (index 4 of EQUITY, Futures, Options, Commodity, Currency, Mutual Fund): its
+                    ' handler shows the F&O panel with the client (CLI) chosen
+                    .ExchType.SelectedIndex = 4
                     .cmbBuySell.SelectedIndex = OrderType
                     .PanelEQ.Visible = False
                     .MdiParent = frmMDI
