@@ -352,7 +352,7 @@ Public Module Custom
 
         Public Property MACAddress() As String
             Get
-                ' The only getter in this module that accepts an unset array. A new structure
+                ' With MachineID, the getters here that accept an unset array. A new structure
                 ' returns "" here instead of passing Nothing to GetString.
                 If pMACAddress Is Nothing Then Return ""
                 Return Trim(System.Text.ASCIIEncoding.ASCII.GetString(pMACAddress))
@@ -365,6 +365,8 @@ Public Module Custom
 
         Public Property MachineID() As String
             Get
+                ' Filled only on a 32-bit system (frmLoginNew.btnLogin_Click), so it may be unset.
+                If pMachineID Is Nothing Then Return ""
                 Return Trim(System.Text.ASCIIEncoding.ASCII.GetString(pMachineID))
             End Get
             Set(ByVal Value As String)

@@ -25,6 +25,8 @@ Public Class frmChangePassword
             txtBoxes(i).Width = 150
             txtBoxes(i).PasswordChar = "*"c
             txtBoxes(i).MaxLength = 12
+            ' in capitals, as the login box types the password it is compared with
+            txtBoxes(i).CaseType = QUAVOTRA.eCase.UPPER
             Me.Controls.Add(txtBoxes(i))
         Next
         cmdOk.Text = "OK" : cmdOk.Location = New Point(124, 105)
