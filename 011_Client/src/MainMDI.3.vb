@@ -40,7 +40,7 @@ Partial Public Class MainMDI
     End Sub
 #End Region
 
-    Private Sub MnuLogOut_Click(ByVal sender As System.Object, ByVal e As System.EventArgs)
+    Private Sub MnuLogOut_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles LblLogout.Click
 
         Try
             Call UserActionLog("MainMDI", "MnuLogOut_Click", g_OrderRequestCode)
@@ -67,10 +67,11 @@ Partial Public Class MainMDI
                 Call ClosseFormsOnLogOff()
                 g_bMeger = True
                 AppLoginStatus = False
-                ' Both timers stay stopped until something re-enables them. Nothing in this class
-                ' does that after logout.
+                ' Both timers stay stopped until the next login re-enables them.
                 Timer1.Enabled = False
                 Timer2.Enabled = False
+                ' the login window comes back, as at the start
+                ShowLogin()
 
                 Application.DoEvents()
             End If
@@ -291,11 +292,10 @@ Partial Public Class MainMDI
                 objMarketAnal.MdiParent = Me
             End If
             ' The saved analyser bounds are reapplied on every open, not only on creation.
-            ' Position goes through pLeft/pTop, while size is set directly.
             objMarketAnal.pLeft = g_marketAnalyser.Left
             objMarketAnal.pTop = g_marketAnalyser.Top
-            objMarketAnal.Height = g_marketAnalyser.Height
-            objMarketAnal.Width = g_marketAnalyser.Width
+            objMarketAnal.pHeight = g_marketAnalyser.Height
+            objMarketAnal.pWidth = g_marketAnalyser.Width
             objMarketAnal.Show()
             objMarketAnal.Activate()
         Catch ex As Exception
@@ -433,7 +433,7 @@ Partial Public Class MainMDI
         End Try
     End Sub
 
-    Private Sub MnuLock_Click(ByVal sender As System.Object, ByVal e As System.EventArgs)
+    Private Sub MnuLock_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles LblLock.Click
         Try
             UserActionLog("MainMDI", "MnuLock_Click", g_OrderRequestCode)
             If fLocked Is Nothing Then fLocked = New frmUnlock

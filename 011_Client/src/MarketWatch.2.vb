@@ -320,14 +320,6 @@ Partial Public Class MarketWatch
             ErrorLog(ex.StackTrace, ex.ToString())
         End Try
     End Sub
-    Private Sub MarketWatch_Disposed(ByVal sender As Object, ByVal e As System.EventArgs) Handles Me.Disposed
-        Try
-            Dispose()
-        Catch ex As Exception
-            ErrorLog(ex.StackTrace, ex.ToString())
-            MsgBox("Problem in dispose")
-        End Try
-    End Sub
 
 
     Private Sub MarketWatch_FormClosing(ByVal sender As Object, ByVal e As System.Windows.Forms.FormClosingEventArgs) Handles Me.FormClosing

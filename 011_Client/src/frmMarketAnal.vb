@@ -1667,8 +1667,9 @@ Public Class frmMarketAnal
         If Me.Visible = True Then
             Me.Left = m_Left
             Me.Top = m_Top
-            Me.Height = m_Height
-            Me.Width = m_Width
+            ' Mono holds no form to its MinimumSize and MaximumSize, so the limits are applied here.
+            Me.Height = Math.Min(Math.Max(m_Height, MinimumSize.Height), MaximumSize.Height)
+            Me.Width = Math.Min(Math.Max(m_Width, MinimumSize.Width), MaximumSize.Width)
             RequestForBroadCast(True)
         End If
 

@@ -57,8 +57,8 @@ Public Class frmSingleMrkAnalysis
                 If frmMDI.objMarketAnal.Visible = False Then
                     frmMDI.objMarketAnal.pLeft = g_marketAnalyser.Left
                     frmMDI.objMarketAnal.pTop = g_marketAnalyser.Top
-                    frmMDI.objMarketAnal.Height = g_marketAnalyser.Height
-                    frmMDI.objMarketAnal.Width = g_marketAnalyser.Width
+                    frmMDI.objMarketAnal.pHeight = g_marketAnalyser.Height
+                    frmMDI.objMarketAnal.pWidth = g_marketAnalyser.Width
                     frmMDI.objMarketAnal.Show()
                 End If
                 If m_WindowType = MarketAnalysis.Week52High Then
