@@ -391,7 +391,7 @@ Partial Class FrmNewMarketDepth
         Me.AutoScaleMode = System.Windows.Forms.AutoScaleMode.Font
         Me.BackColor = System.Drawing.Color.WhiteSmoke
         Me.CancelButton = Me.CmdCancel
-        Me.ClientSize = New System.Drawing.Size(775, 178)
+        Me.ClientSize = New System.Drawing.Size(775, 218)
         Me.Controls.Add(Me.CmdCancel)
         Me.Controls.Add(Me.GrpOtherDetail)
         Me.Controls.Add(Me.GrpAddScrip)

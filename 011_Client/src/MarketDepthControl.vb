@@ -525,7 +525,9 @@ Public Class MarketDepthControl
             F = New Font("Arial", nFontSize)
             ' At font 10 the table is 256 * 10 / 8 = 320 pixels wide and the control is 325.
             nTableSize = CInt(nDefnTableSize * nFontSize / 8)
-            nHeight = CShort(F.Height)
+            ' Room inside the labels' 3D border for the header's larger font: Mono draws no text in a
+            ' label whose inside is lower than its font.
+            nHeight = CShort(F.Height + 4)
             Me.Width = nTableSize + 5
             ' The top row is left empty and the totals row ends at 9 * nHeight + 4, so ten rows
             ' give room.

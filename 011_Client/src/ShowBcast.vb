@@ -1,6 +1,7 @@
 ''' <summary>
 ''' Hands each broadcast update, already stored in alBCastdata by BCastHandler, to the open windows
-''' that show it: market watches, depth windows, the tick list, the indices strip and the messages.
+''' that show it: market watches, depth windows and the order window's depth, the tick list and the
+''' ticker, the indices strip and the messages.
 ''' </summary>
 Public Class ShowBcast
 
@@ -13,7 +14,13 @@ Public Class ShowBcast
         For Each F As Form In OpenForms()
             If TypeOf F Is MarketWatch Then CType(F, MarketWatch).UpdateBcastF1(Token, Exch, ExchType)
         Next
+        ' the last trade and day's prices beside the depth of a depth window or the order window
+        For Each objDepth As MarketDepthControl In DepthFor(Token, Asc(Exch), Asc(ExchType))
+            If TypeOf objDepth.FindForm Is GlobalBuySell Then CType(objDepth.FindForm, GlobalBuySell).PopulateOtherLabels(Token, Exch, ExchType) Else CType(objDepth.FindForm, FrmNewMarketDepth).PopulateOtherLabels(Token, Exch, ExchType)
+        Next
         If bUseInTickList Then frmMDI.UpdateTickList(Token, Exch, ExchType)
+        Dim i As Integer = alBCastScripCodes.IndexOf(Token & Exch & ExchType)
+        If i >= 0 Then AddTickInTicker(CInt(Token), CType(alBCastdata(i), BcastData).LastRate)
     End Sub
 
     Private Sub ShowBidOffer(ByVal Token As UInteger, ByVal Exch As Char, ByVal ExchType As Char)
@@ -28,6 +35,10 @@ Public Class ShowBcast
             If TypeOf F Is FrmNewMarketDepth Then
                 With CType(F, FrmNewMarketDepth).MarketDepth
                     If .TokenNo = CStr(Token) And .Exchange = Chr(Exch) And .ExchType = Chr(ExchType) Then alDepth.Add(CType(F, FrmNewMarketDepth).MarketDepth)
+                End With
+            ElseIf TypeOf F Is GlobalBuySell Then
+                With CType(F, GlobalBuySell).MarketDepthControl1
+                    If .TokenNo = CStr(Token) And .Exchange = Chr(Exch) And .ExchType = Chr(ExchType) Then alDepth.Add(CType(F, GlobalBuySell).MarketDepthControl1)
                 End With
             End If
         Next

@@ -58,6 +58,21 @@ Public Class Quote
         Return ms.ToArray
     End Function
 
+    ''' <summary>BidOffer in 011's layout (140 bytes): token, total bid and offer quantity (4 bytes each), then ten
+    ''' 12-byte MBP records, best five bids and offers: quantity, rate in paise (011's depth divides every rate
+    ''' by 100), orders and side, in network byte order as 011's MBP_INFORMATION reads them.</summary>
+    Public Function BestFive011() As Byte()
+        Dim ms As New MemoryStream, w As New BinaryWriter(ms)
+        w.Write(CShort(140)) : w.Write(CUShort(Custom.MessageCodes.BidOffer)) : w.Write(CByte(AscW(Exch))) : w.Write(CByte(AscW(ExchType))) : w.Write(CShort(0))
+        w.Write(Token) : w.Write(CUInt(Bids.Sum(Function(b) b.Value))) : w.Write(CUInt(Offers.Sum(Function(o) o.Value)))
+        For i As Integer = 0 To 9
+            Dim lvl As KeyValuePair(Of Decimal, Long) = If(i < 5, Bids(i), Offers(i - 5))
+            w.Write(IPAddress.HostToNetworkOrder(CInt(lvl.Value))) : w.Write(IPAddress.HostToNetworkOrder(CInt(lvl.Key * 100)))
+            w.Write(IPAddress.HostToNetworkOrder(CShort(If(lvl.Value > 0, 1, 0)))) : w.Write(IPAddress.HostToNetworkOrder(CShort(If(i < 5, 1, 2))))
+        Next
+        Return ms.ToArray
+    End Function
+
     ''' <summary>BidOffer: best five bids (records 0-4) and offers (5-9).</summary>
     Public Function BestFive() As Byte()
         Dim rec As MCastTransmit.CashNSE_Trans.CashNSE_BidOffer
