@@ -1,6 +1,8 @@
 ' Stands in for the broker's web service as 011_Client (the older Trader Terminal) calls it: its
-' binary login LoginRequestNew1, the indices snapshot, the manager's mapped clients, the broadcast
-' server change, order entry and the order and trade books, the scrip detail, and the files of its
+' binary login LoginRequestNew1 and password change, the indices snapshot, the manager's mapped
+' clients, the broadcast server change, order entry (equity, F&O, currency and commodity), the order
+' and trade books (one client's or all clients of a manager), trade confirmations, the scrip detail,
+' the server's address, and the files of its
 ' download folders: its scrip masters (www/Download/TTADVClient/ScripMaster*.bin), the default
 ' market-watch groups (www/download/Group*.xml) and the address page (www/myip.aspx).
 ' Answers come from the store (users.csv, scrips.csv, the feed's ticks.csv); the binary replies are
@@ -41,6 +43,11 @@ Public Class ClientApi
         Select Case name
             Case "LoginRequestNew1"
                 If ns = "http://trading.example/" Then Return Login(Convert.FromBase64String(p(0)))
+            Case "PasswordChangeRequest"
+                If ns = "http://trading.example/" Then Return PasswordChange(Convert.FromBase64String(p(0)))
+            Case "WhatISMyIP"
+                ' the server's address: this stand-in answers on 127.0.0.1 only
+                Return FeedIP
             Case "GetIndiceValue"
                 If ns = "http://tradedesk.example/" Then Return Indices()
             Case "MappedClientsRequestNew"
@@ -57,14 +64,19 @@ Public Class ClientApi
                 Return FeedIP & "|" & FeedIP
             Case "OrderEntryRequestWithReplyNew"
                 Return OrderEntry(Convert.FromBase64String(p(2)))
-            Case "OrdersReportRequest_New", "TradesReportRequest_New"
-                ' the equity service (RealReports) books NSE/BSE, the commodity one (ZalbevanReportComm) MCX/NCDEX
+            Case "OrderEntryRequestForCommWithReply"
+                Return CommOrderEntry(Convert.FromBase64String(p(2)))
+            Case "OrdersReportRequest_New", "TradesReportRequest_New", "OrderRequestForAllClient", "TradeReqForAllClient_New"
+                ' the equity service (RealReports) books NSE/BSE, the commodity one (ZalbevanReportComm) MCX/NCDEX;
+                ' the ...AllClient... names book all clients of the manager (or dealer) in p(0)
                 Dim comm As Boolean = ns.StartsWith("http://ZalbevanReports")
-                Dim client As String = p(0).Trim.ToUpper
+                Dim clients As List(Of String) = If(name.Contains("AllClient"), D.MappedClients(p(0)), New List(Of String) From {p(0).Trim.ToUpper})
                 SyncLock D.Lock
-                    If name = "TradesReportRequest_New" Then Return Records(49, D.Trades.Rows.Cast(Of DataRow).Where(Function(t) Mine(t, client, comm)).Select(AddressOf TradeRecord).ToList)
-                    Return Records(47, D.Orders.Rows.Cast(Of DataRow).Where(Function(o) Mine(o, client, comm)).Select(AddressOf OrderRecord).ToList)
+                    If name.StartsWith("Trade") Then Return Records(49, D.Trades.Rows.Cast(Of DataRow).Where(Function(t) Mine(t, clients, comm)).Select(AddressOf TradeRecord).ToList)
+                    Return Records(47, D.Orders.Rows.Cast(Of DataRow).Where(Function(o) Mine(o, clients, comm)).Select(AddressOf OrderRecord).ToList)
                 End SyncLock
+            Case "GetTradeConfirmation"
+                Return TradeConfirmation(p(0).Trim.ToUpper, p(1).Trim)
             Case "GetScripDetailNew1"
                 ' name|instrument|price band|lot|ISIN|tick|52-week high date|rate|low date|rate, from the scrip master and the day's prices
                 Dim s As DataRow = D.FindScrip(ChrW(CInt(p(1))), ChrW(CInt(p(2))), CLng(p(0)))
@@ -79,8 +91,7 @@ Public Class ClientApi
     ''' terminal's Rijndael key: client code (10) and password (12) lead it. The reply is a
     ''' ClientLoginResponse of 240 bytes (Success 0, or 255 with the reason in Msg).</summary>
     Private Shared Function Login(ByVal req() As Byte) As Byte()
-        Dim aes As New Security.Cryptography.RijndaelManaged
-        Dim plain() As Byte = aes.CreateDecryptor(Encoding.ASCII.GetBytes("KEY_PLACEHOLDER_24_BYTES"), Encoding.ASCII.GetBytes("IV_PLACEHOLDER16")).TransformFinalBlock(req, 4, req.Length - 4)
+        Dim plain() As Byte = Decrypted(req)
         Dim code As String = Encoding.ASCII.GetString(plain, 0, 10).Trim(" "c, ChrW(0)), pw As String = Encoding.ASCII.GetString(plain, 10, 12).Trim(" "c, ChrW(0))
         ' 011's password box types in capitals (CaseType UPPER), so its passwords are compared without case
         Dim u As DataRow = D.FindUser(code)
@@ -116,10 +127,42 @@ Public Class ClientApi
         Return b
     End Function
 
+    ''' <summary>The record after a 4-byte header, encrypted with the terminal's Rijndael key.</summary>
+    Private Shared Function Decrypted(ByVal req() As Byte) As Byte()
+        Dim aes As New Security.Cryptography.RijndaelManaged
+        Return aes.CreateDecryptor(Encoding.ASCII.GetBytes("KEY_PLACEHOLDER_24_BYTES"), Encoding.ASCII.GetBytes("IV_PLACEHOLDER16")).TransformFinalBlock(req, 4, req.Length - 4)
+    End Function
+
+    ''' <summary>The 111-byte ClientPasswordChangeRequest (client code 10, old and new password 12 each), encrypted
+    ''' like the login. The reply is a 56-byte ClientPasswordChangeResponse (code 39, Success 0 or 1, Msg 50).
+    ''' The old password is compared without case, as at the login; the new one must be 8 to 12 characters
+    ''' with a letter and a digit and differ from the old.</summary>
+    Private Shared Function PasswordChange(ByVal req() As Byte) As Byte()
+        Dim plain() As Byte = Decrypted(req)
+        Dim code As String = Encoding.ASCII.GetString(plain, 0, 10).Trim(" "c, ChrW(0)), oldPw As String = Encoding.ASCII.GetString(plain, 10, 12).Trim(" "c, ChrW(0)), newPw As String = Encoding.ASCII.GetString(plain, 22, 12).Trim(" "c, ChrW(0))
+        Dim u As DataRow = D.FindUser(code), msg As String, changed As Boolean = False
+        If u Is Nothing OrElse Not String.Equals(CStr(u("Password")), oldPw, StringComparison.OrdinalIgnoreCase) Then
+            msg = "Invalid old password"
+        ElseIf newPw.Length < 8 OrElse newPw.Length > 12 OrElse Not newPw.Any(AddressOf Char.IsDigit) OrElse Not newPw.Any(AddressOf Char.IsLetter) OrElse newPw.ToUpper = oldPw.ToUpper Then
+            msg = "New password: 8-12 with a letter and a digit"
+        Else
+            SyncLock D.Lock
+                u("Password") = newPw
+                D.WriteCsv("users.csv", D.Users)
+            End SyncLock
+            msg = "Your password has been changed" : changed = True
+        End If
+        Program.Log("011 password change " & code & ": " & msg)
+        Dim r(55) As Byte
+        BitConverter.GetBytes(CShort(r.Length)).CopyTo(r, 0) : BitConverter.GetBytes(CUShort(39)).CopyTo(r, 2)
+        r(4) = CByte(If(changed, 0, 1))
+        Put(r, 5, msg, 50)
+        Return r
+    End Function
+
     ''' <summary>An OrderEntryRequest of 011 (280 bytes: MsgCd 100/110/120 place/modify/cancel, client code at 96,
     ''' side 116, quantities 120/132, rates in paise 136/140, flags 152, OERemark 156, old order 184, local id 194,
-    ''' AtMarket 212, IntraDay 228, unique id 248) goes through the store's RMS; the reply is a 144-byte
-    ''' BrokerOrderConfirmation with the RMS code (102/112/122), Status 0 accepted or 2 with the reason.</summary>
+    ''' AtMarket 212, IntraDay 228, unique id 248) goes through the store's RMS; the reply is its Confirmation.</summary>
     Private Shared Function OrderEntry(ByVal b() As Byte) As Byte()
         Dim code As UShort = BitConverter.ToUInt16(b, 2)
         Dim txt As Func(Of Integer, Integer, String) = Function(at, n) Encoding.ASCII.GetString(b, at, n).Trim(" "c, ChrW(0))
@@ -129,10 +172,30 @@ Public Class ClientApi
                                         If(BitConverter.ToInt16(b, 116) = 1, "B", "S"), BitConverter.ToInt32(b, 132), BitConverter.ToInt32(b, 120), BitConverter.ToInt32(b, 136) / 100D,
                                         BitConverter.ToInt32(b, 212) <> 0, (flags And 32) <> 0, BitConverter.ToInt32(b, 140) / 100D, BitConverter.ToInt32(b, 228) <> 0,
                                         BitConverter.ToUInt16(b, 194), txt(248, 25), BitConverter.ToInt64(b, 184).ToString, 0, msg)
+        Return Confirmation(code, client, BitConverter.ToUInt16(b, 194), b(4), b(156), o, msg)
+    End Function
+
+    ''' <summary>An OrderEntryRequestForCommodity of 011 (184 bytes: MsgCd 100/110/120, exchange 4, type 5, scrip 12,
+    ''' local id 18, client code 64, requester 74, side 84, disclosed 88 and total quantity 96, rates in paise 100/104,
+    ''' old order 128, at market 140, stop loss 144) goes through the store's RMS like an equity order.</summary>
+    Private Shared Function CommOrderEntry(ByVal b() As Byte) As Byte()
+        Dim code As UShort = BitConverter.ToUInt16(b, 2)
+        Dim txt As Func(Of Integer, Integer, String) = Function(at, n) Encoding.ASCII.GetString(b, at, n).Trim(" "c, ChrW(0))
+        Dim client As String = txt(64, 10).ToUpper, msg As String = ""
+        Dim o As DataRow = D.PlaceOrder(client, txt(74, 10), If(code = 110, "M", If(code = 120, "C", "P")), ChrW(b(4)), ChrW(b(5)), BitConverter.ToUInt32(b, 12),
+                                        If(BitConverter.ToInt16(b, 84) = 1, "B", "S"), BitConverter.ToInt32(b, 96), BitConverter.ToInt32(b, 88), BitConverter.ToInt32(b, 100) / 100D,
+                                        BitConverter.ToInt32(b, 140) <> 0, BitConverter.ToInt32(b, 144) <> 0, BitConverter.ToInt32(b, 104) / 100D, False,
+                                        BitConverter.ToUInt16(b, 18), "", BitConverter.ToInt64(b, 128).ToString, 0, msg)
+        Return Confirmation(code, client, BitConverter.ToUInt16(b, 18), b(4), b(5), o, msg)
+    End Function
+
+    ''' <summary>The 144-byte BrokerOrderConfirmation of an order request: the RMS code (102/112/122), the local and
+    ''' broker order ids, Status 0 accepted or 2 refused with the reason in Msg.</summary>
+    Private Shared Function Confirmation(ByVal code As UShort, ByVal client As String, ByVal localId As UShort, ByVal exch As Byte, ByVal exchType As Byte, ByVal o As DataRow, ByVal msg As String) As Byte()
         Dim r(143) As Byte
         BitConverter.GetBytes(CShort(r.Length)).CopyTo(r, 0) : BitConverter.GetBytes(CUShort(code + 2)).CopyTo(r, 2)
-        Put(r, 4, client, 10) : Array.Copy(b, 194, r, 14, 2)
-        r(34) = b(156) : r(35) = b(4)
+        Put(r, 4, client, 10) : BitConverter.GetBytes(localId).CopyTo(r, 14)
+        r(34) = exchType : r(35) = exch
         Dim ok As Boolean = o IsNot Nothing AndAlso (CStr(o("Status")) = "Pending" OrElse CStr(o("Status")) = "Fully Executed" OrElse CStr(o("Status")) = "Cancelled")
         If o IsNot Nothing Then
             BitConverter.GetBytes(CUInt(o("BrokerOrderId"))).CopyTo(r, 16)
@@ -144,8 +207,8 @@ Public Class ClientApi
         Return r
     End Function
 
-    Private Shared Function Mine(ByVal r As DataRow, ByVal client As String, ByVal comm As Boolean) As Boolean
-        Return CStr(r("ClientCode")) = client AndAlso ("MD".Contains(CStr(r("Exch"))) = comm)
+    Private Shared Function Mine(ByVal r As DataRow, ByVal clients As List(Of String), ByVal comm As Boolean) As Boolean
+        Return clients.Contains(CStr(r("ClientCode"))) AndAlso ("MD".Contains(CStr(r("Exch"))) = comm)
     End Function
 
     ''' <summary>OrdersReportResWebEquity (168 bytes). The status goes in 011's words: an open order
@@ -183,6 +246,29 @@ Public Class ClientApi
         Return r
     End Function
 
+    ''' <summary>CommonTrade records (72 bytes: code 2222, exchange, type, scrip 8, name 12, client 22, side 34 (1 buy),
+    ''' fill quantity and price in paise 36/40, order and remaining quantity 44/48, exchange order and trade id 56/64,
+    ''' time in seconds from 1980 68) of the fills of one exchange order.</summary>
+    Private Shared Function TradeConfirmation(ByVal client As String, ByVal exchOrderId As String) As Byte()
+        Dim recs As New List(Of Byte())
+        SyncLock D.Lock
+            For Each t As DataRow In D.Trades.Rows
+                If CStr(t("ClientCode")) <> client OrElse CStr(t("ExchangeOrderID")) <> exchOrderId Then Continue For
+                Dim r(71) As Byte
+                BitConverter.GetBytes(CShort(r.Length)).CopyTo(r, 0) : BitConverter.GetBytes(CUShort(2222)).CopyTo(r, 2)
+                r(4) = CByte(AscW(CStr(t("Exch"))(0))) : r(5) = CByte(AscW(CStr(t("ExchType"))(0)))
+                BitConverter.GetBytes(CInt(t("ScripCode"))).CopyTo(r, 8) : Put(r, 12, CStr(t("ScripName")), 10) : Put(r, 22, client, 10)
+                BitConverter.GetBytes(CShort(If(CStr(t("BuySell")) = "B", 1, 2))).CopyTo(r, 34) : BitConverter.GetBytes(CInt(t("Qty"))).CopyTo(r, 36)
+                BitConverter.GetBytes(CInt(Decimal.Parse(CStr(t("Rate")), Globalization.CultureInfo.InvariantCulture) * 100)).CopyTo(r, 40)
+                BitConverter.GetBytes(CInt(t("OrgQty"))).CopyTo(r, 44) : BitConverter.GetBytes(CInt(t("PendingQty"))).CopyTo(r, 48)
+                BitConverter.GetBytes(CLng(t("ExchangeOrderID"))).CopyTo(r, 56) : BitConverter.GetBytes(CInt(t("ExchangeTradeID"))).CopyTo(r, 64)
+                BitConverter.GetBytes(Seconds1980(Date.Parse(CStr(t("ExchangeTradeTime")), Globalization.CultureInfo.InvariantCulture))).CopyTo(r, 68)
+                recs.Add(r)
+            Next
+        End SyncLock
+        Return Records(2222, recs)
+    End Function
+
     ''' <summary>NSEIndices records (IndexID, seconds from 6 AM, value and first value of the day in
     ''' paise) of the index rows of the feed's ticks.csv, the last row of each index.</summary>
     Private Shared Function Indices() As Byte()
@@ -216,18 +302,23 @@ Public Class ClientApi
         Directory.CreateDirectory(master)
         For Each m As String In "NseCash:NC,NseFO:ND,BseCash:BC,Currency:NU,MDComm:MD".Split(","c)
             Dim ds As New DataSet : ds.Tables.Add(D.MasterTable(m(m.Length - 2), m(m.Length - 1)))
-            ' 011 finds a derivative's kind in Series too (XX for a future, as SetExpiries looks them up)
-            ' and takes the tick size in paise (IsMultipleOfTick)
+            ' 011 finds a derivative's kind in Series too (XX for a future, as SetExpiries looks them up),
+            ' holds the tick size as a whole number, in paise (IsMultipleOfTick) and for currency in 1/10000
+            ' rupee, and looks contracts up by their expiry time: 2:30 PM (CreateDeriCondition,
+            ' CreateCurrCondition), for MCX 23:59:59 (CreateCommodityCondition)
             For Each r As DataRow In ds.Tables(0).Rows
-                If r("Series") Is DBNull.Value AndAlso m.EndsWith("D") Then r("Series") = r("CpType")
-                If r("TickSize") IsNot DBNull.Value Then r("TickSize") = CDec(r("TickSize")) * 100
+                If r("Series") Is DBNull.Value AndAlso Not m.EndsWith("C") Then r("Series") = r("CpType")
+                If r("TickSize") IsNot DBNull.Value Then r("TickSize") = CDec(r("TickSize")) * If(m.EndsWith("U"), 10000, 100)
+                If CLng(r("Expiry")) > 0 Then r("Expiry") = CLng(r("Expiry")) + If(m.EndsWith("MD"), 86399, 52200)
             Next
             File.WriteAllBytes(Path.Combine(master, "ScripMaster" & m.Split(":"c)(0) & ".bin"), Store.Codec(ds))
         Next
         Dim dir As String = Path.Combine(D.DataDir, "www", "download")
         Directory.CreateDirectory(dir)
         Dim segs As List(Of String) = D.Scrips.Rows.Cast(Of DataRow).Select(Function(r) CStr(r("Exch")) & CStr(r("ExchType"))).Distinct.ToList
-        Dim h As New XElement("GroupHeaderMaster"), g As New XElement("GroupMaster"), dt As New XElement("GroupDetail")
+        ' the user's own groups (HeaderID 0) are listed under the header "User Defined"
+        Dim h As New XElement("GroupHeaderMaster", New XElement("GroupHeader", New XElement("HeaderID", 0), New XElement("HeaderName", "User Defined")))
+        Dim g As New XElement("GroupMaster"), dt As New XElement("GroupDetail")
         For i As Integer = 0 To segs.Count - 1
             Dim seg As String = segs(i)
             Dim nm As String = If(seg(0) = "N"c, "NSE", If(seg(0) = "B"c, "BSE", If(seg(0) = "M"c, "MCX", seg(0).ToString))) & " " & If(seg(1) = "C"c, "Cash", If(seg(1) = "D"c, "Derivatives", "Currency"))

@@ -223,9 +223,10 @@ Public Class SoapApi
                 If u IsNot Nothing AndAlso CStr(u("DOB")).Length = 8 AndAlso CStr(u("DOB")).Substring(4) = Now.ToString("MMdd") Then Return "Happy Birthday " & CStr(u("Name")) & "!"
                 Return ""
             Case "ForgotPassword_GetOwnerCode"
+                ' status;text: 0 and 1 errors, 2 the owner (CommanForm.QuavotraMclient_LostFocus)
                 Dim u As DataRow = D.FindUser(p(0))
                 If u Is Nothing Then Return "1;Invalid code"
-                Return "0;" & If(CStr(u("Manager") & "") = "", CStr(u("LoginId")), CStr(u("Manager")))
+                Return "2;" & If(CStr(u("Manager") & "") = "", CStr(u("LoginId")), CStr(u("Manager")))
             Case "MappedClients"
                 Dim t As DataTable = Table("Mapping", "ClientCode")
                 For Each c As String In D.MappedClients(p(0))
@@ -273,9 +274,10 @@ Public Class SoapApi
                 If CInt(p(1)) = 3 Then Return "0;Account unlocked for " & CStr(u("LoginId"))
                 Return "0;PLM reset for " & CStr(u("LoginId"))
             Case "ForgotPassword_Manager"
+                ' status;text: 2 a refused password, 5 done (CommanForm.ActionOnForgetPassword)
                 Dim u As DataRow = D.CheckPassword(p(0), p(1))
-                If u Is Nothing OrElse CInt(u("ClientType")) < 2 Then Return "3;Invalid user ID or password"
-                Return "2;" & NewPassword(u)
+                If u Is Nothing OrElse CInt(u("ClientType")) < 2 Then Return "2;Invalid user ID or password"
+                Return "5;" & NewPassword(u)
             ' ---- TLService (014 ZalteRix): caller verification for call-centre agents ----
             Case "TLSecurityQuestion" : Return New DataSetResult(Questions(p(0).Trim.ToUpper, CInt(Val(p(1)))))
             Case "TLSecurityCheck"
