@@ -86,7 +86,7 @@ Partial Public Module Module1
     ''' <summary>
     ''' Builds the scrip master from the downloaded master files (each a compressed DataSet), keeps
     ''' it in ScripMaster.xml and the scheme master in SchemeMasterMF.xml, and fills the symbol
-    ''' auto-complete lists. A missing file is skipped; bShowMessage reports it.
+    ''' auto-complete lists. A missing file is skipped (not every segment is served); bShowMessage reports finding none.
     ''' </summary>
     Public Function ReadMasters(ByVal sFileNseCash As String, ByVal sFileNseFO As String, ByVal sFileBseCash As String, ByVal sFileCurrency As String, ByVal sFileMCX As String, ByVal sFileNCDEX As String, ByVal sFileMF As String, ByVal bShowMessage As Boolean) As Boolean
         Dim DSMaster As New DataSet, DSScheme As New DataSet
@@ -98,11 +98,12 @@ Partial Public Module Module1
                     If Not DS Is Nothing Then
                         If sFile = sFileMF Then DSScheme.Merge(DS) Else DSMaster.Merge(DS)
                     End If
-                ElseIf bShowMessage Then
-                    MsgBox("Could not find " & Path.GetFileName(sFile) & " to upload at the client terminal!", MsgBoxStyle.Information, "Trader Terminal")
                 End If
             Next
-            If DSMaster.Tables.Count = 0 Then Return False
+            If DSMaster.Tables.Count = 0 Then
+                If bShowMessage Then MsgBox("Could not find masters to upload at the client terminal!..", MsgBoxStyle.Information, "Trader Terminal")
+                Return False
+            End If
             g_DSScripMaster = DSMaster
             MyXMLHandler.WriteInScripMaster(g_DSScripMaster)
             If DSScheme.Tables.Count > 0 Then

@@ -85,7 +85,7 @@ Partial Public Module Module1
 
     ''' <summary>
     ''' Builds the scrip master from the downloaded master files (each a compressed DataSet) and
-    ''' keeps it in ScripMaster.xml. A missing file is skipped; bShowMessage reports it.
+    ''' keeps it in ScripMaster.xml. A missing file is skipped (not every segment is served); bShowMessage reports finding none.
     ''' </summary>
     Public Function ReadMasters(ByVal sFileNseCash As String, ByVal sFileNseFO As String, ByVal sFileBseCash As String, ByVal sFileCurrency As String, ByVal sFileMCX As String, ByVal sFileNCDEX As String, ByVal bShowMessage As Boolean, ByVal sFileBseFO As String, ByVal sFileBseCurrency As String) As Boolean
         Dim DSMaster As New DataSet
@@ -95,11 +95,12 @@ Partial Public Module Module1
                 If IO.File.Exists(sFile) Then
                     Dim DS As DataSet = DSCompression.DataSetCodec.DecompressDataSet(IO.File.ReadAllBytes(sFile), iLen)
                     If DS IsNot Nothing Then DSMaster.Merge(DS)
-                ElseIf bShowMessage Then
-                    MsgBox("Could not find " & IO.Path.GetFileName(sFile) & " to upload at the client terminal!", MsgBoxStyle.Information, "Trade Station")
                 End If
             Next
-            If DSMaster.Tables.Count = 0 Then Return False
+            If DSMaster.Tables.Count = 0 Then
+                If bShowMessage Then MsgBox("Could not find masters to upload at the client terminal!..", MsgBoxStyle.Information, "Trade Station")
+                Return False
+            End If
             SyncLock g_DSScripMaster
                 g_DSScripMaster = DSMaster
             End SyncLock

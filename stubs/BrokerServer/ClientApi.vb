@@ -294,7 +294,7 @@ Public Class ClientApi
         Return Records(25, recs)
     End Function
 
-    ''' <summary>The scrip masters and the default groups 011 downloads: one header and one group per
+    ''' <summary>The scrip masters and the default groups 011 and 012 download: one header and one group per
     ''' segment of the scrip master, holding its scrips (GroupHeaderMaster.xml, GroupMaster.xml, GroupDetails.xml).</summary>
     Private Shared Sub WriteDownloads()
         ' the masters as 011's ReadMasters takes them: each segment a DataSetCodec of its rows
@@ -325,10 +325,13 @@ Public Class ClientApi
             h.Add(New XElement("GroupHeader", New XElement("HeaderID", i + 1), New XElement("HeaderName", nm)))
             g.Add(New XElement("GMaster", New XElement("HeaderID", i + 1), New XElement("GroupName", nm), New XElement("ClientCode", "ALL"), New XElement("CreateDate", Today.ToString("dd-MMM-yyyy")), New XElement("Scope", "D")))
             For Each s As DataRow In D.Scrips.Rows
-                If CStr(s("Exch")) & CStr(s("ExchType")) = seg Then dt.Add(New XElement("GDetail", New XElement("ClientCode", "ALL"), New XElement("GroupName", nm), New XElement("ScripCode", s("ScripCode")), New XElement("AddDate", Today.ToString("dd-MMM-yyyy"))))
+                If CStr(s("Exch")) & CStr(s("ExchType")) = seg Then dt.Add(New XElement("GDetail", New XElement("ClientCode", "ALL"), New XElement("GroupName", nm), New XElement("ScripCode", s("ScripCode")), New XElement("Exch", s("Exch")), New XElement("ExchType", s("ExchType")), New XElement("AddDate", Today.ToString("dd-MMM-yyyy"))))
             Next
         Next
-        h.Save(Path.Combine(dir, "GroupHeaderMaster.xml")) : g.Save(Path.Combine(dir, "GroupMaster.xml")) : dt.Save(Path.Combine(dir, "GroupDetails.xml"))
+        ' 011 takes them from download, 012 (DownloadDefaultGroup, its scrips by Exch and ExchType too) from the masters' folder
+        For Each d As String In {dir, master}
+            h.Save(Path.Combine(d, "GroupHeaderMaster.xml")) : g.Save(Path.Combine(d, "GroupMaster.xml")) : dt.Save(Path.Combine(d, "GroupDetails.xml"))
+        Next
         ' the address page: the stand-in listens on 127.0.0.1 only, so that is every caller's address
         File.WriteAllText(Path.Combine(D.DataDir, "www", "myip.aspx"), "Your IP: " & FeedIP.PadRight(15))
     End Sub

@@ -125,6 +125,22 @@ Public Class WatchTests
     End Sub
 
     <Fact>
+    Public Sub BrokersPredefinedGroupOpensInAWatch()
+        Dim web As Type = GetType(MainMDI).Assembly.GetType("TradeStationMain.WebSerMethod")
+        web.GetField("ScripMasterFileURL").SetValue(Nothing, New Uri(New Uri(web.GetProperty("WebRefTTAdv").GetValue(Nothing).Url), "/Download/TTADVClient/").ToString)
+        FGroupHeaderMaster = Path.Combine(World.Dir, "GroupHeaderMaster.xml") : FGroupMaster = Path.Combine(World.Dir, "GroupMaster.xml") : FGroupDetails = Path.Combine(World.Dir, "GroupDetails.xml")
+        DownloadDefaultGroup() ' as the login does where they are missing
+        Dim mw As MarketWatch = NewWatch()
+        Answer(Sub(f)
+                   Dim tv As TreeView = Prop(f, "TV1")
+                   tv.SelectedNode = tv.Nodes("NSE Cash").Nodes("NSE Cash")
+                   If tv.SelectedNode Is Nothing Then f.Close() Else Run(f, "TV1_DoubleClick", tv, EventArgs.Empty)
+               End Sub)
+        Run(mw, "mnuLoadNewGroup_Click", Prop(mw, "mnuLoadNewGroup"), EventArgs.Empty)
+        Assert.Equal({"INFY", "RELIANCE", "TCS"}, Rows(mw).OrderBy(Function(s) s).ToArray)
+    End Sub
+
+    <Fact>
     Public Sub DeleteKeyRemovesTheSelectedRow()
         Dim mw As MarketWatch = NewWatch()
         mw.objAddScrip1_AddScrip(Scrips("1594|N|C", "2885|N|C", "11536|N|C"))
