@@ -1768,12 +1768,15 @@ Public Class frmLoginNew
                     frm.ShowDialog()
                 Else
                     MsgBox(obj_GetOTPForLogin_Res.AlertMessage, MsgBoxStyle.Information + MsgBoxStyle.OkOnly, "Trade Station")
+                    EnableDisableControls(True)
                 End If
             Else
                 MsgBox(obj_DeviceBindingStatusRes.body.Message, MsgBoxStyle.Information + MsgBoxStyle.OkOnly, "Trade Station")
+                EnableDisableControls(True)
             End If
         Catch ex As Exception
             ErrorLog(ex.StackTrace, ex.ToString)
+            EnableDisableControls(True)
         End Try
     End Sub
     Public Sub prelogin(ByVal stLoginRes As DataSet)
