@@ -1193,12 +1193,12 @@ Public Class OTPVerification
 
     End Sub
     ''' <summary>
-    ''' Converts a UTC time to India Standard Time (UTC+05:30), so 10:00 UTC gives 15:30.
-    ''' FindSystemTimeZoneById throws TimeZoneNotFoundException when that zone is missing from the
-    ''' system. ConvertTimeFromUtc throws ArgumentException for a value whose Kind is Local.
+    ''' Converts a UTC time to India Standard Time (UTC+05:30), so 10:00 UTC gives 15:30. The zone
+    ''' is built here (it has no daylight saving), since Mono knows no Windows zone ids.
+    ''' ConvertTimeFromUtc throws ArgumentException for a value whose Kind is Local.
     ''' </summary>
     Public Function ConvertToIST(ByVal utcDateTime As DateTime) As DateTime
-        Dim istZone As TimeZoneInfo = TimeZoneInfo.FindSystemTimeZoneById("India Standard Time")
+        Dim istZone As TimeZoneInfo = TimeZoneInfo.CreateCustomTimeZone("India Standard Time", New TimeSpan(5, 30, 0), "India Standard Time", "India Standard Time")
         Return TimeZoneInfo.ConvertTimeFromUtc(utcDateTime, istZone)
     End Function
     ''' <summary>

@@ -180,7 +180,7 @@ Public Class Store
         Next
         Dim h() As Byte = New HMACSHA1(bits.ToArray).ComputeHash(msg)
         Dim o As Integer = h(19) And &HF
-        Dim bin As Integer = ((h(o) And &H7F) << 24) Or (h(o + 1) << 16) Or (h(o + 2) << 8) Or h(o + 3)
+        Dim bin As Integer = ((h(o) And &H7F) << 24) Or (CInt(h(o + 1)) << 16) Or (CInt(h(o + 2)) << 8) Or h(o + 3)
         Return (bin Mod 1000000).ToString("000000")
     End Function
 
