@@ -718,9 +718,8 @@ Public Class OTPVerification
                     btnforgotPIN.Visible = False
                     atbconfirmPin.Visible = True
                     lblconfirmPIN.Visible = True
-                    ' This is True only while the control sits at its designer location.
-                    atbsetPin.Visible = If(atbsetPin.Location = New Point(10, 24), True, False)
-                    lblsetuserpin.Visible = If(lblsetuserpin.Location = New Point(5, 8), True, False)
+                    atbsetPin.Visible = True
+                    lblsetuserpin.Visible = True
                     lblconfirmPIN.Text = "CONFIRM 6 DIGIT PIN"
                     lblconfirmPIN.Location = New Point(5, 57)
                     atbconfirmPin.Location = New Point(8, 73)
