@@ -157,8 +157,8 @@ Partial Public Class TcpReceiver
     End Sub
 
     ''' <summary>
-    ''' Unlike the byte overload, this one takes the role from ClientType and reads the time columns
-    ''' as dates, not as seconds since 1980.
+    ''' Like the byte overload, this one takes the role from the reply's UserRole column, but reads
+    ''' the time columns as dates, not as seconds since 1980.
     ''' </summary>
     Public Sub Handel_XmlLoginResponse(ByVal DS As DataSet)
         Try
@@ -189,14 +189,8 @@ Partial Public Class TcpReceiver
                             'save responce  param to global param
                             ClearDt = .Item("CleareDt")
                             iClientType = .Item("ClientType")
-                            ' Only ClientType 1 maps to the Client role. Any other value gives
-                            ' None, which ends the application just below.
-                            If .Item("ClientType") = 1 Then
-                                GlobalParam.UserRole = Module1.UserRole.Client
-                            Else
-                                GlobalParam.UserRole = Module1.UserRole.None
-                            End If
-
+                            GlobalParam.UserRole = .Item("UserRole")
+                            ' A reply without a role (None) ends the application just below.
                             If GlobalParam.UserRole = Module1.UserRole.None Then
                                 MsgBox("Your ID is not bind with any user role available in the system", MsgBoxStyle.Information, "Trade Station")
                                 End
