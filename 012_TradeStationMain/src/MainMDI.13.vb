@@ -33,7 +33,7 @@ Partial Public Class MainMDI
     Private Sub mnuDownloadNewVersion_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles mnuDownloadNewVersion.Click
         Try
             Me.Dispose()
-            Shell(Application.StartupPath & "\TradeStation.exe" & " " & g_CMDParameter_Quality & " " & g_CMDParameter_Version, AppWinStyle.MaximizedFocus)
+            Shell("""" & IO.Path.Combine(Application.StartupPath, "TradeStation.exe") & """ " & g_CMDParameter_Quality & " " & g_CMDParameter_Version, AppWinStyle.MaximizedFocus)
             End
         Catch ex As Exception
             ErrorLog(ex.StackTrace, ex.ToString())

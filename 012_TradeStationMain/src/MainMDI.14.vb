@@ -286,7 +286,7 @@ Partial Public Class MainMDI
             ' The version flag must be set before Shell because it is part of the command line
             ' built there.
             g_CMDParameter_Version = "NEWVERSION"
-            Shell(Application.StartupPath & "\TradeStation.exe " & g_CMDParameter_Quality & " " & g_CMDParameter_Version, AppWinStyle.MaximizedFocus)
+            Shell("""" & IO.Path.Combine(Application.StartupPath, "TradeStation.exe") & """ " & g_CMDParameter_Quality & " " & g_CMDParameter_Version, AppWinStyle.MaximizedFocus)
             End
         Catch ex As Exception
             Call ErrorLog(ex.StackTrace, ex.ToString)
