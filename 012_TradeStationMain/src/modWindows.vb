@@ -65,10 +65,10 @@ Partial Module modWindows
     Private Sub TCPWraper_ConnectionStatus1(ByVal p_Color As Color, ByVal StatusType As ConnectionModule.ConnectionStatusType) Handles TCPWraper.ConnectionStatus
         Try
             frmMDI.DrawBroadServerStatus(p_Color)
-            If p_Color.Equals(Brushes.Green) Then
+            If p_Color.Equals(Color.Green) Then
                 frmMDI.MnuReconnect.Enabled = False
                 frmMDI.mnuReconnectMNU.Enabled = False
-            ElseIf p_Color.Equals(Brushes.Red) Then
+            ElseIf p_Color.Equals(Color.Red) Then
                 frmMDI.MnuReconnect.Enabled = True
                 frmMDI.mnuReconnectMNU.Enabled = True
             End If
