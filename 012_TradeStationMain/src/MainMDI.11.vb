@@ -119,6 +119,7 @@ Partial Public Class MainMDI
                 ClosseFormsOnLogOff()
                 g_bMeger = True
                 AppLoginStatus = False
+                UnlockTerminal() ' a lock ends with the session (the timers stop just below)
                 Timer1.Enabled = False
                 Timer2.Enabled = False
                 g_IsNONPOAClient = False
@@ -177,10 +178,7 @@ Partial Public Class MainMDI
     End Sub
     Private Sub MnuUnlock_Click(sender As Object, e As EventArgs) Handles MnuUnlock.Click
         Try
-            ' Does nothing unless the terminal is locked, and then only restarts the
-            ' last-key-press time.
-            If g_IsLock = False Then Exit Sub
-            g_LastKPressTime = GetDate()
+            UnlockTerminal()
         Catch ex As Exception
             ErrorLog(ex.StackTrace, ex.ToString)
         End Try

@@ -632,8 +632,8 @@ Partial Public Class MainMDI
     End Sub
 
     ''' <summary>
-    ''' Does nothing when the terminal is not locked. Otherwise it only refreshes the activity
-    ''' timestamp; g_IsLock is not changed here.
+    ''' Does nothing when the terminal is not locked. Otherwise it refreshes the activity
+    ''' timestamp and undoes MnuLock_Click (the windows it closed stay closed).
     ''' </summary>
     Private Sub UnlockTerminal()
         Try
@@ -641,6 +641,12 @@ Partial Public Class MainMDI
             If g_IsLock = False Then Exit Sub
 
             g_LastKPressTime = GetDate()
+            g_IsLock = False
+            Timer1.Enabled = True
+            Timer2.Enabled = True
+            MnuLock.Visible = True
+            MnuUnlock.Visible = False
+            frmMDI.HeaderText(g_ClientCode)
 
         Catch ex As Exception
             ErrorLog(ex.StackTrace, ex.ToString)
