@@ -466,6 +466,7 @@ Partial Public Module Custom
         ''' <summary>Local IP</summary>
         Public Property LocalIP() As String
             Get
+                If pLocalIP Is Nothing Then Return ""
                 Return Trim(Encoding.ASCII.GetString(pLocalIP))
             End Get
             Set(ByVal Value As String)
@@ -478,6 +479,7 @@ Partial Public Module Custom
         ''' <summary>Public IP</summary>
         Public Property PublicIP() As String
             Get
+                If pPublicIP Is Nothing Then Return ""
                 Return Trim(Encoding.ASCII.GetString(pPublicIP))
             End Get
             Set(ByVal Value As String)
@@ -490,6 +492,7 @@ Partial Public Module Custom
         ''' <summary>HD Serial Number</summary>
         Public Property HDSerialNumber() As String
             Get
+                If pHDSerialNumber Is Nothing Then Return ""
                 Return Trim(Encoding.ASCII.GetString(pHDSerialNumber))
             End Get
             Set(ByVal Value As String)
@@ -503,8 +506,8 @@ Partial Public Module Custom
         Public Property MACAddress() As String
             Get
 
-                ' This is the only getter that returns "" for an unset array. The other
-                ' getters hand Nothing to GetString.
+                ' Like the IP, HD serial and machine ID getters, this returns "" for an unset
+                ' array; the other getters hand Nothing to GetString.
                 If pMACAddress Is Nothing Then
                     Return ""
                 End If
@@ -522,6 +525,7 @@ Partial Public Module Custom
         ''' <summary>Machine ID</summary>
         Public Property MachineID() As String
             Get
+                If pMachineID Is Nothing Then Return ""
                 Return Trim(Encoding.ASCII.GetString(pMachineID))
             End Get
             Set(ByVal Value As String)
