@@ -223,9 +223,10 @@ Public Class SoapApi
                 If u IsNot Nothing AndAlso CStr(u("DOB")).Length = 8 AndAlso CStr(u("DOB")).Substring(4) = Now.ToString("MMdd") Then Return "Happy Birthday " & CStr(u("Name")) & "!"
                 Return ""
             Case "ForgotPassword_GetOwnerCode"
+                ' status;text[;owner]: 2 and the owner code goes on to the owner's IWIN password, 1 refuses
                 Dim u As DataRow = D.FindUser(p(0))
                 If u Is Nothing Then Return "1;Invalid code"
-                Return "0;" & If(CStr(u("Manager") & "") = "", CStr(u("LoginId")), CStr(u("Manager")))
+                Return "2;" & If(CStr(u("Manager") & "") = "", CStr(u("LoginId")), CStr(u("Manager")))
             Case "MappedClients"
                 Dim t As DataTable = Table("Mapping", "ClientCode")
                 For Each c As String In D.MappedClients(p(0))
