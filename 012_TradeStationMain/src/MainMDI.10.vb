@@ -500,9 +500,11 @@ Partial Public Class MainMDI
     Private Sub mnuSolroRiaWebsite_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles mnuSolroRiaWebsite.Click, mnu5paisa.Click
 
         Try
-            ' The window caption is fixed text here instead of the menu item's text.
-            OpenWebLinks("https://www.brokerage.example", mnuSolroRiaWebsite.Name, "evrera Website", False, True)
-            mnuSolroRiaWebsite.Enabled = False
+            ' The window caption is fixed text here instead of the menu item's text. The classic
+            ' item mnuSolroRiaWebsite is never created: the window is named after the clicked item,
+            ' which stays enabled as the other dashboard links do (closing the window re-enables
+            ' only items of the classic menus).
+            OpenWebLinks("https://www.brokerage.example", CType(sender, ToolStripMenuItem).Name, "evrera Website", False, True)
         Catch ex As Exception
             ErrorLog(ex.StackTrace, ex.ToString)
         End Try
