@@ -20,7 +20,7 @@ Partial Module WebSerMethod
     Public SupportingFileURL As String = My.Settings.SupportingFileURL
     Public ExeFileURL As String = My.Settings.ExeFileURL
     Public ScripMasterFileURL As String = My.Settings.ScripMasterFileURL
-    Public WebAPIUrl5P As String = "https://api.broker.example/brokerapi/api/"
+    Public WebAPIUrl5P As String = My.Settings.WebAPIUrl5P
     Public HeaderKey5PAPI As String = "<API_HEADER_KEY>"
 
     Public WebAPIAuth As String = "Basic <BASE64_CREDENTIALS>"

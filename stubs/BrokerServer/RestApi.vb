@@ -28,6 +28,7 @@ Public Class RestApi
             Case "/v2/preordmargincalculation", "/v1/preordmargincalculation" : Return PreOrderMargin(b)
             Case "/marketstatus" : Return MarketStatus()
             Case "/getclienttoken" : Return ClientToken(b)
+            Case "/authrequesttoken" : Return AuthRequestToken(b)
             Case "/downloadurl" : Return Reply(0, New JObject From {{"Status", 0}, {"Message", "Success"}, {"URL", "http://127.0.0.1:" & HostPort(headers) & "/TTAvatar/Download/ExeVersion4/TradeStationMain.exe"}})
             Case "/v7/holding" : Return Holding(b)
             Case "/getdpholding" : Return DPHolding(b)
@@ -304,6 +305,16 @@ Public Class RestApi
         Dim client As String = S(b, "ClientCode")
         If Not D.HasSession(client) Then Return Reply(0, New JObject From {{"Status", 1}, {"Message", "Session expired"}, {"Token", ""}})
         Return Reply(0, New JObject From {{"Status", 0}, {"Message", "Success"}, {"Token", Guid.NewGuid.ToString("N")}})
+    End Function
+
+    ''' <summary>WebAPIUrl5P's one-time token (request code 5PRPAT01) with which the terminal opens the
+    ''' broker's mutual-fund or SIP site for a client in session.</summary>
+    Private Shared Function AuthRequestToken(ByVal b As JObject) As String
+        Dim client As String = S(b, "clientcode")
+        If Not D.HasSession(client) Then Return Reply(0, New JObject From {{"Status", 1}, {"Message", "Session expired"}, {"Token", ""}})
+        Dim token As String = Guid.NewGuid.ToString("N")
+        Program.Log("sign-in token for " & client & " on " & S(b, "product") & ": " & token)
+        Return Reply(0, New JObject From {{"Status", 0}, {"Message", "Success"}, {"Token", token}})
     End Function
 
     Private Shared Function Holding(ByVal b As JObject) As String

@@ -127,6 +127,14 @@
         End Property
         
         <Global.System.Configuration.ApplicationScopedSettingAttribute(),  _
+         Global.System.Configuration.DefaultSettingValueAttribute("http://127.0.0.1:8090/brokerapi/api/")>  _
+        Public ReadOnly Property WebAPIUrl5P() As String
+            Get
+                Return CType(Me("WebAPIUrl5P"),String)
+            End Get
+        End Property
+        
+        <Global.System.Configuration.ApplicationScopedSettingAttribute(),  _
          Global.System.Configuration.DefaultSettingValueAttribute("127.0.0.1")>  _
         Public ReadOnly Property CookieDomain() As String
             Get
