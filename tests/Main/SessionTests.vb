@@ -1,0 +1,303 @@
+Imports System.IO
+Imports System.Net
+Imports System.Net.Sockets
+
+<Assembly: CollectionBehavior(DisableTestParallelization:=True)>
+
+' The main window (LoginTests' one when that ran first) against the broker stand-in, run in-process
+' (the newest one started serves its data on every port started), and a user's way through the
+' login window and its OTP dialog: OTP and date of birth from the stand-in's log, the
+' authenticator's code, PIN set-up or entry, Forgot MPIN. Other dialogs are closed (logout
+' confirmed) and their texts kept.
+Friend Module Session
+    Friend Url As String
+    Friend Shown As New List(Of String)
+    Private m_Started As Boolean
+    Private ReadOnly m_Answered As New HashSet(Of Form)
+
+    Friend Sub Start()
+        If Not m_Started Then
+            m_Started = True
+            Dim t As New TcpListener(IPAddress.Loopback, 0)
+            t.Start()
+            Url = "http://127.0.0.1:" & CType(t.LocalEndpoint, IPEndPoint).Port
+            t.Stop()
+            BrokerServer.Program.Start(CInt(Url.Split(":"c).Last), Path.Combine(Path.GetTempPath, "SessionTests" & Url.Split(":"c).Last))
+            For Each s As String() In {({"WebServiceURL", "/Tservice/"}), ({"MServiceURL", "/Mob/Service1.svc"}), ({"MServiceURLAuth", "/AuthenticateService/Service1.svc"}), ({"ScripMasterFileURL", "/Download/TTADVClient/"}), ({"SupportingFileURL", "/TTAvatar/Download/SupportingFiles4/"})}
+                TradeStationMain.My.MySettings.Default(s(0)) = Url & s(1)
+            Next
+            ForMACAddress()
+            If frmMDI Is Nothing OrElse frmMDI.IsDisposed Then Call New MainMDI().Show()
+            Pump(Function() WebSerMethod.WebRefTTAdv IsNot Nothing) ' the web services the main window connects
+        End If
+        AppUserRights.AppRights.MyLoginVia = AppUserRights.AppRights.LoginVia.Phone_No
+        Shown.Clear()
+    End Sub
+
+    ''' <summary>The user's session: kept when he is logged in already, else after a logout and Login.</summary>
+    Friend Sub LoggedIn(ByVal user As String, ByVal dob As String, ByVal pin As String)
+        If g_OrderRequestCode = user Then Exit Sub
+        LoggedOut()
+        Login(user, dob, pin)
+    End Sub
+
+    Friend Sub LoggedOut()
+        If g_OrderRequestCode <> "" Then Logout()
+    End Sub
+
+    Private Function LastOtp(ByVal user As String) As String
+        Dim log As String = Path.Combine(BrokerServer.Program.Data.DataDir, "BrokerServer.log")
+        Return File.ReadAllLines(log).Last(Function(l) l.Contains("OTP for " & user)).Split(" "c).Last
+    End Function
+
+    ''' <summary>Clicks Generate OTP for the user and answers the dialogs until they close (or 30 s
+    ''' pass): OTP and DOB, the TOTP of the user's secret, the PIN (set up or entered), and Forgot
+    ''' MPIN when asked for. A step still shown 5 s after its answer is answered again.</summary>
+    Friend Sub Login(ByVal user As String, ByVal dob As String, ByVal pin As String, Optional ByVal forgot As Boolean = False)
+        Dim until As Date = Now.AddSeconds(30), answered As String = "", at As Date
+        Dim tmr As New Timer With {.Interval = 200, .Enabled = True}
+        AddHandler tmr.Tick, Sub()
+                                 Dim others As List(Of Form) = Application.OpenForms.Cast(Of Form).Where(Function(x) x.Modal AndAlso Not TypeOf x Is OTPVerification).ToList
+                                 others.ForEach(AddressOf Answer)
+                                 If others.Count > 0 Then Exit Sub ' the OTP dialog waits for its message box
+                                 For Each otp As OTPVerification In Application.OpenForms.OfType(Of OTPVerification).ToList
+                                     If Now > until Then otp.BeginInvoke(New Action(AddressOf otp.Close)) : Continue For ' stuck: the dialog gives up
+                                     If otp.Text = answered AndAlso Now < at.AddSeconds(5) Then Continue For
+                                     answered = otp.Text : at = Now
+                                     Select Case otp.Text ' the step the dialog shows
+                                         Case "TOTP Verification"
+                                             Dim secret As String = CStr(BrokerServer.Program.Data.FindUser(user)("TOTPSecret"))
+                                             otp.atbtotp.Text = BrokerServer.Store.Totp(secret, CLng(Math.Floor((Date.UtcNow - New Date(1970, 1, 1)).TotalSeconds / 30)))
+                                             otp.BeginInvoke(New Action(AddressOf otp.btnvalidatetotp.PerformClick))
+                                         Case "Enter PIN", "PIN Verification"
+                                             If forgot Then
+                                                 otp.BeginInvoke(New Action(AddressOf otp.btnForgotmpin.PerformClick))
+                                             Else
+                                                 otp.atbpinflow2.Text = pin
+                                                 otp.BeginInvoke(New Action(AddressOf otp.Button1.PerformClick))
+                                             End If
+                                         Case "OTP Verification"
+                                             forgot = False
+                                             otp.atbotp.Text = LastOtp(user)
+                                             If otp.atbdob.Visible Then otp.atbdob.Text = dob
+                                             otp.BeginInvoke(New Action(AddressOf otp.btnVerify.PerformClick))
+                                         Case "Setup PIN"
+                                             If otp.atbsetPin.Visible Then otp.atbsetPin.Text = pin
+                                             otp.atbconfirmPin.Text = pin
+                                             otp.BeginInvoke(New Action(AddressOf otp.btnsubmit.PerformClick))
+                                     End Select
+                                 Next
+                             End Sub
+        frmLogin.quavotraUsername.Text = user
+        frmLogin.btnlgetotp.PerformClick()
+        tmr.Dispose()
+    End Sub
+
+    ''' <summary>Keeps a dialog's text and closes it (Yes to the logout question).</summary>
+    Private Sub Answer(ByVal f As Form)
+        Dim field As Reflection.FieldInfo = f.GetType.GetField("msgbox_text", Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance)
+        Dim text As String = If(field Is Nothing, f.Name, CStr(field.GetValue(f)))
+        If Not m_Answered.Add(f) Then Exit Sub
+        Shown.Add(text)
+        f.BeginInvoke(New Action(Sub() f.DialogResult = If(text = "Do you want to logout ?", DialogResult.Yes, DialogResult.Cancel)))
+    End Sub
+
+    ''' <summary>Runs an action while the dialogs it opens are answered as in Login.</summary>
+    Friend Sub Answering(ByVal act As Action, Optional ByVal dialog As Action(Of Form) = Nothing)
+        Dim seen As New HashSet(Of Form)
+        Dim tmr As New Timer With {.Interval = 200, .Enabled = True}
+        AddHandler tmr.Tick, Sub()
+                                 For Each f As Form In Application.OpenForms.Cast(Of Form).ToList
+                                     If Not f.Modal OrElse Not seen.Add(f) Then Continue For
+                                     If dialog IsNot Nothing AndAlso f.GetType.Name <> "MessageBoxForm" Then
+                                         f.BeginInvoke(New Action(Sub() dialog(f)))
+                                     Else
+                                         Answer(f)
+                                     End If
+                                 Next
+                             End Sub
+        act()
+        tmr.Dispose()
+    End Sub
+
+    Friend Sub Logout()
+        Answering(AddressOf frmMDI.LogoutToolStripMenuItem.PerformClick)
+    End Sub
+
+    ''' <summary>Lets the window thread work (dialogs answered) until the condition holds or 10 s pass.</summary>
+    Friend Function Pump(ByVal until As Func(Of Boolean)) As Boolean
+        Dim t As Date = Now.AddSeconds(10)
+        Answering(Sub()
+                      While Not until() AndAlso Now < t
+                          Application.DoEvents()
+                          Threading.Thread.Sleep(10)
+                      End While
+                  End Sub)
+        Return until()
+    End Function
+
+    Friend Function Seen() As String
+        Return String.Join(" | ", Shown) & vbLf & String.Join(vbLf, g_ErrorLog25.Cast(Of String))
+    End Function
+
+    Friend Function Browser(ByVal title As String) As FrmBrowser
+        Return frmMDI.MdiChildren.OfType(Of FrmBrowser).LastOrDefault(Function(b) b.Text = title)
+    End Function
+End Module
+
+' Login and session jobs of the terminal (M-3 ... M-22), each from the login window.
+Public Class SessionTests
+    Public Sub New()
+        Session.Start()
+    End Sub
+
+    ' M-3: a client code the broker does not know is refused, and the login window stays usable.
+    <Fact>
+    Public Sub UnknownClientCodeLeavesTheLoginWindowUsable()
+        LoggedOut()
+        Answering(Sub()
+                      frmLogin.quavotraUsername.Text = "NOSUCH9"
+                      frmLogin.btnlgetotp.PerformClick()
+                  End Sub)
+        Assert.True(frmLogin.quavotraUsername.Enabled)
+        Assert.Equal("", g_OrderRequestCode)
+    End Sub
+
+    ' M-3, M-4: a TOTP user's authenticator code moves the dialog on to the PIN, and the PIN logs in.
+    <Fact>
+    Public Sub TotpThenPinLogsIn()
+        LoggedOut()
+        BrokerServer.Program.Data.SetPin("CLIENT2", "246810")
+        Login("CLIENT2", "02121985", "246810")
+        Assert.True("CLIENT2" = g_OrderRequestCode, Seen())
+        Assert.Null(frmLogin)
+    End Sub
+
+    ' M-4: Forgot MPIN after the TOTP asks OTP and date of birth, then sets the new PIN twice.
+    <Fact>
+    Public Sub ForgotMpinSetsANewPin()
+        LoggedOut()
+        BrokerServer.Program.Data.SetPin("CLIENT2", "246810")
+        Login("CLIENT2", "02121985", "135790", forgot:=True)
+        Assert.True("CLIENT2" = g_OrderRequestCode, Seen())
+        Assert.Equal("135790", BrokerServer.Program.Data.GetPin("CLIENT2"))
+    End Sub
+
+    ' M-6: dealers and managers log in with the manager build, each in his role.
+    <Fact>
+    Public Sub DealerAndManagerLogInWithTheManagerBuild()
+        AppUserRights.AppRights.MyRights = 5
+        Try
+            LoggedIn("MANAGER1", "05051975", "445566")
+            Assert.Equal(UserRole.SupperUser, GlobalParam.UserRole)
+            Assert.Equal("MANAGER1", g_OrderRequestCode)
+            LoggedIn("DEALER1", "01011980", "112233")
+            Assert.Equal(UserRole.Dealer, GlobalParam.UserRole)
+            Assert.Equal("DEALER1", g_OrderRequestCode)
+        Finally
+            AppUserRights.AppRights.MyRights = 4
+        End Try
+    End Sub
+
+    ' M-11, M-12: Reconnect is offered when the broadcast link drops and withdrawn once it is back.
+    <Fact>
+    Public Sub ReconnectFollowsTheBroadcastLink()
+        Dim l As New TcpListener(IPAddress.Loopback, 0)
+        l.Start()
+        Dim states As New Concurrent.ConcurrentQueue(Of Boolean)
+        Dim changed As EventHandler = Sub() states.Enqueue(frmMDI.mnuReconnectMNU.Enabled)
+        modWindows.TCPWraper = New TcpWraper.ConnectionModule
+        Try
+            modWindows.TCPWraper.MakeReConnection("Reconnect", "127.0.0.1", CType(l.LocalEndpoint, IPEndPoint).Port)
+            Assert.True(Pump(Function() l.Pending))
+            Dim c As TcpClient = l.AcceptTcpClient()
+            Assert.True(Pump(Function() Not frmMDI.mnuReconnectMNU.Enabled)) ' link up
+            AddHandler frmMDI.mnuReconnectMNU.EnabledChanged, changed
+            c.Close() ' the server drops the link; the link's own retry gets it back
+            Assert.True(Pump(Function() states.Count >= 2))
+            Assert.Equal({True, False}, states.Take(2))
+        Finally
+            RemoveHandler frmMDI.mnuReconnectMNU.EnabledChanged, changed
+            modWindows.TCPWraper.SendDisconnectMessage(New Byte() {0}, False)
+            l.Stop()
+        End Try
+    End Sub
+
+    ' M-13: Lock, then Unlock gives the terminal back; a lock also ends with the session.
+    <Fact>
+    Public Sub UnlockUndoesLock()
+        LoggedIn("CLIENT1", "15011990", "123456")
+        frmMDI.mnuLockTerminal.PerformClick()
+        Assert.EndsWith(":: Your terminal is locked", frmMDI.Text)
+        frmMDI.MnuUnlock.PerformClick()
+        Assert.False(g_IsLock)
+        Assert.DoesNotContain("locked", frmMDI.Text)
+        Assert.True(frmMDI.Timer1.Enabled)
+        frmMDI.mnuLockTerminal.PerformClick()
+        Logout()
+        Assert.False(g_IsLock)
+    End Sub
+
+    ' M-16: My Account › Profile › Password change after an OTP login changes it on the server.
+    <Fact>
+    Public Sub PasswordChangeReachesTheServer()
+        LoggedIn("CLIENT1", "15011990", "123456")
+        frmMDI.mnuPasswordchangeAcc.PerformClick()
+        Dim pw As String = CStr(BrokerServer.Program.Data.FindUser("CLIENT1")("Password"))
+        aObjChangePassword.txtOldPassword.Text = pw
+        aObjChangePassword.txtNewPassword.Text = "Newpass77"
+        aObjChangePassword.txtConfirmPassword.Text = "Newpass77"
+        Answering(AddressOf aObjChangePassword.cmdOk.PerformClick)
+        Assert.NotNull(BrokerServer.Program.Data.CheckPassword("CLIENT1", "Newpass77"))
+    End Sub
+
+    ' M-17: the manager build's Unlock Terminal finds the client's owner and asks his IWIN password.
+    <Fact>
+    Public Sub UnlockTerminalAsksTheOwnersPassword()
+        LoggedOut()
+        Dim owner As String = Nothing
+        Answering(Sub() frmLogin.GetType.GetMethod("lblUnlockPassword_Click", Reflection.BindingFlags.Instance Or Reflection.BindingFlags.NonPublic).Invoke(frmLogin, {Nothing, EventArgs.Empty}),
+                  Sub(f)
+                      Dim cf As CommanForm = f
+                      cf.QuavotraMclient.Focus()
+                      cf.QuavotraMclient.Text = "CLIENT1"
+                      cf.SelectNextControl(cf.QuavotraMclient, True, True, True, True) ' Tab: the client box loses the focus
+                      If Not cf.IsDisposed AndAlso cf.txtIWIN.Enabled Then
+                          owner = cf.QuavotraOwnerID.Text
+                          cf.txtIWIN.Text = "Pass@1234"
+                          cf.btnPlace.PerformClick()
+                      End If
+                      If Not cf.IsDisposed Then cf.Close()
+                  End Sub)
+        Assert.Equal("MANAGER1", owner)
+        Assert.Contains("Account unlocked for CLIENT1", Shown)
+    End Sub
+
+    ' M-21: Settings › Links › evrera opens the broker's site (for a dealer, who types a client first).
+    <Fact>
+    Public Sub EvreraLinkOpensTheSite()
+        AppUserRights.AppRights.MyRights = 5
+        Try
+            LoggedIn("DEALER1", "01011980", "112233")
+        Finally
+            AppUserRights.AppRights.MyRights = 4
+        End Try
+        frmMDI.mnu5paisa.PerformClick()
+        Assert.NotNull(Browser("evrera Website"))
+        Browser("evrera Website").Close()
+    End Sub
+
+    ' M-22: Market › Mutual Fund opens the fund site with the broker's one-time token.
+    <Fact>
+    Public Sub MutualFundOpensWithAToken()
+        LoggedIn("CLIENT1", "15011990", "123456")
+        WebSerMethod.WebAPIUrl5P = Url & "/brokerapi/api/"
+        WebSerMethod.WebSiteURl5P = Url & "/home/clientauth?&token=" ' the site itself is not stood in for
+        frmMDI.menuNewMarket.PerformClick()
+        Answering(AddressOf frmMDI.BtnMutualFund.PerformClick)
+        frmMDI.MenuNewHome.PerformClick()
+        Dim token As String = File.ReadAllLines(Path.Combine(BrokerServer.Program.Data.DataDir, "BrokerServer.log")).Last(Function(x) x.Contains("sign-in token for CLIENT1")).Split(" "c).Last
+        Assert.Equal(WebSerMethod.WebSiteURl5P & token, Browser("Mutual Fund").pURL)
+        Browser("Mutual Fund").Close()
+    End Sub
+End Class
