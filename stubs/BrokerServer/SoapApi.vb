@@ -369,8 +369,9 @@ Public Class SoapApi
     ''' new one must be 8-12 characters with a letter and a digit and differ from the old.</summary>
     Private Shared Function PasswordChange(ByVal req() As Byte) As Byte()
         Dim code As String = Field(req, 0, 10), oldPw As String = Field(req, 10, 12), newPw As String = Field(req, 22, 12)
-        Dim u As DataRow = D.CheckPassword(code, oldPw)
-        If u Is Nothing Then Return GeneralError(code, "Invalid old password")
+        ' 012's password boxes type in capitals (CaseType UPPER), so the old password is compared without case
+        Dim u As DataRow = D.FindUser(code)
+        If u Is Nothing OrElse Not String.Equals(CStr(u("Password")), oldPw, StringComparison.OrdinalIgnoreCase) Then Return GeneralError(code, "Invalid old password")
         Dim t As DataTable = Table("Table", "Success,Msg,AddressFlag")
         If newPw.Length < 8 OrElse newPw.Length > 12 OrElse Not newPw.Any(AddressOf Char.IsDigit) OrElse Not newPw.Any(AddressOf Char.IsLetter) OrElse newPw = oldPw Then
             t.Rows.Add(1, "New password must be 8 to 12 characters with a letter and a digit, and differ from the old one", "N")
