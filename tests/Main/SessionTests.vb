@@ -244,11 +244,11 @@ Public Class SessionTests
         LoggedIn("CLIENT1", "15011990", "123456")
         frmMDI.mnuPasswordchangeAcc.PerformClick()
         Dim pw As String = CStr(BrokerServer.Program.Data.FindUser("CLIENT1")("Password"))
-        aObjChangePassword.txtOldPassword.Text = pw
-        aObjChangePassword.txtNewPassword.Text = "Newpass77"
-        aObjChangePassword.txtConfirmPassword.Text = "Newpass77"
+        aObjChangePassword.txtOldPassword.Text = pw.ToUpper ' the boxes type in capitals
+        aObjChangePassword.txtNewPassword.Text = "NEWPASS77"
+        aObjChangePassword.txtConfirmPassword.Text = "NEWPASS77"
         Answering(AddressOf aObjChangePassword.cmdOk.PerformClick)
-        Assert.NotNull(BrokerServer.Program.Data.CheckPassword("CLIENT1", "Newpass77"))
+        Assert.NotNull(BrokerServer.Program.Data.CheckPassword("CLIENT1", "NEWPASS77"))
     End Sub
 
     ' M-17: the manager build's Unlock Terminal finds the client's owner and asks his IWIN password.
