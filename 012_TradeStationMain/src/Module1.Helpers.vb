@@ -44,7 +44,7 @@ Partial Public Module Module1
 
     Public Function DispMsg(ByVal sMsg As String, ByVal objQUAVOTRA As Control) As Boolean
         Try
-            MsgBox(sMsg, MsgBoxStyle.Exclamation, "Trader Terminal")
+            MsgBox(sMsg, MsgBoxStyle.Exclamation, "Trade Station")
             objQUAVOTRA.Focus()
         Catch ex As Exception
             ErrorLog(ex.StackTrace, ex.ToString)
@@ -352,23 +352,15 @@ Partial Public Module Module1
     End Function
 
     ''' <summary>
-    ''' FUTIDX, FUTSTK, OPTIDX, OPTSTK, CURRFUT or CURROPT for a derivative; "" for cash or an
-    ''' unknown scrip. Without an exchange the scrip is looked up by its code alone.
+    ''' FUTIDX, FUTSTK, OPTIDX, OPTSTK, CURRFUT or CURROPT for a derivative, from the scrip bar's
+    ''' ScripAdd.getInstrumentType; "" for cash or an unknown scrip. Without an exchange the scrip is
+    ''' looked up by its code alone.
     ''' </summary>
     Public Function getInstrumentType(ByVal ScripCode As Long, Optional ByVal Exch As String = "", Optional ByVal ExchType As String = "") As String
         Try
             Dim m_ScripMaster As ScripMasterForHashTbl = ScripFromHash(ScripCode, Exch, ExchType)
             If m_ScripMaster Is Nothing Then Return ""
-            Dim bFuture As Boolean = Trim(m_ScripMaster.CpType) = "XX" And Val(m_ScripMaster.StrikeRate) = 0
-            Select Case Trim(m_ScripMaster.Exchtype)
-                Case "D"
-                    Dim ScripName As String = Split(Trim(m_ScripMaster.Name), " ")(0).ToUpper
-                    Dim bIndex As Boolean = (ScripName = "NIFTY" Or ScripName = "CNXIT" Or ScripName = "BANKNIFTY" Or ScripName = "JUNIOR" Or ScripName = "MINIFTY")
-                    Return IIf(bFuture, "FUT", "OPT") & IIf(bIndex, "IDX", "STK")
-                Case "U"
-                    If m_ScripMaster.Instrument Is Nothing Then Return ""
-                    Return IIf(bFuture, "CURRFUT", "CURROPT")
-            End Select
+            Return frmMDI.ScripAdd1.getInstrumentType(ScripCode, m_ScripMaster.Exch, m_ScripMaster.Exchtype)
         Catch ex As Exception
             ErrorLog(ex.StackTrace, ex.ToString)
         End Try
@@ -424,7 +416,7 @@ Partial Public Module Module1
             If (iClientType = 6 And ClientCode = g_PropriteryIDEQ) Then Return True
             If (iClientType = 6 Or iClientType = 5) Then
                 If CTCLClientList.IndexOf(ClientCode.Trim) < 0 Then
-                    If bDisplayMessage Then MsgBox(sMsg & "This is not a valid client code. Please Check it", MsgBoxStyle.Information, "Trader Terminal")
+                    If bDisplayMessage Then MsgBox(sMsg & "This is not a valid client code. Please Check it", MsgBoxStyle.Information, "Trade Station")
                     Return False
                 End If
             ElseIf (iClientType = 15 Or iClientType = 16 Or iClientType = 14) Then
@@ -479,7 +471,7 @@ Partial Public Module Module1
     Public Function IsVSATClient() As Boolean
         Try
             If GlobalParam.stLogin.ConnectionType = Custom.ClientConnectionTypes.VSAT Then
-                MsgBox("Since you are VSat Client,You can not change your server.", MsgBoxStyle.Information, "Trader Terminal")
+                MsgBox("Since you are VSat Client,You can not change your server.", MsgBoxStyle.Information, "Trade Station")
                 Return True
             End If
         Catch ex As Exception
@@ -496,13 +488,13 @@ Partial Public Module Module1
             If GlobalParam.stLogin.ConnectionType <> Custom.ClientConnectionTypes.VSAT Then Return True
             Dim sFlag As String = CallByName(VSAT_Block_Req_Flag, p_iFlag.ToString, CallType.Get)
             If sFlag <> "N" Then
-                MsgBox("This facility is blocked for VSAT users during market hours", MsgBoxStyle.Critical, "Trader Terminal")
+                MsgBox("This facility is blocked for VSAT users during market hours", MsgBoxStyle.Critical, "Trade Station")
                 Return False
             End If
             Return True
         Catch ex As Exception
             Call ErrorLog(ex.StackTrace, ex.ToString)
-            MsgBox("This facility is blocked for VSAT users during market hours - (Error)", MsgBoxStyle.Critical, "Trader Terminal")
+            MsgBox("This facility is blocked for VSAT users during market hours - (Error)", MsgBoxStyle.Critical, "Trade Station")
             Return False
         End Try
     End Function

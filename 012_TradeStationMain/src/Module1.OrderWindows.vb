@@ -39,6 +39,8 @@ Partial Public Module Module1
                     .MdiParent = frmMDI
                     .pLeft = g_OrderWindowPos.Left
                     .pTop = g_OrderWindowPos.Top
+                    ' the title is built when BuySell is set, from the after-hours flag
+                    .AfterHours = IIf(AfterHours, "Y", "N")
                     .BuySell = (OrderType = 0)
                     .Exchange = Trim(Exch)
                     .ExchType = "C"
@@ -52,7 +54,6 @@ Partial Public Module Module1
                     .OldOrderVolume = OldOrderVolume
                     .OldTradedQty = OldTradedQty
                     .ExchOrderTime = ExchOrderTime
-                    .AfterHours = IIf(AfterHours, "Y", "N")
                     .IsFullyExecuted = bIsFullyExecuted
                     .IsModifyOrCancel = (RequestType > 0)
                     .CurrentRate = CurrentPrice
@@ -244,14 +245,15 @@ Partial Public Module Module1
                     .Tick_Size = CShort(Val(ScripTickSize(ScripCode, Exch, ExchType)))
                     .RequestType = RequestType
                     .cmbTypeFo.SelectedIndex = IIf(Trim(OptType) = "" Or Trim(OptType) = "XX", 0, 1)
+                    ' the contract's expiry, option type and lot come from the window's own look-up of
+                    ' its full name, as when the name is typed
+                    .CheckFlag = True
                     .quavotraSymbolFO.Text = ScripName
+                    .quavotraSymbolFO_LostFocus(Nothing, EventArgs.Empty)
                     .ScripCode = ScripCode
                     .StrikePrice = StrikePrice
                     .MarketLot = iLot
                     .quavotraInstrumentFO.Text = InstrumentName
-                    .cmbExpiryFO.Text = Expiry
-                    .cmbOptTypeFO.Text = OptType
-                    .cmbStrikePriceFO.Text = StrikePrice
                     .ExchangeMD = Trim(Exch) : .ExchTypeMD = Trim(ExchType) : .SymbolMd = ScripName : .TokenNoMd = ScripCode
                     .cmbTotalQty.Minimum = iLot
                     .cmbTotalQty.Maximum = iLot * 1000

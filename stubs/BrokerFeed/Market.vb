@@ -58,6 +58,21 @@ Public Class Quote
         Return ms.ToArray
     End Function
 
+    ''' <summary>BidOffer in 011's layout (140 bytes): token, total bid and offer quantity (4 bytes each), then ten
+    ''' 12-byte MBP records, best five bids and offers: quantity, rate in paise (011's depth divides every rate
+    ''' by 100), orders and side, in network byte order as 011's MBP_INFORMATION reads them.</summary>
+    Public Function BestFive011() As Byte()
+        Dim ms As New MemoryStream, w As New BinaryWriter(ms)
+        w.Write(CShort(140)) : w.Write(CUShort(Custom.MessageCodes.BidOffer)) : w.Write(CByte(AscW(Exch))) : w.Write(CByte(AscW(ExchType))) : w.Write(CShort(0))
+        w.Write(Token) : w.Write(CUInt(Bids.Sum(Function(b) b.Value))) : w.Write(CUInt(Offers.Sum(Function(o) o.Value)))
+        For i As Integer = 0 To 9
+            Dim lvl As KeyValuePair(Of Decimal, Long) = If(i < 5, Bids(i), Offers(i - 5))
+            w.Write(IPAddress.HostToNetworkOrder(CInt(lvl.Value))) : w.Write(IPAddress.HostToNetworkOrder(CInt(lvl.Key * 100)))
+            w.Write(IPAddress.HostToNetworkOrder(CShort(If(lvl.Value > 0, 1, 0)))) : w.Write(IPAddress.HostToNetworkOrder(CShort(If(i < 5, 1, 2))))
+        Next
+        Return ms.ToArray
+    End Function
+
     ''' <summary>BidOffer: best five bids (records 0-4) and offers (5-9).</summary>
     Public Function BestFive() As Byte()
         Dim rec As MCastTransmit.CashNSE_Trans.CashNSE_BidOffer
@@ -128,6 +143,43 @@ Public Class Market
             Quotes(q.Key) = q
         Next
     End Sub
+
+    ''' <summary>The market analyser's lists of one segment from the quotes played so far, twenty
+    ''' scrips at most each: top traded (75, by total quantity), gainers (77) and losers (79, by per
+    ''' cent change against the close). A list with no scrip in it is not sent.</summary>
+    Public Function Analyser(ByVal exch As Char, ByVal exchType As Char) As List(Of Byte())
+        Dim msgs As New List(Of Byte())
+        SyncLock Quotes
+            Dim qs As List(Of Quote) = Quotes.Values.Where(Function(q) q.IndexID < 0 AndAlso q.Exch = exch AndAlso q.ExchType = exchType AndAlso q.PClose > 0).ToList
+            Dim top As List(Of Quote) = qs.Where(Function(q) q.TotalQty > 0).OrderByDescending(Function(q) q.TotalQty).Take(20).ToList
+            If top.Count > 0 Then
+                Dim rec As Custom.MarketAnalyzerResponce1
+                rec.MsgHeader.MsgCd = Custom.MessageCodes.TopTraded_Bcast
+                rec.MsgHeader.MsgLen = Marshal.SizeOf(rec)
+                rec.Exch = AscW(exch) : rec.ExchType = AscW(exchType) : rec.NoOfRecords = CShort(top.Count)
+                ReDim rec.Data(19)
+                For i As Integer = 0 To top.Count - 1
+                    rec.Data(i).Token = top(i).Token : rec.Data(i).LastTradedPrice = CUInt(top(i).Paise(top(i).LastRate)) : rec.Data(i).QtyOrValue = CUInt(top(i).TotalQty)
+                Next
+                msgs.Add(Functions.MyFunc.BuildByteArr(Nothing, rec))
+            End If
+            For Each gain As Boolean In {True, False}
+                Dim l As List(Of Quote) = qs.Where(Function(q) If(gain, q.LastRate > q.PClose, q.LastRate < q.PClose)).OrderByDescending(Function(q) Math.Abs((q.LastRate - q.PClose) / q.PClose)).Take(20).ToList
+                If l.Count = 0 Then Continue For
+                Dim rec As Custom.MarketAnalyzerResponce2
+                rec.MsgHeader.MsgCd = If(gain, Custom.MessageCodes.TopGainer_Bcast, Custom.MessageCodes.TopLoser_Bcast)
+                rec.MsgHeader.MsgLen = Marshal.SizeOf(rec)
+                rec.Exch = AscW(exch) : rec.ExchType = AscW(exchType) : rec.NoOfRecords = CShort(l.Count)
+                ReDim rec.Data(19)
+                For i As Integer = 0 To l.Count - 1
+                    rec.Data(i).Token = l(i).Token : rec.Data(i).Change = l(i).Paise(l(i).LastRate - l(i).PClose)
+                    rec.Data(i).PreviousClose = CUInt(l(i).Paise(l(i).PClose)) : rec.Data(i).CurrentRate = CUInt(l(i).Paise(l(i).LastRate))
+                Next
+                msgs.Add(Functions.MyFunc.BuildByteArr(Nothing, rec))
+            Next
+        End SyncLock
+        Return msgs
+    End Function
 
     ''' <summary>Plays the rows one time-step per interval, over and over.</summary>
     Public Sub Play(ByVal interval As Integer)

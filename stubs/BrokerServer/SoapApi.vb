@@ -111,6 +111,12 @@ Public Class SoapApi
                 If clients.Contains(CStr(r("ClientCode"))) Then t.ImportRow(r)
             Next
         End SyncLock
+        ' a trade's product goes in the words 012 reads from its trade book (Delivery, Intraday)
+        If t.Columns.Contains("delvIntra") Then
+            For Each r As DataRow In t.Select("delvIntra IN ('D','I')")
+                r("delvIntra") = If(CStr(r("delvIntra")) = "D", "Delivery", "Intraday")
+            Next
+        End If
         Return t
     End Function
 
@@ -132,6 +138,7 @@ Public Class SoapApi
         If mf IsNot Nothing Then Return If(TypeOf mf Is DataSet, New XmlResult(CType(mf, DataSet)), mf)
         Dim surv As Object = SurvApi.Invoke(name, op) : If surv IsNot Nothing Then Return surv
         Dim client As Object = ClientApi.Invoke(name, op) : If client IsNot Nothing Then Return client
+        Dim chart As Object = ChartApi.Invoke(name, op) : If chart IsNot Nothing Then Return If(TypeOf chart Is DataSet, New XmlResult(CType(chart, DataSet)), chart)
         Dim dealer As Object = DealerApi.Invoke(name, op) : If dealer IsNot Nothing Then Return dealer
         Select Case name
             ' ---- RealReports Equity.asmx ----
@@ -179,36 +186,35 @@ Public Class SoapApi
                 t.Rows.Add(pp, 2 * pp - hlc(1), pp + hlc(0) - hlc(1), 2 * pp - hlc(0), pp - hlc(0) + hlc(1))
                 Dim ds As New DataSet : ds.Tables.Add(t) : Return New XmlResult(ds)
 
-            ' ---- OFS issues (001 Bidder): ofs.csv, open from IssueOpenDays to IssueCloseDays around today ----
-            Case "OFSScripMaster", "OFSCategories"
-                Dim src As DataTable = ReadOfs()
-                Dim t As DataTable = src.Clone
-                t.Columns.Remove("IssueOpenDays") : t.Columns.Remove("IssueCloseDays")
-                t.Columns.Add("IssueOpenDT") : t.Columns.Add("IssueCloseDT")
-                For Each r As DataRow In src.Rows
-                    Dim opens As Date = Now.Date.AddDays(CInt(r("IssueOpenDays"))), closes As Date = Now.Date.AddDays(CInt(r("IssueCloseDays"))).AddHours(15.5)
-                    If Now < opens OrElse Now > closes Then Continue For
-                    If name = "OFSScripMaster" AndAlso t.Select("ScripCode='" & CStr(r("ScripCode")) & "'").Length > 0 Then Continue For
-                    Dim n As DataRow = t.NewRow
-                    For Each c As DataColumn In src.Columns
-                        If t.Columns.Contains(c.ColumnName) Then n(c.ColumnName) = r(c)
-                    Next
-                    n("IssueOpenDT") = opens.ToString("yyyy-MM-ddTHH:mm:ss") : n("IssueCloseDT") = closes.ToString("yyyy-MM-ddTHH:mm:ss")
-                    t.Rows.Add(n)
+            ' ---- OFS and OTB issues (001 Bidder): ofs.csv and otb.csv, open from IssueOpenDays to IssueCloseDays around today ----
+            Case "OFSScripMaster", "OTBScripMaster"
+                Dim t As DataTable = OpenIssues(If(name = "OFSScripMaster", "ofs.csv", "otb.csv"))
+                For Each r As DataRow In t.Select()
+                    If t.Select("ScripCode='" & CStr(r("ScripCode")) & "'")(0) IsNot r Then t.Rows.Remove(r)
                 Next
-                If name = "OFSScripMaster" Then t.Columns.Remove("Category")
+                t.Columns.Remove("Category")
                 Dim ds As New DataSet : ds.Tables.Add(t) : Return New XmlResult(ds)
-            Case "OFSOrdersBook"
-                ' bids come as binary order packets through PlaceOrderNew, which this stand-in does not take yet
-                Dim ds As New DataSet : ds.Tables.Add(Table("Table", "ClientCode,OrderRequesterCode,BrokerOrderID,RequestType,Exchg,ExchgType,Scrip_Code,Scrip_Name,Margin,Category,CutOff,Qty,Rate,OldOrderQty,ExchOrderID,ExchOrderTime,Status,UniqueID"))
-                Return New XmlResult(ds)
+            Case "OFSCategories"
+                Dim t As DataTable = OpenIssues("ofs.csv")
+                t.Merge(OpenIssues("otb.csv"))
+                Dim ds As New DataSet : ds.Tables.Add(t) : Return New XmlResult(ds)
+            Case "OFSOrdersBook", "OTBOrdersBook"
+                ' the client's bids as DealerApi booked them from the dashboard's bid packets
+                Dim t As DataTable = DealerApi.Bids.Clone
+                SyncLock D.Lock
+                    For Each r As DataRow In DealerApi.Bids.Rows
+                        If CStr(r("ClientCode")) = p(0).Trim.ToUpper AndAlso CStr(r("Market")) = If(name = "OFSOrdersBook", "O", "T") Then t.ImportRow(r)
+                    Next
+                End SyncLock
+                Dim ds As New DataSet : ds.Tables.Add(t) : Return New XmlResult(ds)
             ' ---- JalriMex service.asmx ----
             Case "LoginRequestXMLAuth", "LoginRequestXMLAuthClient" : Return PasswordLogin(Convert.FromBase64String(p(0)))
             Case "PasswordChange" : Return PasswordChange(Convert.FromBase64String(p(0)))
             Case "CheckDLLsVersionForManager" : Return VersionFlags(p(0))
             Case "AllMarketStatus"
                 Dim j As JObject = JObject.Parse(RestApi.Handle("/MarketStatus", "", New Specialized.NameValueCollection, New List(Of String), 200))
-                Return String.Join(vbCrLf, j("body")("Data").Select(Function(x) CStr(x("Exch")) & CStr(x("ExchType")) & " : " & If(CStr(x("ExchOpen")) = "Y", "Open", "Closed")))
+                ' "Exch,ExchType,Y|" (open) or "...,N|" per segment, as frmMarketStatus reads it
+                Return String.Concat(j("body")("Data").Select(Function(x) CStr(x("Exch")) & "," & CStr(x("ExchType")) & "," & CStr(x("ExchOpen")) & "|"))
             Case "GetClientSubscriptiondetails" : Return "U|P"
             Case "GetCampaigns" : Return New XmlResult(New DataSet)
             Case "DefultScrips"
@@ -223,7 +229,7 @@ Public Class SoapApi
                 If u IsNot Nothing AndAlso CStr(u("DOB")).Length = 8 AndAlso CStr(u("DOB")).Substring(4) = Now.ToString("MMdd") Then Return "Happy Birthday " & CStr(u("Name")) & "!"
                 Return ""
             Case "ForgotPassword_GetOwnerCode"
-                ' status;text[;owner]: 2 and the owner code goes on to the owner's IWIN password, 1 refuses
+                ' status;text: 0 and 1 errors, 2 the owner (CommanForm.QuavotraMclient_LostFocus)
                 Dim u As DataRow = D.FindUser(p(0))
                 If u Is Nothing Then Return "1;Invalid code"
                 Return "2;" & If(CStr(u("Manager") & "") = "", CStr(u("LoginId")), CStr(u("Manager")))
@@ -257,7 +263,22 @@ Public Class SoapApi
             Case "GetDownloadURL_New" : Return "/TTAvatar/Download/ExeVersion4/"
             Case "HOCallRequestNew1" : Return New WithOut With {.Value = New Byte() {}, .Name = "bIsCompress", .OutValue = False}
             Case "GetIndiceValue" : Return New Byte() {}
-            Case "GetIndices" : Return New XmlResult(New DataSet)
+            Case "GetIndices"
+                ' the index master of indices.csv: an index the feed's ticks.csv plays is active, under
+                ' the scrip code it is played with; values go out in hundredths (NumFormater 100)
+                Dim played As New Dictionary(Of String, String)
+                Dim f As String = Path.Combine(D.DataDir, "ticks.csv")
+                If IO.File.Exists(f) Then
+                    For Each v As String() In IO.File.ReadAllLines(f).Skip(1).Select(Function(l) l.Split(","c))
+                        If v.Length > 9 AndAlso v(9).Trim <> "" Then played(v(9).Trim) = v(3)
+                    Next
+                End If
+                Dim t As DataTable = Table("IndexMaster", "IndexId,ScripCode,Exch,IndexName,DecimalPlaces,Active,NumFormater")
+                For Each r As DataRow In D.Indices.Rows
+                    Dim id As String = CStr(r("IndexId"))
+                    t.Rows.Add(id, If(played.ContainsKey(id), played(id), "0"), r("Exch"), r("IndexName"), "2", If(played.ContainsKey(id), "Y", "N"), "100")
+                Next
+                Dim ds As New DataSet : ds.Tables.Add(t) : Return New XmlResult(ds)
             Case "LogOut"
                 D.CloseSession(p(0).Trim.ToUpper) : Return 1
             Case "GetClientCode"
@@ -274,9 +295,10 @@ Public Class SoapApi
                 If CInt(p(1)) = 3 Then Return "0;Account unlocked for " & CStr(u("LoginId"))
                 Return "0;PLM reset for " & CStr(u("LoginId"))
             Case "ForgotPassword_Manager"
+                ' status;text: 2 a refused password, 5 done (CommanForm.ActionOnForgetPassword)
                 Dim u As DataRow = D.CheckPassword(p(0), p(1))
-                If u Is Nothing OrElse CInt(u("ClientType")) < 2 Then Return "3;Invalid user ID or password"
-                Return "2;" & NewPassword(u)
+                If u Is Nothing OrElse CInt(u("ClientType")) < 2 Then Return "2;Invalid user ID or password"
+                Return "5;" & NewPassword(u)
             ' ---- TLService (014 ZalteRix): caller verification for call-centre agents ----
             Case "TLSecurityQuestion" : Return New DataSetResult(Questions(p(0).Trim.ToUpper, CInt(Val(p(1)))))
             Case "TLSecurityCheck"
@@ -437,7 +459,7 @@ Public Class SoapApi
         Dim ds As New DataSet : ds.Tables.Add(t) : Return ds
     End Function
 
-    ''' <summary>Clients of the manager whose delivery sells exceed what they hold (or their holdings).</summary>
+    ''' <summary>The manager's clients' net delivery sales of the day (or their start-of-day holdings).</summary>
     Private Shared Function ShortClients(ByVal emp As String, ByVal holdings As Boolean) As DataTable
         Dim t As DataTable = If(holdings, Typed("Hold", "ClientCode,NSECode,BSECode", "BodQty"), Typed("Short", "ClientCode,ScripCode,ScripName,Exch", "Qty,Value,Networth"))
         For Each c As String In D.MappedClients(emp)
@@ -447,10 +469,11 @@ Public Class SoapApi
                 Next
                 Continue For
             End If
+            ' the day's net sales of delivery: Qty is the quantity sold (negative), held against the BodQty above by the terminal
             For Each r As DataRow In D.Positions(c).Rows
                 If CStr(r("ExchType")) <> "C" OrElse CStr(r("delvIntra")) <> "D" Then Continue For
-                Dim held As Integer = D.HeldQty(c, CStr(r("Exch")), "C", CLng(r("ScripCode")))
-                If held < 0 Then t.Rows.Add(c, CStr(r("ScripCode")), CStr(r("ScripName")), CStr(r("Exch")), CDbl(held), held * CDbl(r("LTP")), CDbl(D.Margin(c)(2)))
+                Dim sold As Double = CDbl(r("NetQty"))
+                If sold < 0 Then t.Rows.Add(c, CStr(r("ScripCode")), CStr(r("ScripName")), CStr(r("Exch")), sold, sold * CDbl(r("LTP")), CDbl(D.Margin(c)(2)))
             Next
         Next
         Return t
@@ -499,23 +522,30 @@ Public Class SoapApi
             b.Write(CShort(If(CStr(t("BuySell")) = "B", 1, 2))) : b.Write(CInt(t("Qty")))
             b.Write(CInt(Decimal.Parse(CStr(t("Rate")), Globalization.CultureInfo.InvariantCulture) * scale)) : b.Write(CInt(t("OrgQty"))) : b.Write(CInt(t("PendingQty")))
             b.Write(0) : b.Write(CLng(t("ExchangeOrderID"))) : b.Write(CInt(t("ExchangeTradeID")))
-            b.Write(CInt((Date.Parse(CStr(t("ExchangeTradeTime")), Globalization.CultureInfo.InvariantCulture) - New Date(1980, 1, 1)).TotalSeconds)) : b.Write(CByte(AscW(CStr(t("delvIntra")))))
+            b.Write(CInt(t("ExchangeTradeTime"))) : b.Write(CByte(AscW(CStr(t("delvIntra")))))
             w.Write(rec)
         Next
         Return ms.ToArray
     End Function
 
-    Private Shared Function ReadOfs() As DataTable
+    ''' <summary>The issues of ofs.csv or otb.csv open now (one row per category), with their opening
+    ''' and closing times.</summary>
+    Public Shared Function OpenIssues(ByVal file As String) As DataTable
         Dim t As New DataTable("Table")
-        Dim f As String = Path.Combine(D.DataDir, "ofs.csv")
+        Dim f As String = Path.Combine(D.DataDir, file)
         If Not IO.File.Exists(f) Then Return t
         Dim lines() As String = IO.File.ReadAllLines(f)
         For Each h As String In lines(0).Split(","c)
             t.Columns.Add(h)
         Next
+        t.Columns.Add("IssueOpenDT") : t.Columns.Add("IssueCloseDT")
         For Each l As String In lines.Skip(1).Where(Function(x) x.Trim <> "")
-            t.Rows.Add(l.Split(","c).Take(t.Columns.Count).ToArray)
+            Dim r As DataRow = t.Rows.Add(l.Split(","c).Take(t.Columns.Count - 2).ToArray)
+            Dim opens As Date = Now.Date.AddDays(CInt(r("IssueOpenDays"))), closes As Date = Now.Date.AddDays(CInt(r("IssueCloseDays"))).AddHours(15.5)
+            If Now < opens OrElse Now > closes Then t.Rows.Remove(r) : Continue For
+            r("IssueOpenDT") = opens.ToString("yyyy-MM-ddTHH:mm:ss") : r("IssueCloseDT") = closes.ToString("yyyy-MM-ddTHH:mm:ss")
         Next
+        t.Columns.Remove("IssueOpenDays") : t.Columns.Remove("IssueCloseDays")
         Return t
     End Function
 

@@ -127,6 +127,22 @@
         End Property
         
         <Global.System.Configuration.ApplicationScopedSettingAttribute(),  _
+         Global.System.Configuration.DefaultSettingValueAttribute("http://127.0.0.1:8090/brokingcommonapi/api/BrokeageCalAPI/")>  _
+        Public ReadOnly Property MServiceURLOC() As String
+            Get
+                Return CType(Me("MServiceURLOC"),String)
+            End Get
+        End Property
+        
+        <Global.System.Configuration.ApplicationScopedSettingAttribute(),  _
+         Global.System.Configuration.DefaultSettingValueAttribute("http://127.0.0.1:8090")>  _
+        Public ReadOnly Property MServiceURLOrderCore() As String
+            Get
+                Return CType(Me("MServiceURLOrderCore"),String)
+            End Get
+        End Property
+        
+        <Global.System.Configuration.ApplicationScopedSettingAttribute(),  _
          Global.System.Configuration.DefaultSettingValueAttribute("http://127.0.0.1:8090/brokerapi/api/")>  _
         Public ReadOnly Property WebAPIUrl5P() As String
             Get
