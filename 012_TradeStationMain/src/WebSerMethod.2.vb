@@ -333,7 +333,7 @@ Partial Module WebSerMethod
             dtLastWebAcc = GetDate()
             g_dtLastAccessOfZalbevan = GetDate()
 
-            Return WebRefTTAdv.ForgotPassword_Manager(sClientCode, sIWIN)
+            Return WebRefTTAdv.ForgotPassword_Manager(sOwnerID, sIWIN)
 
         Catch ex As WebException
             WebDownMess(ex.Message)

@@ -264,7 +264,7 @@ Public Class SessionTests
                       cf.SelectNextControl(cf.QuavotraMclient, True, True, True, True) ' Tab: the client box loses the focus
                       If Not cf.IsDisposed AndAlso cf.txtIWIN.Enabled Then
                           owner = cf.QuavotraOwnerID.Text
-                          cf.txtIWIN.Text = "Pass@1234"
+                          cf.txtIWIN.Text = CStr(BrokerServer.Program.Data.FindUser(owner)("Password")) ' the owner's IWIN password
                           cf.btnPlace.PerformClick()
                       End If
                       If Not cf.IsDisposed Then cf.Close()
