@@ -41,7 +41,7 @@ Public Class LoginTests
         Dim sDir As String = Path.Combine(Path.GetTempPath, "LoginTests" & sUrl.Split(":"c).Last)
         BrokerServer.Program.Start(CInt(sUrl.Split(":"c).Last), sDir)
         m_Log = Path.Combine(sDir, "BrokerServer.log")
-        For Each s As String() In {({"WebServiceURL", "/Tservice/"}), ({"MServiceURL", "/Mob/Service1.svc"}), ({"MServiceURLAuth", "/AuthenticateService/Service1.svc"}), ({"ScripMasterFileURL", "/Download/TTADVClient/"}), ({"SupportingFileURL", "/TTAvatar/Download/SupportingFiles4/"})}
+        For Each s As String() In {({"WebServiceURL", "/Tservice/"}), ({"MServiceURL", "/Mob/Service1.svc"}), ({"MServiceURLAuth", "/AuthenticateService/Service1.svc"}), ({"ScripMasterFileURL", "/Download/TTADVClient/"}), ({"SupportingFileURL", "/TTAvatar/Download/SupportingFiles4/"}), ({"WebAPIUrl5P", "/brokerapi/api/"})}
             TradeStationMain.My.MySettings.Default(s(0)) = sUrl & s(1)
         Next
         ForMACAddress()

@@ -23,7 +23,7 @@ Friend Module Session
             Url = "http://127.0.0.1:" & CType(t.LocalEndpoint, IPEndPoint).Port
             t.Stop()
             BrokerServer.Program.Start(CInt(Url.Split(":"c).Last), Path.Combine(Path.GetTempPath, "SessionTests" & Url.Split(":"c).Last))
-            For Each s As String() In {({"WebServiceURL", "/Tservice/"}), ({"MServiceURL", "/Mob/Service1.svc"}), ({"MServiceURLAuth", "/AuthenticateService/Service1.svc"}), ({"ScripMasterFileURL", "/Download/TTADVClient/"}), ({"SupportingFileURL", "/TTAvatar/Download/SupportingFiles4/"})}
+            For Each s As String() In {({"WebServiceURL", "/Tservice/"}), ({"MServiceURL", "/Mob/Service1.svc"}), ({"MServiceURLAuth", "/AuthenticateService/Service1.svc"}), ({"ScripMasterFileURL", "/Download/TTADVClient/"}), ({"SupportingFileURL", "/TTAvatar/Download/SupportingFiles4/"}), ({"WebAPIUrl5P", "/brokerapi/api/"})}
                 TradeStationMain.My.MySettings.Default(s(0)) = Url & s(1)
             Next
             ForMACAddress()
@@ -291,7 +291,6 @@ Public Class SessionTests
     <Fact>
     Public Sub MutualFundOpensWithAToken()
         LoggedIn("CLIENT1", "15011990", "123456")
-        WebSerMethod.WebAPIUrl5P = Url & "/brokerapi/api/"
         WebSerMethod.WebSiteURl5P = Url & "/home/clientauth?&token=" ' the site itself is not stood in for
         frmMDI.menuNewMarket.PerformClick()
         Answering(AddressOf frmMDI.BtnMutualFund.PerformClick)
