@@ -67,7 +67,7 @@ Friend Module Session
                                      Select Case otp.Text ' the step the dialog shows
                                          Case "TOTP Verification"
                                              Dim secret As String = CStr(BrokerServer.Program.Data.FindUser(user)("TOTPSecret"))
-                                             otp.atbtotp.Text = BrokerServer.Store.Totp(secret, CLng(Math.Floor((Date.UtcNow - New Date(1970, 1, 1)).TotalSeconds / 30)))
+                                             otp.atbtotp.Text = Authenticator(secret)
                                              otp.BeginInvoke(New Action(AddressOf otp.btnvalidatetotp.PerformClick))
                                          Case "Enter PIN", "PIN Verification"
                                              If forgot Then
@@ -92,6 +92,18 @@ Friend Module Session
         frmLogin.btnlgetotp.PerformClick()
         tmr.Dispose()
     End Sub
+
+    ''' <summary>The user's authenticator app: RFC 6238 (HMAC-SHA1, 30 s steps, 6 digits) of a base-32 secret.</summary>
+    Private Function Authenticator(ByVal secret As String) As String
+        Dim key As New List(Of Byte), acc As Integer = 0, n As Integer = 0
+        For Each ch As Char In secret
+            acc = ((acc << 5) And &HFFFF) Or "ABCDEFGHIJKLMNOPQRSTUVWXYZ234567".IndexOf(ch) : n += 5
+            If n >= 8 Then n -= 8 : key.Add(CByte((acc >> n) And 255))
+        Next
+        Dim msg() As Byte = BitConverter.GetBytes(CLng(Math.Floor((Date.UtcNow - New Date(1970, 1, 1)).TotalSeconds / 30))).Reverse.ToArray
+        Dim h() As Byte = New System.Security.Cryptography.HMACSHA1(key.ToArray).ComputeHash(msg)
+        Return ((BitConverter.ToInt32(h.Skip(h(19) And 15).Take(4).Reverse.ToArray, 0) And &H7FFFFFFF) Mod 1000000).ToString("000000")
+    End Function
 
     ''' <summary>Keeps a dialog's text and closes it (Yes to the logout question).</summary>
     Private Sub Answer(ByVal f As Form)
