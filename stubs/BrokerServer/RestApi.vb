@@ -31,6 +31,7 @@ Public Class RestApi
             Case "/v2/preordmargincalculation", "/v1/preordmargincalculation" : Return PreOrderMargin(b)
             Case "/marketstatus" : Return MarketStatus()
             Case "/getclienttoken" : Return ClientToken(b)
+            Case "/authrequesttoken" : Return AuthRequestToken(b)
             Case "/downloadurl" : Return Reply(0, New JObject From {{"Status", 0}, {"Message", "Success"}, {"URL", "http://127.0.0.1:" & HostPort(headers) & "/TTAvatar/Download/ExeVersion4/TradeStationMain.exe"}})
             Case "/v7/holding" : Return Holding(b)
             Case "/getdpholding" : Return DPHolding(b)
@@ -113,11 +114,12 @@ Public Class RestApi
                        {"MobileNumber", mob}, {"EmailID", CStr(u("Email"))}, {"ResendOTPCountsLeft", "3"}, {"ResendOTPAfter", "00:00:30"}, {"OTPExpiryDateTime", Now.AddMinutes(5)}})
     End Function
 
-    ''' <summary>The login reply body (LoginViaOTPResBodyV2 and the columns OnLoginDone reads).
+    ''' <summary>The login reply body (LoginViaOTPResBodyV2 and the columns OnLoginDone reads), with
+    ''' the user's role (1 client, 2 dealer, 3 manager) from his ClientType in users.csv.
     ''' CheckSum comes first and is empty when unused: the terminal's row merge matches on it.</summary>
     Public Shared Function LoginBody(ByVal u As DataRow, ByVal checkSum As String) As JObject
         Dim client As Boolean = CInt(u("ClientType")) = 1
-        Return New JObject From {{"CheckSum", checkSum}, {"Status", 0}, {"ServerDt", Now}, {"ClientType", CInt(u("ClientType"))}, {"LastLogin", ""},
+        Return New JObject From {{"CheckSum", checkSum}, {"Status", 0}, {"ServerDt", Now}, {"ClientType", CInt(u("ClientType"))}, {"UserRole", Math.Min(CInt(u("ClientType")), 3)}, {"LastLogin", ""},
             {"TCPBcastLocalIP", "127.0.0.1"}, {"TCPBcastPublicIP", "127.0.0.1"}, {"TCPBCastPort", 9001}, {"UDPBcastIP", "239.1.1.1"}, {"UDPBCastPort", 9003},
             {"InteractiveLocalIP", "127.0.0.1"}, {"InteractivePublicIP", "127.0.0.1"}, {"InteractivePort", 9002}, {"Message", "Login successful"},
             {"LastPasswordModify", Now.Date.AddDays(-30)}, {"LastAccessedTime", Now.Date.AddDays(-1)}, {"CleareDt", Now.Date}, {"VersionChanged", 0},
@@ -379,6 +381,16 @@ Public Class RestApi
         Dim client As String = S(b, "ClientCode")
         If Not D.HasSession(client) Then Return Reply(0, New JObject From {{"Status", 1}, {"Message", "Session expired"}, {"Token", ""}})
         Return Reply(0, New JObject From {{"Status", 0}, {"Message", "Success"}, {"Token", Guid.NewGuid.ToString("N")}})
+    End Function
+
+    ''' <summary>WebAPIUrl5P's one-time token (request code 5PRPAT01) with which the terminal opens the
+    ''' broker's mutual-fund or SIP site for a client in session.</summary>
+    Private Shared Function AuthRequestToken(ByVal b As JObject) As String
+        Dim client As String = S(b, "clientcode")
+        If Not D.HasSession(client) Then Return Reply(0, New JObject From {{"Status", 1}, {"Message", "Session expired"}, {"Token", ""}})
+        Dim token As String = Guid.NewGuid.ToString("N")
+        Program.Log("sign-in token for " & client & " on " & S(b, "product") & ": " & token)
+        Return Reply(0, New JObject From {{"Status", 0}, {"Message", "Success"}, {"Token", token}})
     End Function
 
     Private Shared Function Holding(ByVal b As JObject) As String
