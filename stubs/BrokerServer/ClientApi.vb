@@ -262,7 +262,7 @@ Public Class ClientApi
                 BitConverter.GetBytes(CInt(Decimal.Parse(CStr(t("Rate")), Globalization.CultureInfo.InvariantCulture) * 100)).CopyTo(r, 40)
                 BitConverter.GetBytes(CInt(t("OrgQty"))).CopyTo(r, 44) : BitConverter.GetBytes(CInt(t("PendingQty"))).CopyTo(r, 48)
                 BitConverter.GetBytes(CLng(t("ExchangeOrderID"))).CopyTo(r, 56) : BitConverter.GetBytes(CInt(t("ExchangeTradeID"))).CopyTo(r, 64)
-                BitConverter.GetBytes(Seconds1980(Date.Parse(CStr(t("ExchangeTradeTime")), Globalization.CultureInfo.InvariantCulture))).CopyTo(r, 68)
+                BitConverter.GetBytes(CUInt(t("ExchangeTradeTime"))).CopyTo(r, 68)
                 recs.Add(r)
             Next
         End SyncLock
