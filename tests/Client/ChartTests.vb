@@ -36,6 +36,7 @@ Public Class ChartTests
         Dim iPort As Integer = CType(t.LocalEndpoint, IPEndPoint).Port
         t.Stop()
         Dim sDir As String = IO.Path.Combine(IO.Path.GetTempPath, "ChartTests" & iPort)
+        If IO.Directory.Exists(sDir) Then IO.Directory.Delete(sDir, True) ' not an earlier run's
         BrokerServer.Program.Start(iPort, sDir)
         IO.File.WriteAllText(IO.Path.Combine(sDir, "ticks.csv"), "Time,Exch,ExchType,ScripCode,LastRate,LastQty,Bids,Offers,OI,IndexID" & vbLf &
                              "09:15:00,N,C,1594,1521.00,25,,,," & vbLf & "09:15:01,N,C,2885,2876.20,10,,,," & vbLf & "09:15:02,N,C,1594,1522.10,60,,,," & vbLf)
