@@ -160,7 +160,7 @@ Partial Public Class OrderSender
         Try
             Dim sLogMsg As String = ""
             Dim sLogType As String = ""
-            If iRequestType = Custom.MessageCodes.OrderPlaceRequest Then
+            If iRequestType = 0 Then
                 ' The last order time is updated only for a place request. Modify and cancel leave
                 ' it as it was.
                 g_LastOrderTime = Now
@@ -172,7 +172,7 @@ Partial Public Class OrderSender
                 outReq.Order_Flag.modified = 0
                 sLogType = "Place"
                 sConfirmMsg = "your place order request to " & sOrderFor & " " & sSymbol & " " & lQty
-            ElseIf iRequestType = Custom.MessageCodes.OrderModifyRequest Then
+            ElseIf iRequestType = 1 Then
                 outReq.MsgHeader.MsgCd = Custom.MessageCodes.OrderModifyRequest
                 outReq.OldOrderNumber = dOldOrderNumber
                 outReq.OldOrderVolume = iOldOrderVolume
@@ -184,7 +184,7 @@ Partial Public Class OrderSender
                 outReq.Order_Flag.modified = True
                 sLogType = "Modify"
                 sConfirmMsg = "your modify order request to " & sOrderFor & " " & sSymbol & " " & lQty
-            ElseIf iRequestType = Custom.MessageCodes.OrderCancelRequest Then
+            ElseIf iRequestType = 2 Then
                 outReq.MsgHeader.MsgCd = Custom.MessageCodes.OrderCancelRequest
                 outReq.OldOrderNumber = dOldOrderNumber
                 outReq.OldOrderVolume = iOldOrderVolume

@@ -29,17 +29,19 @@ Public Class DealerApi
     End Function
 
     ''' <summary>MsgCd 100/110/120 place/modify/cancel; the reply code is the request's + 2
-    ''' (10201/11201/12201 for the Latest packet), Status 0 accepted or 2 with the reason.</summary>
+    ''' (10201/11201/12201 for the Latest packet), Status 0 accepted or 2 with the reason (any
+    ''' other MsgCd is refused so).</summary>
     Private Shared Function PlaceOrder(ByVal client As String, ByVal localId As Integer, ByVal b() As Byte) As Byte()
         Dim txt As Func(Of Integer, Integer, String) = Function(i, n) Encoding.ASCII.GetString(b, i, n).Trim(" "c, ChrW(0))
         Dim code As UShort = BitConverter.ToUInt16(b, 2)
-        Dim orderFor As String = If(code = 110, "M", If(code = 120, "C", "P"))
+        Dim orderFor As String = If(code = 100, "P", If(code = 110, "M", If(code = 120, "C", "")))
         If b.Length = 152 OrElse b.Length = 176 Then Return Bid(b)
         Dim latest As Boolean = b.Length >= 208
         Dim exch As String = ChrW(b(4)), exchType As String = ChrW(b(5)), scrip As Long = BitConverter.ToUInt32(b, 8)
         Dim requester As String, side As String, qty, disQty As Integer, price, slRate As Decimal
         Dim atMarket, withSL, intraday As Boolean, uniqueId, oldOrder As String
-        Dim factor As Decimal = If(exch = "M" AndAlso exchType = "U", 10000D, 100D)
+        ' rates in paise; currency (CreateAndSend_CurrOrder) in 1/10000 rupee, NSE's in 1/10000000
+        Dim factor As Decimal = If(exchType = "U", If(exch = "N", 10000000D, 10000D), 100D)
         requester = txt(22, 10) : side = If(BitConverter.ToInt16(b, 32) = 1, "B", "S")
         disQty = BitConverter.ToInt32(b, 36) : qty = BitConverter.ToInt32(b, 48)
         price = BitConverter.ToInt32(b, 52) / factor : slRate = BitConverter.ToInt32(b, 56) / factor
@@ -48,7 +50,9 @@ Public Class DealerApi
         oldOrder = If(latest, txt(88, 20), BitConverter.ToInt64(b, 88).ToString)
         Dim msg As String = ""
         Dim o As DataRow = Nothing
-        If D.HasSession(client) OrElse D.HasSession(requester) Then
+        If orderFor = "" Then
+            msg = "Invalid request code " & code
+        ElseIf D.HasSession(client) OrElse D.HasSession(requester) Then
             o = D.PlaceOrder(client, requester, orderFor, exch, exchType, scrip, side, qty, disQty, price, atMarket, withSL, slRate, intraday, localId, uniqueId, oldOrder, 0, msg)
         Else
             msg = "Session expired"

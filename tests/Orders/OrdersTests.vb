@@ -256,14 +256,25 @@ Public Class OrdersTests
     End Sub
 
     ' M-61: a dealer's cash order goes out as 012's binary OrderPacket through SendOrderOnWeb
-    ' (PlaceOrderNew) and lands in the broker's book through its RMS.
+    ' (PlaceOrderNew) and lands in the broker's book through its RMS. The broker's replies come
+    ' back on the window thread; the test waits for them, since xunit waits for a reply still
+    ' queued there when the test ends, and no window loop runs then.
     <Fact>
     Public Sub DealerOrderPacketReachesTheBook()
+        Dim replies As Integer = 0
+        Dim h As JalriMex.PlaceOrderNewCompletedEventHandler = Sub(s, e) replies += 1
+        AddHandler WebSerMethod.WebRefTTAdv.PlaceOrderNewCompleted, h
         Dim n As Integer = Book(1594).Length
         Dim o As New OrderSender
         o.CreateAndSend_CashOrder(g_ClientCode, 0, "BUY", "INFY", 2, 0, 0, 0, 0, "N", "EQ", 0, False, 1495, 0, False, False, False, 1594, "N", 7001, False, False, False, 0, "D", False, "", False, "DLR7001", Today)
         Assert.True(Pump(Function() Book(1594).Length = n + 1), String.Join(vbLf, Shown) & Errors())
         Dim b As DataRow = Book(1594).Last
         Assert.Equal({"Pending", "B", "2", "1495"}, {CStr(b("Status")), CStr(b("BuySell")), CStr(b("Qty")), CDec(b("Rate")).ToString("0")})
+        ' a currency future: the dealer's currency window passes its request type (0, place) as well
+        n = Book(1001).Length
+        o.CreateAndSend_CurrOrder(g_ClientCode, 0, "BUY", "USDINR 28 Dec 2026", 1000, 0, 0, 0, 0, "N", "U", "FUTCUR", 1482883200, 0, "XX", False, 80.5, 0, False, False, 1001, "N", 7002, False, False, False, 0, "", False, "DLR7002", "D", 0)
+        Assert.True(Pump(Function() replies = 2 AndAlso Book(1001).Length = n + 1), String.Join(vbLf, Shown) & Errors())
+        RemoveHandler WebSerMethod.WebRefTTAdv.PlaceOrderNewCompleted, h
+        Assert.Equal({"Pending", "80.5"}, {CStr(Book(1001).Last()("Status")), CDec(Book(1001).Last()("Rate")).ToString("0.0###")})
     End Sub
 End Class
