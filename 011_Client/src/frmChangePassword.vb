@@ -3,37 +3,6 @@
 ''' old, new and confirmed password, sent as a PasswordChangeRequest; DialogResult Yes on success.
 ''' </summary>
 Public Class frmChangePassword
-    Inherits System.Windows.Forms.Form
-
-    Friend WithEvents txtOldPassword As New QUAVOTRA
-    Friend WithEvents txtNewPassword As New QUAVOTRA
-    Friend WithEvents txtConfirmPassword As New QUAVOTRA
-    Friend WithEvents cmdOk As New Button
-    Friend WithEvents cmdCancel As New Button
-
-    Public Sub New()
-        Dim sCaptions() As String = {"Old Password", "New Password", "Confirm Password"}
-        Dim txtBoxes() As QUAVOTRA = {txtOldPassword, txtNewPassword, txtConfirmPassword}
-        Me.Text = "Change Password"
-        Me.FormBorderStyle = Windows.Forms.FormBorderStyle.FixedDialog
-        Me.MaximizeBox = False : Me.MinimizeBox = False : Me.ShowIcon = False
-        Me.StartPosition = FormStartPosition.CenterScreen
-        Me.ClientSize = New Size(300, 140)
-        For i As Integer = 0 To 2
-            Me.Controls.Add(New Label With {.Text = sCaptions(i), .Location = New Point(12, 15 + i * 30), .AutoSize = True})
-            txtBoxes(i).Location = New Point(130, 12 + i * 30)
-            txtBoxes(i).Width = 150
-            txtBoxes(i).PasswordChar = "*"c
-            txtBoxes(i).MaxLength = 12
-            ' in capitals, as the login box types the password it is compared with
-            txtBoxes(i).CaseType = QUAVOTRA.eCase.UPPER
-            Me.Controls.Add(txtBoxes(i))
-        Next
-        cmdOk.Text = "OK" : cmdOk.Location = New Point(124, 105)
-        cmdCancel.Text = "Cancel" : cmdCancel.Location = New Point(205, 105)
-        Me.Controls.AddRange(New Control() {cmdOk, cmdCancel})
-        Me.AcceptButton = cmdOk : Me.CancelButton = cmdCancel
-    End Sub
 
     Private Sub cmdOk_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles cmdOk.Click
         Dim Buffer() As Byte

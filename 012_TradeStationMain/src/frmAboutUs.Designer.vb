@@ -2,6 +2,17 @@
 Partial Class frmAboutUs
     Inherits System.Windows.Forms.Form
 
+    <System.Diagnostics.DebuggerNonUserCode()>
+    Protected Overrides Sub Dispose(ByVal disposing As Boolean)
+        If disposing AndAlso components IsNot Nothing Then
+            components.Dispose()
+        End If
+        MyBase.Dispose(disposing)
+    End Sub
+
+    Private components As System.ComponentModel.IContainer
+
+    <System.Diagnostics.DebuggerStepThrough()>
     Private Sub InitializeComponent()
         Me.lblInfo = New Label
         Me.lblIISServer = New Label
@@ -9,12 +20,15 @@ Partial Class frmAboutUs
         Me.SuspendLayout()
         Me.lblInfo.Dock = DockStyle.Fill
         Me.lblInfo.Padding = New Padding(10)
+        Me.lblInfo.Name = "lblInfo"
         Me.lblIISServer.Dock = DockStyle.Bottom
         Me.lblIISServer.Height = 24
         Me.lblIISServer.Padding = New Padding(10, 0, 0, 0)
         Me.lblIISServer.Text = "IIS IP           : "
+        Me.lblIISServer.Name = "lblIISServer"
         Me.btnOK.Text = "OK"
         Me.btnOK.Dock = DockStyle.Bottom
+        Me.btnOK.Name = "btnOK"
         Me.Name = "frmAboutUs"
         Me.Text = "About Trade Station"
         Me.FormBorderStyle = FormBorderStyle.FixedDialog

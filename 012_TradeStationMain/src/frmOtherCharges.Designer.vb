@@ -2,10 +2,22 @@
 Partial Class frmOtherCharges
     Inherits System.Windows.Forms.Form
 
+    <System.Diagnostics.DebuggerNonUserCode()>
+    Protected Overrides Sub Dispose(ByVal disposing As Boolean)
+        If disposing AndAlso components IsNot Nothing Then
+            components.Dispose()
+        End If
+        MyBase.Dispose(disposing)
+    End Sub
+
+    Private components As System.ComponentModel.IContainer
+
+    <System.Diagnostics.DebuggerStepThrough()>
     Private Sub InitializeComponent()
         Me.grdCharges = New DataGridView
         Me.Charge = New DataGridViewTextBoxColumn
         Me.Amount = New DataGridViewTextBoxColumn
+        CType(Me.grdCharges, System.ComponentModel.ISupportInitialize).BeginInit()
         Me.SuspendLayout()
         Me.grdCharges.Dock = DockStyle.Fill
         Me.grdCharges.ReadOnly = True
@@ -13,6 +25,7 @@ Partial Class frmOtherCharges
         Me.grdCharges.RowHeadersVisible = False
         Me.grdCharges.AutoSizeColumnsMode = DataGridViewAutoSizeColumnsMode.Fill
         Me.grdCharges.Columns.AddRange(New DataGridViewColumn() {Me.Charge, Me.Amount})
+        Me.grdCharges.Name = "grdCharges"
         Me.Charge.Name = "Charge"
         Me.Charge.HeaderText = "Charge"
         Me.Amount.Name = "Amount"
@@ -22,6 +35,7 @@ Partial Class frmOtherCharges
         Me.Text = "Other Charges"
         Me.Size = New Size(320, 330)
         Me.Controls.Add(Me.grdCharges)
+        CType(Me.grdCharges, System.ComponentModel.ISupportInitialize).EndInit()
         Me.ResumeLayout(False)
     End Sub
 
