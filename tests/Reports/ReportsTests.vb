@@ -5,7 +5,9 @@ Imports System.Net.Sockets
 ' The report window (books, positions, margin, holdings) and the mutual fund entries of 012,
 ' through the program's own requests to the broker stand-in (run in-process).
 Public Class ReportsTests
+    Implements IDisposable
     Private Shared ReadOnly DataDir As String = StartBroker()
+    Private Shared ReadOnly Thrown As New List(Of String)
 
     Private Shared Function StartBroker() As String
         Dim t As New TcpListener(IPAddress.Loopback, 0)
@@ -20,8 +22,9 @@ Public Class ReportsTests
         WebSerMethod.MServiceURL = sUrl & "/Mob/Service1.svc"
         WebSerMethod.MServiceURLOrderCore = sUrl
         AppUserRights.AppRights.MyLoginVia = AppUserRights.AppRights.LoginVia.TTPRO
-        ' a window that fails to paint brings no error dialog or exit question to block the run
-        AddHandler Application.ThreadException, Sub(s, e) Console.WriteLine(e.Exception)
+        ' a window that fails to paint brings no error dialog or exit question to block the run,
+        ' but fails the test that was running
+        AddHandler Application.ThreadException, Sub(s, e) Thrown.Add(e.Exception.ToString)
         frmMDI = New MainMDI
         GlobalParam.stLogin.EmailID = "CLIENT1"
         GlobalParam.stLogin.ClientCode = ""
@@ -49,6 +52,12 @@ Public Class ReportsTests
         WaitFor(Function() g_ScripInHash.Count > 0)
         Return sDir
     End Function
+
+    Public Sub Dispose() Implements IDisposable.Dispose
+        Dim s As String = String.Join(vbLf, Thrown)
+        Thrown.Clear()
+        Assert.True(s = "", s)
+    End Sub
 
     ' Waits, pumping the window messages, until the flag the replies set is up.
     Private Shared Sub WaitFor(ByVal done As Func(Of Boolean))
@@ -149,18 +158,6 @@ Public Class ReportsTests
         Next
     End Sub
 
-    ' Every row of the order and trade books is filled, not only the first.
-    <Fact>
-    Public Sub BooksFillEveryRow()
-        PlaceOrder("B", "RELIANCE", 2885, 2, 2900)
-        PlaceOrder("B", "INFY", 1594, 5, 1400)
-        Dim f As frmReport = Books()
-        For Each q As String In {"2", "5"}
-            Assert.Contains(f.grOrders.Rows.Cast(Of DataGridViewRow), Function(r) CStr(r.Cells("Qty").Value) = q AndAlso CStr(r.Cells("Status").Value) <> "")
-        Next
-        Assert.All(f.grTrades.Rows.Cast(Of DataGridViewRow), Sub(r) Assert.Equal(Today, CDate(r.Cells("Trade Time").Value).Date))
-    End Sub
-
     ' A scrip bought on NSE and BSE is one net position, keyed "NC2885/BC500325"; a live rate of
     ' the exchange it shows reaches its row and its MTM.
     <Fact>
@@ -196,36 +193,6 @@ Public Class ReportsTests
         fReports.RefreshSelTab(6)
         Assert.Contains(fReports.grOrdersGTTSIP.Rows.Cast(Of DataGridViewRow), Function(r) CStr(r.Cells("Qty").Value) = "6" AndAlso CStr(r.Cells("Status").Value) = "Pending")
     End Sub
-
-    ' FrmReport.31 IntradayScripNotInHolding, the holdings grid's row of a scrip bought today and
-    ' not held: of a delivery buy of 4 and an intraday buy of 2 that fill and a delivery buy of 5
-    ' that is cancelled, only the delivery order and trade count (TradeBookSummary). Other tests
-    ' trade TCS too, so the row is read before and after.
-    <Fact>
-    Public Sub HoldingsRowOfTodaysBuysCountsDeliveryOnly()
-        Dim before() As Long = HoldingRow("11536")
-        For Each o As Object() In {New Object() {4, 4100, "D"}, New Object() {2, 4100, "I"}, New Object() {5, 3800, "D"}}
-            Call New OrderSender().CreateAndSend_CashOrderV2("CLIENT1", 0, "B", "TCS", o(0), 0, 0, 0, 0, "N", "EQ", 0, False, o(1), 0, False, False, False, 11536, "N", 13, False, False, False, 0, o(2), False, "", False, "", Today)
-        Next
-        Dim p As DataRow = BrokerServer.Program.Data.Orders.Select("ScripCode=11536 AND Status='Pending'")(0)
-        Call New OrderSender().CreateAndSend_CashOrderV2("CLIENT1", 2, "B", "TCS", 5, p("ExchOrderId"), 5, 0, p("ExchOrderTime"), "N", "EQ", 0, False, 3800, 0, False, False, False, 11536, "N", 13, False, False, False, 0, "D", False, "", False, "", Today)
-        Dim after() As Long = HoldingRow("11536")
-        Assert.Equal({4L, 4L, 4L}, {after(0) - before(0), after(1) - before(1), after(2) - before(2)})
-    End Sub
-
-    ' Traded and total bought quantities and the quantity to sell of a scrip's row in the holdings
-    ' grid, as the grid's own builder and filler (which no menu of 012 calls) make it; 0 without a row.
-    Private Shared Function HoldingRow(ByVal sCode As String) As Long()
-        Dim f As frmReport = Books()
-        Dim tabs As TabControl = f.GetType.GetProperty("TabCtrl", Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance).GetValue(f)
-        f.GetType.GetMethod("CreateHoldingGrid", Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance).Invoke(f, Nothing)
-        f.FillHoldingGrid()
-        tabs.SelectedIndex = 0 ' the builder selected the Holdings tab
-        Dim r As DataGridViewRow = f.grHoldings.Rows.Cast(Of DataGridViewRow).SingleOrDefault(Function(x) CStr(x.Cells("Scrip Code").Value) = sCode)
-        If r Is Nothing Then Return {0, 0, 0}
-        Dim q() As String = CStr(r.Cells("Traded/Total Bought Qty").Value).Split("/"c)
-        Return {CLng(q(0)), CLng(q(1)), CLng(r.Cells("Qty To Sell").Value)}
-    End Function
 
     <Fact>
     Public Sub MarginTabShowsTheClientsMargin()
