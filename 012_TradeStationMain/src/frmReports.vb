@@ -153,7 +153,7 @@ Partial Public Class frmReport
                     End If
                 End If
 
-                .Cells(m_RejectReason).Value = Trim(DR("Reason")).Trim()
+                .Cells(m_RejectReason).Value = Trim(DR("Reason") & "").Trim()
                 .Cells(m_PendingQty).Value = CLng(DR.Item("PendingQty"))
                 .Cells(m_BrokerOrderID).Value = CLng(DR.Item("BrokerOrderId"))
                 .Cells(m_ExchangeOrderID).Value = DR.Item("ExchOrderId")

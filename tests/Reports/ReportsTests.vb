@@ -34,6 +34,7 @@ Public Class ReportsTests
         g_OrderRequestCode = "CLIENT1"
         g_ClientCode = "CLIENT1"
         GlobalParam.AllowedEquity = True
+        GlobalParam.AppLoginStatus = True
         ' the settings the login gives a client with none saved
         GenSetting(1)
         GeneralSetting.OrdRepColorSetting = DefultSettingForOrdRepColor()
@@ -170,6 +171,29 @@ Public Class ReportsTests
         f.UpdatecurrentRate(2885, "N"c, "C"c, 2890.5, 2863.5)
         Assert.Equal(2890.5, Val(row.Cells("Current Rate").Value))
         Assert.Equal((2890.5 - Val(row.Cells("Avg Buy Rate").Value)) * Val(row.Cells("Net Qty").Value), Val(row.Cells("MtmPL").Value), 2)
+    End Sub
+
+    ' Clicks a button, answering OK to the dialog it opens (the order confirmation).
+    Private Shared Sub Confirm(ByVal b As Button)
+        Dim tm As New Timer With {.Interval = 50}
+        AddHandler tm.Tick, Sub() Application.OpenForms.Cast(Of Form).Where(Function(x) x.Modal).ToList.ForEach(Sub(x) x.DialogResult = DialogResult.OK)
+        tm.Start()
+        b.PerformClick()
+        tm.Stop()
+    End Sub
+
+    ' An order of the book as the broker sends it (no reject reason) modified through the book's
+    ' Modify: its row takes the new pending quantity.
+    <Fact>
+    Public Sub BookRowFollowsAModify()
+        PlaceOrder("B", "INFY", 1594, 11, 1400)
+        Dim f As frmReport = Books()
+        Dim row As DataGridViewRow = f.grOrders.Rows.Cast(Of DataGridViewRow).First(Function(r) CStr(r.Cells("Qty").Value) = "11")
+        f.grOrders.CurrentCell = row.Cells("Qty")
+        f.btnModifyOrder.PerformClick()
+        objOdinBuySell.quavotraTotalQty.Text = "13"
+        Confirm(objOdinBuySell.btnSubmit)
+        Assert.Equal("13", CStr(row.Cells("Pending Qty").Value))
     End Sub
 
     ' The Expand cell of an executed order lists its earlier state under it.
