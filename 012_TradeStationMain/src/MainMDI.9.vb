@@ -503,7 +503,7 @@ Partial Public Class MainMDI
                     sExchType = CType(frmMW.Grid.Rows(frmMW.Grid.Selection.r1).Item("Exch Type"), String)
                     lToken = CLng(frmMW.Grid.Rows(frmMW.Grid.Selection.r1).Item("Token"))
                     sSymbol = CStr(frmMW.Grid.Rows(frmMW.Grid.Selection.r1).Item("Symbol"))
-                    sSeries = CStr(frmMW.Grid.Rows(frmMW.Grid.Selection.r1).Item("Series"))
+                    sSeries = CStr(frmMW.Grid.Rows(frmMW.Grid.Selection.r1).Item("Series") & "")
                     sExpiry = CStr(frmMW.Grid.Rows(frmMW.Grid.Selection.r1).Item("Expiry"))
                 End If
 

@@ -69,13 +69,18 @@ Public Class BrowseTests
     <Fact>
     Public Sub SecurityInfoOfTheSelectedRow()
         Dim mw As MarketWatch = NewWatch()
-        mw.objAddScrip1_AddScrip(Scrips("1594|N|C"))
+        mw.objAddScrip1_AddScrip(Scrips("1594|N|C", "35001|N|D"))
         Grid(mw).Select(1, 5)
         mw.Activate()
         Click(frmMDI, "mnuSecurityInformation_Click")
         Dim lbl() As Label = Field(objSecurityInfo, "lblLabels")
         ' (Not NoErrors: the stand-in's master has no LastTradingDt column, which the window also reads.)
         Assert.True(Pump(Function() lbl(6).Text = "ISIN : INE009A01021"), "ISIN " & lbl(6).Text)
+        ' a future's row, which has no series, opens it too
+        Grid(mw).Select(2, 5)
+        mw.Activate()
+        Click(frmMDI, "mnuSecurityInformation_Click")
+        Assert.Equal("35001", CType(Prop(objSecurityInfo, "quavotraMobileNo"), Control).Text)
     End Sub
 
     <Fact>
