@@ -208,6 +208,8 @@ Public Class Store
     Public Function OpenSession(ByVal u As DataRow) As String
         Dim token As String = Guid.NewGuid.ToString("N")
         SyncLock Lock
+            ' the last letter names the broker's trade host (A or B) the session is kept on, in turn
+            token &= If(m_Sessions.Count Mod 2 = 0, "A", "B")
             m_Sessions(CStr(u("LoginId"))) = token
         End SyncLock
         Program.Log("session opened for " & CStr(u("LoginId")))
