@@ -299,6 +299,9 @@ Partial Public Class frmReport
             grMargin.Rows(13).DefaultCellStyle = style
 
             grMargin.AutoSizeColumnsMode = DataGridViewAutoSizeColumnsMode.DisplayedCells
+            ' The description takes the width the amounts leave: Mono widens no autosized column
+            ' once its values come, and scrolls no grid sideways.
+            grMargin.Columns.Item(m_Description).AutoSizeMode = DataGridViewAutoSizeColumnMode.Fill
             grMargin.Columns.Item(m_Description).SortMode = DataGridViewColumnSortMode.NotSortable
             grMargin.Columns.Item(m_Amount).SortMode = DataGridViewColumnSortMode.NotSortable
             grMargin.BorderStyle = BorderStyle.None

@@ -253,6 +253,9 @@ Partial Class frmReport
                     grMargin.Rows(5).DefaultCellStyle = style
                     grMargin.Rows(10).DefaultCellStyle = style
                     grMargin.Rows(13).DefaultCellStyle = style
+                    ' Mono sizes the DisplayedCells columns only when the mode is set, before
+                    ' these values: they are sized again to show them.
+                    .AutoResizeColumns(DataGridViewAutoSizeColumnsMode.DisplayedCells)
 
 
                 End With

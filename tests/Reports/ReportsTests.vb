@@ -226,6 +226,8 @@ Public Class ReportsTests
         WebSerMethod.GetMarginInfoRequest("CLIENT1")
         WaitFor(Function() CStr(cell.Value) <> "")
         Assert.True(Val(cell.Value) > 0, "available margin")
+        Dim shown As Rectangle = fReports.grMargin.GetCellDisplayRectangle(1, 13, True)
+        Assert.True(shown.Width >= TextRenderer.MeasureText(CStr(cell.FormattedValue), cell.InheritedStyle.Font).Width, "the amount shows whole")
     End Sub
 
     <Fact>
