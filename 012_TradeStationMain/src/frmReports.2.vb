@@ -344,6 +344,8 @@ Partial Public Class frmReport
             grOrders.Columns(m_OrderValidity).ContextMenuStrip = mnuPopUp
             grOrders.Columns("Product").ContextMenuStrip = mnuPopUp
             grOrders.Columns("MTFFlag").ContextMenuStrip = mnuPopUp
+            ' Mono's grid ignores a column's menu: the grid's own shows it.
+            grOrders.ContextMenuStrip = mnuPopUp
 
             ' Order IDs always use "#0", whatever FormatedColumnOfReport says, so they are never
             ' digit-grouped.

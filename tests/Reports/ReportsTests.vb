@@ -196,6 +196,25 @@ Public Class ReportsTests
         Assert.Equal("13", CStr(row.Cells("Pending Qty").Value))
     End Sub
 
+    ' A right click on the order book opens its filter menu (Mono's grid ignores the columns'
+    ' menus); Name Filter keeps the orders of the current row's scrip.
+    <Fact>
+    Public Sub FilterMenuFiltersTheBook()
+        PlaceOrder("B", "RELIANCE", 2885, 2, 2700)
+        PlaceOrder("B", "INFY", 1594, 5, 1400)
+        Dim f As frmReport = Books()
+        Dim g As DataGridView = f.grOrders
+        g.CurrentCell = g.Rows.Cast(Of DataGridViewRow).First(Function(r) CStr(r.Cells("Name").Value) = "INFY").Cells("Name")
+        Dim c As Rectangle = g.GetCellDisplayRectangle(g.CurrentCell.ColumnIndex, g.CurrentCell.RowIndex, False)
+        ' the right button's release on the cell, as the window loop hands it to the grid
+        GetType(Control).GetMethod("WndProc", Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance).Invoke(g, {Message.Create(g.Handle, &H205, IntPtr.Zero, New IntPtr((c.Y + 2) << 16 Or (c.X + 2)))})
+        Assert.True(f.mnuPopUp.Visible, "filter menu")
+        f.mnuSetFilter.PerformClick()
+        Dim names As String() = g.Rows.Cast(Of DataGridViewRow).Select(Function(x) CStr(x.Cells("Name").Value)).ToArray
+        f.mnuSetFilter.PerformClick() ' Remove name filter
+        Assert.Equal({"INFY"}, names.Distinct)
+    End Sub
+
     ' The Expand cell of an executed order lists its earlier state under it.
     <Fact>
     Public Sub ExpandListsTheOrderHistory()
