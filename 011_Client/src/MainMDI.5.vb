@@ -133,6 +133,8 @@ Partial Public Class MainMDI
 
                 MyfrmChart.OpenChartEOD(TokenNO, sSymbol, sData)
                 MyfrmChart.Show()
+                ' a reused chart comes forward too (under Mono, Show raises no open MDI child)
+                MyfrmChart.BringToFront()
                 If GeneralSetting.HistoryChartOnTop Then MyfrmChart.Activate()
 
             End If

@@ -428,7 +428,7 @@ Partial Public Class MainMDI
             End If
             Application.DoEvents()
             fReports.Show()
-            fReports.Focus()
+            fReports.Activate()
             ' Tab 8 is first moved to index 7, so setting index 8 is always a real change and
             ' raises the tab's change event even if tab 8 was already selected.
             If TabOrder = 8 Then

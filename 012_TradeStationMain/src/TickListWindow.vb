@@ -52,6 +52,7 @@ Namespace Global.TSChart
             m_frmTickList.SchemeCode = m_ScripCode
             m_frmTickList.SetData(arrTicks, IIf(m_NumDivider > 100, "#0.0000", "#0.00"))
             m_frmTickList.Show()
+            m_frmTickList.Activate()
         End Sub
 
         Private Sub m_frmTickList_FormClosed(ByVal sender As Object, ByVal e As FormClosedEventArgs) Handles m_frmTickList.FormClosed

@@ -235,4 +235,22 @@ Public Class WatchTests
         Click(mw, "mnuTickList_Click")
         Assert.Equal(10000000UI, Win("m_ObjTickList").m_NumDivider)
     End Sub
+
+    ' The open tick list, refilled for another scrip of the watch, comes in front of the watch.
+    <Fact>
+    Public Sub TickListOfAnotherScripComesToTheFront()
+        Dim mw As MarketWatch = NewWatch()
+        mw.objAddScrip1_AddScrip(Scrips("2885|N|C", "1594|N|C"))
+        Dim head As Custom.MSG_HEADER2 ' the day's ticks as cached from the feed (none yet)
+        For Each code As String In {"2885", "1594"}
+            g_ChatScripDetail1(code) = Functions.MyFunc.BuildByteArr(Nothing, head)
+        Next
+        Grid(mw).Select(1, 5)
+        Click(mw, "mnuTickList_Click")
+        mw.Activate()
+        Grid(mw).Select(2, 5)
+        Click(mw, "mnuTickList_Click")
+        Dim sTitle As String = "Tick List : " & CStr(Grid(mw).Rows(2)(MarketWatch.cSYMBOL))
+        Assert.True(Pump(Function() frmMDI.ActiveMdiChild.Text = sTitle), frmMDI.ActiveMdiChild.Text)
+    End Sub
 End Class

@@ -215,6 +215,16 @@ Public Class ReportsTests
         Assert.Equal({"INFY"}, names.Distinct)
     End Sub
 
+    ' Book (F3) brings the open report window in front of a market watch opened over it.
+    <Fact>
+    Public Sub BookRaisesTheOpenReportWindow()
+        frmMDI.OpenReportWindow(0, False)
+        frmMDI.mnuMarketWatchNew.PerformClick()
+        WaitFor(Function() frmMDI.ActiveMdiChild IsNot fReports)
+        frmMDI.OpenReportWindow(0, False)
+        Assert.Same(fReports, frmMDI.ActiveMdiChild)
+    End Sub
+
     ' The Expand cell of an executed order lists its earlier state under it.
     <Fact>
     Public Sub ExpandListsTheOrderHistory()
