@@ -752,7 +752,7 @@ Partial Class FrmNewMarketDepth
         'FrmNewMarketDepth
         '
         Me.AutoScaleDimensions = New System.Drawing.SizeF(6.0!, 13.0!)
-        Me.AutoScaleMode = System.Windows.Forms.AutoScaleMode.Font
+        Me.AutoScaleMode = System.Windows.Forms.AutoScaleMode.None
         Me.BackColor = System.Drawing.Color.FromArgb(CType(CType(48, Byte), Integer), CType(CType(48, Byte), Integer), CType(CType(48, Byte), Integer))
         Me.CancelButton = Me.CmdCancel
         Me.ClientSize = New System.Drawing.Size(704, 181)

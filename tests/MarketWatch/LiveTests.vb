@@ -62,6 +62,19 @@ Public Class LiveTests
         NoErrors()
     End Sub
 
+    ' The scrip details the depth window's expander shows (OHLC, DPR ...) lie inside their pane.
+    <Fact>
+    Public Sub DepthDetailsLieInTheirPane()
+        Dim mw As MarketWatch = NewWatch()
+        mw.objAddScrip1_AddScrip(Scrips("2885|N|C"))
+        Grid(mw).Select(1, 5)
+        Click(mw, "mnuMarketDepth_Click")
+        Dim depth As Object = Win("frmMarketDep")
+        If Not depth.ISExtended Then Click(depth, "pctExpend_Click")
+        Dim pane As Control = CType(Prop(depth, "Splitter"), SplitContainer).Panel2
+        Assert.Empty(pane.Controls.Cast(Of Control).Where(Function(c) c.Left < 0 OrElse c.Right > pane.Width).Select(Function(c) c.Text & " " & c.Bounds.ToString & " " & pane.Width))
+    End Sub
+
     ''' <summary>The index master as the login reads it (ids 0 ... 8; 0 NIFTY, 1 BANKNIFTY, 8 SENSEX).</summary>
     Friend Shared Sub IndexMaster()
         Dim ds As New DataSet
