@@ -917,7 +917,7 @@ Partial Class MainMDI
         Me.lblNiftyChange.ForeColor = System.Drawing.Color.Red
         Me.lblNiftyChange.Location = New System.Drawing.Point(2, 44)
         Me.lblNiftyChange.Name = "lblNiftyChange"
-        Me.lblNiftyChange.Size = New System.Drawing.Size(118, 15)
+        Me.lblNiftyChange.Size = New System.Drawing.Size(118, 16)
         Me.lblNiftyChange.TabIndex = 6
         Me.lblNiftyChange.TextAlign = System.Drawing.ContentAlignment.MiddleLeft
         '

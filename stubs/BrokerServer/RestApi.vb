@@ -178,11 +178,18 @@ Public Class RestApi
         Return ProfileJson(u)
     End Function
 
+    ' users told of this run's index master (built from what the feed plays) at their login
+    Private Shared ReadOnly m_IndicesTold As New HashSet(Of String)
+
     Public Shared Function ProfileJson(ByVal u As DataRow) As String
+        Dim newIndices As Boolean
+        SyncLock m_IndicesTold
+            newIndices = m_IndicesTold.Add(CStr(u("LoginId")))
+        End SyncLock
         Return JsonOut(New JObject From {{"UserDescription", CStr(u("Role"))}, {"Status", "0"}, {"Msg", "Welcome " & CStr(u("Name")) & ", last login " & Now.Date.AddDays(-1).ToString("dd-MMM-yyyy")},
             {"AllowNCDEX", "N"}, {"AllowBSEFO", "Y"}, {"IsRegiteredForTM", "Y"}, {"IsCommIntraAllowed", "Y"}, {"IsRegiteredForTMDR", "Y"}, {"IsRegiteredForTMCurr", "Y"},
             {"PassChangeFlag", "0"}, {"PassChangeMessage", ""}, {"BSECashViewRights", "Y"}, {"NSECashViewRights", "Y"}, {"NSEFOViewRights", "Y"}, {"BSEFOViewRights", "Y"},
-            {"IsChangeInIndice", "N"}, {"IsOIClient", "N"}, {"Category", "A"}, {"MCXCommViewRights", "Y"}, {"BSECurrViewRights", "Y"}, {"NSECurrViewRights", "Y"}})
+            {"IsChangeInIndice", If(newIndices, "Y", "N")}, {"IsOIClient", "N"}, {"Category", "A"}, {"MCXCommViewRights", "Y"}, {"BSECurrViewRights", "Y"}, {"NSECurrViewRights", "Y"}})
     End Function
 
     Private Shared Function SetPin(ByVal b As JObject) As String

@@ -98,7 +98,12 @@ Public Class LiveTests
         BcastRecv.ProcessBytesRes(Functions.MyFunc.BuildByteArr(Nothing, rec))
         Dim ltp As Label = Prop(frmMDI, "lblNiftyLTP")
         Assert.True(Pump(Function() ltp.Text = "24500.00"), "index " & ltp.Text)
-        Assert.Equal("500.00(2.08%)", CType(Prop(frmMDI, "lblNiftyChange"), Label).Text)
+        Dim chg As Label = Prop(frmMDI, "lblNiftyChange")
+        Assert.Equal("500.00(2.08%)", chg.Text)
+        ' and drawn (Mono draws no text in a label lower than its font)
+        Dim bmp As New Bitmap(chg.Width, chg.Height)
+        chg.DrawToBitmap(bmp, New Rectangle(0, 0, chg.Width, chg.Height))
+        Assert.Contains(Enumerable.Range(0, chg.Width * chg.Height), Function(i) bmp.GetPixel(i Mod chg.Width, i \ chg.Width) <> bmp.GetPixel(0, 0))
         NoErrors()
     End Sub
 
