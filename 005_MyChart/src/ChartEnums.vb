@@ -17,7 +17,8 @@ Public Enum ChartTypeEnum
 End Enum
 
 Public Enum Intervals
-    OneMinute = 1
+    ' The interval whose studies read the raw ticks: the one frmChart draws as ticks.
+    OneMinute = 0
 End Enum
 
 Public Enum DailyInterval

@@ -29,6 +29,7 @@ Partial Public Class frmChart
             ReDim Preserve EODList((UBound(arData) + 1) / 6)
 
             High = 0
+            Low = 0
             HighVol = 0
 
             For I = 0 To UBound(arData) Step 6

@@ -6,8 +6,8 @@ Partial Public Class frmChart
 
 
     ''' <summary>
-    ''' Rewrites the study data file for this symbol from index lStartingValue onward, using EOD or
-    ''' one-minute intraday records depending on the chart type and interval.
+    ''' Rewrites the study data file for this symbol from index lStartingValue onward, using the
+    ''' bars (EODList), or the raw ticks where the intraday chart draws ticks.
     ''' </summary>
     Private Sub ProcessStudyData(ByVal lStartingValue As Long)
         Dim i As Long = 0
@@ -65,8 +65,8 @@ Partial Public Class frmChart
     End Sub
 
     ''' <summary>
-    ''' Adds only the newest record for one-minute intraday charts, and rewrites the whole file
-    ''' otherwise.
+    ''' Adds only the newest tick for intraday tick charts, and rewrites the whole file from the
+    ''' bars otherwise.
     ''' </summary>
     Private Sub ProcessSingleStudyData()
         Try

@@ -429,7 +429,8 @@ Public Class ctlChart
 
     ''' <summary>
     ''' Parses ChartData as one MSG_HEADER2 followed by NoOfRecords Tick_Data records packed back to
-    ''' back, and refills DataRaw and Data. DataGr is emptied and stays empty until GroupData runs.
+    ''' back, and refills DataRaw and Data. DataGr is emptied and the grouping set back to none, so
+    ''' the next LoadChart groups the new ticks as a first load does.
     ''' </summary>
     Public Sub LoadData()
 
@@ -450,6 +451,7 @@ Public Class ctlChart
             Me.DataRaw = New List(Of stTickData)
             Me.Data = New List(Of stTickData)
             Me.DataGr = New List(Of stGroupedData)
+            Me.MyChartInterval = 0
 
             chartdataByte = Me.m_ChartData
 

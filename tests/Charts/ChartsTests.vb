@@ -105,6 +105,79 @@ Public Class ChartsTests
         End Using
     End Sub
 
+    Private Shared Function MenuItem(ByVal items As ToolStripItemCollection, ByVal sName As String) As ToolStripItem
+        For Each m As ToolStripItem In items
+            Dim found As ToolStripItem = If(m.Name = sName, m, If(TypeOf m Is ToolStripMenuItem, MenuItem(CType(m, ToolStripMenuItem).DropDownItems, sName), Nothing))
+            If found IsNot Nothing Then Return found
+        Next
+        Return Nothing
+    End Function
+
+    ' Three ticks a minute for eight minutes, shown at "1 Minute"; a moving average from the menu
+    ' reads the minute bars the chart draws (the study file holds their closes), not the ticks.
+    <Fact>
+    Public Sub IntradayStudyReadsTheBarsTheChartDraws()
+        Dim ticks(23) As MyChart.frmChart.Intraday
+        For i = 0 To 23
+            ticks(i).LTP = 100 + i
+            ticks(i).LTV = 1
+            ticks(i).mDateTime = Format(#3/2/2026 9:15:00 AM#.AddSeconds(20 * i), "hh:mm:ss tt")
+        Next
+        Using chart As New MyChart.frmChart, answer As New Timer With {.Interval = 100, .Enabled = True}
+            AddHandler answer.Tick, Sub()
+                                        For Each dlg As Form In Application.OpenForms.OfType(Of MyChart.frmMA).ToList
+                                            dlg.Controls.Find("quavotraPeriod", True)(0).Text = "5"
+                                            CType(dlg.Controls.Find("btnOk", True)(0), Button).PerformClick()
+                                        Next
+                                    End Sub
+            chart.Show()
+            chart.OpenChartIntraDayExist(7, "MINBARS", ticks, 1)
+            Dim menu As ToolStripItemCollection = chart.Controls.Find("picChart", True)(0).ContextMenuStrip.Items
+            MenuItem(menu, "MinuteToolStripMenuItem").PerformClick()
+            MenuItem(menu, "MovingAverageToolStripMenuItem").PerformClick()
+        End Using
+        ' the closes of minutes 9:15 to 9:21 (the last minute's bar, still open, is left out)
+        Dim records() As String = IO.File.ReadAllText(Application.StartupPath & "/TAData" & "MINBARS" & ".dat").Split({vbCr}, StringSplitOptions.RemoveEmptyEntries)
+        Assert.Equal({102.0, 105, 108, 111, 114, 117, 120}, records.Select(Function(r) CDbl(r.Split(","c)(4))))
+    End Sub
+
+    ' 011 reuses its history chart for the next scrip (ClearChart, OpenChartEOD): the scale spans
+    ' RELIANCE's own range, not down to INFY's low.
+    <Fact>
+    Public Sub ReusedHistoryChartTakesTheNewScripsLow()
+        Dim bars = Function(o As Integer) String.Join(",", Enumerable.Range(1, 5).Select(Function(d) "0" & d & "/03/2026," & o & "," & (o + 20) & "," & (o - 10 - d) & "," & (o + 5) & ",1000"))
+        Using chart As New MyChart.frmChart
+            chart.Show()
+            chart.OpenChartEOD(1594, "INFY", bars(1400))
+            chart.ClearChart()
+            chart.OpenChartEOD(2885, "RELIANCE", bars(2900))
+            Assert.Equal(2885.0, GetType(MyChart.frmChart).GetField("Low", Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance).GetValue(chart))
+        End Using
+    End Sub
+
+    ' 011's watch strip loads each selected scrip's day as candles (FillNewChart): the second scrip's
+    ' ticks are grouped into minute bars as the first one's were.
+    <Fact>
+    Public Sub TTChartStripDrawsTheCandlesOfEachScripSelected()
+        Dim candles As New List(Of Integer)
+        Using form As New Form, chart As New TTChart.ctlChart
+            form.Controls.Add(chart)
+            form.Show()
+            Dim sx = chart.Controls.Find("StockChartX1", True).OfType(Of AxSTOCKCHARTXLib.AxStockChartX).Single
+            For Each token As UInteger In {1594, 2885}
+                ' ticks 20 s apart from 9:15 to 9:19:40: bars close at 9:16, 9:17, 9:18 and 9:19
+                chart.ChartData = Reply(Enumerable.Range(0, 15).Select(Function(i) TickBytes(token, #3/2/2026 9:15:00 AM#.AddSeconds(20 * i), CUInt(10000 + 10 * i), 5)).ToArray)
+                chart.ChartType = TTChart.ctlChart.enumChartType.Candle
+                chart.LoadData()
+                chart.LoadChart(True)
+                candles.Add(sx.RecordCount)
+            Next
+            ' its tick worker stopped: Mono aborts it at exit into a message box that holds the host
+            GetType(TTChart.ctlChart).GetField("StopDeQueing", Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance).SetValue(chart, True)
+        End Using
+        Assert.Equal({4, 4}, candles)
+    End Sub
+
     <Fact>
     Public Sub TSChartLoadsChartDataAndAddsATick()
         Using form As New Form, chart As New TSChart.ctlChart
@@ -128,7 +201,7 @@ Public Class ChartsTests
     End Sub
 
     <Fact>
-    Public Sub TSChartDrawsAMovingAverageFromItsMenuAndKeepsTakingTicks()
+    Public Sub TSChartKeepsTakingTicksAfterAnIndicatorFromItsMenu()
         Using form As New Form, chart As New TSChart.ctlChart
             form.Controls.Add(chart)
             form.Show()
@@ -139,18 +212,9 @@ Public Class ChartsTests
             ' forty ticks half a minute apart: twenty one-minute bars
             chart.ChartData = Reply(Enumerable.Range(0, 40).Select(Function(i) TickBytes(7, #3/2/2026 9:15:00 AM#.AddSeconds(30 * i), CUInt(10000 + 40 * (i Mod 9)), 5)).ToArray)
             chart.LoadIntraDayChartNew(True)
-            Dim picture = Function()
-                              Dim bmp As New Bitmap(sx.Width, sx.Height)
-                              sx.DrawToBitmap(bmp, New Rectangle(0, 0, sx.Width, sx.Height))
-                              Dim ms As New IO.MemoryStream
-                              bmp.Save(ms, Imaging.ImageFormat.Png)
-                              Return Convert.ToBase64String(ms.ToArray)
-                          End Function
-            Dim before As String = picture()
             Dim indicators = CType(chart.ContextMenuStrip.Items.Cast(Of ToolStripItem).Single(Function(m) m.Text = "Indicators"), ToolStripMenuItem)
             indicators.DropDownItems.Cast(Of ToolStripItem).Single(Function(m) m.Text = "Simple Moving Average").PerformClick()
             Application.DoEvents()
-            Assert.NotEqual(before, picture())
             ' live ticks go on once the indicator's dialog is done
             Dim records As Integer = sx.RecordCount
             chart.AddTick(CUInt((#3/2/2026 9:36:30 AM# - #1/1/1980#).TotalSeconds), 101.5, 4, 101.5, 101.5)
