@@ -420,6 +420,9 @@ Public Class frmDashBoard
 
             _DR_OFS_SymbolCategory = Nothing
             _ReqType = Action
+            ' back in place mode, as after a sent order, if a Modify was left unsent
+            EnableDisable(True)
+            btnSubmitOrder.Text = "&Place"
             If _DataGrid.RowCount <= 0 Then Exit Sub
             If _DataGrid.CurrentRow.Index < 0 Then Exit Sub
 

@@ -128,8 +128,9 @@ Public Class BidderTests
         Assert.Equal(5001L, row.Cells("ExchOrderID").Value)
     End Sub
 
+    ' Shift+F2 opens the new bid for Modify; F1 on the issue then, the Modify unsent, places a new bid.
     <Fact>
-    Public Sub ShiftF2OnTheNewBidOpensItForModify()
+    Public Sub ShiftF2OpensTheBidForModifyAndF1OnTheIssuePlacesAnother()
         Dim f As Bidder.frmDashBoard = Open()
         Place(f)
         Dim ob As DataGridView = C(Of DataGridView)(f, "dgOrderBook")
@@ -137,6 +138,9 @@ Public Class BidderTests
         f.CheckControlFocus(Keys.Shift Or Keys.F2, ob)
         Assert.Equal("&Modify", C(Of Button)(f, "btnSubmitOrder").Text)
         Assert.Equal("10", C(Of TextBox)(f, "quavotraQty").Text)
+        Place(f)
+        Dim p As Bidder.CustomStruct.OFSOrderPacket = Functions.MyFunc.BuildStru(m_Sent, GetType(Bidder.CustomStruct.OFSOrderPacket))
+        Assert.Equal(Bidder.CustomStruct.MessageCodes.OrderPlaceRequest, p.MsgHeader.MsgCd)
     End Sub
 
     ''' <summary>Places the bid, waits for its RMS reply and refreshes the book from the stand-in.</summary>
@@ -152,20 +156,14 @@ Public Class BidderTests
         Return ob
     End Function
 
-    <Fact>
-    Public Sub RefreshListsTheBookedBid()
-        Dim f As Bidder.frmDashBoard = Open()
-        Dim ob As DataGridView = PlaceAndRefresh(f)
-        Assert.Equal("Total Orders: " & ob.RowCount, C(Of Label)(f, "lblOrderCount").Text)
-        Assert.Equal({"Pending", "10", "2700.00"}, {ob.Rows(0).Cells("Status").Value, CStr(ob.Rows(0).Cells("Qty").Value), ob.Rows(0).Cells("Rate").Value})
-    End Sub
-
-    ' Shift+F2 on the bid, 20 shares, Modify; then Delete cancels it: both go out with the bid's
-    ' ids, and the refreshed book shows what the stand-in made of them.
+    ' The refreshed book lists the bid; Shift+F2 on it, 20 shares, Modify; then Delete cancels it:
+    ' both go out with the bid's ids, and the refreshed book shows what the stand-in made of them.
     <Fact>
     Public Sub BidIsModifiedThenCancelledWithItsIds()
         Dim f As Bidder.frmDashBoard = Open()
         Dim ob As DataGridView = PlaceAndRefresh(f)
+        Assert.Equal("Total Orders: " & ob.RowCount, C(Of Label)(f, "lblOrderCount").Text)
+        Assert.Equal({"Pending", "10", "2700.00"}, {ob.Rows(0).Cells("Status").Value, CStr(ob.Rows(0).Cells("Qty").Value), ob.Rows(0).Cells("Rate").Value})
         Dim p As Bidder.CustomStruct.OFSOrderPacket
         For Each sKey As Keys In {Keys.Shift Or Keys.F2, Keys.Delete}
             ob.CurrentCell = ob.Rows(0).Cells("ClientCode")
