@@ -318,7 +318,7 @@ Public Class SoapApi
             Case "WireHoldingFNO" : Return Store.Codec(WireFno(p(1).Trim.ToUpper))
             Case "WireUndlv"
                 Dim ds As New DataSet : ds.Tables.Add(Table("Undlv", "Br_ScripName,br_undlvqty,br_Edqty,UnAdjUndlvQty,br_rate,value,AdjVal")) : Return Store.Codec(ds)
-            Case "WIREGetAllRequests" : Return "|||"
+            Case "WIREGetAllRequests" : Return WireRequests(p(1).Trim.ToUpper)
             Case "WIREContactInfo"
                 Dim u As DataRow = D.FindUser(p(1))
                 If u Is Nothing Then Return ""
@@ -445,6 +445,24 @@ Public Class SoapApi
                        If(p Is Nothing, 0, CDbl(p("BuyQty"))), If(p Is Nothing, 0, CDbl(p("BuyAvgRate"))), If(p Is Nothing, 0, CDbl(p("SellQty"))), If(p Is Nothing, 0, CDbl(p("SellAvgRate"))), lst)
         Next
         Dim ds As New DataSet : ds.Tables.Add(t) : Return ds
+    End Function
+
+    ''' <summary>The client's requests of requests.csv, each kind between "|||": its name, its column
+    ''' heads and its rows, "||" apart, cells "|" apart (a request's date is Days after today).</summary>
+    Private Shared Function WireRequests(ByVal client As String) As String
+        Dim f As String = Path.Combine(D.DataDir, "requests.csv")
+        Dim sb As New StringBuilder("|||")
+        If Not File.Exists(f) Then Return sb.ToString
+        Dim lines() As String = File.ReadAllLines(f)
+        Dim head() As String = lines(0).Split(","c)
+        For Each kind In lines.Skip(1).Select(Function(l) l.Split(","c)).Where(Function(v) v.Length = head.Length AndAlso v(0).ToUpper = client).GroupBy(Function(v) v(1))
+            sb.Append(kind.Key & "||Date|" & String.Join("|", head.Skip(3)))
+            For Each v() As String In kind
+                sb.Append("||" & Today.AddDays(CInt(v(2))).ToString("dd-MMM-yyyy") & "|" & String.Join("|", v.Skip(3)))
+            Next
+            sb.Append("|||")
+        Next
+        Return sb.ToString
     End Function
 
     Private Shared Function WireFno(ByVal client As String) As DataSet

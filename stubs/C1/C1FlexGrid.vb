@@ -243,10 +243,12 @@ Namespace C1.Win.C1FlexGrid
         End Sub
 
         ''' <summary>Draws a cell's text itself, so that it also shows in rows lower than the font
-        ''' with its padding (Mono's DataGridView leaves such cells blank).</summary>
+        ''' with its padding (Mono's DataGridView leaves such cells blank), and in the row headers and
+        ''' the corner that hold the first fixed column (Mono paints no text there).</summary>
         Protected Overrides Sub OnCellPainting(ByVal e As DataGridViewCellPaintingEventArgs)
             MyBase.OnCellPainting(e)
-            If e.Handled OrElse e.RowIndex < 0 OrElse e.ColumnIndex < 0 OrElse Not TypeOf e.FormattedValue Is String Then Return
+            Dim text As Object = If(e.RowIndex < 0 AndAlso e.ColumnIndex < 0, MyBase.TopLeftHeaderCell.Value, e.FormattedValue)
+            If e.Handled OrElse (e.RowIndex < 0 AndAlso e.ColumnIndex >= 0) OrElse Not TypeOf text Is String Then Return
             e.Paint(e.CellBounds, e.PaintParts And Not DataGridViewPaintParts.ContentForeground)
             Dim flags As TextFormatFlags = TextFormatFlags.SingleLine Or TextFormatFlags.EndEllipsis Or TextFormatFlags.VerticalCenter
             Select Case e.CellStyle.Alignment
@@ -257,7 +259,7 @@ Namespace C1.Win.C1FlexGrid
             End Select
             Dim selected As Boolean = (e.State And DataGridViewElementStates.Selected) <> 0
             Dim rc As New Rectangle(e.CellBounds.X + 2, e.CellBounds.Y, e.CellBounds.Width - 5, e.CellBounds.Height - 1)
-            TextRenderer.DrawText(e.Graphics, CStr(e.FormattedValue), e.CellStyle.Font, rc, If(selected, e.CellStyle.SelectionForeColor, e.CellStyle.ForeColor), flags)
+            TextRenderer.DrawText(e.Graphics, CStr(text), e.CellStyle.Font, rc, If(selected, e.CellStyle.SelectionForeColor, e.CellStyle.ForeColor), flags)
             e.Handled = True
         End Sub
 #End Region
@@ -378,6 +380,7 @@ Namespace C1.Win.C1FlexGrid
             Try
                 MyBase.Rows.Clear()
                 MyBase.Columns.Clear()
+                MyBase.TopLeftHeaderCell.Value = Nothing
                 MyBase.ColumnHeadersVisible = HeadRows = 1
                 MyBase.RowHeadersVisible = HeadCols = 1
                 MyBase.RowTemplate.Height = Math.Max(2, m_Rows.DefaultSize)
@@ -425,6 +428,8 @@ Namespace C1.Win.C1FlexGrid
                     MyBase.Columns(c).HeaderText = DisplayText(v, row, col)
                 ElseIf r >= 0 AndAlso r < MyBase.Rows.Count AndAlso c < 0 Then
                     MyBase.Rows(r).HeaderCell.Value = DisplayText(v, row, col)
+                ElseIf r < 0 AndAlso c < 0 Then
+                    MyBase.TopLeftHeaderCell.Value = DisplayText(v, row, col)
                 ElseIf r >= 0 AndAlso r < MyBase.Rows.Count AndAlso c >= 0 AndAlso c < MyBase.Columns.Count Then
                     MyBase.Rows(r).Cells(c).Value = v
                     MyBase.InvalidateCell(c, r)
