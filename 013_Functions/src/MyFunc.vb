@@ -268,14 +268,20 @@ Public Class MyFunc
             Dim oMOC As System.Management.ManagementObjectCollection = oMOS.GetInstances()
 
             For Each Obj As ManagementObject In oMOC
-                ' Only the first IP-enabled adapter in enumeration order is used. If there is
-                ' none, the result is "".
+                ' Only the first IP-enabled adapter in enumeration order is used.
                 If Obj("IPEnabled") = True Then
                     Return Replace(Obj("MacAddress").ToString, "-", "")
                 End If
             Next
         Catch ex As Exception
         End Try
+        ' Where WMI gives nothing (Mono has none), the first adapter that is up, other than the
+        ' loopback, as .NET sees it.
+        For Each nic As System.Net.NetworkInformation.NetworkInterface In System.Net.NetworkInformation.NetworkInterface.GetAllNetworkInterfaces()
+            If nic.OperationalStatus = System.Net.NetworkInformation.OperationalStatus.Up AndAlso nic.NetworkInterfaceType <> System.Net.NetworkInformation.NetworkInterfaceType.Loopback Then
+                Return nic.GetPhysicalAddress().ToString
+            End If
+        Next
         Return ""
     End Function
 
