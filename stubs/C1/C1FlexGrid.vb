@@ -249,7 +249,8 @@ Namespace C1.Win.C1FlexGrid
             MyBase.OnCellPainting(e)
             Dim text As Object = If(e.RowIndex < 0 AndAlso e.ColumnIndex < 0, MyBase.TopLeftHeaderCell.Value, e.FormattedValue)
             If e.Handled OrElse (e.RowIndex < 0 AndAlso e.ColumnIndex >= 0) OrElse Not TypeOf text Is String Then Return
-            e.Paint(e.CellBounds, e.PaintParts And Not DataGridViewPaintParts.ContentForeground)
+            ' a row header's text goes without the row pointer (Mono's content background), which covers it
+            e.Paint(e.CellBounds, e.PaintParts And Not DataGridViewPaintParts.ContentForeground And Not If(e.ColumnIndex < 0 AndAlso CStr(text) <> "", DataGridViewPaintParts.ContentBackground, 0))
             Dim flags As TextFormatFlags = TextFormatFlags.SingleLine Or TextFormatFlags.EndEllipsis Or TextFormatFlags.VerticalCenter
             Select Case e.CellStyle.Alignment
                 Case DataGridViewContentAlignment.TopRight, DataGridViewContentAlignment.MiddleRight, DataGridViewContentAlignment.BottomRight
