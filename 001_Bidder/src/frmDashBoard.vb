@@ -515,7 +515,6 @@ Public Class frmDashBoard
     Private Sub frmDashBoard_Disposed(ByVal sender As Object, ByVal e As System.EventArgs) Handles Me.Disposed
         Try
             modWindows.UserActionLog(Me.Name, System.Reflection.MethodInfo.GetCurrentMethod.Name, g_OrderRequestCode)
-            Me.Dispose()
         Catch ex As Exception
             ErrorLog(Me.Name & " : frmDashBoard_Disposed : ", ex.ToString)
         End Try

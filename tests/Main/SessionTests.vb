@@ -311,4 +311,14 @@ Public Class SessionTests
         Assert.Equal(WebSerMethod.WebSiteURl5P & token, Browser("Mutual Fund").pURL)
         Browser("Mutual Fund").Close()
     End Sub
+
+    ' M-101, M-102: logout after Special Orders › OFS and OTB were opened brings the login window back.
+    <Fact>
+    Public Sub LogoutAfterOfsAndOtbShowsTheLoginWindow()
+        LoggedIn("CLIENT1", "15011990", "123456")
+        Answering(AddressOf frmMDI.mnuOfferforSell.PerformClick)
+        Answering(AddressOf frmMDI.mnuOTB.PerformClick)
+        Logout()
+        Assert.True(frmLogin IsNot Nothing AndAlso frmLogin.Visible, Seen())
+    End Sub
 End Class
