@@ -454,7 +454,6 @@ Partial Class TraderMultipleFO
         Me.cmbTotalQty.Name = "cmbTotalQty"
         Me.cmbTotalQty.Size = New System.Drawing.Size(91, 20)
         Me.cmbTotalQty.TabIndex = 12
-        Me.cmbTotalQty.TextAlign = System.Windows.Forms.HorizontalAlignment.Right
         '
         'cmbStrikePriceFO
         '

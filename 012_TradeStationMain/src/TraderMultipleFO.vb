@@ -1283,7 +1283,7 @@ Public Class TraderMultipleFO
                     cmbExpiryFO.Items.Clear()
                     GetDistinctExpiryFo(sSqlFO)
                     cmbOptTypeFO.Items.Clear()
-                    m_ISIN = drFO(0)("ISIN")
+                    m_ISIN = drFO(0)("ISIN").ToString
                     Module1.frmTradeMultiplefo.Tick_Size = drFO(0)("TickSize")
                     cmbOptTypeFO.Enabled = False
                     cmbExpiryFO.SelectedIndex = 0
@@ -1307,7 +1307,7 @@ Public Class TraderMultipleFO
                 Dim drFO() As DataRow = GetDataRow(g_DSScripMaster, sSqlFO, "")
                 If Not drFO Is Nothing AndAlso drFO.GetUpperBound(0) >= 0 Then
                     cmbExpiryFO.Enabled = True
-                    m_ISIN = drFO(0)("ISIN")
+                    m_ISIN = drFO(0)("ISIN").ToString
                     cmbExpiryFO.DataSource = Nothing
                     cmbExpiryFO.Items.Clear()
                     GetDistinctExpiryFo(sSqlFO)
@@ -1352,7 +1352,7 @@ Public Class TraderMultipleFO
                     cmbExpiryFO.Items.Clear()
                     GetDistinctExpiryFo(sSqlFO)
                     cmbOptTypeFO.Items.Clear()
-                    m_ISIN = drFO(0)("ISIN")
+                    m_ISIN = drFO(0)("ISIN").ToString
                     Module1.frmTradeMultiplefo.Tick_Size = drFO(0)("TickSize")
                     cmbOptTypeFO.Enabled = False
                     ' FormLoading is raised around the expiry selection so
@@ -1378,7 +1378,7 @@ Public Class TraderMultipleFO
                     cmbExpiryFO.Enabled = True
                     cmbExpiryFO.DataSource = Nothing
                     cmbExpiryFO.Items.Clear()
-                    m_ISIN = drFO(0)("ISIN")
+                    m_ISIN = drFO(0)("ISIN").ToString
                     GetDistinctExpiryFo(sSqlFO)
                     cmbOptTypeFO.Items.Clear()
                     cmbOptTypeFO.Enabled = True

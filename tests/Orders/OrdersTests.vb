@@ -165,21 +165,24 @@ Public Class OrdersTests
         Assert.Contains(legs, Function(l) l.Contains("Price (Rs.)    : 1,560.00") AndAlso Not l.Contains("Trigger"))
     End Sub
 
-    ' M-69: a bracket order on a futures contract opens with the contract's expiry and lot, and
-    ' places the entry with its stop-loss and profit legs.
-    <Fact>
-    Public Sub FuturesBracketOrderPlacesItsLegs()
-        Dim n As Integer = Book(35001).Length
-        SuperMiltipleOrder(1, 35001, "N", "D", False, 24900, 75, "S", False, False)
+    ' M-69: a bracket order on a futures or an options contract opens with the contract's expiry,
+    ' option type, strike and lot, and places the entry with its stop-loss and profit legs.
+    <Theory>
+    <InlineData(35001L, "24900.00", "25110.00", "25100.00", "24000.00", "", "")>
+    <InlineData(35002L, "310.00", "330.00", "329.00", "290.00", "CALL", "24000")>
+    Public Sub DerivativeBracketOrderPlacesItsLegs(ByVal code As Long, ByVal price As String, ByVal slPrice As String, ByVal slTrigger As String, ByVal profit As String, ByVal optType As String, ByVal strike As String)
+        Dim n As Integer = Book(code).Length
+        SuperMiltipleOrder(1, code, "N", "D", False, CDbl(price), 75, "S", False, False)
         Dim w As TraderMultipleFO = frmTradeMultiplefo
         Assert.Equal({"24Dec2026", "75"}, {w.cmbExpiryFO.Text, w.cmbTotalQty.Text})
-        w.atbpri_limitprice.Text = "24900.00"
-        w.quavotraPrice.Text = "25110.00"
-        w.quavotraTrigPrice.Text = "25100.00"
-        w.QuavotraLimitPrice.Text = "24000.00"
+        If optType <> "" Then Assert.Equal({optType, strike}, {w.cmbOptTypeFO.Text, w.cmbStrikePriceFO.Text})
+        w.atbpri_limitprice.Text = price
+        w.quavotraPrice.Text = slPrice
+        w.quavotraTrigPrice.Text = slTrigger
+        w.QuavotraLimitPrice.Text = profit
         Submit(w, "btnSubmit_Click")
-        Assert.True(Book(35001).Length = n + 3, String.Join(vbLf, Shown) & Errors())
-        Assert.Equal({"S", "B", "B"}, Book(35001).Skip(n).Select(Function(o) CStr(o("BuySell"))).ToArray)
+        Assert.True(Book(code).Length = n + 3, String.Join(vbLf, Shown) & Errors())
+        Assert.Equal({"S", "B", "B"}, Book(code).Skip(n).Select(Function(o) CStr(o("BuySell"))).ToArray)
     End Sub
 
     ' M-70: the charges of the order on screen (from the brokerage calculator the settings name),
