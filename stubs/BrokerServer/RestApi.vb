@@ -229,7 +229,7 @@ Public Class RestApi
     ''' RequestType M/C changes or cancels the entry order. The reply is SMOOrderResponcev1.</summary>
     Private Shared Function SmoOrder(ByVal b As JObject) As String
         Dim client As String = S(b, "ClientCode").ToUpper
-        If Not D.HasSession(client) AndAlso Not D.HasSession(S(b, "OrderRequesterCode")) Then Return Reply(1, New JObject From {{"RMSStatus", 1}, {"Message", "Session expired"}})
+        If Not D.HasSession(client) AndAlso Not D.HasSession(S(b, "OrderRequesterCode")) Then Return Reply(1, New JObject From {{"RMSStatus", -1}, {"Message", "Session expired"}})
         Dim exch As String = S(b, "Exch"), exchType As String = S(b, "ExchType"), code As Long = CLng(Val(S(b, "ScripCode")))
         Dim bs As String = Left(S(b, "BuySell").ToUpper, 1), other As String = If(bs = "B", "S", "B")
         Dim qty As Integer = CInt(Val(S(b, "Qty"))), rt As String = If(S(b, "RequestType") = "", "P", S(b, "RequestType").ToUpper)
@@ -242,7 +242,7 @@ Public Class RestApi
             sl = D.PlaceOrder(client, S(b, "OrderRequesterCode"), "P", exch, exchType, code, other, qty, 0, CDec(Val(S(b, "LimitPriceForSL"))), CDec(Val(S(b, "LimitPriceForSL"))) = 0, True, CDec(Val(S(b, "TriggerPriceForSL"))), True, CInt(Val(S(b, "LocalOrderIDSL"))), S(b, "UniqueOrderIDSL"), "", 0, m2)
             If S(b, "OrderFor").ToUpper = "S" Then profit = D.PlaceOrder(client, S(b, "OrderRequesterCode"), "P", exch, exchType, code, other, qty, 0, CDec(Val(S(b, "LimitPriceProfitOrder"))), False, False, 0, True, CInt(Val(S(b, "LocalOrderIDLimit"))), S(b, "UniqueOrderIDLimit"), "", 0, m3)
         End If
-        Return Reply(0, New JObject From {{"ClientCode", client}, {"Exch", exch}, {"ExchType", exchType}, {"RMSStatus", If(ok, 0, 1)}, {"RMSResponseCode", If(ok, 0, -1)}, {"Message", msg},
+        Return Reply(0, New JObject From {{"ClientCode", client}, {"Exch", exch}, {"ExchType", exchType}, {"RMSStatus", If(ok, 0, -1)}, {"RMSResponseCode", If(ok, 0, -1)}, {"Message", msg},
             {"LocalOrderIDNormal", CInt(Val(S(b, "LocalOrderIDNormal")))}, {"LocalOrderIDSL", CInt(Val(S(b, "LocalOrderIDSL")))}, {"LocalOrderIDProfit", CInt(Val(S(b, "LocalOrderIDLimit")))},
             {"BrokerOrderIDNormal", If(entry Is Nothing, 0, CInt(entry("BrokerOrderId")))}, {"BrokerOrderIDSL", If(sl Is Nothing, 0, CInt(sl("BrokerOrderId")))}, {"BrokerOrderIDProfit", If(profit Is Nothing, 0, CInt(profit("BrokerOrderId")))},
             {"ExchOrderID", If(entry Is Nothing, 0L, CLng(Val(entry("ExchOrderId"))))}, {"Time", CLng((Now - New Date(1980, 1, 1)).TotalSeconds)},

@@ -185,6 +185,24 @@ Public Class OrdersTests
         Assert.Equal({"S", "B", "B"}, Book(code).Skip(n).Select(Function(o) CStr(o("BuySell"))).ToArray)
     End Sub
 
+    ' M-67: a bracket order the broker refuses is reported under itself, not under the refused
+    ' one before it.
+    <Fact>
+    Public Sub RefusedBracketIsReportedUnderItself()
+        For Each qty As Integer In {1000, 2000}
+            SuperMiltipleOrder(0, 1594, "N", "C", False, 1510, qty, "S", False, False)
+            frmSuperMultiple.quavotraTotalQty.Text = CStr(qty)
+            frmSuperMultiple.QuavotraPri_LimitPrice.Text = "1510.00"
+            frmSuperMultiple.quavotraPrice.Text = "1480.00"
+            frmSuperMultiple.quavotraTrigPrice.Text = "1481.00"
+            frmSuperMultiple.QuavotraLimitPrice.Text = "1560.00"
+            Submit(frmSuperMultiple, "btnSubmit_Click")
+        Next
+        Dim refusals() As String = g_arrConQueue.Cast(Of String).Where(Function(m) m.Contains("Bracket Order") AndAlso m.Contains("required 3020000.00")).ToArray
+        Assert.True(refusals.Any, String.Join(vbLf, g_arrConQueue.Cast(Of String)) & Errors())
+        Assert.All(refusals, Sub(m) Assert.Contains("INFY 2000", m))
+    End Sub
+
     ' M-70: the charges of the order on screen (from the brokerage calculator the settings name),
     ' the pay-later (MTF) opt-in of the client, and a pay-later order booked as MTF.
     <Fact>
