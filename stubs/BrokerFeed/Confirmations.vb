@@ -96,6 +96,11 @@ Public Class Confirmations
         r.Msg = If(rejected, o("Reason"), o("Status"))
         Dim msgs As New List(Of Byte()) From {Functions.MyFunc.BuildByteArr(Nothing, r)}
         If rejected Then Return msgs
+        If o("Exch") = "M" Then
+            Dim comm() As Custom.MessageCodes = {Custom.MessageCodes.OrderPlaceExchConfCommodity, Custom.MessageCodes.OrderModifyExchConfCommodity, Custom.MessageCodes.OrderCancelExchConfCommodity}
+            msgs.Add(CommodityConf(o, r, comm(kind)))
+            Return msgs
+        End If
 
         Dim e As Custom.OrderEntryRequest
         e.MsgHeader.MsgCd = conf(kind)
@@ -119,6 +124,29 @@ Public Class Confirmations
         BitConverter.GetBytes(CShort(bytes.Length)).CopyTo(bytes, 0)
         msgs.Add(bytes)
         Return msgs
+    End Function
+
+    ''' <summary>An MCX order's exchange confirmation: 012's commodity codes (2171/2172/2173) in
+    ''' their layout, OrderEntryRequestForCommodity.</summary>
+    Private Function CommodityConf(ByVal o As Dictionary(Of String, String), ByVal r As Custom.BrokerOrderConfirmation, ByVal code As Custom.MessageCodes) As Byte()
+        Dim s() As String = Nothing
+        m_Market.Scrips.TryGetValue(o("Exch") & o("ExchType") & o("ScripCode"), s)
+        Dim e As Custom.OrderEntryRequestForCommodity
+        e.MsgHeader.MsgCd = code
+        e.Exch = r.Exch : e.ExchType = r.ExchType : e.BrokerOrderID = r.BrokerOrderID : e.ScripCode = CUInt(Val(o("ScripCode")))
+        e.TerminalID = CUShort(Val(o("TerminalId")) Mod 65536) : e.LocalOrderID = r.LocalOrderID
+        e.LocalOrderDt = If(o("LocalOrderTime") = "", Now, CDate(o("LocalOrderTime")))
+        e.Symbol = If(s IsNot Nothing, s(3), o("ScripName")) : e.InstrumentName = If(s IsNot Nothing, s(12), "") : e.ExpiryDate = If(s IsNot Nothing, CInt(Val(s(6))), 0)
+        e.ExchOrderNumber = CLng(Val(o("ExchOrderId"))) : e.ClientCode = o("ClientCode") : e.OrderRequestorCode = o("OrderRequesterCode")
+        e.BuySell = If(o("BuySell") = "B", 1S, 2S)
+        e.Volume = CInt(Val(o("Qty"))) : e.TotalVolRemaining = CInt(Val(o("PendingQty"))) : e.DisclosedVol = CInt(Val(o("DisclosedQty")))
+        e.Price = PriceOf(o, "Rate") : e.TriggerPrice = PriceOf(o, "SLTriggerRate")
+        e.EntryDateTime = CInt(Val(o("ExchOrderTime"))) : e.LastModified1 = e.EntryDateTime
+        e.IsAfterHrs = o("AfterHours") = "Y" : e.IsAtMarket = o("AtMarket") = "Y" : e.IsSL = o("WithSL") = "Y" : e.IsIntraDelvi = o("OrderFor") = "I"
+        e.LotSize = If(s IsNot Nothing, CInt(Val(s(9))), 1) : e.GTDDate = Now
+        Dim bytes() As Byte = Functions.MyFunc.BuildByteArr(Nothing, e)
+        BitConverter.GetBytes(CShort(bytes.Length)).CopyTo(bytes, 0)
+        Return bytes
     End Function
 
     ''' <summary>The exchange's reply to an OFS or OTB bid of bids.csv (001's OFS_OrderDetails, 400
@@ -158,6 +186,17 @@ Public Class Confirmations
         Poke(fill, "pPrice", IPAddress.HostToNetworkOrder(PriceOf(t, "Rate")))
         Poke(fill, "pActivityType", Ascii("", 2))
         Poke(fill, "pActivityTime", IPAddress.HostToNetworkOrder(CInt(Val(t("ExchangeTradeTime")))))
+        If t("Exch") = "M" Then
+            ' MCX trades in the F&O layout (FnoExchTradeMsgComm), the contract by its token
+            Dim fno As ValueType = New InteractiveFNO.MS_TRADE_CONFIRM_FNO
+            Poke(fno, "Fill", fill) : Poke(fno, "pToken", IPAddress.HostToNetworkOrder(CInt(Val(t("ScripCode")))))
+            Dim c As Custom.FnoExchTradeMsgComm
+            c.MsgHeader.MsgCd = Custom.MessageCodes.TradeConf
+            c.MsgHeader.MsgLen = Marshal.SizeOf(c)
+            c.Exch = AscW(t("Exch")(0)) : c.ExchType = AscW(t("ExchType")(0))
+            c.TradeData.Trade = CType(fno, InteractiveFNO.MS_TRADE_CONFIRM_FNO)
+            Return Functions.MyFunc.BuildByteArr(Nothing, c)
+        End If
         Dim trade As ValueType = New Interactive.MS_TRADE_CONFIRM
         Poke(trade, "Fill", fill) : Poke(trade, "SecInfo", sec) : Poke(trade, "pCounterBrokerId", Ascii("", 5))
         Dim m As Custom.CashExchTradeMsg

@@ -23,6 +23,7 @@ Friend Module Desk
         AppUserRights.AppRights.MyLoginVia = AppUserRights.AppRights.LoginVia.TTPRO
         SetUrls()
         Login("CLIENT1", "Pass@1234")
+        g_DSTradesEquity = MyXMLHandler.getTradesEquityDS() ' the trade book the login's CreateDS makes
         ' a first login's default settings, as OnLoginDone makes them
         GenSetting(GlobalParam.iClientType)
         frmMDI = New MainMDI

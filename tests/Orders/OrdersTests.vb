@@ -298,4 +298,33 @@ Public Class OrdersTests
         RemoveHandler WebSerMethod.WebRefTTAdv.PlaceOrderNewCompleted, h
         Assert.Equal({"Pending", "80.5"}, {CStr(Book(1001).Last()("Status")), CDec(Book(1001).Last()("Rate")).ToString("0.0###")})
     End Sub
+
+    ' M-65, M-80, M-84: an MCX future sold, then bought back, at market on 012's broadcast link to
+    ' the feed: the exchange's confirmation and the trade reach the trade book and the
+    ' Confirmations pane.
+    <Fact>
+    Public Sub McxOrdersAreConfirmedAndTraded()
+        Dim t As New Net.Sockets.TcpListener(Net.IPAddress.Loopback, 0)
+        t.Start()
+        Dim port As Integer = CType(t.LocalEndpoint, Net.IPEndPoint).Port
+        t.Stop()
+        BrokerFeed.Program.Start(port + 1, port, Dir, "239.1.1.1", port + 2, 200)
+        GlobalParam.stLogin.ClientCode = g_ClientCode
+        modWindows.TCPWraper.CurrentConnectionFor = TcpWraper.ConnectionModule.ConnectionFor.BroadCast
+        modWindows.TCPWraper.StartProcessing()
+        modWindows.TCPWraper.MakeConnection("Start", "127.0.0.1", port)
+        Try
+            Assert.True(Pump(Function() modWindows.TCPWraper.IsServerConnected))
+            For Each side As Short In {1, 0}
+                OrderWindowForOdin(side, 4001, False, "M", "D", 0, 1, "D", False, False)
+                OrderFOOdinWin.quavotraLimitPrice.Text = "0"
+                Submit(OrderFOOdinWin, "btnSubmit_Click")
+            Next
+            Dim lines As Func(Of String()) = Function() g_arrConQueue.Cast(Of String).Where(Function(m) m.Contains("BUY GOLD") AndAlso (m.Contains("confirmed by exchange") OrElse m.StartsWith("Trade confirmation"))).ToArray
+            Assert.True(Pump(Function() g_DSTradesEquity.Tables(0).Select("ScripCode=4001").Length = 2 AndAlso lines().Length = 2), String.Join(vbLf, g_arrConQueue.Cast(Of String)) & Errors())
+            Assert.Contains(lines(), Function(m) m.Contains("MCX Order ID: ") AndAlso m.Contains("MCX Trade ID"))
+        Finally
+            modWindows.TCPWraper.SendDisconnectMessage(New Byte() {4, 0, &H20, &H79}, True)
+        End Try
+    End Sub
 End Class
