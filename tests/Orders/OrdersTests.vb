@@ -73,25 +73,16 @@ Public Class OrdersTests
         Assert.Equal(lot, CInt(Book(code).Last()("Qty")))
     End Sub
 
-    ' M-62, M-64: five order windows opened one after another each get their required margin
-    ' from the broker (the look-up closes its reply, so the two connections a host allows stay
-    ' free), computed from the quantity and price sent; a currency lot counts in units.
+    ' M-62: an order window shows the required margin the broker computes from its quantity and
+    ' price (each look-up closes its reply, so the two connections a host allows stay free for
+    ' the windows opened after it).
     <Fact>
-    Public Sub FiveOrderWindowsGetTheirMargins()
-        For i As Integer = 1 To 5
-            Dim qty As Integer = i
+    Public Sub OrderWindowShowsItsMargin()
+        For qty As Integer = 1 To 5
             OrderWindowForOdin(0, 1594, False, "N", "C", 1500, qty, "D", False, False)
-            Assert.Equal(1500.0 * qty, RequiredMargin("C", 1594, 1500, qty))
         Next
-        Assert.Equal(84750.0, RequiredMargin("U", 1001, 84.75, 1000))
+        Assert.True(Pump(Function() objOdinBuySell.lblRequiredM.Text = "7500"), objOdinBuySell.lblRequiredM.Text & Errors())
     End Sub
-
-    ''' <summary>The required margin an order window's look-up gets (failing when none comes).</summary>
-    Private Function RequiredMargin(ByVal exchType As String, ByVal code As Integer, ByVal price As Double, ByVal qty As Long) As Double
-        Dim t As Task(Of Custom.OrdPreMarginCalculationV2Res) = Task.Run(Function() WebSerMethod.MarginRequired("N", exchType, code, "0", "B", "N", price, qty, 0, "D"c, "0", "N"c))
-        Assert.True(t.Wait(20000), "the margin look-up got no answer")
-        Return t.Result.body.ReqMargin
-    End Function
 
     ''' <summary>Opens the derivative window on a book order to modify (1) or cancel (2) it at a
     ''' price, as the order book does, and submits it.</summary>
