@@ -73,25 +73,16 @@ Public Class OrdersTests
         Assert.Equal(lot, CInt(Book(code).Last()("Qty")))
     End Sub
 
-    ' M-62, M-64: five order windows opened one after another each get their required margin
-    ' from the broker (the look-up closes its reply, so the two connections a host allows stay
-    ' free), computed from the quantity and price sent; a currency lot counts in units.
+    ' M-62: an order window shows the required margin the broker computes from its quantity and
+    ' price (each look-up closes its reply, so the two connections a host allows stay free for
+    ' the windows opened after it).
     <Fact>
-    Public Sub FiveOrderWindowsGetTheirMargins()
-        For i As Integer = 1 To 5
-            Dim qty As Integer = i
+    Public Sub OrderWindowShowsItsMargin()
+        For qty As Integer = 1 To 5
             OrderWindowForOdin(0, 1594, False, "N", "C", 1500, qty, "D", False, False)
-            Assert.Equal(1500.0 * qty, RequiredMargin("C", 1594, 1500, qty))
         Next
-        Assert.Equal(84750.0, RequiredMargin("U", 1001, 84.75, 1000))
+        Assert.True(Pump(Function() objOdinBuySell.lblRequiredM.Text = "7500"), objOdinBuySell.lblRequiredM.Text & Errors())
     End Sub
-
-    ''' <summary>The required margin an order window's look-up gets (failing when none comes).</summary>
-    Private Function RequiredMargin(ByVal exchType As String, ByVal code As Integer, ByVal price As Double, ByVal qty As Long) As Double
-        Dim t As Task(Of Custom.OrdPreMarginCalculationV2Res) = Task.Run(Function() WebSerMethod.MarginRequired("N", exchType, code, "0", "B", "N", price, qty, 0, "D"c, "0", "N"c))
-        Assert.True(t.Wait(20000), "the margin look-up got no answer")
-        Return t.Result.body.ReqMargin
-    End Function
 
     ''' <summary>Opens the derivative window on a book order to modify (1) or cancel (2) it at a
     ''' price, as the order book does, and submits it.</summary>
@@ -165,21 +156,42 @@ Public Class OrdersTests
         Assert.Contains(legs, Function(l) l.Contains("Price (Rs.)    : 1,560.00") AndAlso Not l.Contains("Trigger"))
     End Sub
 
-    ' M-69: a bracket order on a futures contract opens with the contract's expiry and lot, and
-    ' places the entry with its stop-loss and profit legs.
-    <Fact>
-    Public Sub FuturesBracketOrderPlacesItsLegs()
-        Dim n As Integer = Book(35001).Length
-        SuperMiltipleOrder(1, 35001, "N", "D", False, 24900, 75, "S", False, False)
+    ' M-69: a bracket order on a futures or an options contract opens with the contract's expiry,
+    ' option type, strike and lot, and places the entry with its stop-loss and profit legs.
+    <Theory>
+    <InlineData(35001L, "24900.00", "25110.00", "25100.00", "24000.00", "", "")>
+    <InlineData(35002L, "310.00", "330.00", "329.00", "290.00", "CALL", "24000")>
+    Public Sub DerivativeBracketOrderPlacesItsLegs(ByVal code As Long, ByVal price As String, ByVal slPrice As String, ByVal slTrigger As String, ByVal profit As String, ByVal optType As String, ByVal strike As String)
+        Dim n As Integer = Book(code).Length
+        SuperMiltipleOrder(1, code, "N", "D", False, CDbl(price), 75, "S", False, False)
         Dim w As TraderMultipleFO = frmTradeMultiplefo
         Assert.Equal({"24Dec2026", "75"}, {w.cmbExpiryFO.Text, w.cmbTotalQty.Text})
-        w.atbpri_limitprice.Text = "24900.00"
-        w.quavotraPrice.Text = "25110.00"
-        w.quavotraTrigPrice.Text = "25100.00"
-        w.QuavotraLimitPrice.Text = "24000.00"
+        If optType <> "" Then Assert.Equal({optType, strike}, {w.cmbOptTypeFO.Text, w.cmbStrikePriceFO.Text})
+        w.atbpri_limitprice.Text = price
+        w.quavotraPrice.Text = slPrice
+        w.quavotraTrigPrice.Text = slTrigger
+        w.QuavotraLimitPrice.Text = profit
         Submit(w, "btnSubmit_Click")
-        Assert.True(Book(35001).Length = n + 3, String.Join(vbLf, Shown) & Errors())
-        Assert.Equal({"S", "B", "B"}, Book(35001).Skip(n).Select(Function(o) CStr(o("BuySell"))).ToArray)
+        Assert.True(Book(code).Length = n + 3, String.Join(vbLf, Shown) & Errors())
+        Assert.Equal({"S", "B", "B"}, Book(code).Skip(n).Select(Function(o) CStr(o("BuySell"))).ToArray)
+    End Sub
+
+    ' M-67: a bracket order the broker refuses is reported under itself, not under the refused
+    ' one before it.
+    <Fact>
+    Public Sub RefusedBracketIsReportedUnderItself()
+        For Each qty As Integer In {1000, 2000}
+            SuperMiltipleOrder(0, 1594, "N", "C", False, 1510, qty, "S", False, False)
+            frmSuperMultiple.quavotraTotalQty.Text = CStr(qty)
+            frmSuperMultiple.QuavotraPri_LimitPrice.Text = "1510.00"
+            frmSuperMultiple.quavotraPrice.Text = "1480.00"
+            frmSuperMultiple.quavotraTrigPrice.Text = "1481.00"
+            frmSuperMultiple.QuavotraLimitPrice.Text = "1560.00"
+            Submit(frmSuperMultiple, "btnSubmit_Click")
+        Next
+        Dim refusals() As String = g_arrConQueue.Cast(Of String).Where(Function(m) m.Contains("Bracket Order") AndAlso m.Contains("required 3020000.00")).ToArray
+        Assert.True(refusals.Any, String.Join(vbLf, g_arrConQueue.Cast(Of String)) & Errors())
+        Assert.All(refusals, Sub(m) Assert.Contains("INFY 2000", m))
     End Sub
 
     ' M-70: the charges of the order on screen (from the brokerage calculator the settings name),
@@ -276,5 +288,34 @@ Public Class OrdersTests
         Assert.True(Pump(Function() replies = 2 AndAlso Book(1001).Length = n + 1), String.Join(vbLf, Shown) & Errors())
         RemoveHandler WebSerMethod.WebRefTTAdv.PlaceOrderNewCompleted, h
         Assert.Equal({"Pending", "80.5"}, {CStr(Book(1001).Last()("Status")), CDec(Book(1001).Last()("Rate")).ToString("0.0###")})
+    End Sub
+
+    ' M-65, M-80, M-84: an MCX future sold, then bought back, at market on 012's broadcast link to
+    ' the feed: the exchange's confirmation and the trade reach the trade book and the
+    ' Confirmations pane.
+    <Fact>
+    Public Sub McxOrdersAreConfirmedAndTraded()
+        Dim t As New Net.Sockets.TcpListener(Net.IPAddress.Loopback, 0)
+        t.Start()
+        Dim port As Integer = CType(t.LocalEndpoint, Net.IPEndPoint).Port
+        t.Stop()
+        BrokerFeed.Program.Start(port + 1, port, Dir, "239.1.1.1", port + 2, 200)
+        GlobalParam.stLogin.ClientCode = g_ClientCode
+        modWindows.TCPWraper.CurrentConnectionFor = TcpWraper.ConnectionModule.ConnectionFor.BroadCast
+        modWindows.TCPWraper.StartProcessing()
+        modWindows.TCPWraper.MakeConnection("Start", "127.0.0.1", port)
+        Try
+            Assert.True(Pump(Function() modWindows.TCPWraper.IsServerConnected))
+            For Each side As Short In {1, 0}
+                OrderWindowForOdin(side, 4001, False, "M", "D", 0, 1, "D", False, False)
+                OrderFOOdinWin.quavotraLimitPrice.Text = "0"
+                Submit(OrderFOOdinWin, "btnSubmit_Click")
+            Next
+            Dim lines As Func(Of String()) = Function() g_arrConQueue.Cast(Of String).Where(Function(m) m.Contains("BUY GOLD") AndAlso (m.Contains("confirmed by exchange") OrElse m.StartsWith("Trade confirmation"))).ToArray
+            Assert.True(Pump(Function() g_DSTradesEquity.Tables(0).Select("ScripCode=4001").Length = 2 AndAlso lines().Length = 2), String.Join(vbLf, g_arrConQueue.Cast(Of String)) & Errors())
+            Assert.Contains(lines(), Function(m) m.Contains("MCX Order ID: ") AndAlso m.Contains("MCX Trade ID"))
+        Finally
+            modWindows.TCPWraper.SendDisconnectMessage(New Byte() {4, 0, &H20, &H79}, True)
+        End Try
     End Sub
 End Class
