@@ -1,7 +1,7 @@
 ''' <summary>
 ''' Hands each broadcast update, already stored in alBCastdata by BCastHandler, to the open windows
 ''' that show it: market watches, depth windows and the order window's depth, the tick list and the
-''' ticker, the indices strip and the messages.
+''' ticker, the report window's net positions, the price alerts, the indices strip and the messages.
 ''' </summary>
 Public Class ShowBcast
 
@@ -35,8 +35,28 @@ Public Class ShowBcast
             If TypeOf objDepth.FindForm Is GlobalBuySell Then CType(objDepth.FindForm, GlobalBuySell).PopulateOtherLabels(Token, Exch, ExchType) Else CType(objDepth.FindForm, FrmNewMarketDepth).PopulateOtherLabels(Token, Exch, ExchType)
         Next
         If bUseInTickList Then frmMDI.UpdateTickList(Token, Exch, ExchType)
+        ' the current rate and MtmPL of the report window's net positions
+        If fReports IsNot Nothing Then fReports.UpdatecurrentRate(Token, Exch, ExchType)
         Dim i As Integer = alBCastScripCodes.IndexOf(Token & Exch & ExchType)
         If i >= 0 Then AddTickInTicker(CInt(Token), CType(alBCastdata(i), BcastData).LastRate)
+        If i >= 0 Then CheckPriceAlert(Token, Exch, CType(alBCastdata(i), BcastData).LastRate)
+    End Sub
+
+    ''' <summary>
+    ''' The price alerts of the scrip (Market > Price Alerts) that its last rate reaches, as 012's tick
+    ''' path checks its alerts: each shows its message once, is marked executed and leaves the list.
+    ''' </summary>
+    Private Sub CheckPriceAlert(ByVal Token As UInteger, ByVal Exch As Char, ByVal LastRate As Double)
+        If g_PriceAlertDS.Tables.Count = 0 OrElse LastRate <= 0 Then Exit Sub
+        For Each dr As DataRow In g_PriceAlertDS.Tables(0).Select("Executed='0' AND Exch='" & Exch & "' AND ScripCode='" & Token & "'")
+            If IIf(dr("Indicator") = 1, LastRate >= Val(dr("Rate")), LastRate <= Val(dr("Rate"))) Then
+                Dim sMsg As String = "Message Detail -: Scrip Name - " & dr("ScripName") & " " & IIf(dr("Indicator") = 1, ">=", "<=") & " " & dr("Rate") & vbNewLine & "Your message detail -: " & dr("Message")
+                dr("Executed") = 1
+                frmMDI.UpdatePriceAlert()
+                If frmMDI.objPriceAlert IsNot Nothing Then frmMDI.objPriceAlert.UpdateGridInformation()
+                MsgBox(sMsg, MsgBoxStyle.Information, "Message")
+            End If
+        Next
     End Sub
 
     Private Sub ShowBidOffer(ByVal Token As UInteger, ByVal Exch As Char, ByVal ExchType As Char)
@@ -110,7 +130,7 @@ Public Class ShowBcast
         objData.NoOfDownMove = objIndex.NoOfDownMoves
         objData.tTime = MyFunc.SecondsFrom6AMToDt(objIndex.Time, LoginDt)
         objData.Change = objData.IndexValue - objData.ClosingIndex
-        If objData.ClosingIndex <> 0 Then objData.PChange = objData.Change / objData.ClosingIndex * 100
+        If objData.ClosingIndex <> 0 Then objData.PChange = objData.Change / objData.ClosingIndex
         If Not frmMDI Is Nothing Then frmMDI.UpdateIndices(objData)
         If Not frmMDI Is Nothing AndAlso Not frmMDI.objAddIndices Is Nothing AndAlso Not frmMDI.objAddIndices.IsDisposed Then frmMDI.objAddIndices.UpdateIndices(objData)
     End Sub
