@@ -344,22 +344,6 @@ Partial Module Module1
             ErrorLog(ex.StackTrace, ex.ToString)
         End Try
     End Sub
-    Public Function GetColorTextString() As String
-        Dim strType As String = ""
-        Try
-            ' Builds three RTF color table entries in the order green, red, black. Color.Green
-            ' gives "\red0\green128\blue0;". Callers that pick colors by position depend on this
-            ' order.
-            strType = "\red" & Color.Green.R & "\green" & Color.Green.G & "\blue" & Color.Green.B & ";"
-            strType = strType & "\red" & Color.Red.R & "\green" & Color.Red.G & "\blue" & Color.Red.B & ";"
-            strType = strType & "\red" & Color.Black.R & "\green" & Color.Black.G & "\blue" & Color.Black.B & ";"
-            Return strType
-        Catch ex As Exception
-            ErrorLog(ex.StackTrace, ex.ToString)
-
-        End Try
-        Return Nothing
-    End Function
     Public Sub OrderRejectedby5P(ByRef DR As DataRow, ByVal sMessage As String)
         Try
             ' Puts every field back from its Old column and records the rejection reason. If a

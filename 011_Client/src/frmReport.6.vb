@@ -291,8 +291,8 @@ Partial Public Class frmReport
     End Sub
 
     ''' <summary>
-    ''' Rebuilds the log for the current client. Clearing the box first makes the next call recreate
-    ''' the colour table, with "Start" as the first line.
+    ''' Rebuilds the log for the current client, from "Start" at the bottom to its newest line at the
+    ''' top.
     ''' </summary>
     Private Sub FillActivityLog()
         Try
@@ -303,7 +303,6 @@ Partial Public Class frmReport
             qStr = "ClientCode='" & m_ClientCode & "'"
             row = GetDataRow(g_DSActivityLog, qStr)
             TxtHistoricalMessage.Clear()
-            m_ichg = 0
             UpdateActivitylog("Start")
 
             If row.GetUpperBound(0) >= 0 Then
@@ -321,7 +320,7 @@ Partial Public Class frmReport
     Public Sub AddActivityLog(ByVal sMessage As String, ByVal sClientCode As String)
         Try
             ' "Start" is written when the box is empty, even if the message belongs to another
-            ' client. This ensures the colour table exists before the first real entry.
+            ' client.
             If TxtHistoricalMessage.Text = "" Then
                 UpdateActivitylog("Start")
             End If
@@ -332,82 +331,25 @@ Partial Public Class frmReport
             ErrorLog(ex.StackTrace, ex.ToString)
         End Try
     End Sub
+
+    ''' <summary>
+    ''' Writes each new line at the top of the log through the box's selection (the raw RTF differs
+    ''' between RichTextBox builds): BUY lines in green, SELL lines in red (a line holding both words
+    ''' counts as BUY), others in the box's own colour.
+    ''' </summary>
     Private Sub UpdateActivitylog(ByVal sMessage As String)
-        Dim Text As String = ""
-        Dim TextInsertAt As Integer
-        Dim TextLastInsertIndex As Integer
-        Dim m_Font As Font
-        Text = TxtHistoricalMessage.Rtf
-
-        ' A Static local in an instance method keeps its value per form between calls. It is 1
-        ' only after a message with neither " BUY " nor " SELL ".
-        Static m_index As Integer = 0
-
-        ' Without a "\colortbl" the box holds no messages yet, so the first branch builds the
-        ' colour table and writes the first line. Later calls take the second branch and insert
-        ' into the existing RTF.
-        TextInsertAt = Text.IndexOf("\colortbl")
-        TextLastInsertIndex = 0
-        m_Font = New Font("Arial", 10, FontStyle.Regular)
         Try
-            If TextInsertAt = -1 Then
-                Dim Ind As Integer
-                Ind = Text.IndexOf("\rtf")
-                Dim len As Integer = Text.IndexOf("}}", Ind)
-                If len = -1 Then
-                    len = Text.IndexOf("}", Ind) - 1
-                End If
-                ' The colour table goes just after the first "}}" following "\rtf" (the close of
-                ' the font table). If there is none, the first "}" is used, minus one so the +2
-                ' still lands just past it: "}" at 40 gives len 39 and an insert at 41.
-                Text = Text.Insert(len + 2, "{\colortbl ;" & GetColorTextString() & "}")
-                ' Drops the last "\par" the control emitted, so the message is not left after an
-                ' empty paragraph.
-                Text = Text.Remove(Text.LastIndexOf("\par"), 4)
-                TextLastInsertIndex = Text.LastIndexOf("}")
-
-                ' The font-size control word (5 characters, e.g. "\fs20") is captured once per
-                ' form and kept across Clear. It is prefixed to every later message so inserted
-                ' text keeps the same size.
-                If sfsize = "" Then
-                    sfsize = Text.Substring(Text.IndexOf("\fs"), 5)
-                End If
-                Text = Text.Insert(TextLastInsertIndex, "\cf1 " & sMessage & " \cf2 \par")
-                TxtHistoricalMessage.Rtf = Text
+            TxtHistoricalMessage.Select(0, 0)
+            If sMessage.IndexOf(" BUY ") >= 0 Then
+                TxtHistoricalMessage.SelectionColor = Color.Green
+            ElseIf sMessage.IndexOf(" SELL ") >= 0 Then
+                TxtHistoricalMessage.SelectionColor = Color.Red
             Else
-                ' After a plain message, the new text goes in front of the first displayed line.
-                ' Otherwise it goes in front of the first "\cf1" marker.
-                If m_index = 1 Then
-                    TextLastInsertIndex = Text.IndexOf(TxtHistoricalMessage.Lines(0))
-                Else
-                    TextLastInsertIndex = Text.IndexOf("\cf1")
-                End If
-
-                ' Colour indices refer to the inserted colour table, and \cf0 is the default
-                ' colour. m_ichg alternates the colours between a SELL and the next BUY, and
-                ' FillActivityLog resets it to 0.
-                If sMessage.IndexOf(" BUY ") >= 0 Then
-                    If m_ichg = 0 Then
-                        Text = Text.Insert(TextLastInsertIndex, "\cf1 " + sfsize + " " & sMessage & IIf(m_index <> 0, "\cf0", " \cf2 ") + " \par ")
-                    Else
-                        Text = Text.Insert(TextLastInsertIndex, "\cf2 " + sfsize + " " & sMessage & IIf(m_index <> 0, "\cf0", " \cf1 ") + " \par ")
-                        m_ichg = 0
-                    End If
-                    m_index = 0
-                ElseIf sMessage.IndexOf(" SELL ") >= 0 Then
-                    If m_ichg = 0 Then
-                        Text = Text.Insert(TextLastInsertIndex, "\cf2 " + sfsize + " " & sMessage & IIf(m_index <> 0, "\cf0", " \cf1 ") + "\par ")
-                        m_ichg = 1
-                    Else
-                        Text = Text.Insert(TextLastInsertIndex, "\cf1 " + sfsize + " " & sMessage & IIf(m_index <> 0, "\cf0", " \cf2 ") + "\par ")
-                    End If
-                    m_index = 0
-                Else
-                    Text = Text.Insert(TextLastInsertIndex, "\cf0 " + sfsize + " " & sMessage & "\cf0 \par ")
-                    m_index = 1
-                End If
-                TxtHistoricalMessage.Rtf = Text
+                TxtHistoricalMessage.SelectionColor = TxtHistoricalMessage.ForeColor
             End If
+            TxtHistoricalMessage.SelectedText = sMessage & vbLf
+            ' Mono repaints only the new line; the lines it pushed down are drawn again here.
+            TxtHistoricalMessage.Invalidate()
         Catch ex As Exception
             ErrorLog(ex.StackTrace, ex.ToString)
         End Try

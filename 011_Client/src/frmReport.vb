@@ -177,13 +177,11 @@ Partial Public Class frmReport
     Public m_ContainScrip As New ArrayList
     Public arrScripCode As New ArrayList
     Public arrCurrentRate As New ArrayList
-    Dim sfsize As String = ""
 
     Private m_TradeButtonStatus As Short = 70
     Private m_HoldingBtnStatus As Short = 70
     Private m_getRatebtnStatus As Short = 70
     Private m_MarginbtnStatus As Short = 30
-    Private m_ichg As Integer = 0
 
     Public WithEvents grOrders As New System.Windows.Forms.DataGridView
     ''' <summary>
