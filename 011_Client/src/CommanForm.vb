@@ -208,8 +208,8 @@ Public Class CommanForm
 #Region "Form Load"
     Private Sub CommanForm_Activated(ByVal sender As Object, ByVal e As System.EventArgs) Handles MyBase.Activated
         Try
-            ' Activated runs after Load and again on every reactivation. So this dd/MM/yyyy
-            ' display replaces the Short format set in LoadForgetPasswordClient.
+            ' Activated runs after Load and again on every reactivation, setting the dd/MM/yyyy
+            ' display that LoadForgetPasswordClient already set.
             dtbDOB.Format = DateTimePickerFormat.Custom
             dtbDOB.CustomFormat = "dd/MM/yyyy"
         Catch ex As Exception
@@ -485,15 +485,15 @@ Public Class CommanForm
             btnOk.Height = 21
             btnOk.Width = 58
             dtbDOB.Format = DateTimePickerFormat.Custom
-            ' The custom string is only copied into the hint label. Format switches to Short a few
-            ' lines down, so the picker never uses it.
+            ' The custom string is only copied into the hint label. The picker shows and types
+            ' dd/MM/yyyy, set a few lines down (Mono keeps the format a picker is first shown in).
             dtbDOB.CustomFormat = "DD/MM/YYYY"
             lbl.Text = dtbDOB.CustomFormat
             lbl.AutoSize = True
             btnCancel.Text = "&Cancel"
             btnCancel.Height = 21
             btnCancel.Width = 58
-            dtbDOB.Format = DateTimePickerFormat.Short
+            dtbDOB.CustomFormat = "dd/MM/yyyy"
             dtbDOB.Width = 100
             lblClientID.Left = 8
             lblClientID.Top = 10
