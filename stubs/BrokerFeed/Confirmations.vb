@@ -2,7 +2,8 @@
 ' trades.csv of the web stand-in (stubs/BrokerServer) and, for each order it sees placed, changed,
 ' cancelled or rejected there and each new trade, raises the messages 012's TcpReceiver handles
 ' (OrderPlace/Modify/CancelRMS, ...ExchConf, TradeConf), and the exchange's replies to the OFS and
-' OTB bids of bids.csv. Rows present at start are taken as known.
+' OTB bids of bids.csv. Rows present at start are taken as known. 011's links get their prices in
+' paise (its order unit) and its trade confirmation layouts.
 Imports System.Reflection
 
 Public Class Confirmations
@@ -12,7 +13,7 @@ Public Class Confirmations
     Private ReadOnly m_Trades As New HashSet(Of String)
     Private ReadOnly m_Bids As New Dictionary(Of String, String)
     Private m_OrdersStamp, m_TradesStamp, m_BidsStamp As Date
-    Public Event Confirm(ByVal client As String, ByVal msgs As List(Of Byte()))
+    Public Event Confirm(ByVal client As String, ByVal msgs As List(Of Byte()), ByVal msgs011 As List(Of Byte()))
 
     Public Sub New(ByVal dir As String, ByVal market As Market)
         m_Dir = dir : m_Market = market
@@ -46,7 +47,7 @@ Public Class Confirmations
                 m_Orders(o("BrokerOrderId")) = state
                 If raise AndAlso Not (before IsNot Nothing AndAlso o("Status").EndsWith("Executed")) Then
                     For Each code As String In {o("ClientCode"), o("OrderRequesterCode")}.Where(Function(c) c <> "").Distinct
-                        Send(code, OrderMessages(o))
+                        Send(code, OrderMessages(o), OrderMessages(o, True))
                     Next
                 End If
             Next
@@ -58,25 +59,25 @@ Public Class Confirmations
                 Dim state As String = b("Status") & "|" & b("Qty") & "|" & b("Rate"), before As String = Nothing
                 If m_Bids.TryGetValue(b("Market") & b("BrokerOrderID"), before) AndAlso before = state Then Continue For
                 m_Bids(b("Market") & b("BrokerOrderID")) = state
-                If raise Then Send(b("ClientCode"), New List(Of Byte()) From {BidMessage(b)})
+                If raise Then Send(b("ClientCode"), New List(Of Byte()) From {BidMessage(b)}, New List(Of Byte()) From {BidMessage(b)})
             Next
         End If
         f = Path.Combine(m_Dir, "trades.csv")
         If File.Exists(f) AndAlso File.GetLastWriteTime(f) <> m_TradesStamp Then
             m_TradesStamp = File.GetLastWriteTime(f)
             For Each t As Dictionary(Of String, String) In Rows("trades.csv")
-                If m_Trades.Add(t("ExchangeTradeID")) AndAlso raise Then Send(t("ClientCode"), New List(Of Byte()) From {TradeMessage(t)})
+                If m_Trades.Add(t("ExchangeTradeID")) AndAlso raise Then Send(t("ClientCode"), New List(Of Byte()) From {TradeMessage(t)}, New List(Of Byte()) From {TradeMessage011(t)})
             Next
         End If
     End Sub
 
-    Private Sub Send(ByVal client As String, ByVal msgs As List(Of Byte()))
+    Private Sub Send(ByVal client As String, ByVal msgs As List(Of Byte()), ByVal msgs011 As List(Of Byte()))
         Program.Log("confirmations to " & client & ": " & String.Join(" ", msgs.Select(Function(m) BitConverter.ToUInt16(m, 2))))
-        RaiseEvent Confirm(client, msgs)
+        RaiseEvent Confirm(client, msgs, msgs011)
     End Sub
 
     ''' <summary>RMS reply (status 0, or -1 with the reason for a rejection), then the exchange confirmation.</summary>
-    Private Function OrderMessages(ByVal o As Dictionary(Of String, String)) As List(Of Byte())
+    Private Function OrderMessages(ByVal o As Dictionary(Of String, String), Optional ByVal older As Boolean = False) As List(Of Byte())
         Dim kind As Integer = "PMC".IndexOf(If(o("RequestType"), "P").PadRight(1)(0))
         If o("Status") = "Cancelled" Then kind = 2
         If kind < 0 Then kind = 0
@@ -109,7 +110,7 @@ Public Class Confirmations
         e.BuySell = If(o("BuySell") = "B", 1S, 2S)
         e.Volume = CInt(Val(o("Qty"))) : e.TotalVolRemaining = CInt(Val(o("PendingQty")))
         e.DisclosedVol = CInt(Val(o("DisclosedQty")))
-        e.Price = PriceOf(o, "Rate") : e.TriggerPrice = PriceOf(o, "SLTriggerRate")
+        e.Price = PriceOf(o, "Rate", older) : e.TriggerPrice = PriceOf(o, "SLTriggerRate", older)
         e.EntryDateTime = CInt(Val(o("ExchOrderTime"))) : e.LastModified = e.EntryDateTime
         e.OERemarks.ExchType = r.ExchType : e.OERemarks.BrokerOrderID = r.BrokerOrderID
         e.OERemarks.ScripCode = CUInt(Val(o("ScripCode"))) : e.OERemarks.TerminalID = CUShort(Val(o("TerminalId")) Mod 65536)
@@ -169,6 +170,23 @@ Public Class Confirmations
         Return Functions.MyFunc.BuildByteArr(Nothing, m)
     End Function
 
+    ''' <summary>TradeConf in 011's layouts (host order, Pack 2): Exch, ExchType, then ResponseOrderNumber,
+    ''' AccountNum, BuySell, the volumes, fill number, quantity and price (paise) and time, then the symbol and
+    ''' series for NSE cash (CashExchTradeMsg), the scrip code for F&amp;O, currency and MCX (FnoExchTradeMsg).</summary>
+    Private Function TradeMessage011(ByVal t As Dictionary(Of String, String)) As Byte()
+        Dim s() As String = Nothing
+        m_Market.Scrips.TryGetValue(t("Exch") & t("ExchType") & t("ScripCode"), s)
+        Dim cash As Boolean = t("Exch") = "N" AndAlso t("ExchType") = "C"
+        Dim ms As New MemoryStream, w As New BinaryWriter(ms)
+        w.Write(CShort(If(cash, 62, 54))) : w.Write(CUShort(Custom.MessageCodes.TradeConf))
+        w.Write(CByte(AscW(t("Exch")(0)))) : w.Write(CByte(AscW(t("ExchType")(0))))
+        w.Write(Val(t("ExchangeOrderID"))) : w.Write(Ascii(t("ClientCode"), 10)) : w.Write(If(t("BuySell") = "B", 1S, 2S))
+        w.Write(CInt(Val(t("OrgQty")))) : w.Write(CInt(Val(t("PendingQty")))) : w.Write(CInt(Val(t("ExchangeTradeID")) Mod Integer.MaxValue))
+        w.Write(CInt(Val(t("Qty")))) : w.Write(PriceOf(t, "Rate", True)) : w.Write(CInt(Val(t("ExchangeTradeTime"))))
+        If cash Then w.Write(Ascii(If(s IsNot Nothing, s(3), t("ScripName")), 10)) : w.Write(Ascii(If(s IsNot Nothing, s(5), ""), 2)) Else w.Write(CInt(Val(t("ScripCode"))))
+        Return ms.ToArray
+    End Function
+
     Private Shared Sub Poke(ByVal boxed As ValueType, ByVal field As String, ByVal value As Object)
         boxed.GetType.GetField(field, BindingFlags.Instance Or BindingFlags.NonPublic Or BindingFlags.Public).SetValue(boxed, value)
     End Sub
@@ -177,7 +195,8 @@ Public Class Confirmations
         Return Encoding.ASCII.GetBytes(If(s, "").PadRight(n).Substring(0, n))
     End Function
 
-    Private Function PriceOf(ByVal row As Dictionary(Of String, String), ByVal col As String) As Integer
+    Private Function PriceOf(ByVal row As Dictionary(Of String, String), ByVal col As String, Optional ByVal older As Boolean = False) As Integer
+        If older Then Return CInt(CDec(Val(row(col))) * 100)
         Dim q As New Quote With {.Exch = row("Exch")(0), .ExchType = row("ExchType")(0)}
         Return q.Paise(CDec(Val(row(col))))
     End Function

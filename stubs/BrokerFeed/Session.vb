@@ -146,12 +146,12 @@ Public Class Session
         If Broadcast Then SendQuotes(sent) : SendAnalyser(sent)
     End Sub
 
-    ''' <summary>The analyser's lists of the segments of these quotes, to a link that asked for them (012's
-    ''' layout; 011's analyser records differ and are not written).</summary>
+    ''' <summary>The analyser's lists of the segments of these quotes, to a link that asked for them (in 011's
+    ''' layouts on its links).</summary>
     Public Sub SendAnalyser(ByVal quotes As List(Of Quote))
-        If Not m_Analyser OrElse Older Then Return
+        If Not m_Analyser Then Return
         For Each seg As Quote In quotes.Where(Function(q) q.IndexID < 0).GroupBy(Function(q) q.Exch & q.ExchType).Select(Function(g) g.First)
-            For Each m As Byte() In m_Feed.Market.Analyser(seg.Exch, seg.ExchType)
+            For Each m As Byte() In If(Older, m_Feed.Market.Analyser011(seg.Exch, seg.ExchType), m_Feed.Market.Analyser(seg.Exch, seg.ExchType))
                 Send(m)
             Next
         Next
