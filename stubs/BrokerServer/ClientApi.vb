@@ -1,7 +1,7 @@
 ' Stands in for the broker's web service as 011_Client (the older Trader Terminal) calls it: its
 ' binary login LoginRequestNew1 and password change, the indices snapshot, the manager's mapped
 ' clients, the broadcast server change, order entry (equity, F&O, currency and commodity), the order
-' and trade books (one client's or all clients of a manager), trade confirmations, the scrip detail,
+' and trade books (one client's or all clients of a manager), the holdings, trade confirmations, the scrip detail,
 ' the server's address, and the files of its
 ' download folders: its scrip masters (www/Download/TTADVClient/ScripMaster*.bin), the default
 ' market-watch groups (www/download/Group*.xml) and the address page (www/myip.aspx).
@@ -73,10 +73,12 @@ Public Class ClientApi
                 Dim clients As List(Of String) = If(name.Contains("AllClient"), D.MappedClients(p(0)), New List(Of String) From {p(0).Trim.ToUpper})
                 SyncLock D.Lock
                     If name.StartsWith("Trade") Then Return Records(49, D.Trades.Rows.Cast(Of DataRow).Where(Function(t) Mine(t, clients, comm)).Select(AddressOf TradeRecord).ToList)
-                    Return Records(47, D.Orders.Rows.Cast(Of DataRow).Where(Function(o) Mine(o, clients, comm)).Select(AddressOf OrderRecord).ToList)
+                    Return Records(47, D.Orders.Rows.Cast(Of DataRow).Where(Function(o) Mine(o, clients, comm)).Select(Function(o) If(comm, CommOrderRecord(o), OrderRecord(o))).ToList)
                 End SyncLock
             Case "GetTradeConfirmation"
                 Return TradeConfirmation(p(0).Trim.ToUpper, p(1).Trim)
+            Case "HoldingRequest"
+                Return Holdings(p(0).Trim.ToUpper, ns.StartsWith("http://ZalbevanReports"))
             Case "GetScripDetailNew1"
                 ' name|instrument|price band|lot|ISIN|tick|52-week high date|rate|low date|rate, from the scrip master and the day's prices
                 Dim s As DataRow = D.FindScrip(ChrW(CInt(p(1))), ChrW(CInt(p(2))), CLng(p(0)))
@@ -231,6 +233,17 @@ Public Class ClientApi
         Return r
     End Function
 
+    ''' <summary>OrdersReportResWebComm (176 bytes): the equity record, then the order's validity (166) and the
+    ''' day it holds to (168; a day order, its own day).</summary>
+    Private Shared Function CommOrderRecord(ByVal o As DataRow) As Byte()
+        Dim r() As Byte = OrderRecord(o), upTo As Date
+        ReDim Preserve r(175)
+        If Not Date.TryParse(CStr(o("OrderValidityUpTo") & ""), Globalization.CultureInfo.InvariantCulture, Globalization.DateTimeStyles.None, upTo) Then upTo = CDate(o("BrokerOrderTime")).Date
+        BitConverter.GetBytes(CShort(Val(o("OrderValidity") & ""))).CopyTo(r, 166)
+        BitConverter.GetBytes(upTo.ToOADate).CopyTo(r, 168)
+        Return r
+    End Function
+
     ''' <summary>TradesReportResWeb (104 bytes), times in seconds from 1980.</summary>
     Private Shared Function TradeRecord(ByVal t As DataRow) As Byte()
         Dim r(103) As Byte
@@ -244,6 +257,33 @@ Public Class ClientApi
         BitConverter.GetBytes(CInt(Decimal.Parse(CStr(t("Rate")), Globalization.CultureInfo.InvariantCulture) * 100)).CopyTo(r, 92)
         Put(r, 96, "ON", 8)
         Return r
+    End Function
+
+    ''' <summary>The client's holdings of holdings.csv, from the equity service HoldingResponse records (32 bytes:
+    ''' client, BSE code 12, NSE code 16, quantity at the day's start 20, sold today for delivery 24, buy margin 28) of
+    ''' its cash scrips, from the commodity one HoldingResponseComm records (72 bytes: client, exchange 10, scrip 12,
+    ''' name 16, quantity 68) of its MCX ones.</summary>
+    Private Shared Function Holdings(ByVal client As String, ByVal comm As Boolean) As Byte()
+        Dim recs As New List(Of Byte())
+        SyncLock D.Lock
+            For Each h As DataRow In D.Holdings.Rows
+                If CStr(h("ClientCode")) <> client OrElse "MD".Contains(CStr(h("Exch"))) <> comm Then Continue For
+                Dim code As Integer = CInt(h("ScripCode"))
+                Dim r(If(comm, 71, 31)) As Byte
+                Put(r, 0, client, 10)
+                If comm Then
+                    r(10) = CByte(AscW(CStr(h("Exch"))(0))) : BitConverter.GetBytes(code).CopyTo(r, 12)
+                    Dim s As DataRow = D.FindScrip(CStr(h("Exch")), CStr(h("ExchType")), code)
+                    Put(r, 16, If(s Is Nothing, "", CStr(s("Name"))), 50) : BitConverter.GetBytes(CInt(h("Qty"))).CopyTo(r, 68)
+                Else
+                    BitConverter.GetBytes(code).CopyTo(r, If(CStr(h("Exch")) = "B", 12, 16)) : BitConverter.GetBytes(CInt(h("Qty"))).CopyTo(r, 20)
+                    Dim sold As Integer = D.Trades.Rows.Cast(Of DataRow).Where(Function(t) CStr(t("ClientCode")) = client AndAlso CStr(t("Exch")) = CStr(h("Exch")) AndAlso CInt(t("ScripCode")) = code AndAlso CStr(t("BuySell")) = "S" AndAlso CStr(t("delvIntra")) = "D").Sum(Function(t) CInt(t("Qty")))
+                    BitConverter.GetBytes(sold).CopyTo(r, 24)
+                End If
+                recs.Add(r)
+            Next
+        End SyncLock
+        Return Records(43, recs)
     End Function
 
     ''' <summary>CommonTrade records (72 bytes: code 2222, exchange, type, scrip 8, name 12, client 22, side 34 (1 buy),
@@ -303,12 +343,12 @@ Public Class ClientApi
         For Each m As String In "NseCash:NC,NseFO:ND,BseCash:BC,Currency:NU,MDComm:MD".Split(","c)
             Dim ds As New DataSet : ds.Tables.Add(D.MasterTable(m(m.Length - 2), m(m.Length - 1)))
             ' 011 finds a derivative's kind in Series too (XX for a future, as SetExpiries looks them up),
-            ' holds the tick size as a whole number, in paise (IsMultipleOfTick) and for currency in 1/10000
-            ' rupee, and looks contracts up by their expiry time: 2:30 PM (CreateDeriCondition,
+            ' holds the tick size as a whole number of paise (IsMultipleOfTick; its prices are whole paise,
+            ' so currency's quarter paise is one), and looks contracts up by their expiry time: 2:30 PM (CreateDeriCondition,
             ' CreateCurrCondition), for MCX 23:59:59 (CreateCommodityCondition)
             For Each r As DataRow In ds.Tables(0).Rows
                 If r("Series") Is DBNull.Value AndAlso Not m.EndsWith("C") Then r("Series") = r("CpType")
-                If r("TickSize") IsNot DBNull.Value Then r("TickSize") = CDec(r("TickSize")) * If(m.EndsWith("U"), 10000, 100)
+                If r("TickSize") IsNot DBNull.Value Then r("TickSize") = Math.Ceiling(CDec(r("TickSize")) * 100)
                 If CLng(r("Expiry")) > 0 Then r("Expiry") = CLng(r("Expiry")) + If(m.EndsWith("MD"), 86399, 52200)
             Next
             File.WriteAllBytes(Path.Combine(master, "ScripMaster" & m.Split(":"c)(0) & ".bin"), Store.Codec(ds))

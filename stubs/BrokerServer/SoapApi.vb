@@ -163,7 +163,7 @@ Public Class SoapApi
                 w.Write(CUInt(100000)) : w.Write(CUInt(Math.Max(0, Math.Min(UInteger.MaxValue, D.Margin(p(0).Trim.ToUpper)(0)))))
                 Return ms.ToArray
             Case "GetTradeConfirmationNew" : Return TradeConfirmations(p(0).Trim.ToUpper, p(1).Trim)
-            Case "MarginInfo" : Return MarginBytes(p(0).Trim.ToUpper)
+            Case "MarginInfo", "MarginInfoRequest" : Return MarginBytes(p(0).Trim.ToUpper)
             Case "GetScripDetail" : Return ScripDetail(CLng(p(0)), ChrW(CInt(p(1))).ToString, ChrW(CInt(p(2))).ToString)
             Case "HoldingV1"
                 Dim t As DataTable = Table("Holding", "ClientCode,Exch,ExchType,ScripCode,ScripName,ISIN,Qty,AvgRate,LTP,Value")
