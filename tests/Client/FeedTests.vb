@@ -1,0 +1,200 @@
+' What 011's tick path, its report window, its analyser and its Forgot Password show from the feed and
+' the web stand-in: index change, price alerts, trades of filled orders, net positions, activity log,
+' margin and holdings, the MCX book.
+Partial Public Class ClientTests
+
+    ' A field or WithEvents control of a window (the report window's are Friend or Private, unnamed).
+    Private Shared Function Field(ByVal o As Object, ByVal sName As String) As Object
+        Dim f As Reflection.BindingFlags = Reflection.BindingFlags.Instance Or Reflection.BindingFlags.Public Or Reflection.BindingFlags.NonPublic
+        Dim p As Reflection.PropertyInfo = o.GetType.GetProperty(sName, f)
+        Return If(p IsNot Nothing, p.GetValue(o), o.GetType.GetField(sName, f).GetValue(o))
+    End Function
+
+    ' A trade of a scrip as BCastHandler stores it (alBCastdata) and hands it to ShowBcast.
+    Private Shared Sub Tick(ByVal iToken As UInteger, ByVal cExch As Char, ByVal cExchType As Char, ByVal dLastRate As Double)
+        Dim d As New BcastData With {.Token = iToken, .Exch = cExch, .ExchType = cExchType, .LastRate = dLastRate}
+        Dim i As Integer = alBCastScripCodes.IndexOf(iToken & cExch & cExchType)
+        If i < 0 Then alBCastScripCodes.Add(iToken & cExch & cExchType) : alBCastdata.Add(d) Else alBCastdata(i) = d
+        Call New ShowBcast().UseBcast_UDP(New Custom.FullTickData With {.Token = iToken, .Exch = AscW(cExch), .ExchType = AscW(cExchType)}, d, d)
+    End Sub
+
+    ' The report window as View > Order Book opens it (here without the unshown main window).
+    Private Shared Function Reports() As frmReport
+        GenSetting(1)
+        fReports = New frmReport
+        fReports.Show()
+        Return fReports
+    End Function
+
+    ' An index tick, NIFTY at 24158.90 against its close of 24162.40, shows its change of -0.01% in Market > Indices.
+    <Fact>
+    Public Sub IndexTickShowsItsPerCentChange()
+        If frmMDI Is Nothing Then frmMDI = New MainMDI
+        GenSetting(1)
+        frmMDI.objAddIndices = New frmIndices
+        frmMDI.objAddIndices.Show()
+        Call New ShowBcast().ShowIndices(New MCastTransmit.Indices_Trans.NSEIndices With {.IndexValue = 2415890, .ClosingIndex = 2416240}, "N"c, "C"c)
+        Dim cells() As String = CType(Named(frmMDI.objAddIndices, "Grid1"), DataGridView).Rows(0).Cells.Cast(Of DataGridViewCell).Select(Function(c) CStr(c.Value)).ToArray
+        frmMDI.objAddIndices.Close()
+        Assert.Contains("-0.01%", cells)
+    End Sub
+
+    ' Market > Price Alerts: INFY >= 1522 pops its message when a tick reaches 1522.10, once, and leaves the list.
+    <Fact>
+    Public Sub PriceAlertFiresOnceWhenATickCrossesIt()
+        If frmMDI Is Nothing Then frmMDI = New MainMDI
+        fReports = Nothing
+        MyXMLHandler.FPriceAlert = IO.Path.Combine(IO.Path.GetTempPath, "ClientTestsAlerts.xml")
+        MyXMLHandler.CreatePriceAlertInXML("N,1594,INFY,1,1522,15/Dec/2026 10:00:00 AM,INFY above 1522,0")
+        Dim shown As New List(Of String)
+        Answer(Enumerable.Repeat(Of Action(Of Form))(Sub(f)
+                                                         shown.Add(f.Text)
+                                                         Press("OK")(f)
+                                                     End Sub, 2).ToArray)
+        Tick(1594, "N"c, "C"c, 1521.35)
+        Tick(1594, "N"c, "C"c, 1522.1)
+        Tick(1594, "N"c, "C"c, 1522.1)
+        Assert.Equal("Message", Assert.Single(shown)) ' the alert's box (Mono draws its text, no label holds it)
+        Assert.Empty(g_PriceAlertDS.Tables(0).Rows)
+    End Sub
+
+    ' A limit order of INFY above the market fills: the feed's trade confirmation on 011's link puts its trade
+    ' in the trade book.
+    <Fact>
+    Public Sub FilledLimitOrderReachesTheTradeBook()
+        Dim sUrl As String = StartBroker()
+        WebSerMethod.WebRefTTAdv = New JalriMex.Service With {.Url = sUrl}
+        LoadMasters(sUrl)
+        GlobalParam.iClientType = InputType.Internet
+        g_ClientCode = "CLIENT1" : g_OrderRequestCode = "CLIENT1"
+        If frmMDI Is Nothing Then frmMDI = New MainMDI
+        frmMsg = New frmMessages
+        NewBooks()
+        Try
+            ConnectFeed(BrokerServer.Program.Data.DataDir)
+            Call New OrderSender().CreateAndSendCashOrder(ORDER_ENTRY_TYP.ORD_REQ_PLACE, "BUY", "INFY", 5, 0, 0, 0, 0, "N", "EQ", 0, False, 1530, 0, False, False, 1594, "N", 21, False, False, False, 0, "D", False)
+            Dim trades As Func(Of DataRow()) = Function() g_DSTradesEquity.Tables(0).Select("ClientCode='CLIENT1' AND ScripCode=1594")
+            Pump(Function() trades().Length > 0)
+            modWindows.TCPWraper.SendDisconnectMessage(New Byte() {4, 0, &H20, &H79}, True)
+            Assert.Equal(5, CInt(Assert.Single(trades())("Qty")))
+        Finally
+            StopReceiving()
+        End Try
+    End Sub
+
+    ' The report window's Net Positions (of a trader's terminal, whose window fetches no books as it opens):
+    ' 5 INFY bought at 1521, as 011 books their trade, take each tick's rate as their current rate and MtmPL.
+    <Fact>
+    Public Sub NetPositionTakesTheTicksRateAndMtm()
+        Dim sUrl As String = StartBroker()
+        WebSerMethod.WebRefTTAdv = New JalriMex.Service With {.Url = sUrl}
+        LoadMasters(sUrl)
+        GlobalParam.iClientType = Custom.ClientType.Trader : g_ClientCode = "CLIENT1" : g_OrderRequestCode = "CLIENT1"
+        If frmMDI Is Nothing Then frmMDI = New MainMDI
+        frmMsg = New frmMessages
+        NewBooks()
+        StopReceiving()
+        Receiver.UpdateTradeData("CLIENT1", "N", "C", 1594, "INFY", 1, 5, 152100, 5, 0, 1100000000009, 5000009, 0, TcpReceiver.ByteResSource.Web)
+        Dim f As frmReport = Reports()
+        f.RefreshSelTab(2)
+        Tick(1594, "N"c, "C"c, 1522.1)
+        Dim row As DataGridViewRow = f.grNetPos.Rows(0)
+        f.Close() : fReports = Nothing
+        Assert.Equal(1522.1, CDbl(row.Cells("Current Rate").Value))
+        Assert.Equal(5.5, CDbl(row.Cells("MtmPL").Value), 2)
+    End Sub
+
+    ' The report window's Activity Log lists each line of the day, newest first.
+    <Fact>
+    Public Sub ActivityLogListsEachLine()
+        g_ClientCode = "CLIENT1"
+        If frmMDI Is Nothing Then frmMDI = New MainMDI
+        Dim f As frmReport = Reports()
+        f.AddActivityLog("10:00:01  CLIENT1 your place order request to BUY INFY 5 is confirmed", "CLIENT1")
+        f.AddActivityLog("10:00:02  CLIENT1 your place order request to SELL TCS 3 is confirmed", "CLIENT1")
+        Dim lines() As String = CType(Field(f, "TxtHistoricalMessage"), RichTextBox).Lines
+        f.Close() : fReports = Nothing
+        Assert.Equal({"10:00:02  CLIENT1 your place order request to SELL TCS 3 is confirmed", "10:00:01  CLIENT1 your place order request to BUY INFY 5 is confirmed", "Start"}, lines.Take(3).ToArray)
+    End Sub
+
+    ' Margin > Update and Holdings > Update show CLIENT1's ledger cash and its opening INFY holding.
+    <Fact>
+    Public Sub MarginAndHoldingsShowTheClientsFigures()
+        Dim sUrl As String = StartBroker()
+        WebSerMethod.WebRefTTAdv = New JalriMex.Service With {.Url = sUrl}
+        WebSerMethod.webRefReports = New RealReports.Service With {.Url = sUrl.Replace("JalriMex", "RealReports")}
+        WebSerMethod.WebReportComm = New ZalbevanReportComm.Service With {.Url = sUrl.Replace("JalriMex", "ZalbevanReportComm")}
+        LoadMasters(sUrl)
+        GlobalParam.iClientType = 1 : g_ClientCode = "CLIENT1" : g_OrderRequestCode = "CLIENT1"
+        If frmMDI Is Nothing Then frmMDI = New MainMDI
+        frmMsg = New frmMessages
+        NewBooks()
+        StopReceiving()
+        Answer(Press("OK"), Press("OK")) ' the connection box, should a call go unanswered
+        Dim f As frmReport = Reports()
+        CType(Field(f, "quavotraClientCode"), Control).Text = "CLIENT1"
+        Raise(CType(Field(f, "btnUpdateMargin"), Control), "OnClick")
+        Raise(CType(Field(f, "btnUpdateHoldings"), Control), "OnClick")
+        Dim infy As Func(Of DataGridViewRow) = Function() f.grHoldings.Rows.Cast(Of DataGridViewRow).FirstOrDefault(Function(r) CStr(r.Cells("Nse Code").Value) = "1594")
+        Pump(Function() infy() IsNot Nothing)
+        Dim cash As String = CStr(f.grMargin.Rows(0).Cells(1).Value), held As DataGridViewRow = infy()
+        f.Close() : fReports = Nothing
+        Assert.Equal("500000", cash)
+        Assert.NotNull(held)
+        Assert.Equal(40, CInt(held.Cells("Total Qty").Value))
+    End Sub
+
+    ' Forgot Password of the client build: CLIENT2's date of birth typed into its picker as the form shows it
+    ' (dd/MM/yyyy: 02, 12, 1985) matches: the stand-in sends CLIENT2 a new password.
+    <Fact>
+    Public Sub ForgotPasswordSendsTheTypedDateOfBirth()
+        WebSerMethod.WebRefTTAdv = New JalriMex.Service With {.Url = StartBroker()}
+        Dim frm As New CommanForm With {.NewFormType = OpenFormType.ForgetPasswordForClient, .RQType = CommanForm.ReqType.ForgetPWD}
+        frm.Show()
+        Application.DoEvents()
+        Dim boxes As List(Of QUAVOTRA) = All(frm).OfType(Of QUAVOTRA).ToList
+        boxes(0).Text = "CLIENT2" : boxes(1).Text = "ABCDE1234F" : boxes(2).Text = "9800000002"
+        Dim dob As DateTimePicker = All(frm).OfType(Of DateTimePicker).Single
+        dob.Focus()
+        ' its keys as the user types them: into the day, on to the month, on to the year
+        For Each c As Char In ">02>12>1985"
+            If c = ">"c Then
+                GetType(Control).GetMethod("OnKeyDown", Reflection.BindingFlags.Instance Or Reflection.BindingFlags.NonPublic).Invoke(dob, {New KeyEventArgs(Keys.Right)})
+            Else
+                GetType(Control).GetMethod("OnKeyPress", Reflection.BindingFlags.Instance Or Reflection.BindingFlags.NonPublic).Invoke(dob, {New KeyPressEventArgs(c)})
+            End If
+        Next
+        Answer(Press("OK"))
+        Press("Ok")(frm)
+        frm.Close()
+        Assert.NotEqual("Trade@5678", CStr(BrokerServer.Program.Data.FindUser("CLIENT2")("Password"))) ' a new one sent for a match
+
+    End Sub
+
+    ' Market > Market Analyser lists the feed's gainers (INFY up on its close) and losers (BSE RELIANCE down).
+    <Fact>
+    Public Sub MarketAnalyserListsTheFeedsGainersAndLosers()
+        Dim sUrl As String = StartBroker()
+        WebSerMethod.WebRefTTAdv = New JalriMex.Service With {.Url = sUrl}
+        LoadMasters(sUrl)
+        If frmMDI Is Nothing Then frmMDI = New MainMDI
+        frmMsg = New frmMessages
+        ConnectFeed(BrokerServer.Program.Data.DataDir)
+        g_marketAnalyser = New OtherWindowPosition
+        frmMDI.objMarketAnal = New frmMarketAnal
+        GetType(MainMDI).GetMethod("MnuMarketAnalyser_Click", Reflection.BindingFlags.Instance Or Reflection.BindingFlags.NonPublic).Invoke(frmMDI, {Nothing, EventArgs.Empty})
+        Dim a As frmMarketAnal = frmMDI.objMarketAnal
+        For Each s As String In {"Gainer", "Loser"}
+            CType(Field(a, "quavotraTop" & s), Control).Text = "5"
+            Raise(CType(Field(a, "btnTop" & s), Control), "OnClick")
+        Next
+        Dim names As Func(Of DataGridView, String()) = Function(g) g.Rows.Cast(Of DataGridViewRow).Select(Function(r) CStr(r.Cells(frmMarketAnal.cSYMBOL).Value)).ToArray
+        Pump(Function() names(a.grTopGainer).Contains("INFY") AndAlso names(a.grTopLosser).Contains("RELIANCE"))
+        Dim gainers() As String = names(a.grTopGainer), losers() As String = names(a.grTopLosser)
+        a.Close() : frmMDI.objMarketAnal = Nothing ' its stop request goes out on the link
+        modWindows.TCPWraper.SendDisconnectMessage(New Byte() {4, 0, &H20, &H79}, True)
+        Assert.Contains("INFY", gainers)
+        Assert.Contains("RELIANCE", losers)
+    End Sub
+
+End Class
