@@ -40,6 +40,7 @@ Public Class Store
         End If
         Users = ReadCsv("users.csv", Nothing)
         Scrips = ReadCsv("scrips.csv", Nothing)
+        MoveExpiries()
         Holdings = ReadCsv("holdings.csv", Nothing)
         Warnings = ReadCsv("warnings.csv", New DataTable("Warnings"))
         If Warnings.Columns.Count = 0 Then Warnings.Columns.Add("Exch") : Warnings.Columns.Add("ExchType") : Warnings.Columns.Add("ScripCode") : Warnings.Columns.Add("Message")
@@ -76,6 +77,32 @@ Public Class Store
             dt.Rows.Add(r)
         Next
         Return dt
+    End Function
+
+    ''' <summary>The derivatives' expiries (seconds since 1980) and the dates in their names, moved on
+    ''' by the fewest whole months that leave none before today, each to its weekday as many weeks
+    ''' before its month's end (a last Thursday stays one), as the calendar goes.</summary>
+    Private Sub MoveExpiries()
+        Dim day As Func(Of DataRow, Date) = Function(r) New Date(1980, 1, 1).AddSeconds(CLng(r("Expiry")))
+        Dim rows As List(Of DataRow) = Scrips.Rows.Cast(Of DataRow).Where(Function(r) CLng(r("Expiry")) > 0).ToList
+        If rows.Count = 0 Then Return
+        Dim first As Date = rows.Min(day)
+        Dim months As Integer = (Today.Year - first.Year) * 12 + Today.Month - first.Month
+        If rows.Any(Function(r) MovedOn(day(r), months) < Today) Then months += 1
+        For Each r As DataRow In rows
+            Dim was As Date = day(r), moved As Date = MovedOn(was, months)
+            r("Expiry") = CLng((moved - New Date(1980, 1, 1)).TotalSeconds).ToString
+            Dim a As String = was.ToString("dd MMM yyyy", Globalization.CultureInfo.InvariantCulture), b As String = moved.ToString("dd MMM yyyy", Globalization.CultureInfo.InvariantCulture)
+            r("Name") = CStr(r("Name")).Replace(a, b) : r("FullName") = CStr(r("FullName")).Replace(a.ToUpper, b.ToUpper)
+        Next
+    End Sub
+
+    Private Shared Function MovedOn(ByVal d As Date, ByVal months As Integer) As Date
+        Dim last As Func(Of Date, Date) = Function(m)
+                                              Dim e As New Date(m.Year, m.Month, Date.DaysInMonth(m.Year, m.Month))
+                                              Return e.AddDays(-((e.DayOfWeek - d.DayOfWeek + 7) Mod 7))
+                                          End Function
+        Return last(d.AddMonths(months)).AddDays(-7 * ((last(d) - d).Days \ 7))
     End Function
 
     Public Sub WriteCsv(ByVal name As String, ByVal dt As DataTable)

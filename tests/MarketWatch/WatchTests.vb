@@ -20,7 +20,7 @@ Public Class WatchTests
     Public Sub AddedScripsShowFromTheMaster()
         Dim mw As MarketWatch = NewWatch()
         mw.objAddScrip1_AddScrip(Scrips("1594|N|C", "35001|N|D"))
-        Assert.Equal({"INFY", "NIFTY 24 Dec 2026"}, Rows(mw).ToArray)
+        Assert.Equal({"INFY", CStr(BrokerServer.Program.Data.FindScrip("N", "D", 35001)("Name"))}, Rows(mw).ToArray)
         Assert.Equal("Market Watch ::  :: [2 Scrips] ", mw.Text)
         NoErrors()
     End Sub
@@ -175,7 +175,7 @@ Public Class WatchTests
         Dim mw2 As MarketWatch = NewWatch()
         Answer(FileName(sFile))
         Click(mw2, "mnuImportScripList_Click")
-        Assert.Equal({"GOLD 05 Feb 2027", "TCS"}, Rows(mw2).OrderBy(Function(s) s).ToArray)
+        Assert.Equal({CStr(BrokerServer.Program.Data.FindScrip("M", "D", 4001)("Name")), "TCS"}, Rows(mw2).OrderBy(Function(s) s).ToArray)
         Dim sCsv As String = Path.Combine(World.Dir, "watch.csv")
         Answer(FileName(sCsv))
         Click(mw, "mnuSendToCsv_Click")

@@ -165,6 +165,11 @@ Public Class OrdersTests
         Assert.Contains(legs, Function(l) l.Contains("Price (Rs.)    : 1,560.00") AndAlso Not l.Contains("Trigger"))
     End Sub
 
+    ' A contract's expiry in the windows' form, as the stand-in moves it on with the calendar.
+    Private Shared Function Expiry(ByVal exch As String, ByVal code As Long) As String
+        Return New Date(1980, 1, 1).AddSeconds(CLng(BrokerServer.Program.Data.FindScrip(exch, "D", code)("Expiry"))).ToString("ddMMMyyyy")
+    End Function
+
     ' M-69: a bracket order on a futures contract opens with the contract's expiry and lot, and
     ' places the entry with its stop-loss and profit legs.
     <Fact>
@@ -172,7 +177,7 @@ Public Class OrdersTests
         Dim n As Integer = Book(35001).Length
         SuperMiltipleOrder(1, 35001, "N", "D", False, 24900, 75, "S", False, False)
         Dim w As TraderMultipleFO = frmTradeMultiplefo
-        Assert.Equal({"24Dec2026", "75"}, {w.cmbExpiryFO.Text, w.cmbTotalQty.Text})
+        Assert.Equal({Expiry("N", 35001), "75"}, {w.cmbExpiryFO.Text, w.cmbTotalQty.Text})
         w.atbpri_limitprice.Text = "24900.00"
         w.quavotraPrice.Text = "25110.00"
         w.quavotraTrigPrice.Text = "25100.00"
@@ -237,7 +242,7 @@ Public Class OrdersTests
         sa.cmbExchType.SelectedItem = "Futures"
         sa.TxtScripNameComm.Text = "GOLD"
         Run(sa, "TxtScripNameComm_LostFocus", sa.TxtScripNameComm, EventArgs.Empty)
-        Assert.Equal("05Feb2027", sa.CmbExpiry.Text)
+        Assert.Equal(Expiry("M", 4001), sa.CmbExpiry.Text)
         Run(sa, "CmdAdd_Click", sa.CmdAdd, EventArgs.Empty)
         RemoveHandler sa.OnScripAdd, h
         Assert.Equal({"M", "D", "4001"}, added)
