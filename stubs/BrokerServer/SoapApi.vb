@@ -295,10 +295,11 @@ Public Class SoapApi
                 If CInt(p(1)) = 3 Then Return "0;Account unlocked for " & CStr(u("LoginId"))
                 Return "0;PLM reset for " & CStr(u("LoginId"))
             Case "ForgotPassword_Manager"
-                ' status;text: 2 a refused password, 5 done (CommanForm.ActionOnForgetPassword)
+                ' status;text: 2 a refused password, 5 the manager's (or dealer's) own password checked
+                ' (CommanForm.ActionOnForgetPassword), which stays his
                 Dim u As DataRow = D.CheckPassword(p(0), p(1))
                 If u Is Nothing OrElse CInt(u("ClientType")) < 2 Then Return "2;Invalid user ID or password"
-                Return "5;" & NewPassword(u)
+                Return "5;Password verified for " & CStr(u("LoginId"))
             ' ---- TLService (014 ZalteRix): caller verification for call-centre agents ----
             Case "TLSecurityQuestion" : Return New DataSetResult(Questions(p(0).Trim.ToUpper, CInt(Val(p(1)))))
             Case "TLSecurityCheck"

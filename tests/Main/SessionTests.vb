@@ -263,26 +263,29 @@ Public Class SessionTests
         Assert.NotNull(BrokerServer.Program.Data.CheckPassword("CLIENT1", "NEWPASS77"))
     End Sub
 
-    ' M-17: the manager build's Unlock Terminal finds the client's owner and asks his IWIN password.
+    ' M-17: the manager build's Unlock Terminal finds the client's owner and asks his IWIN password,
+    ' which stays his: it opens a second unlock as well.
     <Fact>
     Public Sub UnlockTerminalAsksTheOwnersPassword()
         LoggedOut()
-        Dim owner As String = Nothing
-        Answering(Sub() frmLogin.GetType.GetMethod("lblUnlockPassword_Click", Reflection.BindingFlags.Instance Or Reflection.BindingFlags.NonPublic).Invoke(frmLogin, {Nothing, EventArgs.Empty}),
-                  Sub(f)
-                      Dim cf As CommanForm = f
-                      cf.QuavotraMclient.Focus()
-                      cf.QuavotraMclient.Text = "CLIENT1"
-                      cf.SelectNextControl(cf.QuavotraMclient, True, True, True, True) ' Tab: the client box loses the focus
-                      If Not cf.IsDisposed AndAlso cf.txtIWIN.Enabled Then
-                          owner = cf.QuavotraOwnerID.Text
-                          cf.txtIWIN.Text = CStr(BrokerServer.Program.Data.FindUser(owner)("Password")) ' the owner's IWIN password
-                          cf.btnPlace.PerformClick()
-                      End If
-                      If Not cf.IsDisposed Then cf.Close()
-                  End Sub)
+        Dim owner As String = Nothing, iwin As String = CStr(BrokerServer.Program.Data.FindUser("MANAGER1")("Password"))
+        For i As Integer = 1 To 2
+            Answering(Sub() frmLogin.GetType.GetMethod("lblUnlockPassword_Click", Reflection.BindingFlags.Instance Or Reflection.BindingFlags.NonPublic).Invoke(frmLogin, {Nothing, EventArgs.Empty}),
+                      Sub(f)
+                          Dim cf As CommanForm = f
+                          cf.QuavotraMclient.Focus()
+                          cf.QuavotraMclient.Text = "CLIENT1"
+                          cf.SelectNextControl(cf.QuavotraMclient, True, True, True, True) ' Tab: the client box loses the focus
+                          If Not cf.IsDisposed AndAlso cf.txtIWIN.Enabled Then
+                              owner = cf.QuavotraOwnerID.Text
+                              cf.txtIWIN.Text = iwin ' the owner's IWIN password
+                              cf.btnPlace.PerformClick()
+                          End If
+                          If Not cf.IsDisposed Then cf.Close()
+                      End Sub)
+        Next
         Assert.Equal("MANAGER1", owner)
-        Assert.Contains("Account unlocked for CLIENT1", Shown)
+        Assert.Equal(2, Shown.Where(Function(s) s = "Account unlocked for CLIENT1").Count)
     End Sub
 
     ' M-21: Settings › Links › evrera opens the broker's site (for a dealer, who types a client first).
