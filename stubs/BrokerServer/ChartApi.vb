@@ -43,9 +43,10 @@ Public Class ChartApi
                 Next
                 Return Records(29, recs)
             Case "GetHistoricalTickData"
-                ' p_sExch, p_sExchType, p_sScripCode, p_FromDate, p_Todate: the ticks of the days asked for
+                ' p_sExch, p_sExchType, p_sScripCode, p_FromDate, p_Todate: the ticks from the day asked for
+                ' up to the time asked for (012 asks up to now)
                 Dim from As Date = XmlConvert.ToDateTime(p(3), XmlDateTimeSerializationMode.Local).Date
-                Dim upTo As Date = XmlConvert.ToDateTime(p(4), XmlDateTimeSerializationMode.Local).Date
+                Dim upTo As Date = XmlConvert.ToDateTime(p(4), XmlDateTimeSerializationMode.Local)
                 Dim t As New DataTable("Table")
                 For Each c As String In "Time,LastRate,TotalQty,LastQty".Split(","c)
                     t.Columns.Add(c)
@@ -53,7 +54,7 @@ Public Class ChartApi
                 Dim total As Decimal = 0
                 For Each k In Ticks(p(0), p(1), CUInt(p(2)))
                     total += k.Value(1)
-                    If k.Key.Date >= from AndAlso k.Key.Date <= upTo Then t.Rows.Add(k.Key.ToString("yyyy-MM-dd HH:mm:ss"), k.Value(0).ToString(CultureInfo.InvariantCulture), total.ToString(CultureInfo.InvariantCulture), k.Value(1).ToString(CultureInfo.InvariantCulture))
+                    If k.Key.Date >= from AndAlso k.Key <= upTo Then t.Rows.Add(k.Key.ToString("yyyy-MM-dd HH:mm:ss"), k.Value(0).ToString(CultureInfo.InvariantCulture), total.ToString(CultureInfo.InvariantCulture), k.Value(1).ToString(CultureInfo.InvariantCulture))
                 Next
                 Dim ds As New DataSet : ds.Tables.Add(t) : Return ds
             Case "EODRequest"

@@ -2,7 +2,7 @@
 ' binary login LoginRequestNew1 and password change, the indices snapshot, the manager's mapped
 ' clients, the broadcast server change, order entry (equity, F&O, currency and commodity), the order
 ' and trade books (one client's or all clients of a manager), trade confirmations, the scrip detail,
-' the server's address, and the files of its
+' the caller's address, and the files of its
 ' download folders: its scrip masters (www/Download/TTADVClient/ScripMaster*.bin), the default
 ' market-watch groups (www/download/Group*.xml) and the address page (www/myip.aspx).
 ' Answers come from the store (users.csv, scrips.csv, the feed's ticks.csv); the binary replies are
@@ -46,8 +46,8 @@ Public Class ClientApi
             Case "PasswordChangeRequest"
                 If ns = "http://trading.example/" Then Return PasswordChange(Convert.FromBase64String(p(0)))
             Case "WhatISMyIP"
-                ' the server's address: this stand-in answers on 127.0.0.1 only
-                Return FeedIP
+                ' the caller's address, as the request came in
+                Return Program.Caller.ToString
             Case "GetIndiceValue"
                 If ns = "http://tradedesk.example/" Then Return Indices()
             Case "MappedClientsRequestNew"

@@ -5,6 +5,7 @@
 ' DIR/BrokerServer.log and the console).
 Public Class Program
     Public Shared Data As Store
+    <ThreadStatic> Public Shared Caller As IPAddress ' the address of the request this thread serves
     Private Shared m_LogFile As String
     Private Shared ReadOnly m_LogLock As New Object
 
@@ -54,6 +55,7 @@ Public Class Program
     Private Shared Sub Serve(ByVal c As HttpListenerContext)
         Dim status As Integer = 200, type As String = "text/plain", body() As Byte = {}
         Try
+            Caller = c.Request.RemoteEndPoint.Address
             Dim pathText As String = c.Request.Url.AbsolutePath
             Dim text As String = ""
             If c.Request.HasEntityBody Then

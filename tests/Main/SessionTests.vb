@@ -263,6 +263,17 @@ Public Class SessionTests
         Assert.NotNull(BrokerServer.Program.Data.CheckPassword("CLIENT1", "NEWPASS77"))
     End Sub
 
+    ' M-47: the tick view lists the scrip's ticks up to now, none of the day's later ones.
+    <Fact>
+    Public Sub TickViewListsTheTicksUpToNow()
+        LoggedIn("CLIENT1", "15011990", "123456")
+        File.WriteAllLines(Path.Combine(BrokerServer.Program.Data.DataDir, "ticks.csv"), {"Time,Exch,ExchType,ScripCode,LastRate,LastQty", "00:00:00,N,C,1594,1521.00,25", "23:59:59,N,C,1594,1522.10,60"})
+        Dim tv As New Tickview With {.Scripcode = 1594, .Exchange = "N", .ExchType = "C"}
+        tv.Show()
+        Assert.Equal({"1521.00"}, tv.ListView1.Items.Cast(Of ListViewItem).Select(Function(i) i.SubItems(1).Text))
+        tv.Close()
+    End Sub
+
     ' M-17: the manager build's Unlock Terminal finds the client's owner and asks his IWIN password,
     ' which stays his: it opens a second unlock as well.
     <Fact>

@@ -175,6 +175,19 @@ Public Class ReportsTests
         Assert.Equal((2890.5 - Val(row.Cells("Avg Buy Rate").Value)) * Val(row.Cells("Net Qty").Value), Val(row.Cells("MtmPL").Value), 2)
     End Sub
 
+    ' A pay-later delivery buy of a held scrip: its trade confirmation brings the net positions from
+    ' the broker, net-wise from the opening holding (BOD quantity) and as pay-later.
+    <Fact>
+    Public Sub NetWisePositionStartsFromTheHolding()
+        Call New OrderSender().CreateAndSend_CashOrderV2("CLIENT1", 0, "B", "INFY", 2, 0, 0, 0, 0, "N", "EQ", 0, False, 1600, 0, False, False, False, 1594, "N", 14, False, False, False, 0, "D", False, "", False, "", Today, True)
+        Dim f As frmReport = Books()
+        f.cmbNetPosType.SelectedIndex = 0
+        Dim t As DataRow = BrokerServer.Program.Data.Trades.Select("ScripCode='1594' AND MTFFlag='Y'").Last ' its trade confirmation
+        f.UpdateTradeConfirmation("CLIENT1", 1594, CLng(t("ExchangeTradeID")), CLng(t("ExchangeOrderID")), 2, 0, CDbl(t("Rate")), "B", "N"c, "C"c, "D"c)
+        Dim row As DataGridViewRow = f.grNetPos.Rows.Cast(Of DataGridViewRow).First(Function(r) CStr(r.Cells("Name").Value) = "INFY")
+        Assert.Equal({"40", "Paylater"}, {CStr(row.Cells("BODQty").Value), CStr(row.Cells("Product").Value)})
+    End Sub
+
     ' The Expand cell of an executed order lists its earlier state under it.
     <Fact>
     Public Sub ExpandListsTheOrderHistory()
