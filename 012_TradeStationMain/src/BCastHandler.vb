@@ -62,16 +62,16 @@ Public Class BCastHandler
                 manualResetEventBcast.Reset()
                 ' Errors from a single packet are swallowed so the loop keeps running. An error
                 ' outside this block ends the thread.
-                Try
-                    Do While m_OtherData.Count > 0
+                Do While m_OtherData.Count > 0
+                    Try
                         Dim packet As Byte() = m_OtherData.Item(0)
                         If m_OtherData.Count > 0 Then
                             m_OtherData.RemoveAt(0)
                         End If
                         ProcessBytesResOthers(packet)
-                    Loop
-                Catch ex As Exception
-                End Try
+                    Catch ex As Exception
+                    End Try
+                Loop
 
                 ' The pass counter advances whether or not a packet was there.
                 i = i + 1
