@@ -72,13 +72,6 @@ Partial Public Class MainMDI
     Private Control As Boolean = False
 
     ''' <summary>
-    ''' These start as an empty string and zero rather than Nothing, so string and numeric
-    ''' comparisons work before any assignment.
-    ''' </summary>
-    Private m_sfsize As String = ""
-    Private m_ichg As Integer = 0
-
-    ''' <summary>
     ''' This array stays Nothing until it is assigned. A Length or For Each on it before then throws
     ''' a NullReferenceException.
     ''' </summary>

@@ -178,7 +178,7 @@ Partial Public Module Module1
     ''' Modify (1) or cancel (2) of an MF order from the MF report: the order window with the order's
     ''' scheme, NAV, amount and units, and its exchange order id and time.
     ''' </summary>
-    Private Sub MFReport_MFOrderModifyCancel(ByVal RequestType As Short, ByVal OrderType As Short, ByVal Exch As String, ByVal ScripCode As Long, ByVal ScripName As String, ByVal PurchaseAmt As Double, ByVal OldPurcvhaseAmt As Double, ByVal RedeemQty As Double, ByVal OldReDeemQty As Double, ByVal Pur_Type As String, ByVal ClientCode As String, ByVal ExchOrderID As Long, ByVal ExchOrderTime As Long, ByRef Callingfrm As System.Windows.Forms.Form, ByVal Folio As String, ByVal NAV As Double, ByVal NAV_DATE As String, ByVal SchemeName As String, ByVal Series As String) Handles MFReport.MFOrderModifyCancelBSE
+    Private Sub MFReport_MFOrderModifyCancelBSE(ByVal RequestType As Short, ByVal OrderType As Short, ByVal Exch As String, ByVal ScripCode As Long, ByVal ScripName As String, ByVal PurchaseAmt As Double, ByVal OldPurcvhaseAmt As Double, ByVal RedeemQty As Double, ByVal OldReDeemQty As Double, ByVal Pur_Type As String, ByVal ClientCode As String, ByVal ExchOrderID As Long, ByVal ExchOrderTime As Long, ByRef Callingfrm As System.Windows.Forms.Form, ByVal Folio As String, ByVal NAV As Double, ByVal NAV_DATE As String, ByVal SchemeName As String, ByVal Series As String) Handles MFReport.MFOrderModifyCancelBSE
         ' This has no Try block, so an exception propagates to whatever raised the event.
         OpenOrderWindowODIN_EQ_Deriv_Curr(RequestType, OrderType, _
                                     Exch, "M", ScripCode, ScripName, _

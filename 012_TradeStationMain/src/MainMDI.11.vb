@@ -452,8 +452,7 @@ Partial Public Class MainMDI
     ''' <summary>
     ''' Writes each confirmation line at the top, newest first, through the box's selection (the
     ''' raw RTF differs between RichTextBox builds): BUY lines in green and SELL lines in red, the
-    ''' colours of GetColorTextString, the earlier word deciding when both appear; other lines in
-    ''' the box's own colour.
+    ''' earlier word deciding when both appear; other lines in the box's own colour.
     ''' </summary>
     Private Sub FillSystemMessages(ByVal sMessage As String)
         Try

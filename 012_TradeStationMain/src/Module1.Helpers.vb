@@ -146,19 +146,6 @@ Partial Public Module Module1
         ErrorLog(ex.StackTrace, ex.ToString)
     End Sub
 
-    Public Function GetColorTextString() As String
-        Dim strType As String = ""
-        Try
-            strType = "\red" & Color.Green.R & "\green" & Color.Green.G & "\blue" & Color.Green.B & ";"
-            strType = strType & "\red" & Color.Red.R & "\green" & Color.Red.G & "\blue" & Color.Red.B & ";"
-            strType = strType & "\red" & Color.Black.R & "\green" & Color.Black.G & "\blue" & Color.Black.B & ";"
-            Return strType
-        Catch ex As Exception
-            ErrorLog(ex.StackTrace, ex.ToString)
-        End Try
-        Return Nothing
-    End Function
-
     Public Sub SetMaxDate(ByVal valueHeader As String, ByVal dValue As Date)
         Dim sSQL As String = "", DRow() As DataRow = Nothing
         Try
