@@ -1098,9 +1098,9 @@ Public Class frmLoginNew
             Do While ScripMasterProcess = False
                 Threading.Thread.Sleep(100)
             Loop
-            ' The day's first login, or no scrip master beside the terminal (a fresh folder): the
-            ' masters are downloaded before the default scrips are looked up in them.
-            If m_bDayFirstLogin OrElse g_DSScripMaster.Tables.Count = 0 OrElse g_DSScripMaster.Tables(0).Rows.Count = 0 Then
+            ' The day's first login: the masters are downloaded before the default scrips are looked
+            ' up in them.
+            If m_bDayFirstLogin Then
                 AutoDownloadMaster()
             End If
 
