@@ -119,7 +119,8 @@ Partial Public Class MainMDI
                 ClosseFormsOnLogOff()
                 g_bMeger = True
                 AppLoginStatus = False
-                UnlockTerminal() ' a lock ends with the session (the timers stop just below)
+                g_IsLock = False ' a lock ends with the session
+                MnuLock.Visible = True
                 Timer1.Enabled = False
                 Timer2.Enabled = False
                 g_IsNONPOAClient = False
