@@ -420,7 +420,7 @@ Public Class ConnectionModule
                         End If
                     End While
 
-                Catch ex As Exception
+                Catch ex As Exception When Not TypeOf ex Is ThreadAbortException
                     RaiseEvent OnError(ex.StackTrace, ex.ToString)
                 End Try
             End While
