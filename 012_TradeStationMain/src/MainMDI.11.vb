@@ -119,7 +119,8 @@ Partial Public Class MainMDI
                 ClosseFormsOnLogOff()
                 g_bMeger = True
                 AppLoginStatus = False
-                UnlockTerminal() ' a lock ends with the session (the timers stop just below)
+                g_IsLock = False ' a lock ends with the session
+                MnuLock.Visible = True
                 Timer1.Enabled = False
                 Timer2.Enabled = False
                 g_IsNONPOAClient = False
@@ -452,8 +453,7 @@ Partial Public Class MainMDI
     ''' <summary>
     ''' Writes each confirmation line at the top, newest first, through the box's selection (the
     ''' raw RTF differs between RichTextBox builds): BUY lines in green and SELL lines in red, the
-    ''' colours of GetColorTextString, the earlier word deciding when both appear; other lines in
-    ''' the box's own colour.
+    ''' earlier word deciding when both appear; other lines in the box's own colour.
     ''' </summary>
     Private Sub FillSystemMessages(ByVal sMessage As String)
         Try

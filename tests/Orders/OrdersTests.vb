@@ -156,6 +156,11 @@ Public Class OrdersTests
         Assert.Contains(legs, Function(l) l.Contains("Price (Rs.)    : 1,560.00") AndAlso Not l.Contains("Trigger"))
     End Sub
 
+    ' A contract's expiry in the windows' form, as the stand-in moves it on with the calendar.
+    Private Shared Function Expiry(ByVal exch As String, ByVal code As Long) As String
+        Return New Date(1980, 1, 1).AddSeconds(CLng(BrokerServer.Program.Data.FindScrip(exch, "D", code)("Expiry"))).ToString("ddMMMyyyy")
+    End Function
+
     ' M-69: a bracket order on a futures or an options contract opens with the contract's expiry,
     ' option type, strike and lot, and places the entry with its stop-loss and profit legs.
     <Theory>
@@ -165,7 +170,7 @@ Public Class OrdersTests
         Dim n As Integer = Book(code).Length
         SuperMiltipleOrder(1, code, "N", "D", False, CDbl(price), 75, "S", False, False)
         Dim w As TraderMultipleFO = frmTradeMultiplefo
-        Assert.Equal({"24Dec2026", "75"}, {w.cmbExpiryFO.Text, w.cmbTotalQty.Text})
+        Assert.Equal({Expiry("N", code), "75"}, {w.cmbExpiryFO.Text, w.cmbTotalQty.Text})
         If optType <> "" Then Assert.Equal({optType, strike}, {w.cmbOptTypeFO.Text, w.cmbStrikePriceFO.Text})
         w.atbpri_limitprice.Text = price
         w.quavotraPrice.Text = slPrice
@@ -249,7 +254,7 @@ Public Class OrdersTests
         sa.cmbExchType.SelectedItem = "Futures"
         sa.TxtScripNameComm.Text = "GOLD"
         Run(sa, "TxtScripNameComm_LostFocus", sa.TxtScripNameComm, EventArgs.Empty)
-        Assert.Equal("05Feb2027", sa.CmbExpiry.Text)
+        Assert.Equal(Expiry("M", 4001), sa.CmbExpiry.Text)
         Run(sa, "CmdAdd_Click", sa.CmdAdd, EventArgs.Empty)
         RemoveHandler sa.OnScripAdd, h
         Assert.Equal({"M", "D", "4001"}, added)
