@@ -82,10 +82,16 @@ Public Class Program
                 body = Encoding.UTF8.GetBytes(reply)
             Else
                 Dim f As String = Path.Combine(Data.DataDir, "www", Uri.UnescapeDataString(pathText.TrimStart("/"c)).Replace("/"c, Path.DirectorySeparatorChar))
-                If Not Path.GetFullPath(f).StartsWith(Path.GetFullPath(Path.Combine(Data.DataDir, "www"))) OrElse Not IO.File.Exists(f) Then
+                If Not Path.GetFullPath(f).StartsWith(Path.GetFullPath(Path.Combine(Data.DataDir, "www"))) Then
                     status = 404 : body = Encoding.UTF8.GetBytes("Not found")
                 Else
-                    type = "application/octet-stream" : body = IO.File.ReadAllBytes(f)
+                    ' opened, not looked up first: under MONO_IOMAP=all a file written to www/download lands in
+                    ' www/Download when that folder lists first; opening follows that mapping, File.Exists does not
+                    Try
+                        body = IO.File.ReadAllBytes(f) : type = "application/octet-stream"
+                    Catch ex As IOException
+                        status = 404 : body = Encoding.UTF8.GetBytes("Not found")
+                    End Try
                 End If
             End If
             Log(c.Request.HttpMethod & " " & pathText & " -> " & status & " (" & body.Length & " bytes)")
