@@ -3,7 +3,7 @@
 ' cancelled or rejected there and each new trade, raises the messages 012's TcpReceiver handles
 ' (OrderPlace/Modify/CancelRMS, ...ExchConf, TradeConf), and the exchange's replies to the OFS and
 ' OTB bids of bids.csv. Rows present at start are taken as known. 011's links get their prices in
-' paise (its order unit) and its trade confirmation layouts.
+' paise (its order unit), its MCX exchange confirmation and its trade confirmation layouts.
 Imports System.Reflection
 
 Public Class Confirmations
@@ -99,7 +99,7 @@ Public Class Confirmations
         If rejected Then Return msgs
         If o("Exch") = "M" Then
             Dim comm() As Custom.MessageCodes = {Custom.MessageCodes.OrderPlaceExchConfCommodity, Custom.MessageCodes.OrderModifyExchConfCommodity, Custom.MessageCodes.OrderCancelExchConfCommodity}
-            msgs.Add(CommodityConf(o, r, comm(kind)))
+            msgs.Add(CommodityConf(o, r, If(older, conf(kind), comm(kind)), older))
             Return msgs
         End If
 
@@ -128,8 +128,9 @@ Public Class Confirmations
     End Function
 
     ''' <summary>An MCX order's exchange confirmation: 012's commodity codes (2171/2172/2173) in
-    ''' their layout, OrderEntryRequestForCommodity.</summary>
-    Private Function CommodityConf(ByVal o As Dictionary(Of String, String), ByVal r As Custom.BrokerOrderConfirmation, ByVal code As Custom.MessageCodes) As Byte()
+    ''' their layout, OrderEntryRequestForCommodity; to 011's links its own codes (2073/2074/2075) in
+    ''' its own layout of that structure.</summary>
+    Private Function CommodityConf(ByVal o As Dictionary(Of String, String), ByVal r As Custom.BrokerOrderConfirmation, ByVal code As Custom.MessageCodes, ByVal older As Boolean) As Byte()
         Dim s() As String = Nothing
         m_Market.Scrips.TryGetValue(o("Exch") & o("ExchType") & o("ScripCode"), s)
         Dim e As Custom.OrderEntryRequestForCommodity
@@ -141,11 +142,21 @@ Public Class Confirmations
         e.ExchOrderNumber = CLng(Val(o("ExchOrderId"))) : e.ClientCode = o("ClientCode") : e.OrderRequestorCode = o("OrderRequesterCode")
         e.BuySell = If(o("BuySell") = "B", 1S, 2S)
         e.Volume = CInt(Val(o("Qty"))) : e.TotalVolRemaining = CInt(Val(o("PendingQty"))) : e.DisclosedVol = CInt(Val(o("DisclosedQty")))
-        e.Price = PriceOf(o, "Rate") : e.TriggerPrice = PriceOf(o, "SLTriggerRate")
+        e.Price = PriceOf(o, "Rate", older) : e.TriggerPrice = PriceOf(o, "SLTriggerRate", older)
         e.EntryDateTime = CInt(Val(o("ExchOrderTime"))) : e.LastModified1 = e.EntryDateTime
         e.IsAfterHrs = o("AfterHours") = "Y" : e.IsAtMarket = o("AtMarket") = "Y" : e.IsSL = o("WithSL") = "Y" : e.IsIntraDelvi = o("OrderFor") = "I"
         e.LotSize = If(s IsNot Nothing, CInt(Val(s(9))), 1) : e.GTDDate = Now
         Dim bytes() As Byte = Functions.MyFunc.BuildByteArr(Nothing, e)
+        If older Then
+            ' 011's layout: InstrumentName of 6 bytes, not 11 (what follows it sits 8 bytes earlier, its
+            ' alignment kept), and no IsIntraDelvi; in a message as long as its OrderEntryRequest, which
+            ' 011's handlers read first and count as read
+            Dim at As Func(Of String, Integer) = Function(f) Marshal.OffsetOf(GetType(Custom.OrderEntryRequestForCommodity), f).ToInt32
+            Dim b(Marshal.SizeOf(GetType(Custom.OrderEntryRequest)) - 1) As Byte
+            Array.Copy(bytes, b, at("pInstrumentName") + 6)
+            Array.Copy(bytes, at("pExpiryDate"), b, at("pInstrumentName") + 6, at("IsIntraDelvi") - at("pExpiryDate"))
+            bytes = b
+        End If
         BitConverter.GetBytes(CShort(bytes.Length)).CopyTo(bytes, 0)
         Return bytes
     End Function
@@ -166,11 +177,15 @@ Public Class Confirmations
         Return r
     End Function
 
-    ''' <summary>TradeConf in the cash layout (CashExchTradeMsg); its fields are private and in network
-    ''' order, so they are set on boxed copies (held As ValueType, which VB does not copy on assignment).</summary>
+    ''' <summary>TradeConf in the layout 012 reads for the trade's segment: NSE cash CashExchTradeMsg, NSE
+    ''' F&amp;O FnoExchTradeMsg, MCX FnoExchTradeMsgComm, NSE currency CurrExchTradeMsg, BSE BCTradeMsg. The
+    ''' NSE fills' fields are private and in network order, so they are set on boxed copies (held As
+    ''' ValueType, which VB does not copy on assignment).</summary>
     Private Function TradeMessage(ByVal t As Dictionary(Of String, String)) As Byte()
         Dim s() As String = Nothing
         m_Market.Scrips.TryGetValue(t("Exch") & t("ExchType") & t("ScripCode"), s)
+        If t("Exch") = "B" Then Return BseTrade(t, s)
+        If t("Exch") = "N" AndAlso t("ExchType") = "U" Then Return CurrencyTrade(t)
         Dim sec As ValueType = New Interactive.SEC_INFO
         Poke(sec, "pSymbol", Ascii(If(s IsNot Nothing, s(3), t("ScripName")), 10))
         Poke(sec, "pSeries", Ascii(If(s IsNot Nothing, s(5), ""), 2))
@@ -187,10 +202,18 @@ Public Class Confirmations
         Poke(fill, "pPrice", IPAddress.HostToNetworkOrder(PriceOf(t, "Rate")))
         Poke(fill, "pActivityType", Ascii("", 2))
         Poke(fill, "pActivityTime", IPAddress.HostToNetworkOrder(CInt(Val(t("ExchangeTradeTime")))))
-        If t("Exch") = "M" Then
-            ' MCX trades in the F&O layout (FnoExchTradeMsgComm), the contract by its token
+        If t("Exch") = "M" OrElse t("ExchType") <> "C" Then
+            ' F&O and MCX trades in the F&O layout (FnoExchTradeMsg, for MCX FnoExchTradeMsgComm), the contract by its token
             Dim fno As ValueType = New InteractiveFNO.MS_TRADE_CONFIRM_FNO
             Poke(fno, "Fill", fill) : Poke(fno, "pToken", IPAddress.HostToNetworkOrder(CInt(Val(t("ScripCode")))))
+            If t("Exch") = "N" Then
+                Dim f As Custom.FnoExchTradeMsg
+                f.MsgHeader.MsgCd = Custom.MessageCodes.TradeConf
+                f.MsgHeader.MsgLen = Marshal.SizeOf(f)
+                f.Exch = AscW(t("Exch")(0)) : f.ExchType = AscW(t("ExchType")(0))
+                f.TradeData = CType(fno, InteractiveFNO.MS_TRADE_CONFIRM_FNO)
+                Return Functions.MyFunc.BuildByteArr(Nothing, f)
+            End If
             Dim c As Custom.FnoExchTradeMsgComm
             c.MsgHeader.MsgCd = Custom.MessageCodes.TradeConf
             c.MsgHeader.MsgLen = Marshal.SizeOf(c)
@@ -207,6 +230,44 @@ Public Class Confirmations
         m.TradeData = CType(trade, Interactive.MS_TRADE_CONFIRM)
         m.OrderFor = AscW(If(t("delvIntra"), "D").PadRight(1)(0))
         Return Functions.MyFunc.BuildByteArr(Nothing, m)
+    End Function
+
+    ''' <summary>An NSE currency trade (CurrExchTradeMsg, TRADE_CONFIRM_CURR: network order, which its
+    ''' properties write).</summary>
+    Private Function CurrencyTrade(ByVal t As Dictionary(Of String, String)) As Byte()
+        Dim c As Custom.CurrExchTradeMsg
+        c.MsgHeader.MsgCd = Custom.MessageCodes.TradeConf
+        c.MsgHeader.MsgLen = Marshal.SizeOf(c)
+        c.Exch = AscW(t("Exch")(0)) : c.ExchType = AscW(t("ExchType")(0))
+        c.TradeData.ResponseOrderNumber = CLng(Val(t("ExchangeOrderID"))) : c.TradeData.BrokerID = Space(5)
+        c.TradeData.AccountNum = t("ClientCode") : c.TradeData.BuySell = If(t("BuySell") = "B", 1S, 2S)
+        c.TradeData.OriginalVol = CInt(Val(t("OrgQty"))) : c.TradeData.RemainingVol = CInt(Val(t("PendingQty")))
+        c.TradeData.FillNumber = CInt(Val(t("ExchangeTradeID")) Mod Integer.MaxValue) : c.TradeData.FillQty = CInt(Val(t("Qty")))
+        c.TradeData.FillPrice = PriceOf(t, "Rate") : c.TradeData.Price = c.TradeData.FillPrice
+        c.TradeData.ActivityType = "" : c.TradeData.ActivityTime = CInt(Val(t("ExchangeTradeTime")))
+        c.TradeData.OpBrokerID = "" : c.TradeData.TokenNo = CInt(Val(t("ScripCode")))
+        Return Functions.MyFunc.BuildByteArr(Nothing, c)
+    End Function
+
+    ''' <summary>A BSE trade (BCTradeMsg, host order): the trade and order ids, client, scrip, rate, quantity,
+    ''' "B"/"S" and the trade time in parts (years from 1900), then the order's quantities and the symbol.</summary>
+    Private Function BseTrade(ByVal t As Dictionary(Of String, String), ByVal s() As String) As Byte()
+        Dim d As ValueType = New InteractiveBSE.Trade_Data
+        Poke(d, "pClientId", Ascii(t("ClientCode"), 10))
+        Dim b As Custom.BCTradeMsg
+        b.MsgHeader.MsgCd = Custom.MessageCodes.TradeConf
+        b.MsgHeader.MsgLen = Marshal.SizeOf(b)
+        b.Exch = AscW(t("Exch")(0)) : b.ExchType = AscW(t("ExchType")(0))
+        b.TradeData = CType(d, InteractiveBSE.Trade_Data)
+        Dim at As Date = New Date(1980, 1, 1).AddSeconds(Val(t("ExchangeTradeTime")))
+        b.TradeData.TradeId = CInt(Val(t("ExchangeTradeID")) Mod Integer.MaxValue) : b.TradeData.TransactionId = CLng(Val(t("ExchangeOrderID")))
+        b.TradeData.ScripCode = CInt(Val(t("ScripCode"))) : b.TradeData.Rate = PriceOf(t, "Rate") : b.TradeData.Qty = CInt(Val(t("Qty")))
+        b.TradeData.BuyOrSell = CByte(AscW(t("BuySell").PadRight(1)(0)))
+        b.TradeData.Year = CByte(at.Year - 1900) : b.TradeData.Month = CByte(at.Month) : b.TradeData.Day = CByte(at.Day)
+        b.TradeData.Hour = CByte(at.Hour) : b.TradeData.Minute = CByte(at.Minute) : b.TradeData.Second = CByte(at.Second)
+        b.OriginalQty = CUInt(Val(t("OrgQty"))) : b.RemainingQty = CUInt(Val(t("PendingQty")))
+        b.Symbol = If(s IsNot Nothing, s(3), t("ScripName")) : b.OrderFor = AscW(If(t("delvIntra"), "D").PadRight(1)(0))
+        Return Functions.MyFunc.BuildByteArr(Nothing, b)
     End Function
 
     ''' <summary>TradeConf in 011's layouts (host order, Pack 2): Exch, ExchType, then ResponseOrderNumber,

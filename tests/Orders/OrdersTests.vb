@@ -295,30 +295,66 @@ Public Class OrdersTests
         Assert.Equal({"Pending", "80.5"}, {CStr(Book(1001).Last()("Status")), CDec(Book(1001).Last()("Rate")).ToString("0.0###")})
     End Sub
 
+    Private Shared m_FeedPort As Integer
+    ''' <summary>012's broadcast link to the feed stand-in (started once, on the broker's data folder).</summary>
+    Private Shared Sub ConnectFeed()
+        If m_FeedPort = 0 Then
+            Dim t As New Net.Sockets.TcpListener(Net.IPAddress.Loopback, 0)
+            t.Start()
+            m_FeedPort = CType(t.LocalEndpoint, Net.IPEndPoint).Port
+            t.Stop()
+            BrokerFeed.Program.Start(m_FeedPort + 1, m_FeedPort, Dir, "239.1.1.1", m_FeedPort + 2, 200)
+            modWindows.TCPWraper.StartProcessing()
+        End If
+        GlobalParam.stLogin.ClientCode = g_ClientCode
+        modWindows.TCPWraper.CurrentConnectionFor = TcpWraper.ConnectionModule.ConnectionFor.BroadCast
+        modWindows.TCPWraper.MakeConnection("Start", "127.0.0.1", m_FeedPort)
+        Assert.True(Pump(Function() modWindows.TCPWraper.IsServerConnected))
+    End Sub
+
     ' M-65, M-80, M-84: an MCX future sold, then bought back, at market on 012's broadcast link to
     ' the feed: the exchange's confirmation and the trade reach the trade book and the
     ' Confirmations pane.
     <Fact>
     Public Sub McxOrdersAreConfirmedAndTraded()
-        Dim t As New Net.Sockets.TcpListener(Net.IPAddress.Loopback, 0)
-        t.Start()
-        Dim port As Integer = CType(t.LocalEndpoint, Net.IPEndPoint).Port
-        t.Stop()
-        BrokerFeed.Program.Start(port + 1, port, Dir, "239.1.1.1", port + 2, 200)
-        GlobalParam.stLogin.ClientCode = g_ClientCode
-        modWindows.TCPWraper.CurrentConnectionFor = TcpWraper.ConnectionModule.ConnectionFor.BroadCast
-        modWindows.TCPWraper.StartProcessing()
-        modWindows.TCPWraper.MakeConnection("Start", "127.0.0.1", port)
+        ConnectFeed()
         Try
-            Assert.True(Pump(Function() modWindows.TCPWraper.IsServerConnected))
             For Each side As Short In {1, 0}
                 OrderWindowForOdin(side, 4001, False, "M", "D", 0, 1, "D", False, False)
                 OrderFOOdinWin.quavotraLimitPrice.Text = "0"
                 Submit(OrderFOOdinWin, "btnSubmit_Click")
             Next
             Dim lines As Func(Of String()) = Function() g_arrConQueue.Cast(Of String).Where(Function(m) m.Contains("BUY GOLD") AndAlso (m.Contains("confirmed by exchange") OrElse m.StartsWith("Trade confirmation"))).ToArray
-            Assert.True(Pump(Function() g_DSTradesEquity.Tables(0).Select("ScripCode=4001").Length = 2 AndAlso lines().Length = 2), String.Join(vbLf, g_arrConQueue.Cast(Of String)) & Errors())
+            Assert.True(Pump(Function() g_DSTradesEquity.Tables(0).Select("ScripCode='4001'").Length = 2 AndAlso lines().Length = 2), String.Join(vbLf, g_arrConQueue.Cast(Of String)) & Errors())
             Assert.Contains(lines(), Function(m) m.Contains("MCX Order ID: ") AndAlso m.Contains("MCX Trade ID"))
+        Finally
+            modWindows.TCPWraper.SendDisconnectMessage(New Byte() {4, 0, &H20, &H79}, True)
+        End Try
+    End Sub
+
+    ' M-63, M-64, M-80: an F&O, a currency and a BSE currency future sold, then bought back, at
+    ' market on 012's broadcast link to the feed: the buy's trade confirmation (in its segment's
+    ' layout) shows the lot and the price it was filled at in the Confirmations pane.
+    <Theory>
+    <InlineData("N", "D", 35001L)>
+    <InlineData("N", "U", 1001L)>
+    <InlineData("B", "U", 2001L)>
+    Public Sub DerivativeTradeIsConfirmedAtItsQuantityAndPrice(ByVal exch As String, ByVal exchType As String, ByVal code As Long)
+        ConnectFeed()
+        Try
+            Dim lot As Long = GetLotSize(code, exch, exchType), t As DataRow = Nothing, line As Func(Of String) = Nothing
+            For Each side As Short In {1, 0} ' each order once the one before it is traded
+                Dim n As Integer = BrokerServer.Program.Data.Trades.Rows.Count
+                OrderWindowForOdin(side, code, False, exch, exchType, 0, lot, "D", False, False)
+                OrderFOOdinWin.quavotraLimitPrice.Text = "0"
+                Submit(OrderFOOdinWin, "btnSubmit_Click")
+                Assert.True(Pump(Function() BrokerServer.Program.Data.Trades.Rows.Count > n), String.Join(vbLf, Shown) & Errors())
+                t = BrokerServer.Program.Data.Trades.Rows(n)
+                line = Function() g_arrConQueue.Cast(Of String).FirstOrDefault(Function(m) m.Contains("Trade ID: " & CStr(t("ExchangeTradeID"))))
+                Assert.True(Pump(Function() line() IsNot Nothing), String.Join(vbLf, g_arrConQueue.Cast(Of String)) & Errors())
+            Next
+            Dim rate As String = CDec(t("Rate")).ToString(If(exchType = "U", "#,##0.0000", "#,##0.00"))
+            Assert.Contains(" to BUY " & CStr(t("ScripName")) & " " & lot & " (0/" & lot & ") at Rs " & rate & If(exch = "B", " BSE", " NSE"), line())
         Finally
             modWindows.TCPWraper.SendDisconnectMessage(New Byte() {4, 0, &H20, &H79}, True)
         End Try

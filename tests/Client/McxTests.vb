@@ -1,0 +1,32 @@
+' 011's MCX order over its link to the feed: the exchange's confirmation and the trade.
+Partial Public Class ClientTests
+
+    ' A lot of GOLD sold (below the market, so it fills) by 011's commodity sender is confirmed by
+    ' exchange on 011's link, and its trade is shown and booked.
+    <Fact>
+    Public Sub CommodityOrderIsConfirmedByExchangeAndTraded()
+        Dim sUrl As String = StartBroker()
+        WebSerMethod.WebRefTTAdv = New JalriMex.Service With {.Url = sUrl}
+        LoadMasters(sUrl)
+        GlobalParam.iClientType = InputType.Internet
+        g_ClientCode = "CLIENT1" : g_OrderRequestCode = "CLIENT1"
+        If frmMDI Is Nothing Then frmMDI = New MainMDI
+        frmMsg = New frmMessages
+        GenSetting(1)
+        NewBooks()
+        Try
+            ConnectFeed(BrokerServer.Program.Data.DataDir)
+            Call New OrderSender().CreateAndSendCommOrder(ORDER_ENTRY_TYP.ORD_REQ_PLACE, "SELL", "GOLD 05 Feb 2027", 1, 0, 0, 0, 0, 0, "M", "D", 0, False, 76000, 0, False, False, 4001, "N", 13, False, False, False, 0, 1, Custom.OrderValidity.Day, Now, False)
+            Dim lines As Func(Of String()) = Function() g_arrConQueue.Cast(Of String).Where(Function(m) m.Contains("SELL GOLD") AndAlso (m.Contains("confirmed by exchange") OrElse m.StartsWith("Trade confirmation"))).ToArray
+            Dim trades As Func(Of DataRow()) = Function() g_DSTradesEquity.Tables(0).Select("ClientCode='CLIENT1' AND ScripCode=4001")
+            Pump(Function() lines().Length = 2 AndAlso trades().Length > 0)
+            modWindows.TCPWraper.SendDisconnectMessage(New Byte() {4, 0, &H20, &H79}, True)
+            Assert.Contains(lines(), Function(m) m.Contains("request to SELL GOLD 05 Feb 2027 1 at Rs. 76500.00 is confirmed by exchange"))
+            Assert.Contains(lines(), Function(m) m.Contains("SELL GOLD 05 Feb 2027 1 (0/1) at Rs 76,500.00"))
+            Assert.Equal(76500, CDbl(Assert.Single(trades())("Rate")))
+        Finally
+            StopReceiving()
+        End Try
+    End Sub
+
+End Class
