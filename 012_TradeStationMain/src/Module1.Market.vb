@@ -12,6 +12,8 @@ Partial Public Module Module1
             If frmMarketDep Is Nothing OrElse frmMarketDep.IsDisposed Then
                 frmMarketDep = New FrmNewMarketDepth
                 frmMarketDep.MdiParent = frmMDI
+                frmMarketDep.Exchange = sExch
+                frmMarketDep.ExchType = ExchType
             End If
             frmMarketDep.Show()
             ShowDepth(frmMarketDep, Token, Symbol, BidQty, BidRate, OffQty, OffRate, LastRate, LastQty, Time, Open, High, PreClose, Low, AvgRate, TotalBidQty, TotalOffQty, TotalQty, ExchType, sExch, FullName, Category)

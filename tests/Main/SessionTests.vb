@@ -335,4 +335,20 @@ Public Class SessionTests
         Logout()
         Assert.True(frmLogin IsNot Nothing AndAlso frmLogin.Visible, Seen())
     End Sub
+
+    ' M-41: the market depth of a watch row (F5), left expanded last time, opens as wide as its
+    ' scrip's segment needs: its details pane (OHLC, DPR, pivots) shows whole.
+    <Fact>
+    Public Sub ExpandedDepthOpensWithItsDetailsWhole()
+        LoggedIn("CLIENT1", "15011990", "123456")
+        g_marketDepthPos.IsExtended = True
+        Try
+            OpenMDepth(2885, "RELIANCE", 40, 2876.15, 90, 2876.25, 2876.2, 10, "09:15:00", 2876.2, 2909.5, 2863.5, 2831.88, 2875.75, 865, 625, 4610, "C", "N", True, "RELIANCE INDUSTRIES LTD", "A")
+            Dim cut As Func(Of Control, Boolean) = Function(c) c.Left < 0 OrElse frmMarketDep.RectangleToClient(c.RectangleToScreen(c.ClientRectangle)).Right > frmMarketDep.ClientSize.Width
+            Assert.Empty(frmMarketDep.Splitter.Panel2.Controls.Cast(Of Control).Where(Function(c) c.Visible AndAlso cut(c)).Select(Function(c) c.Name & " " & c.Left))
+        Finally
+            g_marketDepthPos.IsExtended = False
+            frmMarketDep.Close()
+        End Try
+    End Sub
 End Class
