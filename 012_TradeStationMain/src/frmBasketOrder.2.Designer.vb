@@ -122,7 +122,6 @@ Partial Class frmBasketOrder
         Me.quavotraTotalQty.Name = "quavotraTotalQty"
         Me.quavotraTotalQty.Size = New System.Drawing.Size(77, 20)
         Me.quavotraTotalQty.TabIndex = 25
-        Me.quavotraTotalQty.TextAlign = System.Windows.Forms.HorizontalAlignment.Right
         '
         'quavotraValidUpTo
         '

@@ -359,4 +359,26 @@ Public Class OrdersTests
             modWindows.TCPWraper.SendDisconnectMessage(New Byte() {4, 0, &H20, &H79}, True)
         End Try
     End Sub
+
+    ' M-73: the basket's Total Qty shows the quantity typed in it, left of its spin buttons (Mono
+    ' draws right-aligned text of an up-down box under them).
+    <Fact>
+    Public Sub BasketTotalQtyShowsTheTypedQuantity()
+        Dim f As New frmBasketOrder With {.MdiParent = frmMDI}
+        f.Show()
+        Dim box As NumericUpDown = f.quavotraTotalQty
+        box.Focus()
+        box.Text = "25"
+        Application.DoEvents()
+        Dim bmp As New Bitmap(box.Width, box.Height)
+        Graphics.FromImage(bmp).CopyFromScreen(box.PointToScreen(Point.Empty), Point.Empty, bmp.Size) ' as the screen shows it
+        f.Close()
+        Dim ink As Integer = 0
+        For x As Integer = 2 To box.Width \ 2 ' left of the spin buttons
+            For y As Integer = 2 To box.Height - 3
+                If bmp.GetPixel(x, y).GetBrightness < 0.5 Then ink += 1
+            Next
+        Next
+        Assert.True(ink > 0, "no digits left of the spin buttons")
+    End Sub
 End Class
