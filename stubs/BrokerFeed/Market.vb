@@ -146,13 +146,23 @@ Public Class Market
 
     ''' <summary>The market analyser's lists of one segment from the quotes played so far, twenty
     ''' scrips at most each: top traded (75, by total quantity), gainers (77) and losers (79, by per
-    ''' cent change against the close). A list with no scrip in it is not sent.</summary>
-    Public Function Analyser(ByVal exch As Char, ByVal exchType As Char) As List(Of Byte())
+    ''' cent change against the close). A list with no scrip in it is not sent. To 011's links (older)
+    ''' in its layouts, rates in paise: a 16-byte top traded record (MarketAnalyzerResponce1: Exch,
+    ''' ExchType, Token, QtyOrValue) for each scrip, and gainers or losers in one 132-byte record of ten
+    ''' slots (MarketAnalyzerResponce2: NoOfRecords, then Token, Change and PreviousClose).</summary>
+    Public Function Analyser(ByVal exch As Char, ByVal exchType As Char, Optional ByVal older As Boolean = False) As List(Of Byte())
         Dim msgs As New List(Of Byte())
         SyncLock Quotes
             Dim qs As List(Of Quote) = Quotes.Values.Where(Function(q) q.IndexID < 0 AndAlso q.Exch = exch AndAlso q.ExchType = exchType AndAlso q.PClose > 0).ToList
             Dim top As List(Of Quote) = qs.Where(Function(q) q.TotalQty > 0).OrderByDescending(Function(q) q.TotalQty).Take(20).ToList
-            If top.Count > 0 Then
+            If older Then
+                For Each q As Quote In top
+                    Dim ms As New MemoryStream, w As New BinaryWriter(ms)
+                    w.Write(CShort(16)) : w.Write(CUShort(Custom.MessageCodes.TopTraded_Bcast)) : w.Write(CByte(AscW(exch))) : w.Write(CByte(AscW(exchType))) : w.Write(CShort(0))
+                    w.Write(q.Token) : w.Write(CUInt(q.TotalQty))
+                    msgs.Add(ms.ToArray)
+                Next
+            ElseIf top.Count > 0 Then
                 Dim rec As Custom.MarketAnalyzerResponce1
                 rec.MsgHeader.MsgCd = Custom.MessageCodes.TopTraded_Bcast
                 rec.MsgHeader.MsgLen = Marshal.SizeOf(rec)
@@ -164,8 +174,19 @@ Public Class Market
                 msgs.Add(Functions.MyFunc.BuildByteArr(Nothing, rec))
             End If
             For Each gain As Boolean In {True, False}
-                Dim l As List(Of Quote) = qs.Where(Function(q) If(gain, q.LastRate > q.PClose, q.LastRate < q.PClose)).OrderByDescending(Function(q) Math.Abs((q.LastRate - q.PClose) / q.PClose)).Take(20).ToList
+                Dim l As List(Of Quote) = qs.Where(Function(q) If(gain, q.LastRate > q.PClose, q.LastRate < q.PClose)).OrderByDescending(Function(q) Math.Abs((q.LastRate - q.PClose) / q.PClose)).Take(If(older, 10, 20)).ToList
                 If l.Count = 0 Then Continue For
+                If older Then
+                    Dim r(131) As Byte
+                    BitConverter.GetBytes(CShort(r.Length)).CopyTo(r, 0) : BitConverter.GetBytes(CUShort(If(gain, Custom.MessageCodes.TopGainer_Bcast, Custom.MessageCodes.TopLoser_Bcast))).CopyTo(r, 2)
+                    BitConverter.GetBytes(CShort(l.Count)).CopyTo(r, 4)
+                    For i As Integer = 0 To l.Count - 1
+                        BitConverter.GetBytes(l(i).Token).CopyTo(r, 8 + i * 12) : BitConverter.GetBytes(CInt((l(i).LastRate - l(i).PClose) * 100)).CopyTo(r, 12 + i * 12)
+                        BitConverter.GetBytes(CUInt(l(i).PClose * 100)).CopyTo(r, 16 + i * 12)
+                    Next
+                    msgs.Add(r)
+                    Continue For
+                End If
                 Dim rec As Custom.MarketAnalyzerResponce2
                 rec.MsgHeader.MsgCd = If(gain, Custom.MessageCodes.TopGainer_Bcast, Custom.MessageCodes.TopLoser_Bcast)
                 rec.MsgHeader.MsgLen = Marshal.SizeOf(rec)
@@ -176,36 +197,6 @@ Public Class Market
                     rec.Data(i).PreviousClose = CUInt(l(i).Paise(l(i).PClose)) : rec.Data(i).CurrentRate = CUInt(l(i).Paise(l(i).LastRate))
                 Next
                 msgs.Add(Functions.MyFunc.BuildByteArr(Nothing, rec))
-            Next
-        End SyncLock
-        Return msgs
-    End Function
-
-    ''' <summary>The same lists in 011's layouts, rates in paise: a 16-byte top traded record (75) for each of
-    ''' the twenty scrips (MarketAnalyzerResponce1: Exch, ExchType, Token, QtyOrValue), and gainers (77) and
-    ''' losers (79) in one 132-byte record of ten slots each (MarketAnalyzerResponce2: NoOfRecords, then
-    ''' Token, Change and PreviousClose).</summary>
-    Public Function Analyser011(ByVal exch As Char, ByVal exchType As Char) As List(Of Byte())
-        Dim msgs As New List(Of Byte())
-        SyncLock Quotes
-            Dim qs As List(Of Quote) = Quotes.Values.Where(Function(q) q.IndexID < 0 AndAlso q.Exch = exch AndAlso q.ExchType = exchType AndAlso q.PClose > 0).ToList
-            For Each q As Quote In qs.Where(Function(x) x.TotalQty > 0).OrderByDescending(Function(x) x.TotalQty).Take(20)
-                Dim ms As New MemoryStream, w As New BinaryWriter(ms)
-                w.Write(CShort(16)) : w.Write(CUShort(Custom.MessageCodes.TopTraded_Bcast)) : w.Write(CByte(AscW(exch))) : w.Write(CByte(AscW(exchType))) : w.Write(CShort(0))
-                w.Write(q.Token) : w.Write(CUInt(q.TotalQty))
-                msgs.Add(ms.ToArray)
-            Next
-            For Each gain As Boolean In {True, False}
-                Dim l As List(Of Quote) = qs.Where(Function(q) If(gain, q.LastRate > q.PClose, q.LastRate < q.PClose)).OrderByDescending(Function(q) Math.Abs((q.LastRate - q.PClose) / q.PClose)).Take(10).ToList
-                If l.Count = 0 Then Continue For
-                Dim r(131) As Byte
-                BitConverter.GetBytes(CShort(r.Length)).CopyTo(r, 0) : BitConverter.GetBytes(CUShort(If(gain, Custom.MessageCodes.TopGainer_Bcast, Custom.MessageCodes.TopLoser_Bcast))).CopyTo(r, 2)
-                BitConverter.GetBytes(CShort(l.Count)).CopyTo(r, 4)
-                For i As Integer = 0 To l.Count - 1
-                    BitConverter.GetBytes(l(i).Token).CopyTo(r, 8 + i * 12) : BitConverter.GetBytes(CInt((l(i).LastRate - l(i).PClose) * 100)).CopyTo(r, 12 + i * 12)
-                    BitConverter.GetBytes(CUInt(l(i).PClose * 100)).CopyTo(r, 16 + i * 12)
-                Next
-                msgs.Add(r)
             Next
         End SyncLock
         Return msgs

@@ -151,7 +151,7 @@ Public Class Session
     Public Sub SendAnalyser(ByVal quotes As List(Of Quote))
         If Not m_Analyser Then Return
         For Each seg As Quote In quotes.Where(Function(q) q.IndexID < 0).GroupBy(Function(q) q.Exch & q.ExchType).Select(Function(g) g.First)
-            For Each m As Byte() In If(Older, m_Feed.Market.Analyser011(seg.Exch, seg.ExchType), m_Feed.Market.Analyser(seg.Exch, seg.ExchType))
+            For Each m As Byte() In m_Feed.Market.Analyser(seg.Exch, seg.ExchType, Older)
                 Send(m)
             Next
         Next
