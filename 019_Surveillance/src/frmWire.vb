@@ -737,7 +737,7 @@ Public Class frmWire
     Public Function Encode64(ByVal Text As String)
         Dim ThreeBytes, ch
 
-        For ch = 1 To Len(Text) \ 3 * 3 Step 3
+        For ch = 1 To (Len(Text) \ 3) * 3 Step 3
             ThreeBytes = Asc(Mid$(Text, ch, 1)) * 256 * 256 + Asc(Mid$(Text, ch + 1, 1)) * 256 + Asc(Mid$(Text, ch + 2, 1))
             Encode64 = Encode64 & Mid$("ABCDEFGHIJKLMNOPQRSTUVWXYZabcdefghijklmnopqrstuvwxyz0123456789+/", ThreeBytes \ (2 ^ 18) + 1, 1) & Mid$("ABCDEFGHIJKLMNOPQRSTUVWXYZabcdefghijklmnopqrstuvwxyz0123456789+/", (ThreeBytes And &H3F000) \ (2 ^ 12) + 1, 1) & Mid$("ABCDEFGHIJKLMNOPQRSTUVWXYZabcdefghijklmnopqrstuvwxyz0123456789+/", (ThreeBytes And &HFC0) \ (2 ^ 6) + 1, 1) & Mid$("ABCDEFGHIJKLMNOPQRSTUVWXYZabcdefghijklmnopqrstuvwxyz0123456789+/", (ThreeBytes And &H3F) + 1, 1)
         Next
