@@ -510,6 +510,7 @@ Public Class frmWire
 
             With GridCash
                 .Cols.Count = 14
+                .Rows.Count = 1
                 .Rows.Count = p_clsClient.CashScripts.Count + 2
                 Dim dblTotalM2MPL As Double
                 dblTotalM2MPL = 0
@@ -587,6 +588,7 @@ Public Class frmWire
             ' F&O 
             With GridFNO
                 .Cols.Count = 13
+                .Rows.Count = 1
                 .Rows.Count = p_clsClient.FNOScripts.Count + 2
                 Dim dblM2MPL As Double
                 dblM2MPL = 0
@@ -620,6 +622,7 @@ Public Class frmWire
             ' Undlv
             With GridUndlv
                 .Cols.Count = 8
+                .Rows.Count = 1
                 .Rows.Count = p_clsClient.UndlvScripts.Count + 2
                 Dim dblUndlvVal, dblUnAdjUndlvVal As Double
                 dblUndlvVal = 0
