@@ -251,7 +251,7 @@ Namespace C1.Win.C1FlexGrid
             If e.Handled OrElse (e.RowIndex < 0 AndAlso e.ColumnIndex >= 0) OrElse Not TypeOf text Is String Then Return
             ' a row header's text goes without the row pointer (Mono's content background), which covers it
             e.Paint(e.CellBounds, e.PaintParts And Not DataGridViewPaintParts.ContentForeground And Not If(e.ColumnIndex < 0 AndAlso CStr(text) <> "", DataGridViewPaintParts.ContentBackground, 0))
-            Dim flags As TextFormatFlags = TextFormatFlags.SingleLine Or TextFormatFlags.EndEllipsis Or TextFormatFlags.VerticalCenter
+            Dim flags As TextFormatFlags = TextFormatFlags.SingleLine Or TextFormatFlags.EndEllipsis Or TextFormatFlags.VerticalCenter Or TextFormatFlags.NoPrefix
             Select Case e.CellStyle.Alignment
                 Case DataGridViewContentAlignment.TopRight, DataGridViewContentAlignment.MiddleRight, DataGridViewContentAlignment.BottomRight
                     flags = flags Or TextFormatFlags.Right
