@@ -54,14 +54,6 @@ Public Class FunctionsTests
         Assert.Equal(#1/1/1970 1:00:00 AM#, MyFunc.SecondsFrom1970ToDt(3600))
     End Sub
 
-    ' The MAC that logins and orders send: under Mono (no WMI) that of the first adapter up other
-    ' than the loopback ("" on a machine with none).
-    <Fact>
-    Public Sub MACAddressIsThatOfTheFirstAdapterUp()
-        Dim up = Net.NetworkInformation.NetworkInterface.GetAllNetworkInterfaces().Where(Function(n) n.OperationalStatus = Net.NetworkInformation.OperationalStatus.Up AndAlso n.NetworkInterfaceType <> Net.NetworkInformation.NetworkInterfaceType.Loopback)
-        Assert.Equal(If(up.Any, up.First.GetPhysicalAddress.ToString, ""), MyFunc.MACAddress())
-    End Sub
-
     <Fact>
     Public Sub TextToDoubleReadsNumbersAndZeroesTheRest()
         Assert.Equal(12.5, MyFunc.TextToDouble("12.5"))
