@@ -62,14 +62,7 @@ Partial Public Class ClientTests
     ' in the trade book.
     <Fact>
     Public Sub FilledLimitOrderReachesTheTradeBook()
-        Dim sUrl As String = StartBroker()
-        WebSerMethod.WebRefTTAdv = New JalriMex.Service With {.Url = sUrl}
-        LoadMasters(sUrl)
-        GlobalParam.iClientType = InputType.Internet
-        g_ClientCode = "CLIENT1" : g_OrderRequestCode = "CLIENT1"
-        If frmMDI Is Nothing Then frmMDI = New MainMDI
-        frmMsg = New frmMessages
-        NewBooks()
+        WebSession("CLIENT1")
         Try
             ConnectFeed(BrokerServer.Program.Data.DataDir)
             Call New OrderSender().CreateAndSendCashOrder(ORDER_ENTRY_TYP.ORD_REQ_PLACE, "BUY", "INFY", 5, 0, 0, 0, 0, "N", "EQ", 0, False, 1530, 0, False, False, 1594, "N", 21, False, False, False, 0, "D", False)
@@ -86,22 +79,20 @@ Partial Public Class ClientTests
     ' 5 INFY bought at 1521, as 011 books their trade, take each tick's rate as their current rate and MtmPL.
     <Fact>
     Public Sub NetPositionTakesTheTicksRateAndMtm()
-        Dim sUrl As String = StartBroker()
-        WebSerMethod.WebRefTTAdv = New JalriMex.Service With {.Url = sUrl}
-        LoadMasters(sUrl)
-        GlobalParam.iClientType = Custom.ClientType.Trader : g_ClientCode = "CLIENT1" : g_OrderRequestCode = "CLIENT1"
-        If frmMDI Is Nothing Then frmMDI = New MainMDI
-        frmMsg = New frmMessages
-        NewBooks()
-        StopReceiving()
-        Receiver.UpdateTradeData("CLIENT1", "N", "C", 1594, "INFY", 1, 5, 152100, 5, 0, 1100000000009, 5000009, 0, TcpReceiver.ByteResSource.Web)
-        Dim f As frmReport = Reports()
-        f.RefreshSelTab(2)
-        Tick(1594, "N"c, "C"c, 1522.1)
-        Dim row As DataGridViewRow = f.grNetPos.Rows(0)
-        f.Close() : fReports = Nothing
-        Assert.Equal(1522.1, CDbl(row.Cells("Current Rate").Value))
-        Assert.Equal(5.5, CDbl(row.Cells("MtmPL").Value), 2)
+        WebSession("CLIENT1")
+        GlobalParam.iClientType = Custom.ClientType.Trader
+        Try
+            Receiver.UpdateTradeData("CLIENT1", "N", "C", 1594, "INFY", 1, 5, 152100, 5, 0, 1100000000009, 5000009, 0, TcpReceiver.ByteResSource.Web)
+            Dim f As frmReport = Reports()
+            f.RefreshSelTab(2)
+            Tick(1594, "N"c, "C"c, 1522.1)
+            Dim row As DataGridViewRow = f.grNetPos.Rows(0)
+            f.Close() : fReports = Nothing
+            Assert.Equal(1522.1, CDbl(row.Cells("Current Rate").Value))
+            Assert.Equal(5.5, CDbl(row.Cells("MtmPL").Value), 2)
+        Finally
+            StopReceiving()
+        End Try
     End Sub
 
     ' The report window's Activity Log lists each line of the day, newest first.
@@ -120,28 +111,22 @@ Partial Public Class ClientTests
     ' Margin > Update and Holdings > Update show CLIENT1's ledger cash and its opening INFY holding.
     <Fact>
     Public Sub MarginAndHoldingsShowTheClientsFigures()
-        Dim sUrl As String = StartBroker()
-        WebSerMethod.WebRefTTAdv = New JalriMex.Service With {.Url = sUrl}
-        WebSerMethod.webRefReports = New RealReports.Service With {.Url = sUrl.Replace("JalriMex", "RealReports")}
-        WebSerMethod.WebReportComm = New ZalbevanReportComm.Service With {.Url = sUrl.Replace("JalriMex", "ZalbevanReportComm")}
-        LoadMasters(sUrl)
-        GlobalParam.iClientType = 1 : g_ClientCode = "CLIENT1" : g_OrderRequestCode = "CLIENT1"
-        If frmMDI Is Nothing Then frmMDI = New MainMDI
-        frmMsg = New frmMessages
-        NewBooks()
-        StopReceiving()
-        Answer(Press("OK"), Press("OK")) ' the connection box, should a call go unanswered
-        Dim f As frmReport = Reports()
-        CType(Field(f, "quavotraClientCode"), Control).Text = "CLIENT1"
-        Raise(CType(Field(f, "btnUpdateMargin"), Control), "OnClick")
-        Raise(CType(Field(f, "btnUpdateHoldings"), Control), "OnClick")
-        Dim infy As Func(Of DataGridViewRow) = Function() f.grHoldings.Rows.Cast(Of DataGridViewRow).FirstOrDefault(Function(r) CStr(r.Cells("Nse Code").Value) = "1594")
-        Pump(Function() infy() IsNot Nothing)
-        Dim cash As String = CStr(f.grMargin.Rows(0).Cells(1).Value), held As DataGridViewRow = infy()
-        f.Close() : fReports = Nothing
-        Assert.Equal("500000", cash)
-        Assert.NotNull(held)
-        Assert.Equal(40, CInt(held.Cells("Total Qty").Value))
+        WebSession("CLIENT1")
+        Try
+            Dim f As frmReport = Reports()
+            CType(Field(f, "quavotraClientCode"), Control).Text = "CLIENT1"
+            Raise(CType(Field(f, "btnUpdateMargin"), Control), "OnClick")
+            Raise(CType(Field(f, "btnUpdateHoldings"), Control), "OnClick")
+            Dim infy As Func(Of DataGridViewRow) = Function() f.grHoldings.Rows.Cast(Of DataGridViewRow).FirstOrDefault(Function(r) CStr(r.Cells("Nse Code").Value) = "1594")
+            Pump(Function() infy() IsNot Nothing)
+            Dim cash As String = CStr(f.grMargin.Rows(0).Cells(1).Value), held As DataGridViewRow = infy()
+            f.Close() : fReports = Nothing
+            Assert.Equal("500000", cash)
+            Assert.NotNull(held)
+            Assert.Equal(40, CInt(held.Cells("Total Qty").Value))
+        Finally
+            StopReceiving()
+        End Try
     End Sub
 
     ' Forgot Password of the client build: CLIENT2's date of birth typed into its picker as the form shows it

@@ -5,15 +5,8 @@ Partial Public Class ClientTests
     ' exchange on 011's link, and its trade is shown and booked.
     <Fact>
     Public Sub CommodityOrderIsConfirmedByExchangeAndTraded()
-        Dim sUrl As String = StartBroker()
-        WebSerMethod.WebRefTTAdv = New JalriMex.Service With {.Url = sUrl}
-        LoadMasters(sUrl)
-        GlobalParam.iClientType = InputType.Internet
-        g_ClientCode = "CLIENT1" : g_OrderRequestCode = "CLIENT1"
-        If frmMDI Is Nothing Then frmMDI = New MainMDI
-        frmMsg = New frmMessages
+        WebSession("CLIENT1")
         GenSetting(1)
-        NewBooks()
         Try
             ConnectFeed(BrokerServer.Program.Data.DataDir)
             Call New OrderSender().CreateAndSendCommOrder(ORDER_ENTRY_TYP.ORD_REQ_PLACE, "SELL", "GOLD 05 Feb 2027", 1, 0, 0, 0, 0, 0, "M", "D", 0, False, 76000, 0, False, False, 4001, "N", 13, False, False, False, 0, 1, Custom.OrderValidity.Day, Now, False)
