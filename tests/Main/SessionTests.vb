@@ -267,11 +267,16 @@ Public Class SessionTests
     <Fact>
     Public Sub TickViewListsTheTicksUpToNow()
         LoggedIn("CLIENT1", "15011990", "123456")
-        File.WriteAllLines(Path.Combine(BrokerServer.Program.Data.DataDir, "ticks.csv"), {"Time,Exch,ExchType,ScripCode,LastRate,LastQty", "00:00:00,N,C,1594,1521.00,25", "23:59:59,N,C,1594,1522.10,60"})
-        Dim tv As New Tickview With {.Scripcode = 1594, .Exchange = "N", .ExchType = "C"}
-        tv.Show()
-        Assert.Equal({"1521.00"}, tv.ListView1.Items.Cast(Of ListViewItem).Select(Function(i) i.SubItems(1).Text))
-        tv.Close()
+        Dim sTicks As String = Path.Combine(BrokerServer.Program.Data.DataDir, "ticks.csv"), before() As Byte = If(File.Exists(sTicks), File.ReadAllBytes(sTicks), Nothing)
+        File.WriteAllLines(sTicks, {"Time,Exch,ExchType,ScripCode,LastRate,LastQty", "00:00:00,N,C,1594,1521.00,25", "23:59:59,N,C,1594,1522.10,60"})
+        Try
+            Dim tv As New Tickview With {.Scripcode = 1594, .Exchange = "N", .ExchType = "C"}
+            tv.Show()
+            Assert.Equal({"1521.00"}, tv.ListView1.Items.Cast(Of ListViewItem).Select(Function(i) i.SubItems(1).Text))
+            tv.Close()
+        Finally
+            If before Is Nothing Then File.Delete(sTicks) Else File.WriteAllBytes(sTicks, before) ' the data folder's ticks as they were, for the tests after
+        End Try
     End Sub
 
     ' M-17: the manager build's Unlock Terminal finds the client's owner and asks his IWIN password,
