@@ -325,24 +325,25 @@ Public Class RestApi
     ''' <summary>NetPositionNetWiseV10Res / NetPositionDetailNetWiseV7Res: the client's positions of
     ''' the day per scrip and product, with the profit booked on the closed quantity and the
     ''' mark-to-market of the open one at the last price; net-wise, a delivery position starts from the
-    ''' opening holding (holdings.csv), marked from the previous close.</summary>
+    ''' opening holding (holdings.csv), marked from the previous close. MTF (pay-later) positions come
+    ''' apart, in MTFNetPositionDetail, without the holding.</summary>
     Private Shared Function NetPositions(ByVal b As JObject, ByVal netWise As Boolean) As String
         Dim client As String = S(b, "ClientCode").ToUpper
         If Not D.HasSession(client) Then Return Reply(1, New JObject From {{"Status", 1}, {"Message", "Session expired"}})
-        Dim a As New JArray
+        Dim a As New JArray, m As New JArray
         For Each r As DataRow In D.Positions(client).Rows
             Dim booked As Decimal = Math.Round(Math.Min(CDec(r("BuyQty")), CDec(r("SellQty"))) * (CDec(r("SellAvgRate")) - CDec(r("BuyAvgRate"))), 2)
             Dim mine As Func(Of DataRow, Boolean) = Function(x) CStr(x("ClientCode")) = client AndAlso CStr(x("Exch")) = CStr(r("Exch")) AndAlso CStr(x("ExchType")) = CStr(r("ExchType")) AndAlso CStr(x("ScripCode")) = CStr(r("ScripCode"))
-            Dim bod As Integer = If(netWise AndAlso CStr(r("delvIntra")) = "D", D.Holdings.Rows.Cast(Of DataRow).Where(mine).Sum(Function(h) CInt(h("Qty"))), 0)
-            Dim mtf As Boolean = D.Trades.Rows.Cast(Of DataRow).Any(Function(t) mine(t) AndAlso CStr(t("delvIntra")) = CStr(r("delvIntra")) AndAlso CStr(t("MTFFlag") & "") = "Y")
+            Dim mtf As Boolean = CStr(r("MTFFlag")) = "Y"
+            Dim bod As Integer = If(netWise AndAlso CStr(r("delvIntra")) = "D" AndAlso Not mtf, D.Holdings.Rows.Cast(Of DataRow).Where(mine).Sum(Function(h) CInt(h("Qty"))), 0)
             Dim close As Decimal = D.HighLowClose(CStr(r("Exch")), CStr(r("ExchType")), CLng(r("ScripCode")))(2)
             Dim sc As DataRow = D.FindScrip(CStr(r("Exch")), CStr(r("ExchType")), CLng(r("ScripCode")))
-            a.Add(New JObject From {{"MTFFLag", If(mtf, "Y", "N")}, {"Exch", CStr(r("Exch"))}, {"ExchType", CStr(r("ExchType"))}, {"ScripCode", CInt(r("ScripCode"))}, {"ScripName", CStr(r("ScripName"))},
+            Call If(mtf, m, a).Add(New JObject From {{"MTFFLag", If(mtf, "Y", "N")}, {"Exch", CStr(r("Exch"))}, {"ExchType", CStr(r("ExchType"))}, {"ScripCode", CInt(r("ScripCode"))}, {"ScripName", CStr(r("ScripName"))},
                 {"BuyQty", CInt(r("BuyQty"))}, {"BuyAvgRate", CDec(r("BuyAvgRate"))}, {"BuyValue", CDec(r("BuyValue"))}, {"SellQty", CInt(r("SellQty"))}, {"SellAvgRate", CDec(r("SellAvgRate"))},
                 {"SellValue", CDec(r("SellValue"))}, {"NetQty", bod + CInt(r("NetQty"))}, {"BookedPL", booked}, {"LTP", CDec(r("LTP"))}, {"OrderFor", CStr(r("delvIntra"))}, {"BodQty", bod},
                 {"PreviousClose", close}, {"MTOM", CDec(r("MTOM")) - booked + (CDec(r("LTP")) - close) * bod}, {"Multiplier", If(sc Is Nothing, 1D, CDec(sc("Multiplier")))}, {"AvgRate", 0}})
         Next
-        Return Reply(0, New JObject From {{"Status", 0}, {"Message", "Success"}, {"NetPositionDetail", a}, {"MTFNetPositionDetail", New JArray}})
+        Return Reply(0, New JObject From {{"Status", 0}, {"Message", "Success"}, {"NetPositionDetail", a}, {"MTFNetPositionDetail", m}})
     End Function
 
     ''' <summary>GetVTTOrderRes: the client's orders that stay till a date or till cancelled

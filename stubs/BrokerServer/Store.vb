@@ -541,7 +541,7 @@ Public Class Store
     ''' moves. Returns the message for the terminal.</summary>
     Public Function ConvertPosition(ByVal client As String, ByVal exch As String, ByVal exchType As String, ByVal code As Long, ByVal fromProduct As String, ByVal toProduct As String, ByVal buySell As String, ByVal qty As Integer) As String
         SyncLock Lock
-            Dim rows As List(Of DataRow) = Trades.Rows.Cast(Of DataRow).Where(Function(t) CStr(t("ClientCode")) = client AndAlso CStr(t("Exch")) = exch AndAlso CStr(t("ExchType")) = exchType AndAlso CLng(t("ScripCode")) = code AndAlso CStr(t("BuySell")) = buySell AndAlso CStr(t("delvIntra")) = fromProduct).ToList
+            Dim rows As List(Of DataRow) = Trades.Rows.Cast(Of DataRow).Where(Function(t) CStr(t("ClientCode")) = client AndAlso CStr(t("Exch")) = exch AndAlso CStr(t("ExchType")) = exchType AndAlso CLng(t("ScripCode")) = code AndAlso CStr(t("BuySell")) = buySell AndAlso CStr(t("delvIntra")) = fromProduct AndAlso CStr(t("MTFFlag") & "") <> "Y").ToList
             If qty <= 0 OrElse fromProduct = toProduct OrElse rows.Sum(Function(t) CInt(t("Qty"))) < qty Then Return "No position of " & qty & " to convert"
             Dim left As Integer = qty
             For Each t As DataRow In rows
@@ -559,17 +559,18 @@ Public Class Store
         End SyncLock
     End Function
 
-    ''' <summary>Net position per scrip of a client from the day's trades.</summary>
+    ''' <summary>Net position per scrip, product and MTF flag of a client from the day's trades.</summary>
     Public Function Positions(ByVal client As String) As DataTable
         Dim p As New DataTable("NetPosition")
-        For Each c As String In "ClientCode,Exch,ExchType,ScripCode,ScripName,BuyQty,BuyValue,SellQty,SellValue,NetQty,BuyAvgRate,SellAvgRate,LTP,MTOM,delvIntra".Split(","c)
+        For Each c As String In "ClientCode,Exch,ExchType,ScripCode,ScripName,BuyQty,BuyValue,SellQty,SellValue,NetQty,BuyAvgRate,SellAvgRate,LTP,MTOM,delvIntra,MTFFlag".Split(","c)
             p.Columns.Add(c)
         Next
         For Each t As DataRow In Trades.Rows
             If CStr(t("ClientCode")) <> client Then Continue For
-            Dim r As DataRow = p.Rows.Cast(Of DataRow).FirstOrDefault(Function(x) CStr(x("Exch")) = CStr(t("Exch")) AndAlso CStr(x("ExchType")) = CStr(t("ExchType")) AndAlso CStr(x("ScripCode")) = CStr(t("ScripCode")) AndAlso CStr(x("delvIntra")) = CStr(t("delvIntra")))
+            Dim mtf As String = If(CStr(t("MTFFlag") & "") = "Y", "Y", "N")
+            Dim r As DataRow = p.Rows.Cast(Of DataRow).FirstOrDefault(Function(x) CStr(x("Exch")) = CStr(t("Exch")) AndAlso CStr(x("ExchType")) = CStr(t("ExchType")) AndAlso CStr(x("ScripCode")) = CStr(t("ScripCode")) AndAlso CStr(x("delvIntra")) = CStr(t("delvIntra")) AndAlso CStr(x("MTFFlag")) = mtf)
             If r Is Nothing Then
-                r = p.Rows.Add(client, t("Exch"), t("ExchType"), t("ScripCode"), t("ScripName"), 0, 0, 0, 0, 0, 0, 0, 0, 0, t("delvIntra"))
+                r = p.Rows.Add(client, t("Exch"), t("ExchType"), t("ScripCode"), t("ScripName"), 0, 0, 0, 0, 0, 0, 0, 0, 0, t("delvIntra"), mtf)
             End If
             Dim q As Decimal = CDec(t("Qty")), v As Decimal = q * Decimal.Parse(CStr(t("Rate")), Globalization.CultureInfo.InvariantCulture)
             If CStr(t("BuySell")) = "B" Then r("BuyQty") = CDec(r("BuyQty")) + q : r("BuyValue") = CDec(r("BuyValue")) + v Else r("SellQty") = CDec(r("SellQty")) + q : r("SellValue") = CDec(r("SellValue")) + v
