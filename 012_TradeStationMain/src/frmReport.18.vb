@@ -460,7 +460,8 @@ Partial Public Class frmReport
 
     ''' <summary>
     ''' Builds every tab (each builder selects its own tab), then shows the books already in
-    ''' memory; the fills wait for IsLoadComplete, so they run only once the grids exist.
+    ''' memory and the broker's net positions; the fills wait for IsLoadComplete, so they run only
+    ''' once the grids exist.
     ''' </summary>
     Private Sub frmReport_Load(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles MyBase.Load
         Try
@@ -478,7 +479,7 @@ Partial Public Class frmReport
 
             FillOrderData()
             FillTradeData()
-            FillNetPositionData()
+            FillNetPositionDataAPI()
             OtherSetting()
             quavotraClientCode.Text = g_ClientCode
         Catch ex As Exception

@@ -37,8 +37,9 @@ Partial Public Class frmReport
                                                  ByVal PrevClose As Double) As Boolean
 
     ''' <summary>
-    ''' Refills a tab from the books in memory: -1 orders, trades and net position; 0 orders,
-    ''' 1 trades, 2 net position, 4 activity log, 6 and 8 VTT orders, 7 trades into holdings.
+    ''' Refills a tab from the books in memory, the net position from the broker's service: -1
+    ''' orders, trades and net position; 0 orders, 1 trades, 2 net position, 4 activity log, 6 and
+    ''' 8 VTT orders, 7 trades into holdings.
     ''' Other values (margin, holdings) reload only through their own buttons.
     ''' </summary>
     Public Sub RefreshSelTab(Optional ByVal nTab As Short = -1)
@@ -50,13 +51,13 @@ Partial Public Class frmReport
                     Case -1
                         FillOrderData()
                         FillTradeData()
-                        FillNetPositionData()
+                        FillNetPositionDataAPI()
                     Case 0
                         FillOrderData()
                     Case 1
                         FillTradeData()
                     Case 2
-                        FillNetPositionData()
+                        FillNetPositionDataAPI()
                     Case 4
                         FillActivityLog()
                     Case 6, 8

@@ -159,8 +159,8 @@ Public Class ReportsTests
         Next
     End Sub
 
-    ' A scrip bought on NSE and BSE is one net position, keyed "NC2885/BC500325"; a live rate of
-    ' the exchange it shows reaches its row and its MTM.
+    ' A scrip bought on NSE and BSE: a live rate of NSE reaches its NSE row and its MTM, the day's
+    ' buys marked from their average, the opening holding (BOD quantity) from the previous close.
     <Fact>
     Public Sub NetPositionTakesTheLiveRate()
         PlaceOrder("B", "RELIANCE", 2885, 1, 2900)
@@ -170,7 +170,8 @@ Public Class ReportsTests
         Assert.Equal("NSE", CStr(row.Cells("Exchange").Value))
         f.UpdatecurrentRate(2885, "N"c, "C"c, 2890.5, 2863.5)
         Assert.Equal(2890.5, Val(row.Cells("Current Rate").Value))
-        Assert.Equal((2890.5 - Val(row.Cells("Avg Buy Rate").Value)) * Val(row.Cells("Net Qty").Value), Val(row.Cells("MtmPL").Value), 2)
+        Dim bod As Double = Val(row.Cells("BODQty").Value)
+        Assert.Equal((2890.5 - Val(row.Cells("Avg Buy Rate").Value)) * (Val(row.Cells("Net Qty").Value) - bod) + (2890.5 - Val(row.Cells("Previous Close").Value)) * bod, Val(row.Cells("MtmPL").Value), 2)
     End Sub
 
     ' Clicks a button, answering OK to the dialog it opens (the order confirmation).
@@ -225,17 +226,24 @@ Public Class ReportsTests
         Assert.Same(fReports, frmMDI.ActiveMdiChild)
     End Sub
 
-    ' A pay-later delivery buy of a held scrip: its trade confirmation brings the net positions from
-    ' the broker, net-wise from the opening holding (BOD quantity) and as pay-later.
+    ' A delivery sale and a pay-later buy of a held scrip: the net positions come from the broker,
+    ' after Refresh (as after F7, Convert or a login) and on its trade confirmation alike: delivery
+    ' net-wise from the opening holding (BOD quantity), pay-later apart with only its own quantity,
+    ' the quantity Square Off offers.
     <Fact>
     Public Sub NetWisePositionStartsFromTheHolding()
+        PlaceOrder("S", "INFY", 1594, 5, 1500)
         Call New OrderSender().CreateAndSend_CashOrderV2("CLIENT1", 0, "B", "INFY", 2, 0, 0, 0, 0, "N", "EQ", 0, False, 1600, 0, False, False, False, 1594, "N", 14, False, False, False, 0, "D", False, "", False, "", Today, True)
+        Dim mtf() As DataRow = BrokerServer.Program.Data.Trades.Select("ClientCode='CLIENT1' AND ScripCode='1594' AND MTFFlag='Y'")
+        Dim expected() As String = {"D 40", "Paylater 0 " & mtf.Sum(Function(x) CInt(x("Qty")))}
         Dim f As frmReport = Books()
         f.cmbNetPosType.SelectedIndex = 0
-        Dim t As DataRow = BrokerServer.Program.Data.Trades.Select("ScripCode='1594' AND MTFFlag='Y'").Last ' its trade confirmation
+        ' INFY's rows as product, BOD quantity and, pay-later, net quantity
+        Dim infy As Func(Of String()) = Function() f.grNetPos.Rows.Cast(Of DataGridViewRow).Where(Function(r) CStr(r.Cells("Name").Value) = "INFY").Select(Function(r) CStr(r.Cells("Product").Value) & " " & CStr(r.Cells("BODQty").Value) & If(CStr(r.Cells("Product").Value) = "Paylater", " " & CStr(r.Cells("Net Qty").Value), "")).OrderBy(Function(v) v).ToArray
+        Assert.Equal(expected, infy())
+        Dim t As DataRow = mtf.Last ' its trade confirmation
         f.UpdateTradeConfirmation("CLIENT1", 1594, CLng(t("ExchangeTradeID")), CLng(t("ExchangeOrderID")), 2, 0, CDbl(t("Rate")), "B", "N"c, "C"c, "D"c)
-        Dim row As DataGridViewRow = f.grNetPos.Rows.Cast(Of DataGridViewRow).First(Function(r) CStr(r.Cells("Name").Value) = "INFY")
-        Assert.Equal({"40", "Paylater"}, {CStr(row.Cells("BODQty").Value), CStr(row.Cells("Product").Value)})
+        Assert.Equal(expected, infy())
     End Sub
 
     ' The Expand cell of an executed order lists its earlier state under it.
