@@ -1729,8 +1729,6 @@ Module modWindows
                     wo = childForm
                     Scrips = wo.GetExistingScrip(wo.m_ScripCodes1)
                     If Scrips.Length = 0 Then Continue For
-                    ' Strips the trailing comma so the list fits the "in (...)" filter.
-                    Scrips = Scrips.Substring(0, Scrips.Length - 1)
                     DR = GetDataRow(g_DSScripMaster, "ScripCode in (" & Scrips & ")")
                     If DR.GetLowerBound(0) >= 0 Then
                         wo.RequestForRate(DR, False)
