@@ -272,15 +272,15 @@ Public Class frmIndices
         Dim RByIndcies As Int16 = 0
         Try
             With Grid1
-                RByIndcies = .Rows.Count - 1
+                RByIndcies = 8
                 ' The array has room for the four possible entries per row, which is 73 slots for
                 ' 18 rows. Slots that are not used stay Nothing and are still passed on.
                 ReDim ArrIndices(.Rows.Count * 4, 1)
                 For i As Integer = 0 To .Rows.Count - 1
                     If .Rows(i).Cells(cCHECKALL).Value = True Then
-                        ' The last row is keyed 99 rather than its index. Every other row uses its
-                        ' own index.
-                        If i < RByIndcies Then
+                        ' SENSEX's row (8) is keyed 99, the ID its ticks come under, rather than its
+                        ' index. Every other row uses its own index.
+                        If i <> RByIndcies Then
                             ArrIndices(UBoundArray, cCHECKALL) = i & "-0"
                             ArrIndices(UBoundArray, cINDEXNAME) = .Rows(i).Cells(cINDEXNAME).Value
                             UBoundArray += 1
@@ -347,7 +347,7 @@ Public Class frmIndices
                     ' An entry without "-" throws here. Because the Catch is outside the loop, the
                     ' remaining entries are skipped.
                     ArrData = Split(SelectedIndices(i), "-")
-                    ' The row part is compared as a number. A value of 99 reaches the last row
+                    ' The row part is compared as a number. A value of 99 reaches SENSEX's row (8)
                     ' only while the grid has fewer than 100 rows.
                     If CDbl(ArrData(0)) <= Grid1.Rows.Count - 1 Then
                         If ArrData(1) = "0" Then
@@ -359,11 +359,11 @@ Public Class frmIndices
                         End If
                     ElseIf ArrData(0) = "99" Then
                         If ArrData(1) = "0" Then
-                            Grid1.Rows(Grid1.Rows.Count - 1).Cells(cCHECKALL).Value = True
+                            Grid1.Rows(8).Cells(cCHECKALL).Value = True
                         ElseIf ArrData(1) = "2" Then
-                            Grid1.Rows(Grid1.Rows.Count - 1).Cells(cCHECKVALUE).Value = True
+                            Grid1.Rows(8).Cells(cCHECKVALUE).Value = True
                         ElseIf ArrData(1) = "3" Then
-                            Grid1.Rows(Grid1.Rows.Count - 1).Cells(cCHECKVALUEPER).Value = True
+                            Grid1.Rows(8).Cells(cCHECKVALUEPER).Value = True
                         End If
                     End If
                 Next

@@ -26,7 +26,8 @@ Partial Public Class ClientTests
         Return fReports
     End Function
 
-    ' An index tick, NIFTY at 24158.90 against its close of 24162.40, shows its change of -0.01% in Market > Indices.
+    ' An index tick, NIFTY at 24158.90 against its close of 24162.40, shows its change of -0.01% in Market > Indices;
+    ' SENSEX and MFGLOBALCI picked there (Apply) go on the index strip, each moved by its own index's ticks.
     <Fact>
     Public Sub IndexTickShowsItsPerCentChange()
         If frmMDI Is Nothing Then frmMDI = New MainMDI
@@ -35,8 +36,18 @@ Partial Public Class ClientTests
         frmMDI.objAddIndices.Show()
         Call New ShowBcast().ShowIndices(New MCastTransmit.Indices_Trans.NSEIndices With {.IndexValue = 2415890, .ClosingIndex = 2416240}, "N"c, "C"c)
         Dim cells() As String = CType(Named(frmMDI.objAddIndices, "Grid1"), DataGridView).Rows(0).Cells.Cast(Of DataGridViewCell).Select(Function(c) CStr(c.Value)).ToArray
+        frmMDI.objAddIndices.Grid1.Rows(8).Cells(0).Value = True
+        frmMDI.objAddIndices.Grid1.Rows(17).Cells(0).Value = True
+        Raise(frmMDI.objAddIndices.btnApply, "OnClick")
+        Call New ShowBcast().ShowIndices(New MCastTransmit.Indices_Trans.NSEIndices With {.IndexID = 8, .IndexValue = 7982860, .ClosingIndex = 7984015}, "B"c, "C"c)
+        Call New ShowBcast().ShowIndices(New MCastTransmit.Indices_Trans.NSEIndices With {.IndexID = 17, .IndexValue = 612345, .ClosingIndex = 610000}, "M"c, "D"c)
+        ' the strip's value item of an index is the one keyed as its name item
+        Dim strip As ToolStrip = frmMDI.MyIndiceStrip
+        Dim value As Func(Of String, String) = Function(sName) strip.Items(strip.Items.Cast(Of ToolStripItem).First(Function(t) t.Text = sName).Name.Split("-"c)(0) & "-1").Text
         frmMDI.objAddIndices.Close()
         Assert.Contains("-0.01%", cells)
+        Assert.Equal("79828.60", value("SENSEX"))
+        Assert.Equal("6123.45", value("MFGLOBALCI"))
     End Sub
 
     ' Market > Price Alerts: INFY >= 1522 pops its message when a tick reaches 1522.10, once, and leaves the list.
