@@ -343,8 +343,9 @@ Partial Public Class frmReport
             Dim sColName As String
             'Trade
             Dim dTempRow() As System.Data.DataRow
-            ' The client code is quoted as a string in the filter expression.
-            sColName = "ClientCode='" & g_ClientCode & "'"
+            ' The client code is quoted as a string in the filter expression; only cash trades
+            ' (exchange type C) belong to the equity holdings.
+            sColName = "ClientCode='" & g_ClientCode & "' AND ExchType='C'"
             'get Row from TradeTable
             dTempRow = GetDataRow(g_DSTradesEquity, sColName)
             'loop runs for table lenght
@@ -381,7 +382,7 @@ Partial Public Class frmReport
 
                     grHoldings.Rows(iGridRow).Cells(m_TotalQty).Value = 0
                     grHoldings.Rows(iGridRow).DefaultCellStyle.BackColor = Color.LightBlue
-                    sColName = "ClientCode='" & g_ClientCode & "'"
+                    sColName = "ClientCode='" & g_ClientCode & "' AND ExchType='C'"
                     sColName &= " AND ScripCode='" & arlScriptAdded(iRow) & "'"
                     ' Only the first matching trade row decides the exchange. The other exchange
                     ' code is set to 0.

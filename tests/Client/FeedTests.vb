@@ -128,7 +128,8 @@ Partial Public Class ClientTests
         Assert.Equal({"10:00:02  CLIENT1 your place order request to SELL TCS 3 is confirmed", "10:00:01  CLIENT1 your place order request to BUY INFY 5 is confirmed", "Start"}, lines.Take(3).ToArray)
     End Sub
 
-    ' Margin > Update and Holdings > Update show CLIENT1's ledger cash and its opening INFY holding.
+    ' Margin > Update and Holdings > Update show CLIENT1's ledger cash and its opening INFY holding; its equity
+    ' holdings take the day's cash scrips, not its F&O or MCX ones.
     <Fact>
     Public Sub MarginAndHoldingsShowTheClientsFigures()
         Dim sUrl As String = StartBroker()
@@ -136,23 +137,33 @@ Partial Public Class ClientTests
         WebSerMethod.webRefReports = New RealReports.Service With {.Url = sUrl.Replace("JalriMex", "RealReports")}
         WebSerMethod.WebReportComm = New ZalbevanReportComm.Service With {.Url = sUrl.Replace("JalriMex", "ZalbevanReportComm")}
         LoadMasters(sUrl)
-        GlobalParam.iClientType = 1 : g_ClientCode = "CLIENT1" : g_OrderRequestCode = "CLIENT1"
+        ' a trader's terminal, whose report window fetches no books that would replace the trades booked here
+        GlobalParam.iClientType = Custom.ClientType.Trader : g_ClientCode = "CLIENT1" : g_OrderRequestCode = "CLIENT1"
         If frmMDI Is Nothing Then frmMDI = New MainMDI
         frmMsg = New frmMessages
         NewBooks()
         StopReceiving()
+        ' the day's trades: TCS (cash, not held), a NIFTY future and GOLD (MCX)
+        Receiver.UpdateTradeData("CLIENT1", "N", "C", 11536, "TCS", 1, 2, 399100, 2, 0, 1100000000031, 5000031, 0, TcpReceiver.ByteResSource.Web)
+        Receiver.UpdateTradeData("CLIENT1", "N", "D", 35001, "NIFTY FUT", 1, 75, 2421550, 75, 0, 1100000000032, 5000032, 0, TcpReceiver.ByteResSource.Web)
+        Receiver.UpdateTradeData("CLIENT1", "M", "D", 4001, "GOLD", 2, 1, 7650000, 1, 0, 1100000000033, 5000033, 0, TcpReceiver.ByteResSource.Web)
         Answer(Press("OK"), Press("OK")) ' the connection box, should a call go unanswered
         Dim f As frmReport = Reports()
         CType(Field(f, "quavotraClientCode"), Control).Text = "CLIENT1"
         Raise(CType(Field(f, "btnUpdateMargin"), Control), "OnClick")
         Raise(CType(Field(f, "btnUpdateHoldings"), Control), "OnClick")
         Dim infy As Func(Of DataGridViewRow) = Function() f.grHoldings.Rows.Cast(Of DataGridViewRow).FirstOrDefault(Function(r) CStr(r.Cells("Nse Code").Value) = "1594")
-        Pump(Function() infy() IsNot Nothing)
-        Dim cash As String = CStr(f.grMargin.Rows(0).Cells(1).Value), held As DataGridViewRow = infy()
+        ' the Nse and Bse codes of the equity holdings, the day's cash scrips (TCS) among them
+        Dim codes As Func(Of String()) = Function() f.grHoldings.Rows.Cast(Of DataGridViewRow).SelectMany(Function(r) {CStr(r.Cells("Nse Code").Value), CStr(r.Cells("Bse Code").Value)}).ToArray
+        Pump(Function() infy() IsNot Nothing AndAlso codes().Contains("11536"))
+        Dim cash As String = CStr(f.grMargin.Rows(0).Cells(1).Value), held As DataGridViewRow = infy(), equity() As String = codes()
         f.Close() : fReports = Nothing
         Assert.Equal("500000", cash)
         Assert.NotNull(held)
         Assert.Equal(40, CInt(held.Cells("Total Qty").Value))
+        Assert.Contains("11536", equity)
+        Assert.DoesNotContain("35001", equity)
+        Assert.DoesNotContain("4001", equity)
     End Sub
 
     ' Forgot Password of the client build: CLIENT2's date of birth typed into its picker as the form shows it
