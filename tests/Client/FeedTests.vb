@@ -166,6 +166,40 @@ Partial Public Class ClientTests
         Assert.DoesNotContain("4001", equity)
     End Sub
 
+    ' View > Trade Book in the Odin style lists each of the client's trades, and one booked while it is open joins
+    ' them, each with its exchange time (15 Dec, a day past the twelfth, in the culture the terminal shows here).
+    <Fact>
+    Public Sub OdinTradeBookListsEveryTrade()
+        Dim culture As Globalization.CultureInfo = Threading.Thread.CurrentThread.CurrentCulture
+        Threading.Thread.CurrentThread.CurrentCulture = New Globalization.CultureInfo("en-US")
+        Try
+            ' a manager's terminal, whose book takes the live trades of all its clients (ALL)
+            GlobalParam.iClientType = Custom.ClientType.Manager : g_ClientCode = "CLIENT1" : g_OrderRequestCode = "CLIENT1"
+            If frmMDI Is Nothing Then frmMDI = New MainMDI
+            frmMsg = New frmMessages
+            frmMDI.Show() ' the book's window loads as a child of the shown main window
+            NewBooks()
+            StopReceiving()
+            GenSetting(1)
+            Dim dt As New Date(2026, 12, 15, 10, 0, 0)
+            GlobalParam.ClearDt = dt.Date.AddHours(9)
+            For i As Integer = 0 To 1
+                Receiver.UpdateTradeData("CLIENT1", "N", "C", 1594, "INFY", 1, 5, 152100, 5, 0, 1100000000041 + i, 5000041 + i, CInt((dt.AddMinutes(i) - New Date(1980, 1, 1)).TotalSeconds), TcpReceiver.ByteResSource.Web)
+            Next
+            GeneralSetting.ReportType = ReportWindowType.Odin
+            GetType(MainMDI).GetMethod("MnuTradeBook_Click", Reflection.BindingFlags.Instance Or Reflection.BindingFlags.NonPublic).Invoke(frmMDI, {Nothing, EventArgs.Empty})
+            Dim book As frmOrderBook = CType(frmOrderBook.ActiveOrderBook(frmOrderBook.ActiveOrderBook.Count - 1), frmOrderBook)
+            Dim rows As Func(Of ListViewItem()) = Function() book.lstvGrid.Items.Cast(Of ListViewItem).Where(Function(r) r.SubItems(book.lstvGrid.Columns(frmOrderBook.m_ClientCode).Index).Text = "CLIENT1").ToArray
+            Pump(Function() rows().Length >= 2)
+            Receiver.UpdateTradeData("CLIENT1", "N", "C", 1594, "INFY", 1, 5, 152100, 5, 0, 1100000000043, 5000043, CInt((dt.AddMinutes(2) - New Date(1980, 1, 1)).TotalSeconds), TcpReceiver.ByteResSource.Web)
+            Dim times() As String = rows().Select(Function(r) r.SubItems(book.lstvGrid.Columns(frmOrderBook.m_LastExchangeTime).Index).Text).ToArray
+            book.Close()
+            Assert.Equal({dt, dt.AddMinutes(1), dt.AddMinutes(2)}, times.Select(Function(s) CDate(s)).ToArray)
+        Finally
+            Threading.Thread.CurrentThread.CurrentCulture = culture
+        End Try
+    End Sub
+
     ' Forgot Password of the client build: CLIENT2's date of birth typed into its picker as the form shows it
     ' (dd/MM/yyyy: 02, 12, 1985) matches: the stand-in sends CLIENT2 a new password.
     <Fact>
