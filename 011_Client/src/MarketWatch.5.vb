@@ -350,7 +350,7 @@ StartAgain:
                         ' Each tick is inserted at position 1, just below the header item, so the
                         ' array order is reversed. Ticks A, B, C show as header, C, B, A.
                         objTickList.ListView1.Items.Insert(1, ChatScripDetail(Count).mDateTime)
-                        objTickList.ListView1.Items(1).SubItems.Add(ChatScripDetail(Count).LTP)
+                        objTickList.ListView1.Items(1).SubItems.Add(Format(ChatScripDetail(Count).LTP, "0.00"))
                         objTickList.ListView1.Items(1).SubItems.Add(ChatScripDetail(Count).LTV)
                     Next
                 End If

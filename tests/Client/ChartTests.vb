@@ -6,8 +6,8 @@ Imports System.Net.Sockets
 <Assembly: CollectionBehavior(DisableTestParallelization:=True)>
 
 ' 011's charts against the web stand-in (run in-process): the intraday chart from the day's ticks of
-' ticks.csv, the history chart from the daily bars of eod.csv, and a broadcast tick that moves the
-' open intraday chart.
+' ticks.csv, the history chart from the daily bars of eod.csv, a broadcast tick that moves the
+' open intraday chart, and the tick list of those ticks.
 Public Class ChartTests
 
     ' Waits for the condition. A message box the terminal opens meanwhile (its "check your internet
@@ -29,8 +29,9 @@ Public Class ChartTests
         Next
     End Sub
 
-    ' Opens the intraday chart of INFY as Enter on its watch row does; the stand-in's reply fills it.
-    Private Shared Function IntradayChart() As MyChart.frmChart
+    ' The web stand-in with the day's ticks INFY, TCS, INFY, and 011's main window with no chart open and
+    ' nothing cached from an earlier test.
+    Private Shared Sub StartTicks()
         Dim t As New TcpListener(IPAddress.Loopback, 0)
         t.Start()
         Dim iPort As Integer = CType(t.LocalEndpoint, IPEndPoint).Port
@@ -51,6 +52,11 @@ Public Class ChartTests
         ' the replies are handed to the main window's thread, the test's own
         Assert.NotEqual(IntPtr.Zero, frmMDI.Handle)
         GlobalParam.LoginDt = Now
+    End Sub
+
+    ' Opens the intraday chart of INFY as Enter on its watch row does; the stand-in's reply fills it.
+    Private Shared Function IntradayChart() As MyChart.frmChart
+        StartTicks()
         Module1.OpenIntradayChart(False, 1594, "INFY", 1514.42, "N", "C", 1521)
         Dim chart As MyChart.frmChart = CType(MyChart.frmChart.ActiveChartList(MyChart.frmChart.ActiveChartList.Count - 1), MyChart.frmChart)
         Wait(Function() chart.Text.StartsWith("[1594]INFY 1522.10 / 60"))
@@ -66,19 +72,62 @@ Public Class ChartTests
         Assert.Contains("- 1514.42 (737226) [EOD]", CType(MyChart.frmChart.ActiveHisChartList(0), MyChart.frmChart).Text)
     End Sub
 
-    <Fact>
-    Public Sub ABroadcastTradeMovesTheOpenIntradayChart()
-        Dim chart As MyChart.frmChart = IntradayChart()
-        ' a trade as BCastHandler stores and hands it on
-        Dim stTick As New Custom.FullTickData With {.Exch = AscW("N"c), .ExchType = AscW("C"c), .Token = 1594, .LastRate = 152475, .LastQty = 7, .Time = 3 * 3600 + 16 * 60}
-        Dim stData As New BcastData With {.Exch = "N"c, .ExchType = "C"c, .Token = 1594, .LastRate = 1524.75, .LastQty = 7, .AvgRate = 1522, .High = 1524.75, .Low = 1521,
+    ' A trade of INFY (rate in paise, time in seconds from 6 AM) as BCastHandler stores and hands it on.
+    Private Shared Sub Trade(ByVal iRate As UInteger, ByVal iQty As UInteger, ByVal iTime As UShort)
+        Dim stTick As New Custom.FullTickData With {.Exch = AscW("N"c), .ExchType = AscW("C"c), .Token = 1594, .LastRate = iRate, .LastQty = iQty, .Time = iTime}
+        Dim stData As New BcastData With {.Exch = "N"c, .ExchType = "C"c, .Token = 1594, .LastRate = iRate / 100, .LastQty = iQty, .AvgRate = 1522, .High = 1524.75, .Low = 1521,
                                          .Time = Functions.MyFunc.SecondsFrom6AMToDt(stTick.Time, GlobalParam.LoginDt), .UseInTickList = True}
         Dim iAt As Integer = alBCastScripCodes.IndexOf("1594NC")
         If iAt < 0 Then alBCastScripCodes.Add("1594NC") : alBCastdata.Add(stData) Else alBCastdata(iAt) = stData
         Dim objShow As New ShowBcast
         objShow.UseBcast_UDP(stTick, stData, stData)
+    End Sub
+
+    <Fact>
+    Public Sub ABroadcastTradeMovesTheOpenIntradayChart()
+        Dim chart As MyChart.frmChart = IntradayChart()
+        Trade(152475, 7, 3 * 3600 + 16 * 60)
         Wait(Function() chart.Text.Contains("1524.75 / 7"))
         Assert.StartsWith("[1594]INFY 1524.75 / 7", chart.Text)
+    End Sub
+
+    ' Tick List of an INFY watch row lists the stand-in's ticks of the day once each, with two decimals: a
+    ' broadcast trade the day already holds (09:15:02), come before or after them, is not listed again, a later
+    ' one (09:16:00) comes on top; opened again, it lists the day's ticks it keeps.
+    <Fact>
+    Public Sub TickListListsEachTickOnce()
+        StartTicks()
+        Dim dt As New DataTable("ScripMaster")
+        For Each c As String In New String() {"ScripCode", "WireCat", "Exch", "ExchType", "Instrument", "Name", "FullName", "Series", "Units"}
+            dt.Columns.Add(c)
+        Next
+        dt.Columns.Add("Expiry", GetType(Long))
+        dt.Columns.Add("MktLot", GetType(Integer))
+        dt.Rows.Add("1594", "A", "N", "C", "", "INFY", "INFOSYS LIMITED", "EQ", "", 0, 1)
+        Module1.g_DSScripMaster = New DataSet
+        Module1.g_DSScripMaster.Tables.Add(dt)
+        GenSetting(1)
+        GenMWSetting()
+        Dim mw As New MarketWatch
+        mw.Show()
+        mw.MdiParent = frmMDI
+        mw.PopulateDefaultGrid("N,C,1594")
+        mw.Grid.Select(1, 0)
+        GetType(MarketWatch).GetMethod("mnuTickList_Click", Reflection.BindingFlags.Instance Or Reflection.BindingFlags.NonPublic).Invoke(mw, {Nothing, EventArgs.Empty})
+        Dim rows As Func(Of String()) = Function() objTickList.ListView1.Items.Cast(Of ListViewItem).Skip(1).Select(Function(r) String.Join(" ", r.SubItems.Cast(Of ListViewItem.ListViewSubItem).Select(Function(c) c.Text))).ToArray
+        ' the day's 09:15:02 trade comes while its ticks are asked for, and again once they are listed
+        Trade(152210, 60, 3 * 3600 + 15 * 60 + 2)
+        Wait(Function() rows().Any(Function(r) r.StartsWith("09:15:00")))
+        Trade(152210, 60, 3 * 3600 + 15 * 60 + 2)
+        Trade(152475, 7, 3 * 3600 + 16 * 60)
+        Dim listed() As String = rows()
+        ' opened again, it lists the day's ticks it keeps for the scrip
+        objTickList.Close()
+        GetType(MarketWatch).GetMethod("mnuTickList_Click", Reflection.BindingFlags.Instance Or Reflection.BindingFlags.NonPublic).Invoke(mw, {Nothing, EventArgs.Empty})
+        Dim again() As String = rows()
+        objTickList.Close() : mw.Close()
+        Assert.Equal({"09:16:00 AM 1524.75 7", "09:15:02 AM 1522.10 60", "09:15:00 AM 1521.00 25"}, listed)
+        Assert.Equal({"09:15:02 AM 1522.10 60", "09:15:00 AM 1521.00 25"}, again)
     End Sub
 
 End Class
