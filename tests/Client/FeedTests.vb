@@ -26,7 +26,8 @@ Partial Public Class ClientTests
         Return fReports
     End Function
 
-    ' An index tick, NIFTY at 24158.90 against its close of 24162.40, shows its change of -0.01% in Market > Indices.
+    ' An index tick, NIFTY at 24158.90 against its close of 24162.40, shows its change of -0.01% in Market > Indices;
+    ' SENSEX and MFGLOBALCI picked there (Apply) go on the index strip, each moved by its own index's ticks.
     <Fact>
     Public Sub IndexTickShowsItsPerCentChange()
         If frmMDI Is Nothing Then frmMDI = New MainMDI
@@ -35,8 +36,18 @@ Partial Public Class ClientTests
         frmMDI.objAddIndices.Show()
         Call New ShowBcast().ShowIndices(New MCastTransmit.Indices_Trans.NSEIndices With {.IndexValue = 2415890, .ClosingIndex = 2416240}, "N"c, "C"c)
         Dim cells() As String = CType(Named(frmMDI.objAddIndices, "Grid1"), DataGridView).Rows(0).Cells.Cast(Of DataGridViewCell).Select(Function(c) CStr(c.Value)).ToArray
+        frmMDI.objAddIndices.Grid1.Rows(8).Cells(0).Value = True
+        frmMDI.objAddIndices.Grid1.Rows(17).Cells(0).Value = True
+        Raise(frmMDI.objAddIndices.btnApply, "OnClick")
+        Call New ShowBcast().ShowIndices(New MCastTransmit.Indices_Trans.NSEIndices With {.IndexID = 8, .IndexValue = 7982860, .ClosingIndex = 7984015}, "B"c, "C"c)
+        Call New ShowBcast().ShowIndices(New MCastTransmit.Indices_Trans.NSEIndices With {.IndexID = 17, .IndexValue = 612345, .ClosingIndex = 610000}, "M"c, "D"c)
+        ' the strip's value item of an index is the one keyed as its name item
+        Dim strip As ToolStrip = frmMDI.MyIndiceStrip
+        Dim value As Func(Of String, String) = Function(sName) strip.Items(strip.Items.Cast(Of ToolStripItem).First(Function(t) t.Text = sName).Name.Split("-"c)(0) & "-1").Text
         frmMDI.objAddIndices.Close()
         Assert.Contains("-0.01%", cells)
+        Assert.Equal("79828.60", value("SENSEX"))
+        Assert.Equal("6123.45", value("MFGLOBALCI"))
     End Sub
 
     ' Market > Price Alerts: INFY >= 1522 pops its message when a tick reaches 1522.10, once, and leaves the list.
@@ -108,22 +119,34 @@ Partial Public Class ClientTests
         Assert.Equal({"10:00:02  CLIENT1 your place order request to SELL TCS 3 is confirmed", "10:00:01  CLIENT1 your place order request to BUY INFY 5 is confirmed", "Start"}, lines.Take(3).ToArray)
     End Sub
 
-    ' Margin > Update and Holdings > Update show CLIENT1's ledger cash and its opening INFY holding.
+    ' Margin > Update and Holdings > Update show CLIENT1's ledger cash and its opening INFY holding; its equity
+    ' holdings take the day's cash scrips, not its F&O or MCX ones.
     <Fact>
     Public Sub MarginAndHoldingsShowTheClientsFigures()
         WebSession("CLIENT1")
         Try
+            ' a trader's terminal, whose report window fetches no books that would replace the trades booked here
+            GlobalParam.iClientType = Custom.ClientType.Trader
+            ' the day's trades: TCS (cash, not held), a NIFTY future and GOLD (MCX)
+            Receiver.UpdateTradeData("CLIENT1", "N", "C", 11536, "TCS", 1, 2, 399100, 2, 0, 1100000000031, 5000031, 0, TcpReceiver.ByteResSource.Web)
+            Receiver.UpdateTradeData("CLIENT1", "N", "D", 35001, "NIFTY FUT", 1, 75, 2421550, 75, 0, 1100000000032, 5000032, 0, TcpReceiver.ByteResSource.Web)
+            Receiver.UpdateTradeData("CLIENT1", "M", "D", 4001, "GOLD", 2, 1, 7650000, 1, 0, 1100000000033, 5000033, 0, TcpReceiver.ByteResSource.Web)
             Dim f As frmReport = Reports()
             CType(Field(f, "quavotraClientCode"), Control).Text = "CLIENT1"
             Raise(CType(Field(f, "btnUpdateMargin"), Control), "OnClick")
             Raise(CType(Field(f, "btnUpdateHoldings"), Control), "OnClick")
             Dim infy As Func(Of DataGridViewRow) = Function() f.grHoldings.Rows.Cast(Of DataGridViewRow).FirstOrDefault(Function(r) CStr(r.Cells("Nse Code").Value) = "1594")
-            Pump(Function() infy() IsNot Nothing)
-            Dim cash As String = CStr(f.grMargin.Rows(0).Cells(1).Value), held As DataGridViewRow = infy()
+            ' the Nse and Bse codes of the equity holdings, the day's cash scrips (TCS) among them
+            Dim codes As Func(Of String()) = Function() f.grHoldings.Rows.Cast(Of DataGridViewRow).SelectMany(Function(r) {CStr(r.Cells("Nse Code").Value), CStr(r.Cells("Bse Code").Value)}).ToArray
+            Pump(Function() infy() IsNot Nothing AndAlso codes().Contains("11536"))
+            Dim cash As String = CStr(f.grMargin.Rows(0).Cells(1).Value), held As DataGridViewRow = infy(), equity() As String = codes()
             f.Close() : fReports = Nothing
             Assert.Equal("500000", cash)
             Assert.NotNull(held)
             Assert.Equal(40, CInt(held.Cells("Total Qty").Value))
+            Assert.Contains("11536", equity)
+            Assert.DoesNotContain("35001", equity)
+            Assert.DoesNotContain("4001", equity)
         Finally
             StopReceiving()
         End Try
