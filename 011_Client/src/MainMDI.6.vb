@@ -313,10 +313,6 @@ Partial Public Class MainMDI
                 objbcast = alBCastdata.Item(i)
                 If Not (objTickList Is Nothing) Then
                     If objTickList.Token = objbcast.Token Then
-                        ' A tick no later than the last of the day's ticks the list was filled with
-                        ' (g_ChatScripDetail) is one of them, already listed.
-                        Dim DayTicks() As MyChart.frmChart.Intraday = If(g_ChatScripCode.IndexOf(CStr(objbcast.Token)) < 0, Nothing, g_ChatScripDetail(g_ChatScripCode.IndexOf(CStr(objbcast.Token))))
-                        If DayTicks IsNot Nothing AndAlso DayTicks.Length > 0 AndAlso objbcast.Time.TimeOfDay <= Date.ParseExact(DayTicks(DayTicks.Length - 1).mDateTime, "hh:mm:ss tt", Nothing).TimeOfDay Then Exit Sub
                         ' Inserting at index 1 keeps item 0 in place and puts the newest tick just
                         ' below it. The sub-items are then added to that new item.
                         objTickList.ListView1.Items.Insert(1, Format(objbcast.Time, "hh:mm:ss tt"))

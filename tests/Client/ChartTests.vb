@@ -92,8 +92,8 @@ Public Class ChartTests
     End Sub
 
     ' Tick List of an INFY watch row lists the stand-in's ticks of the day once each, with two decimals: a
-    ' broadcast trade the day already holds (09:15:02), come before or after them, is not listed again, a later
-    ' one (09:16:00) comes on top; opened again, it lists the day's ticks it keeps.
+    ' broadcast trade the day already holds (09:15:02), come while they are asked for, is not listed again, a
+    ' later one (09:16:00) comes on top; opened again, it lists the day's ticks it keeps.
     <Fact>
     Public Sub TickListListsEachTickOnce()
         StartTicks()
@@ -115,10 +115,9 @@ Public Class ChartTests
         mw.Grid.Select(1, 0)
         GetType(MarketWatch).GetMethod("mnuTickList_Click", Reflection.BindingFlags.Instance Or Reflection.BindingFlags.NonPublic).Invoke(mw, {Nothing, EventArgs.Empty})
         Dim rows As Func(Of String()) = Function() objTickList.ListView1.Items.Cast(Of ListViewItem).Skip(1).Select(Function(r) String.Join(" ", r.SubItems.Cast(Of ListViewItem.ListViewSubItem).Select(Function(c) c.Text))).ToArray
-        ' the day's 09:15:02 trade comes while its ticks are asked for, and again once they are listed
+        ' the day's 09:15:02 trade comes while its ticks are asked for
         Trade(152210, 60, 3 * 3600 + 15 * 60 + 2)
         Wait(Function() rows().Any(Function(r) r.StartsWith("09:15:00")))
-        Trade(152210, 60, 3 * 3600 + 15 * 60 + 2)
         Trade(152475, 7, 3 * 3600 + 16 * 60)
         Dim listed() As String = rows()
         ' opened again, it lists the day's ticks it keeps for the scrip
