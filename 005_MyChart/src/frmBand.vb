@@ -5,7 +5,7 @@ Public Class frmBand
             If e.KeyCode = Keys.Escape Then
                 ' KeyPreview is set, so Escape reaches this handler from any focused box; with no
                 ' control box, Escape, OK and Cancel are the only ways out.
-                Me.Dispose()
+                Me.Close()
             End If
         Catch ex As Exception
             Call ErrorLog(Me.Name, "frmBand_KeyDown", ex.ToString)
@@ -42,7 +42,7 @@ Public Class frmBand
                 cStudyValue1 = quavotraPeriods.Text
                 cStudyValue2 = quavotraDeviation.Text
             End If
-            Me.Dispose()
+            Me.Close()
         Catch ex As Exception
             ErrorLog(Me.Name, "Button1_Click", ex.ToString)
         End Try
@@ -53,7 +53,7 @@ Public Class frmBand
             ' Cancel stores zero in both values.
             cStudyValue1 = 0
             cStudyValue2 = 0
-            Me.Dispose()
+            Me.Close()
         Catch ex As Exception
             Call ErrorLog(Me.Name, "Button2_Click", ex.ToString)
         End Try

@@ -190,9 +190,9 @@ Public Class frmMA
             ErrorLog(Me.Name, "Button1_Click", ex.ToString)
         Finally
             ' This Finally block also runs after the Exit Sub calls above, so the dialog closes
-            ' with OK and is disposed even after a validation message.
+            ' with OK even after a validation message.
             Me.DialogResult = Windows.Forms.DialogResult.OK
-            Dispose()
+            Close()
         End Try
     End Sub
 
@@ -202,7 +202,7 @@ Public Class frmMA
             cStudyValue1 = 0
             cStudyValue2 = 0
             Me.DialogResult = Windows.Forms.DialogResult.Cancel
-            Dispose()
+            Close()
         Catch ex As Exception
             ErrorLog(Me.Name, "Button2_Click", ex.ToString)
         End Try

@@ -50,7 +50,7 @@ Public Class frmMACD
 
             ' Checked converts to -1 when True, so negating stores 1 for on and 0 for off.
             cStudyValue4 = cStudyValue4 * -1
-            Me.Dispose()
+            Me.Close()
         Catch ex As Exception
             modSettings.ErrorLog(Me.Name, "Button1_Click", ex.ToString)
         End Try
@@ -62,7 +62,7 @@ Public Class frmMACD
             ' keep their values.
             cStudyValue1 = 0
             cStudyValue3 = 0
-            Me.Dispose()
+            Me.Close()
         Catch ex As Exception
             modSettings.ErrorLog(Me.Name, "Button2_Click", ex.ToString)
         End Try

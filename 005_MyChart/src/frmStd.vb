@@ -53,7 +53,7 @@ Public Class frmStd
             End If
             cStudyValue1 = quavotraMAP.Text
             cStudyValue3 = quavotraNOSD.Text
-            Dispose()
+            Close()
         Catch ex As Exception
 
         End Try
@@ -63,7 +63,7 @@ Public Class frmStd
         Try
             ' Cancel zeroes only cStudyValue1; the other two keep their values.
             cStudyValue1 = 0
-            Dispose()
+            Close()
         Catch ex As Exception
 
         End Try

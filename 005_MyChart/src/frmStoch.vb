@@ -40,7 +40,7 @@ Public Class frmStoch
             cStudyValue1 = quavotraKPeriods.Text
             cStudyValue2 = quavotraKSPeriods.Text
             cStudyValue3 = quavotraDPeriods.Text
-            Dispose()
+            Close()
         Catch ex As Exception
             ErrorLog(Me.Name, "Button1_Click", ex.ToString)
         End Try
@@ -52,7 +52,7 @@ Public Class frmStoch
             cStudyValue1 = 0
             cStudyValue2 = 0
             cStudyValue3 = 0
-            Dispose()
+            Close()
         Catch ex As Exception
             ErrorLog(Me.Name, "Button2_Click", ex.ToString)
         End Try

@@ -115,6 +115,7 @@ Public Class ChartsTests
 
     ' Three ticks a minute for eight minutes, shown at "1 Minute"; a moving average from the menu
     ' reads the minute bars the chart draws (the study file holds their closes), not the ticks.
+    ' A second study (Stochastics) after it leaves the chart taking input.
     <Fact>
     Public Sub IntradayStudyReadsTheBarsTheChartDraws()
         Dim ticks(23) As MyChart.frmChart.Intraday
@@ -129,12 +130,17 @@ Public Class ChartsTests
                                             dlg.Controls.Find("quavotraPeriod", True)(0).Text = "5"
                                             CType(dlg.Controls.Find("btnOk", True)(0), Button).PerformClick()
                                         Next
+                                        For Each dlg As Form In Application.OpenForms.OfType(Of MyChart.frmStoch).ToList
+                                            CType(dlg.Controls.Find("Button1", True)(0), Button).PerformClick()
+                                        Next
                                     End Sub
             chart.Show()
             chart.OpenChartIntraDayExist(7, "MINBARS", ticks, 1)
             Dim menu As ToolStripItemCollection = chart.Controls.Find("picChart", True)(0).ContextMenuStrip.Items
             MenuItem(menu, "MinuteToolStripMenuItem").PerformClick()
             MenuItem(menu, "MovingAverageToolStripMenuItem").PerformClick()
+            MenuItem(menu, "StochasticsToolStripMenuItem").PerformClick()
+            Assert.True(chart.Enabled)
         End Using
         ' the closes of minutes 9:15 to 9:21 (the last minute's bar, still open, is left out)
         Dim records() As String = IO.File.ReadAllText(Application.StartupPath & "/TAData" & "MINBARS" & ".dat").Split({vbCr}, StringSplitOptions.RemoveEmptyEntries)
