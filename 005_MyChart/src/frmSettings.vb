@@ -18,9 +18,9 @@ Public Class frmSettings
 
     Private Sub Button2_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles Button2.Click
         Try
-            ' Hide keeps the form and its swatches, so colours picked but not applied are still
-            ' shown the next time it opens.
-            Me.Hide()
+            ' Closing a dialog keeps the form and its swatches, so colours picked but not applied
+            ' are still shown the next time it opens.
+            Me.Close()
         Catch ex As Exception
             ErrorLog(Me.Name, "Button2_Click", ex.ToString)
         End Try
@@ -44,9 +44,9 @@ Public Class frmSettings
             cDownColor = New Pen(picDowncolor.BackColor)
             cDownColorC = New SolidBrush(picDowncolor.BackColor)
             cVolume = New Pen(picVolume.BackColor)
-            ' Hiding comes only after every assignment. If one throws, the earlier ones have
+            ' Closing comes only after every assignment. If one throws, the earlier ones have
             ' already taken effect and the dialog stays open.
-            Me.Hide()
+            Me.Close()
         Catch ex As Exception
             ErrorLog(Me.Name, "Button1_Click", ex.ToString)
         End Try

@@ -34,8 +34,9 @@ Public Class frmTickList
     Private Sub frmTickList_FormClosing(ByVal sender As System.Object, ByVal e As System.Windows.Forms.FormClosingEventArgs) Handles Me.FormClosing
         Try
             ' Closing is cancelled and the form only hidden, so the same instance and its rows can
-            ' be shown again. Escape goes through Close as well, so it also only hides.
-            e.Cancel = True
+            ' be shown again. Escape goes through Close as well, so it also only hides. Shown as a
+            ' dialog it closes, which ends ShowDialog; a closed dialog keeps its rows as well.
+            e.Cancel = Not Me.Modal
             Me.Hide()
         Catch ex As Exception
             ErrorLog(Me.Name, "frmTickList_FormClosing", ex.ToString)

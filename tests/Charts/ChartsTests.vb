@@ -147,6 +147,32 @@ Public Class ChartsTests
         Assert.Equal({102.0, 105, 108, 111, 114, 117, 120}, records.Select(Function(r) CDbl(r.Split(","c)(4))))
     End Sub
 
+    ' Show Ticklisting and Display Properties open as dialogs of the chart: closed (Escape, Close),
+    ' each leaves the chart taking input.
+    <Fact>
+    Public Sub ChartTakesInputAfterItsTickListAndDisplayProperties()
+        Dim ticks(2) As MyChart.frmChart.Intraday
+        For i = 0 To 2
+            ticks(i).LTP = 100 + i
+            ticks(i).LTV = 1
+            ticks(i).mDateTime = Format(#3/2/2026 9:15:00 AM#.AddSeconds(20 * i), "hh:mm:ss tt")
+        Next
+        Using chart As New MyChart.frmChart, answer As New Timer With {.Interval = 100, .Enabled = True}
+            AddHandler answer.Tick, Sub()
+                                        For Each dlg As Form In Application.OpenForms.Cast(Of Form).Where(Function(f) f.Modal AndAlso f.Visible).ToList
+                                            If TypeOf dlg Is MyChart.frmTickList Then dlg.Close() Else CType(dlg.Controls.Find("Button2", True)(0), Button).PerformClick()
+                                        Next
+                                    End Sub
+            chart.Show()
+            chart.OpenChartIntraDayExist(7, "TICKLIST", ticks, 1)
+            Dim menu As ToolStripItemCollection = chart.Controls.Find("picChart", True)(0).ContextMenuStrip.Items
+            MenuItem(menu, "ShowTicklistingToolStripMenuItem").PerformClick()
+            Assert.True(chart.Enabled)
+            MenuItem(menu, "ToolStripMenuItem7").PerformClick()
+            Assert.True(chart.Enabled)
+        End Using
+    End Sub
+
     ' 011 reuses its history chart for the next scrip (ClearChart, OpenChartEOD): the scale spans
     ' RELIANCE's own range, not down to INFY's low.
     <Fact>
