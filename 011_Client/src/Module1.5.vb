@@ -255,6 +255,10 @@ Partial Public Module Module1
             Form.Exch = frmNewScrip.enumExch.NSE
             Form.clearBuffer()
             Form.Show()
+            ' Mono shows a hidden child again under the windows opened since, yet lists it first,
+            ' so BringToFront alone does nothing: sent back first, the picker is raised above them.
+            Form.SendToBack()
+            Form.BringToFront()
             Form.Select()
 
         Catch ex As Exception

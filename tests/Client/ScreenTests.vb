@@ -1,5 +1,5 @@
-' What 011 puts on screen under Mono: its message board and confirmations box (RichTextBox)
-' and a grid set up by its GridSetting (the action watch).
+' What 011 puts on screen under Mono: its message board and confirmations box (RichTextBox),
+' a grid set up by its GridSetting (the action watch) and the scrip picker of Charts > Historical.
 Partial Public Class ClientTests
 
     ' Pixels of a cell, as the grid paints it, that differ from the cell's background: its text.
@@ -53,5 +53,53 @@ Partial Public Class ClientTests
         aw.UpdateActionWatch(1594, 1521.0, "New High", Now)
         Assert.True(Ink(aw.grActionWatch, aw.grActionWatch.Columns(frmActionWatch.cSYMBOL).Index, 0) > 0)
         aw.Close()
+    End Sub
+
+    ' Share of the screen over a window's client area in the window's background colour, once the
+    ' windows have drawn.
+    Private Shared Function OnScreen(ByVal f As Form) As Double
+        Dim dtDrawn As Date = Now.AddSeconds(1)
+        Pump(Function() Now > dtDrawn)
+        Dim r As Rectangle = f.RectangleToScreen(f.ClientRectangle)
+        Dim bmp As New Bitmap(r.Width, r.Height)
+        Using g As Graphics = Graphics.FromImage(bmp)
+            g.CopyFromScreen(r.Location, Point.Empty, r.Size)
+        End Using
+        Dim n As Integer = 0
+        For x As Integer = 0 To r.Width - 1 Step 4
+            For y As Integer = 0 To r.Height - 1 Step 4
+                If bmp.GetPixel(x, y).ToArgb = f.BackColor.ToArgb Then n += 1
+            Next
+        Next
+        Return n / (((r.Width + 3) \ 4) * ((r.Height + 3) \ 4))
+    End Function
+
+    ' Charts > Historical a second time, after OK on the picker and back in the watch: the picker
+    ' shows over the watch as it did the first time.
+    <Fact>
+    Public Sub HistoricalPickerShowsOverTheWatchAgain()
+        If frmMDI Is Nothing Then frmMDI = New MainMDI
+        frmMsg = New frmMessages
+        frmMDI.Show()
+        Dim dt As New DataTable("ScripMaster")
+        For Each c As String In {"ScripCode", "Exch", "ExchType", "Name", "Series", "FullName"}
+            dt.Columns.Add(c)
+        Next
+        dt.Rows.Add("1594", "N", "C", "INFY", "EQ", "INFOSYS LIMITED")
+        Module1.g_DSScripMaster = New DataSet
+        Module1.g_DSScripMaster.Tables.Add(dt)
+        GenSetting(1)
+        GenMWSetting()
+        Dim mw As New MarketWatch With {.MdiParent = frmMDI}
+        mw.Show()
+        Dim historical As Action = Sub() GetType(MainMDI).GetMethod("mnuHistoricalChart_Click", Reflection.BindingFlags.Instance Or Reflection.BindingFlags.NonPublic).Invoke(frmMDI, {Nothing, EventArgs.Empty})
+        historical()
+        Dim picker As frmNewScrip = frmMDI.MdiChildren.OfType(Of frmNewScrip).Single
+        Dim dFirst As Double = OnScreen(picker)
+        Raise(Named(picker, "cmdOk"), "OnClick")
+        mw.Activate()
+        historical()
+        Assert.True(dFirst > 0.2, dFirst.ToString)
+        Assert.Equal(dFirst, OnScreen(picker), 2)
     End Sub
 End Class
