@@ -115,6 +115,7 @@ Public Class ChartsTests
 
     ' Three ticks a minute for eight minutes, shown at "1 Minute"; a moving average from the menu
     ' reads the minute bars the chart draws (the study file holds their closes), not the ticks.
+    ' A second study (Stochastics) after it leaves the chart taking input.
     <Fact>
     Public Sub IntradayStudyReadsTheBarsTheChartDraws()
         Dim ticks(23) As MyChart.frmChart.Intraday
@@ -129,16 +130,47 @@ Public Class ChartsTests
                                             dlg.Controls.Find("quavotraPeriod", True)(0).Text = "5"
                                             CType(dlg.Controls.Find("btnOk", True)(0), Button).PerformClick()
                                         Next
+                                        For Each dlg As Form In Application.OpenForms.OfType(Of MyChart.frmStoch).ToList
+                                            CType(dlg.Controls.Find("Button1", True)(0), Button).PerformClick()
+                                        Next
                                     End Sub
             chart.Show()
             chart.OpenChartIntraDayExist(7, "MINBARS", ticks, 1)
             Dim menu As ToolStripItemCollection = chart.Controls.Find("picChart", True)(0).ContextMenuStrip.Items
             MenuItem(menu, "MinuteToolStripMenuItem").PerformClick()
             MenuItem(menu, "MovingAverageToolStripMenuItem").PerformClick()
+            MenuItem(menu, "StochasticsToolStripMenuItem").PerformClick()
+            Assert.True(chart.Enabled)
         End Using
         ' the closes of minutes 9:15 to 9:21 (the last minute's bar, still open, is left out)
         Dim records() As String = IO.File.ReadAllText(Application.StartupPath & "/TAData" & "MINBARS" & ".dat").Split({vbCr}, StringSplitOptions.RemoveEmptyEntries)
         Assert.Equal({102.0, 105, 108, 111, 114, 117, 120}, records.Select(Function(r) CDbl(r.Split(","c)(4))))
+    End Sub
+
+    ' Show Ticklisting and Display Properties open as dialogs of the chart: closed (Escape, Close),
+    ' each leaves the chart taking input.
+    <Fact>
+    Public Sub ChartTakesInputAfterItsTickListAndDisplayProperties()
+        Dim ticks(2) As MyChart.frmChart.Intraday
+        For i = 0 To 2
+            ticks(i).LTP = 100 + i
+            ticks(i).LTV = 1
+            ticks(i).mDateTime = Format(#3/2/2026 9:15:00 AM#.AddSeconds(20 * i), "hh:mm:ss tt")
+        Next
+        Using chart As New MyChart.frmChart, answer As New Timer With {.Interval = 100, .Enabled = True}
+            AddHandler answer.Tick, Sub()
+                                        For Each dlg As Form In Application.OpenForms.Cast(Of Form).Where(Function(f) f.Modal AndAlso f.Visible).ToList
+                                            If TypeOf dlg Is MyChart.frmTickList Then dlg.Close() Else CType(dlg.Controls.Find("Button2", True)(0), Button).PerformClick()
+                                        Next
+                                    End Sub
+            chart.Show()
+            chart.OpenChartIntraDayExist(7, "TICKLIST", ticks, 1)
+            Dim menu As ToolStripItemCollection = chart.Controls.Find("picChart", True)(0).ContextMenuStrip.Items
+            MenuItem(menu, "ShowTicklistingToolStripMenuItem").PerformClick()
+            Assert.True(chart.Enabled)
+            MenuItem(menu, "ToolStripMenuItem7").PerformClick()
+            Assert.True(chart.Enabled)
+        End Using
     End Sub
 
     ' 011 reuses its history chart for the next scrip (ClearChart, OpenChartEOD): the scale spans
