@@ -272,14 +272,24 @@ Public Class Confirmations
 
     ''' <summary>TradeConf in 011's layouts (host order, Pack 2): Exch, ExchType, then ResponseOrderNumber,
     ''' AccountNum, BuySell, the volumes, fill number, quantity and price (paise) and time, then the symbol and
-    ''' series for NSE cash (CashExchTradeMsg), the scrip code for F&amp;O, currency and MCX (FnoExchTradeMsg).</summary>
+    ''' series for NSE cash (CashExchTradeMsg), the scrip code for F&amp;O, currency and MCX (FnoExchTradeMsg); BSE
+    ''' in its BCTradeMsg: order and trade ids, scrip, client, "B"/"S" (a padding byte after it), quantity, rate,
+    ''' the time in parts (years from 1900), then the order's quantities and the symbol.</summary>
     Private Function TradeMessage011(ByVal t As Dictionary(Of String, String)) As Byte()
         Dim s() As String = Nothing
         m_Market.Scrips.TryGetValue(t("Exch") & t("ExchType") & t("ScripCode"), s)
         Dim cash As Boolean = t("Exch") = "N" AndAlso t("ExchType") = "C"
         Dim ms As New MemoryStream, w As New BinaryWriter(ms)
-        w.Write(CShort(If(cash, 62, 54))) : w.Write(CUShort(Custom.MessageCodes.TradeConf))
+        w.Write(CShort(If(t("Exch") = "B", 68, If(cash, 62, 54)))) : w.Write(CUShort(Custom.MessageCodes.TradeConf))
         w.Write(CByte(AscW(t("Exch")(0)))) : w.Write(CByte(AscW(t("ExchType")(0))))
+        If t("Exch") = "B" Then
+            Dim at As Date = New Date(1980, 1, 1).AddSeconds(Val(t("ExchangeTradeTime")))
+            w.Write(CLng(Val(t("ExchangeOrderID")))) : w.Write(CInt(Val(t("ExchangeTradeID")) Mod Integer.MaxValue)) : w.Write(CInt(Val(t("ScripCode"))))
+            w.Write(Ascii(t("ClientCode"), 10)) : w.Write(CShort(AscW(t("BuySell").PadRight(1)(0)))) : w.Write(CInt(Val(t("Qty")))) : w.Write(PriceOf(t, "Rate", True))
+            w.Write(New Byte() {CByte(at.Year - 1900), CByte(at.Month), CByte(at.Day), CByte(at.Hour), CByte(at.Minute), CByte(at.Second)})
+            w.Write(CUInt(Val(t("OrgQty")))) : w.Write(CUInt(Val(t("PendingQty")))) : w.Write(Ascii(If(s IsNot Nothing, s(3), t("ScripName")), 10)) : w.Write(CShort(0))
+            Return ms.ToArray
+        End If
         w.Write(Val(t("ExchangeOrderID"))) : w.Write(Ascii(t("ClientCode"), 10)) : w.Write(If(t("BuySell") = "B", 1S, 2S))
         w.Write(CInt(Val(t("OrgQty")))) : w.Write(CInt(Val(t("PendingQty")))) : w.Write(CInt(Val(t("ExchangeTradeID")) Mod Integer.MaxValue))
         w.Write(CInt(Val(t("Qty")))) : w.Write(PriceOf(t, "Rate", True)) : w.Write(CInt(Val(t("ExchangeTradeTime"))))

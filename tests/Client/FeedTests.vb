@@ -58,8 +58,8 @@ Partial Public Class ClientTests
         Assert.Empty(g_PriceAlertDS.Tables(0).Rows)
     End Sub
 
-    ' A limit order of INFY above the market fills: the feed's trade confirmation on 011's link puts its trade
-    ' in the trade book.
+    ' A limit order of INFY above the market fills, on NSE and on BSE: the feed's trade confirmation on 011's link
+    ' (for BSE in 011's BSE layout) puts its trade in the trade book and its line in the confirmations.
     <Fact>
     Public Sub FilledLimitOrderReachesTheTradeBook()
         Dim sUrl As String = StartBroker()
@@ -73,10 +73,14 @@ Partial Public Class ClientTests
         Try
             ConnectFeed(BrokerServer.Program.Data.DataDir)
             Call New OrderSender().CreateAndSendCashOrder(ORDER_ENTRY_TYP.ORD_REQ_PLACE, "BUY", "INFY", 5, 0, 0, 0, 0, "N", "EQ", 0, False, 1530, 0, False, False, 1594, "N", 21, False, False, False, 0, "D", False)
+            Call New OrderSender().CreateAndSendCashOrder(ORDER_ENTRY_TYP.ORD_REQ_PLACE, "BUY", "INFY", 3, 0, 0, 0, 0, "B", "A", 0, False, 1530, 0, False, False, 500209, "N", 22, False, False, False, 0, "D", False)
             Dim trades As Func(Of DataRow()) = Function() g_DSTradesEquity.Tables(0).Select("ClientCode='CLIENT1' AND ScripCode=1594")
-            Pump(Function() trades().Length > 0)
+            Dim bse As Func(Of DataRow()) = Function() g_DSTradesEquity.Tables(0).Select("ClientCode='CLIENT1' AND Exch='B' AND ScripCode=500209")
+            Pump(Function() trades().Length > 0 AndAlso bse().Length > 0)
             modWindows.TCPWraper.SendDisconnectMessage(New Byte() {4, 0, &H20, &H79}, True)
             Assert.Equal(5, CInt(Assert.Single(trades())("Qty")))
+            Assert.Equal(3, CInt(Assert.Single(bse())("Qty")))
+            Assert.Contains(g_arrConQueue.Cast(Of String), Function(m) m.StartsWith("Trade confirmation for CLIENT1 to BUY INFY 3 (0/3) at Rs ") AndAlso m.Contains(" BSE Trade ID: "))
         Finally
             StopReceiving()
         End Try
