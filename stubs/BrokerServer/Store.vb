@@ -527,7 +527,8 @@ Public Class Store
                 t("UniqueKey") = If(sc Is Nothing, t("ExchangeTradeID"), New Date(1980, 1, 1).AddSeconds(CLng(sc("Expiry"))).ToString("yyyyMMdd") & CStr(sc("CpType")) & CStr(sc("StrikeRate")) & CStr(sc("ISIN") & ""))
                 t("MTFFlag") = o("MTFFlag")
                 Trades.Rows.Add(t)
-                o("TradedQty") = CInt(o("TradedQty")) + q : o("PendingQty") = 0 : o("Status") = "Fully Executed" : o("Rate") = lst
+                o("TradedQty") = CInt(o("TradedQty")) + q : o("PendingQty") = 0 : o("Status") = "Fully Executed"
+                If CStr(o("AtMarket")) = "Y" Then o("Rate") = lst ' a limit order keeps its own price; its trade has the fill's
                 History.ImportRow(o)
                 Program.Log("trade " & CStr(t("ExchangeTradeID")) & " order " & CStr(o("BrokerOrderId")) & " " & q & " @" & lst)
                 changed = True

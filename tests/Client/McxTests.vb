@@ -1,8 +1,8 @@
 ' 011's MCX order over its link to the feed: the exchange's confirmation and the trade.
 Partial Public Class ClientTests
 
-    ' A lot of GOLD sold (below the market, so it fills) by 011's commodity sender is confirmed by
-    ' exchange on 011's link, and its trade is shown and booked.
+    ' A lot of GOLD sold at 76000 (below the market, so it fills) by 011's commodity sender is confirmed by
+    ' exchange on 011's link at its own price, and its trade is shown and booked at the fill's, 76500.
     <Fact>
     Public Sub CommodityOrderIsConfirmedByExchangeAndTraded()
         Dim sUrl As String = StartBroker()
@@ -21,7 +21,7 @@ Partial Public Class ClientTests
             Dim trades As Func(Of DataRow()) = Function() g_DSTradesEquity.Tables(0).Select("ClientCode='CLIENT1' AND ScripCode=4001")
             Pump(Function() lines().Length = 2 AndAlso trades().Length > 0)
             modWindows.TCPWraper.SendDisconnectMessage(New Byte() {4, 0, &H20, &H79}, True)
-            Assert.Contains(lines(), Function(m) m.Contains("request to SELL GOLD 05 Feb 2027 1 at Rs. 76500.00 is confirmed by exchange"))
+            Assert.Contains(lines(), Function(m) m.Contains("request to SELL GOLD 05 Feb 2027 1 at Rs. 76000.00 is confirmed by exchange"))
             Assert.Contains(lines(), Function(m) m.Contains("SELL GOLD 05 Feb 2027 1 (0/1) at Rs 76,500.00"))
             Assert.Equal(76500, CDbl(Assert.Single(trades())("Rate")))
         Finally
