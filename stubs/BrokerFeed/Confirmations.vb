@@ -145,7 +145,8 @@ Public Class Confirmations
         e.Price = PriceOf(o, "Rate", older) : e.TriggerPrice = PriceOf(o, "SLTriggerRate", older)
         e.EntryDateTime = CInt(Val(o("ExchOrderTime"))) : e.LastModified1 = e.EntryDateTime
         e.IsAfterHrs = o("AfterHours") = "Y" : e.IsAtMarket = o("AtMarket") = "Y" : e.IsSL = o("WithSL") = "Y" : e.IsIntraDelvi = o("OrderFor") = "I"
-        e.LotSize = If(s IsNot Nothing, CInt(Val(s(9))), 1) : e.GTDDate = Now
+        e.LotSize = If(s IsNot Nothing, CInt(Val(s(9))), 1) : e.OrderValidty = CType(CShort(Val(o("OrderValidity"))), Custom.OrderValidity)
+        If Not Date.TryParse(o("OrderValidityUpTo"), Globalization.CultureInfo.InvariantCulture, Globalization.DateTimeStyles.None, e.GTDDate) Then e.GTDDate = Now
         Dim bytes() As Byte = Functions.MyFunc.BuildByteArr(Nothing, e)
         If older Then
             ' 011's layout: InstrumentName of 6 bytes, not 11 (what follows it sits 8 bytes earlier, its

@@ -223,7 +223,7 @@ Public Class RestApi
         Dim o As DataRow = D.PlaceOrder(client, S(b, "OrderRequesterCode"), orderFor, S(b, "Exchange"), S(b, "ExchangeType"), CLng(Val(S(b, "ScripCode"))), S(b, "OrderType"),
                                         CInt(Val(S(b, "Qty"))), CInt(Val(S(b, "DisQty"))), CDec(Val(S(b, "Price"))), S(b, "AtMarket").ToLower = "true", S(b, "IsStopLossOrder").ToLower = "true",
                                         CDec(Val(S(b, "StopLossPrice"))), S(b, "IsIntraday").ToLower = "true", CInt(Val(S(b, "OrderID"))), S(b, "RemoteOrderID"), S(b, "ExchOrderID"), CInt(Val(S(b, "iOrderValidity"))), msg,
-                                        S(b, "AHPlaced"), S(b, "MTFFlag"))
+                                        S(b, "AHPlaced"), S(b, "MTFFlag"), S(b, "ValidTillDate"))
         Dim ok As Boolean = o IsNot Nothing AndAlso If(orderFor = "P", Not CStr(o("Status")).StartsWith("Rejected"), msg = "Order modified" OrElse msg = "Order cancelled")
         Dim m() As Decimal = D.Margin(client)
         Return Reply(0, New JObject From {{"ClientCode", client}, {"LocalOrderID", CInt(Val(S(b, "OrderID")))}, {"BrokerOrderID", If(o Is Nothing, 0, CInt(o("BrokerOrderId")))},

@@ -425,7 +425,7 @@ Public Class Store
                                ByVal code As Long, ByVal buySell As String, ByVal qty As Integer, ByVal disQty As Integer, ByVal price As Decimal,
                                ByVal atMarket As Boolean, ByVal withSL As Boolean, ByVal slRate As Decimal, ByVal intraday As Boolean,
                                ByVal localId As Integer, ByVal uniqueId As String, ByVal exchOrderId As String, ByVal validity As Integer, ByRef message As String,
-                               Optional ByVal afterHours As String = "N", Optional ByVal mtf As String = "N") As DataRow
+                               Optional ByVal afterHours As String = "N", Optional ByVal mtf As String = "N", Optional ByVal validUpTo As String = "") As DataRow
         SyncLock Lock
             buySell = If(buySell Is Nothing, "", buySell.Trim.ToUpper.Substring(0, Math.Min(1, buySell.Trim.Length)))
             Dim o As DataRow
@@ -457,7 +457,7 @@ Public Class Store
                 o("Rate") = price : o("AtMarket") = If(atMarket, "Y", "N") : o("WithSL") = If(withSL, "Y", "N") : o("SLTriggerRate") = slRate
                 o("SLTriggered") = "N" : o("TradedQty") = 0 : o("PendingQty") = qty : o("OldOrderQty") = 0 : o("ExchOrderId") = "0" : o("ExchOrderTime") = 0
                 o("AfterHours") = If(afterHours = "Y", "Y", "N") : o("AHProcess") = "N" : o("PropriteryOrd") = "N" : o("TerminalId") = 0 : o("OrderFor") = If(intraday, "I", "D")
-                o("UniqueOrderID") = uniqueId : o("OrderValidity") = validity : o("UniqueKey") = CStr(o("BrokerOrderId")) : o("MTFFlag") = If(mtf = "Y", "Y", "N")
+                o("UniqueOrderID") = uniqueId : o("OrderValidity") = validity : o("OrderValidityUpTo") = validUpTo : o("UniqueKey") = CStr(o("BrokerOrderId")) : o("MTFFlag") = If(mtf = "Y", "Y", "N")
                 o("SMOSLLimitRate") = 0 : o("SMOProfitRate") = 0 : o("SMOSLTriggerRate") = 0 : o("SMOTrailingSL") = 0
                 Dim lst As Decimal = LastRate(exch, exchType, code)
                 Dim reason As String = ""
