@@ -163,7 +163,7 @@ Public Class SoapApi
                 w.Write(CUInt(100000)) : w.Write(CUInt(Math.Max(0, Math.Min(UInteger.MaxValue, D.Margin(p(0).Trim.ToUpper)(0)))))
                 Return ms.ToArray
             Case "GetTradeConfirmationNew" : Return TradeConfirmations(p(0).Trim.ToUpper, p(1).Trim)
-            Case "MarginInfo", "MarginInfoRequest" : Return MarginBytes(p(0).Trim.ToUpper)
+            Case "MarginInfo", "MarginInfoRequest" : Return MarginBytes(p(0).Trim.ToUpper, name = "MarginInfoRequest")
             Case "GetScripDetail" : Return ScripDetail(CLng(p(0)), ChrW(CInt(p(1))).ToString, ChrW(CInt(p(2))).ToString)
             Case "HoldingV1"
                 Dim t As DataTable = Table("Holding", "ClientCode,Exch,ExchType,ScripCode,ScripName,ISIN,Qty,AvgRate,LTP,Value")
@@ -579,21 +579,21 @@ Public Class SoapApi
     End Function
 
     ''' <summary>MarginInfoResponse: MSG_HEADER (Short length, UShort code 41), 10-byte client code,
-    ''' padding to 4, fourteen Integers.</summary>
-    Private Shared Function MarginBytes(ByVal client As String) As Byte()
-        Dim m() As Decimal = D.Margin(client)
-        Dim pend As Decimal = 0
+    ''' padding to 4, fourteen Integers: ledger, ..., ALB, ..., gross margin, then the slot 012 shows as margin
+    ''' blocked for open positions and 011 (MarginInfoRequest) as their MTM (for 011 the money held in positions
+    ''' goes in undelivered value, off its ALB), margin blocked for pending orders, available margin.</summary>
+    Private Shared Function MarginBytes(ByVal client As String, ByVal older As Boolean) As Byte()
+        Dim m() As Decimal
         SyncLock D.Lock
-            For Each o As DataRow In D.Orders.Rows
-                If CStr(o("ClientCode")) = client AndAlso CStr(o("Status")) = "Pending" AndAlso CStr(o("BuySell")) = "B" Then pend += CInt(o("PendingQty")) * CDec(o("Rate"))
-            Next
+            m = D.Margin(client)
         End SyncLock
+        Dim held As Decimal = If(older, m(1) - m(3) + m(4), 0D)
         Dim ms As New MemoryStream
         Dim w As New BinaryWriter(ms)
         w.Write(CShort(72)) : w.Write(CUShort(41))
         w.Write(Encoding.ASCII.GetBytes(client.PadRight(10).Substring(0, 10)))
         w.Write(CShort(0))
-        For Each v As Decimal In {m(0), 0D, 0D, 0D, 0D, m(0), 0D, 0D, 0D, 0D, m(0), m(1) - pend, pend, m(2)}
+        For Each v As Decimal In {m(0), 0D, held, 0D, 0D, m(0) - held, 0D, 0D, 0D, 0D, m(0) - held, If(older, m(4), m(1) - m(3)), m(3), m(2)}
             w.Write(CInt(Math.Round(v)))
         Next
         Return ms.ToArray

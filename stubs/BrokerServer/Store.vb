@@ -377,19 +377,34 @@ Public Class Store
 
 #Region "orders, fills, positions, margins"
     Public Function Margin(ByVal client As String) As Decimal()
-        ' {ledger cash, used, available}: used = value of pending buy orders + net bought value today.
+        ' {ledger cash, used, available, pending, MTM}: used = value of pending buy orders + net bought value today,
+        ' less the value at the last price of a contract sold short (its sale frees no money, only its profit);
+        ' MTM = the day's positions at the last price less their net cost.
         Dim u As DataRow = FindUser(client)
         Dim cash As Decimal = If(u Is Nothing OrElse u("Cash") Is DBNull.Value, 0D, Decimal.Parse(CStr(u("Cash")), Globalization.CultureInfo.InvariantCulture))
-        Dim used As Decimal = MfApi.BuyAmount(client)
+        Dim pend As Decimal = 0, mtm As Decimal = 0, net As New Dictionary(Of String, Decimal)
         For Each o As DataRow In Orders.Rows
-            If CStr(o("ClientCode")) = client AndAlso CStr(o("Status")) = "Pending" AndAlso CStr(o("BuySell")) = "B" Then used += CInt(o("PendingQty")) * OrderPrice(o) * Mult(o)
+            If CStr(o("ClientCode")) = client AndAlso CStr(o("Status")) = "Pending" AndAlso CStr(o("BuySell")) = "B" Then pend += CInt(o("PendingQty")) * OrderPrice(o) * Mult(o)
         Next
+        Dim used As Decimal = MfApi.BuyAmount(client) + pend
         For Each t As DataRow In Trades.Rows
             If CStr(t("ClientCode")) <> client Then Continue For
-            Dim v As Decimal = CDec(t("Qty")) * Decimal.Parse(CStr(t("Rate")), Globalization.CultureInfo.InvariantCulture) * CDec(t("Multiplier"))
-            used += If(CStr(t("BuySell")) = "B", v, -v)
+            Dim q As Decimal = CDec(t("Qty")) * CDec(t("Multiplier")) * If(CStr(t("BuySell")) = "B", 1, -1), k As String = CStr(t("Exch")) & "," & CStr(t("ExchType")) & "," & CStr(t("ScripCode"))
+            Dim v As Decimal = q * Decimal.Parse(CStr(t("Rate")), Globalization.CultureInfo.InvariantCulture)
+            used += v : mtm -= v : net(k) = If(net.ContainsKey(k), net(k), 0D) + q
         Next
-        Return New Decimal() {cash, used, cash - used}
+        For Each k As KeyValuePair(Of String, Decimal) In net
+            Dim f() As String = k.Key.Split(","c), lst As Decimal = LastRate(f(0), f(1), CLng(f(2)))
+            mtm += k.Value * lst
+            If k.Value < 0 AndAlso f(1) <> "C" Then used -= k.Value * lst
+        Next
+        Return New Decimal() {cash, used, cash - used, pend, mtm}
+    End Function
+
+    ''' <summary>Units of a contract the client sold short today, which a buy covers without margin.</summary>
+    Private Function ShortUnits(ByVal client As String, ByVal exch As String, ByVal exchType As String, ByVal code As Long) As Decimal
+        If exchType = "C" Then Return 0
+        Return Math.Max(0D, -Trades.Rows.Cast(Of DataRow).Where(Function(t) CStr(t("ClientCode")) = client AndAlso CStr(t("Exch")) = exch AndAlso CStr(t("ExchType")) = exchType AndAlso CLng(t("ScripCode")) = code).Sum(Function(t) CDec(t("Qty")) * CDec(t("Multiplier")) * If(CStr(t("BuySell")) = "B", 1, -1)))
     End Function
 
     Private Function Mult(ByVal o As DataRow) As Decimal
@@ -469,8 +484,8 @@ Public Class Store
                     reason = "Invalid order side"
                 ElseIf Not atMarket AndAlso price <= 0 Then
                     reason = "Invalid price"
-                ElseIf buySell = "B" AndAlso qty * If(atMarket, lst, price) * Mult(o) > Margin(client)(2) Then
-                    reason = "Insufficient margin: required " & (qty * If(atMarket, lst, price) * Mult(o)).ToString("0.00") & ", available " & Margin(client)(2).ToString("0.00")
+                ElseIf buySell = "B" AndAlso Math.Max(0D, qty * Mult(o) - ShortUnits(client, exch, exchType, code)) * If(atMarket, lst, price) > Margin(client)(2) Then
+                    reason = "Insufficient margin: required " & (Math.Max(0D, qty * Mult(o) - ShortUnits(client, exch, exchType, code)) * If(atMarket, lst, price)).ToString("0.00") & ", available " & Margin(client)(2).ToString("0.00")
                 ElseIf buySell = "S" AndAlso Not intraday AndAlso exchType = "C" AndAlso qty > HeldQty(client, exch, exchType, code) - PendingSellQty(client, exch, exchType, code) Then
                     reason = "Insufficient holding to sell"
                 End If

@@ -121,7 +121,9 @@ Partial Public Class ClientTests
         Assert.Equal({"10:00:02  CLIENT1 your place order request to SELL TCS 3 is confirmed", "10:00:01  CLIENT1 your place order request to BUY INFY 5 is confirmed", "Start"}, lines.Take(3).ToArray)
     End Sub
 
-    ' Margin > Update and Holdings > Update show CLIENT1's ledger cash and its opening INFY holding.
+    ' Margin > Update and Holdings > Update show CLIENT1's ledger cash and its opening INFY holding; after a lot of
+    ' GOLD sold (below the market, so it fills) the margin's gross, MTM on the position (none yet) and pending
+    ' orders add up to the available margin, which the sale does not raise.
     <Fact>
     Public Sub MarginAndHoldingsShowTheClientsFigures()
         Dim sUrl As String = StartBroker()
@@ -134,6 +136,10 @@ Partial Public Class ClientTests
         frmMsg = New frmMessages
         NewBooks()
         StopReceiving()
+        Dim replied As Boolean = False
+        AddHandler WebSerMethod.WebRefTTAdv.OrderEntryRequestForCommWithReplyCompleted, Sub(s, e) replied = True
+        Call New OrderSender().CreateAndSendCommOrder(ORDER_ENTRY_TYP.ORD_REQ_PLACE, "SELL", "GOLD 05 Feb 2027", 1, 0, 0, 0, 0, 0, "M", "D", 0, False, 76000, 0, False, False, 4001, "N", 14, False, False, False, 0, 1, Custom.OrderValidity.Day, Now, False)
+        Assert.True(Pump(Function() replied))
         Answer(Press("OK"), Press("OK")) ' the connection box, should a call go unanswered
         Dim f As frmReport = Reports()
         CType(Field(f, "quavotraClientCode"), Control).Text = "CLIENT1"
@@ -142,8 +148,10 @@ Partial Public Class ClientTests
         Dim infy As Func(Of DataGridViewRow) = Function() f.grHoldings.Rows.Cast(Of DataGridViewRow).FirstOrDefault(Function(r) CStr(r.Cells("Nse Code").Value) = "1594")
         Pump(Function() infy() IsNot Nothing)
         Dim cash As String = CStr(f.grMargin.Rows(0).Cells(1).Value), held As DataGridViewRow = infy()
+        Dim margin() As String = Enumerable.Range(10, 4).Select(Function(i) CStr(f.grMargin.Rows(i).Cells(1).Value)).ToArray
         f.Close() : fReports = Nothing
         Assert.Equal("500000", cash)
+        Assert.Equal({"500000", "0", "0", "500000"}, margin) ' gross, MTM, pending orders, available
         Assert.NotNull(held)
         Assert.Equal(40, CInt(held.Cells("Total Qty").Value))
     End Sub
