@@ -69,18 +69,22 @@ Partial Public Class ClientTests
         Assert.Empty(g_PriceAlertDS.Tables(0).Rows)
     End Sub
 
-    ' A limit order of INFY above the market fills: the feed's trade confirmation on 011's link puts its trade
-    ' in the trade book.
+    ' A limit order of INFY above the market fills, on NSE and on BSE: the feed's trade confirmation on 011's link
+    ' (for BSE in 011's BSE layout) puts its trade in the trade book and its line in the confirmations.
     <Fact>
     Public Sub FilledLimitOrderReachesTheTradeBook()
         WebSession("CLIENT1")
         Try
             ConnectFeed(BrokerServer.Program.Data.DataDir)
             Call New OrderSender().CreateAndSendCashOrder(ORDER_ENTRY_TYP.ORD_REQ_PLACE, "BUY", "INFY", 5, 0, 0, 0, 0, "N", "EQ", 0, False, 1530, 0, False, False, 1594, "N", 21, False, False, False, 0, "D", False)
+            Call New OrderSender().CreateAndSendCashOrder(ORDER_ENTRY_TYP.ORD_REQ_PLACE, "BUY", "INFY", 3, 0, 0, 0, 0, "B", "A", 0, False, 1530, 0, False, False, 500209, "N", 22, False, False, False, 0, "D", False)
             Dim trades As Func(Of DataRow()) = Function() g_DSTradesEquity.Tables(0).Select("ClientCode='CLIENT1' AND ScripCode=1594")
-            Pump(Function() trades().Length > 0)
+            Dim bse As Func(Of DataRow()) = Function() g_DSTradesEquity.Tables(0).Select("ClientCode='CLIENT1' AND Exch='B' AND ScripCode=500209")
+            Pump(Function() trades().Length > 0 AndAlso bse().Length > 0)
             modWindows.TCPWraper.SendDisconnectMessage(New Byte() {4, 0, &H20, &H79}, True)
             Assert.Equal(5, CInt(Assert.Single(trades())("Qty")))
+            Assert.Equal(3, CInt(Assert.Single(bse())("Qty")))
+            Assert.Contains(g_arrConQueue.Cast(Of String), Function(m) m.StartsWith("Trade confirmation for CLIENT1 to BUY INFY 3 (0/3) at Rs ") AndAlso m.Contains(" BSE Trade ID: "))
         Finally
             StopReceiving()
         End Try
@@ -120,11 +124,17 @@ Partial Public Class ClientTests
     End Sub
 
     ' Margin > Update and Holdings > Update show CLIENT1's ledger cash and its opening INFY holding; its equity
-    ' holdings take the day's cash scrips, not its F&O or MCX ones.
+    ' holdings take the day's cash scrips, not its F&O or MCX ones; after a lot of GOLD sold (below the market, so
+    ' it fills) the margin's gross, MTM on the position (none yet) and pending orders add up to the available
+    ' margin, which the sale does not raise.
     <Fact>
     Public Sub MarginAndHoldingsShowTheClientsFigures()
         WebSession("CLIENT1")
         Try
+            Dim replied As Boolean = False
+            AddHandler WebSerMethod.WebRefTTAdv.OrderEntryRequestForCommWithReplyCompleted, Sub(s, e) replied = True
+            Call New OrderSender().CreateAndSendCommOrder(ORDER_ENTRY_TYP.ORD_REQ_PLACE, "SELL", "GOLD 05 Feb 2027", 1, 0, 0, 0, 0, 0, "M", "D", 0, False, 76000, 0, False, False, 4001, "N", 14, False, False, False, 0, 1, Custom.OrderValidity.Day, Now, False)
+            Assert.True(Pump(Function() replied))
             ' a trader's terminal, whose report window fetches no books that would replace the trades booked here
             GlobalParam.iClientType = Custom.ClientType.Trader
             ' the day's trades: TCS (cash, not held), a NIFTY future and GOLD (MCX)
@@ -140,8 +150,10 @@ Partial Public Class ClientTests
             Dim codes As Func(Of String()) = Function() f.grHoldings.Rows.Cast(Of DataGridViewRow).SelectMany(Function(r) {CStr(r.Cells("Nse Code").Value), CStr(r.Cells("Bse Code").Value)}).ToArray
             Pump(Function() infy() IsNot Nothing AndAlso codes().Contains("11536"))
             Dim cash As String = CStr(f.grMargin.Rows(0).Cells(1).Value), held As DataGridViewRow = infy(), equity() As String = codes()
+            Dim margin() As String = Enumerable.Range(10, 4).Select(Function(i) CStr(f.grMargin.Rows(i).Cells(1).Value)).ToArray
             f.Close() : fReports = Nothing
             Assert.Equal("500000", cash)
+            Assert.Equal({"500000", "0", "0", "500000"}, margin) ' gross, MTM, pending orders, available
             Assert.NotNull(held)
             Assert.Equal(40, CInt(held.Cells("Total Qty").Value))
             Assert.Contains("11536", equity)
