@@ -57,6 +57,17 @@ Partial Public Class frmReport
                 ' New orders go to index 0 so the latest one is shown first.
                 grOrders.Rows.Insert(0, 1)
                 i = 0
+                ' The Expand cell as FillOrderData sets it: Cancel All sends only rows with its
+                ' tooltip.
+                If IsDBNull(DR("ImgFlag")) = False AndAlso DR("ImgFlag").ToString = "N" Then
+                    DirectCast(grOrders.Columns("Expand"), DataGridViewImageColumn).DefaultCellStyle.NullValue = Nothing
+                    grOrders.Rows(i).Cells("Expand").Tag = ""
+                    grOrders.Rows(i).Cells("Expand").ToolTipText = " "
+                Else
+                    grOrders.Rows(i).Cells("Expand").Value = My.Resources.plus
+                    grOrders.Rows(i).Cells("Expand").Tag = "Expand"
+                    grOrders.Rows(i).Cells("Expand").ToolTipText = "Expand"
+                End If
             End If
 
             Dim SeriesType As String = "XX"

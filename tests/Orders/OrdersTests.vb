@@ -360,6 +360,23 @@ Public Class OrdersTests
         End Try
     End Sub
 
+    ' The order book's Cancel All cancels every pending order it lists, the ones placed while the
+    ' book was open too.
+    <Fact>
+    Public Sub CancelAllCancelsTheOrdersPlacedWithTheBookOpen()
+        ConnectFeed()
+        Try
+            frmMDI.OpenReportWindow(0, False)
+            Dim ids() As String = {21, 22}.Select(Function(q) CStr(PlaceCash(0, 1594, q, "1300.00")("LocalOrderId"))).ToArray
+            Dim rows As Func(Of DataRow()) = Function() Book(1594).Where(Function(o) "21 22".Contains(CStr(o("Qty")))).ToArray
+            Assert.True(Pump(Function() g_DSOrderHistory.Tables(0).Select("ScripCode=1594 AND Status='Pending'").Count(Function(o) ids.Contains(CStr(o("LocalOrderId")))) = 2), Errors())
+            Submit(fReports, "btnCancelAll_Click")
+            Assert.True(Pump(Function() rows().All(Function(o) CStr(o("Status")) = "Cancelled")), String.Join(vbLf, rows().Select(Function(o) CStr(o("Status")))) & String.Join(vbLf, Shown) & Errors())
+        Finally
+            modWindows.TCPWraper.SendDisconnectMessage(New Byte() {4, 0, &H20, &H79}, True)
+        End Try
+    End Sub
+
     ' M-73: the basket's Total Qty shows the quantity typed in it, left of its spin buttons (Mono
     ' draws right-aligned text of an up-down box under them).
     <Fact>
