@@ -56,7 +56,8 @@ Partial Public Class TcpReceiver
                 End If
             End If
 
-            dr = GetDataRow(g_DSOrderHistory, sMainFilter, "")
+            ' Local ids start again at each login: the latest row with the id is this order's.
+            dr = GetDataRow(g_DSOrderHistory, sMainFilter, "").Reverse.ToArray
 
             ' An empty result means no matching order, and nothing is shown.
             If (dr.GetUpperBound(0) < 0) Then

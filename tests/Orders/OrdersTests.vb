@@ -51,13 +51,17 @@ Public Class OrdersTests
     End Sub
 
     ' M-62: the exchange's warning on the scrip is shown before the confirmation; an order the
-    ' broker's RMS refuses (no holding to sell) shows as rejected.
+    ' broker's RMS refuses (no holding to sell) shows as rejected; one refused after a new login
+    ' (same local id) is reported under itself.
     <Fact>
     Public Sub SellWithoutHoldingIsRejected()
         Dim r As DataRow = PlaceCash(1, 11536, 500, "4000.00")
         Assert.Contains(Shown, Function(m) m.Contains("Additional Surveillance Measure"))
         Assert.Equal(OrdStatusRejBy5p, CStr(r("Status")))
         Assert.StartsWith("Rejected", CStr(Book(11536).Last()("Status")))
+        GlobalParam.MxLocalOrderID -= 1 ' the first one's local id, as a new login numbers its orders from 1 again
+        PlaceCash(1, 11536, 600, "4100.00")
+        Assert.Contains(g_arrConQueue.Cast(Of String), Function(m) m.Contains("SELL TCS 600 at Rs. 4100.00"))
     End Sub
 
     ' M-63, M-64, M-65: the derivative window places a lot of an F&O, currency or commodity contract.
@@ -182,10 +186,11 @@ Public Class OrdersTests
     End Sub
 
     ' M-67: a bracket order the broker refuses is reported under itself, not under the refused
-    ' one before it.
+    ' one before it, nor under an earlier login's refused one of the same local ids.
     <Fact>
     Public Sub RefusedBracketIsReportedUnderItself()
-        For Each qty As Integer In {1000, 2000}
+        For Each qty As Integer In {1000, 2000, 3000}
+            If qty = 3000 Then GlobalParam.MxLocalOrderID -= 6 ' the first one's local ids, as a new login numbers its orders from 1 again
             SuperMiltipleOrder(0, 1594, "N", "C", False, 1510, qty, "S", False, False)
             frmSuperMultiple.quavotraTotalQty.Text = CStr(qty)
             frmSuperMultiple.QuavotraPri_LimitPrice.Text = "1510.00"
@@ -197,6 +202,8 @@ Public Class OrdersTests
         Dim refusals() As String = g_arrConQueue.Cast(Of String).Where(Function(m) m.Contains("Bracket Order") AndAlso m.Contains("required 3020000.00")).ToArray
         Assert.True(refusals.Any, String.Join(vbLf, g_arrConQueue.Cast(Of String)) & Errors())
         Assert.All(refusals, Sub(m) Assert.Contains("INFY 2000", m))
+        Dim again() As String = g_arrConQueue.Cast(Of String).Where(Function(m) m.Contains("Bracket Order") AndAlso m.Contains("required 4530000.00")).ToArray
+        Assert.True(again.Any AndAlso again.All(Function(m) m.Contains("INFY 3000")), String.Join(vbLf, again))
     End Sub
 
     ' M-70: the charges of the order on screen (from the brokerage calculator the settings name),
