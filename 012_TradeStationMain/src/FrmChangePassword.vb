@@ -29,8 +29,9 @@ Public Class frmChangePassword
                     dsData.ReadXml(xtr)
 
                     If Not dsData Is Nothing AndAlso dsData.Tables.Count > 0 AndAlso dsData.Tables(0).Rows.Count > 0 Then
-                        ' A first table named GEResult holds a general error instead of a result;
-                        ' it goes to the shared error handler and the dialog stays open.
+                        ' A first table named GEResult holds a general error instead of a result
+                        ' (such as an invalid old password); it goes to the shared error handler
+                        ' and the dialog stays open with its boxes and buttons usable again.
                         If dsData.Tables(0).TableName = "GEResult" Then
                             Dim stError As Custom.GeneralError
                             stError.ClientCode = dsData.Tables(0).Rows(0).Item("ClientCode")
@@ -38,6 +39,9 @@ Public Class frmChangePassword
                             stError.Msg = dsData.Tables(0).Rows(0).Item("Msg")
                             Dim byt1() As Byte
                             Receiver.Handel_GeneralError(MyFunc.BuildByteArr(byt1, stError))
+                            txtNewPassword.Enabled = True : txtOldPassword.Enabled = True : txtConfirmPassword.Enabled = True
+                            cmdOk.Enabled = True
+                            cmdCancel.Enabled = True
                             Exit Sub
                         End If
                         ' A Success of 0 means the change was accepted.

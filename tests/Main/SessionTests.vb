@@ -250,15 +250,20 @@ Public Class SessionTests
         Assert.False(g_IsLock)
     End Sub
 
-    ' M-16: My Account › Profile › Password change after an OTP login changes it on the server.
+    ' M-16: My Account › Profile › Password change after an OTP login changes it on the server,
+    ' typed again after a wrong old password.
     <Fact>
     Public Sub PasswordChangeReachesTheServer()
         LoggedIn("CLIENT1", "15011990", "123456")
         frmMDI.mnuPasswordchangeAcc.PerformClick()
         Dim pw As String = CStr(BrokerServer.Program.Data.FindUser("CLIENT1")("Password"))
-        aObjChangePassword.txtOldPassword.Text = pw.ToUpper ' the boxes type in capitals
+        aObjChangePassword.txtOldPassword.Text = "WRONG123"
         aObjChangePassword.txtNewPassword.Text = "NEWPASS77"
         aObjChangePassword.txtConfirmPassword.Text = "NEWPASS77"
+        Answering(AddressOf aObjChangePassword.cmdOk.PerformClick)
+        Assert.Contains("Invalid old password", Seen())
+        Assert.True(aObjChangePassword.txtOldPassword.Enabled AndAlso aObjChangePassword.cmdOk.Enabled, "the dialog is usable again")
+        aObjChangePassword.txtOldPassword.Text = pw.ToUpper ' the boxes type in capitals
         Answering(AddressOf aObjChangePassword.cmdOk.PerformClick)
         Assert.NotNull(BrokerServer.Program.Data.CheckPassword("CLIENT1", "NEWPASS77"))
     End Sub
