@@ -268,7 +268,8 @@ Public Class SessionTests
         Assert.NotNull(BrokerServer.Program.Data.CheckPassword("CLIENT1", "NEWPASS77"))
     End Sub
 
-    ' M-47: the tick view lists the scrip's ticks up to now, none of the day's later ones.
+    ' M-47: the tick view and the watch's Tick List list the scrip's ticks up to now, none of the
+    ' day's later ones.
     <Fact>
     Public Sub TickViewListsTheTicksUpToNow()
         LoggedIn("CLIENT1", "15011990", "123456")
@@ -277,6 +278,13 @@ Public Class SessionTests
         tv.Show()
         Assert.Equal({"1521.00"}, tv.ListView1.Items.Cast(Of ListViewItem).Select(Function(i) i.SubItems(1).Text))
         tv.Close()
+        m_ObjTickList = New TSChart.TickListWindow With {.m_ScripCode = 1594, .m_ScripName = "INFY", .m_MdiParent = frmMDI} ' as the watch's Tick List sets it
+        g_ChatScripDetail1.Remove("1594")
+        SendIntradayChartDataRequest(1594, "INFY", "N", "C")
+        Dim list As Func(Of TSChart.TickList) = Function() frmMDI.MdiChildren.OfType(Of TSChart.TickList).FirstOrDefault
+        Assert.True(Pump(Function() list() IsNot Nothing), Seen())
+        Assert.Equal({"1521.00"}, list().Controls.OfType(Of ListView).First.Items.Cast(Of ListViewItem).Select(Function(i) i.SubItems(1).Text))
+        list().Close()
     End Sub
 
     ' M-17: the manager build's Unlock Terminal finds the client's owner and asks his IWIN password,
