@@ -170,9 +170,8 @@ Public Class FrmNewMarketDepth
             If ISExtended = True Then
                 Me.pctExpend.BackgroundImage = HideUnhide.Images.Item(0)
                 Me.Splitter.Panel2Collapsed = False
-                ' The splitter is 10 px narrower than the form in both states.
-                Me.Splitter.Width = (Me.Width - 10)
             Else
+                ' The splitter is 10 px narrower than the form.
                 pctExpend.BackgroundImage = HideUnhide.Images.Item(1)
                 Me.Splitter.Panel2Collapsed = True
                 Me.Splitter.Width = (Me.Width - 10)
@@ -225,14 +224,17 @@ Public Class FrmNewMarketDepth
                 End If
             Else
                 Me.Panel3.Visible = False
-                ' This branch sizes from the splitter's current collapsed state, not from
-                ' ISExtended.
-                If (Me.Splitter.Panel2Collapsed = True) Then
+                ' Extended, as the expander lays it out: the splitter undocked and wider than the
+                ' form.
+                If (Me.ISExtended = False) Then
                     Me.Width = 400
                     Me.Splitter.Size = New System.Drawing.Size(400, 147)
                 Else
-                    Me.Width = 545
-                    Me.Splitter.Size = New System.Drawing.Size(712, 147)
+                    Me.Splitter.Dock = DockStyle.None
+                    Me.Splitter.IsSplitterFixed = False
+                    Me.Width = 540
+                    Me.Splitter.Size = New System.Drawing.Size(692, 147)
+                    Me.Splitter.SplitterDistance = 310
                 End If
 
             End If

@@ -31,6 +31,8 @@ Partial Public Module Module1
             If frmCombinedSnapWindow Is Nothing OrElse frmCombinedSnapWindow.IsDisposed Then
                 frmCombinedSnapWindow = New CombinedSnapwindow
                 frmCombinedSnapWindow.MdiParent = frmMDI
+                frmCombinedSnapWindow.Exchange = sExch
+                frmCombinedSnapWindow.ExchType = ExchType
             End If
             frmCombinedSnapWindow.Show()
             ShowDepth(frmCombinedSnapWindow, Token, Symbol, BidQty, BidRate, OffQty, OffRate, LastRate, LastQty, Time, Open, High, PreClose, Low, AvgRate, TotalBidQty, TotalOffQty, TotalQty, ExchType, sExch, FullName, Category)
@@ -58,6 +60,7 @@ Partial Public Module Module1
         frm.MarketDepth.PopulateData(New String() {"0", CStr(BidQty), CStr(BidRate), CStr(OffRate), CStr(OffQty), "0"}, TotalBidQty, TotalOffQty)
         frm.MarketDepth.PopulateOtherLabels(CUInt(Token), Symbol, LastRate, LastQty, Time, Open, High, PreClose, Low, AvgRate, TotalBidQty, TotalOffQty, TotalQty)
         WebSerMethod.ReqForScripDetail(Token, sExch, ExchType)
+        WebSerMethod.GetResistance(CInt(Token), sExch, ExchType) ' pivot levels, as the depth's scrip bar asks them
         frm.ScripAdd1.fillScripAddControl(sExch, ExchType, Symbol, Token)
     End Sub
 

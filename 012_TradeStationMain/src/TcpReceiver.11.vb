@@ -59,13 +59,15 @@ Partial Public Class TcpReceiver
     End Sub
 
     ''' <summary>
-    ''' The levels are dropped when the market depth screen is not open.
+    ''' The levels go to the market depth and the combined snap (the reply names no scrip); they
+    ''' are dropped when neither is open.
     ''' </summary>
     Public Sub Handel_GetResistanceResponseWeb(ByVal pDS As DataSet)
         Try
             If frmMarketDep IsNot Nothing Then
                 frmMarketDep.SetResistance(pDS)
             End If
+            If frmCombinedSnapWindow IsNot Nothing Then frmCombinedSnapWindow.SetResistance(pDS)
 
 
         Catch ex As Exception

@@ -349,19 +349,37 @@ Public Class SessionTests
         Assert.True(frmLogin IsNot Nothing AndAlso frmLogin.Visible, Seen())
     End Sub
 
-    ' M-41: the market depth of a watch row (F5), left expanded last time, opens as wide as its
-    ' scrip's segment needs: its details pane (OHLC, DPR, pivots) shows whole.
+    ' M-41: the market depth (F5) and the combined snap of a watch row, left expanded last time,
+    ' open as wide as the scrip's segment needs: a cash row's details pane (OHLC, DPR, pivots)
+    ' shows whole, with its pivot levels, and an F&O row's as the window's expander lays it out.
     <Fact>
     Public Sub ExpandedDepthOpensWithItsDetailsWhole()
         LoggedIn("CLIENT1", "15011990", "123456")
         g_marketDepthPos.IsExtended = True
         Try
-            OpenMDepth(2885, "RELIANCE", 40, 2876.15, 90, 2876.25, 2876.2, 10, "09:15:00", 2876.2, 2909.5, 2863.5, 2831.88, 2875.75, 865, 625, 4610, "C", "N", True, "RELIANCE INDUSTRIES LTD", "A")
-            Dim cut As Func(Of Control, Boolean) = Function(c) c.Left < 0 OrElse frmMarketDep.RectangleToClient(c.RectangleToScreen(c.ClientRectangle)).Right > frmMarketDep.ClientSize.Width
-            Assert.Empty(frmMarketDep.Splitter.Panel2.Controls.Cast(Of Control).Where(Function(c) c.Visible AndAlso cut(c)).Select(Function(c) c.Name & " " & c.Left))
+            For Each code As Long In {2885, 35001}
+                Dim seg As String = If(code = 2885, "C", "D")
+                OpenMDepth(code, "RELIANCE", 40, 2876.15, 90, 2876.25, 2876.2, 10, "09:15:00", 2876.2, 2909.5, 2863.5, 2831.88, 2875.75, 865, 625, 4610, seg, "N", True, "RELIANCE INDUSTRIES LTD", "A")
+                OpenCombineSnapWindow(code, "", "RELIANCE", 40, 2876.15, 90, 2876.25, 2876.2, 10, "09:15:00", 2876.2, 2909.5, 2863.5, 2831.88, 2875.75, 865, 625, 4610, seg, "N", True, "RELIANCE INDUSTRIES LTD", "A")
+                For Each w As FrmNewMarketDepth In {frmMarketDep, frmCombinedSnapWindow}
+                    Dim shown As IEnumerable(Of Control) = w.Splitter.Panel2.Controls.Cast(Of Control).Where(Function(c) c.Visible)
+                    If seg = "C" Then
+                        Dim cut As Func(Of Control, Boolean) = Function(c) c.Left < 0 OrElse w.RectangleToClient(c.RectangleToScreen(c.ClientRectangle)).Right > w.ClientSize.Width
+                        Assert.Empty(shown.Where(cut).Select(Function(c) w.Name & " " & c.Name & " " & c.Left))
+                        Assert.True(Pump(Function() w.Panel3.Visible AndAlso w.lblPivotVal.Text <> "0"), w.Name & " pivot " & w.lblPivotVal.Text)
+                    Else
+                        Dim layout As Func(Of String) = Function() w.Width & " " & w.Splitter.Bounds.ToString & String.Join(" ", shown.Select(Function(c) c.Name & c.Left))
+                        Dim opened As String = layout()
+                        For i As Integer = 1 To 2 ' the expander: collapsed, then expanded again
+                            GetType(FrmNewMarketDepth).GetMethod("pctExpend_Click", Reflection.BindingFlags.Instance Or Reflection.BindingFlags.NonPublic).Invoke(w, {w.pctExpend, EventArgs.Empty})
+                        Next
+                        Assert.Equal(layout(), opened)
+                    End If
+                    w.Close()
+                Next
+            Next
         Finally
             g_marketDepthPos.IsExtended = False
-            frmMarketDep.Close()
         End Try
     End Sub
 End Class
