@@ -328,7 +328,7 @@ Public Class Store
     ''' <summary>The scrip-master DataSet in the terminal's columns (ScripMaster.xml).</summary>
     Public Function MasterTable(ByVal exch As String, ByVal exchType As String) As DataTable
         Dim t As New DataTable("Table")
-        For Each c As String In "Exch,ExchType,ScripCode:I,Name,FullName,Series,Expiry:L,CpType,StrikeRate:D,TradeforTrade,WireCat,MktLot:I,TickSize:D,ISIN,Instrument,Units,PriceNumerator:I,PriceDenominator:I,GeneralNumerator:I,GeneralDenumerator:I,Multiplier:I".Split(","c)
+        For Each c As String In "Exch,ExchType,ScripCode:I,Name,FullName,Series,Expiry:L,CpType,StrikeRate:D,TradeforTrade,WireCat,MktLot:I,TickSize:D,ISIN,Instrument,Units,PriceNumerator:I,PriceDenominator:I,GeneralNumerator:I,GeneralDenumerator:I,Multiplier:I,LastTradingDt:L".Split(","c)
             Dim p() As String = c.Split(":"c)
             Dim ty As Type = GetType(String)
             If p.Length > 1 Then ty = If(p(1) = "I", GetType(Integer), If(p(1) = "L", GetType(Long), GetType(Decimal)))
@@ -342,6 +342,8 @@ Public Class Store
             Next
             r("TradeforTrade") = "N" : r("WireCat") = "A" : r("Units") = ""
             r("PriceNumerator") = 1 : r("PriceDenominator") = 1 : r("GeneralNumerator") = 1 : r("GeneralDenumerator") = 1
+            ' the expiry day in seconds from 1970 (Expiry counts from 1980); 0 where there is none
+            r("LastTradingDt") = If(CLng(r("Expiry")) > 0, CLng(r("Expiry")) + 315532800L, 0L)
             t.Rows.Add(r)
         Next
         Return t

@@ -74,13 +74,15 @@ Public Class BrowseTests
         mw.Activate()
         Click(frmMDI, "mnuSecurityInformation_Click")
         Dim lbl() As Label = Field(objSecurityInfo, "lblLabels")
-        ' (Not NoErrors: the stand-in's master has no LastTradingDt column, which the window also reads.)
         Assert.True(Pump(Function() lbl(6).Text = "ISIN : INE009A01021"), "ISIN " & lbl(6).Text)
-        ' a future's row, which has no series, opens it too
+        ' a future's row, which has no series, opens it too, with the contract's last trading date
         Grid(mw).Select(2, 5)
         mw.Activate()
         Click(frmMDI, "mnuSecurityInformation_Click")
         Assert.Equal("35001", CType(Prop(objSecurityInfo, "quavotraMobileNo"), Control).Text)
+        Dim expiry As Date = New Date(1980, 1, 1).AddSeconds(CLng(BrokerServer.Program.Data.FindScrip("N", "D", 35001)("Expiry")))
+        Assert.Equal(Format(expiry, "MMM dd yyyy h:mmtt"), CStr(Prop(objSecurityInfo, "LastTradingDate")))
+        NoErrors()
     End Sub
 
     <Fact>
