@@ -63,7 +63,8 @@ Partial Public Class TcpReceiver
                 iBrokerID = oBRes.BrokerOrderID
             End If
 
-            drBucket = GetDataRow(g_DSOrderHistory, strWhere, "")
+            ' Local ids start again at each login: the latest row with the id is this order's.
+            drBucket = GetDataRow(g_DSOrderHistory, strWhere, "").Reverse.ToArray
 
             If drBucket.GetUpperBound(0) < 0 Then
                 Exit Sub

@@ -59,9 +59,18 @@ Public Class OrdersTests
         Assert.Contains(Shown, Function(m) m.Contains("Additional Surveillance Measure"))
         Assert.Equal(OrdStatusRejBy5p, CStr(r("Status")))
         Assert.StartsWith("Rejected", CStr(Book(11536).Last()("Status")))
-        GlobalParam.MxLocalOrderID -= 1 ' the first one's local id, as a new login numbers its orders from 1 again
-        PlaceCash(1, 11536, 600, "4100.00")
-        Assert.Contains(g_arrConQueue.Cast(Of String), Function(m) m.Contains("SELL TCS 600 at Rs. 4100.00"))
+        ConnectFeed() ' the broker's order server pushes each refusal and confirmation too
+        Try
+            GlobalParam.MxLocalOrderID -= 1 ' the first one's local id, as a new login numbers its orders from 1 again
+            PlaceCash(1, 11536, 600, "4100.00")
+            Dim id As String = "evrera OrderID is " & CStr(Book(11536).Last()("BrokerOrderId"))
+            Dim later As DataRow = PlaceCash(0, 11536, 1, "3000.00") ' pushed after the refusal
+            Assert.True(Pump(Function() CStr(later("Status")) = "Pending"), Errors())
+            Dim told() As String = g_arrConQueue.Cast(Of String).Where(Function(m) m.EndsWith(id)).ToArray
+            Assert.True(told.Any AndAlso told.All(Function(m) m.Contains("SELL TCS 600 at Rs. 4100.00")), String.Join(vbLf, told))
+        Finally
+            modWindows.TCPWraper.SendDisconnectMessage(New Byte() {4, 0, &H20, &H79}, True)
+        End Try
     End Sub
 
     ' M-63, M-64, M-65: the derivative window places a lot of an F&O, currency or commodity contract.
