@@ -381,14 +381,20 @@ Public Class OrdersTests
     <Fact>
     Public Sub CancelAllCancelsTheOrdersPlacedWithTheBookOpen()
         ConnectFeed()
+        frmMDI.OpenReportWindow(0, False)
+        fReports.cmbOrderExchange.SelectedIndex = 2 ' BSE: the book lists no other test's orders
         Try
-            frmMDI.OpenReportWindow(0, False)
-            Dim ids() As String = {21, 22}.Select(Function(q) CStr(PlaceCash(0, 1594, q, "1300.00")("LocalOrderId"))).ToArray
-            Dim rows As Func(Of DataRow()) = Function() Book(1594).Where(Function(o) "21 22".Contains(CStr(o("Qty")))).ToArray
-            Assert.True(Pump(Function() g_DSOrderHistory.Tables(0).Select("ScripCode=1594 AND Status='Pending'").Count(Function(o) ids.Contains(CStr(o("LocalOrderId")))) = 2), Errors())
+            For Each q As Integer In {21, 22}
+                OrderWindowForOdin(0, 500209, False, "B", "C", 0, 0, "D", False, False)
+                objOdinBuySell.quavotraTotalQty.Text = CStr(q)
+                objOdinBuySell.quavotraPrice.Text = "1300.00"
+                Submit(objOdinBuySell, "btnSubmit_Click")
+            Next
+            Assert.True(Pump(Function() g_DSOrderHistory.Tables(0).Select("ScripCode=500209 AND Status='Pending'").Length = 2), Errors())
             Submit(fReports, "btnCancelAll_Click")
-            Assert.True(Pump(Function() rows().All(Function(o) CStr(o("Status")) = "Cancelled")), String.Join(vbLf, rows().Select(Function(o) CStr(o("Status")))) & String.Join(vbLf, Shown) & Errors())
+            Assert.True(Pump(Function() Book(500209).All(Function(o) CStr(o("Status")) = "Cancelled")), String.Join(vbLf, Book(500209).Select(Function(o) CStr(o("Status")))) & String.Join(vbLf, Shown) & Errors())
         Finally
+            fReports.cmbOrderExchange.SelectedIndex = 0
             modWindows.TCPWraper.SendDisconnectMessage(New Byte() {4, 0, &H20, &H79}, True)
         End Try
     End Sub
