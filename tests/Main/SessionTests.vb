@@ -250,20 +250,26 @@ Public Class SessionTests
         Assert.False(g_IsLock)
     End Sub
 
-    ' M-16: My Account › Profile › Password change after an OTP login changes it on the server.
+    ' M-16: My Account › Profile › Password change after an OTP login changes it on the server,
+    ' typed again after a wrong old password.
     <Fact>
     Public Sub PasswordChangeReachesTheServer()
         LoggedIn("CLIENT1", "15011990", "123456")
         frmMDI.mnuPasswordchangeAcc.PerformClick()
         Dim pw As String = CStr(BrokerServer.Program.Data.FindUser("CLIENT1")("Password"))
-        aObjChangePassword.txtOldPassword.Text = pw.ToUpper ' the boxes type in capitals
+        aObjChangePassword.txtOldPassword.Text = "WRONG123"
         aObjChangePassword.txtNewPassword.Text = "NEWPASS77"
         aObjChangePassword.txtConfirmPassword.Text = "NEWPASS77"
+        Answering(AddressOf aObjChangePassword.cmdOk.PerformClick)
+        Assert.Contains("Invalid old password", Seen())
+        Assert.True(aObjChangePassword.txtOldPassword.Enabled AndAlso aObjChangePassword.cmdOk.Enabled, "the dialog is usable again")
+        aObjChangePassword.txtOldPassword.Text = pw.ToUpper ' the boxes type in capitals
         Answering(AddressOf aObjChangePassword.cmdOk.PerformClick)
         Assert.NotNull(BrokerServer.Program.Data.CheckPassword("CLIENT1", "NEWPASS77"))
     End Sub
 
-    ' M-47: the tick view lists the scrip's ticks up to now, none of the day's later ones.
+    ' M-47: the tick view and the watch's Tick List list the scrip's ticks up to now, none of the
+    ' day's later ones.
     <Fact>
     Public Sub TickViewListsTheTicksUpToNow()
         LoggedIn("CLIENT1", "15011990", "123456")
@@ -274,6 +280,13 @@ Public Class SessionTests
             tv.Show()
             Assert.Equal({"1521.00"}, tv.ListView1.Items.Cast(Of ListViewItem).Select(Function(i) i.SubItems(1).Text))
             tv.Close()
+            m_ObjTickList = New TSChart.TickListWindow With {.m_ScripCode = 1594, .m_ScripName = "INFY", .m_MdiParent = frmMDI} ' as the watch's Tick List sets it
+            g_ChatScripDetail1.Remove("1594")
+            SendIntradayChartDataRequest(1594, "INFY", "N", "C")
+            Dim list As Func(Of TSChart.TickList) = Function() frmMDI.MdiChildren.OfType(Of TSChart.TickList).FirstOrDefault
+            Assert.True(Pump(Function() list() IsNot Nothing), Seen())
+            Assert.Equal({"1521.00"}, list().Controls.OfType(Of ListView).First.Items.Cast(Of ListViewItem).Select(Function(i) i.SubItems(1).Text))
+            list().Close()
         Finally
             If before Is Nothing Then File.Delete(sTicks) Else File.WriteAllBytes(sTicks, before) ' the data folder's ticks as they were, for the tests after
         End Try
@@ -341,19 +354,37 @@ Public Class SessionTests
         Assert.True(frmLogin IsNot Nothing AndAlso frmLogin.Visible, Seen())
     End Sub
 
-    ' M-41: the market depth of a watch row (F5), left expanded last time, opens as wide as its
-    ' scrip's segment needs: its details pane (OHLC, DPR, pivots) shows whole.
+    ' M-41: the market depth (F5) and the combined snap of a watch row, left expanded last time,
+    ' open as wide as the scrip's segment needs: a cash row's details pane (OHLC, DPR, pivots)
+    ' shows whole, with its pivot levels, and an F&O row's as the window's expander lays it out.
     <Fact>
     Public Sub ExpandedDepthOpensWithItsDetailsWhole()
         LoggedIn("CLIENT1", "15011990", "123456")
         g_marketDepthPos.IsExtended = True
         Try
-            OpenMDepth(2885, "RELIANCE", 40, 2876.15, 90, 2876.25, 2876.2, 10, "09:15:00", 2876.2, 2909.5, 2863.5, 2831.88, 2875.75, 865, 625, 4610, "C", "N", True, "RELIANCE INDUSTRIES LTD", "A")
-            Dim cut As Func(Of Control, Boolean) = Function(c) c.Left < 0 OrElse frmMarketDep.RectangleToClient(c.RectangleToScreen(c.ClientRectangle)).Right > frmMarketDep.ClientSize.Width
-            Assert.Empty(frmMarketDep.Splitter.Panel2.Controls.Cast(Of Control).Where(Function(c) c.Visible AndAlso cut(c)).Select(Function(c) c.Name & " " & c.Left))
+            For Each code As Long In {2885, 35001}
+                Dim seg As String = If(code = 2885, "C", "D")
+                OpenMDepth(code, "RELIANCE", 40, 2876.15, 90, 2876.25, 2876.2, 10, "09:15:00", 2876.2, 2909.5, 2863.5, 2831.88, 2875.75, 865, 625, 4610, seg, "N", True, "RELIANCE INDUSTRIES LTD", "A")
+                OpenCombineSnapWindow(code, "", "RELIANCE", 40, 2876.15, 90, 2876.25, 2876.2, 10, "09:15:00", 2876.2, 2909.5, 2863.5, 2831.88, 2875.75, 865, 625, 4610, seg, "N", True, "RELIANCE INDUSTRIES LTD", "A")
+                For Each w As FrmNewMarketDepth In {frmMarketDep, frmCombinedSnapWindow}
+                    Dim shown As IEnumerable(Of Control) = w.Splitter.Panel2.Controls.Cast(Of Control).Where(Function(c) c.Visible)
+                    If seg = "C" Then
+                        Dim cut As Func(Of Control, Boolean) = Function(c) c.Left < 0 OrElse w.RectangleToClient(c.RectangleToScreen(c.ClientRectangle)).Right > w.ClientSize.Width
+                        Assert.Empty(shown.Where(cut).Select(Function(c) w.Name & " " & c.Name & " " & c.Left))
+                        Assert.True(Pump(Function() w.Panel3.Visible AndAlso w.lblPivotVal.Text <> "0"), w.Name & " pivot " & w.lblPivotVal.Text)
+                    Else
+                        Dim layout As Func(Of String) = Function() w.Width & " " & w.Splitter.Bounds.ToString & String.Join(" ", shown.Select(Function(c) c.Name & c.Left))
+                        Dim opened As String = layout()
+                        For i As Integer = 1 To 2 ' the expander: collapsed, then expanded again
+                            GetType(FrmNewMarketDepth).GetMethod("pctExpend_Click", Reflection.BindingFlags.Instance Or Reflection.BindingFlags.NonPublic).Invoke(w, {w.pctExpend, EventArgs.Empty})
+                        Next
+                        Assert.Equal(layout(), opened)
+                    End If
+                    w.Close()
+                Next
+            Next
         Finally
             g_marketDepthPos.IsExtended = False
-            frmMarketDep.Close()
         End Try
     End Sub
 End Class

@@ -51,13 +51,26 @@ Public Class OrdersTests
     End Sub
 
     ' M-62: the exchange's warning on the scrip is shown before the confirmation; an order the
-    ' broker's RMS refuses (no holding to sell) shows as rejected.
+    ' broker's RMS refuses (no holding to sell) shows as rejected; one refused after a new login
+    ' (same local id) is reported under itself.
     <Fact>
     Public Sub SellWithoutHoldingIsRejected()
         Dim r As DataRow = PlaceCash(1, 11536, 500, "4000.00")
         Assert.Contains(Shown, Function(m) m.Contains("Additional Surveillance Measure"))
         Assert.Equal(OrdStatusRejBy5p, CStr(r("Status")))
         Assert.StartsWith("Rejected", CStr(Book(11536).Last()("Status")))
+        ConnectFeed() ' the broker's order server pushes each refusal and confirmation too
+        Try
+            GlobalParam.MxLocalOrderID -= 1 ' the first one's local id, as a new login numbers its orders from 1 again
+            PlaceCash(1, 11536, 600, "4100.00")
+            Dim id As String = "evrera OrderID is " & CStr(Book(11536).Last()("BrokerOrderId"))
+            Dim later As DataRow = PlaceCash(0, 11536, 1, "3000.00") ' pushed after the refusal
+            Assert.True(Pump(Function() CStr(later("Status")) = "Pending"), Errors())
+            Dim told() As String = g_arrConQueue.Cast(Of String).Where(Function(m) m.EndsWith(id)).ToArray
+            Assert.True(told.Any AndAlso told.All(Function(m) m.Contains("SELL TCS 600 at Rs. 4100.00")), String.Join(vbLf, told))
+        Finally
+            modWindows.TCPWraper.SendDisconnectMessage(New Byte() {4, 0, &H20, &H79}, True)
+        End Try
     End Sub
 
     ' M-63, M-64, M-65: the derivative window places a lot of an F&O, currency or commodity contract.
@@ -182,10 +195,11 @@ Public Class OrdersTests
     End Sub
 
     ' M-67: a bracket order the broker refuses is reported under itself, not under the refused
-    ' one before it.
+    ' one before it, nor under an earlier login's refused one of the same local ids.
     <Fact>
     Public Sub RefusedBracketIsReportedUnderItself()
-        For Each qty As Integer In {1000, 2000}
+        For Each qty As Integer In {1000, 2000, 3000}
+            If qty = 3000 Then GlobalParam.MxLocalOrderID -= 6 ' the first one's local ids, as a new login numbers its orders from 1 again
             SuperMiltipleOrder(0, 1594, "N", "C", False, 1510, qty, "S", False, False)
             frmSuperMultiple.quavotraTotalQty.Text = CStr(qty)
             frmSuperMultiple.QuavotraPri_LimitPrice.Text = "1510.00"
@@ -197,6 +211,8 @@ Public Class OrdersTests
         Dim refusals() As String = g_arrConQueue.Cast(Of String).Where(Function(m) m.Contains("Bracket Order") AndAlso m.Contains("required 3020000.00")).ToArray
         Assert.True(refusals.Any, String.Join(vbLf, g_arrConQueue.Cast(Of String)) & Errors())
         Assert.All(refusals, Sub(m) Assert.Contains("INFY 2000", m))
+        Dim again() As String = g_arrConQueue.Cast(Of String).Where(Function(m) m.Contains("Bracket Order") AndAlso m.Contains("required 4530000.00")).ToArray
+        Assert.True(again.Any AndAlso again.All(Function(m) m.Contains("INFY 3000")), String.Join(vbLf, again))
     End Sub
 
     ' M-70: the charges of the order on screen (from the brokerage calculator the settings name),
@@ -363,6 +379,29 @@ Public Class OrdersTests
             Dim rate As String = CDec(t("Rate")).ToString(If(exchType = "U", "#,##0.0000", "#,##0.00"))
             Assert.Contains(" to BUY " & CStr(t("ScripName")) & " " & lot & " (0/" & lot & ") at Rs " & rate & If(exch = "B", " BSE", " NSE"), line())
         Finally
+            modWindows.TCPWraper.SendDisconnectMessage(New Byte() {4, 0, &H20, &H79}, True)
+        End Try
+    End Sub
+
+    ' The order book's Cancel All cancels every pending order it lists, the ones placed while the
+    ' book was open too.
+    <Fact>
+    Public Sub CancelAllCancelsTheOrdersPlacedWithTheBookOpen()
+        ConnectFeed()
+        frmMDI.OpenReportWindow(0, False)
+        fReports.cmbOrderExchange.SelectedIndex = 2 ' BSE: the book lists no other test's orders
+        Try
+            For Each q As Integer In {21, 22}
+                OrderWindowForOdin(0, 500209, False, "B", "C", 0, 0, "D", False, False)
+                objOdinBuySell.quavotraTotalQty.Text = CStr(q)
+                objOdinBuySell.quavotraPrice.Text = "1300.00"
+                Submit(objOdinBuySell, "btnSubmit_Click")
+            Next
+            Assert.True(Pump(Function() g_DSOrderHistory.Tables(0).Select("ScripCode=500209 AND Status='Pending'").Length = 2), Errors())
+            Submit(fReports, "btnCancelAll_Click")
+            Assert.True(Pump(Function() Book(500209).All(Function(o) CStr(o("Status")) = "Cancelled")), String.Join(vbLf, Book(500209).Select(Function(o) CStr(o("Status")))) & String.Join(vbLf, Shown) & Errors())
+        Finally
+            fReports.cmbOrderExchange.SelectedIndex = 0
             modWindows.TCPWraper.SendDisconnectMessage(New Byte() {4, 0, &H20, &H79}, True)
         End Try
     End Sub
