@@ -98,20 +98,6 @@ Public Class ReportsTests
         Call New OrderSender().CreateAndSend_CashOrderV2("CLIENT1", 0, sBuySell, sSymbol, lQty, 0, 0, 0, 0, "N", "EQ", 0, False, dRate, 0, False, bGTC, False, iCode, "N", 11, False, False, False, 0, "D", False, "", False, "", Today)
     End Sub
 
-    ' Pixels of a cell, as the grid paints it, that differ from the cell's background: its text.
-    Private Shared Function Ink(ByVal g As DataGridView, ByVal iCol As Integer, ByVal iRow As Integer) As Integer
-        Dim r As Rectangle = g.GetCellDisplayRectangle(iCol, iRow, False)
-        Dim bmp As New Bitmap(g.Width, g.Height)
-        g.DrawToBitmap(bmp, New Rectangle(0, 0, g.Width, g.Height))
-        Dim n As Integer = 0
-        For x As Integer = r.Left + 1 To r.Right - 2
-            For y As Integer = r.Top + 1 To r.Bottom - 2
-                If bmp.GetPixel(x, y) <> bmp.GetPixel(r.Left + 1, r.Top + 1) Then n += 1
-            Next
-        Next
-        Return n
-    End Function
-
     ' Mono draws no cell text in rows lower than the font needs (16 px): the order book, the
     ' analyser's action watch and the MF order book show their values.
     <Fact>
