@@ -97,17 +97,7 @@ Public Class ChartTests
     <Fact>
     Public Sub TickListListsEachTickOnce()
         StartTicks()
-        Dim dt As New DataTable("ScripMaster")
-        For Each c As String In New String() {"ScripCode", "WireCat", "Exch", "ExchType", "Instrument", "Name", "FullName", "Series", "Units"}
-            dt.Columns.Add(c)
-        Next
-        dt.Columns.Add("Expiry", GetType(Long))
-        dt.Columns.Add("MktLot", GetType(Integer))
-        dt.Rows.Add("1594", "A", "N", "C", "", "INFY", "INFOSYS LIMITED", "EQ", "", 0, 1)
-        Module1.g_DSScripMaster = New DataSet
-        Module1.g_DSScripMaster.Tables.Add(dt)
-        GenSetting(1)
-        GenMWSetting()
+        ClientTests.InfyMaster()
         Dim mw As New MarketWatch
         mw.Show()
         mw.MdiParent = frmMDI
