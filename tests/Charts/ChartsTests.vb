@@ -113,17 +113,23 @@ Public Class ChartsTests
         Return Nothing
     End Function
 
+    ' Ticks 20 seconds apart from 9:15, at 100, 101, 102 ..., one unit each.
+    Private Shared Function TicksFromTheOpen(ByVal iCount As Integer) As MyChart.frmChart.Intraday()
+        Dim t(iCount - 1) As MyChart.frmChart.Intraday
+        For i = 0 To iCount - 1
+            t(i).LTP = 100 + i
+            t(i).LTV = 1
+            t(i).mDateTime = Format(#3/2/2026 9:15:00 AM#.AddSeconds(20 * i), "hh:mm:ss tt")
+        Next
+        Return t
+    End Function
+
     ' Three ticks a minute for eight minutes, shown at "1 Minute"; a moving average from the menu
     ' reads the minute bars the chart draws (the study file holds their closes), not the ticks.
     ' A second study (Stochastics) after it leaves the chart taking input.
     <Fact>
     Public Sub IntradayStudyReadsTheBarsTheChartDraws()
-        Dim ticks(23) As MyChart.frmChart.Intraday
-        For i = 0 To 23
-            ticks(i).LTP = 100 + i
-            ticks(i).LTV = 1
-            ticks(i).mDateTime = Format(#3/2/2026 9:15:00 AM#.AddSeconds(20 * i), "hh:mm:ss tt")
-        Next
+        Dim ticks() As MyChart.frmChart.Intraday = TicksFromTheOpen(24)
         Using chart As New MyChart.frmChart, answer As New Timer With {.Interval = 100, .Enabled = True}
             AddHandler answer.Tick, Sub()
                                         For Each dlg As Form In Application.OpenForms.OfType(Of MyChart.frmMA).ToList
@@ -151,12 +157,7 @@ Public Class ChartsTests
     ' each leaves the chart taking input.
     <Fact>
     Public Sub ChartTakesInputAfterItsTickListAndDisplayProperties()
-        Dim ticks(2) As MyChart.frmChart.Intraday
-        For i = 0 To 2
-            ticks(i).LTP = 100 + i
-            ticks(i).LTV = 1
-            ticks(i).mDateTime = Format(#3/2/2026 9:15:00 AM#.AddSeconds(20 * i), "hh:mm:ss tt")
-        Next
+        Dim ticks() As MyChart.frmChart.Intraday = TicksFromTheOpen(3)
         Using chart As New MyChart.frmChart, answer As New Timer With {.Interval = 100, .Enabled = True}
             AddHandler answer.Tick, Sub()
                                         For Each dlg As Form In Application.OpenForms.Cast(Of Form).Where(Function(f) f.Modal AndAlso f.Visible).ToList
