@@ -131,10 +131,7 @@ Partial Public Class ClientTests
     Public Sub MarginAndHoldingsShowTheClientsFigures()
         WebSession("CLIENT1")
         Try
-            Dim replied As Boolean = False
-            AddHandler WebSerMethod.WebRefTTAdv.OrderEntryRequestForCommWithReplyCompleted, Sub(s, e) replied = True
-            Call New OrderSender().CreateAndSendCommOrder(ORDER_ENTRY_TYP.ORD_REQ_PLACE, "SELL", "GOLD 05 Feb 2027", 1, 0, 0, 0, 0, 0, "M", "D", 0, False, 76000, 0, False, False, 4001, "N", 14, False, False, False, 0, 1, Custom.OrderValidity.Day, Now, False)
-            Assert.True(Pump(Function() replied))
+            GoldOrder("SELL", 76000, 14)
             ' a trader's terminal, whose report window fetches no books that would replace the trades booked here
             GlobalParam.iClientType = Custom.ClientType.Trader
             ' the day's trades: TCS (cash, not held), a NIFTY future and GOLD (MCX)

@@ -9,7 +9,7 @@ Partial Public Class ClientTests
         GenSetting(1)
         Try
             ConnectFeed(BrokerServer.Program.Data.DataDir)
-            Call New OrderSender().CreateAndSendCommOrder(ORDER_ENTRY_TYP.ORD_REQ_PLACE, "SELL", "GOLD 05 Feb 2027", 1, 0, 0, 0, 0, 0, "M", "D", 0, False, 76000, 0, False, False, 4001, "N", 13, False, False, False, 0, 1, Custom.OrderValidity.Day, Now, False)
+            GoldOrder("SELL", 76000, 13)
             Dim lines As Func(Of String()) = Function() g_arrConQueue.Cast(Of String).Where(Function(m) m.Contains("SELL GOLD") AndAlso (m.Contains("confirmed by exchange") OrElse m.StartsWith("Trade confirmation"))).ToArray
             Dim trades As Func(Of DataRow()) = Function() g_DSTradesEquity.Tables(0).Select("ClientCode='CLIENT1' AND ScripCode=4001")
             Pump(Function() lines().Length = 2 AndAlso trades().Length > 0)
