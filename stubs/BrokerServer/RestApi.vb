@@ -115,11 +115,11 @@ Public Class RestApi
     End Function
 
     ''' <summary>The login reply body (LoginViaOTPResBodyV2 and the columns OnLoginDone reads), with
-    ''' the user's role (1 client, 2 dealer, 3 manager) from his ClientType in users.csv.
+    ''' the user's role (1 client, 2 dealer, 3 manager) from his Role in users.csv.
     ''' CheckSum comes first and is empty when unused: the terminal's row merge matches on it.</summary>
     Public Shared Function LoginBody(ByVal u As DataRow, ByVal checkSum As String) As JObject
         Dim client As Boolean = CInt(u("ClientType")) = 1
-        Return New JObject From {{"CheckSum", checkSum}, {"Status", 0}, {"ServerDt", Now}, {"ClientType", CInt(u("ClientType"))}, {"UserRole", Math.Min(CInt(u("ClientType")), 3)}, {"LastLogin", ""},
+        Return New JObject From {{"CheckSum", checkSum}, {"Status", 0}, {"ServerDt", Now}, {"ClientType", CInt(u("ClientType"))}, {"UserRole", Array.IndexOf({"Client", "Dealer", "Manager"}, CStr(u("Role"))) + 1}, {"LastLogin", ""},
             {"TCPBcastLocalIP", "127.0.0.1"}, {"TCPBcastPublicIP", "127.0.0.1"}, {"TCPBCastPort", 9001}, {"UDPBcastIP", "239.1.1.1"}, {"UDPBCastPort", 9003},
             {"InteractiveLocalIP", "127.0.0.1"}, {"InteractivePublicIP", "127.0.0.1"}, {"InteractivePort", 9002}, {"Message", "Login successful"},
             {"LastPasswordModify", Now.Date.AddDays(-30)}, {"LastAccessedTime", Now.Date.AddDays(-1)}, {"CleareDt", Now.Date}, {"VersionChanged", 0},

@@ -375,11 +375,10 @@ Public Class SoapApi
         For Each kv In JObject.Parse(RestApi.ProfileJson(u))
             j(kv.Key) = kv.Value
         Next
-        ' This reply is read with its times in seconds from 1980 and with the user role.
+        ' This reply is read with its times in seconds from 1980.
         For Each k As String In {"CleareDt", "ServerDt", "LastAccessedTime"}
             j(k) = CLng((CDate(j(k)) - New Date(1980, 1, 1)).TotalSeconds)
         Next
-        j("UserRole") = Math.Min(CInt(u("ClientType")), 3)
         Dim t As New DataTable("Table")
         For Each kv In j
             t.Columns.Add(kv.Key)

@@ -105,13 +105,13 @@ Friend Module Session
         Return ((BitConverter.ToInt32(h.Skip(h(19) And 15).Take(4).Reverse.ToArray, 0) And &H7FFFFFFF) Mod 1000000).ToString("000000")
     End Function
 
-    ''' <summary>Keeps a dialog's text and closes it (Yes to the logout question).</summary>
+    ''' <summary>Keeps a dialog's text and closes it (Yes to the logout question and to an order's).</summary>
     Private Sub Answer(ByVal f As Form)
         Dim field As Reflection.FieldInfo = f.GetType.GetField("msgbox_text", Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance)
         Dim text As String = If(field Is Nothing, f.Name, CStr(field.GetValue(f)))
         If Not m_Answered.Add(f) Then Exit Sub
         Shown.Add(text)
-        f.BeginInvoke(New Action(Sub() f.DialogResult = If(text = "Do you want to logout ?", DialogResult.Yes, DialogResult.Cancel)))
+        f.BeginInvoke(New Action(Sub() f.DialogResult = If(text = "Do you want to logout ?" OrElse text.Contains("Do You Wish to Place the Order?"), DialogResult.Yes, DialogResult.Cancel)))
     End Sub
 
     ''' <summary>Runs an action while the dialogs it opens are answered as in Login.</summary>
@@ -209,6 +209,35 @@ Public Class SessionTests
         Finally
             AppUserRights.AppRights.MyRights = 4
         End Try
+    End Sub
+
+    ' The dealer's OFS dashboard (001 through the host) asks the client he bids for, as a dealer's
+    ' terminal does: his bid for CLIENT1 is placed, and Refresh lists CLIENT1's bids with it.
+    <Fact>
+    Public Sub DealerBidsForHisClientInOfs()
+        AppUserRights.AppRights.MyRights = 5
+        Try
+            LoggedIn("DEALER1", "01011980", "112233")
+        Finally
+            AppUserRights.AppRights.MyRights = 4
+        End Try
+        TradeStationMain.My.MySettings.Default("RealReports_Equity") = Url & "/Tservice/Equity.asmx"
+        Assert.True(Pump(Function() CTCLClientList.Contains("CLIENT1"))) ' the clients mapped to him
+        Answering(AddressOf frmMDI.mnuOfferforSell.PerformClick)
+        Dim c As Func(Of String, Control) = Function(n) m_frmOFS.Controls.Find(n, True)(0)
+        Dim mw As DataGridView = c("dgMarketWatch"), ob As DataGridView = c("dgOrderBook")
+        Assert.True(c("quavotraClientCode").Visible)
+        mw.CurrentCell = mw.Rows(0).Cells("Symbol")
+        m_frmOFS.CheckControlFocus(Keys.F1, mw)
+        c("quavotraClientCode").Text = "CLIENT1"
+        c("quavotraQty").Text = "10"
+        Answering(AddressOf CType(c("btnSubmitOrder"), Button).PerformClick)
+        Assert.True(Pump(Function() ob.RowCount > 0 AndAlso CStr(ob.Rows(0).Cells("Status").Value) <> "Sending To evrera"), Seen())
+        c("quavotraClientBook").Text = "CLIENT1"
+        Answering(AddressOf CType(c("btnRefresh"), Button).PerformClick)
+        Assert.Equal({"CLIENT1", "DEALER1", "Pending"}, {ob.Rows(0).Cells("ClientCode").Value, ob.Rows(0).Cells("OrderRequesterCode").Value, ob.Rows(0).Cells("Status").Value})
+        m_frmOFS.Close()
+        LoggedOut()
     End Sub
 
     ' M-11, M-12: Reconnect is offered when the broadcast link drops and withdrawn once it is back.
