@@ -15,7 +15,6 @@ Public Class ClientApi
     End Property
     ' The feed stand-in (stubs/BrokerFeed) serves the broadcast and interactive links on this host.
     Private Const FeedIP As String = "127.0.0.1"
-    Private Shared ReadOnly m_LastLogin As New Dictionary(Of String, Date)
 
     Private Shared Function Seconds1980(ByVal d As Date) As UInteger
         Return CUInt(Math.Max(0, (d - New Date(1980, 1, 1)).TotalSeconds))
@@ -109,11 +108,8 @@ Public Class ClientApi
             Return b
         End If
         D.OpenSession(u)
-        Dim last As Date = Now
-        SyncLock m_LastLogin
-            If m_LastLogin.ContainsKey(CStr(u("LoginId"))) Then last = m_LastLogin(CStr(u("LoginId")))
-            m_LastLogin(CStr(u("LoginId"))) = Now
-        End SyncLock
+        D.NoteLogin(CStr(u("LoginId")))
+        Dim last As Date = D.LastLogin(CStr(u("LoginId")))
         Put(b, 16, last.ToString("dd-MMM-yyyy HH:mm:ss"), 50)
         Put(b, 66, FeedIP, 15) : Put(b, 81, FeedIP, 15) : BitConverter.GetBytes(CUShort(9001)).CopyTo(b, 96)
         Put(b, 98, "239.1.1.1", 15) : BitConverter.GetBytes(CUShort(9003)).CopyTo(b, 114)
@@ -123,6 +119,8 @@ Public Class ClientApi
         ' the password was last changed when the user file was last written
         BitConverter.GetBytes(Seconds1980(File.GetLastWriteTime(Path.Combine(D.DataDir, "users.csv")))).CopyTo(b, 200)
         BitConverter.GetBytes(Seconds1980(last)).CopyTo(b, 204)
+        ' VersionChanged: the manager build (TTManager.exe) on the site is newer than VersionNo (12 at 107) of the request
+        b(216) = CByte(RestApi.VersionChanged(Encoding.ASCII.GetString(plain, 107, 12).Trim(" "c, ChrW(0)), "TTManager.exe"))
         ' no machine binding is kept: logins are allowed from any machine (PLMsAllowed 2); bulk orders and running account allowed
         b(221) = 2 : b(222) = 1 : b(223) = 1
         Put(b, 224, "", 15)

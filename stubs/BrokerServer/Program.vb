@@ -6,6 +6,7 @@
 Public Class Program
     Public Shared Data As Store
     <ThreadStatic> Public Shared Caller As IPAddress ' the address of the request this thread serves
+    <ThreadStatic> Public Shared Site As String ' the server's own address as that request named it (http://host:port)
     Private Shared m_LogFile As String
     Private Shared ReadOnly m_LogLock As New Object
 
@@ -55,7 +56,7 @@ Public Class Program
     Private Shared Sub Serve(ByVal c As HttpListenerContext)
         Dim status As Integer = 200, type As String = "text/plain", body() As Byte = {}
         Try
-            Caller = c.Request.RemoteEndPoint.Address
+            Caller = c.Request.RemoteEndPoint.Address : Site = c.Request.Url.GetLeftPart(UriPartial.Authority)
             Dim pathText As String = c.Request.Url.AbsolutePath
             Dim text As String = ""
             If c.Request.HasEntityBody Then

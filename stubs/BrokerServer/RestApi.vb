@@ -115,21 +115,33 @@ Public Class RestApi
     End Function
 
     ''' <summary>The login reply body (LoginViaOTPResBodyV2 and the columns OnLoginDone reads), with
-    ''' the user's role (1 client, 2 dealer, 3 manager) from his Role in users.csv.
+    ''' the user's role (1 client, 2 dealer, 3 manager) from his Role in users.csv, his login before
+    ''' this one, his running-account consent (column RunningAuth) and whether the site holds a newer
+    ''' terminal than the version his login sent.
     ''' CheckSum comes first and is empty when unused: the terminal's row merge matches on it.</summary>
-    Public Shared Function LoginBody(ByVal u As DataRow, ByVal checkSum As String) As JObject
+    Public Shared Function LoginBody(ByVal u As DataRow, ByVal checkSum As String, Optional ByVal version As String = "") As JObject
         Dim client As Boolean = CInt(u("ClientType")) = 1
         Return New JObject From {{"CheckSum", checkSum}, {"Status", 0}, {"ServerDt", Now}, {"ClientType", CInt(u("ClientType"))}, {"UserRole", Array.IndexOf({"Client", "Dealer", "Manager"}, CStr(u("Role"))) + 1}, {"LastLogin", ""},
             {"TCPBcastLocalIP", "127.0.0.1"}, {"TCPBcastPublicIP", "127.0.0.1"}, {"TCPBCastPort", 9001}, {"UDPBcastIP", "239.1.1.1"}, {"UDPBCastPort", 9003},
             {"InteractiveLocalIP", "127.0.0.1"}, {"InteractivePublicIP", "127.0.0.1"}, {"InteractivePort", 9002}, {"Message", "Login successful"},
-            {"LastPasswordModify", Now.Date.AddDays(-30)}, {"LastAccessedTime", Now.Date.AddDays(-1)}, {"CleareDt", Now.Date}, {"VersionChanged", 0},
-            {"IsPLMDefined", "0"}, {"IsPLM", "0"}, {"IsIDBound", "0"}, {"IsIDBound2", "0"}, {"PLMsAllowed", 0}, {"BulkOrderAllowed", 1}, {"RunningAuthorization", "Y"},
+            {"LastPasswordModify", Now.Date.AddDays(-30)}, {"LastAccessedTime", D.LastLogin(CStr(u("LoginId")))}, {"CleareDt", Now.Date}, {"VersionChanged", VersionChanged(version, "TradeStationMain.exe")},
+            {"IsPLMDefined", "0"}, {"IsPLM", "0"}, {"IsIDBound", "0"}, {"IsIDBound2", "0"}, {"PLMsAllowed", 0}, {"BulkOrderAllowed", 1}, {"RunningAuthorization", If(u.Table.Columns.Contains("RunningAuth") AndAlso CStr(u("RunningAuth") & "") = "N", "N", "Y")},
             {"OTPCredentialID", ""}, {"ClientName", CStr(u("Name"))}, {"EmailId", CStr(u("Email"))}, {"MobileNumber", CStr(u("Mobile"))}, {"PasswordChangeFlag", 0},
             {"PasswordChangeMessage", ""}, {"ClientCode", CStr(u("LoginId"))}, {"AllowNseCash", "Y"}, {"AllowNseDeriv", "Y"}, {"AllowBseCash", "Y"}, {"AllowMCXComm", "Y"},
             {"AllowNSEL", "N"}, {"AllowNSECurrency", "Y"}, {"AllowNseMF", "Y"}, {"AllowBseMF", "Y"}, {"AllowMcxSx", "N"}, {"AllowNseComm", "N"}, {"AllowBseDeriv", "Y"},
             {"IsOnlyMF", "N"}, {"DemoTrial", "N"}, {"POAStatus", "Y"}, {"CommodityEnabled", "Y"}, {"DPInfoAvailable", "Y"}, {"PGCharges", 0}, {"CustomerType", If(client, "BASIC", "DEALER")},
             {"DirectMFCharges", 0}, {"ReferralBenefits", 0}, {"SecKey", ""}, {"SASToken", ""}, {"BaseURLZalbevanMob", ""}, {"BaseURLZalbevanTrade", ""},
             {"BaseURLWebsocket", ""}, {"BaseURLZalbevanBhau", ""}, {"BaseURLZalbevanJan", ""}}
+    End Function
+
+    ''' <summary>1 when the download site holds a newer build of the program (www/TTAvatar/Download/ExeVersion4/,
+    ''' as /DownloadURL and GetDownloadURL_New point there) than the version its login sent, else 0.</summary>
+    Public Shared Function VersionChanged(ByVal sent As String, ByVal exe As String) As Integer
+        Dim f As String = Path.Combine(D.DataDir, "www", "TTAvatar", "Download", "ExeVersion4", exe)
+        Dim have As Version = Nothing
+        If Not File.Exists(f) OrElse Not Version.TryParse(sent.Trim, have) Then Return 0
+        ' a product version sent as 1.0.1 is the build 1.0.1.0
+        Return If(Reflection.AssemblyName.GetAssemblyName(f).Version > New Version(have.Major, have.Minor, Math.Max(have.Build, 0), Math.Max(have.Revision, 0)), 1, 0)
     End Function
 
     Private Shared Sub SessionCookies(ByVal u As DataRow, ByVal cookies As List(Of String))
@@ -151,13 +163,14 @@ Public Class RestApi
         End If
         If fail IsNot Nothing Then Return Reply(0, New JObject From {{"CheckSum", ""}, {"Status", 1}, {"Message", fail}})
         SessionCookies(u, cookies)
+        D.NoteLogin(CStr(u("LoginId")))
         Dim sum As String = ""
         If Not withDob Then
             Using sha As SHA256 = SHA256.Create
                 sum = String.Concat(sha.ComputeHash(Encoding.UTF8.GetBytes("CROSSVERIFY|" & CStr(u("LoginId")).ToUpper & "|0|" & S(b, "OTP"))).Select(Function(x) x.ToString("x2")))
             End Using
         End If
-        Dim body As JObject = LoginBody(u, sum)
+        Dim body As JObject = LoginBody(u, sum, S(b, "VersionNo"))
         body("MTFQty") = 0 : body("HaveHolding") = If(D.Holdings.Select("ClientCode='" & CStr(u("LoginId")).Replace("'", "''") & "'").Length > 0, "Y", "N")
         Return Reply(0, body)
     End Function
@@ -166,7 +179,8 @@ Public Class RestApi
         Dim u As DataRow = D.FindUser(S(b, "LoginId"))
         If u Is Nothing OrElse Not D.CheckTotp(u, S(b, "OTP")) Then Return Reply(0, New JObject From {{"Status", 1}, {"Message", "Invalid TOTP"}, {"IsValidOTP", False}})
         D.OpenSession(u)
-        Dim body As JObject = LoginBody(u, "")
+        D.NoteLogin(CStr(u("LoginId")))
+        Dim body As JObject = LoginBody(u, "", S(b, "VersionNo"))
         body("IsValidOTP") = True
         Return Reply(0, body)
     End Function
@@ -182,11 +196,11 @@ Public Class RestApi
     Private Shared ReadOnly m_IndicesTold As New HashSet(Of String)
 
     Public Shared Function ProfileJson(ByVal u As DataRow) As String
-        Dim newIndices As Boolean
+        Dim newIndices As Boolean, last As Date = D.LastLogin(CStr(u("LoginId")))
         SyncLock m_IndicesTold
             newIndices = m_IndicesTold.Add(CStr(u("LoginId")))
         End SyncLock
-        Return JsonOut(New JObject From {{"UserDescription", CStr(u("Role"))}, {"Status", "0"}, {"Msg", "Welcome " & CStr(u("Name")) & ", last login " & Now.Date.AddDays(-1).ToString("dd-MMM-yyyy")},
+        Return JsonOut(New JObject From {{"UserDescription", CStr(u("Role"))}, {"Status", "0"}, {"Msg", "Welcome " & CStr(u("Name")) & If(last.Year > 1980, ", last login " & last.ToString("dd-MMM-yyyy HH:mm"), "")},
             {"AllowNCDEX", "N"}, {"AllowBSEFO", "Y"}, {"IsRegiteredForTM", "Y"}, {"IsCommIntraAllowed", "Y"}, {"IsRegiteredForTMDR", "Y"}, {"IsRegiteredForTMCurr", "Y"},
             {"PassChangeFlag", "0"}, {"PassChangeMessage", ""}, {"BSECashViewRights", "Y"}, {"NSECashViewRights", "Y"}, {"NSEFOViewRights", "Y"}, {"BSEFOViewRights", "Y"},
             {"IsChangeInIndice", If(newIndices, "Y", "N")}, {"IsOIClient", "N"}, {"Category", "A"}, {"MCXCommViewRights", "Y"}, {"BSECurrViewRights", "Y"}, {"NSECurrViewRights", "Y"}})
@@ -208,7 +222,7 @@ Public Class RestApi
         If u Is Nothing OrElse D.GetPin(CStr(u("LoginId"))) = "" OrElse D.GetPin(CStr(u("LoginId"))) <> pin Then Return Reply(0, New JObject From {{"Status", 1}, {"Message", "Invalid PIN"}})
         SessionCookies(u, cookies)
         Dim body As JObject = LoginBody(u, "")
-        body("LastloginDate") = Now.Date.AddDays(-1) : body("AttemptMPINCountLeft") = "3"
+        body("LastloginDate") = D.LastLogin(CStr(u("LoginId"))) : body("AttemptMPINCountLeft") = "3"
         Return Reply(0, body)
     End Function
 #End Region

@@ -241,7 +241,15 @@ Public Class SoapApi
                 Dim ds As New DataSet : ds.Tables.Add(t) : Return New XmlResult(ds)
             Case "SaveUserSystemInfo", "SetPLMRequest_New1", "SetBindingRequest_New1", "PLMsAllowed", "CheckService", "SetUserAction", "OrderTimeTrace" : Return Nothing
             Case "SetPLM" : Return 1
-            Case "RunningAccountAuthorization_New" : Return True
+            Case "RunningAccountAuthorization_New"
+                ' RunningAuthorization: client code (10), ..., agree Y or disagree N at 101, kept in users.csv
+                Dim b() As Byte = Convert.FromBase64String(p(0)), u As DataRow = D.FindUser(Encoding.ASCII.GetString(b, 0, 10))
+                If u Is Nothing Then Return False
+                SyncLock D.Lock
+                    u("RunningAuth") = ChrW(b(101)).ToString
+                    D.WriteCsv("users.csv", D.Users)
+                End SyncLock
+                Return True
             Case "UploadFile"
                 Dim dir As String = Path.Combine(D.DataDir, "uploads")
                 Directory.CreateDirectory(dir)
@@ -260,7 +268,7 @@ Public Class SoapApi
                 If u Is Nothing Then Return "You are not authorized"
                 Return "STUBBANK|" & CStr(u("LoginId"))
             Case "ChangeBCASTServerIPNew" : Return "127.0.0.1|127.0.0.1"
-            Case "GetDownloadURL_New" : Return "/TTAvatar/Download/ExeVersion4/"
+            Case "GetDownloadURL_New" : Return Program.Site & "/TTAvatar/Download/ExeVersion4/TTManager.exe" ' 011's new build (RestApi.VersionChanged)
             Case "HOCallRequestNew1" : Return New WithOut With {.Value = New Byte() {}, .Name = "bIsCompress", .OutValue = False}
             Case "GetIndiceValue" : Return New Byte() {}
             Case "GetIndices"
@@ -326,8 +334,10 @@ Public Class SoapApi
                 Dim n() As String = CStr(u("Name")).Split(" "c)
                 Return String.Join("|", {CStr(u("LoginId")), "", n(0) & " ", If(n.Length > 1, n(1), ""), "", "", "", "", "", "", "", CStr(u("Mobile")), CStr(u("Email")), "STUBDP", CStr(u("LoginId"))})
             Case "WIREBrokerageInfo"
-                ' the broker's tariff: intra-settlement and fund charges, then % and minimum per trade/delivery, F&O per lot
-                Return String.Join("|", {p(1).Trim.ToUpper, "", "0", "0", "0.05", "0.5", "0.01", "0.05", "0.05", "0.5", "0.01", "0.05", "20", "20"})
+                ' the client's tariff of brokerage.csv: intra-settlement and fund charges, then % and minimum per trade/delivery (BSE, NSE), F&O per lot
+                Dim f As String = Path.Combine(D.DataDir, "brokerage.csv")
+                Dim row As String = If(IO.File.Exists(f), IO.File.ReadAllLines(f).Skip(1).FirstOrDefault(Function(l) l.Split(","c)(0).ToUpper = p(1).Trim.ToUpper), Nothing)
+                Return If(row Is Nothing, "", p(1).Trim.ToUpper & "||" & String.Join("|", row.Split(","c).Skip(1)))
             Case "GetShortClients", "GetShortClientsHold"
                 Dim ds As New DataSet : ds.Tables.Add(ShortClients(p(0), name = "GetShortClientsHold")) : Return Store.Codec(ds)
         End Select
@@ -371,7 +381,8 @@ Public Class SoapApi
         Program.Log("password login " & If(code = "", mail, code) & ": " & If(u Is Nothing, "refused", "accepted"))
         If u Is Nothing Then Return GeneralError(If(code = "", mail, code), "Invalid user ID or password")
         D.OpenSession(u)
-        Dim j As JObject = RestApi.LoginBody(u, "")
+        D.NoteLogin(CStr(u("LoginId")))
+        Dim j As JObject = RestApi.LoginBody(u, "", Field(req, 157, 12))
         For Each kv In JObject.Parse(RestApi.ProfileJson(u))
             j(kv.Key) = kv.Value
         Next

@@ -18,6 +18,7 @@ Public Class Store
     Public Trades As DataTable   ' the terminal's "Trade" schema (XMLHandler.getTradesEquityDS)
     Public ReadOnly History As DataTable = OrderTable() ' each state an order went through, oldest first
     Public Pins As DataTable
+    Private Logins As DataTable ' each user's latest login and the one before it (logins.csv)
     Private Prices As New Dictionary(Of String, Decimal)
     Private PriceRows As New Dictionary(Of String, DataRow)
     Private m_PricesStamp As Date
@@ -47,6 +48,8 @@ Public Class Store
         Indices = ReadCsv("indices.csv", Nothing)
         Pins = ReadCsv("pins.csv", New DataTable("Pins"))
         If Pins.Columns.Count = 0 Then Pins.Columns.Add("LoginId") : Pins.Columns.Add("Pin")
+        Logins = ReadCsv("logins.csv", New DataTable("Logins"))
+        If Logins.Columns.Count = 0 Then Logins.Columns.Add("LoginId") : Logins.Columns.Add("LastLogin") : Logins.Columns.Add("PreviousLogin")
         Orders = ReadCsv("orders.csv", OrderTable())
         Trades = ReadCsv("trades.csv", TradeTable())
         For Each r As DataRow In Orders.Rows
@@ -230,6 +233,26 @@ Public Class Store
             WriteCsv("pins.csv", Pins)
         End SyncLock
     End Sub
+
+    ''' <summary>A new login of the user (his first check passed): his latest login becomes the one before.</summary>
+    Public Sub NoteLogin(ByVal loginId As String)
+        SyncLock Lock
+            Dim r As DataRow = Logins.Rows.Cast(Of DataRow).FirstOrDefault(Function(x) CStr(x("LoginId")) = loginId)
+            If r Is Nothing Then r = Logins.Rows.Add(loginId)
+            r("PreviousLogin") = r("LastLogin") : r("LastLogin") = Now.ToString("yyyy-MM-ddTHH:mm:ss")
+            WriteCsv("logins.csv", Logins)
+        End SyncLock
+    End Sub
+
+    ''' <summary>The user's login before the one he is in, or 1 Jan 1980 when he had none.</summary>
+    Public Function LastLogin(ByVal loginId As String) As Date
+        SyncLock Lock
+            For Each r As DataRow In Logins.Rows
+                If CStr(r("LoginId")) = loginId AndAlso r("PreviousLogin") IsNot DBNull.Value Then Return Date.Parse(CStr(r("PreviousLogin")), Globalization.CultureInfo.InvariantCulture, Globalization.DateTimeStyles.AssumeLocal)
+            Next
+        End SyncLock
+        Return New Date(1980, 1, 1)
+    End Function
 
     ''' <summary>Opens a session after a passed check and returns its token (the 5paisacookie value).</summary>
     Public Function OpenSession(ByVal u As DataRow) As String

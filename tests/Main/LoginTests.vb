@@ -73,10 +73,19 @@ Public Class LoginTests
 
         ' logout (answered Yes) brings the login window back
         frmMDI.LogoutToolStripMenuItem.PerformClick()
-        tmr.Stop()
         Assert.Equal("", g_OrderRequestCode)
         Assert.False(frmMDI.pnlMenuPanel.Enabled)
         Assert.True(frmLogin.Visible)
+
+        ' the day's second login takes the masters it has: none is downloaded again
+        Dim masters As Func(Of Integer) = Function() File.ReadAllLines(m_Log).Count(Function(l) l.Contains("GET /Download/TTADVClient/ScripMaster"))
+        Dim before As Integer = masters()
+        frmLogin.quavotraUsername.Text = "CLIENT1"
+        frmLogin.btnlgetotp.PerformClick()
+        tmr.Stop()
+        Assert.Equal("CLIENT1", g_OrderRequestCode)
+        Assert.True(frmMarketWatch.Grid.Rows.Count > 1)
+        Assert.Equal(before, masters())
     End Sub
 
 End Class

@@ -105,12 +105,21 @@ Friend Module Session
         Return ((BitConverter.ToInt32(h.Skip(h(19) And 15).Take(4).Reverse.ToArray, 0) And &H7FFFFFFF) Mod 1000000).ToString("000000")
     End Function
 
-    ''' <summary>Keeps a dialog's text and closes it (Yes to the logout question and to an order's).</summary>
+    ''' <summary>Keeps a dialog's text and closes it (Yes to the logout question and to an order's;
+    ''' the running-account consent agreed to).</summary>
     Private Sub Answer(ByVal f As Form)
         Dim field As Reflection.FieldInfo = f.GetType.GetField("msgbox_text", Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance)
         Dim text As String = If(field Is Nothing, f.Name, CStr(field.GetValue(f)))
         If Not m_Answered.Add(f) Then Exit Sub
         Shown.Add(text)
+        Dim consent As frmRunningAccount = TryCast(f, frmRunningAccount)
+        If consent IsNot Nothing Then
+            consent.BeginInvoke(New Action(Sub()
+                                               consent.optAgreeAndAuthorize.Checked = True
+                                               consent.btnContinue.PerformClick()
+                                           End Sub))
+            Exit Sub
+        End If
         f.BeginInvoke(New Action(Sub() f.DialogResult = If(text = "Do you want to logout ?" OrElse text.Contains("Do You Wish to Place the Order?"), DialogResult.Yes, DialogResult.Cancel)))
     End Sub
 
@@ -209,6 +218,22 @@ Public Class SessionTests
         Finally
             AppUserRights.AppRights.MyRights = 4
         End Try
+    End Sub
+
+    ' A client not yet authorised is asked the running-account consent at his login, once: his
+    ' consent is kept, and his next login goes without it.
+    <Fact>
+    Public Sub RunningAccountConsentIsAskedOnce()
+        LoggedOut()
+        Login("CLIENT3", "10031992", "135790")
+        Assert.True("CLIENT3" = g_OrderRequestCode, Seen())
+        Assert.Contains("frmRunningAccount", Shown)
+        LoggedOut()
+        Shown.Clear()
+        Login("CLIENT3", "10031992", "135790")
+        Assert.True("CLIENT3" = g_OrderRequestCode, Seen())
+        Assert.DoesNotContain("frmRunningAccount", Shown)
+        LoggedOut()
     End Sub
 
     ' The dealer's OFS dashboard (001 through the host) asks the client he bids for, as a dealer's
