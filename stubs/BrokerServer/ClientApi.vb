@@ -343,11 +343,11 @@ Public Class ClientApi
             ' 011 finds a derivative's kind in Series too (XX for a future, as SetExpiries looks them up),
             ' holds the tick size as a whole number of paise (IsMultipleOfTick; its prices are whole paise,
             ' so currency's quarter paise is one), and looks contracts up by their expiry time: 2:30 PM (CreateDeriCondition,
-            ' CreateCurrCondition), for MCX 23:59:59 (CreateCommodityCondition)
+            ' CreateCurrCondition), for MCX 23:59:59 (CreateCommodityCondition), as MasterTable holds them
             For Each r As DataRow In ds.Tables(0).Rows
                 If r("Series") Is DBNull.Value AndAlso Not m.EndsWith("C") Then r("Series") = r("CpType")
                 If r("TickSize") IsNot DBNull.Value Then r("TickSize") = Math.Ceiling(CDec(r("TickSize")) * 100)
-                If CLng(r("Expiry")) > 0 Then r("Expiry") = CLng(r("Expiry")) + If(m.EndsWith("MD"), 86399, 52200)
+                If CLng(r("Expiry")) > 0 AndAlso Not m.EndsWith("MD") Then r("Expiry") = CLng(r("Expiry")) + 52200
             Next
             File.WriteAllBytes(Path.Combine(master, "ScripMaster" & m.Split(":"c)(0) & ".bin"), Store.Codec(ds))
         Next

@@ -344,9 +344,19 @@ Public Class OrdersTests
             Assert.True(Pump(Function() g_DSTradesEquity.Tables(0).Select("ScripCode='4001'").Length = 2 AndAlso lines().Length = 2), String.Join(vbLf, g_arrConQueue.Cast(Of String)) & Errors())
             Assert.Contains(lines(), Function(m) m.Contains("MCX Order ID: ") AndAlso m.Contains("MCX Trade ID"))
             ' M-73: a GTD sell above the market, as the basket places it (its date picker holds the time of day too),
-            ' is confirmed by exchange as GTD till that day, which the order's row then holds
+            ' is confirmed by exchange as GTD till that day, which the order's row then holds; the basket
+            ' finds the contract from MCX > Futures > GOLD and its expiry, as its Add does (GetScripCode)
+            Dim f As New frmBasketOrder With {.MdiParent = frmMDI}
+            f.Show()
+            CType(Field(f, "cmbExch"), ComboBox).SelectedItem = "MCX"
+            CType(Field(f, "cmbExchType"), ComboBox).SelectedItem = "Futures"
+            f.txtSymbol.Text = "GOLD"
+            Run(f, "txtSymbol_LostFocus", f.txtSymbol, EventArgs.Empty)
+            Dim code As String = CType(Field(f, "txtScripCode"), Control).Text
+            f.Close()
+            Assert.Equal("4001", code)
             Dim upTo As Date = GetDate.Date.AddDays(2).AddHours(15)
-            Assert.Equal("", UploadBasketOrder(g_ClientCode, "S", 4001, 1, "M", "D", False, 80000, 0, False, 0, False, "D", False, "GTD", upTo, ""))
+            Assert.Equal("", UploadBasketOrder(g_ClientCode, "S", CLng(code), 1, "M", "D", False, 80000, 0, False, 0, False, "D", False, "GTD", upTo, ""))
             Dim gtd As Func(Of DataRow) = Function() g_DSOrderHistory.Tables(0).Select("ScripCode='4001' AND OrderValidity=1").LastOrDefault
             Assert.True(Pump(Function() gtd() IsNot Nothing AndAlso CStr(gtd()("Status")) = OrdStatusConfByExch), String.Join(vbLf, g_arrConQueue.Cast(Of String)) & Errors())
             Assert.Equal(upTo.Date, CDate(gtd()("OrderValidityUpTo")))
