@@ -236,16 +236,21 @@ Public Class SessionTests
         LoggedOut()
     End Sub
 
-    ' The dealer's OFS dashboard (001 through the host) asks the client he bids for, as a dealer's
-    ' terminal does: his bid for CLIENT1 is placed, and Refresh lists CLIENT1's bids with it.
-    <Fact>
-    Public Sub DealerBidsForHisClientInOfs()
+    ' DEALER1 logged in through the manager build (rights 5), which the suite's other tests then do not run as.
+    Private Shared Sub DealerLoggedIn()
         AppUserRights.AppRights.MyRights = 5
         Try
             LoggedIn("DEALER1", "01011980", "112233")
         Finally
             AppUserRights.AppRights.MyRights = 4
         End Try
+    End Sub
+
+    ' The dealer's OFS dashboard (001 through the host) asks the client he bids for, as a dealer's
+    ' terminal does: his bid for CLIENT1 is placed, and Refresh lists CLIENT1's bids with it.
+    <Fact>
+    Public Sub DealerBidsForHisClientInOfs()
+        DealerLoggedIn()
         TradeStationMain.My.MySettings.Default("RealReports_Equity") = Url & "/Tservice/Equity.asmx"
         Assert.True(Pump(Function() CTCLClientList.Contains("CLIENT1"))) ' the clients mapped to him
         Answering(AddressOf frmMDI.mnuOfferforSell.PerformClick)
@@ -374,12 +379,7 @@ Public Class SessionTests
     ' M-21: Settings › Links › evrera opens the broker's site (for a dealer, who types a client first).
     <Fact>
     Public Sub EvreraLinkOpensTheSite()
-        AppUserRights.AppRights.MyRights = 5
-        Try
-            LoggedIn("DEALER1", "01011980", "112233")
-        Finally
-            AppUserRights.AppRights.MyRights = 4
-        End Try
+        DealerLoggedIn()
         frmMDI.mnu5paisa.PerformClick()
         Assert.NotNull(Browser("evrera Website"))
         Browser("evrera Website").Close()
