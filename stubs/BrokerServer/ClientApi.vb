@@ -38,7 +38,10 @@ Public Class ClientApi
     Public Shared Function Invoke(ByVal name As String, ByVal op As XElement) As Object
         Dim p As List(Of String) = op.Elements.Select(Function(e) e.Value).ToList
         Dim ns As String = op.Name.NamespaceName
-        If Not File.Exists(Path.Combine(D.DataDir, "www", "myip.aspx")) Then WriteDownloads()
+        ' once, by the first of the calls that come together
+        SyncLock GetType(ClientApi)
+            If Not File.Exists(Path.Combine(D.DataDir, "www", "myip.aspx")) Then WriteDownloads()
+        End SyncLock
         Select Case name
             Case "LoginRequestNew1"
                 If ns = "http://trading.example/" Then Return Login(Convert.FromBase64String(p(0)))
