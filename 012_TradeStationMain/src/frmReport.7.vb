@@ -293,20 +293,7 @@ Partial Public Class frmReport
                     sSeriesType = GetSeriesType(chrExch & chrExchType & intScripCode)
 
                     grOrders.Rows(arrRow.GetUpperBound(0) - intRow).Cells(m_Series).Value = sSeriesType
-                    ' Clearing NullValue on the column's default style affects every Expand cell
-                    ' in the column that has no value, not only this row.
-                    If IsDBNull(arrRow(intRow)("ImgFlag")) = False AndAlso arrRow(intRow)("ImgFlag").ToString = "N" Then
-                        DirectCast(grOrders.Columns("Expand"), DataGridViewImageColumn).DefaultCellStyle.NullValue = Nothing
-                        grOrders.Rows(arrRow.GetUpperBound(0) - intRow).Cells("Expand").Tag = ""
-                        grOrders.Rows(arrRow.GetUpperBound(0) - intRow).Cells("Expand").ToolTipText = " "
-                    Else
-                        ' Rows whose ImgFlag is not "N" get the plus image, with "Expand" as both
-                        ' tag and tooltip.
-                        grOrders.Rows(arrRow.GetUpperBound(0) - intRow).Cells("Expand").Value = My.Resources.plus
-                        grOrders.Rows(arrRow.GetUpperBound(0) - intRow).Cells("Expand").Tag = "Expand"
-                        grOrders.Rows(arrRow.GetUpperBound(0) - intRow).Cells("Expand").ToolTipText = "Expand"
-
-                    End If
+                    SetExpandCell(grOrders.Rows(arrRow.GetUpperBound(0) - intRow).Cells("Expand"), arrRow(intRow))
 
                     ' For exchange M or segment X, the four SMO rate cells are shown as 0.00 and
                     ' the order's own SMO fields are not read.

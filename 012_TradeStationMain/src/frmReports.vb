@@ -20,6 +20,24 @@ Partial Public Class frmReport
 #End Region
 
     ''' <summary>
+    ''' An order row's Expand cell from its ImgFlag: "N" gives no image, an empty tag and a blank
+    ''' tooltip; any other value the plus image, with "Expand" as both tag and tooltip.
+    ''' </summary>
+    Private Sub SetExpandCell(ByVal cell As DataGridViewCell, ByVal DR As DataRow)
+        ' Clearing NullValue on the column's default style affects every Expand cell in the column
+        ' that has no value, not only this row.
+        If IsDBNull(DR("ImgFlag")) = False AndAlso DR("ImgFlag").ToString = "N" Then
+            DirectCast(grOrders.Columns("Expand"), DataGridViewImageColumn).DefaultCellStyle.NullValue = Nothing
+            cell.Tag = ""
+            cell.ToolTipText = " "
+        Else
+            cell.Value = My.Resources.plus
+            cell.Tag = "Expand"
+            cell.ToolTipText = "Expand"
+        End If
+    End Sub
+
+    ''' <summary>
     ''' Writes one order row into the grid, only for the logged-in client. When bForModify is set it
     ''' overwrites the row whose ID matches and leaves the grid alone if none does. Otherwise it
     ''' inserts a new row at the top.
@@ -59,15 +77,7 @@ Partial Public Class frmReport
                 i = 0
                 ' The Expand cell as FillOrderData sets it: Cancel All sends only rows with its
                 ' tooltip.
-                If IsDBNull(DR("ImgFlag")) = False AndAlso DR("ImgFlag").ToString = "N" Then
-                    DirectCast(grOrders.Columns("Expand"), DataGridViewImageColumn).DefaultCellStyle.NullValue = Nothing
-                    grOrders.Rows(i).Cells("Expand").Tag = ""
-                    grOrders.Rows(i).Cells("Expand").ToolTipText = " "
-                Else
-                    grOrders.Rows(i).Cells("Expand").Value = My.Resources.plus
-                    grOrders.Rows(i).Cells("Expand").Tag = "Expand"
-                    grOrders.Rows(i).Cells("Expand").ToolTipText = "Expand"
-                End If
+                SetExpandCell(grOrders.Rows(i).Cells("Expand"), DR)
             End If
 
             Dim SeriesType As String = "XX"
