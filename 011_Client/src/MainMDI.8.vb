@@ -71,7 +71,7 @@ Partial Public Class MainMDI
                                 End If
 
                                 lvwItem.SubItems(.Columns("Exchange OrderID").Index).Text = DR("ExchangeOrderID")
-                                lvwItem.SubItems(.Columns("Exchange Time").Index).Text = Date.ParseExact(Format(Functions.MyFunc.SecondsFrom1980ToDt(CUInt(DR("ExchangeTradeTime"))), "hh:mm:ss tt dd/MM/yyyy"), "hh:mm:ss tt dd/MM/yyyy", Nothing)
+                                lvwItem.SubItems(.Columns("Exchange Time").Index).Text = Functions.MyFunc.SecondsFrom1980ToDt(CUInt(DR("ExchangeTradeTime")))
                                 lvwItem.SubItems(.Columns("Trade ID").Index).Text = CLng(DR("ExchangeTradeID"))
 
                                 lvwItem.SubItems(.Columns("TradeType").Index).Text = "Online"

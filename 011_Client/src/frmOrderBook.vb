@@ -875,10 +875,9 @@ Public Class frmOrderBook
                             NewIt.SubItems(lstvGrid.Columns(m_PendingQty).Index).Text = CLng(.Item("PendingQty"))
                         End If
                         NewIt.SubItems(lstvGrid.Columns(m_ExchangeOrderID).Index).Text = CLng(.Item("ExchangeOrderID"))
-                        ' The formatted text is parsed back with the format it was written in and
-                        ' turned into text again. The cell therefore shows the culture's general
-                        ' date format.
-                        NewIt.SubItems(lstvGrid.Columns(m_LastExchangeTime).Index).Text = Date.ParseExact(Format(MyFunc.SecondsFrom1980ToDt(.Item("ExchangeTradeTime")), "hh:mm:ss tt dd/MM/yyyy"), "hh:mm:ss tt dd/MM/yyyy", Nothing)
+                        ' The exchange time is turned into text as a date, so the cell shows the
+                        ' culture's general date format.
+                        NewIt.SubItems(lstvGrid.Columns(m_LastExchangeTime).Index).Text = MyFunc.SecondsFrom1980ToDt(.Item("ExchangeTradeTime"))
                         NewIt.SubItems(lstvGrid.Columns(m_ExchTradeID).Index).Text = CLng(.Item("ExchangeTradeID"))
                         ' Only "ON" counts as online. Any other value is shown as Offline on a
                         ' light blue row.
