@@ -416,7 +416,7 @@ Public Class Store
         Dim used As Decimal = MfApi.BuyAmount(client) + pend
         For Each t As DataRow In Trades.Rows
             If CStr(t("ClientCode")) <> client Then Continue For
-            Dim q As Decimal = CDec(t("Qty")) * CDec(t("Multiplier")) * If(CStr(t("BuySell")) = "B", 1, -1), k As String = CStr(t("Exch")) & "," & CStr(t("ExchType")) & "," & CStr(t("ScripCode"))
+            Dim q As Decimal = SignedUnits(t), k As String = CStr(t("Exch")) & "," & CStr(t("ExchType")) & "," & CStr(t("ScripCode"))
             Dim v As Decimal = q * Decimal.Parse(CStr(t("Rate")), Globalization.CultureInfo.InvariantCulture)
             used += v : mtm -= v : net(k) = If(net.ContainsKey(k), net(k), 0D) + q
         Next
@@ -431,7 +431,12 @@ Public Class Store
     ''' <summary>Units of a contract the client sold short today, which a buy covers without margin.</summary>
     Private Function ShortUnits(ByVal client As String, ByVal exch As String, ByVal exchType As String, ByVal code As Long) As Decimal
         If exchType = "C" Then Return 0
-        Return Math.Max(0D, -Trades.Rows.Cast(Of DataRow).Where(Function(t) CStr(t("ClientCode")) = client AndAlso CStr(t("Exch")) = exch AndAlso CStr(t("ExchType")) = exchType AndAlso CLng(t("ScripCode")) = code).Sum(Function(t) CDec(t("Qty")) * CDec(t("Multiplier")) * If(CStr(t("BuySell")) = "B", 1, -1)))
+        Return Math.Max(0D, -Trades.Rows.Cast(Of DataRow).Where(Function(t) CStr(t("ClientCode")) = client AndAlso CStr(t("Exch")) = exch AndAlso CStr(t("ExchType")) = exchType AndAlso CLng(t("ScripCode")) = code).Sum(AddressOf SignedUnits))
+    End Function
+
+    ''' <summary>A trade's units, bought positive and sold negative.</summary>
+    Private Shared Function SignedUnits(ByVal t As DataRow) As Decimal
+        Return CDec(t("Qty")) * CDec(t("Multiplier")) * If(CStr(t("BuySell")) = "B", 1, -1)
     End Function
 
     Private Function Mult(ByVal o As DataRow) As Decimal
@@ -502,6 +507,9 @@ Public Class Store
                 o("UniqueOrderID") = uniqueId : o("OrderValidity") = validity : o("OrderValidityUpTo") = validUpTo : o("UniqueKey") = CStr(o("BrokerOrderId")) : o("MTFFlag") = If(mtf = "Y", "Y", "N")
                 o("SMOSLLimitRate") = 0 : o("SMOProfitRate") = 0 : o("SMOSLTriggerRate") = 0 : o("SMOTrailingSL") = 0
                 Dim lst As Decimal = LastRate(exch, exchType, code)
+                ' a buy's margin: the units it adds beyond a short it covers, at its price
+                Dim need As Decimal = 0, avail As Decimal = 0
+                If buySell = "B" Then need = Math.Max(0D, qty * Mult(o) - ShortUnits(client, exch, exchType, code)) * If(atMarket, lst, price) : avail = Margin(client)(2)
                 Dim reason As String = ""
                 If s Is Nothing Then
                     reason = "Invalid scrip"
@@ -511,8 +519,8 @@ Public Class Store
                     reason = "Invalid order side"
                 ElseIf Not atMarket AndAlso price <= 0 Then
                     reason = "Invalid price"
-                ElseIf buySell = "B" AndAlso Math.Max(0D, qty * Mult(o) - ShortUnits(client, exch, exchType, code)) * If(atMarket, lst, price) > Margin(client)(2) Then
-                    reason = "Insufficient margin: required " & (Math.Max(0D, qty * Mult(o) - ShortUnits(client, exch, exchType, code)) * If(atMarket, lst, price)).ToString("0.00") & ", available " & Margin(client)(2).ToString("0.00")
+                ElseIf buySell = "B" AndAlso need > avail Then
+                    reason = "Insufficient margin: required " & need.ToString("0.00") & ", available " & avail.ToString("0.00")
                 ElseIf buySell = "S" AndAlso Not intraday AndAlso exchType = "C" AndAlso qty > HeldQty(client, exch, exchType, code) - PendingSellQty(client, exch, exchType, code) Then
                     reason = "Insufficient holding to sell"
                 End If
