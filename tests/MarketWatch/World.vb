@@ -182,6 +182,10 @@ Friend Module Modal
     ''' <summary>Types a file name into a file dialog and accepts it.</summary>
     Friend Function FileName(ByVal path As String) As Action(Of Form)
         Return Sub(f As Form)
+                   ' Mono's dialog, reopened on a folder that is gone (~/.mono/mwf_config), starts on its own Desktop,
+                   ' where Save never returns: the Personal folder is taken first
+                   Dim home As Control = All(f).First(Function(x) x.GetType.Name = "PopupButton" AndAlso x.Text = "Personal")
+                   GetType(Control).GetMethod("OnClick", Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance).Invoke(home, {EventArgs.Empty})
                    Dim box As Control = All(f).First(Function(x) TypeOf x Is ComboBox AndAlso CType(x, ComboBox).DropDownStyle = ComboBoxStyle.DropDown)
                    box.Text = path
                    Buttons(f).First(Function(b) {"Save", "Open"}.Contains(b.Text.Replace("&", ""))).PerformClick()
