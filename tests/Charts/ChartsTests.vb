@@ -96,14 +96,20 @@ Public Class ChartsTests
             ticks(i).mDateTime = Format(MyChart.MyFunc.SecondsFrom1980ToDt(t.LastTime), "hh:mm:ss tt")
         Next
         Using chart As New MyChart.frmChart
-            chart.Show()
-            chart.OpenChartIntraDayExist(7, "ABC", ticks, 1)
+            ShowIntraday(chart, "ABC", ticks)
             Dim field = Function(n As String) GetType(MyChart.frmChart).GetField(n, Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance).GetValue(chart)
             Assert.Equal(102.5, field("High"))
             Assert.Equal(99.0, field("Low"))
             Assert.StartsWith("[7]ABC 101.00 / 2 - 09:17:00 AM", chart.Text)
         End Using
     End Sub
+
+    ' Shows the chart with the ticks of scrip 7 (OpenChartIntraDayExist) and gives its context menu.
+    Private Shared Function ShowIntraday(ByVal chart As MyChart.frmChart, ByVal sName As String, ByVal ticks() As MyChart.frmChart.Intraday) As ToolStripItemCollection
+        chart.Show()
+        chart.OpenChartIntraDayExist(7, sName, ticks, 1)
+        Return chart.Controls.Find("picChart", True)(0).ContextMenuStrip.Items
+    End Function
 
     Private Shared Function MenuItem(ByVal items As ToolStripItemCollection, ByVal sName As String) As ToolStripItem
         For Each m As ToolStripItem In items
@@ -140,9 +146,7 @@ Public Class ChartsTests
                                             CType(dlg.Controls.Find("Button1", True)(0), Button).PerformClick()
                                         Next
                                     End Sub
-            chart.Show()
-            chart.OpenChartIntraDayExist(7, "MINBARS", ticks, 1)
-            Dim menu As ToolStripItemCollection = chart.Controls.Find("picChart", True)(0).ContextMenuStrip.Items
+            Dim menu As ToolStripItemCollection = ShowIntraday(chart, "MINBARS", ticks)
             MenuItem(menu, "MinuteToolStripMenuItem").PerformClick()
             MenuItem(menu, "MovingAverageToolStripMenuItem").PerformClick()
             MenuItem(menu, "StochasticsToolStripMenuItem").PerformClick()
@@ -164,9 +168,7 @@ Public Class ChartsTests
                                             If TypeOf dlg Is MyChart.frmTickList Then dlg.Close() Else CType(dlg.Controls.Find("Button2", True)(0), Button).PerformClick()
                                         Next
                                     End Sub
-            chart.Show()
-            chart.OpenChartIntraDayExist(7, "TICKLIST", ticks, 1)
-            Dim menu As ToolStripItemCollection = chart.Controls.Find("picChart", True)(0).ContextMenuStrip.Items
+            Dim menu As ToolStripItemCollection = ShowIntraday(chart, "TICKLIST", ticks)
             MenuItem(menu, "ShowTicklistingToolStripMenuItem").PerformClick()
             Assert.True(chart.Enabled)
             MenuItem(menu, "ToolStripMenuItem7").PerformClick()

@@ -103,7 +103,8 @@ Public Class ChartTests
         mw.MdiParent = frmMDI
         mw.PopulateDefaultGrid("N,C,1594")
         mw.Grid.Select(1, 0)
-        GetType(MarketWatch).GetMethod("mnuTickList_Click", Reflection.BindingFlags.Instance Or Reflection.BindingFlags.NonPublic).Invoke(mw, {Nothing, EventArgs.Empty})
+        Dim tickList As Action = Sub() GetType(MarketWatch).GetMethod("mnuTickList_Click", Reflection.BindingFlags.Instance Or Reflection.BindingFlags.NonPublic).Invoke(mw, {Nothing, EventArgs.Empty})
+        tickList()
         Dim rows As Func(Of String()) = Function() objTickList.ListView1.Items.Cast(Of ListViewItem).Skip(1).Select(Function(r) String.Join(" ", r.SubItems.Cast(Of ListViewItem.ListViewSubItem).Select(Function(c) c.Text))).ToArray
         ' the day's 09:15:02 trade comes while its ticks are asked for
         Trade(152210, 60, 3 * 3600 + 15 * 60 + 2)
@@ -112,7 +113,7 @@ Public Class ChartTests
         Dim listed() As String = rows()
         ' opened again, it lists the day's ticks it keeps for the scrip
         objTickList.Close()
-        GetType(MarketWatch).GetMethod("mnuTickList_Click", Reflection.BindingFlags.Instance Or Reflection.BindingFlags.NonPublic).Invoke(mw, {Nothing, EventArgs.Empty})
+        tickList()
         Dim again() As String = rows()
         objTickList.Close() : mw.Close()
         Assert.Equal({"09:16:00 AM 1524.75 7", "09:15:02 AM 1522.10 60", "09:15:00 AM 1521.00 25"}, listed)

@@ -67,15 +67,7 @@ Partial Public Class ClientTests
         If frmMDI Is Nothing Then frmMDI = New MainMDI
         frmMsg = New frmMessages
         frmMDI.Show()
-        Dim dt As New DataTable("ScripMaster")
-        For Each c As String In {"ScripCode", "Exch", "ExchType", "Name", "Series", "FullName"}
-            dt.Columns.Add(c)
-        Next
-        dt.Rows.Add("1594", "N", "C", "INFY", "EQ", "INFOSYS LIMITED")
-        Module1.g_DSScripMaster = New DataSet
-        Module1.g_DSScripMaster.Tables.Add(dt)
-        GenSetting(1)
-        GenMWSetting()
+        InfyMaster()
         Dim mw As New MarketWatch With {.MdiParent = frmMDI}
         mw.Show()
         Dim historical As Action = Sub() GetType(MainMDI).GetMethod("mnuHistoricalChart_Click", Reflection.BindingFlags.Instance Or Reflection.BindingFlags.NonPublic).Invoke(frmMDI, {Nothing, EventArgs.Empty})
