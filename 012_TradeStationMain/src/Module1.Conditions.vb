@@ -25,12 +25,12 @@ Partial Public Module Module1
     End Function
 
     ''' <summary>
-    ''' NSE/BSE futures and options (ExchType D). Callers: 1, 2, 7 = futures of the name (2 with its
-    ''' expiry); 4 = one option (expiry, strike, call/put); 5 = the name's contracts of an expiry
-    ''' date; 6, 8 = options of the name (6 of one call/put type).
+    ''' NSE/BSE futures and options (ExchType D). Callers: 1 = the name's futures and options; 2, 7 =
+    ''' futures of the name (2 with its expiry); 4 = one option (expiry, strike, call/put); 5 = the
+    ''' name's contracts of an expiry date; 6, 8 = options of the name (6 of one call/put type).
     ''' </summary>
     Public Function CreateDeriCondition(ByVal Exch As String, ByVal Caller As Short, ByVal Instrument As String, ByVal ScripName As String, ByVal Expiry As Object, ByVal StrikeRate As Double, ByVal sOptionType As String) As String
-        Return DerivCondition(Exch, "D", Caller, ScripName, Expiry, StrikeRate, sOptionType, New Short() {1, 2, 7}, New Short() {4, 6, 8})
+        Return DerivCondition(Exch, "D", Caller, ScripName, Expiry, StrikeRate, sOptionType, New Short() {2, 7}, New Short() {4, 6, 8})
     End Function
 
     Public Function CreateDerivativeCondition(ByVal Exch As String, ByVal Caller As Short, ByVal Instrument As String, ByVal ScripName As String, ByVal Expiry As Object, ByVal StrikeRate As Double, ByVal sOptionType As String) As String

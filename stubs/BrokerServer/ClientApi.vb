@@ -350,7 +350,6 @@ Public Class ClientApi
             For Each r As DataRow In ds.Tables(0).Rows
                 If r("Series") Is DBNull.Value AndAlso Not m.EndsWith("C") Then r("Series") = r("CpType")
                 If r("TickSize") IsNot DBNull.Value Then r("TickSize") = Math.Ceiling(CDec(r("TickSize")) * 100)
-                If CLng(r("Expiry")) > 0 AndAlso Not m.EndsWith("MD") Then r("Expiry") = CLng(r("Expiry")) + 52200
             Next
             File.WriteAllBytes(Path.Combine(master, "ScripMaster" & m.Split(":"c)(0) & ".bin"), Store.Codec(ds))
         Next

@@ -610,13 +610,22 @@ Public Class SoapApi
     End Function
 
     ''' <summary>"|"-separated: name, instrument, DPR, lot, ISIN, tick, 52w-high date and rate,
-    ''' 52w-low date and rate, issued capital, freeze %, face value, seven event dates, then Exch, ExchType, ScripCode.</summary>
+    ''' 52w-low date and rate, issued capital, freeze %, face value, seven event dates, then Exch, ExchType, ScripCode.
+    ''' MCX's (SetScripDetailInfoCommodity): name, lot, tick in paise, DPR, quantity and delivery unit, price quotation
+    ''' (a lot holds Multiplier units of the quoted price), max order value and size (-1: no limit), contract, tender and
+    ''' delivery start dates, their end dates, initial buy and sell margins (a buy blocks its value, a short sale
+    ''' nothing), special ones, a spare field, life-time high and low (the day's), % flags of the margins, spread benefit.</summary>
     Private Shared Function ScripDetail(ByVal code As Long, ByVal exch As String, ByVal exchType As String) As String
         Dim s As DataRow = D.FindScrip(exch, exchType, code)
         If s Is Nothing Then Return ""
         Dim lst As Decimal = D.LastRate(exch, exchType, code)
         Dim dpr As String = (lst * 0.8D).ToString("0.00") & "-" & (lst * 1.2D).ToString("0.00")
         Dim hlc() As Decimal = D.HighLowClose(exch, exchType, code)
+        If exch = "M" AndAlso exchType = "D" Then
+            Dim ends As String = New Date(1980, 1, 1).AddSeconds(CLng(s("Expiry"))).ToString("dd/MM/yyyy"), open As String = "--/--/----"
+            Return String.Join("|", {CStr(s("FullName")), CStr(s("MktLot")), (CDec(s("TickSize")) * 100).ToString("0"), dpr, CStr(s("Multiplier")), CStr(s("Multiplier")), "1", "-1", "-1", open, open, open, ends, ends, ends,
+                                     "100", "0", "0", "0", "0", hlc(0).ToString("0.00"), hlc(1).ToString("0.00"), "1", "1", "0", exch, exchType, CStr(code), ""})
+        End If
         Dim none As String = "1/1/1980"   ' fields 13-19 are dates of corporate events; none here
         Return String.Join("|", {CStr(s("FullName")), CStr(s("Instrument")), dpr, CStr(s("MktLot")), CStr(s("ISIN") & ""), CStr(s("TickSize")), Now.ToString("yyyyMMdd"), hlc(0).ToString("0.00"),
                                  Now.ToString("yyyyMMdd"), hlc(1).ToString("0.00"), "0", "20", "1", none, none, none, none, none, none, none, exch, exchType, CStr(code), ""})

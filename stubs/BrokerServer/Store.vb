@@ -367,8 +367,10 @@ Public Class Store
             r("PriceNumerator") = 1 : r("PriceDenominator") = 1 : r("GeneralNumerator") = 1 : r("GeneralDenumerator") = 1
             ' the expiry day in seconds from 1970 (Expiry counts from 1980); 0 where there is none
             r("LastTradingDt") = If(CLng(r("Expiry")) > 0, CLng(r("Expiry")) + 315532800L, 0L)
-            ' MCX contracts expire at 23:59:59 of their day, in the masters and the scrip updates alike (012's basket looks them up so)
-            If CStr(r("Exch")) = "M" AndAlso CLng(r("Expiry")) > 0 Then r("Expiry") = CLng(r("Expiry")) + 86399
+            ' MCX contracts expire at 23:59:59 of their day, NSE F&O and NSE/BSE currency at 2:30 PM, BSE F&O at its start, in
+            ' the masters and the scrip updates alike (012's basket and 011 look them up so); MCX's Series is its CpType, as 011's
+            If CStr(r("Exch")) = "M" AndAlso CLng(r("Expiry")) > 0 Then r("Expiry") = CLng(r("Expiry")) + 86399 : r("Series") = r("CpType")
+            If {"ND", "NU", "BU"}.Contains(CStr(r("Exch")) & CStr(r("ExchType"))) AndAlso CLng(r("Expiry")) > 0 Then r("Expiry") = CLng(r("Expiry")) + 52200
             t.Rows.Add(r)
         Next
         Return t

@@ -82,6 +82,28 @@ Public Class BrowseTests
         Assert.Equal("35001", CType(Prop(objSecurityInfo, "quavotraMobileNo"), Control).Text)
         Dim expiry As Date = New Date(1980, 1, 1).AddSeconds(CLng(BrokerServer.Program.Data.FindScrip("N", "D", 35001)("Expiry")))
         Assert.Equal(Format(expiry, "MMM dd yyyy h:mmtt"), CStr(Prop(objSecurityInfo, "LastTradingDate")))
+        ' an MCX row shows its commodity details and last trading date, and so does GOLD typed in the
+        ' window's own box, which lists its expiry
+        mw.objAddScrip1_AddScrip(Scrips("4001|M|D"))
+        expiry = New Date(1980, 1, 1).AddSeconds(CLng(BrokerServer.Program.Data.FindScrip("M", "D", 4001)("Expiry")))
+        Dim box As TextBox = Nothing
+        For Each typed As Boolean In {True, False}
+            If typed Then
+                CType(Prop(objSecurityInfo, "cmbExch"), ComboBox).SelectedItem = "MCX"
+                CType(Prop(objSecurityInfo, "quavotraPANNo"), Control).Text = "GOLD"
+                Run(objSecurityInfo, "quavotraPANNo_LostFocus", objSecurityInfo, EventArgs.Empty)
+                Assert.Contains(Format(expiry, "ddMMMyyyy"), CType(Prop(objSecurityInfo, "cmbExpiry"), ComboBox).Items.Cast(Of String))
+            Else
+                lbl(7).Text = "" : box.Text = "" ' the same window again
+                Grid(mw).Select(Grid(mw).Rows.Fixed + Rows(mw).FindIndex(Function(r) r.StartsWith("GOLD")), 5)
+                mw.Activate()
+                Click(frmMDI, "mnuSecurityInformation_Click")
+            End If
+            lbl = Field(objSecurityInfo, "lblLabels")
+            box = Field(objSecurityInfo, "quavotraSecurityDetail")
+            Assert.True(Pump(Function() lbl(7).Text = "Lot Size : 1 "), typed & " " & lbl(7).Text)
+            Assert.Contains("Last Trading Dt -  " & Format(expiry, "MMM dd yyyy h:mmtt"), box.Text)
+        Next
         NoErrors()
     End Sub
 

@@ -257,6 +257,29 @@ Public Class OrdersTests
         f.Close()
     End Sub
 
+    ' M-73: NSE > Futures > NIFTY and NSE > Options > NIFTY (its option types listed) go into the
+    ' basket, each found by its expiry as Add finds it, and Place sends both.
+    <Fact>
+    Public Sub BasketTakesAnNseFutureAndAnOption()
+        Dim f As New frmBasketOrder With {.MdiParent = frmMDI}
+        f.Show()
+        Dim n As Integer = Book(35001).Length + Book(35002).Length
+        For Each kind As String In {"Futures", "Options"}
+            CType(Field(f, "cmbExchType"), ComboBox).SelectedItem = kind
+            f.txtSymbol.Text = "NIFTY"
+            Run(f, "txtSymbol_LostFocus1", f.txtSymbol, EventArgs.Empty)
+            If kind = "Options" Then Assert.Equal({"CE"}, CType(Field(f, "cmbOptType"), ComboBox).Items.Cast(Of Object).Select(Function(o) CStr(o)).ToArray)
+            CType(Field(f, "cmbBuySell"), ComboBox).SelectedIndex = 1
+            f.quavotraTotalQty.Value = 75
+            CType(Field(f, "txtPrice"), Control).Text = If(kind = "Futures", "24300.00", "320.00")
+            Submit(f, "btnAdd_Click")
+        Next
+        Assert.DoesNotContain(Shown, Function(m) m.Contains("Scrip is not valid."))
+        Submit(f, "btnPlace_Click")
+        f.Close()
+        Assert.True(Pump(Function() Book(35001).Length + Book(35002).Length = n + 2), String.Join(vbLf, Shown) & Errors())
+    End Sub
+
     ' M-30: MCX > Futures > GOLD in the scrip bar lists the contract's expiry, and Add hands the
     ' contract to the watch.
     <Fact>
