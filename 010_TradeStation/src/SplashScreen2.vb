@@ -338,6 +338,9 @@ Public NotInheritable Class SplashScreen2
 
             If TradelineDllresponse.Substring(12, 1) = "F" Then
                 If My.Computer.FileSystem.FileExists(m_TradeStation) Then
+                    If My.Computer.FileSystem.FileExists("TradeStationOld.exe") Then
+                        My.Computer.FileSystem.DeleteFile("TradeStationOld.exe")
+                    End If
                     My.Computer.FileSystem.RenameFile(m_TradeStation, "TradeStationOld.exe")
                     Call DownLoadFile(m_TradeStation, m_TradeStation)
                 End If

@@ -419,9 +419,9 @@ Public Class frmOrderOdin
             Me.Controls.Add(lblOrderFor)
             Me.Controls.Add(cmbOrderFor)
             cmbOrderFor.Enabled = IIf(m_RequestType = 2, False, True)
-            ' A sell from net square-off that is not a Delivery order is forced to Paylater with
+            ' A sell from net square-off of a Paylater (M or P) position is forced to Paylater with
             ' MTF ticked and locked.
-            If Not m_bBuySell And g_IsFromNetSquareoff And Not m_sOrderFor = "D" Then
+            If Not m_bBuySell And g_IsFromNetSquareoff And (m_sOrderFor = "M" Or m_sOrderFor = "P") Then
                 cmbOrderFor.Items.Add("Paylater")
                 cmbOrderFor.SelectedIndex = 3
                 cmbOrderFor.Enabled = False

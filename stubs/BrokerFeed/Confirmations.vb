@@ -59,7 +59,11 @@ Public Class Confirmations
                 Dim state As String = b("Status") & "|" & b("Qty") & "|" & b("Rate"), before As String = Nothing
                 If m_Bids.TryGetValue(b("Market") & b("BrokerOrderID"), before) AndAlso before = state Then Continue For
                 m_Bids(b("Market") & b("BrokerOrderID")) = state
-                If raise Then Send(b("ClientCode"), New List(Of Byte()) From {BidMessage(b)}, New List(Of Byte()) From {BidMessage(b)})
+                If raise Then
+                    For Each code As String In {b("ClientCode"), b("OrderRequesterCode")}.Where(Function(c) c <> "").Distinct
+                        Send(code, New List(Of Byte()) From {BidMessage(b)}, New List(Of Byte()) From {BidMessage(b)})
+                    Next
+                End If
             Next
         End If
         f = Path.Combine(m_Dir, "trades.csv")

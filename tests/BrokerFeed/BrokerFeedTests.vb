@@ -66,10 +66,10 @@ Public Class BrokerFeedTests
         Return a.CreateEncryptor(Encoding.ASCII.GetBytes("KEY_PLACEHOLDER_24_BYTES"), Encoding.ASCII.GetBytes("IV_PLACEHOLDER16")).TransformFinalBlock(d, 0, d.Length)
     End Function
 
-    ''' <summary>The first queued message with this code (waiting up to 10 s), or Nothing.</summary>
+    ''' <summary>The first queued message with this code (waiting up to a minute), or Nothing.</summary>
     Private Shared Function Await(ByVal received As BlockingCollection(Of Byte()), ByVal code As Custom.MessageCodes, Optional ByVal match As Func(Of Byte(), Boolean) = Nothing) As Byte()
-        Dim m() As Byte = Nothing
-        While received.TryTake(m, 60000)
+        Dim m() As Byte = Nothing, t As Date = Now.AddSeconds(60)
+        While Now < t AndAlso received.TryTake(m, 60000)
             If BitConverter.ToUInt16(m, 2) = code AndAlso (match Is Nothing OrElse match(m)) Then Return m
         End While
         Return Nothing
@@ -136,6 +136,23 @@ Public Class BrokerFeedTests
         Assert.Equal("CLIENT1", trade.TradeData.AccountNum)
         Assert.Equal(2, trade.TradeData.FillQty)
         Assert.Equal(152100, trade.TradeData.FillPrice)   ' filled at the price the feed played
+    End Sub
+
+    ' A dealer's OFS bid for a client, in 001's packet sent as 012 sends it (PlaceOrderNew): the
+    ' exchange's reply (001's OFS_OrderDetails) comes to the dealer's link too, as an order's does.
+    <Fact>
+    Public Sub DealersBidForAClientIsAnsweredOnTheDealersLink()
+        Dim received As New BlockingCollection(Of Byte())
+        Assert.Equal(0, Login("DEALER1", "Deal@2468", received)(4))
+        BrokerServer.Program.Data.OpenSession(BrokerServer.Program.Data.FindUser("DEALER1"))
+        Dim p As New Bidder.CustomStruct.OFSOrderPacket With {.Exch = AscW("N"c), .Exchtype = AscW("O"c), .Symbol = "RELIANCE", .Category = "RTL", .ClientCd = "CLIENT1", .CustodianCode = "",
+            .UCC = "CLIENT1", .OrderRequestorCode = "DEALER1", .Price = 270000, .Qty = 10, .UniqueOrderID = "CLIENT1" & Now.Millisecond, .CutOff = "N"}
+        p.MsgHeader.MsgCd = Bidder.CustomStruct.MessageCodes.OrderPlaceRequest
+        p.MsgHeader.MsgLen = Runtime.InteropServices.Marshal.SizeOf(p)
+        Call New TradeStationMain.JalriMex.Service With {.Url = Url & "/Tservice/service.asmx"}.PlaceOrderNew("CLIENT1", 1, Functions.MyFunc.BuildByteArr(Nothing, p), False, 6, 4, "")
+        Dim r As Bidder.CustomStruct.OFS_OrderDetails = Functions.MyFunc.BuildStru(Await(received, 7015), GetType(Bidder.CustomStruct.OFS_OrderDetails))
+        Assert.Equal({"CLIENT1", "DEALER1"}, {r.UCC, r.LoginID})
+        Assert.Contains("is Pending at the exchange", r.Message)
     End Sub
 
     <Fact>

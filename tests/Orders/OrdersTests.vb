@@ -73,6 +73,19 @@ Public Class OrdersTests
         End Try
     End Sub
 
+    ' Square Off of an intraday (I) position, the sell window opened as Net Positions opens it:
+    ' the sell goes intraday, not pay-later (MTF).
+    <Fact>
+    Public Sub IntradaySquareOffIsSentIntraday()
+        g_IsFromNetSquareoff = True
+        OpenOrderWindowForODIN(0, 1, "N", "C", 11536, "TCS", "EQ", 3991, 3991, 1, 0, False, g_ClientCode, 0, False, True, "", "", 0, "", 0, 0, 0, 0, False, 0, True, "N", 0, "", "I", False, False, False, False, GetDate, OrderValidity.Day, False, True, 0, "")
+        g_IsFromNetSquareoff = False
+        objOdinBuySell.quavotraPrice.Text = "3980.00"
+        Submit(objOdinBuySell, "btnSubmit_Click")
+        Dim o As DataRow = Book(11536).Last
+        Assert.Equal({"S", "I", "N"}, {CStr(o("BuySell")), CStr(o("OrderFor")), CStr(o("MTFFlag"))})
+    End Sub
+
     ' M-63, M-64, M-65: the derivative window places a lot of an F&O, currency or commodity contract.
     <Theory>
     <InlineData("N", "D", 35001L, 75)>
