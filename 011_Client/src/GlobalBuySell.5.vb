@@ -203,7 +203,7 @@ Partial Public Class GlobalBuySell
         Try
             SaveModifyOrCancelOrder(LocalOrderID, ReqType, CLng(nudLotSize.Value), MyFunc.TextToDouble(quavotraDisLotMCX.Text), MyFunc.TextToDouble(quavotraLimitPriceMCX.Text) _
                    , bMarketOrder, bStopLoss, MyFunc.TextToDouble(quavotraTriggerPriceMCX.Text), OrdStatusSent25p, m_OldOrderNumber, m_OldBrokerOrderID, _
-                   "D", sUniqueOrderID, cmbValidityMCX.SelectedIndex, dtValidUpTo.Value)
+                   "D", sUniqueOrderID, [Enum].Parse(GetType(OrderValidity), cmbValidityMCX.Text, True), dtValidUpTo.Value)
         Catch ex As Exception
             ErrorLog(ex.StackTrace, ex.ToString)
             Return False
@@ -409,7 +409,7 @@ Partial Public Class GlobalBuySell
                 If m_RequestType = 0 Then
                     SavePlaceOrder1(lLocalOrderID, MyFunc.TextToDouble(quavotraLimitPriceMCX.Text) = 0, (cmbOrderType.Text = "SL"), m_ScripCode, "P", quavotraSymbol.Text, _
                   IIf(m_BuySell = OrderBuySell.BUY, "BUY", "SELL"), MyFunc.TextToDouble(CStr(nudLotSize.Value)), MyFunc.TextToDouble(quavotraLimitPriceMCX.Text), _
-                  MyFunc.TextToDouble(quavotraTriggerPriceMCX.Text), "D", MyFunc.TextToDouble(quavotraDisLotMCX.Text), sExch, False, "D", sUniqueOrderID, cmbValidityMCX.SelectedIndex, dtValidUpTo.Value)
+                  MyFunc.TextToDouble(quavotraTriggerPriceMCX.Text), "D", MyFunc.TextToDouble(quavotraDisLotMCX.Text), sExch, False, "D", sUniqueOrderID, [Enum].Parse(GetType(OrderValidity), cmbValidityMCX.Text, True), dtValidUpTo.Value)
                 Else
                     ModifyOrCancelOrderMCX(lLocalOrderID, IIf(m_RequestType = Client.enumRequetType.Modify, "M", "C"), sUniqueOrderID)
                 End If
@@ -459,7 +459,7 @@ Partial Public Class GlobalBuySell
                          "D", lExpiryDt, MyFunc.TextToDouble(quavotraLimitPriceMCX.Text) = 0, _
                          MyFunc.TextToDouble(quavotraLimitPriceMCX.Text), MyFunc.TextToDouble(quavotraTriggerPriceMCX.Text), (cmbValidityMCX.Text = "IOC"), _
                          (cmbOrderType.Text = "SL"), m_ScripCode, m_AfterHours, LocalOrderID, _
-                         False, bIsDuplicateOrder, iOrderStatus, m_lTerminalID, m_MarketLot, cmbValidityMCX.SelectedIndex, dtValidUpTo.Value, m_bSLTriggered, UniqueOrderID)
+                         False, bIsDuplicateOrder, iOrderStatus, m_lTerminalID, m_MarketLot, [Enum].Parse(GetType(OrderValidity), cmbValidityMCX.Text, True), dtValidUpTo.Value, m_bSLTriggered, UniqueOrderID)
             End If
             Return bReturnValue
         Catch ex As Exception

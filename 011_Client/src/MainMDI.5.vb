@@ -155,7 +155,9 @@ Partial Public Class MainMDI
                 Dim i As Integer
                 ' The day's ticks replace the rows listed so far: live ticks that came while they
                 ' were asked for, which they hold.
-                For i = objTickList.ListView1.Items.Count - 1 To 1 Step -1 : objTickList.ListView1.Items.RemoveAt(i) : Next
+                For i = objTickList.ListView1.Items.Count - 1 To 1 Step -1
+                    objTickList.ListView1.Items.RemoveAt(i)
+                Next
                 ' Each tick is inserted at index 1, so later ticks appear above earlier ones and
                 ' row 0 stays in place.
                 For i = 0 To IntraDayTick.GetUpperBound(0)

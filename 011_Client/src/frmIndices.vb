@@ -206,7 +206,7 @@ Public Class frmIndices
                     ' 4975.00.
                     LTP = CType(.Cells(cVALUE).Value, Double) - CType(.Cells(cCHANGE).Value, Double)
                     OpenIntradayChart(False, 20000, "NIFTY", LTP, "N", "C", 0)
-                ElseIf Index = Grid1.RowCount - 1 Then
+                ElseIf Index = 8 Then
                     LTP = CType(.Cells(cVALUE).Value, Double) - CType(.Cells(cCHANGE).Value, Double)
                     OpenIntradayChart(False, 999901, "SENSEX", LTP, "B", "C", 0)
                 End If

@@ -700,9 +700,6 @@ Public Class frmOrderBook
                             NewIt.Selected = True
                         End If
                     End With
-                    ' The fill runs on the UI thread. DoEvents keeps the window responsive between
-                    ' rows, and other handlers, including another refresh, can run mid-fill.
-                    Application.DoEvents()
                 Next
             End If
             DisplayAvgBuySellPrice(sExchOrderID)
@@ -888,7 +885,6 @@ Public Class frmOrderBook
                             NewIt.BackColor = Color.LightBlue
                         End If
                     End With
-                    Application.DoEvents()
                 Next
             End If
             tslblBuyQty.Text = "Buy Qty : " & lOpenBuy

@@ -122,8 +122,8 @@ Public Class ClientApi
         ' the password was last changed when the user file was last written
         BitConverter.GetBytes(Seconds1980(File.GetLastWriteTime(Path.Combine(D.DataDir, "users.csv")))).CopyTo(b, 200)
         BitConverter.GetBytes(Seconds1980(last)).CopyTo(b, 204)
-        ' VersionChanged: the manager build (TTManager.exe) on the site is newer than VersionNo (12 at 107) of the request
-        b(216) = CByte(RestApi.VersionChanged(Encoding.ASCII.GetString(plain, 107, 12).Trim(" "c, ChrW(0)), "TTManager.exe"))
+        ' VersionChanged: the user's own build on the site (a manager's TTManager.exe, a client's Client.exe) is newer than VersionNo (12 at 107) of the request
+        b(216) = CByte(RestApi.VersionChanged(Encoding.ASCII.GetString(plain, 107, 12).Trim(" "c, ChrW(0)), If(CInt(u("ClientType")) >= 5, "TTManager.exe", "Client.exe")))
         ' no machine binding is kept: logins are allowed from any machine (PLMsAllowed 2); bulk orders and running account allowed
         b(221) = 2 : b(222) = 1 : b(223) = 1
         Put(b, 224, "", 15)
@@ -180,7 +180,7 @@ Public Class ClientApi
 
     ''' <summary>An OrderEntryRequestForCommodity of 011 (184 bytes: MsgCd 100/110/120, exchange 4, type 5, scrip 12,
     ''' local id 18, client code 64, requester 74, side 84, disclosed 88 and total quantity 96, rates in paise 100/104,
-    ''' old order 128, at market 140, stop loss 144) goes through the store's RMS like an equity order.</summary>
+    ''' old order 128, at market 140, stop loss 144, validity 160, GTD date 168) goes through the store's RMS like an equity order.</summary>
     Private Shared Function CommOrderEntry(ByVal b() As Byte) As Byte()
         Dim code As UShort = BitConverter.ToUInt16(b, 2)
         Dim txt As Func(Of Integer, Integer, String) = Function(at, n) Encoding.ASCII.GetString(b, at, n).Trim(" "c, ChrW(0))
@@ -188,7 +188,8 @@ Public Class ClientApi
         Dim o As DataRow = D.PlaceOrder(client, txt(74, 10), If(code = 110, "M", If(code = 120, "C", "P")), ChrW(b(4)), ChrW(b(5)), BitConverter.ToUInt32(b, 12),
                                         If(BitConverter.ToInt16(b, 84) = 1, "B", "S"), BitConverter.ToInt32(b, 96), BitConverter.ToInt32(b, 88), BitConverter.ToInt32(b, 100) / 100D,
                                         BitConverter.ToInt32(b, 140) <> 0, BitConverter.ToInt32(b, 144) <> 0, BitConverter.ToInt32(b, 104) / 100D, False,
-                                        BitConverter.ToUInt16(b, 18), "", BitConverter.ToInt64(b, 128).ToString, 0, msg)
+                                        BitConverter.ToUInt16(b, 18), "", BitConverter.ToInt64(b, 128).ToString, BitConverter.ToInt16(b, 160), msg,
+                                        validUpTo:=Date.FromOADate(BitConverter.ToDouble(b, 168)).ToString("yyyy-MM-dd"))
         Return Confirmation(code, client, BitConverter.ToUInt16(b, 18), b(4), b(5), o, msg)
     End Function
 

@@ -120,4 +120,22 @@ Public Class ChartTests
         Assert.Equal({"09:15:02 AM 1522.10 60", "09:15:00 AM 1521.00 25"}, again)
     End Sub
 
+    ' Market > Indices: a double click on its last row (MFGLOBALCI) opens no SENSEX chart, on SENSEX's row
+    ' SENSEX's intraday chart.
+    <Fact>
+    Public Sub DoubleClickOnSensexInIndicesOpensItsChart()
+        StartTicks()
+        frmMDI.objAddIndices = New frmIndices
+        frmMDI.objAddIndices.Show()
+        Dim grid As DataGridView = frmMDI.objAddIndices.Grid1
+        Dim opened As New List(Of Boolean)
+        For Each iRow As Integer In {grid.RowCount - 1, 8}
+            grid.CurrentCell = grid.Rows(iRow).Cells(1)
+            GetType(DataGridView).GetMethod("OnDoubleClick", Reflection.BindingFlags.Instance Or Reflection.BindingFlags.NonPublic).Invoke(grid, {EventArgs.Empty})
+            opened.Add(MyChart.frmChart.ActiveChartList.Cast(Of MyChart.frmChart).Any(Function(c) c.ScripToken = 999901))
+        Next
+        frmMDI.objAddIndices.Close()
+        Assert.Equal({False, True}, opened)
+    End Sub
+
 End Class

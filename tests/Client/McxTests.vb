@@ -1,4 +1,4 @@
-' 011's MCX order over its link to the feed: the exchange's confirmation and the trade.
+' 011's MCX order over its link to the feed: the exchange's confirmation and the trade; its validity.
 Partial Public Class ClientTests
 
     ' A lot of GOLD sold at 76000 (below the market, so it fills) by 011's commodity sender is confirmed by
@@ -17,6 +17,40 @@ Partial Public Class ClientTests
             Assert.Contains(lines(), Function(m) m.Contains("request to SELL GOLD 05 Feb 2027 1 at Rs. 76000.00 is confirmed by exchange"))
             Assert.Contains(lines(), Function(m) m.Contains("SELL GOLD 05 Feb 2027 1 (0/1) at Rs 76,500.00"))
             Assert.Equal(76500, CDbl(Assert.Single(trades())("Rate")))
+        Finally
+            StopReceiving()
+        End Try
+    End Sub
+
+    ' Sell (F2) on a GOLD watch row, one lot at 76000 with validity GTC, Place, Send, and one valid up to tomorrow
+    ' (GTD) from 011's commodity sender: the commodity book 011 then fetches holds each with its validity, the GTD
+    ' one with its day, as the broker booked them.
+    <Fact>
+    Public Sub CommodityOrderKeepsItsValidity()
+        WebSession("CLIENT1")
+        GlobalParam.AppLoginStatus = True
+        GenSetting(1)
+        GenMWSetting()
+        Try
+            Dim mw As New MarketWatch
+            mw.Show()
+            mw.MdiParent = frmMDI
+            mw.PopulateDefaultGrid("M,D,4001")
+            mw.Grid.Select(1, 0)
+            mw.OpenOrderWindow1(1)
+            CType(Named(frmGlobalBuySell, "cmbValidityMCX"), ComboBox).SelectedItem = "GTC"
+            CType(Named(frmGlobalBuySell, "nudLotSize"), NumericUpDown).Value = 1
+            Named(frmGlobalBuySell, "quavotraLimitPriceMCX").Text = "76000"
+            Answer(Press("Send"))
+            Raise(Named(frmGlobalBuySell, "btnSubmitMCX"), "OnClick")
+            Assert.True(Pump(Function() BrokerServer.Program.Data.Orders.Select("ClientCode='CLIENT1' AND ScripCode=4001").Length = 1))
+            GoldOrder("SELL", 76000, 99, Today.AddDays(1))
+            g_DSOrderHistory.Tables(0).Clear()
+            WebSerMethod.SendOrderReportRequestForComm("CLIENT1")
+            Dim gold As Func(Of DataRow()) = Function() g_DSOrderHistory.Tables(0).Select("ClientCode='CLIENT1' AND ScripCode=4001", "LocalOrderId")
+            Pump(Function() gold().Length = 2)
+            Assert.Equal({CInt(Custom.OrderValidity.GTC), CInt(Custom.OrderValidity.GTD)}, gold().Select(Function(r) CInt(r("OrderValidity"))))
+            Assert.Equal(Today.AddDays(1), CDate(gold()(1)("OrderValidityUpTo")).Date)
         Finally
             StopReceiving()
         End Try
