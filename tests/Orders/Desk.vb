@@ -104,6 +104,13 @@ Friend Module Desk
         Return BrokerServer.Program.Data.Orders.Select("ClientCode='" & g_ClientCode & "' AND ScripCode=" & code, "BrokerOrderId")
     End Function
 
+    ' The Confirmations pane's lines, copied under the lock that the receivers add them under.
+    Friend Function Confirmations() As String()
+        SyncLock g_arrConQueue
+            Return g_arrConQueue.Cast(Of String).ToArray
+        End SyncLock
+    End Function
+
     Friend Function Errors() As String
         Dim s As String = String.Join(vbLf, g_ErrorLog25.Cast(Of String))
         g_ErrorLog25.Clear()

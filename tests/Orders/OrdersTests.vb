@@ -66,7 +66,7 @@ Public Class OrdersTests
             Dim id As String = "evrera OrderID is " & CStr(Book(11536).Last()("BrokerOrderId"))
             Dim later As DataRow = PlaceCash(0, 11536, 1, "3000.00") ' pushed after the refusal
             Assert.True(Pump(Function() CStr(later("Status")) = "Pending"), Errors())
-            Dim told() As String = g_arrConQueue.Cast(Of String).Where(Function(m) m.EndsWith(id)).ToArray
+            Dim told() As String = Confirmations().Where(Function(m) m.EndsWith(id)).ToArray
             Assert.True(told.Any AndAlso told.All(Function(m) m.Contains("SELL TCS 600 at Rs. 4100.00")), String.Join(vbLf, told))
         Finally
             modWindows.TCPWraper.SendDisconnectMessage(New Byte() {4, 0, &H20, &H79}, True)
@@ -145,7 +145,7 @@ Public Class OrdersTests
         Dim r As DataRow = g_DSOrderHistory.Tables(0).Rows(g_DSOrderHistory.Tables(0).Rows.Count - 1)
         Assert.Equal(OrdStatusRejBy5p, CStr(r("Status")))
         Assert.StartsWith("Insufficient margin: required " & (lot * lotsAboveMargin * CDec(price)).ToString("0.00"), CStr(r("Reason")))
-        Assert.Contains(g_arrConQueue.Cast(Of String), Function(m) m.Contains("Insufficient margin"))
+        Assert.Contains(Confirmations(), Function(m) m.Contains("Insufficient margin"))
     End Sub
 
     ' M-66: an after-market order window says so (a normal one does not), and its order is
@@ -221,10 +221,10 @@ Public Class OrdersTests
             frmSuperMultiple.QuavotraLimitPrice.Text = "1560.00"
             Submit(frmSuperMultiple, "btnSubmit_Click")
         Next
-        Dim refusals() As String = g_arrConQueue.Cast(Of String).Where(Function(m) m.Contains("Bracket Order") AndAlso m.Contains("required 3020000.00")).ToArray
-        Assert.True(refusals.Any, String.Join(vbLf, g_arrConQueue.Cast(Of String)) & Errors())
+        Dim refusals() As String = Confirmations().Where(Function(m) m.Contains("Bracket Order") AndAlso m.Contains("required 3020000.00")).ToArray
+        Assert.True(refusals.Any, String.Join(vbLf, Confirmations()) & Errors())
         Assert.All(refusals, Sub(m) Assert.Contains("INFY 2000", m))
-        Dim again() As String = g_arrConQueue.Cast(Of String).Where(Function(m) m.Contains("Bracket Order") AndAlso m.Contains("required 4530000.00")).ToArray
+        Dim again() As String = Confirmations().Where(Function(m) m.Contains("Bracket Order") AndAlso m.Contains("required 4530000.00")).ToArray
         Assert.True(again.Any AndAlso again.All(Function(m) m.Contains("INFY 3000")), String.Join(vbLf, again))
     End Sub
 
@@ -376,8 +376,8 @@ Public Class OrdersTests
                 OrderFOOdinWin.quavotraLimitPrice.Text = "0"
                 Submit(OrderFOOdinWin, "btnSubmit_Click")
             Next
-            Dim lines As Func(Of String()) = Function() g_arrConQueue.Cast(Of String).Where(Function(m) m.Contains("BUY GOLD") AndAlso (m.Contains("confirmed by exchange") OrElse m.StartsWith("Trade confirmation"))).ToArray
-            Assert.True(Pump(Function() g_DSTradesEquity.Tables(0).Select("ScripCode='4001'").Length = 2 AndAlso lines().Length = 2), String.Join(vbLf, g_arrConQueue.Cast(Of String)) & Errors())
+            Dim lines As Func(Of String()) = Function() Confirmations().Where(Function(m) m.Contains("BUY GOLD") AndAlso (m.Contains("confirmed by exchange") OrElse m.StartsWith("Trade confirmation"))).ToArray
+            Assert.True(Pump(Function() g_DSTradesEquity.Tables(0).Select("ScripCode='4001'").Length = 2 AndAlso lines().Length = 2), String.Join(vbLf, Confirmations()) & Errors())
             Assert.Contains(lines(), Function(m) m.Contains("MCX Order ID: ") AndAlso m.Contains("MCX Trade ID"))
             ' M-73: a GTD sell above the market, as the basket places it (its date picker holds the time of day too),
             ' is confirmed by exchange as GTD till that day, which the order's row then holds; the basket
@@ -394,7 +394,7 @@ Public Class OrdersTests
             Dim upTo As Date = GetDate.Date.AddDays(2).AddHours(15)
             Assert.Equal("", UploadBasketOrder(g_ClientCode, "S", CLng(code), 1, "M", "D", False, 80000, 0, False, 0, False, "D", False, "GTD", upTo, ""))
             Dim gtd As Func(Of DataRow) = Function() g_DSOrderHistory.Tables(0).Select("ScripCode='4001' AND OrderValidity=1").LastOrDefault
-            Assert.True(Pump(Function() gtd() IsNot Nothing AndAlso CStr(gtd()("Status")) = OrdStatusConfByExch), String.Join(vbLf, g_arrConQueue.Cast(Of String)) & Errors())
+            Assert.True(Pump(Function() gtd() IsNot Nothing AndAlso CStr(gtd()("Status")) = OrdStatusConfByExch), String.Join(vbLf, Confirmations()) & Errors())
             Assert.Equal(upTo.Date, CDate(gtd()("OrderValidityUpTo")))
         Finally
             modWindows.TCPWraper.SendDisconnectMessage(New Byte() {4, 0, &H20, &H79}, True)
@@ -419,8 +419,8 @@ Public Class OrdersTests
                 Submit(OrderFOOdinWin, "btnSubmit_Click")
                 Assert.True(Pump(Function() BrokerServer.Program.Data.Trades.Rows.Count > n), String.Join(vbLf, Shown) & Errors())
                 t = BrokerServer.Program.Data.Trades.Rows(n)
-                line = Function() g_arrConQueue.Cast(Of String).FirstOrDefault(Function(m) m.Contains("Trade ID: " & CStr(t("ExchangeTradeID"))))
-                Assert.True(Pump(Function() line() IsNot Nothing), String.Join(vbLf, g_arrConQueue.Cast(Of String)) & Errors())
+                line = Function() Confirmations().FirstOrDefault(Function(m) m.Contains("Trade ID: " & CStr(t("ExchangeTradeID"))))
+                Assert.True(Pump(Function() line() IsNot Nothing), String.Join(vbLf, Confirmations()) & Errors())
             Next
             Dim rate As String = CDec(t("Rate")).ToString(If(exchType = "U", "#,##0.0000", "#,##0.00"))
             Assert.Contains(" to BUY " & CStr(t("ScripName")) & " " & lot & " (0/" & lot & ") at Rs " & rate & If(exch = "B", " BSE", " NSE"), line())
