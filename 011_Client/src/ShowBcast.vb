@@ -32,7 +32,7 @@ Public Class ShowBcast
         Next
         ' the last trade and day's prices beside the depth of a depth window or the order window
         For Each objDepth As MarketDepthControl In DepthFor(Token, Asc(Exch), Asc(ExchType))
-            If TypeOf objDepth.FindForm Is GlobalBuySell Then CType(objDepth.FindForm, GlobalBuySell).PopulateOtherLabels(Token, Exch, ExchType) Else CType(objDepth.FindForm, FrmNewMarketDepth).PopulateOtherLabels(Token, Exch, ExchType)
+            If TypeOf objDepth.FindForm Is GlobalBuySell Then CType(objDepth.FindForm, GlobalBuySell).PopulateOtherLabels(Token, Exch, ExchType) Else If TypeOf objDepth.FindForm Is FrmNewMarketDepth Then CType(objDepth.FindForm, FrmNewMarketDepth).PopulateOtherLabels(Token, Exch, ExchType)
         Next
         If bUseInTickList Then frmMDI.UpdateTickList(Token, Exch, ExchType)
         ' the current rate and MtmPL of the report window's net positions
@@ -75,6 +75,11 @@ Public Class ShowBcast
             ElseIf TypeOf F Is GlobalBuySell Then
                 With CType(F, GlobalBuySell).MarketDepthControl1
                     If .TokenNo = CStr(Token) And .Exchange = Chr(Exch) And .ExchType = Chr(ExchType) Then alDepth.Add(CType(F, GlobalBuySell).MarketDepthControl1)
+                End With
+            ElseIf TypeOf F Is MarketWatch Then
+                ' the Best-5 pane of the watch's scrip detail, on its selected scrip
+                With CType(F, MarketWatch).MyMarketDpth
+                    If .TokenNo = CStr(Token) And .Exchange = Chr(Exch) And .ExchType = Chr(ExchType) Then alDepth.Add(CType(F, MarketWatch).MyMarketDpth)
                 End With
             End If
         Next

@@ -158,12 +158,13 @@ Public Class Session
     End Sub
 
     ''' <summary>Sends what this link asked for: touchline and open interest of its scrips, best five
-    ''' where it asked for depth, and its indices. A fresh subscription gets the current values at once.</summary>
+    ''' where it asked for depth, and its indices (every index to 011, which asks for none). A fresh
+    ''' subscription gets the current values at once.</summary>
     Public Sub SendQuotes(ByVal quotes As List(Of Quote))
         For Each q As Quote In quotes
             SyncLock m_Scrips
                 If q.IndexID >= 0 Then
-                    If m_Indices.Contains(q.IndexID) Then Send(q.IndexValue)
+                    If Older OrElse m_Indices.Contains(q.IndexID) Then Send(q.IndexValue)
                 ElseIf m_Scrips.Contains(q.Key) Then
                     Send(If(Older, q.TouchLine011, q.TouchLine))
                     If Older AndAlso m_Depth.Contains(q.Key) Then Send(q.BestFive011)

@@ -4,7 +4,7 @@
 ' DATA/eod.csv (Date,Exch,ExchType,ScripCode,Open,High,Low,Close,Qty), its dates moved on by whole
 ' weeks so that its last day is in the week before today. Binary replies are a MSG_HEADER2 (Int32
 ' length, UInt16 code, Int16 count) and the terminals' Tick_Data (40 bytes, Pack 2) or EODResponse
-' (40 bytes) records. TickDataNew answers the ticks up to now, as 012's tick view asks them.
+' (40 bytes) records. TickDataNew and TickDataRequest answer the ticks up to now.
 Imports System.Globalization
 Imports System.Xml
 
@@ -25,7 +25,7 @@ Public Class ChartApi
                 Dim ex As String = ChrW(req(8)), ty As String = ChrW(req(9))
                 Dim recs As New List(Of Byte())
                 Dim total As Decimal = 0, value As Decimal = 0, high As Decimal = 0, low As Decimal = 0
-                For Each t In Ticks(ex, ty, BitConverter.ToUInt32(req, 4)).Where(Function(k) name = "TickDataRequest" OrElse k.Key <= Now) ' 012's up to now
+                For Each t In Ticks(ex, ty, BitConverter.ToUInt32(req, 4)).Where(Function(k) k.Key <= Now)
                     Dim rate As Decimal = t.Value(0), qty As Decimal = t.Value(1)
                     total += qty : value += qty * rate
                     high = Math.Max(high, rate) : low = If(low = 0, rate, Math.Min(low, rate))

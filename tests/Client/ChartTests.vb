@@ -29,8 +29,10 @@ Public Class ChartTests
         Next
     End Sub
 
-    ' The web stand-in with the day's ticks INFY, TCS, INFY, and 011's main window with no chart open and
-    ' nothing cached from an earlier test.
+    ' The web stand-in with the day's ticks INFY, TCS, INFY, in the second the test starts in (so already
+    ' past, at whatever hour it runs), and 011's main window with no chart open and nothing cached from an
+    ' earlier test.
+    Private Shared m_At As Date
     Private Shared Sub StartTicks()
         Dim t As New TcpListener(IPAddress.Loopback, 0)
         t.Start()
@@ -39,8 +41,10 @@ Public Class ChartTests
         Dim sDir As String = IO.Path.Combine(IO.Path.GetTempPath, "ChartTests" & iPort)
         If IO.Directory.Exists(sDir) Then IO.Directory.Delete(sDir, True) ' not an earlier run's
         BrokerServer.Program.Start(iPort, sDir)
+        m_At = Now
+        Dim sAt As String = m_At.ToString("HH:mm:ss")
         IO.File.WriteAllText(IO.Path.Combine(sDir, "ticks.csv"), "Time,Exch,ExchType,ScripCode,LastRate,LastQty,Bids,Offers,OI,IndexID" & vbLf &
-                             "09:15:00,N,C,1594,1521.00,25,,,," & vbLf & "09:15:01,N,C,2885,2876.20,10,,,," & vbLf & "09:15:02,N,C,1594,1522.10,60,,,," & vbLf)
+                             sAt & ",N,C,1594,1521.00,25,,,," & vbLf & sAt & ",N,C,2885,2876.20,10,,,," & vbLf & sAt & ",N,C,1594,1522.10,60,,,," & vbLf)
         WebSerMethod.webRefReports = New RealReports.Service With {.Url = "http://127.0.0.1:" & iPort & "/RealReports/Service.asmx"}
         If frmMDI Is Nothing Then frmMDI = New MainMDI
         frmMsg = New frmMessages
@@ -54,9 +58,11 @@ Public Class ChartTests
         GlobalParam.LoginDt = Now
     End Sub
 
-    ' Opens the intraday chart of INFY as Enter on its watch row does; the stand-in's reply fills it.
-    Private Shared Function IntradayChart() As MyChart.frmChart
+    ' Opens the intraday chart of INFY as Enter on its watch row does, the rows given added to the day's
+    ' ticks; the stand-in's reply fills it.
+    Private Shared Function IntradayChart(ParamArray sRows() As String) As MyChart.frmChart
         StartTicks()
+        IO.File.AppendAllLines(IO.Path.Combine(BrokerServer.Program.Data.DataDir, "ticks.csv"), sRows)
         Module1.OpenIntradayChart(False, 1594, "INFY", 1514.42, "N", "C", 1521)
         Dim chart As MyChart.frmChart = CType(MyChart.frmChart.ActiveChartList(MyChart.frmChart.ActiveChartList.Count - 1), MyChart.frmChart)
         Wait(Function() chart.Text.StartsWith("[1594]INFY 1522.10 / 60"))
@@ -65,11 +71,18 @@ Public Class ChartTests
 
     <Fact>
     Public Sub IntradayAndHistoryChartsDrawTheStandInsTicksAndDailyBars()
-        Assert.StartsWith("[1594]INFY 1522.10 / 60 - 09:15:02 AM", IntradayChart().Text)
+        Dim chart As MyChart.frmChart = IntradayChart()
+        Assert.StartsWith("[1594]INFY 1522.10 / 60 - " & Format(m_At, "hh:mm:ss tt"), chart.Text)
         Module1.OpenHistoricalChart(1594, "N", "INFY", False)
         Wait(Function() MyChart.frmChart.ActiveHisChartList.Count > 0 AndAlso CType(MyChart.frmChart.ActiveHisChartList(0), MyChart.frmChart).Text.Contains("[EOD]"))
         ' the last daily bar of eod.csv: close 1514.42, quantity 737226
         Assert.Contains("- 1514.42 (737226) [EOD]", CType(MyChart.frmChart.ActiveHisChartList(0), MyChart.frmChart).Text)
+    End Sub
+
+    ' The day's ticks stop at the present: a trade of INFY at 23:59:59, not yet made, is not in the chart.
+    <Fact>
+    Public Sub IntradayChartHasNoTickLaterThanNow()
+        Assert.StartsWith("[1594]INFY 1522.10 / 60", IntradayChart("23:59:59,N,C,1594,1530.00,5,,,,").Text)
     End Sub
 
     ' A trade of INFY (rate in paise, time in seconds from 6 AM) as BCastHandler stores and hands it on.
@@ -92,8 +105,8 @@ Public Class ChartTests
     End Sub
 
     ' Tick List of an INFY watch row lists the stand-in's ticks of the day once each, with two decimals: a
-    ' broadcast trade the day already holds (09:15:02), come while they are asked for, is not listed again, a
-    ' later one (09:16:00) comes on top; opened again, it lists the day's ticks it keeps.
+    ' broadcast trade the day already holds (1522.10, 60), come while they are asked for, is not listed again,
+    ' a later one (1524.75, 7) comes on top; opened again, it lists the day's ticks it keeps.
     <Fact>
     Public Sub TickListListsEachTickOnce()
         StartTicks()
@@ -106,9 +119,9 @@ Public Class ChartTests
         Dim tickList As Action = Sub() GetType(MarketWatch).GetMethod("mnuTickList_Click", Reflection.BindingFlags.Instance Or Reflection.BindingFlags.NonPublic).Invoke(mw, {Nothing, EventArgs.Empty})
         tickList()
         Dim rows As Func(Of String()) = Function() objTickList.ListView1.Items.Cast(Of ListViewItem).Skip(1).Select(Function(r) String.Join(" ", r.SubItems.Cast(Of ListViewItem.ListViewSubItem).Select(Function(c) c.Text))).ToArray
-        ' the day's 09:15:02 trade comes while its ticks are asked for
+        ' the day's trade of 1522.10 comes while its ticks are asked for
         Trade(152210, 60, 3 * 3600 + 15 * 60 + 2)
-        Wait(Function() rows().Any(Function(r) r.StartsWith("09:15:00")))
+        Wait(Function() rows().Any(Function(r) r.EndsWith(" 1521.00 25")))
         Trade(152475, 7, 3 * 3600 + 16 * 60)
         Dim listed() As String = rows()
         ' opened again, it lists the day's ticks it keeps for the scrip
@@ -116,8 +129,9 @@ Public Class ChartTests
         tickList()
         Dim again() As String = rows()
         objTickList.Close() : mw.Close()
-        Assert.Equal({"09:16:00 AM 1524.75 7", "09:15:02 AM 1522.10 60", "09:15:00 AM 1521.00 25"}, listed)
-        Assert.Equal({"09:15:02 AM 1522.10 60", "09:15:00 AM 1521.00 25"}, again)
+        Dim sAt As String = Format(m_At, "hh:mm:ss tt")
+        Assert.Equal({"09:16:00 AM 1524.75 7", sAt & " 1522.10 60", sAt & " 1521.00 25"}, listed)
+        Assert.Equal({sAt & " 1522.10 60", sAt & " 1521.00 25"}, again)
     End Sub
 
     ' Market > Indices: a double click on its last row (MFGLOBALCI) opens no SENSEX chart, on SENSEX's row

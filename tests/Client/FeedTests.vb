@@ -26,28 +26,100 @@ Partial Public Class ClientTests
         Return fReports
     End Function
 
-    ' An index tick, NIFTY at 24158.90 against its close of 24162.40, shows its change of -0.01% in Market > Indices;
-    ' SENSEX and MFGLOBALCI picked there (Apply) go on the index strip, each moved by its own index's ticks.
-    <Fact>
-    Public Sub IndexTickShowsItsPerCentChange()
+    ' Market > Indices, as the main window opens it.
+    Private Shared Function IndicesWindow() As frmIndices
         If frmMDI Is Nothing Then frmMDI = New MainMDI
         GenSetting(1)
         frmMDI.objAddIndices = New frmIndices
         frmMDI.objAddIndices.Show()
+        Return frmMDI.objAddIndices
+    End Function
+
+    ' An index tick, NIFTY at 24158.90 against its close of 24162.40, shows its change of -0.01% in Market > Indices.
+    <Fact>
+    Public Sub IndexTickShowsItsPerCentChange()
+        Dim f As frmIndices = IndicesWindow()
         Call New ShowBcast().ShowIndices(New MCastTransmit.Indices_Trans.NSEIndices With {.IndexValue = 2415890, .ClosingIndex = 2416240}, "N"c, "C"c)
-        Dim cells() As String = CType(Named(frmMDI.objAddIndices, "Grid1"), DataGridView).Rows(0).Cells.Cast(Of DataGridViewCell).Select(Function(c) CStr(c.Value)).ToArray
-        frmMDI.objAddIndices.Grid1.Rows(8).Cells(0).Value = True
-        frmMDI.objAddIndices.Grid1.Rows(17).Cells(0).Value = True
-        Raise(frmMDI.objAddIndices.btnApply, "OnClick")
+        Dim cells() As String = CType(Named(f, "Grid1"), DataGridView).Rows(0).Cells.Cast(Of DataGridViewCell).Select(Function(c) CStr(c.Value)).ToArray
+        f.Close()
+        Assert.Contains("-0.01%", cells)
+    End Sub
+
+    ' SENSEX and MFGLOBALCI picked in Market > Indices (Apply) go on the index strip, each moved by its own index's ticks.
+    <Fact>
+    Public Sub IndicesPickedInTheIndicesWindowGoOnTheStrip()
+        Dim f As frmIndices = IndicesWindow()
+        f.Grid1.Rows(8).Cells(0).Value = True
+        f.Grid1.Rows(17).Cells(0).Value = True
+        Raise(f.btnApply, "OnClick")
         Call New ShowBcast().ShowIndices(New MCastTransmit.Indices_Trans.NSEIndices With {.IndexID = 8, .IndexValue = 7982860, .ClosingIndex = 7984015}, "B"c, "C"c)
         Call New ShowBcast().ShowIndices(New MCastTransmit.Indices_Trans.NSEIndices With {.IndexID = 17, .IndexValue = 612345, .ClosingIndex = 610000}, "M"c, "D"c)
         ' the strip's value item of an index is the one keyed as its name item
         Dim strip As ToolStrip = frmMDI.MyIndiceStrip
         Dim value As Func(Of String, String) = Function(sName) strip.Items(strip.Items.Cast(Of ToolStripItem).First(Function(t) t.Text = sName).Name.Split("-"c)(0) & "-1").Text
-        frmMDI.objAddIndices.Close()
-        Assert.Contains("-0.01%", cells)
+        f.Close()
         Assert.Equal("79828.60", value("SENSEX"))
         Assert.Equal("6123.45", value("MFGLOBALCI"))
+    End Sub
+
+    ' The feed's index ticks reach 011's broadcast link, which asks for none: NIFTY in Market > Indices moves
+    ' from one played value to the next.
+    <Fact>
+    Public Sub FeedsIndexTicksMoveTheIndicesWindow()
+        StartBroker()
+        IO.File.WriteAllText(IO.Path.Combine(BrokerServer.Program.Data.DataDir, "ticks.csv"), "Time,Exch,ExchType,ScripCode,LastRate,LastQty,Bids,Offers,OI,IndexID" & vbLf &
+                             "09:15:00,N,C,999920000,24170.25,0,,,,0" & vbLf & "09:15:01,N,C,999920000,24180.75,0,,,,0" & vbLf)
+        Dim f As frmIndices = IndicesWindow()
+        frmMsg = New frmMessages
+        ConnectFeed(BrokerServer.Program.Data.DataDir)
+        Dim nifty As Func(Of Double) = Function() Val(f.Grid1.Rows(0).Cells(2).Value & "") ' its Value column
+        Dim moved As Boolean = Pump(Function() nifty() = 24170.25) AndAlso Pump(Function() nifty() = 24180.75)
+        modWindows.TCPWraper.SendDisconnectMessage(New Byte() {4, 0, &H20, &H79}, True)
+        f.Close()
+        Assert.True(moved)
+    End Sub
+
+    ' The watch's scrip detail (its expander) on INFY, then on TCS: its Best-5 pane takes the feed's depth
+    ' of the selected scrip, INFY's best bid, then TCS's of 3990.90.
+    <Fact>
+    Public Sub BestFivePaneOfTheWatchFollowsTheSelectedScrip()
+        Dim sUrl As String = StartBroker()
+        WebSerMethod.WebRefTTAdv = New JalriMex.Service With {.Url = sUrl}
+        LoadMasters(sUrl)
+        GenSetting(1)
+        GenMWSetting()
+        ' a main window of its own, never shown: the detail's chart stays unloaded (loaded, its worker would hold
+        ' the test host at its end), so it is given no ticks to draw
+        frmMDI = New MainMDI
+        WebSerMethod.webRefReports = Nothing
+        frmMsg = New frmMessages
+        ConnectFeed(BrokerServer.Program.Data.DataDir)
+        Dim mw As New MarketWatch
+        mw.Show()
+        mw.MdiParent = frmMDI
+        mw.PopulateDefaultGrid("N,C,1594|N,C,11536")
+        Raise(mw.MyMarketDpth, "OnLoad") ' its table, built when the (here unshown) main window shows it
+        ' a click on INFY's symbol, then the detail's expander
+        Dim iSymbol As Integer = mw.Grid.Cols(MarketWatch.cSYMBOL).Index
+        mw.Grid.Select(1, iSymbol)
+        Raise(mw.pctExpend, "OnClick")
+        ' the pane's best bid rate (label 12 of its table)
+        Dim labels() As Label = CType(GetType(MarketDepthControl).GetField("lblMD", Reflection.BindingFlags.Instance Or Reflection.BindingFlags.NonPublic).GetValue(mw.MyMarketDpth), Label())
+        Dim bid As Func(Of Double) = Function() Val(labels(12).Text)
+        Pump(Function() bid() > 1500 AndAlso bid() < 1600)
+        Dim infy As Double = bid()
+        ' a click on TCS's row, with the detail open
+        mw.Grid.Select(2, iSymbol)
+        mw.ShowScripDetail(True)
+        Pump(Function() bid() = 3990.9)
+        Dim tcs As Double = bid()
+        modWindows.TCPWraper.SendDisconnectMessage(New Byte() {4, 0, &H20, &H79}, True)
+        ' the ticks the link still holds (queued while the detail's chart held the window 3 s) shown, not left
+        ' waiting for the window at the test host's end
+        Pump(Function() CType(Field(modWindows.TCPWraper, "m_blRecevedData"), Collections.Concurrent.BlockingCollection(Of Byte())).Count = 0)
+        mw.Close()
+        Assert.InRange(infy, 1500, 1600)
+        Assert.Equal(3990.9, tcs)
     End Sub
 
     ' Market > Price Alerts: INFY >= 1522 pops its message when a tick reaches 1522.10, once, and leaves the list.
