@@ -1,6 +1,6 @@
 ' What 011's tick path, its report window, its analyser and its Forgot Password show from the feed and
-' the web stand-in: index change, price alerts, trades of filled orders, net positions, activity log,
-' margin and holdings, the MCX book.
+' the web stand-in: index change and strip, the feed's index ticks, the watch's Best-5 pane, price alerts,
+' trades of filled orders, net positions, activity log, margin and holdings, the MCX book.
 Partial Public Class ClientTests
 
     ' A field or WithEvents control of a window (the report window's are Friend or Private, unnamed).
