@@ -344,29 +344,33 @@ Public Class FrmNewMarketDepth
             lblFullname.Text = ScripFullName & " ( " & Scripcode & " ) "
             Me.lblCategory.Text = Category
             ReqForScripDetail(CLng(Scripcode), Exch, ExchType)
-
-
-            ' And binds tighter than Or, so this matches B or N with C, M with D, and N with X.
-            ' Only these get pivot levels and the 715 wide layout.
-            If (Exch = "B" Or Exch = "N") And ExchType = "C" Or (Exch = "M" And ExchType = "D") Or (Exch = "N" And ExchType = "X") Then
-                'Set Resistance and Support values
-                GetResistance(CInt(Scripcode), Exch, ExchType)
-                Panel3.Visible = True
-                Me.Width = 715
-            Else
-                ' Other segments undock the splitter and let it move, since they have no pivot
-                ' panel.
-                Me.Splitter.Dock = DockStyle.None
-                Me.Splitter.IsSplitterFixed = False
-                Me.Panel3.Visible = False
-                Me.Width = 540
-
-
-            End If
+            'Set Resistance and Support values (asked for B or N with C only)
+            GetResistance(CInt(Scripcode), Exch, ExchType)
+            SegmentLayout()
         Catch ex As Exception
             ErrorLog(ex.StackTrace, ex.ToString)
         End Try
 
+    End Sub
+
+    ''' <summary>
+    ''' Lays the window out for its segment, for a scrip picked in its scrip bar or shown from a
+    ''' watch row of another segment.
+    ''' </summary>
+    Friend Sub SegmentLayout()
+        ' And binds tighter than Or, so this matches B or N with C, M with D, and N with X.
+        ' Only these get the pivot panel and the 715 wide layout.
+        If (m_sExch = "B" Or m_sExch = "N") And m_sExchType = "C" Or (m_sExch = "M" And m_sExchType = "D") Or (m_sExch = "N" And m_sExchType = "X") Then
+            Panel3.Visible = True
+            Me.Width = 715
+        Else
+            ' Other segments undock the splitter and let it move, since they have no pivot
+            ' panel.
+            Me.Splitter.Dock = DockStyle.None
+            Me.Splitter.IsSplitterFixed = False
+            Me.Panel3.Visible = False
+            Me.Width = 540
+        End If
     End Sub
 
     Private Delegate Sub uPopulateOtherLabels(ByVal iScripCode As UInteger, ByVal Exch As Char, ByVal ExchType As Char, _

@@ -44,6 +44,7 @@ Partial Public Module Module1
 
     Private Sub ShowDepth(ByVal frm As FrmNewMarketDepth, ByVal Token As Long, ByVal Symbol As String, ByVal BidQty As Long, ByVal BidRate As Double, ByVal OffQty As Long, ByVal OffRate As Double, ByVal LastRate As Double, ByVal LastQty As Long, ByVal Time As String, ByVal Open As Double, ByVal High As Double, ByVal PreClose As Double, ByVal Low As Double, ByVal AvgRate As Double, ByVal TotalBidQty As Long, ByVal TotalOffQty As Long, ByVal TotalQty As Long, ByVal ExchType As String, ByVal sExch As String, ByVal FullName As String, ByVal Category As String)
         If frm.TokenNo = CStr(Token) And frm.Exchange = sExch And frm.ExchType = ExchType Then Exit Sub
+        Dim bNewSegment As Boolean = frm.Exchange <> sExch Or frm.ExchType <> ExchType
         g_LastSelectScripCode = Token
         frm.TokenNo = Token
         frm.Exchange = sExch
@@ -61,6 +62,7 @@ Partial Public Module Module1
         frm.MarketDepth.PopulateOtherLabels(CUInt(Token), Symbol, LastRate, LastQty, Time, Open, High, PreClose, Low, AvgRate, TotalBidQty, TotalOffQty, TotalQty)
         WebSerMethod.ReqForScripDetail(Token, sExch, ExchType)
         WebSerMethod.GetResistance(CInt(Token), sExch, ExchType) ' pivot levels, as the depth's scrip bar asks them
+        If bNewSegment Then frm.SegmentLayout() ' the scrip bar's layout for the segment
         frm.ScripAdd1.fillScripAddControl(sExch, ExchType, Symbol, Token)
     End Sub
 

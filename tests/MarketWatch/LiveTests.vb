@@ -75,6 +75,25 @@ Public Class LiveTests
         Assert.Empty(pane.Controls.Cast(Of Control).Where(Function(c) c.Left < 0 OrElse c.Right > pane.Width).Select(Function(c) c.Text & " " & c.Bounds.ToString & " " & pane.Width))
     End Sub
 
+    ' The depth window last used for a cash scrip, reused for a future: the future's layout, no pivots.
+    <Fact>
+    Public Sub DepthReusedForAFutureHidesThePivots()
+        Dim mw As MarketWatch = NewWatch()
+        mw.objAddScrip1_AddScrip(Scrips("2885|N|C", "35001|N|D"))
+        Grid(mw).Select(1, 5)
+        Click(mw, "mnuMarketDepth_Click")
+        Dim depth As Object = Win("frmMarketDep")
+        If Not depth.ISExtended Then Click(depth, "pctExpend_Click")
+        Dim pivots As Control = Prop(depth, "Panel3")
+        Assert.True(pivots.Visible)
+        Grid(mw).Select(2, 5)
+        Click(mw, "mnuMarketDepth_Click")
+        Assert.Equal("35001", depth.TokenNo)
+        Assert.False(pivots.Visible)
+        Assert.Equal(540, depth.Width)
+        NoErrors()
+    End Sub
+
     ''' <summary>The index master as the login reads it (ids 0 ... 8; 0 NIFTY, 1 BANKNIFTY, 8 SENSEX).</summary>
     Friend Shared Sub IndexMaster()
         Dim ds As New DataSet
