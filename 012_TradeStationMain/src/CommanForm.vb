@@ -1938,6 +1938,7 @@ Partial Public Class CommanForm
                         quavotraGr.Text = drScripRow(0).Item("Series")
                         m_PreviousSeries = quavotraGr.Text
                         m_lToken = drScripRow(0).Item("ScripCode")
+                        m_sExpiry = IIf(drScripRow(0).Item("Expiry") > 0, Format(Functions.MyFunc.SecondsFrom1980ToDt(drScripRow(0).Item("Expiry")), "ddMMMyyyy"), "")
                         ' A TickSize that is missing or cannot be converted throws. NSE then falls
                         ' back to 5, and every other exchange to 1.
                         Try
@@ -2985,6 +2986,7 @@ Partial Public Class CommanForm
                 If drScripRow.GetUpperBound(0) >= 0 Then
                     quavotraMobileNo.Text = drScripRow(0).Item("ScripCode")
                     m_lToken = drScripRow(0).Item("ScripCode")
+                    m_sExpiry = cmbExpiry.Text
                     SendReqForScripDetail()
                 Else
                     MsgBox("Scrip does not exist !")

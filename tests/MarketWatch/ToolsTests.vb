@@ -82,28 +82,59 @@ Public Class BrowseTests
         Assert.Equal("35001", CType(Prop(objSecurityInfo, "quavotraMobileNo"), Control).Text)
         Dim expiry As Date = New Date(1980, 1, 1).AddSeconds(CLng(BrokerServer.Program.Data.FindScrip("N", "D", 35001)("Expiry")))
         Assert.Equal(Format(expiry, "MMM dd yyyy h:mmtt"), CStr(Prop(objSecurityInfo, "LastTradingDate")))
-        ' an MCX row shows its commodity details and last trading date, and so does GOLD typed in the
-        ' window's own box, which lists its expiry
+        ' an MCX row shows its commodity details and last trading date
         mw.objAddScrip1_AddScrip(Scrips("4001|M|D"))
         expiry = New Date(1980, 1, 1).AddSeconds(CLng(BrokerServer.Program.Data.FindScrip("M", "D", 4001)("Expiry")))
-        Dim box As TextBox = Nothing
-        For Each typed As Boolean In {True, False}
-            If typed Then
-                CType(Prop(objSecurityInfo, "cmbExch"), ComboBox).SelectedItem = "MCX"
-                CType(Prop(objSecurityInfo, "quavotraPANNo"), Control).Text = "GOLD"
-                Run(objSecurityInfo, "quavotraPANNo_LostFocus", objSecurityInfo, EventArgs.Empty)
-                Assert.Contains(Format(expiry, "ddMMMyyyy"), CType(Prop(objSecurityInfo, "cmbExpiry"), ComboBox).Items.Cast(Of String))
-            Else
-                lbl(7).Text = "" : box.Text = "" ' the same window again
-                Grid(mw).Select(Grid(mw).Rows.Fixed + Rows(mw).FindIndex(Function(r) r.StartsWith("GOLD")), 5)
-                mw.Activate()
-                Click(frmMDI, "mnuSecurityInformation_Click")
-            End If
-            lbl = Field(objSecurityInfo, "lblLabels")
-            box = Field(objSecurityInfo, "quavotraSecurityDetail")
-            Assert.True(Pump(Function() lbl(7).Text = "Lot Size : 1 "), typed & " " & lbl(7).Text)
-            Assert.Contains("Last Trading Dt -  " & Format(expiry, "MMM dd yyyy h:mmtt"), box.Text)
-        Next
+        Grid(mw).Select(Grid(mw).Rows.Fixed + Rows(mw).FindIndex(Function(r) r.StartsWith("GOLD")), 5)
+        mw.Activate()
+        Click(frmMDI, "mnuSecurityInformation_Click")
+        lbl = Field(objSecurityInfo, "lblLabels")
+        Dim box As TextBox = Field(objSecurityInfo, "quavotraSecurityDetail")
+        Assert.True(Pump(Function() lbl(7).Text = "Lot Size : 1 "), lbl(7).Text)
+        Assert.Contains("Last Trading Dt -  " & Format(expiry, "MMM dd yyyy h:mmtt"), box.Text)
+        NoErrors()
+    End Sub
+
+    ' Opened on a future, then MCX and GOLD typed in the window's own box and its expiry picked:
+    ' the commodity details, with the typed contract's maturity and last trading date.
+    <Fact>
+    Public Sub SecurityInfoOfATypedCommodity()
+        Dim mw As MarketWatch = NewWatch()
+        mw.objAddScrip1_AddScrip(Scrips("35001|N|D"))
+        Grid(mw).Select(1, 5)
+        mw.Activate()
+        Click(frmMDI, "mnuSecurityInformation_Click")
+        Dim lbl() As Label = Field(objSecurityInfo, "lblLabels")
+        Assert.True(Pump(Function() lbl(7).Text = "Instrument Type : FUTIDX"), lbl(7).Text)
+        CType(Prop(objSecurityInfo, "cmbExch"), ComboBox).SelectedItem = "MCX"
+        CType(Prop(objSecurityInfo, "quavotraPANNo"), Control).Text = "GOLD"
+        Run(objSecurityInfo, "quavotraPANNo_LostFocus", objSecurityInfo, EventArgs.Empty)
+        Dim expiry As Date = New Date(1980, 1, 1).AddSeconds(CLng(BrokerServer.Program.Data.FindScrip("M", "D", 4001)("Expiry")))
+        Assert.Contains(Format(expiry, "ddMMMyyyy"), CType(Prop(objSecurityInfo, "cmbExpiry"), ComboBox).Items.Cast(Of String))
+        CType(Prop(objSecurityInfo, "cmbExpiry"), ComboBox).SelectedItem = Format(expiry, "ddMMMyyyy")
+        lbl = Field(objSecurityInfo, "lblLabels")
+        Dim box As TextBox = Field(objSecurityInfo, "quavotraSecurityDetail")
+        Assert.True(Pump(Function() lbl(7).Text = "Lot Size : 1 "), lbl(7).Text)
+        Assert.Contains("Maturity: " & Format(expiry, "ddMMMyyyy"), box.Text)
+        Assert.Contains("Last Trading Dt -  " & Format(expiry, "MMM dd yyyy h:mmtt"), box.Text)
+        NoErrors()
+    End Sub
+
+    <Fact>
+    Public Sub SecurityInfoOfACurrencyRow()
+        Dim mw As MarketWatch = NewWatch()
+        mw.objAddScrip1_AddScrip(Scrips("1001|N|U"))
+        Grid(mw).Select(1, 5)
+        mw.Activate()
+        Click(frmMDI, "mnuSecurityInformation_Click")
+        Dim lbl() As Label = Field(objSecurityInfo, "lblLabels")
+        Dim box As TextBox = Field(objSecurityInfo, "quavotraSecurityDetail")
+        Dim expiry As Date = New Date(1980, 1, 1).AddSeconds(CLng(BrokerServer.Program.Data.FindScrip("N", "U", 1001)("Expiry")))
+        Assert.True(Pump(Function() lbl(7).Text = "Lot Size : 1000 "), lbl(7).Text)
+        Assert.Equal("Tick Size: 0.0025 ", CType(Field(objSecurityInfo, "lblLabel5"), Label).Text)
+        Assert.Contains("Maturity: " & Format(expiry, "ddMMMyyyy"), box.Text)
+        Assert.Contains("Minimum Lot Qty : 1000", box.Text)
+        Assert.Contains("DeliveryEnd Date : " & Format(expiry, "dd/MM/yyyy"), box.Text)
         NoErrors()
     End Sub
 
