@@ -75,6 +75,7 @@ Partial Public Module Module1
                 ReadMasters(sPath & "ScripMasterNseCash.bin", sPath & "ScripMasterNseFO.bin", sPath & "ScripMasterBseCash.bin", sPath & "ScripMasterCurrency.bin", sPath & "ScripMasterMDCommFNO.bin", sPath & "ScripMasterNcdexFNO.bin", False, sPath & "ScripMasterBseFO.bin", sPath & "ScripMasterBseCurrency.bin")
             Else
                 FillAllScripAutoComplete()
+                SetExpiries()
             End If
         Catch ex As Exception
             ErrorLog(ex.StackTrace, ex.ToString)
@@ -106,12 +107,24 @@ Partial Public Module Module1
             End SyncLock
             MyXMLHandler.Thread_WriteInScripMaster(g_DSScripMaster)
             FillAllScripAutoComplete()
+            SetExpiries()
             Return True
         Catch ex As Exception
             ErrorLog(ex.StackTrace, ex.ToString)
         End Try
         Return False
     End Function
+
+    ''' <summary>
+    ''' The near, next and far expiries (the derivative filters) are those of the NSE NIFTY futures not
+    ''' yet expired, in order; one the master lacks keeps its earlier value.
+    ''' </summary>
+    Private Sub SetExpiries()
+        Dim FOMaster() As DataRow = GetDataRow(g_DSScripMaster, "[Name] LIKE 'NIFTY %' AND CpType='XX' AND Exch='N' AND ExchType='D' AND Expiry>=" & Functions.MyFunc.SecondsFrom01011980(Today), "Expiry Asc")
+        If FOMaster.Length > 0 Then g_lNearExpiry = FOMaster(0)("Expiry")
+        If FOMaster.Length > 1 Then g_lNextExpiry = FOMaster(1)("Expiry")
+        If FOMaster.Length > 2 Then g_lFarExpiry = FOMaster(2)("Expiry")
+    End Sub
 
     Private Sub FillAllScripAutoComplete()
         If g_DSScripMaster.Tables.Count = 0 Then Exit Sub

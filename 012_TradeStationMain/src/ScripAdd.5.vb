@@ -286,13 +286,15 @@ Partial Public Class ScripAdd
     End Sub
 
     ''' <summary>
-    ''' Raises OnScripAdd for the scrip resolved in TxtScripCode: the exchange is the first letter
+    ''' Raises OnScripAdd for the scrip resolved in TxtScripCode, which GetScripCode first takes
+    ''' again from the chosen expiry, option type and strike: the exchange is the first letter
     ''' of CmbExch (N, B, M), the type C for equity, U for currency, P for spread contracts and D
     ''' for other futures and options. Nothing is raised while no scrip is resolved.
     ''' </summary>
     Private Sub CmdAdd_Click(ByVal sender As Object, ByVal e As System.EventArgs) Handles CmdAdd.Click
         Dim Exch, ExchType As String
         Try
+            GetScripCode()
             If TxtScripCode.Text.Trim = "" Or CmbExch.Text = "" Then Exit Sub
             Exch = CmbExch.Text.Substring(0, 1).ToUpper
             Select Case cmbExchType.Text.ToUpper

@@ -248,8 +248,8 @@ Partial Public Class ScripAdd
             If dtStrikes IsNot Nothing AndAlso dtStrikes.Rows.Count > 0 Then
                 For iRow = 0 To dtStrikes.Rows.Count - 1
                     ' SortedList orders the keys as numbers, so 1000 follows 950 rather than
-                    ' coming before it as text would.
-                    StrikeSorter.Add(CDbl(dtStrikes.Rows(iRow)("StrikeRate")), "")
+                    ' coming before it as text would; a strike of both calls and puts is listed once.
+                    StrikeSorter(CDbl(dtStrikes.Rows(iRow)("StrikeRate"))) = ""
                     CmbStrikeRate.AutoCompleteCustomSource.Add(CStr(CDbl(dtStrikes.Rows(iRow)("StrikeRate"))))
                 Next
                 CmbStrikeRate.DataSource = StrikeSorter.Keys

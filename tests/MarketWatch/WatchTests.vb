@@ -253,4 +253,57 @@ Public Class WatchTests
         Dim sTitle As String = "Tick List : " & CStr(Grid(mw).Rows(2)(MarketWatch.cSYMBOL))
         Assert.True(Pump(Function() frmMDI.ActiveMdiChild.Text = sTitle), frmMDI.ActiveMdiChild.Text)
     End Sub
+
+    ' The scrip bar's Add takes the future of the chosen expiry, not the first one listed.
+    <Fact>
+    Public Sub ScripBarAddsTheFutureOfTheChosenExpiry()
+        Dim mw As MarketWatch = NewWatch()
+        Dim sa As ScripAdd = Prop(frmMDI, "ScripAdd1") : sa.Visible = True ' (shown at login)
+        CType(Prop(sa, "CmbExch"), ComboBox).SelectedItem = "NSE"
+        CType(Prop(sa, "cmbExchType"), ComboBox).SelectedItem = "Futures"
+        Prop(sa, "TxtDerivScripName").Text = "NIFTY"
+        Run(sa, "TxtScripName_LostFocus", Prop(sa, "TxtDerivScripName"), EventArgs.Empty)
+        CType(Prop(sa, "CmbExpiry"), ComboBox).SelectedIndex = 1
+        Click(sa, "CmdAdd_Click")
+        Assert.Equal({CStr(BrokerServer.Program.Data.FindScrip("N", "D", 35003)("Name"))}, Rows(mw).ToArray)
+        NoErrors()
+    End Sub
+
+    ' ... and the option of the chosen type (a put beside the stand-in's call of the same strike).
+    <Fact>
+    Public Sub ScripBarAddsTheOptionOfTheChosenType()
+        Dim r As DataRow = g_DSScripMaster.Tables(0).NewRow
+        r.ItemArray = g_DSScripMaster.Tables(0).Select("ScripCode=35002")(0).ItemArray
+        r("ScripCode") = 36002 : r("Name") = "NIFTY 31 Dec 2026 PE 24000.00" : r("CpType") = "PE"
+        g_DSScripMaster.Tables(0).Rows.Add(r)
+        Dim mw As MarketWatch = NewWatch()
+        Dim sa As ScripAdd = Prop(frmMDI, "ScripAdd1") : sa.Visible = True ' (shown at login)
+        Try
+            CType(Prop(sa, "CmbExch"), ComboBox).SelectedItem = "NSE"
+            CType(Prop(sa, "cmbExchType"), ComboBox).SelectedItem = "Options"
+            Prop(sa, "TxtDerivScripName").Text = "NIFTY"
+            Run(sa, "TxtScripName_LostFocus", Prop(sa, "TxtDerivScripName"), EventArgs.Empty)
+            CType(Prop(sa, "CmbOptionType"), ComboBox).SelectedItem = "PE"
+            Click(sa, "CmdAdd_Click")
+        Finally
+            g_DSScripMaster.Tables(0).Rows.Remove(r)
+        End Try
+        Assert.Equal({"NIFTY 31 Dec 2026 PE 24000.00"}, Rows(mw).ToArray)
+        NoErrors()
+    End Sub
+
+    ' The F&O dialog's Near filter lists the contracts of the nearest NIFTY future's expiry.
+    <Fact>
+    Public Sub FOScripDialogListsTheNearExpiry()
+        Dim mw As MarketWatch = NewWatch()
+        Click(mw, "mnuAddFOScrip_Click")
+        Dim f As Form = Prop(mw, "objSelectFNO")
+        CType(Prop(f, "chkExpiryFilter"), CheckBox).Checked = True
+        CType(Prop(f, "chkNear"), CheckBox).Checked = True
+        Click(f, "btnShow_Click")
+        Dim grid As DataGridView = Prop(f, "dgvSymbols")
+        f.Close()
+        Assert.Equal({35001, 35002}, grid.Rows.Cast(Of DataGridViewRow).Select(Function(r) CInt(r.Cells(1).Value)).OrderBy(Function(c) c).ToArray)
+        NoErrors()
+    End Sub
 End Class
