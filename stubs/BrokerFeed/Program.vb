@@ -1,10 +1,12 @@
 ' Stands in for the broker's feed servers (interactive TCP, broadcast TCP and the VSAT multicast),
 ' which cannot be reached from here. Start: mono BrokerFeed.exe --port 9002 --bport 9001 --data DIR
-' [--group 239.1.1.1 --mport 9003 --interval 1000]. DIR is the data folder of stubs/BrokerServer
-' (scrips.csv, prices.csv, orders.csv, trades.csv); ticks.csv is copied there when missing.
+' [--group 239.1.1.1 --mport 9003 --interval 1000 --web http://127.0.0.1:8090]. DIR is the data folder of
+' stubs/BrokerServer (scrips.csv, prices.csv, orders.csv, trades.csv); ticks.csv is copied there when
+' missing. --web is the address of stubs/BrokerServer, which takes the order requests of 011's links.
 Public Class Program
     Private Shared m_LogFile As String
     Private Shared ReadOnly m_LogLock As New Object
+    Public Shared Web As String = "http://127.0.0.1:8090"
 
     Public Shared Sub Main(ByVal args() As String)
         Dim port As Integer = 9002, bport As Integer = 9001, mport As Integer = 9003, interval As Integer = 1000
@@ -18,6 +20,7 @@ Public Class Program
                 Case "--group" : group = args(i + 1)
                 Case "--interval" : interval = CInt(args(i + 1))
                 Case "--data" : dir = args(i + 1)
+                Case "--web" : Web = args(i + 1)
             End Select
         Next
         Start(port, bport, dir, group, mport, interval)

@@ -1,6 +1,6 @@
 ' Stands in for one client link of the broker's feed servers: reads the client's messages by
 ' MSG_HEADER.MsgLen and answers them (connection type, login, scrip and index subscriptions,
-' market depth, heartbeat, logoff).
+' market depth, heartbeat, logoff), and hands 011's order requests on to the web stand-in.
 Public Class Session
     Private ReadOnly m_Feed As Feed
     Private ReadOnly m_Tcp As TcpClient
@@ -71,6 +71,8 @@ Public Class Session
                 Close()
             Case Custom.MessageCodes.HeartBeat
                 Send(msg)
+            Case Custom.MessageCodes.OrderPlaceRequest, Custom.MessageCodes.OrderModifyRequest, Custom.MessageCodes.OrderCancelRequest
+                If ClientCode IsNot Nothing Then Send(Order(msg))
             Case Else
                 If ClientCode Is Nothing Then
                     Program.Log("message " & code & " before login dropped")
@@ -105,6 +107,22 @@ Public Class Session
         Send(bytes)
         Program.Log(req.ClientCode & If(ClientCode Is Nothing, " refused", " logged in") & " on " & If(Broadcast, "broadcast", "interactive") & " link, connection type " & ConnectionType)
     End Sub
+
+    ''' <summary>An order request of 011 (place, modify, cancel), which it sends here for a user who is not an
+    ''' internet client: handed on to the web stand-in's order entry (the commodity one for MCX and NCDEX),
+    ''' whose RMS books it; its reply, the broker's order confirmation, is the answer.</summary>
+    Private Function Order(ByVal msg() As Byte) As Byte()
+        Dim name As String = If("MD".Contains(ChrW(msg(4))), "OrderEntryRequestForCommWithReply", "OrderEntryRequestWithReplyNew")
+        Dim ns As XNamespace = "http://tradeservice.example/", soap As XNamespace = "http://schemas.xmlsoap.org/soap/envelope/"
+        Dim req As New XElement(soap + "Envelope", New XElement(soap + "Body", New XElement(ns + name, New XElement(ns + "p_sClientCode", ClientCode),
+                                New XElement(ns + "p_lLocalOrderID", 0), New XElement(ns + "p_OrdBytes", Convert.ToBase64String(msg)))))
+        Using w As New WebClient
+            w.Headers(HttpRequestHeader.ContentType) = "text/xml; charset=utf-8"
+            Dim reply As XDocument = XDocument.Parse(w.UploadString(Program.Web & "/JalriMex/Service.asmx", req.ToString))
+            Program.Log(ClientCode & ": order " & BitConverter.ToUInt16(msg, 2) & " handed on to " & name)
+            Return Convert.FromBase64String(reply.Descendants(ns + (name & "Result")).First.Value)
+        End Using
+    End Function
 
     Private Sub Subscribe(ByVal code As Custom.MessageCodes, ByVal msg() As Byte)
         Dim sent As New List(Of Quote)
