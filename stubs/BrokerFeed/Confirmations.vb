@@ -70,7 +70,12 @@ Public Class Confirmations
         If File.Exists(f) AndAlso File.GetLastWriteTime(f) <> m_TradesStamp Then
             m_TradesStamp = File.GetLastWriteTime(f)
             For Each t As Dictionary(Of String, String) In Rows("trades.csv")
-                If m_Trades.Add(t("ExchangeTradeID")) AndAlso raise Then Send(t("ClientCode"), New List(Of Byte()) From {TradeMessage(t)}, New List(Of Byte()) From {TradeMessage011(t)})
+                If Not m_Trades.Add(t("ExchangeTradeID")) OrElse Not raise Then Continue For
+                ' to the order's client and to its requester (a manager's or dealer's order for his client)
+                Dim o As Dictionary(Of String, String) = Rows("orders.csv").FirstOrDefault(Function(r) r("ExchOrderId") = t("ExchangeOrderID"))
+                For Each code As String In {t("ClientCode"), o?("OrderRequesterCode")}.Where(Function(c) c <> "").Distinct
+                    Send(code, New List(Of Byte()) From {TradeMessage(t)}, New List(Of Byte()) From {TradeMessage011(t)})
+                Next
             Next
         End If
     End Sub
