@@ -449,6 +449,7 @@ Public Class OrderSender
                 sConfirmationMsg = "Your cancel order request to " & sOrderFor & " " & sSymbol & " " & lQty
             End If
 
+            cOrder.MsgHeader.MsgLen = Marshal.SizeOf(cOrder)
             cOrder.Exch = Asc(sExch)
             cOrder.ExchType = 68
             cOrder.Symbol = Split(sSymbol, " ")(0)
