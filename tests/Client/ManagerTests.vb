@@ -1,0 +1,65 @@
+' 011's manager build: MANAGER1's orders for his client, which 011 sends on its link to the feed (he is not an
+' internet client), booked by the broker, confirmed by exchange and traded, in his books.
+Partial Public Class ClientTests
+
+    ' MANAGER1 logged in on the feed's link as 011's manager build, placing orders for CLIENT1 (a manager, not an
+    ' internet client: 011 sends his orders on that link); the broker's stand-in takes them at its address.
+    Private Shared Sub ManagerSession()
+        Dim sUrl As String = WebSession("CLIENT1")
+        BrokerFeed.Program.Web = New Uri(sUrl).GetLeftPart(UriPartial.Authority)
+        GlobalParam.iClientType = InputType.RM
+        GenSetting(InputType.RM)
+        g_ClientCode = "CLIENT1" : g_OrderRequestCode = "MANAGER1"
+        g_LastOrderTime = Now.AddMinutes(-1) ' the login a while ago, as the user places his first order
+        WebSerMethod.MappClientRequest("MANAGER1") ' his clients, as his login asks for them
+        Assert.True(Pump(Function() CTCLClientList.Contains("CLIENT1")))
+        Dim t As New Net.Sockets.TcpListener(Net.IPAddress.Loopback, 0)
+        t.Start()
+        Dim iPort As Integer = CType(t.LocalEndpoint, Net.IPEndPoint).Port
+        t.Stop()
+        BrokerFeed.Program.Start(iPort + 1, iPort, BrokerServer.Program.Data.DataDir, "239.1.1.1", iPort + 2, 200)
+        GlobalParam.stLogin.ClientCode = "MANAGER1"
+        GlobalParam.stLogin.Password = "MGR@13579"
+        GlobalParam.stLogin.MACAddress = "NotFound" : GlobalParam.LoginDt = Now
+        GlobalParam.stLogin.ConnectionType = Custom.ClientConnectionTypes.InternetPublic
+        modWindows.TCPWraper.CurrentConnectionFor = TcpWraper.ConnectionModule.ConnectionFor.BroadCast
+        If Not m_bProcessing Then modWindows.TCPWraper.StartProcessing() : m_bProcessing = True
+        modWindows.TCPWraper.MakeConnection("Start", "127.0.0.1", iPort)
+        Assert.True(Pump(Function() modWindows.TCPWraper.IsServerConnected))
+    End Sub
+
+    ' MANAGER1 buys 5 INFY for CLIENT1 at 1600 (above the market, so it fills) with 011's equity sender (the
+    ' path of its F&O orders too): confirmed by exchange on his link, and the trade in his trade book.
+    <Fact>
+    Public Sub ManagersOrderOnHisLinkIsConfirmedAndTraded()
+        ManagerSession()
+        Try
+            Call New OrderSender().CreateAndSendCashOrder(ORDER_ENTRY_TYP.ORD_REQ_PLACE, "BUY", "INFY", 5, 0, 0, 0, 0, "N", "EQ", 0, False, 1600, 0, False, False, 1594, "N", 21, False, False, False, 0, "D", False)
+            Dim trades As Func(Of DataRow()) = Function() g_DSTradesEquity.Tables(0).Select("ClientCode='CLIENT1' AND ScripCode=1594")
+            Pump(Function() trades().Length > 0)
+            modWindows.TCPWraper.SendDisconnectMessage(New Byte() {4, 0, &H20, &H79}, True)
+            Assert.Contains(g_arrConQueue.Cast(Of String), Function(m) m.Contains("request to BUY INFY 5 at Rs. 1600.00 is confirmed by exchange"))
+            Assert.Equal(5, CInt(Assert.Single(trades())("Qty")))
+        Finally
+            StopReceiving()
+        End Try
+    End Sub
+
+    ' MANAGER1 sells a lot of GOLD for CLIENT1 at 76000 (below the market, so it fills) with 011's commodity
+    ' sender: confirmed by exchange on his link, and the trade in his trade book.
+    <Fact>
+    Public Sub ManagersCommodityOrderOnHisLinkIsConfirmedAndTraded()
+        ManagerSession()
+        Try
+            Call New OrderSender().CreateAndSendCommOrder(ORDER_ENTRY_TYP.ORD_REQ_PLACE, "SELL", "GOLD 05 Feb 2027", 1, 0, 0, 0, 0, 0, "M", "D", 0, False, 76000, 0, False, False, 4001, "N", 22, False, False, False, 0, 1, Custom.OrderValidity.Day, Now, False)
+            Dim trades As Func(Of DataRow()) = Function() g_DSTradesEquity.Tables(0).Select("ClientCode='CLIENT1' AND ScripCode=4001")
+            Pump(Function() trades().Length > 0)
+            modWindows.TCPWraper.SendDisconnectMessage(New Byte() {4, 0, &H20, &H79}, True)
+            Assert.Contains(g_arrConQueue.Cast(Of String), Function(m) m.Contains("request to SELL GOLD 05 Feb 2027 1 at Rs. 76000.00 is confirmed by exchange"))
+            Assert.Equal(1, CInt(Assert.Single(trades())("Qty")))
+        Finally
+            StopReceiving()
+        End Try
+    End Sub
+
+End Class
