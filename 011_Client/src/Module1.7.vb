@@ -75,7 +75,7 @@ Partial Module Module1
                 .cmbExpiry.SelectedIndex = 0
                 .ScripCode = ScripCode
                 .cmbExpiry.Text = Expiry
-                .cmbValidityMCX.SelectedIndex = iOrderValidity
+                .cmbValidityMCX.SelectedIndex = .cmbValidityMCX.FindStringExact(iOrderValidity.ToString)
                 .dtValidUpTo.Value = dtOrderValidUpTo
                 strFiler = "ScripCode=" & "'" & ScripCode & "'"
                 arrStockRows = GetDataRow(g_DSScripMaster, strFiler)

@@ -56,4 +56,35 @@ Partial Public Class ClientTests
         End Try
     End Sub
 
+    ' A lot of GOLD sold GTC at 78000 from 011's commodity sender, in the commodity book 011 fetches; Reports > Modify
+    ' opens the commodity window on it (the MCX list has no GTD, so GTC is not the list's third item) showing GTC, and
+    ' the modify to 78100 sent from it keeps the book's order GTC.
+    <Fact>
+    Public Sub ModifyOfAGtcCommodityOrderKeepsGtc()
+        WebSession("CLIENT1")
+        GlobalParam.AppLoginStatus = True
+        GenSetting(1)
+        GenMWSetting()
+        Try
+            Call New OrderSender().CreateAndSendCommOrder(ORDER_ENTRY_TYP.ORD_REQ_PLACE, "SELL", "GOLD 05 Feb 2027", 1, 0, 0, 0, 0, 0, "M", "D", 0, False, 78000, 0, False, False, 4001, "N", 31, False, False, False, 0, 1, Custom.OrderValidity.GTC, Now, False)
+            Dim placed As Func(Of DataRow) = Function() BrokerServer.Program.Data.Orders.Select("ClientCode='CLIENT1' AND ScripCode=4001").FirstOrDefault
+            Assert.True(Pump(Function() placed() IsNot Nothing AndAlso CStr(placed()("Status")) = "Pending"))
+            g_DSOrderHistory.Tables(0).Clear()
+            WebSerMethod.SendOrderReportRequestForComm("CLIENT1")
+            Dim gold As Func(Of DataRow) = Function() g_DSOrderHistory.Tables(0).Select("ClientCode='CLIENT1' AND ScripCode=4001").FirstOrDefault
+            Assert.True(Pump(Function() gold() IsNot Nothing))
+            Dim o As DataRow = gold()
+            Module1.OpenOrderWindowForCommodity(Client.enumRequetType.Modify, 1, "M", "D", 4001, "GOLD 05 Feb 2027", 78000, 78000, 1, 0, False, "CLIENT1", 0, False, "05Feb2027", CLng(o("ExchOrderId")), 1, 0, CLng(o("ExchOrderTime")), False,
+                                                CLng(o("BrokerOrderId")), False, "N", 0, "D", False, False, o("OrderValidity"), o("OrderValidityUpTo"), False)
+            Assert.Equal("GTC", Named(frmGlobalBuySell, "cmbValidityMCX").Text)
+            Named(frmGlobalBuySell, "quavotraLimitPriceMCX").Text = "78100"
+            Answer(Press("Send"))
+            Raise(Named(frmGlobalBuySell, "btnSubmitMCX"), "OnClick")
+            Assert.True(Pump(Function() CDec(placed()("Rate")) = 78100))
+            Assert.Equal(CInt(Custom.OrderValidity.GTC), CInt(gold()("OrderValidity")))
+        Finally
+            StopReceiving()
+        End Try
+    End Sub
+
 End Class
