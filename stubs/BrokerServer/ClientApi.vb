@@ -87,6 +87,8 @@ Public Class ClientApi
                 If s Is Nothing Then Return ""
                 Dim lst As Decimal = D.LastRate(CStr(s("Exch")), CStr(s("ExchType")), CLng(p(0))), hlc() As Decimal = D.HighLowClose(CStr(s("Exch")), CStr(s("ExchType")), CLng(p(0)))
                 Return String.Join("|", {CStr(s("FullName")), CStr(s("Instrument")), (lst * 0.8D).ToString("0.00") & "-" & (lst * 1.2D).ToString("0.00"), CStr(s("MktLot")), CStr(s("ISIN") & ""), CStr(s("TickSize")), Now.ToString("yyyyMMdd"), hlc(0).ToString("0.00"), Now.ToString("yyyyMMdd"), hlc(1).ToString("0.00")})
+            Case "GetExchConfirmation"
+                If ns = "http://tradeservice.example/" Then Return ExchConfirmation(p(0).Trim, CUShort(Val(p(1))))
         End Select
         Return Nothing
     End Function
@@ -376,4 +378,36 @@ Public Class ClientApi
         ' the address page: the stand-in listens on 127.0.0.1 only, so that is every caller's address
         File.WriteAllText(Path.Combine(D.DataDir, "www", "myip.aspx"), "Your IP: " & FeedIP.PadRight(15))
     End Sub
+
+    ''' <summary>011's GetExchConfirmation of an order it holds as sent to the exchange: the order's exchange confirmation
+    ''' as its link gets it (2073/2074/2075 after its last place, modify or cancel; 280 bytes, an OrderEntryRequest, for MCX
+    ''' an OrderEntryRequestForCommodity: exchange 4, type 5, broker order 8, scrip 12, terminal 16, symbol 32,
+    ''' exchange order 56, client 64, side 84, quantities 88/92/96, rates in paise 100/104, time 108, flags 136-144), or,
+    ''' while the order is not at the exchange, the 8-byte GetExchConfirmation (order id, request count) to ask again.</summary>
+    Private Shared Function ExchConfirmation(ByVal id As String, ByVal count As UShort) As Byte()
+        Dim o As DataRow
+        SyncLock D.Lock
+            o = D.Orders.Rows.Cast(Of DataRow).FirstOrDefault(Function(x) CStr(x("BrokerOrderId")) = id)
+        End SyncLock
+        If o Is Nothing OrElse Val(o("ExchOrderId") & "") = 0 OrElse CStr(o("Status")).StartsWith("Rejected") Then
+            Dim b(7) As Byte
+            BitConverter.GetBytes(CUInt(Val(id))).CopyTo(b, 0) : BitConverter.GetBytes(count).CopyTo(b, 4)
+            Return b
+        End If
+        Dim r(279) As Byte, comm As Boolean = CStr(o("Exch")) = "M"
+        Dim s As DataRow = D.FindScrip(CStr(o("Exch")), CStr(o("ExchType")), CLng(o("ScripCode")))
+        Dim i32 As Action(Of Integer, Object) = Sub(i, v) BitConverter.GetBytes(CInt(v)).CopyTo(r, i)
+        Dim paise As Func(Of String, Integer) = Function(c) CInt(Decimal.Parse(CStr(o(c)), Globalization.CultureInfo.InvariantCulture) * 100)
+        BitConverter.GetBytes(CShort(r.Length)).CopyTo(r, 0)
+        BitConverter.GetBytes(CUShort(2073 + If(CStr(o("Status")) = "Cancelled", 2, Math.Max(0, "PMC".IndexOf(CStr(o("RequestType"))))))).CopyTo(r, 2)
+        r(4) = CByte(AscW(CStr(o("Exch"))(0)))
+        Dim at() As Integer = If(comm, {5, 8, 12, 16, 32, 56, 64, 74, 84, 88, 92, 96, 100, 104, 108, 140, 144}, {156, 160, 164, 168, 5, 88, 96, 106, 116, 120, 128, 132, 136, 140, 144, 212, -1})
+        r(at(0)) = CByte(AscW(CStr(o("ExchType"))(0))) : i32(at(1), o("BrokerOrderId")) : i32(at(2), o("ScripCode"))
+        BitConverter.GetBytes(CUShort(Val(o("TerminalId") & "") Mod 65536)).CopyTo(r, at(3)) : Put(r, at(4), If(s Is Nothing, CStr(o("ScripName")), CStr(s("Name"))), 10)
+        BitConverter.GetBytes(CLng(o("ExchOrderId"))).CopyTo(r, at(5)) : Put(r, at(6), CStr(o("ClientCode")), 10) : Put(r, at(7), CStr(o("OrderRequesterCode") & ""), 10)
+        BitConverter.GetBytes(CShort(If(CStr(o("BuySell")) = "B", 1, 2))).CopyTo(r, at(8)) : i32(at(9), o("DisclosedQty")) : i32(at(10), o("PendingQty")) : i32(at(11), o("Qty"))
+        i32(at(12), paise("Rate")) : i32(at(13), paise("SLTriggerRate")) : i32(at(14), Val(o("ExchOrderTime") & "")) : i32(at(15), If(CStr(o("AtMarket")) = "Y", 1, 0))
+        If comm Then i32(at(16), If(CStr(o("WithSL")) = "Y", 1, 0))
+        Return r
+    End Function
 End Class

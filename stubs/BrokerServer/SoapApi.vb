@@ -134,7 +134,8 @@ Public Class SoapApi
 
     Private Shared Function Invoke(ByVal name As String, ByVal p As List(Of String), ByVal op As XElement) As Object
         D.MatchOrders()
-        Dim mf As Object = MfApi.Invoke(name, op)
+        ' the MF service's methods come in its namespace; 011's order service has a GetExchConfirmation of its own
+        Dim mf As Object = If(op.Name.NamespaceName = "http://tempuri.org/", MfApi.Invoke(name, op), Nothing)
         If mf IsNot Nothing Then Return If(TypeOf mf Is DataSet, New XmlResult(CType(mf, DataSet)), mf)
         Dim surv As Object = SurvApi.Invoke(name, op) : If surv IsNot Nothing Then Return surv
         Dim client As Object = ClientApi.Invoke(name, op) : If client IsNot Nothing Then Return client

@@ -87,4 +87,30 @@ Partial Public Class ClientTests
         End Try
     End Sub
 
+    ' A lot of GOLD sold at 78200 and modified to 78300 by 011's commodity sender, in the commodity book 011 fetches,
+    ' waiting on the exchange link as 011 holds it once the RMS took the modify: 011 asks its order service for the
+    ' exchange confirmation, and its answer, read as the link's, confirms the modify (and opens no connection box).
+    <Fact>
+    Public Sub CommodityModifyIsConfirmedByTheOrderService()
+        WebSession("CLIENT1")
+        GenSetting(1)
+        Try
+            GoldOrder("SELL", 78200, 41)
+            Dim o As DataRow = BrokerServer.Program.Data.Orders.Select("ClientCode='CLIENT1' AND ScripCode=4001")(0)
+            Dim replied As Boolean = False
+            AddHandler WebSerMethod.WebRefTTAdv.OrderEntryRequestForCommWithReplyCompleted, Sub(s, e) replied = True
+            Call New OrderSender().CreateAndSendCommOrder(ORDER_ENTRY_TYP.ORD_REQ_MODIFY, "SELL", "GOLD 05 Feb 2027", 1, 0, CLng(o("ExchOrderId")), 1, 0, 0, "M", "D", 0, False, 78300, 0, False, False, 4001, "N", 42, False, False, False, 0, 1, Custom.OrderValidity.Day, Now, False)
+            Assert.True(Pump(Function() replied))
+            g_DSOrderHistory.Tables(0).Clear()
+            WebSerMethod.SendOrderReportRequestForComm("CLIENT1")
+            Dim gold As Func(Of DataRow) = Function() g_DSOrderHistory.Tables(0).Select("ClientCode='CLIENT1' AND ScripCode=4001").FirstOrDefault
+            Assert.True(Pump(Function() gold() IsNot Nothing))
+            gold()("Status") = OrdStatusPrepforExch
+            WebSerMethod.SendRequestForConfirmation(CLng(o("BrokerOrderId")), 0)
+            Assert.True(Pump(Function() g_arrConQueue.Contains("CLIENT1 your modify order request to SELL GOLD 05 Feb 2027 1 at Rs. 78300.00 is confirmed by exchange.  BELDAVEX OrderID is " & CStr(o("BrokerOrderId")) & " NSE Order ID is " & CStr(o("ExchOrderId")))))
+        Finally
+            StopReceiving()
+        End Try
+    End Sub
+
 End Class
