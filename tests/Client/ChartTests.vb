@@ -152,4 +152,18 @@ Public Class ChartTests
         Assert.Equal({False, True}, opened)
     End Sub
 
+    ' Market > Indices with INFY's chart open: a double click on SP CNX NIFTY (row 0), which 011 asks for by its NSE
+    ' token 20000, fills the chart with the day's NIFTY values the feed plays as 999920000 (index 0).
+    <Fact>
+    Public Sub DoubleClickOnNiftyInIndicesOpensItsChart()
+        Dim chart As MyChart.frmChart = IntradayChart("00:00:01,N,C,999920000,24162.40,0,,,,0", "00:00:02,N,C,999920000,24158.90,0,,,,0")
+        frmMDI.objAddIndices = New frmIndices
+        frmMDI.objAddIndices.Show()
+        frmMDI.objAddIndices.Grid1.CurrentCell = frmMDI.objAddIndices.Grid1.Rows(0).Cells(1)
+        GetType(DataGridView).GetMethod("OnDoubleClick", Reflection.BindingFlags.Instance Or Reflection.BindingFlags.NonPublic).Invoke(frmMDI.objAddIndices.Grid1, {EventArgs.Empty})
+        frmMDI.objAddIndices.Close()
+        Wait(Function() chart.Text.StartsWith("[20000]NIFTY"))
+        Assert.StartsWith("[20000]NIFTY 24158.90 / 0", chart.Text)
+    End Sub
+
 End Class
