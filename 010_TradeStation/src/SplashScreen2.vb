@@ -31,7 +31,7 @@ Public NotInheritable Class SplashScreen2
     Private m_SupportingChartDll1 As String = "AxInterop.STOCKCHARTXLib.dll"
     Private m_SupportingChartDll2 As String = "Interop.STOCKCHARTXLib.dll"
     Private m_MachineDLL As String = "MachineID.dll"
-    Private m_AppuserRightDll As String = "AppuserRights.dll"
+    Private m_AppuserRightDll As String = "AppUserRights.dll"
     Private m_TradeStationMain As String = "TradeStationMain.exe"
     Private m_TradeStation As String = "TradeStation.exe"
     Private m_XceedDLL As String = "Xceed.Compression.dll"

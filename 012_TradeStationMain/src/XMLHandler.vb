@@ -25,11 +25,12 @@ Public Class XMLHandler
     Public FSpreadOrderHistory As String = Application.StartupPath & "\SpreadOrderHistory.xml"
 
     ''' <summary>
-    ''' On a corrupt limits file, the file is rebuilt during this read, and the next read returns
-    ''' the seed entry.
+    ''' A missing limits file is seeded before the read. On a corrupt one, the file is rebuilt
+    ''' during this read, and the next read returns the seed entry.
     ''' </summary>
     Public Function ReadFromMaxDate() As DataSet
         Try
+            If File.Exists(FMaxValue) = False Then CreateMaxXML()
             ReadFromMaxDate = ReadFromXML(FMaxValue)
         Catch ex As Exception
             ErrorLog(ex.StackTrace, ex.ToString)
@@ -557,8 +558,8 @@ Public Class XMLHandler
         End Try
     End Function
     ''' <summary>
-    ''' Writes the seed limits file with one placeholder entry. ReadFromXML calls this after
-    ''' deleting a limits file it could not parse.
+    ''' Writes the seed limits file with one placeholder entry. ReadFromMaxDate calls this when the
+    ''' file is missing, and ReadFromXML after deleting a limits file it could not parse.
     ''' </summary>
     Public Function CreateMaxXML() As Boolean
         Dim ObjXML As XmlTextWriter = New XmlTextWriter(FMaxValue, Nothing)

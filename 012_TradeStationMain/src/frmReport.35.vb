@@ -102,7 +102,7 @@ Partial Public Class frmReport
                                     GetQtySlice(iQtyCash, 0, sentslicedqty, TotSlicedQty)
 
                                     SavePlaceOrder1(iLocalOrderID, True, False, CType(obj(IX).scripcode, Long), "P", obj(IX).sScripName, IIf(obj(IX).sBuySell = 0, "BUY", "SELL"), sentslicedqty, 0, 0, "C", TotSlicedQty, obj(IX).sExch, False, obj(IX).sOrderFor, ISlicedOrderNo, Custom.OrderValidity.Day, GetDate())
-                                    objs.CreateAndSend_CashOrderV2(obj(IX).clientcode, 0, IIf(obj(IX).sBuySell = 0, "BUY", "SELL"), obj(IX).sScripName, sentslicedqty, 0, 0, 0, 0, obj(IX).sExch, Series, TotSlicedQty, True, 0, MyFunc.TextToDouble(0), False, False, False, obj(IX).scripcode, "N", iLocalOrderID, False, False, False, 0, obj(IX).sOrderFor, False, "", False, ISlicedOrderNo, GetDate())
+                                    objs.CreateAndSend_CashOrderV2(obj(IX).clientcode, 0, IIf(obj(IX).sBuySell = 0, "BUY", "SELL"), obj(IX).sScripName, sentslicedqty, 0, 0, 0, 0, obj(IX).sExch, Series, TotSlicedQty, True, 0, MyFunc.TextToDouble(0), False, False, False, obj(IX).scripcode, "N", iLocalOrderID, False, False, False, 0, obj(IX).sOrderFor, False, "", False, ISlicedOrderNo, GetDate(), obj(IX).sOrderFor = "M" Or obj(IX).sOrderFor = "P")
                                     ' The loop ends only when the slices add up to the absolute
                                     ' quantity, so each slice must be positive.
                                     iQtyCash = iQtyCash - sentslicedqty
@@ -112,7 +112,7 @@ Partial Public Class frmReport
 
 
                                 If GlobalParam.UserRole = Module1.UserRole.Client Then
-                                    objs.CreateAndSend_CashOrderV2(obj(IX).clientcode, 0, IIf(obj(IX).sBuySell = 0, "BUY", "SELL"), obj(IX).sScripName, obj(IX).lQty, 0, 0, 0, 0, obj(IX).sExch, Series, 0, 1, 0, MyFunc.TextToDouble(0), False, False, False, obj(IX).scripcode, "N", iLocalOrderID, False, False, False, 0, obj(IX).sOrderFor, False, "", False, ISlicedOrderNo, GetDate())
+                                    objs.CreateAndSend_CashOrderV2(obj(IX).clientcode, 0, IIf(obj(IX).sBuySell = 0, "BUY", "SELL"), obj(IX).sScripName, obj(IX).lQty, 0, 0, 0, 0, obj(IX).sExch, Series, 0, 1, 0, MyFunc.TextToDouble(0), False, False, False, obj(IX).scripcode, "N", iLocalOrderID, False, False, False, 0, obj(IX).sOrderFor, False, "", False, ISlicedOrderNo, GetDate(), obj(IX).sOrderFor = "M" Or obj(IX).sOrderFor = "P")
 
                                 Else
                                     objs.CreateAndSend_CashOrder(obj(IX).clientcode, 0, IIf(obj(IX).sBuySell = 0, "BUY", "SELL"), obj(IX).sScripName, obj(IX).lQty, 0, 0, 0, 0, obj(IX).sExch, Series, 0, 1, 0, MyFunc.TextToDouble(0), False, False, False, obj(IX).scripcode, "N", iLocalOrderID, False, False, False, 0, obj(IX).sOrderFor, False, "", False, ISlicedOrderNo, GetDate())

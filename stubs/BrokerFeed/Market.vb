@@ -1,9 +1,9 @@
 ' Stands in for the exchange side of the broker's broadcast feed: the market data comes from
 ' DATA/ticks.csv (Time,Exch,ExchType,ScripCode,LastRate,LastQty,Bids,Offers,OI,IndexID), played in
 ' time order one time-step per interval and then again from the top, over the day's High, Low and
-' Close of prices.csv. Bids and Offers hold up to five "rate:qty" pairs, best first; a row with an
-' IndexID is an index value. Each change is written back as LastRate of prices.csv, so the web
-' stand-in fills orders at the price the feed shows.
+' Close of prices.csv (a scrip with no ticks keeps its row there). Bids and Offers hold up to five
+' "rate:qty" pairs, best first; a row with an IndexID is an index value. Each change is written
+' back as LastRate of prices.csv, so the web stand-in fills orders at the price the feed shows.
 Imports System.Globalization
 
 Public Class Quote
@@ -141,6 +141,10 @@ Public Class Market
                 q.LastRate = Num(v(4)) : q.PClose = q.LastRate
             End If
             Quotes(q.Key) = q
+        Next
+        ' A scrip with no ticks is quoted from its row of prices.csv.
+        For Each p As String() In prices.Values.Where(Function(x) Not Quotes.ContainsKey(x(0) & x(1) & x(2)))
+            Quotes(p(0) & p(1) & p(2)) = New Quote With {.Exch = p(0)(0), .ExchType = p(1)(0), .Token = CUInt(p(2)), .LastRate = Num(p(3)), .High = Num(Cell(p, 4)), .Low = Num(Cell(p, 5)), .PClose = Num(Cell(p, 6))}
         Next
     End Sub
 

@@ -92,29 +92,42 @@ Public Class BrokerFeedTests
         Assert.Equal(255, Login("CLIENT1", "Wrong@1234", New BlockingCollection(Of Byte()))(4))
     End Sub
 
-    <Fact>
-    Public Sub SubscribedScripTickIsParsedBy012sReceiver()
+    ''' <summary>Subscribes the scrip on a new link as 012 does; the touchline 012's broadcast receiver made of it.</summary>
+    Private Shared Function Subscribed(ByVal exch As Char, ByVal exchType As Char, ByVal token As Integer) As TradeStationMain.Module1.BcastData
         Dim received As New BlockingCollection(Of Byte())
         Dim c As ConnectionModule = Connect("CLIENT2", "", received)
         Assert.NotNull(Await(received, Custom.MessageCodes.LoginResponse))
         ' The rate request as 012's RequestForRate builds, registers and sends it.
         Dim req As New TradeStationMain.Custom.ScripDetailRequest With {.NoOfScrips = 1, .DownloadComplete = 1}
         ReDim req.ScripMktDetails(99)
-        req.ScripMktDetails(0) = New TradeStationMain.Custom.IndividualScripDetailsReq With {.Exch = AscW("N"c), .ExchType = AscW("C"c), .Token = 1594}
+        req.ScripMktDetails(0) = New TradeStationMain.Custom.IndividualScripDetailsReq With {.Exch = AscW(exch), .ExchType = AscW(exchType), .Token = token}
         req.MsgHeader.MsgCd = TradeStationMain.Custom.MessageCodes.ScripDetailRequest
         req.MsgHeader.MsgLen = 812
         TradeStationMain.Module1.AddRequestedScripCode(req)
         c.SendDataToServer(Functions.MyFunc.BuildByteArr(Nothing, req), "rate")
         ' The touchline goes to 012's broadcast receiver as modWindows.TCPWraper_OnDataIn hands it on.
         TradeStationMain.Module1.BcastRecv.ProcessBytesRes(Await(received, Custom.MessageCodes.MW_F))
+        Dim key As String = token & exch & exchType
         For i As Integer = 1 To 600
-            If TradeStationMain.Module1.alBCastdata1.ContainsKey("1594NC") Then Exit For
+            If TradeStationMain.Module1.alBCastdata1.ContainsKey(key) Then Exit For
             Threading.Thread.Sleep(100)
         Next
-        Dim tick As TradeStationMain.Module1.BcastData = CType(TradeStationMain.Module1.alBCastdata1("1594NC"), TradeStationMain.Module1.BcastData)
+        Return CType(TradeStationMain.Module1.alBCastdata1(key), TradeStationMain.Module1.BcastData)
+    End Function
+
+    <Fact>
+    Public Sub SubscribedScripTickIsParsedBy012sReceiver()
+        Dim tick As TradeStationMain.Module1.BcastData = Subscribed("N"c, "C"c, 1594)
         Assert.Equal(1521.0, tick.LastRate)
         Assert.Equal(25, tick.LastQty)
         Assert.Equal(1520.95, tick.BidRate)
+    End Sub
+
+    ' A scrip the ticks hold nothing for (GOLD here) is quoted from its row of prices.csv.
+    <Fact>
+    Public Sub ScripWithoutTicksGetsItsPriceRow()
+        Dim tick As TradeStationMain.Module1.BcastData = Subscribed("M"c, "D"c, 4001)
+        Assert.Equal({76500.0, 76194.0}, {tick.LastRate, tick.Close})
     End Sub
 
     <Fact>

@@ -204,6 +204,19 @@ Public Class SessionTests
         Assert.Equal("135790", BrokerServer.Program.Data.GetPin("CLIENT2"))
     End Sub
 
+    ' A login records when it asked the scrip master's incremental updates, in the limits file it
+    ' seeds when there is none, so the next login asks from then on.
+    <Fact>
+    Public Sub LoginStoresTheDateOfItsUpdates()
+        LoggedOut()
+        MyXMLHandler.FMaxValue = Path.Combine(Path.GetTempPath, "SessionTestsMaxValues.xml")
+        File.Delete(MyXMLHandler.FMaxValue)
+        g_DSMaxDate = New DataSet
+        Login("CLIENT1", "15011990", "123456")
+        Assert.True(Pump(Function() File.Exists(MyXMLHandler.FMaxValue) AndAlso File.ReadAllText(MyXMLHandler.FMaxValue).Contains("InscrementalSMCash")), Seen())
+        Assert.DoesNotContain("Cannot find table", Seen())
+    End Sub
+
     ' M-6: dealers and managers log in with the manager build, each in his role.
     <Fact>
     Public Sub DealerAndManagerLogInWithTheManagerBuild()

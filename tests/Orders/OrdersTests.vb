@@ -86,6 +86,33 @@ Public Class OrdersTests
         Assert.Equal({"S", "I", "N"}, {CStr(o("BuySell")), CStr(o("OrderFor")), CStr(o("MTFFlag"))})
     End Sub
 
+    ' Net Positions' Square Off with two rows ticked, one of them pay-later: that row's sell goes
+    ' out MTF and nets it to 0.
+    <Fact>
+    Public Sub SquareOffOfTwoRowsSellsThePayLaterRowMtf()
+        Call New OrderSender().CreateAndSend_CashOrderV2(g_ClientCode, 0, "BUY", "INFY", 2, 0, 0, 0, 0, "N", "EQ", 0, False, 1600, 0, False, False, False, 1594, "N", 0, False, False, False, 0, "D", False, "", False, "", Today, True)
+        Call New OrderSender().CreateAndSend_CashOrderV2(g_ClientCode, 0, "BUY", "RELIANCE", 1, 0, 0, 0, 0, "N", "EQ", 0, False, 2900, 0, False, False, False, 2885, "N", 0, False, False, False, 0, "I", False, "", False, "", Today, False)
+        Dim f As frmReport = NetPositions()
+        For Each r As DataGridViewRow In f.grNetPos.Rows
+            r.Cells("SquareOffAll").Value = {"RELIANCE I", "INFY Paylater"}.Contains(CStr(r.Cells("Name").Value) & " " & CStr(r.Cells("Product").Value))
+        Next
+        Dim yes As New Timer With {.Interval = 50, .Enabled = True} ' Yes to "Do you wish to proceed?"
+        AddHandler yes.Tick, Sub() Application.OpenForms.Cast(Of Form).Where(Function(x) x.Modal).ToList.ForEach(Sub(x) x.DialogResult = DialogResult.Yes)
+        Run(f, "btnSquareOffAll_Click", f, EventArgs.Empty)
+        yes.Dispose()
+        Assert.Equal({"S", "Y"}, {CStr(Book(1594).Last()("BuySell")), CStr(Book(1594).Last()("MTFFlag"))})
+        Dim row As DataGridViewRow = NetPositions().grNetPos.Rows.Cast(Of DataGridViewRow).First(Function(r) CStr(r.Cells("Name").Value) & " " & CStr(r.Cells("Product").Value) = "INFY Paylater")
+        Assert.Equal(0, Val(row.Cells("Net Qty").Value))
+    End Sub
+
+    ''' <summary>The books window on Net Positions, refreshed from the broker.</summary>
+    Private Shared Function NetPositions() As frmReport
+        frmMDI.OpenReportWindow(0, False)
+        RequestForOrderAndTrade(g_ClientCode)
+        Pump(Function() WebSerMethod.g_EQReportResponce AndAlso WebSerMethod.g_EQTradeResponce)
+        Return fReports
+    End Function
+
     ' M-63, M-64, M-65: the derivative window places a lot of an F&O, currency or commodity contract.
     <Theory>
     <InlineData("N", "D", 35001L, 75)>
