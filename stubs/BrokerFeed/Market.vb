@@ -148,16 +148,16 @@ Public Class Market
         Next
     End Sub
 
-    ''' <summary>The market analyser's lists of one segment from the quotes played so far, twenty
-    ''' scrips at most each: top traded (75, by total quantity), gainers (77) and losers (79, by per
-    ''' cent change against the close). A list with no scrip in it is not sent. To 011's links (older)
+    ''' <summary>The market analyser's lists of one segment from the quotes played so far (none
+    ''' quoted from prices.csv alone), twenty scrips at most each: top traded (75, by total
+    ''' quantity), gainers (77) and losers (79, by per cent change against the close). A list with no scrip in it is not sent. To 011's links (older)
     ''' in its layouts, rates in paise: a 16-byte top traded record (MarketAnalyzerResponce1: Exch,
     ''' ExchType, Token, QtyOrValue) for each scrip, and gainers or losers in one 132-byte record of ten
     ''' slots (MarketAnalyzerResponce2: NoOfRecords, then Token, Change and PreviousClose).</summary>
     Public Function Analyser(ByVal exch As Char, ByVal exchType As Char, Optional ByVal older As Boolean = False) As List(Of Byte())
         Dim msgs As New List(Of Byte())
         SyncLock Quotes
-            Dim qs As List(Of Quote) = Quotes.Values.Where(Function(q) q.IndexID < 0 AndAlso q.Exch = exch AndAlso q.ExchType = exchType AndAlso q.PClose > 0).ToList
+            Dim qs As List(Of Quote) = Quotes.Values.Where(Function(q) q.IndexID < 0 AndAlso q.Exch = exch AndAlso q.ExchType = exchType AndAlso q.PClose > 0 AndAlso m_Rows.Exists(Function(v) v(1) & v(2) & v(3) = q.Key)).ToList
             Dim top As List(Of Quote) = qs.Where(Function(q) q.TotalQty > 0).OrderByDescending(Function(q) q.TotalQty).Take(20).ToList
             If older Then
                 For Each q As Quote In top

@@ -102,6 +102,7 @@ Public Class OrdersTests
         yes.Dispose()
         Assert.Equal({"S", "Y"}, {CStr(Book(1594).Last()("BuySell")), CStr(Book(1594).Last()("MTFFlag"))})
         Dim row As DataGridViewRow = NetPositions().grNetPos.Rows.Cast(Of DataGridViewRow).First(Function(r) CStr(r.Cells("Name").Value) & " " & CStr(r.Cells("Product").Value) = "INFY Paylater")
+        fReports.Close()
         Assert.Equal(0, Val(row.Cells("Net Qty").Value))
     End Sub
 
