@@ -96,10 +96,7 @@ Public Class OrdersTests
         For Each r As DataGridViewRow In f.grNetPos.Rows
             r.Cells("SquareOffAll").Value = {"RELIANCE I", "INFY Paylater"}.Contains(CStr(r.Cells("Name").Value) & " " & CStr(r.Cells("Product").Value))
         Next
-        Dim yes As New Timer With {.Interval = 50, .Enabled = True} ' Yes to "Do you wish to proceed?"
-        AddHandler yes.Tick, Sub() Application.OpenForms.Cast(Of Form).Where(Function(x) x.Modal).ToList.ForEach(Sub(x) x.DialogResult = DialogResult.Yes)
-        Run(f, "btnSquareOffAll_Click", f, EventArgs.Empty)
-        yes.Dispose()
+        Submit(f, "btnSquareOffAll_Click")
         Assert.Equal({"S", "Y"}, {CStr(Book(1594).Last()("BuySell")), CStr(Book(1594).Last()("MTFFlag"))})
         Dim row As DataGridViewRow = NetPositions().grNetPos.Rows.Cast(Of DataGridViewRow).First(Function(r) CStr(r.Cells("Name").Value) & " " & CStr(r.Cells("Product").Value) = "INFY Paylater")
         fReports.Close()
