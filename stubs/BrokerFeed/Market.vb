@@ -1,9 +1,9 @@
 ' Stands in for the exchange side of the broker's broadcast feed: the market data comes from
 ' DATA/ticks.csv (Time,Exch,ExchType,ScripCode,LastRate,LastQty,Bids,Offers,OI,IndexID), played in
 ' time order one time-step per interval and then again from the top, over the day's High, Low and
-' Close of prices.csv. Bids and Offers hold up to five "rate:qty" pairs, best first; a row with an
-' IndexID is an index value. Each change is written back as LastRate of prices.csv, so the web
-' stand-in fills orders at the price the feed shows.
+' Close of prices.csv (a scrip with no ticks keeps its row there). Bids and Offers hold up to five
+' "rate:qty" pairs, best first; a row with an IndexID is an index value. Each change is written
+' back as LastRate of prices.csv, so the web stand-in fills orders at the price the feed shows.
 Imports System.Globalization
 
 Public Class Quote
@@ -142,18 +142,22 @@ Public Class Market
             End If
             Quotes(q.Key) = q
         Next
+        ' A scrip with no ticks is quoted from its row of prices.csv.
+        For Each p As String() In prices.Values.Where(Function(x) Not Quotes.ContainsKey(x(0) & x(1) & x(2)))
+            Quotes(p(0) & p(1) & p(2)) = New Quote With {.Exch = p(0)(0), .ExchType = p(1)(0), .Token = CUInt(p(2)), .LastRate = Num(p(3)), .High = Num(Cell(p, 4)), .Low = Num(Cell(p, 5)), .PClose = Num(Cell(p, 6))}
+        Next
     End Sub
 
-    ''' <summary>The market analyser's lists of one segment from the quotes played so far, twenty
-    ''' scrips at most each: top traded (75, by total quantity), gainers (77) and losers (79, by per
-    ''' cent change against the close). A list with no scrip in it is not sent. To 011's links (older)
+    ''' <summary>The market analyser's lists of one segment from the quotes played so far (none
+    ''' quoted from prices.csv alone), twenty scrips at most each: top traded (75, by total
+    ''' quantity), gainers (77) and losers (79, by per cent change against the close). A list with no scrip in it is not sent. To 011's links (older)
     ''' in its layouts, rates in paise: a 16-byte top traded record (MarketAnalyzerResponce1: Exch,
     ''' ExchType, Token, QtyOrValue) for each scrip, and gainers or losers in one 132-byte record of ten
     ''' slots (MarketAnalyzerResponce2: NoOfRecords, then Token, Change and PreviousClose).</summary>
     Public Function Analyser(ByVal exch As Char, ByVal exchType As Char, Optional ByVal older As Boolean = False) As List(Of Byte())
         Dim msgs As New List(Of Byte())
         SyncLock Quotes
-            Dim qs As List(Of Quote) = Quotes.Values.Where(Function(q) q.IndexID < 0 AndAlso q.Exch = exch AndAlso q.ExchType = exchType AndAlso q.PClose > 0).ToList
+            Dim qs As List(Of Quote) = Quotes.Values.Where(Function(q) q.IndexID < 0 AndAlso q.Exch = exch AndAlso q.ExchType = exchType AndAlso q.PClose > 0 AndAlso m_Rows.Exists(Function(v) v(1) & v(2) & v(3) = q.Key)).ToList
             Dim top As List(Of Quote) = qs.Where(Function(q) q.TotalQty > 0).OrderByDescending(Function(q) q.TotalQty).Take(20).ToList
             If older Then
                 For Each q As Quote In top
