@@ -79,7 +79,7 @@ Public Class ReportsTests
 
     <Fact>
     Public Sub OrderBookShowsThePlacedOrder()
-        Call New OrderSender().CreateAndSend_CashOrderV2("CLIENT1", 0, "B", "RELIANCE", 7, 0, 0, 0, 0, "N", "EQ", 0, False, 2700, 0, False, False, False, 2885, "N", 11, False, False, False, 0, "D", False, "", False, "", Today)
+        Call New OrderSender().CreateAndSend_CashOrderV2("CLIENT1", 0, "B", "RELIANCE", 7, 0, 0, 0, 0, "N", "EQ", 0, False, 2700, 0, False, False, False, 2885, "N", 11, False, False, False, 0, "D", False, "", False, "", Today, False)
         Dim f As frmReport = Books()
         Assert.Contains(f.grOrders.Rows.Cast(Of DataGridViewRow), Function(r) CStr(r.Cells("Qty").Value) = "7")
     End Sub
@@ -87,7 +87,7 @@ Public Class ReportsTests
     <Fact>
     Public Sub TradeBookAndNetPositionsShowTheFill()
         ' A buy limit above the last price of TCS fills at once.
-        Call New OrderSender().CreateAndSend_CashOrderV2("CLIENT1", 0, "B", "TCS", 3, 0, 0, 0, 0, "N", "EQ", 0, False, 4100, 0, False, False, False, 11536, "N", 12, False, False, False, 0, "D", False, "", False, "", Today)
+        Call New OrderSender().CreateAndSend_CashOrderV2("CLIENT1", 0, "B", "TCS", 3, 0, 0, 0, 0, "N", "EQ", 0, False, 4100, 0, False, False, False, 11536, "N", 12, False, False, False, 0, "D", False, "", False, "", Today, False)
         Dim f As frmReport = Books()
         Assert.Contains(f.grTrades.Rows.Cast(Of DataGridViewRow), Function(r) CStr(r.Cells("Qty").Value) = "3" AndAlso Val(r.Cells("Rate").Value) = 3990.25)
         Assert.Contains(f.grNetPos.Rows.Cast(Of DataGridViewRow), Function(r) Val(r.Cells("Net Qty").Value) = 3)
@@ -95,7 +95,7 @@ Public Class ReportsTests
 
     ' A limit order of CLIENT1 through the order window's sender; bGTC is the window's VTD choice.
     Private Shared Sub PlaceOrder(ByVal sBuySell As String, ByVal sSymbol As String, ByVal iCode As Integer, ByVal lQty As Long, ByVal dRate As Double, Optional ByVal bGTC As Boolean = False)
-        Call New OrderSender().CreateAndSend_CashOrderV2("CLIENT1", 0, sBuySell, sSymbol, lQty, 0, 0, 0, 0, "N", "EQ", 0, False, dRate, 0, False, bGTC, False, iCode, "N", 11, False, False, False, 0, "D", False, "", False, "", Today)
+        Call New OrderSender().CreateAndSend_CashOrderV2("CLIENT1", 0, sBuySell, sSymbol, lQty, 0, 0, 0, 0, "N", "EQ", 0, False, dRate, 0, False, bGTC, False, iCode, "N", 11, False, False, False, 0, "D", False, "", False, "", Today, False)
     End Sub
 
     ' Mono draws no cell text in rows lower than the font needs (16 px): the order book, the
@@ -150,7 +150,7 @@ Public Class ReportsTests
     <Fact>
     Public Sub NetPositionTakesTheLiveRate()
         PlaceOrder("B", "RELIANCE", 2885, 1, 2900)
-        Call New OrderSender().CreateAndSend_CashOrderV2("CLIENT1", 0, "B", "RELIANCE", 1, 0, 0, 0, 0, "B", "A", 0, False, 2900, 0, False, False, False, 500325, "N", 13, False, False, False, 0, "D", False, "", False, "", Today)
+        Call New OrderSender().CreateAndSend_CashOrderV2("CLIENT1", 0, "B", "RELIANCE", 1, 0, 0, 0, 0, "B", "A", 0, False, 2900, 0, False, False, False, 500325, "N", 13, False, False, False, 0, "D", False, "", False, "", Today, False)
         Dim f As frmReport = Books()
         Dim row As DataGridViewRow = f.grNetPos.Rows.Cast(Of DataGridViewRow).First(Function(r) CStr(r.Cells("Name").Value) = "RELIANCE")
         Assert.Equal("NSE", CStr(row.Cells("Exchange").Value))
