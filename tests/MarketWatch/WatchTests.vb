@@ -269,25 +269,17 @@ Public Class WatchTests
         NoErrors()
     End Sub
 
-    ' ... and the option of the chosen type (a put beside the stand-in's call of the same strike).
+    ' ... and the option of the chosen type (the stand-in's put beside its call of the same strike).
     <Fact>
     Public Sub ScripBarAddsTheOptionOfTheChosenType()
-        Dim r As DataRow = g_DSScripMaster.Tables(0).NewRow
-        r.ItemArray = g_DSScripMaster.Tables(0).Select("ScripCode=35002")(0).ItemArray
-        r("ScripCode") = 36002 : r("Name") = "NIFTY 31 Dec 2026 PE 24000.00" : r("CpType") = "PE"
-        g_DSScripMaster.Tables(0).Rows.Add(r)
         Dim mw As MarketWatch = NewWatch()
         Dim sa As ScripAdd = Prop(frmMDI, "ScripAdd1") : sa.Visible = True ' (shown at login)
-        Try
-            CType(Prop(sa, "CmbExch"), ComboBox).SelectedItem = "NSE"
-            CType(Prop(sa, "cmbExchType"), ComboBox).SelectedItem = "Options"
-            Prop(sa, "TxtDerivScripName").Text = "NIFTY"
-            Run(sa, "TxtScripName_LostFocus", Prop(sa, "TxtDerivScripName"), EventArgs.Empty)
-            CType(Prop(sa, "CmbOptionType"), ComboBox).SelectedItem = "PE"
-            Click(sa, "CmdAdd_Click")
-        Finally
-            g_DSScripMaster.Tables(0).Rows.Remove(r)
-        End Try
+        CType(Prop(sa, "CmbExch"), ComboBox).SelectedItem = "NSE"
+        CType(Prop(sa, "cmbExchType"), ComboBox).SelectedItem = "Options"
+        Prop(sa, "TxtDerivScripName").Text = "NIFTY"
+        Run(sa, "TxtScripName_LostFocus", Prop(sa, "TxtDerivScripName"), EventArgs.Empty)
+        CType(Prop(sa, "CmbOptionType"), ComboBox).SelectedItem = "PE"
+        Click(sa, "CmdAdd_Click")
         Assert.Equal({"NIFTY 31 Dec 2026 PE 24000.00"}, Rows(mw).ToArray)
         NoErrors()
     End Sub
@@ -303,7 +295,7 @@ Public Class WatchTests
         Click(f, "btnShow_Click")
         Dim grid As DataGridView = Prop(f, "dgvSymbols")
         f.Close()
-        Assert.Equal({35001, 35002}, grid.Rows.Cast(Of DataGridViewRow).Select(Function(r) CInt(r.Cells(1).Value)).OrderBy(Function(c) c).ToArray)
+        Assert.Equal({35001, 35002, 35005}, grid.Rows.Cast(Of DataGridViewRow).Select(Function(r) CInt(r.Cells(1).Value)).OrderBy(Function(c) c).ToArray)
         NoErrors()
     End Sub
 End Class

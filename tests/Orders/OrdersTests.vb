@@ -306,7 +306,7 @@ Public Class OrdersTests
             CType(Field(f, "cmbExchType"), ComboBox).SelectedItem = kind
             f.txtSymbol.Text = "NIFTY"
             Run(f, "txtSymbol_LostFocus1", f.txtSymbol, EventArgs.Empty)
-            If kind = "Options" Then Assert.Equal({"CE"}, CType(Field(f, "cmbOptType"), ComboBox).Items.Cast(Of Object).Select(Function(o) CStr(o)).ToArray)
+            If kind = "Options" Then Assert.Equal({"CE", "PE"}, CType(Field(f, "cmbOptType"), ComboBox).Items.Cast(Of Object).Select(Function(o) CStr(o)).ToArray)
             CType(Field(f, "cmbBuySell"), ComboBox).SelectedIndex = 1
             f.quavotraTotalQty.Value = 75
             CType(Field(f, "txtPrice"), Control).Text = If(kind = "Futures", "24300.00", "320.00")
