@@ -13,19 +13,7 @@ Partial Public Class ClientTests
         g_LastOrderTime = Now.AddMinutes(-1) ' the login a while ago, as the user places his first order
         WebSerMethod.MappClientRequest("MANAGER1") ' his clients, as his login asks for them
         Assert.True(Pump(Function() CTCLClientList.Contains("CLIENT1")))
-        Dim t As New Net.Sockets.TcpListener(Net.IPAddress.Loopback, 0)
-        t.Start()
-        Dim iPort As Integer = CType(t.LocalEndpoint, Net.IPEndPoint).Port
-        t.Stop()
-        BrokerFeed.Program.Start(iPort + 1, iPort, BrokerServer.Program.Data.DataDir, "239.1.1.1", iPort + 2, 200)
-        GlobalParam.stLogin.ClientCode = "MANAGER1"
-        GlobalParam.stLogin.Password = "MGR@13579"
-        GlobalParam.stLogin.MACAddress = "NotFound" : GlobalParam.LoginDt = Now
-        GlobalParam.stLogin.ConnectionType = Custom.ClientConnectionTypes.InternetPublic
-        modWindows.TCPWraper.CurrentConnectionFor = TcpWraper.ConnectionModule.ConnectionFor.BroadCast
-        If Not m_bProcessing Then modWindows.TCPWraper.StartProcessing() : m_bProcessing = True
-        modWindows.TCPWraper.MakeConnection("Start", "127.0.0.1", iPort)
-        Assert.True(Pump(Function() modWindows.TCPWraper.IsServerConnected))
+        ConnectFeed(BrokerServer.Program.Data.DataDir, "MANAGER1", "MGR@13579")
     End Sub
 
     ' MANAGER1 buys 5 INFY for CLIENT1 at 1600 (above the market, so it fills) with 011's equity sender (the
