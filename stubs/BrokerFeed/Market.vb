@@ -150,8 +150,8 @@ Public Class Market
 
     ''' <summary>The market analyser's lists of one segment from the quotes played so far (none
     ''' quoted from prices.csv alone), twenty scrips at most each: top traded (75, by total
-    ''' quantity), gainers (77) and losers (79, by per cent change against the close). A list with no scrip in it is not sent. To 011's links (older)
-    ''' in its layouts, rates in paise: a 16-byte top traded record (MarketAnalyzerResponce1: Exch,
+    ''' quantity), gainers (77) and losers (79, by per cent change against the close). A list with
+    ''' no scrip in it is not sent. To 011's links (older) in its layouts, rates in paise: a 16-byte top traded record (MarketAnalyzerResponce1: Exch,
     ''' ExchType, Token, QtyOrValue) for each scrip, and gainers or losers in one 132-byte record of ten
     ''' slots (MarketAnalyzerResponce2: NoOfRecords, then Token, Change and PreviousClose).</summary>
     Public Function Analyser(ByVal exch As Char, ByVal exchType As Char, Optional ByVal older As Boolean = False) As List(Of Byte())

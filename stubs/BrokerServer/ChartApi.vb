@@ -25,10 +25,11 @@ Public Class ChartApi
                 Dim ex As String = ChrW(req(8)), ty As String = ChrW(req(9))
                 Dim recs As New List(Of Byte())
                 Dim total As Decimal = 0, value As Decimal = 0, high As Decimal = 0, low As Decimal = 0
-                ' 011 asks an NSE index by its exchange token (NIFTY 20000); ticks.csv plays it as 012 names it, 9999 before it
                 Dim code As UInteger = BitConverter.ToUInt32(req, 4)
-                If name = "TickDataRequest" AndAlso ex = "N" AndAlso Ticks(ex, ty, code).Count = 0 AndAlso Csv("ticks.csv").Any(Function(v) v.Length > 9 AndAlso v(3) = "9999" & code AndAlso v(9) <> "") Then code = CUInt("9999" & code)
-                For Each t In Ticks(ex, ty, code).Where(Function(k) k.Key <= Now)
+                Dim played As List(Of KeyValuePair(Of Date, Decimal())) = Ticks(ex, ty, code)
+                ' 011 asks an NSE index by its exchange token (NIFTY 20000); ticks.csv plays it as 012 names it, 9999 before it
+                If played.Count = 0 AndAlso name = "TickDataRequest" AndAlso ex = "N" AndAlso Csv("ticks.csv").Any(Function(v) v.Length > 9 AndAlso v(3) = "9999" & code AndAlso v(9) <> "") Then played = Ticks(ex, ty, CUInt("9999" & code))
+                For Each t In played.Where(Function(k) k.Key <= Now)
                     Dim rate As Decimal = t.Value(0), qty As Decimal = t.Value(1)
                     total += qty : value += qty * rate
                     high = Math.Max(high, rate) : low = If(low = 0, rate, Math.Min(low, rate))
