@@ -16,38 +16,37 @@ Partial Public Class ClientTests
         ConnectFeed(BrokerServer.Program.Data.DataDir, "MANAGER1", "MGR@13579")
     End Sub
 
+    ' MANAGER1's order for CLIENT1, sent on his link as send sends it, until its trade is in his trade book:
+    ' the trades of the scrip there.
+    Private Shared Function ManagersOrder(ByVal send As Action, ByVal iScripCode As Integer) As DataRow()
+        ManagerSession()
+        Try
+            send()
+            Dim trades As Func(Of DataRow()) = Function() g_DSTradesEquity.Tables(0).Select("ClientCode='CLIENT1' AND ScripCode=" & iScripCode)
+            Pump(Function() trades().Length > 0)
+            modWindows.TCPWraper.SendDisconnectMessage(New Byte() {4, 0, &H20, &H79}, True)
+            Return trades()
+        Finally
+            StopReceiving()
+        End Try
+    End Function
+
     ' MANAGER1 buys 5 INFY for CLIENT1 at 1600 (above the market, so it fills) with 011's equity sender (the
     ' path of its F&O orders too): confirmed by exchange on his link, and the trade in his trade book.
     <Fact>
     Public Sub ManagersOrderOnHisLinkIsConfirmedAndTraded()
-        ManagerSession()
-        Try
-            Call New OrderSender().CreateAndSendCashOrder(ORDER_ENTRY_TYP.ORD_REQ_PLACE, "BUY", "INFY", 5, 0, 0, 0, 0, "N", "EQ", 0, False, 1600, 0, False, False, 1594, "N", 21, False, False, False, 0, "D", False)
-            Dim trades As Func(Of DataRow()) = Function() g_DSTradesEquity.Tables(0).Select("ClientCode='CLIENT1' AND ScripCode=1594")
-            Pump(Function() trades().Length > 0)
-            modWindows.TCPWraper.SendDisconnectMessage(New Byte() {4, 0, &H20, &H79}, True)
-            Assert.Contains(g_arrConQueue.Cast(Of String), Function(m) m.Contains("request to BUY INFY 5 at Rs. 1600.00 is confirmed by exchange"))
-            Assert.Equal(5, CInt(Assert.Single(trades())("Qty")))
-        Finally
-            StopReceiving()
-        End Try
+        Dim trades() As DataRow = ManagersOrder(Sub() Call New OrderSender().CreateAndSendCashOrder(ORDER_ENTRY_TYP.ORD_REQ_PLACE, "BUY", "INFY", 5, 0, 0, 0, 0, "N", "EQ", 0, False, 1600, 0, False, False, 1594, "N", 21, False, False, False, 0, "D", False), 1594)
+        Assert.Contains(g_arrConQueue.Cast(Of String), Function(m) m.Contains("request to BUY INFY 5 at Rs. 1600.00 is confirmed by exchange"))
+        Assert.Equal(5, CInt(Assert.Single(trades)("Qty")))
     End Sub
 
     ' MANAGER1 sells a lot of GOLD for CLIENT1 at 76000 (below the market, so it fills) with 011's commodity
     ' sender: confirmed by exchange on his link, and the trade in his trade book.
     <Fact>
     Public Sub ManagersCommodityOrderOnHisLinkIsConfirmedAndTraded()
-        ManagerSession()
-        Try
-            Call New OrderSender().CreateAndSendCommOrder(ORDER_ENTRY_TYP.ORD_REQ_PLACE, "SELL", "GOLD 05 Feb 2027", 1, 0, 0, 0, 0, 0, "M", "D", 0, False, 76000, 0, False, False, 4001, "N", 22, False, False, False, 0, 1, Custom.OrderValidity.Day, Now, False)
-            Dim trades As Func(Of DataRow()) = Function() g_DSTradesEquity.Tables(0).Select("ClientCode='CLIENT1' AND ScripCode=4001")
-            Pump(Function() trades().Length > 0)
-            modWindows.TCPWraper.SendDisconnectMessage(New Byte() {4, 0, &H20, &H79}, True)
-            Assert.Contains(g_arrConQueue.Cast(Of String), Function(m) m.Contains("request to SELL GOLD 05 Feb 2027 1 at Rs. 76000.00 is confirmed by exchange"))
-            Assert.Equal(1, CInt(Assert.Single(trades())("Qty")))
-        Finally
-            StopReceiving()
-        End Try
+        Dim trades() As DataRow = ManagersOrder(Sub() Call New OrderSender().CreateAndSendCommOrder(ORDER_ENTRY_TYP.ORD_REQ_PLACE, "SELL", "GOLD 05 Feb 2027", 1, 0, 0, 0, 0, 0, "M", "D", 0, False, 76000, 0, False, False, 4001, "N", 22, False, False, False, 0, 1, Custom.OrderValidity.Day, Now, False), 4001)
+        Assert.Contains(g_arrConQueue.Cast(Of String), Function(m) m.Contains("request to SELL GOLD 05 Feb 2027 1 at Rs. 76000.00 is confirmed by exchange"))
+        Assert.Equal(1, CInt(Assert.Single(trades)("Qty")))
     End Sub
 
 End Class

@@ -95,15 +95,20 @@ Public Class BrowseTests
         NoErrors()
     End Sub
 
+    ' Security Information (Shift+F7) on a new watch's one row of the scrip.
+    Private Shared Sub SecurityInfoOf(ByVal sScrip As String)
+        Dim mw As MarketWatch = NewWatch()
+        mw.objAddScrip1_AddScrip(Scrips(sScrip))
+        Grid(mw).Select(1, 5)
+        mw.Activate()
+        Click(frmMDI, "mnuSecurityInformation_Click")
+    End Sub
+
     ' Opened on a future, then MCX and GOLD typed in the window's own box and its expiry picked:
     ' the commodity details, with the typed contract's maturity and last trading date.
     <Fact>
     Public Sub SecurityInfoOfATypedCommodity()
-        Dim mw As MarketWatch = NewWatch()
-        mw.objAddScrip1_AddScrip(Scrips("35001|N|D"))
-        Grid(mw).Select(1, 5)
-        mw.Activate()
-        Click(frmMDI, "mnuSecurityInformation_Click")
+        SecurityInfoOf("35001|N|D")
         Dim lbl() As Label = Field(objSecurityInfo, "lblLabels")
         Assert.True(Pump(Function() lbl(7).Text = "Instrument Type : FUTIDX"), lbl(7).Text)
         CType(Prop(objSecurityInfo, "cmbExch"), ComboBox).SelectedItem = "MCX"
@@ -122,11 +127,7 @@ Public Class BrowseTests
 
     <Fact>
     Public Sub SecurityInfoOfACurrencyRow()
-        Dim mw As MarketWatch = NewWatch()
-        mw.objAddScrip1_AddScrip(Scrips("1001|N|U"))
-        Grid(mw).Select(1, 5)
-        mw.Activate()
-        Click(frmMDI, "mnuSecurityInformation_Click")
+        SecurityInfoOf("1001|N|U")
         Dim lbl() As Label = Field(objSecurityInfo, "lblLabels")
         Dim box As TextBox = Field(objSecurityInfo, "quavotraSecurityDetail")
         Dim expiry As Date = New Date(1980, 1, 1).AddSeconds(CLng(BrokerServer.Program.Data.FindScrip("N", "U", 1001)("Expiry")))

@@ -258,11 +258,7 @@ Public Class WatchTests
     <Fact>
     Public Sub ScripBarAddsTheFutureOfTheChosenExpiry()
         Dim mw As MarketWatch = NewWatch()
-        Dim sa As ScripAdd = Prop(frmMDI, "ScripAdd1") : sa.Visible = True ' (shown at login)
-        CType(Prop(sa, "CmbExch"), ComboBox).SelectedItem = "NSE"
-        CType(Prop(sa, "cmbExchType"), ComboBox).SelectedItem = "Futures"
-        Prop(sa, "TxtDerivScripName").Text = "NIFTY"
-        Run(sa, "TxtScripName_LostFocus", Prop(sa, "TxtDerivScripName"), EventArgs.Empty)
+        Dim sa As ScripAdd = ScripBarOnNifty("Futures")
         CType(Prop(sa, "CmbExpiry"), ComboBox).SelectedIndex = 1
         Click(sa, "CmdAdd_Click")
         Assert.Equal({CStr(BrokerServer.Program.Data.FindScrip("N", "D", 35003)("Name"))}, Rows(mw).ToArray)
@@ -273,16 +269,22 @@ Public Class WatchTests
     <Fact>
     Public Sub ScripBarAddsTheOptionOfTheChosenType()
         Dim mw As MarketWatch = NewWatch()
-        Dim sa As ScripAdd = Prop(frmMDI, "ScripAdd1") : sa.Visible = True ' (shown at login)
-        CType(Prop(sa, "CmbExch"), ComboBox).SelectedItem = "NSE"
-        CType(Prop(sa, "cmbExchType"), ComboBox).SelectedItem = "Options"
-        Prop(sa, "TxtDerivScripName").Text = "NIFTY"
-        Run(sa, "TxtScripName_LostFocus", Prop(sa, "TxtDerivScripName"), EventArgs.Empty)
+        Dim sa As ScripAdd = ScripBarOnNifty("Options")
         CType(Prop(sa, "CmbOptionType"), ComboBox).SelectedItem = "PE"
         Click(sa, "CmdAdd_Click")
         Assert.Equal({"NIFTY 31 Dec 2026 PE 24000.00"}, Rows(mw).ToArray)
         NoErrors()
     End Sub
+
+    ''' <summary>The scrip bar (shown at login) on NSE NIFTY of the segment, as the user types the name and leaves it.</summary>
+    Private Shared Function ScripBarOnNifty(ByVal sSegment As String) As ScripAdd
+        Dim sa As ScripAdd = Prop(frmMDI, "ScripAdd1") : sa.Visible = True
+        CType(Prop(sa, "CmbExch"), ComboBox).SelectedItem = "NSE"
+        CType(Prop(sa, "cmbExchType"), ComboBox).SelectedItem = sSegment
+        Prop(sa, "TxtDerivScripName").Text = "NIFTY"
+        Run(sa, "TxtScripName_LostFocus", Prop(sa, "TxtDerivScripName"), EventArgs.Empty)
+        Return sa
+    End Function
 
     ' The F&O dialog's Near filter lists the contracts of the nearest NIFTY future's expiry.
     <Fact>
