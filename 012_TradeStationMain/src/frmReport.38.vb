@@ -20,6 +20,7 @@ Partial Public Class frmReport
     Private Delegate Sub cCloseWaitSign(Value As WaitSignCloseStatus)
     Private Delegate Sub cEnableOrderTrade(status As Boolean)
     Private Delegate Sub cbRefreshSelTab(nTab As Short)
+    Private Delegate Sub cAddRecordInOrderGrid(DR As DataRow, bForModify As Boolean, ExchOrderID As Long, BrokerOrderID As Integer, LocalOrderID As Int16)
     Private Delegate Sub cbFillOrdReqCode()
     Private Delegate Sub cbUpdateMarginInfo(stRes As Custom.MarginInfoResponse)
     Private Delegate Sub cLabelPosition(MyGrid As GridType)

@@ -47,6 +47,11 @@ Partial Public Class frmReport
         Dim strVal As String = ""
         Dim value As Long = 0
         Try
+            ' Confirmations arrive on the link's threads: the grid is written on its own.
+            If Me.InvokeRequired Then
+                Me.BeginInvoke(New cAddRecordInOrderGrid(AddressOf AddRecordInOrderGrid), New Object() {DR, bForModify, ExchOrderID, BrokerOrderID, LocalOrderID})
+                Exit Sub
+            End If
 
             ' The client code is compared case-insensitively, so rows for any other client are
             ' silently ignored.

@@ -38,6 +38,8 @@ Public Class ToolsTests
                    Press("OK")(box)
                End Sub)
         BcastRecv.ProcessBytesRes(LiveTests.Tick("N"c, "C"c, 1594, 149000, 140000))
+        ' each tick is handled on the thread pool: the next is sent once this one is stored
+        Assert.True(Pump(Function() alBCastdata1.ContainsKey("1594NC") AndAlso CType(alBCastdata1("1594NC"), BcastData).LastRate = 1490))
         BcastRecv.ProcessBytesRes(LiveTests.Tick("N"c, "C"c, 1594, 151000, 140000))
         Assert.True(Pump(Function() Not g_PriceAlertDetail.ContainsKey("NC1594")))
         Assert.Equal("Message", shown)

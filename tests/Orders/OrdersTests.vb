@@ -396,10 +396,13 @@ Public Class OrdersTests
     Public Sub McxOrdersAreConfirmedAndTraded()
         ConnectFeed()
         Try
-            For Each side As Short In {1, 0}
+            Dim traded As Func(Of Integer) = Function() Confirmations().Count(Function(m) m.StartsWith("Trade confirmation") AndAlso m.Contains("GOLD"))
+            Dim before As Integer = traded()
+            For Each side As Short In {1, 0} ' each order once the one before it is traded
                 OrderWindowForOdin(side, 4001, False, "M", "D", 0, 1, "D", False, False)
                 OrderFOOdinWin.quavotraLimitPrice.Text = "0"
                 Submit(OrderFOOdinWin, "btnSubmit_Click")
+                Pump(Function() traded() > before + 1 - side)
             Next
             Dim lines As Func(Of String()) = Function() Confirmations().Where(Function(m) m.Contains("BUY GOLD") AndAlso (m.Contains("confirmed by exchange") OrElse m.StartsWith("Trade confirmation"))).ToArray
             Assert.True(Pump(Function() g_DSTradesEquity.Tables(0).Select("ScripCode='4001'").Length = 2 AndAlso lines().Length = 2), String.Join(vbLf, Confirmations()) & Errors())
@@ -420,7 +423,8 @@ Public Class OrdersTests
             Assert.Equal("", UploadBasketOrder(g_ClientCode, "S", CLng(code), 1, "M", "D", False, 80000, 0, False, 0, False, "D", False, "GTD", upTo, ""))
             Dim gtd As Func(Of DataRow) = Function() g_DSOrderHistory.Tables(0).Select("ScripCode='4001' AND OrderValidity=1").LastOrDefault
             Assert.True(Pump(Function() gtd() IsNot Nothing AndAlso CStr(gtd()("Status")) = OrdStatusConfByExch), String.Join(vbLf, Confirmations()) & Errors())
-            Assert.Equal(upTo.Date, CDate(gtd()("OrderValidityUpTo")))
+            ' the day the book shows: a confirmation ahead of the order's reply keeps the time typed
+            Assert.True(Pump(Function() CDate(gtd()("OrderValidityUpTo")).Date = upTo.Date), CStr(gtd()("OrderValidityUpTo")))
         Finally
             modWindows.TCPWraper.SendDisconnectMessage(New Byte() {4, 0, &H20, &H79}, True)
         End Try
@@ -469,6 +473,8 @@ Public Class OrdersTests
                 Submit(objOdinBuySell, "btnSubmit_Click")
             Next
             Assert.True(Pump(Function() g_DSOrderHistory.Tables(0).Select("ScripCode=500209 AND Status='Pending'").Length = 2), Errors())
+            ' as the book shows them: Cancel All reads the grid, which is written on its own thread
+            Assert.True(Pump(Function() fReports.grOrders.Rows.Cast(Of DataGridViewRow).Count(Function(r) CStr(r.Cells(frmReport.m_Status).Value) = "Pending") = 2))
             Submit(fReports, "btnCancelAll_Click")
             Assert.True(Pump(Function() Book(500209).All(Function(o) CStr(o("Status")) = "Cancelled")), String.Join(vbLf, Book(500209).Select(Function(o) CStr(o("Status")))) & String.Join(vbLf, Shown) & Errors())
         Finally
