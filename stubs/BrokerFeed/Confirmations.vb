@@ -69,10 +69,11 @@ Public Class Confirmations
         f = Path.Combine(m_Dir, "trades.csv")
         If File.Exists(f) AndAlso File.GetLastWriteTime(f) <> m_TradesStamp Then
             m_TradesStamp = File.GetLastWriteTime(f)
+            Dim orders As List(Of Dictionary(Of String, String)) = If(raise, Rows("orders.csv"), Nothing)
             For Each t As Dictionary(Of String, String) In Rows("trades.csv")
                 If Not m_Trades.Add(t("ExchangeTradeID")) OrElse Not raise Then Continue For
                 ' to the order's client and to its requester (a manager's or dealer's order for his client)
-                Dim o As Dictionary(Of String, String) = Rows("orders.csv").FirstOrDefault(Function(r) r("ExchOrderId") = t("ExchangeOrderID"))
+                Dim o As Dictionary(Of String, String) = orders.FirstOrDefault(Function(r) r("ExchOrderId") = t("ExchangeOrderID"))
                 For Each code As String In {t("ClientCode"), o?("OrderRequesterCode")}.Where(Function(c) c <> "").Distinct
                     Send(code, New List(Of Byte()) From {TradeMessage(t)}, New List(Of Byte()) From {TradeMessage011(t)})
                 Next
