@@ -849,7 +849,7 @@ Public Class ScripAdd
 
             If e.KeyCode = Keys.Enter Then
                 m_bInCondition = True
-                sFilter = CreateDeriCondition(3, Trim(CmbInstrument.Text), Trim(TxtDerivScripName.Text.Trim), CmbExpiry.Text, CmbStrikeRate.Text, "")
+                sFilter = CreateDeriCondition(4, Trim(CmbInstrument.Text), Trim(TxtDerivScripName.Text.Trim), CmbExpiry.Text, CmbStrikeRate.Text, CmbOptionType.Text)
                 If sFilter <> "" Then
                     FillDriData(sFilter)
                     'to Simulate Add functioning if this scip is in selected portfoio or watch list 
@@ -883,7 +883,7 @@ Public Class ScripAdd
                 If m_bInCondition Then Exit Sub
                 If CmbStrikeRate.Text.Trim = "" Then Exit Sub
                 m_bInCondition = True
-                sFilter = CreateDeriCondition(3, Trim(CmbInstrument.Text), Trim(TxtDerivScripName.Text.Trim), CmbExpiry.Text, CmbStrikeRate.Text, "")
+                sFilter = CreateDeriCondition(4, Trim(CmbInstrument.Text), Trim(TxtDerivScripName.Text.Trim), CmbExpiry.Text, CmbStrikeRate.Text, CmbOptionType.Text)
                 If sFilter <> "" Then
                     FillDriData(sFilter)
                 End If
@@ -945,9 +945,6 @@ Public Class ScripAdd
                 m_bInCondition = True
                 sFilter = CreateDeriCondition(4, Trim(CmbInstrument.Text), Trim(TxtDerivScripName.Text), CmbExpiry.Text, CmbStrikeRate.Text, CmbOptionType.Text)
                 If sFilter <> "" Then
-                    ' The strike list is emptied so FillDriData refills it for the chosen option
-                    ' type.
-                    CmbStrikeRate.Items.Clear()
                     FillDriData(sFilter)
                 End If
                 m_bInCondition = False

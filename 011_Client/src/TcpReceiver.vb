@@ -714,7 +714,7 @@ Public Class TcpReceiver
             End If
             ' Modify and cancel confirmations are matched by exchange order number, which stays
             ' the same across changes, and not by broker order id. There is no status filter here.
-            strSql = "ClientCode='" & strOrderConfTCP.ClientCode & "' AND ExchOrderId='" & strOrderConfTCP.ExchOrderNumber & "'"
+            strSql = "ClientCode='" & strClientCode & "' AND ExchOrderId='" & lExchangeOrderID & "'"
             strSql += " AND Exch='" & sExch & "' AND ExchType='" & sExchType & "'"
             strSql += " AND ScripCode='" & lScripCode & "'"
 
@@ -831,7 +831,7 @@ Public Class TcpReceiver
                 lTriggerRate = strOrderConfTCPComm.TriggerPrice / 100
             End If
 
-            strSql = "ClientCode='" & strOrderConfTCP.ClientCode & "' AND ExchOrderId='" & strOrderConfTCP.ExchOrderNumber & "'"
+            strSql = "ClientCode='" & strClientCode & "' AND ExchOrderId='" & lExchangeOrderID & "'"
             strSql += " AND Exch='" & sExch & "' AND ExchType='" & sExchType & "'"
             strSql += " AND ScripCode='" & lScripCode & "'"
 

@@ -22,6 +22,31 @@ Partial Public Class ClientTests
         End Try
     End Sub
 
+    ' A lot of GOLD sold at 78400 by 011's commodity sender, in the commodity book 011 fetches, modified to 78500 and
+    ' then cancelled: each exchange confirmation on 011's link (in the commodity layout) turns the book's order, to
+    ' Modified and then to Cancelled, without a Refresh.
+    <Fact>
+    Public Sub CommodityModifyAndCancelConfirmedOnTheLinkTurnTheBooksOrder()
+        WebSession("CLIENT1")
+        GenSetting(1)
+        Try
+            ConnectFeed(BrokerServer.Program.Data.DataDir)
+            GoldOrder("SELL", 78400, 51)
+            g_DSOrderHistory.Tables(0).Clear()
+            WebSerMethod.SendOrderReportRequestForComm("CLIENT1")
+            Dim gold As Func(Of DataRow) = Function() g_DSOrderHistory.Tables(0).Select("ClientCode='CLIENT1' AND ScripCode=4001").FirstOrDefault
+            Assert.True(Pump(Function() gold() IsNot Nothing))
+            Dim lExchOrderId As Long = CLng(gold()("ExchOrderId"))
+            Call New OrderSender().CreateAndSendCommOrder(ORDER_ENTRY_TYP.ORD_REQ_MODIFY, "SELL", "GOLD 05 Feb 2027", 1, 0, lExchOrderId, 1, 0, 0, "M", "D", 0, False, 78500, 0, False, False, 4001, "N", 52, False, False, False, 0, 1, Custom.OrderValidity.Day, Now, False)
+            Assert.True(Pump(Function() CStr(gold()("Status")) = "Modified"))
+            Call New OrderSender().CreateAndSendCommOrder(ORDER_ENTRY_TYP.ORD_REQ_CANCEL, "SELL", "GOLD 05 Feb 2027", 1, 0, lExchOrderId, 1, 0, 0, "M", "D", 0, False, 78500, 0, False, False, 4001, "N", 53, False, False, False, 0, 1, Custom.OrderValidity.Day, Now, False)
+            Assert.True(Pump(Function() CStr(gold()("Status")) = OrdStatusCanceled))
+            modWindows.TCPWraper.SendDisconnectMessage(New Byte() {4, 0, &H20, &H79}, True)
+        Finally
+            StopReceiving()
+        End Try
+    End Sub
+
     ' Sell (F2) on a GOLD watch row, one lot at 76000 with validity GTC, Place, Send, and one valid up to tomorrow
     ' (GTD) from 011's commodity sender: the commodity book 011 then fetches holds each with its validity, the GTD
     ' one with its day, as the broker booked them.
