@@ -95,9 +95,10 @@ Public Class DealerApi
 
     ''' <summary>An OFS bid (001's OFSOrderPacket, 152 bytes) or an OTB tender (OTBOrderPacket, 176):
     ''' checked against the open issue of ofs.csv / otb.csv (quantity, price and tick; funds for a
-    ''' bid, the holding for a tender) and booked; the exchange takes it at once (bid id; status
-    ''' Pending, Modified, Cancelled). The reply is the OFSBrokerConfirmation (248 bytes) or
-    ''' OTBBrokerConfirmation (272) with the request's code + 2, Status 0, or -1 and the reason.</summary>
+    ''' bid, the holding for a tender) and booked; the exchange takes it (bid id; status Pending,
+    ''' Modified, Cancelled) from bids.csv, written once this reply has gone. The reply is the
+    ''' OFSBrokerConfirmation (248 bytes) or OTBBrokerConfirmation (272) with the request's code + 2,
+    ''' Status 0, or -1 and the reason.</summary>
     Private Shared Function Bid(ByVal b() As Byte) As Byte()
         Dim txt As Func(Of Integer, Integer, String) = Function(i, n) Encoding.ASCII.GetString(b, i, n).Trim(" "c, ChrW(0))
         Dim ofs As Boolean = b.Length = 152, code As UShort = BitConverter.ToUInt16(b, 2)
@@ -135,7 +136,12 @@ Public Class DealerApi
                 If code <> 120 Then o("Qty") = qty : o("Rate") = (price / 100D).ToString("0.00", Globalization.CultureInfo.InvariantCulture)
                 o("Status") = If(code = 100, "Pending", If(code = 110, "Modified", "Cancelled"))
                 o("ExchOrderTime") = Now.ToString("yyyy-MM-ddTHH:mm:ss")
-                D.WriteCsv("bids.csv", Bids)
+                ' the exchange (the feed stand-in, which reads bids.csv) gets the bid once the broker's reply has gone
+                Program.AfterReply = Sub()
+                                         SyncLock D.Lock
+                                             D.WriteCsv("bids.csv", Bids)
+                                         End SyncLock
+                                     End Sub
                 msg = "Bid " & CStr(o("Status"))
             End If
             Program.Log(If(ofs, "OFS", "OTB") & " bid " & code & " " & client & " " & sym & " " & qty & "@" & price / 100D & ": " & msg)

@@ -7,6 +7,7 @@ Public Class Program
     Public Shared Data As Store
     <ThreadStatic> Public Shared Caller As IPAddress ' the address of the request this thread serves
     <ThreadStatic> Public Shared Site As String ' the server's own address as that request named it (http://host:port)
+    <ThreadStatic> Public Shared AfterReply As Action ' what that request passes on once its reply has gone (a bid to the exchange)
     Private Shared m_LogFile As String
     Private Shared ReadOnly m_LogLock As New Object
 
@@ -108,5 +109,11 @@ Public Class Program
             c.Response.OutputStream.Close()
         Catch ex As Exception
         End Try
+        Try
+            If AfterReply IsNot Nothing Then AfterReply()
+        Catch ex As Exception
+            Log("error " & ex.ToString)
+        End Try
+        AfterReply = Nothing
     End Sub
 End Class
