@@ -272,7 +272,7 @@ Public Class WatchTests
         Dim sa As ScripAdd = ScripBarOnNifty("Options")
         CType(Prop(sa, "CmbOptionType"), ComboBox).SelectedItem = "PE"
         Click(sa, "CmdAdd_Click")
-        Assert.Equal({"NIFTY 31 Dec 2026 PE 24000.00"}, Rows(mw).ToArray)
+        Assert.Equal({CStr(BrokerServer.Program.Data.FindScrip("N", "D", 35005)("Name"))}, Rows(mw).ToArray)
         NoErrors()
     End Sub
 

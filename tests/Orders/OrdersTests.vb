@@ -423,8 +423,11 @@ Public Class OrdersTests
             Assert.Equal("", UploadBasketOrder(g_ClientCode, "S", CLng(code), 1, "M", "D", False, 80000, 0, False, 0, False, "D", False, "GTD", upTo, ""))
             Dim gtd As Func(Of DataRow) = Function() g_DSOrderHistory.Tables(0).Select("ScripCode='4001' AND OrderValidity=1").LastOrDefault
             Assert.True(Pump(Function() gtd() IsNot Nothing AndAlso CStr(gtd()("Status")) = OrdStatusConfByExch), String.Join(vbLf, Confirmations()) & Errors())
-            ' the day the book shows: a confirmation ahead of the order's reply keeps the time typed
-            Assert.True(Pump(Function() CDate(gtd()("OrderValidityUpTo")).Date = upTo.Date), CStr(gtd()("OrderValidityUpTo")))
+            ' the day the order book shows as its valid-till (a confirmation ahead of the order's reply keeps the time typed)
+            frmMDI.OpenReportWindow(0, False)
+            Dim till As Func(Of Object) = Function() fReports.grOrders.Rows.Cast(Of DataGridViewRow).FirstOrDefault(Function(r) CStr(r.Cells("Broker OrderID").Value) = CStr(gtd()("BrokerOrderId")))?.Cells("ValidityDate").Value
+            Assert.True(Pump(Function() CStr(till()) = Format(upTo, "dd/MMM/yyyy")), CStr(till()))
+            fReports.Close()
         Finally
             modWindows.TCPWraper.SendDisconnectMessage(New Byte() {4, 0, &H20, &H79}, True)
         End Try
