@@ -355,12 +355,17 @@ Public Class FrmNewMarketDepth
 
     ''' <summary>
     ''' Lays the window out for its segment, for a scrip picked in its scrip bar or shown from a
-    ''' watch row of another segment.
+    ''' watch row of another segment, as a new window of the segment is: the splitter sized by
+    ''' MarketDepthSize, and no open interest or pivot levels of the scrip shown before (only an OI
+    ''' message of the shown scrip and a pivot answer, asked for B or N cash, write them).
     ''' </summary>
     Friend Sub SegmentLayout()
+        MarketDepthSize()
         ' And binds tighter than Or, so this matches B or N with C, M with D, and N with X.
-        ' Only these get the pivot panel and the 715 wide layout.
+        ' Only these get the pivot panel and the 715 wide layout, on the docked fixed splitter.
         If (m_sExch = "B" Or m_sExch = "N") And m_sExchType = "C" Or (m_sExch = "M" And m_sExchType = "D") Or (m_sExch = "N" And m_sExchType = "X") Then
+            Me.Splitter.Dock = DockStyle.Fill
+            Me.Splitter.IsSplitterFixed = True
             Panel3.Visible = True
             Me.Width = 715
         Else
@@ -371,6 +376,12 @@ Public Class FrmNewMarketDepth
             Me.Panel3.Visible = False
             Me.Width = 540
         End If
+        Me.lbl_open_interest.Text = ""
+        Me.lblResistanceVal2.Text = 0
+        Me.lblResistanceVal1.Text = 0
+        Me.lblPivotVal.Text = 0
+        Me.lblSupportVal1.Text = 0
+        Me.lblSupportVal2.Text = 0
     End Sub
 
     Private Delegate Sub uPopulateOtherLabels(ByVal iScripCode As UInteger, ByVal Exch As Char, ByVal ExchType As Char, _
@@ -775,8 +786,10 @@ Public Class FrmNewMarketDepth
     Public Sub SetResistance(ds As Data.DataSet)
         Try
             ' Only the first row is used, and an empty table leaves the previous levels. Values
-            ' always show two decimals, even for segment U.
-            If ds.Tables(0).Rows.Count > 0 Then
+            ' always show two decimals, even for segment U. The answer names no scrip and comes to
+            ' both depth windows, so one showing a scrip of a segment never asked (only B or N cash
+            ' are) takes none.
+            If ds.Tables(0).Rows.Count > 0 And (m_sExch = "B" Or m_sExch = "N") And m_sExchType = "C" Then
                 lblResistanceVal1.Text = Format(CDbl(ds.Tables(0).Rows(0).Item("R1")), "#,##0.00")
                 lblResistanceVal2.Text = Format(CDbl(ds.Tables(0).Rows(0).Item("R2")), "#,##0.00")
 

@@ -9,7 +9,7 @@ Partial Public Class frmOrderFOOdin
             Return m_BuySell
         End Get
         Set(ByVal Value As Boolean)
-            m_BuySell = Value
+            m_BuySell = IIf(Value, OrderBuySell.SELL, OrderBuySell.BUY) ' True is a sell; stored as it is, True would be -1, no side
             ' Sell orders get a red background, every other value green.
             BackColor = IIf(m_BuySell = OrderBuySell.Sell, ColorTranslator.FromHtml("#E00000"), Color.Green)
             HeaderText()

@@ -94,6 +94,60 @@ Public Class LiveTests
         NoErrors()
     End Sub
 
+    ' Reused across segments it looks as a new window of the segment: a BSE future after a cash
+    ' scrip is laid out as the future's new window, and the cash scrip after the future shows none
+    ' of the future's open interest.
+    <Fact>
+    Public Sub DepthReusedAcrossSegmentsLooksAsANewOne()
+        Dim mw As MarketWatch = NewWatch()
+        mw.objAddScrip1_AddScrip(Scrips("870001|B|D", "1594|N|C"))
+        Grid(mw).Select(2, 5)
+        Click(mw, "mnuMarketDepth_Click")
+        Dim depth As Form = Win("frmMarketDep")
+        If Not CType(depth, Object).ISExtended Then Click(depth, "pctExpend_Click")
+        Dim layout As Func(Of Form, String) = Function(f) f.Width & " " & Prop(f, "Splitter").Bounds.ToString & String.Join(" ", CType(Prop(f, "Splitter"), SplitContainer).Panel2.Controls.Cast(Of Control).Where(Function(c) c.Visible).Select(Function(c) c.Name & c.Left))
+        Grid(mw).Select(1, 5)
+        Click(mw, "mnuMarketDepth_Click")
+        Dim reused As String = layout(depth)
+        depth.Close()
+        Click(mw, "mnuMarketDepth_Click")
+        depth = Win("frmMarketDep")
+        Assert.Equal(layout(depth), reused)
+        Dim oi As FnoNSE_OI
+        oi.MsgHeader.MsgCd = Custom.MessageCodes.OI_ScripChangeResponse : oi.MsgHeader.MsgLen = Marshal.SizeOf(oi)
+        oi.Exch = AscW("B"c) : oi.ExchType = AscW("D"c) : oi.Token = 870001 : oi.OpenInterest = 4321
+        BcastRecv.ProcessBytesRes(Functions.MyFunc.BuildByteArr(Nothing, oi))
+        Dim lbl As Label = Prop(depth, "lbl_open_interest")
+        Assert.True(Pump(Function() lbl.Text = "4321"), "open interest " & lbl.Text)
+        Grid(mw).Select(2, 5)
+        Click(mw, "mnuMarketDepth_Click")
+        Assert.Equal("", lbl.Text)
+        NoErrors()
+    End Sub
+
+    ' Reused from a cash scrip for an MCX one (no pivot answer for it): none of the cash scrip's
+    ' pivots, nor those of the cash scrip the combined snap then asks for (the answer names no scrip).
+    <Fact>
+    Public Sub DepthReusedForAnMcxScripShowsNoOtherPivots()
+        Dim mw As MarketWatch = NewWatch()
+        mw.objAddScrip1_AddScrip(Scrips("4001|M|D", "2885|N|C"))
+        Grid(mw).Select(2, 5)
+        Click(mw, "mnuMarketDepth_Click")
+        Dim depth As Object = Win("frmMarketDep")
+        Dim levels() As Label = {Prop(depth, "lblResistanceVal2"), Prop(depth, "lblResistanceVal1"), Prop(depth, "lblPivotVal"), Prop(depth, "lblSupportVal1"), Prop(depth, "lblSupportVal2")}
+        Assert.True(Pump(Function() levels(2).Text <> "0"), "RELIANCE's pivot")
+        Grid(mw).Select(1, 5)
+        Click(mw, "mnuMarketDepth_Click")
+        Assert.Equal("4001", depth.TokenNo)
+        Assert.Equal({"0", "0", "0", "0", "0"}, levels.Select(Function(l) l.Text).ToArray)
+        Grid(mw).Select(2, 5)
+        Click(mw, "mnuCombinedSnapWindow_Click")
+        Dim snapPivot As Label = Prop(Win("frmCombinedSnapWindow"), "lblPivotVal")
+        Assert.True(Pump(Function() snapPivot.Text <> "0"), "the snap's pivot")
+        Assert.Equal({"0", "0", "0", "0", "0"}, levels.Select(Function(l) l.Text).ToArray)
+        NoErrors()
+    End Sub
+
     ''' <summary>The index master as the login reads it (ids 0 ... 8; 0 NIFTY, 1 BANKNIFTY, 8 SENSEX).</summary>
     Friend Shared Sub IndexMaster()
         Dim ds As New DataSet

@@ -279,4 +279,11 @@ Public Class ReportsTests
         MFMarketWatch.OrderWindowForOdin(MFMarketWatch, "N", 0, 101, False, 58.42, 100)
         Assert.Equal(101, OrderFOOdinWin.ScripCode)
     End Sub
+
+    ' F2 on an F&O row: the derivative window of a sell is red.
+    <Fact>
+    Public Sub DerivativeSellWindowIsRed()
+        OrderWindowForOdin(1, 35001, False, "N", "D", 0, 75, "D", False, False)
+        Assert.Equal(ColorTranslator.FromHtml("#E00000"), OrderFOOdinWin.BackColor)
+    End Sub
 End Class
