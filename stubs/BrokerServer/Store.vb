@@ -494,6 +494,7 @@ Public Class Store
                     If qty <= CInt(o("TradedQty")) Then message = "Quantity must be more than the traded quantity" : Return o
                     o("Qty") = qty : o("PendingQty") = qty - CInt(o("TradedQty")) : o("DisclosedQty") = disQty : o("Rate") = price
                     o("AtMarket") = If(atMarket, "Y", "N") : o("WithSL") = If(withSL, "Y", "N") : o("SLTriggerRate") = slRate
+                    o("OldOrderValidity") = o("OrderValidity") : o("OrderValidity") = validity : o("OrderValidityUpTo") = validUpTo
                     message = "Order modified"
                 End If
             Else

@@ -87,6 +87,29 @@ Partial Public Class ClientTests
         End Try
     End Sub
 
+    ' A lot of GOLD sold GTC at 78000, then modified to DAY at 78200, from 011's commodity sender: the commodity
+    ' book 011 then fetches holds it DAY, as the modify asked.
+    <Fact>
+    Public Sub ModifyOfAGtcCommodityOrderToDayKeepsDay()
+        WebSession("CLIENT1")
+        GlobalParam.AppLoginStatus = True
+        GenSetting(1)
+        Try
+            Call New OrderSender().CreateAndSendCommOrder(ORDER_ENTRY_TYP.ORD_REQ_PLACE, "SELL", "GOLD 05 Feb 2027", 1, 0, 0, 0, 0, 0, "M", "D", 0, False, 78000, 0, False, False, 4001, "N", 51, False, False, False, 0, 1, Custom.OrderValidity.GTC, Now, False)
+            Dim placed As Func(Of DataRow) = Function() BrokerServer.Program.Data.Orders.Select("ClientCode='CLIENT1' AND ScripCode=4001").FirstOrDefault
+            Assert.True(Pump(Function() placed() IsNot Nothing AndAlso CStr(placed()("Status")) = "Pending"))
+            Call New OrderSender().CreateAndSendCommOrder(ORDER_ENTRY_TYP.ORD_REQ_MODIFY, "SELL", "GOLD 05 Feb 2027", 1, 0, CLng(placed()("ExchOrderId")), 1, 0, 0, "M", "D", 0, False, 78200, 0, False, False, 4001, "N", 52, False, False, False, 0, 1, Custom.OrderValidity.Day, Now, False)
+            Assert.True(Pump(Function() CDec(placed()("Rate")) = 78200))
+            g_DSOrderHistory.Tables(0).Clear()
+            WebSerMethod.SendOrderReportRequestForComm("CLIENT1")
+            Dim gold As Func(Of DataRow) = Function() g_DSOrderHistory.Tables(0).Select("ClientCode='CLIENT1' AND ScripCode=4001").FirstOrDefault
+            Assert.True(Pump(Function() gold() IsNot Nothing))
+            Assert.Equal(CInt(Custom.OrderValidity.Day), CInt(gold()("OrderValidity")))
+        Finally
+            StopReceiving()
+        End Try
+    End Sub
+
     ' A lot of GOLD sold at 78200 and modified to 78300 by 011's commodity sender, in the commodity book 011 fetches,
     ' waiting on the exchange link as 011 holds it once the RMS took the modify: 011 asks its order service for the
     ' exchange confirmation, and its answer, read as the link's, confirms the modify (and opens no connection box).

@@ -141,6 +141,15 @@ Public Class BrowseTests
         NoErrors()
     End Sub
 
+    ' A BSE currency row: its details in the layout 012 reads for BSE currency, the contract's tick and price quotation.
+    <Fact>
+    Public Sub SecurityInfoOfABseCurrencyRow()
+        SecurityInfoOf("2001|B|U")
+        Dim quote As Label = Field(objSecurityInfo, "lbl52WeekHighOn"), tick As Label = Field(objSecurityInfo, "lblLabel5")
+        Assert.True(Pump(Function() quote.Text.StartsWith("Price Quotation")), quote.Text)
+        Assert.Equal({"Price Quotation: 1 USD", "Tick Size: 0.0025 "}, {quote.Text, tick.Text})
+    End Sub
+
     <Fact>
     Public Sub TickerRunsTheTickedScrips()
         Click(frmMDI, "MnuTicker_Click")

@@ -483,6 +483,34 @@ Public Class OrdersTests
         End Try
     End Sub
 
+    ' Cancel All with a bracket order pending, listed by the broker's book (as after a new login) above an
+    ' order placed before it, cancels the bracket's entry and legs and the order after them too.
+    <Fact>
+    Public Sub CancelAllCancelsABracketOrderAndTheOrdersAfterIt()
+        frmMDI.OpenReportWindow(0, False)
+        fReports.cmbOrderExchange.SelectedIndex = 2 ' BSE: the book lists no other test's orders
+        Try
+            OrderWindowForOdin(0, 500209, False, "B", "C", 0, 0, "D", False, False)
+            objOdinBuySell.quavotraTotalQty.Text = "23"
+            objOdinBuySell.quavotraPrice.Text = "1300.00"
+            Submit(objOdinBuySell, "btnSubmit_Click")
+            SuperMiltipleOrder(0, 500209, "B", "C", False, 1510, 1, "S", False, False)
+            frmSuperMultiple.quavotraTotalQty.Text = "1"
+            frmSuperMultiple.QuavotraPri_LimitPrice.Text = "1510.00"
+            frmSuperMultiple.quavotraPrice.Text = "1480.00"
+            frmSuperMultiple.quavotraTrigPrice.Text = "1481.00"
+            frmSuperMultiple.QuavotraLimitPrice.Text = "1560.00"
+            Submit(frmSuperMultiple, "btnSubmit_Click")
+            g_DSOrderHistory.Tables(0).Clear() ' the broker's book alone, as after a new login
+            Receiver.Handel_OrderBookRes(WebSerMethod.webRefReports.OrdersBookCombinedEqComm(g_ClientCode, GlobalParam.stLogin.ConnectionType))
+            Assert.True(Pump(Function() fReports.grOrders.Rows.Cast(Of DataGridViewRow).Count(Function(r) CStr(r.Cells(frmReport.m_Status).Value) = "Pending") = 4), String.Join(vbLf, Shown) & Errors())
+            Submit(fReports, "btnCancelAll_Click")
+            Assert.True(Pump(Function() Book(500209).All(Function(o) CStr(o("Status")) = "Cancelled")), String.Join(vbLf, Book(500209).Select(Function(o) CStr(o("Status")))) & Errors())
+        Finally
+            fReports.cmbOrderExchange.SelectedIndex = 0
+        End Try
+    End Sub
+
     ' M-73: the basket's Total Qty shows the quantity typed in it, left of its spin buttons (Mono
     ' draws right-aligned text of an up-down box under them).
     <Fact>
