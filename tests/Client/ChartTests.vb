@@ -52,6 +52,9 @@ Public Class ChartTests
         For Each f As Form In frmMDI.MdiChildren
             f.Close()
         Next
+        ' the closed charts' fonts are finalized now, not while the next chart makes its own: Mono's
+        ' libgdiplus frees a font family on the finalizer thread unsafely and corrupts the heap
+        GC.Collect() : GC.WaitForPendingFinalizers()
         g_ChatScripCode.Clear() : g_ChatScripDetail.Clear() : g_EODScripCode.Clear() : g_EODDetail.Clear()
         ' the replies are handed to the main window's thread, the test's own
         Assert.NotEqual(IntPtr.Zero, frmMDI.Handle)
