@@ -630,19 +630,19 @@ Public Class SoapApi
         Dim lst As Decimal = D.LastRate(exch, exchType, code)
         Dim dpr As String = (lst * 0.8D).ToString("0.00") & "-" & (lst * 1.2D).ToString("0.00")
         Dim hlc() As Decimal = D.HighLowClose(exch, exchType, code)
+        Dim expiry As Date = New Date(1980, 1, 1).AddSeconds(CLng(s("Expiry"))), ends As String = expiry.ToString("dd/MM/yyyy"), open As String = "--/--/----"
         If exch = "M" AndAlso exchType = "D" Then
-            Dim ends As String = New Date(1980, 1, 1).AddSeconds(CLng(s("Expiry"))).ToString("dd/MM/yyyy"), open As String = "--/--/----"
             Return String.Join("|", {CStr(s("FullName")), CStr(s("MktLot")), (CDec(s("TickSize")) * 100).ToString("0"), dpr, CStr(s("Multiplier")), CStr(s("Multiplier")), "1", "-1", "-1", open, open, open, ends, ends, ends,
                                      "100", "0", "0", "0", "0", hlc(0).ToString("0.00"), hlc(1).ToString("0.00"), "1", "1", "0", exch, exchType, CStr(code), ""})
         End If
         If exch = "N" AndAlso exchType = "U" Then
-            Dim ends As Date = New Date(1980, 1, 1).AddSeconds(CLng(s("Expiry"))), none1970 As String = "1/1/1970"
+            Dim none1970 As String = "1/1/1970"
             Return String.Join("|", {CStr(s("FullName")), CStr(s("Instrument")), dpr, CStr(s("MktLot")), CStr(s("ISIN") & ""), (CDec(s("TickSize")) * 10000000D).ToString("0"), Now.ToString("yyyyMMdd"), hlc(0).ToString("0.00"),
-                                     Now.ToString("yyyyMMdd"), hlc(1).ToString("0.00"), "100", "100", "0", "0", none1970, ends.ToString("dd/MM/yyyy"), ends.ToString("ddMMMyyyy"), none1970, none1970, none1970,
+                                     Now.ToString("yyyyMMdd"), hlc(1).ToString("0.00"), "100", "100", "0", "0", none1970, ends, expiry.ToString("ddMMMyyyy"), none1970, none1970, none1970,
                                      CStr(20 * CInt(s("MktLot"))), hlc(2).ToString("0.00"), CStr(s("Multiplier")), CStr(s("MktLot")), exch, exchType, CStr(code), ""})
         End If
         If exch = "B" AndAlso exchType = "U" Then
-            Dim ends As String = New Date(1980, 1, 1).AddSeconds(CLng(s("Expiry"))).ToString("dd/MM/yyyy"), open As String = "--/--/----", pair As String = CStr(s("Name")).Split(" "c)(0)
+            Dim pair As String = CStr(s("Name")).Split(" "c)(0)
             Return String.Join("|", {CStr(s("FullName")), CStr(s("Instrument")), dpr, CStr(s("MktLot")), CStr(s("ISIN") & ""), (CDec(s("TickSize")) * 10000000D).ToString("0"), Left(pair, 3), "1", "",
                                      hlc(0).ToString("0.00"), "", hlc(1).ToString("0.00"), pair, "1", "100", "100", "1", "0", "0", open, open, open, ends, open, ends,
                                      CStr(20 * CInt(s("MktLot"))), "-1", "", "0", "0", CStr(s("Multiplier")), exch, exchType, CStr(code), ""})

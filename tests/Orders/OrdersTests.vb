@@ -192,19 +192,25 @@ Public Class OrdersTests
     <Fact>
     Public Sub BracketOrderPlacesThreeLegs()
         Dim n As Integer = Book(1594).Length
-        SuperMiltipleOrder(0, 1594, "N", "C", False, 1510, 4, "S", False, False)
-        frmSuperMultiple.quavotraTotalQty.Text = "4"
-        frmSuperMultiple.QuavotraPri_LimitPrice.Text = "1510.00"
-        frmSuperMultiple.quavotraPrice.Text = "1480.00"
-        frmSuperMultiple.quavotraTrigPrice.Text = "1481.00"
-        frmSuperMultiple.QuavotraLimitPrice.Text = "1560.00"
-        Submit(frmSuperMultiple, "btnSubmit_Click")
+        BracketOrder(1594, "N", 4)
         Assert.True(Book(1594).Length = n + 3, String.Join(vbLf, Shown) & Errors())
         Assert.Equal({"B", "S", "S"}, Book(1594).Skip(n).Select(Function(o) CStr(o("BuySell"))).ToArray)
         Dim legs() As String = Shown.First(Function(m) m.StartsWith("frmSMConfirmation")).Split("~"c)
         Assert.Contains(legs, Function(l) l.Contains("BUY") AndAlso l.Contains("Price (Rs.)    : 1,510.00"))
         Assert.Contains(legs, Function(l) l.Contains("Price (Rs.)    : 1,480.00") AndAlso l.Contains("Trigger Pr(Rs) : 1,481.00"))
         Assert.Contains(legs, Function(l) l.Contains("Price (Rs.)    : 1,560.00") AndAlso Not l.Contains("Trigger"))
+    End Sub
+
+    ' A cash bracket order of qty from its window: the entry at 1510, its stop-loss leg at 1480 (trigger
+    ' 1481) and its profit leg at 1560.
+    Private Shared Sub BracketOrder(ByVal code As Long, ByVal exch As String, ByVal qty As Integer)
+        SuperMiltipleOrder(0, code, exch, "C", False, 1510, qty, "S", False, False)
+        frmSuperMultiple.quavotraTotalQty.Text = CStr(qty)
+        frmSuperMultiple.QuavotraPri_LimitPrice.Text = "1510.00"
+        frmSuperMultiple.quavotraPrice.Text = "1480.00"
+        frmSuperMultiple.quavotraTrigPrice.Text = "1481.00"
+        frmSuperMultiple.QuavotraLimitPrice.Text = "1560.00"
+        Submit(frmSuperMultiple, "btnSubmit_Click")
     End Sub
 
     ' A contract's expiry in the windows' form, as the stand-in moves it on with the calendar.
@@ -238,13 +244,7 @@ Public Class OrdersTests
     Public Sub RefusedBracketIsReportedUnderItself()
         For Each qty As Integer In {1000, 2000, 3000}
             If qty = 3000 Then GlobalParam.MxLocalOrderID -= 6 ' the first one's local ids, as a new login numbers its orders from 1 again
-            SuperMiltipleOrder(0, 1594, "N", "C", False, 1510, qty, "S", False, False)
-            frmSuperMultiple.quavotraTotalQty.Text = CStr(qty)
-            frmSuperMultiple.QuavotraPri_LimitPrice.Text = "1510.00"
-            frmSuperMultiple.quavotraPrice.Text = "1480.00"
-            frmSuperMultiple.quavotraTrigPrice.Text = "1481.00"
-            frmSuperMultiple.QuavotraLimitPrice.Text = "1560.00"
-            Submit(frmSuperMultiple, "btnSubmit_Click")
+            BracketOrder(1594, "N", qty)
         Next
         Dim refusals() As String = Confirmations().Where(Function(m) m.Contains("Bracket Order") AndAlso m.Contains("required 3020000.00")).ToArray
         Assert.True(refusals.Any, String.Join(vbLf, Confirmations()) & Errors())
@@ -497,13 +497,7 @@ Public Class OrdersTests
             objOdinBuySell.quavotraTotalQty.Text = "23"
             objOdinBuySell.quavotraPrice.Text = "1300.00"
             Submit(objOdinBuySell, "btnSubmit_Click")
-            SuperMiltipleOrder(0, 500209, "B", "C", False, 1510, 1, "S", False, False)
-            frmSuperMultiple.quavotraTotalQty.Text = "1"
-            frmSuperMultiple.QuavotraPri_LimitPrice.Text = "1510.00"
-            frmSuperMultiple.quavotraPrice.Text = "1480.00"
-            frmSuperMultiple.quavotraTrigPrice.Text = "1481.00"
-            frmSuperMultiple.QuavotraLimitPrice.Text = "1560.00"
-            Submit(frmSuperMultiple, "btnSubmit_Click")
+            BracketOrder(500209, "B", 1)
             g_DSOrderHistory.Tables(0).Clear() ' the broker's book alone, as after a new login
             Receiver.Handel_OrderBookRes(WebSerMethod.webRefReports.OrdersBookCombinedEqComm(g_ClientCode, GlobalParam.stLogin.ConnectionType))
             Assert.True(Pump(Function() fReports.grOrders.Rows.Cast(Of DataGridViewRow).Count(Function(r) CStr(r.Cells(frmReport.m_Status).Value) = "Pending") = 4), String.Join(vbLf, Shown) & Errors())
