@@ -400,8 +400,8 @@ Partial Public Class frmReport
 
                     objSquareOffOrder.sScripName = grNetPos.Rows(ScripID).Cells(m_Name).Value
                     objSquareOffOrder.sBuySell = buysell
-                    ' The net quantity is passed as shown in the grid, sign included.
-                    objSquareOffOrder.lQty = grNetPos.Rows(ScripID).Cells(m_NetQty).Value
+                    ' The side is set above, so the quantity goes without the net quantity's sign.
+                    objSquareOffOrder.lQty = Math.Abs(CLng(grNetPos.Rows(ScripID).Cells(m_NetQty).Value))
                     objSquareOffOrder.clientcode = g_ClientCode
                     objSquareOffOrder.sOrderFor = g_Product
 

@@ -87,8 +87,7 @@ Partial Public Class frmReport
                             CheckForSlicing(obj(IX).sExch.Substring(0, 1), obj(IX).exchtype, System.Convert.ToInt32(obj(IX).scripcode), SliceEnable, Qtylimit, Nothing)
                             Dim iQtyCash As Long = Math.Abs(obj(IX).lQty)
                             ' Slicing applies only when it is enabled and the absolute quantity
-                            ' exceeds the limit. The single-order paths pass lQty as given,
-                            ' without Math.Abs.
+                            ' exceeds the limit.
                             If SliceEnable AndAlso iQtyCash > Qtylimit Then
                                 While iQtyCash > 0
                                     Dim Sendorderst As String = 0

@@ -93,9 +93,9 @@ Public Class ReportsTests
         Assert.Contains(f.grNetPos.Rows.Cast(Of DataGridViewRow), Function(r) Val(r.Cells("Net Qty").Value) = 3)
     End Sub
 
-    ' A limit order of CLIENT1 through the order window's sender; bGTC is the window's VTD choice.
-    Private Shared Sub PlaceOrder(ByVal sBuySell As String, ByVal sSymbol As String, ByVal iCode As Integer, ByVal lQty As Long, ByVal dRate As Double, Optional ByVal bGTC As Boolean = False)
-        Call New OrderSender().CreateAndSend_CashOrderV2("CLIENT1", 0, sBuySell, sSymbol, lQty, 0, 0, 0, 0, "N", "EQ", 0, False, dRate, 0, False, bGTC, False, iCode, "N", 11, False, False, False, 0, "D", False, "", False, "", Today, False)
+    ' A limit order of CLIENT1 through the order window's sender; bGTC is the window's VTD choice, sProduct its product.
+    Private Shared Sub PlaceOrder(ByVal sBuySell As String, ByVal sSymbol As String, ByVal iCode As Integer, ByVal lQty As Long, ByVal dRate As Double, Optional ByVal bGTC As Boolean = False, Optional ByVal sProduct As String = "D")
+        Call New OrderSender().CreateAndSend_CashOrderV2("CLIENT1", 0, sBuySell, sSymbol, lQty, 0, 0, 0, 0, "N", "EQ", 0, False, dRate, 0, False, bGTC, False, iCode, "N", 11, False, False, False, 0, sProduct, False, "", False, "", Today, False)
     End Sub
 
     ' Mono draws no cell text in rows lower than the font needs (16 px): the order book, the
@@ -224,12 +224,30 @@ Public Class ReportsTests
         Dim expected() As String = {"D 40", "Paylater 0 " & mtf.Sum(Function(x) CInt(x("Qty")))}
         Dim f As frmReport = Books()
         f.cmbNetPosType.SelectedIndex = 0
-        ' INFY's rows as product, BOD quantity and, pay-later, net quantity
-        Dim infy As Func(Of String()) = Function() f.grNetPos.Rows.Cast(Of DataGridViewRow).Where(Function(r) CStr(r.Cells("Name").Value) = "INFY").Select(Function(r) CStr(r.Cells("Product").Value) & " " & CStr(r.Cells("BODQty").Value) & If(CStr(r.Cells("Product").Value) = "Paylater", " " & CStr(r.Cells("Net Qty").Value), "")).OrderBy(Function(v) v).ToArray
+        ' INFY's rows (intraday ones apart) as product, BOD quantity and, pay-later, net quantity
+        Dim infy As Func(Of String()) = Function() f.grNetPos.Rows.Cast(Of DataGridViewRow).Where(Function(r) CStr(r.Cells("Name").Value) = "INFY" AndAlso CStr(r.Cells("Product").Value) <> "I").Select(Function(r) CStr(r.Cells("Product").Value) & " " & CStr(r.Cells("BODQty").Value) & If(CStr(r.Cells("Product").Value) = "Paylater", " " & CStr(r.Cells("Net Qty").Value), "")).OrderBy(Function(v) v).ToArray
         Assert.Equal(expected, infy())
         Dim t As DataRow = mtf.Last ' its trade confirmation
         f.UpdateTradeConfirmation("CLIENT1", 1594, CLng(t("ExchangeTradeID")), CLng(t("ExchangeOrderID")), 2, 0, CDbl(t("Rate")), "B", "N"c, "C"c, "D"c)
         Assert.Equal(expected, infy())
+    End Sub
+
+    ' Two intraday shorts ticked and squared off together (Square Off): each is bought back.
+    <Fact>
+    Public Sub SquareOffBuysBackTheShorts()
+        PlaceOrder("S", "TCS", 11536, 2, 3000, False, "I")
+        PlaceOrder("S", "INFY", 1594, 2, 1000, False, "I")
+        Dim f As frmReport = Books()
+        frmMDI.OpenReportWindow(2, False) ' (F7)
+        Dim shorts As Func(Of IEnumerable(Of DataGridViewRow)) = Function() f.grNetPos.Rows.Cast(Of DataGridViewRow).Where(Function(r) Left(CStr(r.Cells("Product").Value), 1) = "I" AndAlso Val(r.Cells("Net Qty").Value) < 0)
+        Assert.Equal(2, shorts().Count)
+        For Each r As DataGridViewRow In shorts()
+            r.Cells("SquareOffAll").Value = True
+            f.grNetPos.CurrentCell = r.Cells("Name")
+        Next
+        Confirm(f.btnSquareOffAll)
+        Books()
+        Assert.Empty(shorts())
     End Sub
 
     ' The Expand cell of an executed order lists its earlier state under it.
