@@ -905,7 +905,7 @@ Public Class frmMarketAnalEquity
             ' NoOfRecords.
             grTopTrader.Rows.Clear()
             grTopTrader.RowCount = objTop20.NoOfRecords
-            If ExchType = "U" AndAlso Exch = "M" Then
+            If ExchType = "U" AndAlso (Exch = "M" Or Exch = "B") Then
                 strFormat = "#0.0000"
                 iDividend = 10000
             ElseIf ExchType = "U" AndAlso Exch = "N" Then
@@ -983,7 +983,7 @@ Public Class frmMarketAnalEquity
             ' list in place.
             ObjGrd.Rows.Clear()
 
-            If ExchType = "U" AndAlso Exch = "M" Then
+            If ExchType = "U" AndAlso (Exch = "M" Or Exch = "B") Then
                 strFormat = "#0.0000"
                 iDividend = 10000
             ElseIf ExchType = "U" AndAlso Exch = "N" Then

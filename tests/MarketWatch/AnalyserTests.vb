@@ -13,18 +13,32 @@ Public Class AnalyserTests
         Return frmMDI.objMarketAnalEqu
     End Function
 
-    <Fact>
-    Public Sub GainersTabListsTheBroadcast()
+    ' The gainers' row of one scrip broadcast with its previous close and rate (as sent).
+    Private Shared Function GainerRow(ByVal exch As Char, ByVal exchType As Char, ByVal token As UInteger, ByVal pClose As UInteger, ByVal rate As UInteger) As DataGridViewRow
         Dim grid As DataGridView = Prop(Analyser(), "grTopGainer")
         Dim rec As Custom.MarketAnalyzerResponce2
         rec.MsgHeader.MsgCd = Custom.MessageCodes.TopGainer_Bcast
         rec.MsgHeader.MsgLen = Marshal.SizeOf(rec)
-        rec.Exch = AscW("N"c) : rec.ExchType = AscW("C"c) : rec.NoOfRecords = 1
+        rec.Exch = AscW(exch) : rec.ExchType = AscW(exchType) : rec.NoOfRecords = 1
         ReDim rec.Data(19)
-        rec.Data(0).Token = 1594 : rec.Data(0).PreviousClose = 140000 : rec.Data(0).CurrentRate = 147000
+        rec.Data(0).Token = token : rec.Data(0).PreviousClose = pClose : rec.Data(0).CurrentRate = rate
         BcastRecv.ProcessBytesRes(Functions.MyFunc.BuildByteArr(Nothing, rec))
-        Assert.True(Pump(Function() grid.Rows.Count > 0 AndAlso CStr(grid.Rows(0).Cells(frmMarketAnalEquity.cSYMBOL).Value) = "INFY"))
-        Assert.Equal("5.00", CStr(grid.Rows(0).Cells(frmMarketAnalEquity.cPCHANGE).Value))
+        Assert.True(Pump(Function() grid.Rows.Count > 0 AndAlso CStr(grid.Rows(0).Cells(frmMarketAnalEquity.cCODE).Value) = CStr(token)))
+        Return grid.Rows(0)
+    End Function
+
+    <Fact>
+    Public Sub GainersTabListsTheBroadcast()
+        Dim row As DataGridViewRow = GainerRow("N"c, "C"c, 1594, 140000, 147000)
+        Assert.Equal("INFY", CStr(row.Cells(frmMarketAnalEquity.cSYMBOL).Value))
+        Assert.Equal("5.00", CStr(row.Cells(frmMarketAnalEquity.cPCHANGE).Value))
+        NoErrors()
+    End Sub
+
+    ' BSE currency rates come in ten-thousandths, as in its ticks.
+    <Fact>
+    Public Sub BseCurrencyGainerShowsRupees()
+        Assert.Equal("85.9825", CStr(GainerRow("B"c, "U"c, 2001, 844200, 859825).Cells(frmMarketAnalEquity.cCURRENTRATE).Value))
         NoErrors()
     End Sub
 
