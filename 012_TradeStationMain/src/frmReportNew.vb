@@ -94,7 +94,7 @@ Partial Public Class frmReport
                         SquareOffall.sBuySell = BuySell
                         ' The order is always for the full size, for example net -25 gives
                         ' quantity 25.
-                        SquareOffall.lQty = Math.Abs(grNetPos.Rows(iLoop).Cells(m_NetQty).Value)
+                        SquareOffall.lQty = Math.Abs(CLng(grNetPos.Rows(iLoop).Cells(m_NetQty).Value))
                         SquareOffall.clientcode = g_ClientCode
                         SquareOffall.sOrderFor = ordFor
 
