@@ -2817,7 +2817,7 @@ Partial Public Class CommanForm
             Dim sArr() As String
             sArr = Split(sData, "|")
             If sArr.GetUpperBound(0) >= 0 Then
-                If sExchange = "N" And sExchType = "U" Then
+                If (sExchange = "N" Or sExchange = "B") And sExchType = "U" Then
                     lblLabels(5).Text = sArr(0).Trim
                     lblLabels(7).Text = "Lot Size : " & sArr(3) & " "
                     lbl52WeekHighOn.Text = "52 Week High On : " & sArr(6).Substring(6, 2) & "/" & sArr(6).Substring(4, 2) & "/" & sArr(6).Substring(0, 4)

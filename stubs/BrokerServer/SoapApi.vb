@@ -616,14 +616,10 @@ Public Class SoapApi
     ''' (a lot holds Multiplier units of the quoted price), max order value and size (-1: no limit), contract, tender and
     ''' delivery start dates, their end dates, initial buy and sell margins (a buy blocks its value, a short sale
     ''' nothing), special ones, a spare field, life-time high and low (the day's), % flags of the margins, spread benefit.
-    ''' NSE currency's (SetScripDetailInfoCurrency): name, instrument, DPR, lot, ISIN, tick in 1/10,000,000, 52w-high date and
+    ''' NSE and BSE currency's (SetScripDetailInfoCurrency): name, instrument, DPR, lot, ISIN, tick in 1/10,000,000, 52w-high date and
     ''' rate, 52w-low date and rate, initial buy and sell margins (an order blocks its value), special ones, delivery start and
     ''' end dates (1/1/1970: none), maturity, issue start and end and listing dates, freeze quantity (20 lots), base price (the
-    ''' previous close), multiplier, minimum lot.
-    ''' BSE currency's (SetScripDetailInfoCurrency's MCX-SX layout): name, instrument, DPR, lot, ISIN, tick in 1/10,000,000,
-    ''' price quotation's unit and amount, a spare field, life-time high and (after a spare field) low (the day's), underlying,
-    ''' % flag, initial buy and sell margins, % flag, special ones, tender, contract and delivery start and end dates, max order
-    ''' size (20 lots) and value (-1: no limit), a spare field, near and far month identifiers (0: none), multiplier.</summary>
+    ''' previous close), multiplier, minimum lot.</summary>
     Private Shared Function ScripDetail(ByVal code As Long, ByVal exch As String, ByVal exchType As String) As String
         Dim s As DataRow = D.FindScrip(exch, exchType, code)
         If s Is Nothing Then Return ""
@@ -635,17 +631,11 @@ Public Class SoapApi
             Return String.Join("|", {CStr(s("FullName")), CStr(s("MktLot")), (CDec(s("TickSize")) * 100).ToString("0"), dpr, CStr(s("Multiplier")), CStr(s("Multiplier")), "1", "-1", "-1", open, open, open, ends, ends, ends,
                                      "100", "0", "0", "0", "0", hlc(0).ToString("0.00"), hlc(1).ToString("0.00"), "1", "1", "0", exch, exchType, CStr(code), ""})
         End If
-        If exch = "N" AndAlso exchType = "U" Then
+        If (exch = "N" OrElse exch = "B") AndAlso exchType = "U" Then
             Dim none1970 As String = "1/1/1970"
             Return String.Join("|", {CStr(s("FullName")), CStr(s("Instrument")), dpr, CStr(s("MktLot")), CStr(s("ISIN") & ""), (CDec(s("TickSize")) * 10000000D).ToString("0"), Now.ToString("yyyyMMdd"), hlc(0).ToString("0.00"),
                                      Now.ToString("yyyyMMdd"), hlc(1).ToString("0.00"), "100", "100", "0", "0", none1970, ends, expiry.ToString("ddMMMyyyy"), none1970, none1970, none1970,
                                      CStr(20 * CInt(s("MktLot"))), hlc(2).ToString("0.00"), CStr(s("Multiplier")), CStr(s("MktLot")), exch, exchType, CStr(code), ""})
-        End If
-        If exch = "B" AndAlso exchType = "U" Then
-            Dim pair As String = CStr(s("Name")).Split(" "c)(0)
-            Return String.Join("|", {CStr(s("FullName")), CStr(s("Instrument")), dpr, CStr(s("MktLot")), CStr(s("ISIN") & ""), (CDec(s("TickSize")) * 10000000D).ToString("0"), Left(pair, 3), "1", "",
-                                     hlc(0).ToString("0.00"), "", hlc(1).ToString("0.00"), pair, "1", "100", "100", "1", "0", "0", open, open, open, ends, open, ends,
-                                     CStr(20 * CInt(s("MktLot"))), "-1", "", "0", "0", CStr(s("Multiplier")), exch, exchType, CStr(code), ""})
         End If
         Dim none As String = "1/1/1980"   ' fields 13-19 are dates of corporate events; none here
         Return String.Join("|", {CStr(s("FullName")), CStr(s("Instrument")), dpr, CStr(s("MktLot")), CStr(s("ISIN") & ""), CStr(s("TickSize")), Now.ToString("yyyyMMdd"), hlc(0).ToString("0.00"),

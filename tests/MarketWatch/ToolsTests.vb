@@ -141,13 +141,15 @@ Public Class BrowseTests
         NoErrors()
     End Sub
 
-    ' A BSE currency row: its details in the layout 012 reads for BSE currency, the contract's tick and price quotation.
+    ' A BSE currency row opens in the equity layout: its details read as NSE currency's, with the contract's tick and maturity.
     <Fact>
     Public Sub SecurityInfoOfABseCurrencyRow()
         SecurityInfoOf("2001|B|U")
-        Dim quote As Label = Field(objSecurityInfo, "lbl52WeekHighOn"), tick As Label = Field(objSecurityInfo, "lblLabel5")
-        Assert.True(Pump(Function() quote.Text.StartsWith("Price Quotation")), quote.Text)
-        Assert.Equal({"Price Quotation: 1 USD", "Tick Size: 0.0025 "}, {quote.Text, tick.Text})
+        Dim box As TextBox = Field(objSecurityInfo, "quavotraSecurityDetail")
+        Dim expiry As Date = New Date(1980, 1, 1).AddSeconds(CLng(BrokerServer.Program.Data.FindScrip("B", "U", 2001)("Expiry")))
+        Assert.True(Pump(Function() box.Text.Contains("Maturity: " & Format(expiry, "ddMMMyyyy"))), box.Text)
+        Assert.Equal("Tick Size: 0.0025 ", CType(Field(objSecurityInfo, "lblLabel5"), Label).Text)
+        NoErrors()
     End Sub
 
     <Fact>
