@@ -783,13 +783,13 @@ Public Class FrmNewMarketDepth
             MarketDepth.Visible = True
         End Try
     End Sub
-    Public Sub SetResistance(ds As Data.DataSet)
+    Public Sub SetResistance(ds As Data.DataSet, ByVal iScripCode As Integer)
         Try
             ' Only the first row is used, and an empty table leaves the previous levels. Values
-            ' always show two decimals, even for segment U. The answer names no scrip and comes to
-            ' both depth windows, so one showing a scrip of a segment never asked (only B or N cash
-            ' are) takes none.
-            If ds.Tables(0).Rows.Count > 0 And (m_sExch = "B" Or m_sExch = "N") And m_sExchType = "C" Then
+            ' always show two decimals, even for segment U. The answer comes to both depth windows
+            ' with the code of the scrip asked, so only one showing that scrip, and of a segment
+            ' asked (only B or N cash are), takes it.
+            If ds.Tables(0).Rows.Count > 0 And (m_sExch = "B" Or m_sExch = "N") And m_sExchType = "C" And sTokenNo = CStr(iScripCode) Then
                 lblResistanceVal1.Text = Format(CDbl(ds.Tables(0).Rows(0).Item("R1")), "#,##0.00")
                 lblResistanceVal2.Text = Format(CDbl(ds.Tables(0).Rows(0).Item("R2")), "#,##0.00")
 

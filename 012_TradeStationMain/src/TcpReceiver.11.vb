@@ -59,15 +59,16 @@ Partial Public Class TcpReceiver
     End Sub
 
     ''' <summary>
-    ''' The levels go to the market depth and the combined snap (the reply names no scrip); they
-    ''' are dropped when neither is open.
+    ''' The levels of the scrip asked (iScripCode; the reply names no scrip) go to the market depth
+    ''' and the combined snap, each taking them only while it shows that scrip; they are dropped
+    ''' when neither is open.
     ''' </summary>
-    Public Sub Handel_GetResistanceResponseWeb(ByVal pDS As DataSet)
+    Public Sub Handel_GetResistanceResponseWeb(ByVal pDS As DataSet, ByVal iScripCode As Integer)
         Try
             If frmMarketDep IsNot Nothing Then
-                frmMarketDep.SetResistance(pDS)
+                frmMarketDep.SetResistance(pDS, iScripCode)
             End If
-            If frmCombinedSnapWindow IsNot Nothing Then frmCombinedSnapWindow.SetResistance(pDS)
+            If frmCombinedSnapWindow IsNot Nothing Then frmCombinedSnapWindow.SetResistance(pDS, iScripCode)
 
 
         Catch ex As Exception

@@ -205,9 +205,10 @@ Partial Module WebSerMethod
             Dim ck As New Cookie("5paisacookie", g_AuthTokenValueloginWebAPI)
             webRefReports.CookieContainer.Add(uri, ck)
             ' Only N or B exchanges with type C send a request. Other pairs return quietly and no
-            ' completion event follows. CChar takes the first character.
+            ' completion event follows. CChar takes the first character. The answer names no scrip:
+            ' the scrip code goes as the call's user state.
             If (sExch = "N" Or sExch = "B") And sExchType = "C" Then
-                webRefReports.PivotValueAsync(CChar(sExch), CChar(sExchType), iScripCode)
+                webRefReports.PivotValueAsync(CChar(sExch), CChar(sExchType), iScripCode, iScripCode)
             End If
         Catch ex As Exception
             ErrorLog(ex.StackTrace, ex.ToString())
@@ -230,7 +231,7 @@ Partial Module WebSerMethod
             If Not ds Is Nothing Then
                 If ds.Tables.Count > 0 Then
                     If ds.Tables(0).Rows.Count > 0 Then
-                        Receiver.Handel_GetResistanceResponseWeb(ds)
+                        Receiver.Handel_GetResistanceResponseWeb(ds, CInt(e.UserState))
                     End If
                 End If
             End If

@@ -152,6 +152,25 @@ Public Class BrowseTests
         NoErrors()
     End Sub
 
+    ' The depth on RELIANCE, then a new combined snap on TCS: each keeps its own scrip's pivot (the answers name no scrip).
+    <Fact>
+    Public Sub DepthAndSnapKeepTheirOwnPivots()
+        If Win("frmCombinedSnapWindow") IsNot Nothing Then Win("frmCombinedSnapWindow").Close()
+        Dim pp As Func(Of Long, String) = Function(code) Format(Math.Round(BrokerServer.Program.Data.HighLowClose("N", "C", code).Sum / 3, 2), "#,##0.00")
+        Dim mw As MarketWatch = NewWatch()
+        mw.objAddScrip1_AddScrip(Scrips("2885|N|C", "11536|N|C"))
+        Grid(mw).Select(1, 5)
+        Click(mw, "mnuMarketDepth_Click")
+        Dim depth As Label = Prop(Win("frmMarketDep"), "lblPivotVal")
+        Assert.True(Pump(Function() depth.Text = pp(2885)), "RELIANCE's pivot " & depth.Text)
+        Grid(mw).Select(2, 5)
+        Click(mw, "mnuCombinedSnapWindow_Click")
+        Dim snap As Label = Prop(Win("frmCombinedSnapWindow"), "lblPivotVal")
+        Assert.True(Pump(Function() snap.Text = pp(11536)), "TCS's pivot " & snap.Text)
+        Assert.Equal(pp(2885), depth.Text)
+        NoErrors()
+    End Sub
+
     <Fact>
     Public Sub TickerRunsTheTickedScrips()
         Click(frmMDI, "MnuTicker_Click")
