@@ -141,13 +141,34 @@ Public Class BrowseTests
         NoErrors()
     End Sub
 
-    ' A BSE currency row: its details in the layout 012 reads for BSE currency, the contract's tick and price quotation.
+    ' A BSE currency row opens in the equity layout: its details read as NSE currency's, with the contract's tick and maturity.
     <Fact>
     Public Sub SecurityInfoOfABseCurrencyRow()
         SecurityInfoOf("2001|B|U")
-        Dim quote As Label = Field(objSecurityInfo, "lbl52WeekHighOn"), tick As Label = Field(objSecurityInfo, "lblLabel5")
-        Assert.True(Pump(Function() quote.Text.StartsWith("Price Quotation")), quote.Text)
-        Assert.Equal({"Price Quotation: 1 USD", "Tick Size: 0.0025 "}, {quote.Text, tick.Text})
+        Dim box As TextBox = Field(objSecurityInfo, "quavotraSecurityDetail")
+        Dim expiry As Date = New Date(1980, 1, 1).AddSeconds(CLng(BrokerServer.Program.Data.FindScrip("B", "U", 2001)("Expiry")))
+        Assert.True(Pump(Function() box.Text.Contains("Maturity: " & Format(expiry, "ddMMMyyyy"))), box.Text)
+        Assert.Equal("Tick Size: 0.0025 ", CType(Field(objSecurityInfo, "lblLabel5"), Label).Text)
+        NoErrors()
+    End Sub
+
+    ' The depth on RELIANCE, then a new combined snap on TCS: each keeps its own scrip's pivot (the answers name no scrip).
+    <Fact>
+    Public Sub DepthAndSnapKeepTheirOwnPivots()
+        If Win("frmCombinedSnapWindow") IsNot Nothing Then Win("frmCombinedSnapWindow").Close()
+        Dim pp As Func(Of Long, String) = Function(code) Format(Math.Round(BrokerServer.Program.Data.HighLowClose("N", "C", code).Sum / 3, 2), "#,##0.00")
+        Dim mw As MarketWatch = NewWatch()
+        mw.objAddScrip1_AddScrip(Scrips("2885|N|C", "11536|N|C"))
+        Grid(mw).Select(1, 5)
+        Click(mw, "mnuMarketDepth_Click")
+        Dim depth As Label = Prop(Win("frmMarketDep"), "lblPivotVal")
+        Assert.True(Pump(Function() depth.Text = pp(2885)), "RELIANCE's pivot " & depth.Text)
+        Grid(mw).Select(2, 5)
+        Click(mw, "mnuCombinedSnapWindow_Click")
+        Dim snap As Label = Prop(Win("frmCombinedSnapWindow"), "lblPivotVal")
+        Assert.True(Pump(Function() snap.Text = pp(11536)), "TCS's pivot " & snap.Text)
+        Assert.Equal(pp(2885), depth.Text)
+        NoErrors()
     End Sub
 
     <Fact>
