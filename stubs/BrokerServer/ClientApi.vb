@@ -176,7 +176,7 @@ Public Class ClientApi
         Dim o As DataRow = D.PlaceOrder(client, txt(106, 10), If(code = 110, "M", If(code = 120, "C", "P")), ChrW(b(4)), ChrW(b(156)), BitConverter.ToUInt32(b, 164),
                                         If(BitConverter.ToInt16(b, 116) = 1, "B", "S"), BitConverter.ToInt32(b, 132), BitConverter.ToInt32(b, 120), BitConverter.ToInt32(b, 136) / 100D,
                                         BitConverter.ToInt32(b, 212) <> 0, (flags And 32) <> 0, BitConverter.ToInt32(b, 140) / 100D, BitConverter.ToInt32(b, 228) <> 0,
-                                        BitConverter.ToUInt16(b, 194), txt(248, 25), BitConverter.ToInt64(b, 184).ToString, 0, msg)
+                                        BitConverter.ToUInt16(b, 194), txt(248, 25), BitConverter.ToInt64(b, 184).ToString, 0, msg, validUpTo:=Today.ToString("yyyy-MM-dd"))
         Return Confirmation(code, client, BitConverter.ToUInt16(b, 194), b(4), b(156), o, msg)
     End Function
 

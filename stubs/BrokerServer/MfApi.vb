@@ -26,7 +26,7 @@ Public Class MfApi
             Dim r As DataRow = t.NewRow
             Dim v() As String = l.Split(","c)
             For c As Integer = 0 To Math.Min(v.Length, head.Length) - 1
-                If v(c) <> "" Then r(head(c)) = v(c)
+                r(head(c)) = v(c)
             Next
             t.Rows.Add(r)
         Next

@@ -508,6 +508,26 @@ Public Class OrdersTests
         End Try
     End Sub
 
+    ' A dealer's VTD order (the binary OrderPacket) is booked with its validity and day; listed by the
+    ' broker's book, Cancel All cancels it.
+    <Fact>
+    Public Sub CancelAllCancelsADealersVtdOrder()
+        frmMDI.OpenReportWindow(0, False)
+        fReports.cmbOrderExchange.SelectedIndex = 2 ' BSE: the book lists no other test's orders
+        Try
+            Dim n As Integer = Book(500209).Length, upTo As Date = GetDate.Date.AddDays(2)
+            Call New OrderSender().CreateAndSend_CashOrder(g_ClientCode, 0, "BUY", "INFY", 24, 0, 0, 0, 0, "B", "A", 0, False, 1300, 0, False, True, False, 500209, "N", 7003, False, False, False, 0, "D", False, "", False, "DLR7003", upTo)
+            Assert.True(Pump(Function() Book(500209).Length = n + 1), String.Join(vbLf, Shown) & Errors())
+            Assert.Equal({"5", upTo.ToString("yyyy-MM-dd")}, {CStr(Book(500209).Last()("OrderValidity")), CStr(Book(500209).Last()("OrderValidityUpTo"))})
+            Receiver.Handel_OrderBookRes(WebSerMethod.webRefReports.OrdersBookCombinedEqComm(g_ClientCode, GlobalParam.stLogin.ConnectionType))
+            Assert.True(Pump(Function() fReports.grOrders.Rows.Cast(Of DataGridViewRow).Any(Function(r) CStr(r.Cells(frmReport.m_Status).Value) = "Pending")), Errors())
+            Submit(fReports, "btnCancelAll_Click")
+            Assert.True(Pump(Function() Book(500209).All(Function(o) CStr(o("Status")) = "Cancelled")), String.Join(vbLf, Book(500209).Select(Function(o) CStr(o("Status")))) & Errors())
+        Finally
+            fReports.cmbOrderExchange.SelectedIndex = 0
+        End Try
+    End Sub
+
     ' M-73: the basket's Total Qty shows the quantity typed in it, left of its spin buttons (Mono
     ' draws right-aligned text of an up-down box under them).
     <Fact>

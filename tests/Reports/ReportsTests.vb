@@ -84,6 +84,20 @@ Public Class ReportsTests
         Assert.Contains(f.grOrders.Rows.Cast(Of DataGridViewRow), Function(r) CStr(r.Cells("Qty").Value) = "7")
     End Sub
 
+    ' An MCX order cancelled and one the broker refuses (over the margin) show so after Refresh, not
+    ' as executed.
+    <Fact>
+    Public Sub CancelledAndRefusedMcxOrdersShowSo()
+        Dim s As New OrderSender
+        s.CreateAndSend_CommOrderV2("CLIENT1", 0, "SELL", "GOLD 05 Feb 2027", 2, 0, 0, 0, 0, 0, "M", "D", 0, False, 77500, 0, False, False, 4001, "N", 15, False, False, False, 0, 1, OrderValidity.Day, Today, False, "", "D")
+        Dim o As DataRow = BrokerServer.Program.Data.Orders.Select("ScripCode=4001", "BrokerOrderId").Last
+        s.CreateAndSend_CommOrderV2("CLIENT1", 2, "SELL", "GOLD 05 Feb 2027", 2, 0, CLng(o("ExchOrderId")), 2, 0, CLng(o("ExchOrderTime")), "M", "D", 0, False, 77500, 0, False, False, 4001, "N", 16, False, False, False, 0, 1, OrderValidity.Day, Today, False, "", "D")
+        s.CreateAndSend_CommOrderV2("CLIENT1", 0, "BUY", "GOLD 05 Feb 2027", 10, 0, 0, 0, 0, 0, "M", "D", 0, False, 75000, 0, False, False, 4001, "N", 17, False, False, False, 0, 1, OrderValidity.Day, Today, False, "", "D")
+        Dim f As frmReport = Books()
+        Dim gold = f.grOrders.Rows.Cast(Of DataGridViewRow).Where(Function(r) CStr(r.Cells("Name").Value).StartsWith("GOLD")).Select(Function(r) CStr(r.Cells("Status").Value))
+        Assert.Equal({"Cancelled", OrdStatusRejBy5p}, gold.OrderBy(Function(x) x))
+    End Sub
+
     <Fact>
     Public Sub TradeBookAndNetPositionsShowTheFill()
         ' A buy limit above the last price of TCS fills at once.
