@@ -122,6 +122,10 @@ Public Class Market
 
     Public Sub New(ByVal dir As String)
         m_Dir = dir
+        ' Started before the web stand-in, this one waits until it has filled the folder with its scrip master and prices.
+        While New String() {"scrips.csv", "prices.csv"}.Any(Function(n) Not File.Exists(Path.Combine(dir, n)) OrElse New FileInfo(Path.Combine(dir, n)).Length = 0)
+            Threading.Thread.Sleep(100)
+        End While
         For Each v As String() In ReadCsv("scrips.csv")
             Scrips(v(0) & v(1) & v(2)) = v
         Next
