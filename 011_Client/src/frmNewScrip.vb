@@ -219,9 +219,9 @@ Public Class frmNewScrip
     Private Sub CreateUpdateScripMaster()
         Dim dsNew As DataSet, intLoopCounter As Short
         Try
-            ' dsNew refers to the same DataSet object as g_DSScripMaster, so these column mapping
-            ' changes apply to the shared master data, not to a copy.
-            dsNew = g_DSScripMaster
+            ' A copy of the master is mapped, so the scrip master file (written from g_DSScripMaster)
+            ' keeps all its columns.
+            dsNew = g_DSScripMaster.Copy
             For intLoopCounter = 0 To dsNew.Tables(0).Columns.Count - 1
                 dsNew.Tables(0).Columns(intLoopCounter).ColumnMapping = MappingType.Hidden
             Next

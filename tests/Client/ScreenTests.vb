@@ -80,4 +80,17 @@ Partial Public Class ClientTests
         Assert.True(dFirst > 0.2, dFirst.ToString)
         Assert.Equal(dFirst, OnScreen(picker), 2)
     End Sub
+
+    ' Charts > Historical leaves the master as it was: saved afterwards (as the login saves it), every column is written.
+    <Fact>
+    Public Sub ScripMasterKeepsItsColumnsAfterThePicker()
+        frmMDI = New MainMDI
+        frmMsg = New frmMessages
+        frmMDI.Show()
+        InfyMaster()
+        GetType(MainMDI).GetMethod("mnuHistoricalChart_Click", Reflection.BindingFlags.Instance Or Reflection.BindingFlags.NonPublic).Invoke(frmMDI, {Nothing, EventArgs.Empty})
+        Dim saved As New DataSet
+        saved.ReadXml(New IO.StringReader(g_DSScripMaster.GetXml))
+        Assert.Equal(11, saved.Tables(0).Columns.Count)
+    End Sub
 End Class
