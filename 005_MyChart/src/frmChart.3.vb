@@ -345,7 +345,7 @@ Partial Public Class frmChart
             If ShowStudy = True Then
                 ' Studies draw on the main chart's graphics with the same Low and DrawYWidth so
                 ' they line up with prices.
-                MyAllStudy(objGraphics, DrawXWidth, DrawYWidth, OriginY, Low, True)
+                MyAllStudy(objGraphics, DrawXWidth, DrawYWidth, OriginY, Low, True, DataStartRec)
             Else
                 picStudy.Visible = False
             End If
@@ -368,10 +368,10 @@ Partial Public Class frmChart
         End If
     End Sub
     ''' <summary>
-    ''' Draws one moving-average study from MyStudyVal(iStudyIndex) over the chart. It returns the
-    ''' study's label, or "" on any error.
+    ''' Draws one moving-average study from MyStudyVal(iStudyIndex) over the chart, from record
+    ''' lFirstRec, the first the chart draws. It returns the study's label, or "" on any error.
     ''' </summary>
-    Private Function Study_MovingAVG(ByVal GR As System.Drawing.Graphics, ByVal DrawXWidth As Single, ByVal DrawYWidth As Single, ByVal OriginY1 As Single, ByVal iLow As Single, ByVal iStudyIndex As Integer) As String
+    Private Function Study_MovingAVG(ByVal GR As System.Drawing.Graphics, ByVal DrawXWidth As Single, ByVal DrawYWidth As Single, ByVal OriginY1 As Single, ByVal iLow As Single, ByVal iStudyIndex As Integer, ByVal lFirstRec As Long) As String
 
         Dim EndY As Single
         Dim LastY As Single
@@ -429,7 +429,7 @@ Partial Public Class frmChart
             ' X advances on every record even when nothing is drawn, so later points stay aligned.
             ' Values of 0 or less are skipped. LastY = 0 means no point yet, so the first drawn
             ' point starts with a zero-length segment.
-            For D = DataStartRec To RC
+            For D = lFirstRec To RC
                 StartX = LastED
                 LastED = LastED + DrawXWidth
 

@@ -541,7 +541,8 @@ nextii:
             End Try
 
             ' DataStartRec is lowered only for the study drawing and raised again after MyAllStudy
-            ' returns. The bitmaps above are drawn with the unadjusted value.
+            ' returns. The bitmaps above, and the moving averages over them, use the unadjusted value.
+            Dim lFirstRec As Long = DataStartRec
             Try
                 If DataStartRec > 7 Then
                     DataStartRec = DataStartRec - 2
@@ -558,7 +559,7 @@ nextii:
             ' The study pane stays in use if it is already visible or at least one study is named.
             ' Otherwise it is hidden.
             If ShowStudy = True And (picStudy.Visible = True Or StudyName.Count >= 1) Then
-                MyAllStudy(gr, DrawXWidth, DrawYWidth, OriginY, j, bUpdateStudyData)
+                MyAllStudy(gr, DrawXWidth, DrawYWidth, OriginY, j, bUpdateStudyData, lFirstRec)
             Else
                 picStudy.Visible = False
             End If

@@ -8,7 +8,7 @@ Partial Public Class frmChart
     '*************************************************************************
     ' Buld All Study Int Picture Box.
     '*************************************************************************
-    Private Sub MyAllStudy(ByRef GR As Graphics, ByVal DrawXWidth As Single, ByVal DrawYWidth As Single, ByVal OriginY1 As Single, ByVal iLow As Single, ByVal bUpdateStudyData As Boolean)
+    Private Sub MyAllStudy(ByRef GR As Graphics, ByVal DrawXWidth As Single, ByVal DrawYWidth As Single, ByVal OriginY1 As Single, ByVal iLow As Single, ByVal bUpdateStudyData As Boolean, ByVal lFirstRec As Long)
 
         Try
             Dim MyBitMap As New Bitmap(picStudy.DisplayRectangle.Width, picStudy.DisplayRectangle.Height)
@@ -36,7 +36,7 @@ Partial Public Class frmChart
                     If StudyName.Item(i) = "MA" Then
                         'Segment MA Study
                         ProcessStudyData(0)
-                        MyStudy.Add(Study_MovingAVG(GR, DrawXWidth, DrawYWidth, OriginY1, iLow, i))
+                        MyStudy.Add(Study_MovingAVG(GR, DrawXWidth, DrawYWidth, OriginY1, iLow, i, lFirstRec))
                         StudyNameAll = StudyNameAll & (MyStudy.Item(MyStudy.Count - 1) & " ")
                         ProcessStudyData(DataStartRec)
                     End If

@@ -157,6 +157,36 @@ Public Class ChartsTests
         Assert.Equal({102.0, 105, 108, 111, 114, 117, 120}, records.Select(Function(r) CDbl(r.Split(","c)(4))))
     End Sub
 
+    ' Ten minutes at 100 then ten at 200 (each minute opening 1 under, closing 1 over), as 1 Minute candles: a
+    ' simple moving average of 2 (drawn magenta) first reaches 201 on the twelfth minute, whose average it is,
+    ' where that minute's volume line is (the first minute's candle has none).
+    <Fact>
+    Public Sub MovingAverageIsDrawnOnItsBar()
+        Dim ticks() As MyChart.frmChart.Intraday = TicksFromTheOpen(60)
+        For i = 0 To 59
+            ticks(i).LTP = If(i < 30, 100, 200) + {-1, 5, 1}(i Mod 3)
+        Next
+        Using chart As New MyChart.frmChart, answer As New Timer With {.Interval = 100, .Enabled = True}
+            AddHandler answer.Tick, Sub()
+                                        For Each dlg As Form In Application.OpenForms.OfType(Of MyChart.frmMA).ToList
+                                            dlg.Controls.Find("quavotraPeriod", True)(0).Text = "2"
+                                            dlg.Controls.Find("lblLineColor", True)(0).BackColor = Color.Magenta
+                                            CType(dlg.Controls.Find("btnOk", True)(0), Button).PerformClick()
+                                        Next
+                                    End Sub
+            Dim menu As ToolStripItemCollection = ShowIntraday(chart, "MABARS", ticks)
+            MenuItem(menu, "MinuteToolStripMenuItem").PerformClick()
+            MenuItem(menu, "CandlestickToolStripMenuItem").PerformClick()
+            MenuItem(menu, "MovingAverageToolStripMenuItem").PerformClick()
+            Dim img As Func(Of String, Bitmap) = Function(n) New Bitmap(CType(chart.Controls.Find(n, True)(0), PictureBox).Image)
+            Dim bmp As Bitmap = img("picChart"), vol As Bitmap = img("picVolume")
+            Dim ma = (From x In Enumerable.Range(0, bmp.Width) From y In Enumerable.Range(0, bmp.Height) Where bmp.GetPixel(x, y).ToArgb = Color.Magenta.ToArgb Select New Point(x, y)).ToList
+            Dim iAt As Integer = ma.Where(Function(p) p.Y <= ma.Min(Function(q) q.Y) + 1).Min(Function(p) p.X)
+            Dim bars() As Integer = Enumerable.Range(0, vol.Width).Where(Function(x) vol.GetPixel(x, vol.Height - 1).A > 0).ToArray
+            Assert.InRange(iAt, bars(10) - 1, bars(10) + 1)
+        End Using
+    End Sub
+
     ' Show Ticklisting and Display Properties open as dialogs of the chart: closed (Escape, Close),
     ' each leaves the chart taking input.
     <Fact>
