@@ -155,7 +155,6 @@ Public Class BrowseTests
     ' The depth on RELIANCE, then a new combined snap on TCS: each keeps its own scrip's pivot (the answers name no scrip).
     <Fact>
     Public Sub DepthAndSnapKeepTheirOwnPivots()
-        If Win("frmCombinedSnapWindow") IsNot Nothing Then Win("frmCombinedSnapWindow").Close()
         Dim pp As Func(Of Long, String) = Function(code) Format(Math.Round(BrokerServer.Program.Data.HighLowClose("N", "C", code).Sum / 3, 2), "#,##0.00")
         Dim mw As MarketWatch = NewWatch()
         mw.objAddScrip1_AddScrip(Scrips("2885|N|C", "11536|N|C"))
@@ -163,6 +162,8 @@ Public Class BrowseTests
         Click(mw, "mnuMarketDepth_Click")
         Dim depth As Label = Prop(Win("frmMarketDep"), "lblPivotVal")
         Assert.True(Pump(Function() depth.Text = pp(2885)), "RELIANCE's pivot " & depth.Text)
+        ' an earlier snap is closed while the depth is open (closing one with no depth open logs an error)
+        If Win("frmCombinedSnapWindow") IsNot Nothing Then Win("frmCombinedSnapWindow").Close()
         Grid(mw).Select(2, 5)
         Click(mw, "mnuCombinedSnapWindow_Click")
         Dim snap As Label = Prop(Win("frmCombinedSnapWindow"), "lblPivotVal")
