@@ -276,7 +276,9 @@ Public Class SoapApi
                 Return "STUBBANK|" & CStr(u("LoginId"))
             Case "ChangeBCASTServerIPNew" : Return "127.0.0.1|127.0.0.1"
             Case "GetDownloadURL_New" : Return Program.Site & "/TTAvatar/Download/ExeVersion4/TTManager.exe" ' 011's new build (RestApi.VersionChanged)
-            Case "HOCallRequestNew1" : Return New WithOut With {.Value = New Byte() {}, .Name = "bIsCompress", .OutValue = False}
+            Case "HOCallRequestNew1"
+                ' no calls: the header alone (length 8, HOCallResponse 85, no records)
+                Return New WithOut With {.Value = BitConverter.GetBytes(8).Concat(BitConverter.GetBytes(85US)).Concat(BitConverter.GetBytes(0S)).ToArray, .Name = "bIsCompress", .OutValue = False}
             Case "GetIndiceValue" : Return New Byte() {}
             Case "GetIndices"
                 ' the index master of indices.csv: an index the feed's ticks.csv plays is active, under
