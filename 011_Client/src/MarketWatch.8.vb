@@ -364,8 +364,9 @@ Partial Public Class MarketWatch
         Try
             If m_IsExtended = True Then
                 ' While extended, a form within 10 pixels of Panel1's bottom is pushed back to 35
-                ' pixels below it.
-                If Me.Height <= Panel1.Height + Panel1.Top + 10 Then
+                ' pixels below it. A maximized form is left at its size: Mono puts a maximized MDI
+                ' child back at once, raising Resize again, so the push would never end.
+                If Me.WindowState <> FormWindowState.Maximized AndAlso Me.Height <= Panel1.Height + Panel1.Top + 10 Then
                     Me.Height = Panel1.Height + Panel1.Top + 35
                 End If
 
