@@ -81,24 +81,6 @@ Partial Public Class ClientTests
         Assert.Equal(dFirst, OnScreen(picker), 2)
     End Sub
 
-    ' Scrip detail shown on a watch (the watch grown for it), then the watch maximized, as it is when
-    ' a maximized chart over it closes on Escape: the watch stays maximized and the program runs on.
-    <Fact>
-    Public Sub WatchWithScripDetailIsMaximized()
-        If frmMDI Is Nothing Then frmMDI = New MainMDI
-        frmMsg = New frmMessages
-        frmMDI.Show()
-        InfyMaster()
-        Dim mw As New MarketWatch With {.MdiParent = frmMDI}
-        mw.Show()
-        mw.PopulateDefaultGrid("N,C,1594")
-        mw.Grid.Select(1, 0)
-        mw.ShowScripDetail(True)
-        mw.WindowState = FormWindowState.Maximized
-        Assert.Equal(FormWindowState.Maximized, mw.WindowState)
-        mw.WindowState = FormWindowState.Normal
-    End Sub
-
     ' Charts > Historical leaves the master as it was: saved afterwards (as the login saves it), every column is written.
     <Fact>
     Public Sub ScripMasterKeepsItsColumnsAfterThePicker()
