@@ -221,7 +221,7 @@ Public Class ClientApi
     ''' "Placed", a refused one "Rejected By 5P"; a cancelled one keeps its untraded quantity pending.</summary>
     Private Shared Function OrderRecord(ByVal o As DataRow) As Byte()
         Dim r(167) As Byte, st As String = CStr(o("Status")), cancelled As Boolean = st = "Cancelled"
-        Dim pending As Integer = If(cancelled OrElse st.StartsWith("Rejected"), CInt(o("Qty")) - CInt(o("TradedQty")), CInt(o("PendingQty")))
+        Dim pending As Integer = Store.PendingAsAnswered(o)
         Put(r, 0, CStr(o("ClientCode")), 10) : Put(r, 10, CStr(o("OrderRequesterCode") & ""), 10) : Put(r, 20, CStr(o("ScripName")), 40)
         Put(r, 60, If(st = "Pending" OrElse cancelled, "Pending", If(st.StartsWith("Rejected"), "Rejected By 5P", st)), 20)
         BitConverter.GetBytes(CDate(o("BrokerOrderTime")).ToOADate).CopyTo(r, 88)

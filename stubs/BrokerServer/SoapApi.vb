@@ -119,8 +119,8 @@ Public Class SoapApi
         End If
         ' 012 works an MCX order's status out from its pending quantity (none is fully executed): a cancelled or refused one keeps its untraded quantity
         If t.Columns.Contains("Status") Then
-            For Each r As DataRow In t.Select("Exch='M' AND (Status='Cancelled' OR Status LIKE 'Rejected*')")
-                r("PendingQty") = CInt(r("Qty")) - CInt(r("TradedQty"))
+            For Each r As DataRow In t.Select("Exch='M'")
+                r("PendingQty") = Store.PendingAsAnswered(r)
             Next
         End If
         Return t

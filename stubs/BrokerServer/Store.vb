@@ -143,6 +143,12 @@ Public Class Store
         Return t
     End Function
 
+    ''' <summary>An order's pending quantity as the books answer it: a cancelled or refused one keeps its untraded quantity.</summary>
+    Public Shared Function PendingAsAnswered(ByVal o As DataRow) As Integer
+        Dim st As String = CStr(o("Status"))
+        Return If(st = "Cancelled" OrElse st.StartsWith("Rejected"), CInt(o("Qty")) - CInt(o("TradedQty")), CInt(o("PendingQty")))
+    End Function
+
     Public Shared Function TradeTable() As DataTable
         Dim t As New DataTable("Trade")
         For Each c As String In "ClientCode,Exch,ExchType,ScripCode,ScripName,BuySell,Qty,Rate,OrgQty,PendingQty,ExchangeOrderID,ExchangeTradeID,ExchangeTradeTime,TradeType,delvIntra,Multiplier,UniqueKey,MTFFlag".Split(","c)
