@@ -322,7 +322,7 @@ L:
 
     Private Sub mnuTickList_Click(sender As System.Object, e As System.EventArgs) Handles mnuTickList.Click
         Dim nRow As Integer
-        ' Prices are divided by 100; "M" with type "U" selects 10000 and NSE currency 10000000.
+        ' Prices are divided by 100; "M" or "B" with type "U" selects 10000 and NSE currency 10000000.
         Dim iNumDivider As UInt32 = 100
         Dim l_font As New System.Drawing.Font("Microsoft Sans Serif", 8, System.Drawing.FontStyle.Bold)
         g_LastKPressTime = GetDate()
@@ -338,7 +338,7 @@ L:
                     m_ObjTickList = New TSChart.TickListWindow
                 End If
 
-                If Grid.Rows(Grid.Selection.r1).Item(cEXCH) = "M" And Grid.Rows(Grid.Selection.r1).Item(cEXCHTYPE) = "U" Then
+                If (Grid.Rows(Grid.Selection.r1).Item(cEXCH) = "M" Or Grid.Rows(Grid.Selection.r1).Item(cEXCH) = "B") And Grid.Rows(Grid.Selection.r1).Item(cEXCHTYPE) = "U" Then
                     iNumDivider = 10000
                 ElseIf Grid.Rows(Grid.Selection.r1).Item(cEXCH) = "N" And Grid.Rows(Grid.Selection.r1).Item(cEXCHTYPE) = "U" Then
                     iNumDivider = 10000000

@@ -833,10 +833,10 @@ Public Class frmMarketAnalEquity
                     strHighLow = cWEEKLOW
                 End If
 
-                ' Exchange M with type U divides by 10000, so 12345678 gives 1234.5678. N with
+                ' Exchange M or B with type U divides by 10000, so 12345678 gives 1234.5678. N with
                 ' type U divides by 10000000, so 12345678 gives 1.2346 after rounding to four
                 ' places.
-                If Exch = "M" And ExchType = "U" Then
+                If (Exch = "M" Or Exch = "B") And ExchType = "U" Then
                     strFormat = "#0.0000"
                     iDividend = 10000
                 ElseIf Exch = "N" And ExchType = "U" Then

@@ -42,6 +42,20 @@ Public Class AnalyserTests
         NoErrors()
     End Sub
 
+    ' ... and in the 52-week lists.
+    <Fact>
+    Public Sub BseCurrency52WeekHighShowsRupees()
+        Dim grid As DataGridView = Prop(Analyser(), "gr52WeekHigh")
+        Dim rec As Custom.Week52_Bcast
+        rec.MsgHeader.MsgCd = Custom.MessageCodes.Week52High_Bcast
+        rec.MsgHeader.MsgLen = Marshal.SizeOf(rec)
+        rec.Exch = AscW("B"c) : rec.ExchType = AscW("U"c) : rec.Token = 2001 : rec.Rate = 909600
+        BcastRecv.ProcessBytesRes(Functions.MyFunc.BuildByteArr(Nothing, rec))
+        Assert.True(Pump(Function() grid.Rows.Count > 0 AndAlso CStr(grid.Rows(0).Cells(frmMarketAnalEquity.cCODE).Value) = "2001"))
+        Assert.Equal(90.96, CDbl(grid.Rows(0).Cells(frmMarketAnalEquity.cWEEKHIGH).Value))
+        NoErrors()
+    End Sub
+
     <Fact>
     Public Sub NewHighShowsInTheActionWatch()
         Dim f As Form = Analyser()

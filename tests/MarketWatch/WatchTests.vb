@@ -236,6 +236,22 @@ Public Class WatchTests
         Assert.Equal(10000000UI, Win("m_ObjTickList").m_NumDivider)
     End Sub
 
+    ' A BSE currency row's tick list shows its rates in rupees (its ticks come in ten-thousandths).
+    <Fact>
+    Public Sub TickListOfBseCurrencyShowsRupees()
+        IO.File.WriteAllLines(IO.Path.Combine(World.Dir, "ticks.csv"), {"Time,Exch,ExchType,ScripCode,LastRate,LastQty", "00:00:00,B,U,2001,90.96,5"})
+        Dim mw As MarketWatch = NewWatch()
+        mw.objAddScrip1_AddScrip(Scrips("2001|B|U"))
+        Grid(mw).Select(1, 5)
+        g_ChatScripDetail1.Remove("2001")
+        Click(mw, "mnuTickList_Click")
+        Dim list As Func(Of TSChart.TickList) = Function() frmMDI.MdiChildren.OfType(Of TSChart.TickList).FirstOrDefault(Function(f) f.Text = "Tick List : " & CStr(Grid(mw).Rows(1)(MarketWatch.cSYMBOL)))
+        Assert.True(Pump(Function() list() IsNot Nothing))
+        Assert.Equal({"90.9600"}, list().Controls.OfType(Of ListView).First.Items.Cast(Of ListViewItem).Select(Function(i) i.SubItems(1).Text))
+        list().Close()
+        NoErrors()
+    End Sub
+
     ' The open tick list, refilled for another scrip of the watch, comes in front of the watch.
     <Fact>
     Public Sub TickListOfAnotherScripComesToTheFront()
