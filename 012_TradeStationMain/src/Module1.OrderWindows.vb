@@ -74,6 +74,8 @@ Partial Public Module Module1
                     .cmbValidity.SelectedIndex = IIf(IOC And .cmbValidity.Items.Count > 1, 1, 0)
                     .cmbProCli.SelectedIndex = IIf(sPropritery = "Y", 1, 0)
                     .QuavotraTrail.Text = dTrailingSL
+                    ' a VTD order opens on Order For VTD, which enables its day
+                    If iOrderValidity = Custom.OrderValidity.VTD Then .cmbOrderFor.SelectedIndex = 2
                     If RequestType > 0 Then .dtValidUpToEQ.Value = dtValidUpTo
                     .quavotraClientCode.Text = ClientCode
                     .Activate()

@@ -123,6 +123,12 @@ Public Class SoapApi
                 r("PendingQty") = Store.PendingAsAnswered(r)
             Next
         End If
+        ' 012's book reads a cash order's validity 1 (GTD) as VTD with its day, and 5 as FOK: a cash VTD order (booked 5) goes as 1
+        If t.Columns.Contains("OrderValidity") Then
+            For Each r As DataRow In t.Select("ExchType='C' AND OrderValidity=5")
+                r("OrderValidity") = 1
+            Next
+        End If
         Return t
     End Function
 

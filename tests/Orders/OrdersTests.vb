@@ -528,6 +528,30 @@ Public Class OrdersTests
         End Try
     End Sub
 
+    ' A cash VTD order, listed by the broker's book, is modified by the book's Modify as VTD with
+    ' its day (it opened as Delivery, DAY, and the modify booked it DAY).
+    <Fact>
+    Public Sub ModifyOfAVtdOrderKeepsItsDay()
+        Dim upTo As Date = GetDate.Date.AddDays(2)
+        OrderWindowForOdin(0, 1594, False, "N", "C", 0, 0, "D", False, False)
+        objOdinBuySell.cmbOrderFor.SelectedIndex = 2 ' VTD
+        objOdinBuySell.dtValidUpToEQ.Value = upTo
+        objOdinBuySell.quavotraTotalQty.Text = "1"
+        objOdinBuySell.quavotraPrice.Text = "1400.00"
+        Submit(objOdinBuySell, "btnSubmit_Click")
+        Dim o As DataRow = Book(1594).Last
+        frmMDI.OpenReportWindow(0, False)
+        Receiver.Handel_OrderBookRes(WebSerMethod.webRefReports.OrdersBookCombinedEqComm(g_ClientCode, GlobalParam.stLogin.ConnectionType))
+        Dim row As Func(Of DataGridViewRow) = Function() fReports.grOrders.Rows.Cast(Of DataGridViewRow).FirstOrDefault(Function(r) CStr(r.Cells("Broker OrderID").Value) = CStr(o("BrokerOrderId")))
+        Assert.True(Pump(Function() row() IsNot Nothing), String.Join(vbLf, Shown) & Errors())
+        fReports.grOrders.CurrentCell = row().Cells(frmReport.m_Status)
+        Run(fReports, "btnModifyOrder_Click", fReports, EventArgs.Empty)
+        objOdinBuySell.quavotraPrice.Text = "1410.00"
+        Submit(objOdinBuySell, "btnSubmit_Click")
+        Assert.True(Pump(Function() CDec(o("Rate")) = 1410D), CStr(o("Rate")) & String.Join(vbLf, Shown) & Errors())
+        Assert.Equal({"5", upTo.ToString("d")}, {CStr(o("OrderValidity")), CDate(o("OrderValidityUpTo")).ToString("d")})
+    End Sub
+
     ' M-73: the basket's Total Qty shows the quantity typed in it, left of its spin buttons (Mono
     ' draws right-aligned text of an up-down box under them).
     <Fact>
