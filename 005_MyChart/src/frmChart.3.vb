@@ -163,7 +163,7 @@ Partial Public Class frmChart
 
             If ChartStyle = 1 Then
                 'BAR
-                EndX = DrawXWidth
+                EndX = 0
 
                 StartY = OriginY - ((EODList(DataStartRec).Low - Low) * 10 * DrawYWidth)
                 EndY = OriginY - ((EODList(DataStartRec).High - Low) * 10 * DrawYWidth)
@@ -217,7 +217,7 @@ Partial Public Class frmChart
 
             If ChartStyle = 2 Then
                 'CANDLE
-                EndX = DrawXWidth
+                EndX = 0
 
                 StartY = OriginY - ((EODList(DataStartRec).Low - Low) * 10 * DrawYWidth)
                 EndY = OriginY - ((EODList(DataStartRec).High - Low) * 10 * DrawYWidth)
@@ -316,10 +316,10 @@ Partial Public Class frmChart
             Try
                 If Not Trendlines Is Nothing Then
                     For I = 1 To UBound(Trendlines)
-                        ' Trendline ends are record indexes into EODList, with x measured from
-                        ' DataStartRec. Slot 0 of Trendlines is not drawn.
-                        StartX = DrawXWidth * (Trendlines(I).X1Price - DataStartRec)
-                        EndX = DrawXWidth * (Trendlines(I).X2Price - DataStartRec)
+                        ' Trendline ends are record indexes into EODList, drawn where their bars
+                        ' are: record DataStartRec at one slot. Slot 0 of Trendlines is not drawn.
+                        StartX = DrawXWidth * (Trendlines(I).X1Price - DataStartRec + 1)
+                        EndX = DrawXWidth * (Trendlines(I).X2Price - DataStartRec + 1)
 
                         ' In the line style the ends sit on closes. Otherwise a rising line runs
                         ' from the first low to the second high, and a falling one from the first
@@ -428,8 +428,9 @@ Partial Public Class frmChart
             Dim MyPen As Pen = New Pen(StudyVals.LineColor)
             ' X advances on every record even when nothing is drawn, so later points stay aligned.
             ' Values of 0 or less are skipped. LastY = 0 means no point yet, so the first drawn
-            ' point starts with a zero-length segment.
-            For D = lFirstRec To RC
+            ' point starts with a zero-length segment. The data file starts at record 0, so its
+            ' 1-based record D holds record D - 1.
+            For D = lFirstRec + 1 To RC
                 StartX = LastED
                 LastED = LastED + DrawXWidth
 

@@ -208,10 +208,10 @@ nextii:
 
                 'Bar Chart
 
-                e = DrawXWidth
+                e = 0
                 ' An OHLC bar is a low-high stroke at x, an open tick half a slot to the left and
                 ' a close tick half a slot to the right. Record 0 always uses the up pen and sits
-                ' at x = DrawXWidth.
+                ' at x 0, as on the line, so record DataStartRec is at one slot.
                 m = OriginY - (EODList(0).Low - j) * 10 * DrawYWidth
                 f = OriginY - (EODList(0).High - j) * 10 * DrawYWidth
                 gr.DrawLine(cUpColor, e, m, e, f)
@@ -272,7 +272,7 @@ nextii:
 
                 'Bar colored Chart
 
-                e = DrawXWidth
+                e = 0
                 m = OriginY - (EODList(0).Low - j) * 10 * DrawYWidth
                 f = OriginY - (EODList(0).High - j) * 10 * DrawYWidth
                 gr.DrawLine(cUpColor, e, m, e, f)
@@ -504,10 +504,10 @@ nextii:
                 If Not Trendlines Is Nothing Then
                     For ii = 1 To UBound(Trendlines)
                         Application.DoEvents()
-                        ' X1Price and X2Price are record indexes into the data lists, not prices.
-                        ' x is measured from DataStartRec in slot widths.
-                        l = DrawXWidth * (Trendlines(ii).X1Price - DataStartRec)
-                        e = DrawXWidth * (Trendlines(ii).X2Price - DataStartRec)
+                        ' X1Price and X2Price are record indexes into the data lists, not prices,
+                        ' drawn where their bars are: record DataStartRec at one slot.
+                        l = DrawXWidth * (Trendlines(ii).X1Price - DataStartRec + 1)
+                        e = DrawXWidth * (Trendlines(ii).X2Price - DataStartRec + 1)
                         If Interval = 0 Then
                             m = OriginY - (IntradayList(Trendlines(ii).X1Price).LTP - j) * 10 * DrawYWidth
                             f = OriginY - (IntradayList(Trendlines(ii).X2Price).LTP - j) * 10 * DrawYWidth
@@ -540,42 +540,15 @@ nextii:
                 End If
             End Try
 
-            ' DataStartRec is lowered only for the study drawing and raised again after MyAllStudy
-            ' returns. The bitmaps above, and the moving averages over them, use the unadjusted value.
-            Dim lFirstRec As Long = DataStartRec
-            Try
-                If DataStartRec > 7 Then
-                    DataStartRec = DataStartRec - 2
-                Else
-                    DataStartRec = DataStartRec - 1
-                End If
-            Catch ex As Exception
-                modSettings.ErrorLog("frmChart", "DrawChartRealtime4", ex.Message)
-                If m_bStopProcess = False Then
-                    Exit Sub
-                End If
-            End Try
-
+            ' The studies read their data from DataStartRec, the record drawn at one slot, as the
+            ' history chart's do, so each value is drawn on its own bar.
             ' The study pane stays in use if it is already visible or at least one study is named.
             ' Otherwise it is hidden.
             If ShowStudy = True And (picStudy.Visible = True Or StudyName.Count >= 1) Then
-                MyAllStudy(gr, DrawXWidth, DrawYWidth, OriginY, j, bUpdateStudyData, lFirstRec)
+                MyAllStudy(gr, DrawXWidth, DrawYWidth, OriginY, j, bUpdateStudyData, DataStartRec)
             Else
                 picStudy.Visible = False
             End If
-
-            Try
-                If DataStartRec > 7 Then
-                    DataStartRec = DataStartRec + 2
-                Else
-                    DataStartRec = DataStartRec + 1
-                End If
-            Catch ex As Exception
-                modSettings.ErrorLog("frmChart", "DrawChartRealtime16", ex.Message)
-                If m_bStopProcess = False Then
-                    Exit Sub
-                End If
-            End Try
 
             ' The price tag uses the record before the last and compares it with the one before
             ' that. IntradayList therefore needs an upper bound of at least 2 here.

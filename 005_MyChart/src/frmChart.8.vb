@@ -341,10 +341,11 @@ Partial Public Class frmChart
                         ' line after it. Stored trend lines therefore start at index 1.
                         If Trendlines Is Nothing Then ReDim Preserve Trendlines(0)
                         ReDim Preserve Trendlines(UBound(Trendlines) + 1)
-                        ' Adding DataStartRec turns the on-screen bar number into a record index.
-                        Trendlines(UBound(Trendlines)).X1Price = X1Tmp + DataStartRec
+                        ' The record of the bar clicked, as the readout takes it: slot n holds
+                        ' record n - 1 + DataStartRec.
+                        Trendlines(UBound(Trendlines)).X1Price = X1Tmp + DataStartRec - 1
                         Try
-                            Trendlines(UBound(Trendlines)).X2Price = CLng(e.X / DrawXWidth) + DataStartRec
+                            Trendlines(UBound(Trendlines)).X2Price = CLng(e.X / DrawXWidth) + DataStartRec - 1
                         Catch ex As Exception
                         End Try
                         Label1.Text = ""

@@ -152,9 +152,10 @@ Public Class ChartsTests
             MenuItem(menu, "StochasticsToolStripMenuItem").PerformClick()
             Assert.True(chart.Enabled)
         End Using
-        ' the closes of minutes 9:15 to 9:21 (the last minute's bar, still open, is left out)
+        ' the closes of minutes 9:16 to 9:21, from the bar the chart draws at one slot (the last minute's bar,
+        ' still open, is left out)
         Dim records() As String = IO.File.ReadAllText(Application.StartupPath & "/TAData" & "MINBARS" & ".dat").Split({vbCr}, StringSplitOptions.RemoveEmptyEntries)
-        Assert.Equal({102.0, 105, 108, 111, 114, 117, 120}, records.Select(Function(r) CDbl(r.Split(","c)(4))))
+        Assert.Equal({105.0, 108, 111, 114, 117, 120}, records.Select(Function(r) CDbl(r.Split(","c)(4))))
     End Sub
 
     ' Ten minutes at 100 then ten at 200 (each minute opening 1 under, closing 1 over), as 1 Minute candles: a
@@ -184,6 +185,121 @@ Public Class ChartsTests
             Dim iAt As Integer = ma.Where(Function(p) p.Y <= ma.Min(Function(q) q.Y) + 1).Min(Function(p) p.X)
             Dim bars() As Integer = Enumerable.Range(0, vol.Width).Where(Function(x) vol.GetPixel(x, vol.Height - 1).A > 0).ToArray
             Assert.InRange(iAt, bars(10) - 1, bars(10) + 1)
+        End Using
+    End Sub
+
+    ' Answers the chart's dialogs as a user would: studies drawn cyan (Display Properties), the studies
+    ' an earlier chart left all removed, Bollinger Bands of iPeriods and 2 deviations, RSI of 5.
+    Private Shared Function Answering(ByVal iPeriods As Integer) As Timer
+        Dim answer As New Timer With {.Interval = 100, .Enabled = True}
+        AddHandler answer.Tick, Sub()
+                                    For Each dlg As Form In Application.OpenForms.Cast(Of Form).Where(Function(f) f.Modal AndAlso f.Visible).ToList
+                                        Dim sOk As String = If(TypeOf dlg Is MyChart.frmSettings, "Button1", "btnOk")
+                                        If TypeOf dlg Is MyChart.frmSettings Then
+                                            dlg.Controls.Find("picStudies", True)(0).BackColor = Color.Cyan
+                                        ElseIf dlg.Text = "Remove Study" Then
+                                            Dim lst As ListBox = dlg.Controls.OfType(Of ListBox).Single
+                                            For i = 0 To lst.Items.Count - 1 : lst.SetSelected(i, True) : Next
+                                        ElseIf TypeOf dlg Is MyChart.frmBand Then
+                                            dlg.Controls.Find("quavotraPeriods", True)(0).Text = CStr(iPeriods)
+                                            dlg.Controls.Find("quavotraDeviation", True)(0).Text = "2"
+                                        Else
+                                            dlg.Controls.Find("quavotraPeriod", True)(0).Text = "5"
+                                        End If
+                                        CType(dlg.Controls.Find(sOk, True)(0), Button).PerformClick()
+                                    Next
+                                End Sub
+        Return answer
+    End Function
+
+    Private Shared Function Pane(ByVal chart As MyChart.frmChart, ByVal sName As String) As Bitmap
+        Return New Bitmap(CType(chart.Controls.Find(sName, True)(0), PictureBox).Image)
+    End Function
+
+    ' The x of each record's volume line, from the first the chart draws after its start.
+    Private Shared Function VolumeLines(ByVal chart As MyChart.frmChart) As Integer()
+        Dim vol As Bitmap = Pane(chart, "picVolume")
+        Return Enumerable.Range(0, vol.Width).Where(Function(x) vol.GetPixel(x, vol.Height - 1).A > 0).ToArray
+    End Function
+
+    Private Shared Function Points(ByVal bmp As Bitmap, ByVal c As Color) As List(Of Point)
+        Return (From x In Enumerable.Range(0, bmp.Width) From y In Enumerable.Range(0, bmp.Height) Where bmp.GetPixel(x, y).ToArgb = c.ToArgb Select New Point(x, y)).ToList
+    End Function
+
+    ' The columns where Bollinger's two lines (cyan) come closest together, short of the lines' ends.
+    Private Shared Function Pinch(ByVal bmp As Bitmap) As Integer()
+        Dim spread = Points(bmp, Color.Cyan).GroupBy(Function(p) p.X).ToDictionary(Function(g) g.Key, Function(g) g.Max(Function(p) p.Y) - g.Min(Function(p) p.Y))
+        Dim cols = spread.Keys.Where(Function(x) x > spread.Keys.Min + 1 AndAlso x < spread.Keys.Max - 1).OrderBy(Function(x) x).ToList
+        Return cols.Where(Function(x) spread(x) = cols.Min(Function(c) spread(c))).ToArray
+    End Function
+
+    ' Minute closes 79, 80 ... 99, ten of 100 (minutes 21 to 30), then 101, 102 ... but 90 on minute 36, each
+    ' minute opening 20 over and going 20 under: Bollinger(10,2) closes to nothing on minute 30 and RSI(5)
+    ' dips on minute 36, each on that minute's volume line, in line style and zoomed in (from minute 11) on
+    ' candles.
+    <Fact>
+    Public Sub StudiesAreDrawnOnTheirBars()
+        Dim ticks() As MyChart.frmChart.Intraday = TicksFromTheOpen(135)
+        For i = 0 To 134
+            Dim m As Integer = i \ 3
+            ticks(i).LTP = If(m <= 20, 79 + m, If(m <= 30, 100, If(m = 36, 90, 70 + m))) + {20, -20, 0}(i Mod 3)
+        Next
+        Using chart As New MyChart.frmChart, answer As Timer = Answering(10)
+            Dim menu As ToolStripItemCollection = ShowIntraday(chart, "ONBARS", ticks)
+            For Each item In {"tsmRemoveStudy", "ToolStripMenuItem7", "LineToolStripMenuItem", "MinuteToolStripMenuItem", "MACDToolStripMenuItem"}
+                MenuItem(menu, item).PerformClick()
+            Next
+            Assert.InRange(Pinch(Pane(chart, "picChart")).Average, VolumeLines(chart)(29) - 1, VolumeLines(chart)(29) + 1)
+            For Each item In {"CandlestickToolStripMenuItem", "mnuZoomPlus", "RelativeStrengthToolStripMenuItem"}
+                MenuItem(menu, item).PerformClick()
+            Next
+            Dim bars() As Integer = VolumeLines(chart), rsi As List(Of Point) = Points(Pane(chart, "picStudy"), Color.Cyan)
+            Assert.InRange(Pinch(Pane(chart, "picChart")).Average, bars(19) - 1, bars(19) + 1)
+            Assert.InRange(rsi.Where(Function(p) p.Y = rsi.Max(Function(q) q.Y)).Average(Function(p) p.X), bars(25) - 1, bars(25) + 1)
+        End Using
+    End Sub
+
+    ' 011's history chart as candles, day d closing at 100 + d but at 110 on days 10 to 19: Bollinger(5,2)
+    ' is flat from the fifth of those ten equal closes to the tenth, on their volume lines (day 1's first).
+    <Fact>
+    Public Sub HistoryStudiesAreDrawnOnTheirCandles()
+        Dim bars = String.Join(",", Enumerable.Range(0, 30).Select(Function(d) Format(#3/1/2026#.AddDays(d), "dd/MM/yyyy") & ",100,140,90," & If(d < 10, 100 + d, If(d < 20, 110, 100 + d)) & ",1000"))
+        Using chart As New MyChart.frmChart, answer As Timer = Answering(5)
+            chart.Show()
+            chart.OpenChartEOD(1594, "INFY", bars)
+            Dim menu As ToolStripItemCollection = chart.Controls.Find("picChart", True)(0).ContextMenuStrip.Items
+            For Each item In {"ToolStripMenuItem7", "CandlestickToolStripMenuItem", "MACDToolStripMenuItem"}
+                MenuItem(menu, item).PerformClick()
+            Next
+            Dim flat() As Integer = Pinch(Pane(chart, "picChart")), days() As Integer = VolumeLines(chart)
+            Assert.InRange(flat.First, days(13) - 1, days(13) + 1)
+            Assert.InRange(flat.Last, days(18) - 1, days(18) + 1)
+        End Using
+    End Sub
+
+    ' On the history chart as candles (day d: low 99 + 2d, high 103 + 2d), a trend line clicked on the
+    ' volume lines of days 5 and 15 runs from day 5's low to day 15's high, and the readout on day 9's
+    ' line gives day 9.
+    <Fact>
+    Public Sub TrendLineAndReadoutFallOnTheBarsPointedAt()
+        Dim bars = String.Join(",", Enumerable.Range(0, 30).Select(Function(d) Format(#3/1/2026#.AddDays(d), "dd/MM/yyyy") & "," & (100 + 2 * d) & "," & (103 + 2 * d) & "," & (99 + 2 * d) & "," & (102 + 2 * d) & ",1000"))
+        Using chart As New MyChart.frmChart
+            chart.Show()
+            chart.OpenChartEOD(1594, "INFY", bars)
+            Dim menu As ToolStripItemCollection = chart.Controls.Find("picChart", True)(0).ContextMenuStrip.Items
+            MenuItem(menu, "CandlestickToolStripMenuItem").PerformClick()
+            Dim pic As PictureBox = chart.Controls.Find("picChart", True)(0), days() As Integer = VolumeLines(chart)
+            Dim mouse = Sub(sEvent As String, x As Integer) GetType(Control).GetMethod(sEvent, Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance).Invoke(pic, {New MouseEventArgs(MouseButtons.Left, 1, x, 50, 0)})
+            MenuItem(menu, "mnuTrendLines").PerformClick()
+            mouse("OnMouseDown", days(4))
+            mouse("OnMouseDown", days(14))
+            Dim bmp As Bitmap = Pane(chart, "picChart"), line As List(Of Point) = Points(bmp, Color.GreenYellow).Where(Function(p) p.X < pic.Width - 60).ToList, candles As List(Of Point) = Points(bmp, Color.Lime)
+            Dim iStart As Integer = line.First(Function(p) p.X = line.Min(Function(q) q.X)).Y, iEnd As Integer = line.Last(Function(p) p.X = line.Max(Function(q) q.X)).Y
+            Dim iLow As Integer = candles.Where(Function(p) p.X = days(4)).Max(Function(p) p.Y), iHigh As Integer = candles.Where(Function(p) p.X = days(14)).Min(Function(p) p.Y)
+            Assert.InRange(iStart, iLow - 1, iLow + 1)
+            Assert.InRange(iEnd, iHigh - 1, iHigh + 1)
+            mouse("OnMouseMove", days(8))
+            Assert.Contains("C120.00", chart.Controls.Find("Label2", True)(0).Text)
         End Using
     End Sub
 
