@@ -238,19 +238,20 @@ Public Class ReportsTests
         Dim expected() As String = {"D 40", "Paylater 0 " & mtf.Sum(Function(x) CInt(x("Qty")))}
         Dim f As frmReport = Books()
         f.cmbNetPosType.SelectedIndex = 0
-        ' INFY's rows (intraday ones apart) as product, BOD quantity and, pay-later, net quantity
-        Dim infy As Func(Of String()) = Function() f.grNetPos.Rows.Cast(Of DataGridViewRow).Where(Function(r) CStr(r.Cells("Name").Value) = "INFY" AndAlso CStr(r.Cells("Product").Value) <> "I").Select(Function(r) CStr(r.Cells("Product").Value) & " " & CStr(r.Cells("BODQty").Value) & If(CStr(r.Cells("Product").Value) = "Paylater", " " & CStr(r.Cells("Net Qty").Value), "")).OrderBy(Function(v) v).ToArray
+        ' INFY's rows as product, BOD quantity and, pay-later, net quantity
+        Dim infy As Func(Of String()) = Function() f.grNetPos.Rows.Cast(Of DataGridViewRow).Where(Function(r) CStr(r.Cells("Name").Value) = "INFY").Select(Function(r) CStr(r.Cells("Product").Value) & " " & CStr(r.Cells("BODQty").Value) & If(CStr(r.Cells("Product").Value) = "Paylater", " " & CStr(r.Cells("Net Qty").Value), "")).OrderBy(Function(v) v).ToArray
         Assert.Equal(expected, infy())
         Dim t As DataRow = mtf.Last ' its trade confirmation
         f.UpdateTradeConfirmation("CLIENT1", 1594, CLng(t("ExchangeTradeID")), CLng(t("ExchangeOrderID")), 2, 0, CDbl(t("Rate")), "B", "N"c, "C"c, "D"c)
         Assert.Equal(expected, infy())
     End Sub
 
-    ' Two intraday shorts ticked and squared off together (Square Off): each is bought back.
+    ' Two intraday shorts ticked and squared off together (Square Off): each is bought back. TCS and
+    ' USDINR, whose positions no other test reads.
     <Fact>
     Public Sub SquareOffBuysBackTheShorts()
         PlaceOrder("S", "TCS", 11536, 2, 3000, False, "I")
-        PlaceOrder("S", "INFY", 1594, 2, 1000, False, "I")
+        Call New OrderSender().CreateAndSend_CurrOrderV2("CLIENT1", 0, "SELL", "USDINR 27 Jan 2027", 1000, 0, 0, 0, 0, "N", "U", "FUTCUR", 1485475200, 0, "XX", False, 80, 0, False, False, 1001, "N", 11, False, False, False, 0, "", False, "", "I", 0)
         Dim f As frmReport = Books()
         frmMDI.OpenReportWindow(2, False) ' (F7)
         Dim shorts As Func(Of IEnumerable(Of DataGridViewRow)) = Function() f.grNetPos.Rows.Cast(Of DataGridViewRow).Where(Function(r) Left(CStr(r.Cells("Product").Value), 1) = "I" AndAlso Val(r.Cells("Net Qty").Value) < 0)
@@ -259,7 +260,9 @@ Public Class ReportsTests
             r.Cells("SquareOffAll").Value = True
             f.grNetPos.CurrentCell = r.Cells("Name")
         Next
+        GlobalParam.UserRole = UserRole.Client ' as the client's own (the dealer's currency packet sends no market flag)
         Confirm(f.btnSquareOffAll)
+        GlobalParam.UserRole = UserRole.None
         Books()
         Assert.Empty(shorts())
     End Sub
