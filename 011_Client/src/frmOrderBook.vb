@@ -524,13 +524,13 @@ Public Class frmOrderBook
     End Function
 
     ''' <summary>
-    ''' The new thread at once marshals back to the UI thread with Invoke. The grid is filled on the
-    ''' UI thread, and this call returns before the fill is done.
+    ''' The fill is posted to the UI thread with BeginInvoke, and this call returns before the fill
+    ''' is done. (A thread that marshalled back only if InvokeRequired filled the grid itself where
+    ''' Mono answered False as the window was shown, alongside the UI thread's fill: orders twice.)
     ''' </summary>
     Public Sub GenerateOrderReport()
         Try
-            Dim myOrdThread As New System.Threading.Thread(AddressOf GenerateOrderReport_thread)
-            myOrdThread.Start()
+            BeginInvoke(New cGenerateOrderReport_thread(AddressOf GenerateOrderReport_thread))
         Catch ex As Exception
             ErrorLog(ex.StackTrace, ex.ToString)
         End Try
@@ -795,12 +795,11 @@ Public Class frmOrderBook
 
     End Sub
     ''' <summary>
-    ''' Same pattern as GenerateOrderReport: the thread marshals straight back to the UI thread.
+    ''' Same as GenerateOrderReport: the fill is posted to the UI thread.
     ''' </summary>
     Public Sub GenerateTrateReport()
         Try
-            Dim myTradeThread As New System.Threading.Thread(AddressOf GenerateTrateReport_Thread)
-            myTradeThread.Start()
+            BeginInvoke(New cGenerateTrateReport_Thread(AddressOf GenerateTrateReport_Thread))
         Catch ex As Exception
             ErrorLog(ex.StackTrace, ex.ToString)
         End Try
