@@ -308,7 +308,7 @@ Partial Public Class OrderSender
                 .day = Not bIOC
                 .mit = False
                 .sl = bStoppLoss
-                .market = False
+                .market = bAtMarket
                 .ato = False
                 .frozen = False
                 .traded = False

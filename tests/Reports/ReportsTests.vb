@@ -260,9 +260,7 @@ Public Class ReportsTests
             r.Cells("SquareOffAll").Value = True
             f.grNetPos.CurrentCell = r.Cells("Name")
         Next
-        GlobalParam.UserRole = UserRole.Client ' as the client's own (the dealer's currency packet sends no market flag)
         Confirm(f.btnSquareOffAll)
-        GlobalParam.UserRole = UserRole.None
         Books()
         Assert.Empty(shorts())
     End Sub
