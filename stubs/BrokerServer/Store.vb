@@ -354,10 +354,11 @@ Public Class Store
         Return v
     End Function
 
-    ''' <summary>The scrip-master DataSet in the terminal's columns (ScripMaster.xml).</summary>
+    ''' <summary>The scrip-master DataSet in the terminal's columns (ScripMaster.xml), in the order the scrip pickers of 011 and
+    ''' 012 read them (frmNewScrip: Series before FullName; frmScripView: FullName after MktLot).</summary>
     Public Function MasterTable(ByVal exch As String, ByVal exchType As String) As DataTable
         Dim t As New DataTable("Table")
-        For Each c As String In "Exch,ExchType,ScripCode:I,Name,FullName,Series,Expiry:L,CpType,StrikeRate:D,TradeforTrade,WireCat,MktLot:I,TickSize:D,ISIN,Instrument,Units,PriceNumerator:I,PriceDenominator:I,GeneralNumerator:I,GeneralDenumerator:I,Multiplier:I,LastTradingDt:L".Split(","c)
+        For Each c As String In "Exch,ExchType,ScripCode:I,Name,Series,Expiry:L,CpType,StrikeRate:D,TradeforTrade,WireCat,MktLot:I,FullName,TickSize:D,ISIN,Instrument,Units,PriceNumerator:I,PriceDenominator:I,GeneralNumerator:I,GeneralDenumerator:I,Multiplier:I,LastTradingDt:L".Split(","c)
             Dim p() As String = c.Split(":"c)
             Dim ty As Type = GetType(String)
             If p.Length > 1 Then ty = If(p(1) = "I", GetType(Integer), If(p(1) = "L", GetType(Long), GetType(Decimal)))

@@ -1,5 +1,5 @@
 ' What 011 puts on screen under Mono: its message board and confirmations box (RichTextBox),
-' a grid set up by its GridSetting (the action watch) and the scrip picker of Charts > Historical.
+' a grid set up by its GridSetting (the action watch), the scrip picker of Charts > Historical and its Name box.
 Partial Public Class ClientTests
 
     <Fact>
@@ -92,5 +92,23 @@ Partial Public Class ClientTests
         Dim saved As New DataSet
         saved.ReadXml(New IO.StringReader(g_DSScripMaster.GetXml))
         Assert.Equal(11, saved.Tables(0).Columns.Count)
+    End Sub
+
+    ' Charts > Historical over the masters 011 downloads from the stand-in: the picker's Name box finds TCS by its
+    ' full name (TATA CONSULTANCY SERV LT).
+    <Fact>
+    Public Sub PickerNameBoxFindsAScripByItsFullName()
+        Dim sUrl As String = StartBroker()
+        WebSerMethod.WebRefTTAdv = New JalriMex.Service With {.Url = sUrl}
+        LoadMasters(sUrl)
+        frmMDI = New MainMDI
+        frmMsg = New frmMessages
+        frmMDI.Show()
+        GetType(MainMDI).GetMethod("mnuHistoricalChart_Click", Reflection.BindingFlags.Instance Or Reflection.BindingFlags.NonPublic).Invoke(frmMDI, {Nothing, EventArgs.Empty})
+        Dim picker As frmNewScrip = frmMDI.MdiChildren.OfType(Of frmNewScrip).Single
+        Type(Named(picker, "quavotraCompName"), "TATA")
+        Dim grid As DataGridView = CType(Named(picker, "Grid1"), DataGridView)
+        Assert.Equal("TCS", CType(grid.SelectedRows(0).DataBoundItem, DataRowView)("Name"))
+        Raise(Named(picker, "btnCancel"), "OnClick")
     End Sub
 End Class
