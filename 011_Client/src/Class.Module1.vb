@@ -454,6 +454,10 @@ End Class
                 .LoadSetting(objGridSetting)
 
                 PopulateGrid(MarketWatch)
+                ' The pane PopulateGrid opens grows the form by 314 pixels; the watch keeps the
+                ' height it was saved with (which held the pane if it was open), the pane taking
+                ' its room from the grid.
+                .Height = Me.lHeight
             End With
         Catch ex As Exception
             Client.ErrorLog(ex.StackTrace, ex.ToString)

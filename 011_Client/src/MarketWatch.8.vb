@@ -363,12 +363,15 @@ Partial Public Class MarketWatch
     Private Sub MarketWatch_Resize(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles Me.Resize
         Try
             If m_IsExtended = True Then
-                ' While extended, a form within 10 pixels of Panel1's bottom is pushed back to 35
-                ' pixels below it. A maximized form is left at its size: Mono puts a maximized MDI
-                ' child back at once, raising Resize again, so the push would never end.
-                If Me.WindowState <> FormWindowState.Maximized AndAlso Me.Height <= Panel1.Height + Panel1.Top + 10 Then
-                    Me.Height = Panel1.Height + Panel1.Top + 35
-                End If
+                ' While extended, Panel1 and the pane below it take 314 pixels more than the collapsed
+                ' margin, as ShowScripDetail(True) lays them out, and the grid takes the rest (none on a
+                ' form too small), so a maximized form or a watch reopened at its saved height shows all.
+                Grid.Height = Math.Max(0, Me.Height - Panel1.Height - 35 - 314)
+                Panel1.Top = Grid.Height + Grid.Top
+                Panel2.Top = Panel1.Top + Panel1.Height + 4
+                Panel3.Top = Panel2.Top
+                Panel4.Top = Panel2.Top
+                Panel3.Height = Me.Height - Panel3.Top - 40
 
                 ' Below 1035 pixels wide the right panel keeps its place; from 1035 up, Panel4 is
                 ' pinned to the right edge and Panel3 fills the gap.
@@ -418,8 +421,7 @@ Partial Public Class MarketWatch
                     End If
                 End If
                 ' This is set only after the height change above, so Resize runs its collapsed
-                ' branch during that change. From here on, Resize leaves the grid height alone and
-                ' only enforces a minimum form height.
+                ' branch during that change. From here on, Resize gives the grid what the pane leaves.
                 m_IsExtended = True
 
                 pctExpend.Image = ImageList1.Images(4)
@@ -467,8 +469,10 @@ Partial Public Class MarketWatch
                         Panel1.Top = Me.Height - Panel1.Height - 35
                         Grid.Height = Panel1.Top - 2
                     Else
-                        ' The form shrinks only if ShowScripDetail(True) grew it earlier.
+                        ' The form shrinks only if ShowScripDetail(True) grew it earlier. The flag is
+                        ' cleared first, so Resize runs its collapsed branch, which keeps the grid.
                         If Me.m_IsExtended = True Then
+                            m_IsExtended = False
                             Me.Height = Panel1.Height + Panel1.Top + 35
                         End If
                     End If

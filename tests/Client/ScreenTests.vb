@@ -1,5 +1,6 @@
 ' What 011 puts on screen under Mono: its message board and confirmations box (RichTextBox),
-' a grid set up by its GridSetting (the action watch), the scrip picker of Charts > Historical and its Name box.
+' a grid set up by its GridSetting (the action watch), the scrip picker of Charts > Historical and a
+' market watch reopened as a login reopens it.
 Partial Public Class ClientTests
 
     <Fact>
@@ -110,5 +111,46 @@ Partial Public Class ClientTests
         Dim grid As DataGridView = CType(Named(picker, "Grid1"), DataGridView)
         Assert.Equal("TCS", CType(grid.SelectedRows(0).DataBoundItem, DataRowView)("Name"))
         Raise(Named(picker, "btnCancel"), "OnClick")
+    End Sub
+
+    ' A watch with its detail pane out, saved and reopened twice (as each logout and login does), keeps its height;
+    ' maximized, its grid shows and its Buy/Sell strip and pane keep their room. Each pane's chart worker is stopped
+    ' before its watch closes, and the checks come after (a worker left running at exit holds the test host in a
+    ' message box).
+    <Fact>
+    Public Sub ReopenedWatchKeepsItsHeight()
+        InfyMaster()
+        g_ClientCode = "CLIENT1" : g_OrderRequestCode = "CLIENT1"
+        frmMDI = New MainMDI
+        frmMsg = New frmMessages
+        frmMDI.Show()
+        Dim stopChart As Action(Of MarketWatch) = Sub(w) w.CtlChart1.GetType.GetField("StopDeQueing", Reflection.BindingFlags.Instance Or Reflection.BindingFlags.NonPublic).SetValue(w.CtlChart1, True)
+        Dim mw As New MarketWatch With {.MdiParent = frmMDI}
+        mw.Show()
+        mw.PopulateDefaultGrid("N,C,1594")
+        mw.Grid.Select(1, 0)
+        mw.ShowScripDetail(True)
+        Dim heights As New List(Of Integer) From {mw.Height}
+        For i As Integer = 1 To 2
+            Dim saved As New MarketWatchWindow
+            saved.CraeteMyObject(mw)
+            stopChart(mw)
+            mw.Close()
+            mw = New MarketWatch With {.MdiParent = frmMDI}
+            mw.Show()
+            saved.SetMaketWatch(mw)
+            heights.Add(mw.Height)
+        Next
+        ' the room below the strip, the pane's, as the watch has it unmaximized
+        Dim iPane As Integer = mw.ClientSize.Height - mw.Panel1.Bottom
+        mw.WindowState = FormWindowState.Maximized
+        Dim dtLaidOut As Date = Now.AddSeconds(1)
+        Pump(Function() Now > dtLaidOut)
+        Dim iGrid As Integer = mw.Grid.Height, iBelow As Integer = mw.ClientSize.Height - mw.Panel1.Bottom
+        stopChart(mw)
+        mw.Close()
+        Assert.Equal(Enumerable.Repeat(heights(0), 3), heights)
+        Assert.True(iGrid > 0, iGrid.ToString)
+        Assert.Equal(iPane, iBelow)
     End Sub
 End Class
