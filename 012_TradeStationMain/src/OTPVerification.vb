@@ -970,7 +970,8 @@ Public Class OTPVerification
                     Me.Hide()
                     ' Close does not end this method; prelogin still runs after it.
                     Me.Close()
-
+                    ' The reply is closed first: left open, it holds one of the host's two connections for the whole login.
+                    reader.Close()
                     frmLogin.prelogin(_ds2)
 
                 Else
