@@ -2257,8 +2257,8 @@ Module modWindows
                     DR(0)("Status") = OrdStatusConfByExch
                     DR(0)("ExchOrderId") = arrValues(2)
                     DR(0)("ExchOrderTime") = arrValues(3)
-                    ' The rate arrives in hundredths, so 12345 gives 123.45.
-                    DR(0)("Rate") = MyFunc.TextToDouble(arrValues(4)) / 100
+                    ' The rate is parked in rupees, as Handel_OrderPlaceExchConf read it (its Price / 100).
+                    DR(0)("Rate") = MyFunc.TextToDouble(arrValues(4))
                     DR(0)("ExchReplyCode") = arrValues(5)
                     DR(0)("TerminalID") = arrValues(6)
                     DR(0).EndEdit()

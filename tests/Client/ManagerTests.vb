@@ -22,7 +22,7 @@ Partial Public Class ClientTests
         ManagerSession()
         Try
             send()
-            Dim trades As Func(Of DataRow()) = Function() g_DSTradesEquity.Tables(0).Select("ClientCode='CLIENT1' AND ScripCode=" & iScripCode)
+            Dim trades As Func(Of DataRow()) = Function() Booked(g_DSTradesEquity, "ClientCode='CLIENT1' AND ScripCode=" & iScripCode)
             Pump(Function() trades().Length > 0)
             modWindows.TCPWraper.SendDisconnectMessage(New Byte() {4, 0, &H20, &H79}, True)
             Return trades()

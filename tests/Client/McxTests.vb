@@ -11,7 +11,7 @@ Partial Public Class ClientTests
             ConnectFeed(BrokerServer.Program.Data.DataDir)
             GoldOrder("SELL", 76000, 13)
             Dim lines As Func(Of String()) = Function() g_arrConQueue.Cast(Of String).Where(Function(m) m.Contains("SELL GOLD") AndAlso (m.Contains("confirmed by exchange") OrElse m.StartsWith("Trade confirmation"))).ToArray
-            Dim trades As Func(Of DataRow()) = Function() g_DSTradesEquity.Tables(0).Select("ClientCode='CLIENT1' AND ScripCode=4001")
+            Dim trades As Func(Of DataRow()) = Function() Booked(g_DSTradesEquity, "ClientCode='CLIENT1' AND ScripCode=4001")
             Pump(Function() lines().Length = 2 AndAlso trades().Length > 0)
             modWindows.TCPWraper.SendDisconnectMessage(New Byte() {4, 0, &H20, &H79}, True)
             Assert.Contains(lines(), Function(m) m.Contains("request to SELL GOLD 05 Feb 2027 1 at Rs. 76000.00 is confirmed by exchange"))
@@ -34,7 +34,7 @@ Partial Public Class ClientTests
             GoldOrder("SELL", 78400, 51)
             g_DSOrderHistory.Tables(0).Clear()
             WebSerMethod.SendOrderReportRequestForComm("CLIENT1")
-            Dim gold As Func(Of DataRow) = Function() g_DSOrderHistory.Tables(0).Select("ClientCode='CLIENT1' AND ScripCode=4001").FirstOrDefault
+            Dim gold As Func(Of DataRow) = Function() Booked(g_DSOrderHistory, "ClientCode='CLIENT1' AND ScripCode=4001").FirstOrDefault
             Assert.True(Pump(Function() gold() IsNot Nothing))
             Dim lExchOrderId As Long = CLng(gold()("ExchOrderId"))
             Call New OrderSender().CreateAndSendCommOrder(ORDER_ENTRY_TYP.ORD_REQ_MODIFY, "SELL", "GOLD 05 Feb 2027", 1, 0, lExchOrderId, 1, 0, 0, "M", "D", 0, False, 78500, 0, False, False, 4001, "N", 52, False, False, False, 0, 1, Custom.OrderValidity.Day, Now, False)
@@ -68,11 +68,11 @@ Partial Public Class ClientTests
             Named(frmGlobalBuySell, "quavotraLimitPriceMCX").Text = "76000"
             Answer(Press("Send"))
             Raise(Named(frmGlobalBuySell, "btnSubmitMCX"), "OnClick")
-            Assert.True(Pump(Function() BrokerServer.Program.Data.Orders.Select("ClientCode='CLIENT1' AND ScripCode=4001").Length = 1))
+            Assert.True(Pump(Function() BrokerOrders("ClientCode='CLIENT1' AND ScripCode=4001").Length = 1))
             GoldOrder("SELL", 76000, 99, Today.AddDays(1))
             g_DSOrderHistory.Tables(0).Clear()
             WebSerMethod.SendOrderReportRequestForComm("CLIENT1")
-            Dim gold As Func(Of DataRow()) = Function() g_DSOrderHistory.Tables(0).Select("ClientCode='CLIENT1' AND ScripCode=4001", "LocalOrderId")
+            Dim gold As Func(Of DataRow()) = Function() Booked(g_DSOrderHistory, "ClientCode='CLIENT1' AND ScripCode=4001", "LocalOrderId")
             Pump(Function() gold().Length = 2)
             Assert.Equal({CInt(Custom.OrderValidity.GTC), CInt(Custom.OrderValidity.GTD)}, gold().Select(Function(r) CInt(r("OrderValidity"))))
             Assert.Equal(Today.AddDays(1), CDate(gold()(1)("OrderValidityUpTo")).Date)
@@ -92,11 +92,11 @@ Partial Public Class ClientTests
         GenMWSetting()
         Try
             Call New OrderSender().CreateAndSendCommOrder(ORDER_ENTRY_TYP.ORD_REQ_PLACE, "SELL", "GOLD 05 Feb 2027", 1, 0, 0, 0, 0, 0, "M", "D", 0, False, 78000, 0, False, False, 4001, "N", 31, False, False, False, 0, 1, Custom.OrderValidity.GTC, Now, False)
-            Dim placed As Func(Of DataRow) = Function() BrokerServer.Program.Data.Orders.Select("ClientCode='CLIENT1' AND ScripCode=4001").FirstOrDefault
+            Dim placed As Func(Of DataRow) = Function() BrokerOrders("ClientCode='CLIENT1' AND ScripCode=4001").FirstOrDefault
             Assert.True(Pump(Function() placed() IsNot Nothing AndAlso CStr(placed()("Status")) = "Pending"))
             g_DSOrderHistory.Tables(0).Clear()
             WebSerMethod.SendOrderReportRequestForComm("CLIENT1")
-            Dim gold As Func(Of DataRow) = Function() g_DSOrderHistory.Tables(0).Select("ClientCode='CLIENT1' AND ScripCode=4001").FirstOrDefault
+            Dim gold As Func(Of DataRow) = Function() Booked(g_DSOrderHistory, "ClientCode='CLIENT1' AND ScripCode=4001").FirstOrDefault
             Assert.True(Pump(Function() gold() IsNot Nothing))
             Dim o As DataRow = gold()
             Module1.OpenOrderWindowForCommodity(Client.enumRequetType.Modify, 1, "M", "D", 4001, "GOLD 05 Feb 2027", 78000, 78000, 1, 0, False, "CLIENT1", 0, False, "05Feb2027", CLng(o("ExchOrderId")), 1, 0, CLng(o("ExchOrderTime")), False,
@@ -121,13 +121,13 @@ Partial Public Class ClientTests
         GenSetting(1)
         Try
             Call New OrderSender().CreateAndSendCommOrder(ORDER_ENTRY_TYP.ORD_REQ_PLACE, "SELL", "GOLD 05 Feb 2027", 1, 0, 0, 0, 0, 0, "M", "D", 0, False, 78000, 0, False, False, 4001, "N", 51, False, False, False, 0, 1, Custom.OrderValidity.GTC, Now, False)
-            Dim placed As Func(Of DataRow) = Function() BrokerServer.Program.Data.Orders.Select("ClientCode='CLIENT1' AND ScripCode=4001").FirstOrDefault
+            Dim placed As Func(Of DataRow) = Function() BrokerOrders("ClientCode='CLIENT1' AND ScripCode=4001").FirstOrDefault
             Assert.True(Pump(Function() placed() IsNot Nothing AndAlso CStr(placed()("Status")) = "Pending"))
             Call New OrderSender().CreateAndSendCommOrder(ORDER_ENTRY_TYP.ORD_REQ_MODIFY, "SELL", "GOLD 05 Feb 2027", 1, 0, CLng(placed()("ExchOrderId")), 1, 0, 0, "M", "D", 0, False, 78200, 0, False, False, 4001, "N", 52, False, False, False, 0, 1, Custom.OrderValidity.Day, Now, False)
             Assert.True(Pump(Function() CDec(placed()("Rate")) = 78200))
             g_DSOrderHistory.Tables(0).Clear()
             WebSerMethod.SendOrderReportRequestForComm("CLIENT1")
-            Dim gold As Func(Of DataRow) = Function() g_DSOrderHistory.Tables(0).Select("ClientCode='CLIENT1' AND ScripCode=4001").FirstOrDefault
+            Dim gold As Func(Of DataRow) = Function() Booked(g_DSOrderHistory, "ClientCode='CLIENT1' AND ScripCode=4001").FirstOrDefault
             Assert.True(Pump(Function() gold() IsNot Nothing))
             Assert.Equal(CInt(Custom.OrderValidity.Day), CInt(gold()("OrderValidity")))
         Finally
@@ -144,14 +144,14 @@ Partial Public Class ClientTests
         GenSetting(1)
         Try
             GoldOrder("SELL", 78200, 41)
-            Dim o As DataRow = BrokerServer.Program.Data.Orders.Select("ClientCode='CLIENT1' AND ScripCode=4001")(0)
+            Dim o As DataRow = BrokerOrders("ClientCode='CLIENT1' AND ScripCode=4001")(0)
             Dim replied As Boolean = False
             AddHandler WebSerMethod.WebRefTTAdv.OrderEntryRequestForCommWithReplyCompleted, Sub(s, e) replied = True
             Call New OrderSender().CreateAndSendCommOrder(ORDER_ENTRY_TYP.ORD_REQ_MODIFY, "SELL", "GOLD 05 Feb 2027", 1, 0, CLng(o("ExchOrderId")), 1, 0, 0, "M", "D", 0, False, 78300, 0, False, False, 4001, "N", 42, False, False, False, 0, 1, Custom.OrderValidity.Day, Now, False)
             Assert.True(Pump(Function() replied))
             g_DSOrderHistory.Tables(0).Clear()
             WebSerMethod.SendOrderReportRequestForComm("CLIENT1")
-            Dim gold As Func(Of DataRow) = Function() g_DSOrderHistory.Tables(0).Select("ClientCode='CLIENT1' AND ScripCode=4001").FirstOrDefault
+            Dim gold As Func(Of DataRow) = Function() Booked(g_DSOrderHistory, "ClientCode='CLIENT1' AND ScripCode=4001").FirstOrDefault
             Assert.True(Pump(Function() gold() IsNot Nothing))
             gold()("Status") = OrdStatusPrepforExch
             WebSerMethod.SendRequestForConfirmation(CLng(o("BrokerOrderId")), 0)
