@@ -368,10 +368,7 @@ Partial Public Class MarketWatch
                 ' form too small), so a maximized form or a watch reopened at its saved height shows all.
                 Grid.Height = Math.Max(0, Me.Height - Panel1.Height - 35 - 314)
                 Panel1.Top = Grid.Height + Grid.Top
-                Panel2.Top = Panel1.Top + Panel1.Height + 4
-                Panel3.Top = Panel2.Top
-                Panel4.Top = Panel2.Top
-                Panel3.Height = Me.Height - Panel3.Top - 40
+                PlacePane()
 
                 ' Below 1035 pixels wide the right panel keeps its place; from 1035 up, Panel4 is
                 ' pinned to the right edge and Panel3 fills the gap.
@@ -397,6 +394,14 @@ Partial Public Class MarketWatch
 #End Region
 
 #Region "Show Right Container(Scrip Detail)"
+    ' The pane's panels below Panel1, to the form's bottom.
+    Private Sub PlacePane()
+        Panel2.Top = Panel1.Top + Panel1.Height + 4
+        Panel3.Top = Panel2.Top
+        Panel4.Top = Panel2.Top
+        Panel3.Height = Me.Height - Panel3.Top - 40
+    End Sub
+
     Public Sub ShowScripDetail(ByVal p_bExtend As Boolean)
         Dim lng As Long
         Try
@@ -430,14 +435,10 @@ Partial Public Class MarketWatch
                 Panel4.Visible = True
                 GroupBox19.Visible = True
 
-                Panel2.Top = Panel1.Top + Panel1.Height + 4
-                Panel3.Top = Panel2.Top
-                Panel4.Top = Panel2.Top
+                PlacePane()
 
                 GroupBox19.Width = Me.Width
                 GroupBox19.Top = Panel1.Top + Panel1.Height
-
-                Panel3.Height = Me.Height - Panel3.Top - 40
 
                 ' Key of the scrip shown in the panels, e.g. Exch "N", type "C" and token 2885
                 ' give "NC2885".

@@ -539,14 +539,6 @@ Public Class frmOrderBook
     Private Delegate Sub cGenerateOrderReport_thread()
     Private Sub GenerateOrderReport_thread()
         Try
-            ' The re-entered call runs on the UI thread. Exit Sub stops the worker copy from
-            ' running the body a second time.
-            If Me.InvokeRequired Then
-                Dim d As New cGenerateOrderReport_thread(AddressOf GenerateOrderReport_thread)
-                Me.Invoke(d)
-                Exit Sub
-            End If
-
             Dim lOpenBuy As Long = 0, lOpenSell As Long = 0
             Dim drReport() As DataRow
             Dim sCommanCondition As String = ""
@@ -808,14 +800,6 @@ Public Class frmOrderBook
     Private Delegate Sub cGenerateTrateReport_Thread()
     Private Sub GenerateTrateReport_Thread()
         Try
-
-            ' Only the UI-thread call runs the body. The worker copy exits after Invoke returns.
-            If Me.InvokeRequired Then
-                Dim d As New cGenerateTrateReport_Thread(AddressOf GenerateTrateReport_Thread)
-                Me.Invoke(d)
-                Exit Sub
-            End If
-
             Dim lOpenBuy As Long = 0, lOpenSell As Long = 0
             Dim drReport() As DataRow
             Dim dNetValue As Double = 0
