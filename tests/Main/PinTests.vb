@@ -38,6 +38,7 @@ Public Class PinTests
         Assert.NotNull(watch)
         Assert.False(held, Seen())
         Assert.Equal("CLIENT1", g_OrderRequestCode)
+        LoggedOut() ' as it found the program: the login window's own test expects no session
     End Sub
 
 End Class
