@@ -86,6 +86,7 @@ Partial Public Class frmChart
         ' the bottom edge and High at y = 0.
         hs = picChart.Height / (hs * 10)
         DrawYWidth = hs
+        dDisplayLow = Low
 
         Try
             If EODList Is Nothing Then
@@ -116,7 +117,7 @@ Partial Public Class frmChart
             Dim myBitmapT As New Bitmap(picTime.DisplayRectangle.Width, picTime.DisplayRectangle.Height)
             Dim objGraphicsT As Graphics = Graphics.FromImage(myBitmapT)
             objGraphicsT.DrawLine(cLines, 0, 1, picTime.Width, 1)
-            objGraphicsT.DrawString(EODList(0).mDate, chartFont, cTextColor, 0, 5)
+            objGraphicsT.DrawString(EODList(DataStartRec - 1).mDate, chartFont, cTextColor, 0, 5)
 
 
             Dim myBitmapV As New Bitmap(picVolume.DisplayRectangle.Width, picVolume.DisplayRectangle.Height)
@@ -127,7 +128,7 @@ Partial Public Class frmChart
             If ChartStyle = 0 Then
                 'LINE
                 EndX = 0
-                EndY = OriginY - ((EODList(DataStartRec).Close - Low) * 10 * DrawYWidth)
+                EndY = OriginY - ((EODList(DataStartRec - 1).Close - Low) * 10 * DrawYWidth)
 
                 objGraphics.DrawLine(cLines, EndX, EndY, EndX, EndY)
                 ' Each loop compares with EODList(I - 1), so DataStartRec must be at least 1. At 0
@@ -165,15 +166,15 @@ Partial Public Class frmChart
                 'BAR
                 EndX = 0
 
-                StartY = OriginY - ((EODList(DataStartRec).Low - Low) * 10 * DrawYWidth)
-                EndY = OriginY - ((EODList(DataStartRec).High - Low) * 10 * DrawYWidth)
+                StartY = OriginY - ((EODList(DataStartRec - 1).Low - Low) * 10 * DrawYWidth)
+                EndY = OriginY - ((EODList(DataStartRec - 1).High - Low) * 10 * DrawYWidth)
 
                 objGraphics.DrawLine(cUpColor, EndX, StartY, EndX, EndY)
 
-                EndY = OriginY - ((EODList(DataStartRec).Open - Low) * 10 * DrawYWidth)
+                EndY = OriginY - ((EODList(DataStartRec - 1).Open - Low) * 10 * DrawYWidth)
                 objGraphics.DrawLine(cUpColor, EndX - (DrawXWidth / 2), EndY, EndX, EndY)
 
-                EndY = OriginY - ((EODList(DataStartRec).Close - Low) * 10 * DrawYWidth)
+                EndY = OriginY - ((EODList(DataStartRec - 1).Close - Low) * 10 * DrawYWidth)
                 objGraphics.DrawLine(cUpColor, EndX, EndY, EndX + (DrawXWidth / 2), EndY)
 
 
@@ -219,21 +220,21 @@ Partial Public Class frmChart
                 'CANDLE
                 EndX = 0
 
-                StartY = OriginY - ((EODList(DataStartRec).Low - Low) * 10 * DrawYWidth)
-                EndY = OriginY - ((EODList(DataStartRec).High - Low) * 10 * DrawYWidth)
+                StartY = OriginY - ((EODList(DataStartRec - 1).Low - Low) * 10 * DrawYWidth)
+                EndY = OriginY - ((EODList(DataStartRec - 1).High - Low) * 10 * DrawYWidth)
                 objGraphics.DrawLine(cUpColor, EndX, StartY, EndX, EndY)
 
-                StartY = OriginY - ((EODList(DataStartRec).Open - Low) * 10 * DrawYWidth)
-                EndY = OriginY - ((EODList(DataStartRec).Close - Low) * 10 * DrawYWidth)
+                StartY = OriginY - ((EODList(DataStartRec - 1).Open - Low) * 10 * DrawYWidth)
+                EndY = OriginY - ((EODList(DataStartRec - 1).Close - Low) * 10 * DrawYWidth)
 
-                If EODList(DataStartRec).Open > EODList(DataStartRec).Close Then
-                    Dim diff As Single = (EODList(DataStartRec).Open - EODList(DataStartRec).Close) * 10 * DrawYWidth
+                If EODList(DataStartRec - 1).Open > EODList(DataStartRec - 1).Close Then
+                    Dim diff As Single = (EODList(DataStartRec - 1).Open - EODList(DataStartRec - 1).Close) * 10 * DrawYWidth
                     ' FillRectangle needs the top edge and a positive height, so the body starts
                     ' at whichever of open or close is higher on screen (smaller y). It is half a
                     ' step wide and centred on EndX.
                     objGraphics.FillRectangle(cUpColorC, EndX - (DrawXWidth / 4), StartY, DrawXWidth / 2, diff)
                 Else
-                    Dim diff As Single = (EODList(DataStartRec).Close - EODList(DataStartRec).Open) * 10 * DrawYWidth
+                    Dim diff As Single = (EODList(DataStartRec - 1).Close - EODList(DataStartRec - 1).Open) * 10 * DrawYWidth
                     objGraphics.FillRectangle(cUpColorC, EndX - (DrawXWidth / 4), EndY, DrawXWidth / 2, diff)
                 End If
 

@@ -108,9 +108,9 @@ Partial Public Class frmChart
             Dim grTime As Graphics = Graphics.FromImage(TimeBitmap)
             grTime.DrawLine(cLines, 0, 1, picTime.Width, 1)
             If Interval = 0 Then
-                grTime.DrawString(IntradayList(0).mDateTime, chartFont, cTextColor, 0, 5)
+                grTime.DrawString(IntradayList(DataStartRec - 1).mDateTime, chartFont, cTextColor, 0, 5)
             Else
-                grTime.DrawString(EODList(0).mDate, chartFont, cTextColor, 0, 5)
+                grTime.DrawString(EODList(DataStartRec - 1).mDate, chartFont, cTextColor, 0, 5)
             End If
 
             Dim VMyBitmap As Bitmap = New Bitmap(picVolume.DisplayRectangle.Width, picVolume.DisplayRectangle.Height)
@@ -123,7 +123,7 @@ Partial Public Class frmChart
 
                 If Interval = 0 Then
                     e = 0
-                    f = OriginY - (IntradayList(0).LTP - j) * 10 * DrawYWidth
+                    f = OriginY - (IntradayList(DataStartRec - 1).LTP - j) * 10 * DrawYWidth
 
                     ' The loop reads record ii - 1, so it must start at 1 or later.
                     If DataStartRec < 1 Then DataStartRec = 1
@@ -168,7 +168,7 @@ nextii:
                     e = 0
                     Try
                         If DataStartRec < 1 Then DataStartRec = 1
-                        f = OriginY - (EODList(0).Close - j) * 10 * DrawYWidth
+                        f = OriginY - (EODList(DataStartRec - 1).Close - j) * 10 * DrawYWidth
                         gr.DrawLine(cLines, e, f, e, f)
 
                         For ii = DataStartRec To UBound(EODList)
@@ -210,16 +210,16 @@ nextii:
 
                 e = 0
                 ' An OHLC bar is a low-high stroke at x, an open tick half a slot to the left and
-                ' a close tick half a slot to the right. Record 0 always uses the up pen and sits
-                ' at x 0, as on the line, so record DataStartRec is at one slot.
-                m = OriginY - (EODList(0).Low - j) * 10 * DrawYWidth
-                f = OriginY - (EODList(0).High - j) * 10 * DrawYWidth
+                ' a close tick half a slot to the right. Record DataStartRec - 1 always uses the up
+                ' pen and sits at x 0, as on the line, so record DataStartRec is at one slot.
+                m = OriginY - (EODList(DataStartRec - 1).Low - j) * 10 * DrawYWidth
+                f = OriginY - (EODList(DataStartRec - 1).High - j) * 10 * DrawYWidth
                 gr.DrawLine(cUpColor, e, m, e, f)
 
-                f = OriginY - (EODList(0).Open - j) * 10 * DrawYWidth
+                f = OriginY - (EODList(DataStartRec - 1).Open - j) * 10 * DrawYWidth
                 gr.DrawLine(cUpColor, e - DrawXWidth / 2, f, e, f)
 
-                f = OriginY - (EODList(0).Close - j) * 10 * DrawYWidth
+                f = OriginY - (EODList(DataStartRec - 1).Close - j) * 10 * DrawYWidth
                 gr.DrawLine(cUpColor, e, f, e + DrawXWidth / 2, f)
 
                 If DataStartRec < 1 Then DataStartRec = 1
@@ -273,22 +273,22 @@ nextii:
                 'Bar colored Chart
 
                 e = 0
-                m = OriginY - (EODList(0).Low - j) * 10 * DrawYWidth
-                f = OriginY - (EODList(0).High - j) * 10 * DrawYWidth
+                m = OriginY - (EODList(DataStartRec - 1).Low - j) * 10 * DrawYWidth
+                f = OriginY - (EODList(DataStartRec - 1).High - j) * 10 * DrawYWidth
                 gr.DrawLine(cUpColor, e, m, e, f)
 
-                m = OriginY - (EODList(0).Open - j) * 10 * DrawYWidth
-                f = OriginY - (EODList(0).Close - j) * 10 * DrawYWidth
+                m = OriginY - (EODList(DataStartRec - 1).Open - j) * 10 * DrawYWidth
+                f = OriginY - (EODList(DataStartRec - 1).Close - j) * 10 * DrawYWidth
                 ' The body spans open to close from whichever is higher on screen. It is half a
                 ' slot wide, centred on x, and is 10 * DrawYWidth pixels tall per price unit of
                 ' difference.
-                If EODList(0).Open > EODList(0).Close Then
+                If EODList(DataStartRec - 1).Open > EODList(DataStartRec - 1).Close Then
                     Dim BarHeight As Single
-                    BarHeight = (EODList(0).Open - EODList(0).Close) * 10 * DrawYWidth
+                    BarHeight = (EODList(DataStartRec - 1).Open - EODList(DataStartRec - 1).Close) * 10 * DrawYWidth
                     gr.FillRectangle(cUpColorC, e - (DrawXWidth / 4), m, DrawXWidth / 2, BarHeight)
                 Else
                     Dim BarHeight As Single
-                    BarHeight = (EODList(0).Close - EODList(0).Open) * 10 * DrawYWidth
+                    BarHeight = (EODList(DataStartRec - 1).Close - EODList(DataStartRec - 1).Open) * 10 * DrawYWidth
                     gr.FillRectangle(cUpColorC, e - (DrawXWidth / 4), f, DrawXWidth / 2, BarHeight)
 
                 End If

@@ -169,4 +169,49 @@ Public Class ChartTests
         Assert.StartsWith("[20000]NIFTY 24158.90 / 0", chart.Text)
     End Sub
 
+    ' Opens INFY's history chart as Charts > Historical does, from made days (eod.csv): day d closes at
+    ' closes(d - 1), its low 1290 and its high 1500.
+    Private Shared Function HistoryChart(ByVal closes() As Integer) As MyChart.frmChart
+        StartTicks()
+        IO.File.WriteAllLines(IO.Path.Combine(BrokerServer.Program.Data.DataDir, "eod.csv"), {"Date,Exch,ExchType,ScripCode,Open,High,Low,Close,Qty"}.Concat(
+                              closes.Select(Function(c, d) Format(Today.AddDays(d - 30), "yyyy-MM-dd") & ",N,C,1594," & c & ",1500,1290," & c & ",1000")))
+        Module1.OpenHistoricalChart(1594, "N", "INFY", False)
+        Wait(Function() MyChart.frmChart.ActiveHisChartList.Count > 0 AndAlso CType(MyChart.frmChart.ActiveHisChartList(0), MyChart.frmChart).Text.Contains("[EOD]"))
+        Dim chart As MyChart.frmChart = CType(MyChart.frmChart.ActiveHisChartList(0), MyChart.frmChart)
+        Application.DoEvents()
+        Return chart
+    End Function
+
+    ' The line's pixels (up or down) in the chart's column x.
+    Private Shared Function LineAt(ByVal chart As MyChart.frmChart, ByVal x As Integer) As Integer()
+        Dim bmp As New Bitmap(CType(chart.Controls.Find("picChart", True)(0), PictureBox).Image)
+        Return Enumerable.Range(0, bmp.Height).Where(Function(y) {Color.Lime.ToArgb, Color.Red.ToArgb}.Contains(bmp.GetPixel(x, y).ToArgb)).ToArray
+    End Function
+
+    ' The x of each day's volume line, from day 2's (day 1 is drawn at x 0, with none).
+    Private Shared Function VolumeLines(ByVal chart As MyChart.frmChart) As Integer()
+        Dim vol As New Bitmap(CType(chart.Controls.Find("picVolume", True)(0), PictureBox).Image)
+        Return Enumerable.Range(0, vol.Width).Where(Function(x) vol.GetPixel(x, vol.Height - 1).A > 0).ToArray
+    End Function
+
+    ' Day 1 closes at 1300, as day 5 does, the others higher: the history line starts at x 0 from day 1's
+    ' close, as low as it dips on day 5's volume line (it started from day 2's close, drawn again a slot on).
+    <Fact>
+    Public Sub HistoryLineStartsFromTheFirstDay()
+        Dim chart As MyChart.frmChart = HistoryChart(Enumerable.Range(1, 22).Select(Function(d) If(d = 1 Or d = 5, 1300, 1400 + d)).ToArray)
+        Assert.Equal(LineAt(chart, VolumeLines(chart)(3)).Max, LineAt(chart, 0).Max)
+    End Sub
+
+    ' Moved over day 13's peak (close 1460), the history chart's readout gives the price under the cursor (its
+    ' R), 1460 (it gave 170, the height over the chart's low of 1290).
+    <Fact>
+    Public Sub HistoryReadoutGivesThePriceUnderTheCursor()
+        Dim chart As MyChart.frmChart = HistoryChart(Enumerable.Range(1, 22).Select(Function(d) If(d = 13, 1460, 1400 + d)).ToArray)
+        Dim pic As PictureBox = chart.Controls.Find("picChart", True)(0), x As Integer = VolumeLines(chart)(11)
+        GetType(Control).GetMethod("OnMouseMove", Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance).Invoke(pic, {New MouseEventArgs(MouseButtons.None, 0, x, LineAt(chart, x).Min, 0)})
+        Dim sReadout As String = chart.Controls.Find("Label2", True)(0).Text
+        Assert.Contains("C1460.00", sReadout)
+        Assert.InRange(CDbl(sReadout.Split(" "c).Last), 1459.0, 1461.0)
+    End Sub
+
 End Class
