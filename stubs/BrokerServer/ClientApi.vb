@@ -166,12 +166,12 @@ Public Class ClientApi
     End Function
 
     ''' <summary>An OrderEntryRequest of 011 (280 bytes: MsgCd 100/110/120 place/modify/cancel, client code at 96,
-    ''' side 116, quantities 120/132, rates in paise 136/140, flags 152, OERemark 156, old order 184, local id 194,
+    ''' side 116, quantities 120/132, rates in paise 136/140, flags 152 (cash; F&O and currency 154), OERemark 156, old order 184, local id 194,
     ''' AtMarket 212, IntraDay 228, unique id 248) goes through the store's RMS; the reply is its Confirmation.</summary>
     Private Shared Function OrderEntry(ByVal b() As Byte) As Byte()
         Dim code As UShort = BitConverter.ToUInt16(b, 2)
         Dim txt As Func(Of Integer, Integer, String) = Function(at, n) Encoding.ASCII.GetString(b, at, n).Trim(" "c, ChrW(0))
-        Dim client As String = txt(96, 10).ToUpper, flags As UShort = BitConverter.ToUInt16(b, 152)
+        Dim client As String = txt(96, 10).ToUpper, flags As UShort = BitConverter.ToUInt16(b, If(b(156) = AscW("C"c), 152, 154))
         Dim msg As String = ""
         Dim o As DataRow = D.PlaceOrder(client, txt(106, 10), If(code = 110, "M", If(code = 120, "C", "P")), ChrW(b(4)), ChrW(b(156)), BitConverter.ToUInt32(b, 164),
                                         If(BitConverter.ToInt16(b, 116) = 1, "B", "S"), BitConverter.ToInt32(b, 132), BitConverter.ToInt32(b, 120), BitConverter.ToInt32(b, 136) / 100D,
