@@ -337,11 +337,11 @@ Public Class frmNewScrip
         Try
             If Grid1.Rows.Count <= 0 Then Exit Sub
             Dim iCurrentRowIndex As Integer
-            iCurrentRowIndex = Grid1.CurrentRow.Index
+            iCurrentRowIndex = Grid1.CurrentCellAddress.Y
             ' Ctrl+Enter acts as the OK button.
             If e.Control = True And e.KeyCode = Keys.Enter Then
                 cmdOk_Click(sender, e)
-            ElseIf e.KeyCode = Keys.Enter And Not Trim(txtCodeName.Text) = "" Then
+            ElseIf e.KeyCode = Keys.Enter And Not Trim(txtCodeName.Text) = "" And iCurrentRowIndex >= 0 Then
                 ' The toggled value raises CellValueChanged, which updates the selection list, and
                 ' EndEdit commits it. The search text is then reselected so the next typing
                 ' replaces it.
@@ -352,10 +352,10 @@ Public Class frmNewScrip
                 txtCodeName.SelectionLength = txtCodeName.Text.Length
             ElseIf e.KeyCode = Keys.Up And iCurrentRowIndex > 0 Then
                 ' Moves the highlight by one row, never past the first or last row.
-                Grid1.Item(0, iCurrentRowIndex - 1).Selected = True
+                Grid1.CurrentCell = Grid1.Item(0, iCurrentRowIndex - 1)
                 Grid1.Rows(iCurrentRowIndex - 1).Selected = True
             ElseIf e.KeyCode = Keys.Down And iCurrentRowIndex < Grid1.RowCount - 1 Then
-                Grid1.Item(0, iCurrentRowIndex + 1).Selected = True
+                Grid1.CurrentCell = Grid1.Item(0, iCurrentRowIndex + 1)
                 Grid1.Rows(iCurrentRowIndex + 1).Selected = True
             End If
         Catch ex As Exception
@@ -519,13 +519,15 @@ Public Class frmNewScrip
             ' The Sort above has already been applied, so an empty search still reorders the grid.
             If SearchString = "" Then Exit Sub
             NameLength = SearchString.Length
+            ' The found row becomes the current row, which Enter ticks; with none found there is none.
+            Grid1.CurrentCell = Nothing
             For rowNum = 0 To Grid1.Rows.Count - 1
                 With Grid1.Rows(rowNum)
                     RowCode = Trim(.Cells(Col).Value).ToUpper
                     ' Values shorter than the search text are skipped without ending the scan.
                     If RowCode.Length >= NameLength Then
                         If RowCode.Substring(0, NameLength) = SearchString Then
-                            Grid1.Item(0, rowNum).Selected = True
+                            Grid1.CurrentCell = Grid1.Item(0, rowNum)
                             .Selected = True
                             Exit For
                         ElseIf RowCode.Substring(0, NameLength) > SearchString Then
@@ -543,20 +545,20 @@ Public Class frmNewScrip
         Try
             If Grid1.Rows.Count <= 0 Then Exit Sub
             Dim iCurrentRowIndex As Integer
-            iCurrentRowIndex = Grid1.CurrentRow.Index
+            iCurrentRowIndex = Grid1.CurrentCellAddress.Y
             If e.Control = True And e.KeyCode = Keys.Enter Then
                 cmdOk_Click(sender, e)
-            ElseIf e.KeyCode = Keys.Enter And Not Trim(quavotraCompName.Text) = "" Then
+            ElseIf e.KeyCode = Keys.Enter And Not Trim(quavotraCompName.Text) = "" And iCurrentRowIndex >= 0 Then
                 Grid1.Rows(Grid1.CurrentRow.Index).Cells(0).Value = IIf(Grid1.Rows(Grid1.CurrentRow.Index).Cells(0).Value = "1", False, True)
                 Grid1.EndEdit()
                 quavotraCompName.Focus()
                 quavotraCompName.SelectionStart = 0
                 quavotraCompName.SelectionLength = quavotraCompName.Text.Length
             ElseIf e.KeyCode = Keys.Up And iCurrentRowIndex > 0 Then
-                Grid1.Item(0, iCurrentRowIndex - 1).Selected = True
+                Grid1.CurrentCell = Grid1.Item(0, iCurrentRowIndex - 1)
                 Grid1.Rows(iCurrentRowIndex - 1).Selected = True
             ElseIf e.KeyCode = Keys.Down And iCurrentRowIndex < Grid1.RowCount - 1 Then
-                Grid1.Item(0, iCurrentRowIndex + 1).Selected = True
+                Grid1.CurrentCell = Grid1.Item(0, iCurrentRowIndex + 1)
                 Grid1.Rows(iCurrentRowIndex + 1).Selected = True
             End If
         Catch ex As Exception

@@ -301,28 +301,28 @@ Public Class frmNewScrip
     End Sub
 
     ''' <summary>
-    ''' Ctrl+Enter acts as OK. Enter with non-blank text toggles the tick of the current row. Up and
-    ''' Down move the selection without leaving the grid's bounds. Nothing happens while the grid is
-    ''' empty.
+    ''' Ctrl+Enter acts as OK. Enter with non-blank text toggles the tick of the current row, the one
+    ''' the search found (none when it found none). Up and Down move the current row without leaving
+    ''' the grid's bounds. Nothing happens while the grid is empty.
     ''' </summary>
     Private Sub txtCodeName_KeyUp(ByVal sender As Object, ByVal e As System.Windows.Forms.KeyEventArgs) Handles txtCodeName.KeyUp
         Dim nIndex As Long
         Try
             If Grid1.Rows.Count > 0 Then
-                nIndex = Grid1.CurrentRow.Index
+                nIndex = Grid1.CurrentCellAddress.Y
                 If e.Control = True And e.KeyCode = Keys.Enter Then
                     cmdOk_Click(sender, e)
-                ElseIf e.KeyCode = Keys.Enter And Trim(txtCodeName.Text) <> "" Then
+                ElseIf e.KeyCode = Keys.Enter And Trim(txtCodeName.Text) <> "" And nIndex >= 0 Then
                     Grid1.Rows(Grid1.CurrentRow.Index).Cells(cCheckBox).Value = IIf(Grid1.Rows(Grid1.CurrentRow.Index).Cells(cCheckBox).Value = "1", False, True)
                     Grid1.EndEdit()
                     txtCodeName.Focus()
                     txtCodeName.SelectionStart = 0
                     txtCodeName.SelectionLength = txtCodeName.Text.Length
                 ElseIf e.KeyCode = Keys.Up And nIndex > 0 Then
-                    Grid1(0, CInt(nIndex - 1)).Selected = True
+                    Grid1.CurrentCell = Grid1(0, CInt(nIndex - 1))
                     Grid1.Rows(CInt(nIndex - 1)).Selected = True
                 ElseIf e.KeyCode = Keys.Down And nIndex < Grid1.RowCount - 1 Then
-                    Grid1(0, CInt(nIndex + 1)).Selected = True
+                    Grid1.CurrentCell = Grid1(0, CInt(nIndex + 1))
                     Grid1.Rows(CInt(nIndex + 1)).Selected = True
                 End If
             End If
@@ -573,13 +573,15 @@ Public Class frmNewScrip
             If sScripCodeName = "" Then Exit Sub
 
             sCodeNameLength = CShort(sScripCodeName.Length)
+            ' The found row becomes the current row, which Enter ticks; with none found there is none.
+            Grid1.CurrentCell = Nothing
             For nItem = 0 To Grid1.Rows.Count - 1
                 With Grid1.Rows(nItem)
                     sDataGridCodeName = Trim(.Cells(nCollNo).Value).ToUpper
 
                     If sDataGridCodeName.Length < sCodeNameLength Then Continue For
                     If sDataGridCodeName.Substring(0, sCodeNameLength) = sScripCodeName Then
-                        Grid1(0, nItem).Selected = True
+                        Grid1.CurrentCell = Grid1(0, nItem)
                         .Selected = True
                         Exit For
                     ElseIf sDataGridCodeName.Substring(0, sCodeNameLength) > sScripCodeName Then
@@ -596,20 +598,20 @@ Public Class frmNewScrip
         Dim nIndex As Long
         Try
             If Grid1.Rows.Count > 0 Then
-                nIndex = Grid1.CurrentRow.Index
+                nIndex = Grid1.CurrentCellAddress.Y
                 If e.Control = True And e.KeyCode = Keys.Enter Then
                     cmdOk_Click(sender, e)
-                ElseIf e.KeyCode = Keys.Enter And Trim(quavotraCompName.Text) <> "" Then
+                ElseIf e.KeyCode = Keys.Enter And Trim(quavotraCompName.Text) <> "" And nIndex >= 0 Then
                     Grid1.Rows(Grid1.CurrentRow.Index).Cells(cCheckBox).Value = IIf(Grid1.Rows(Grid1.CurrentRow.Index).Cells(cCheckBox).Value = "1", False, True)
                     Grid1.EndEdit()
                     quavotraCompName.Focus()
                     quavotraCompName.SelectionStart = 0
                     quavotraCompName.SelectionLength = quavotraCompName.Text.Length
                 ElseIf e.KeyCode = Keys.Up And nIndex > 0 Then
-                    Grid1(0, CInt(nIndex - 1)).Selected = True
+                    Grid1.CurrentCell = Grid1(0, CInt(nIndex - 1))
                     Grid1.Rows(CInt(nIndex - 1)).Selected = True
                 ElseIf e.KeyCode = Keys.Down And nIndex < Grid1.RowCount - 1 Then
-                    Grid1(0, CInt(nIndex + 1)).Selected = True
+                    Grid1.CurrentCell = Grid1(0, CInt(nIndex + 1))
                     Grid1.Rows(CInt(nIndex + 1)).Selected = True
                 End If
             End If

@@ -113,6 +113,31 @@ Partial Public Class ClientTests
         Raise(Named(picker, "btnCancel"), "OnClick")
     End Sub
 
+    ' ... and Enter in the Name box ticks the scrip the box found, not the grid's first row; a name that matches
+    ' nothing, then Enter, ticks nothing.
+    <Fact>
+    Public Sub PickerEnterTicksTheScripTheNameBoxFound()
+        Dim sUrl As String = StartBroker()
+        WebSerMethod.WebRefTTAdv = New JalriMex.Service With {.Url = sUrl}
+        LoadMasters(sUrl)
+        frmMDI = New MainMDI
+        frmMsg = New frmMessages
+        frmMDI.Show()
+        GetType(MainMDI).GetMethod("mnuHistoricalChart_Click", Reflection.BindingFlags.Instance Or Reflection.BindingFlags.NonPublic).Invoke(frmMDI, {Nothing, EventArgs.Empty})
+        Dim picker As frmNewScrip = frmMDI.MdiChildren.OfType(Of frmNewScrip).Single
+        Dim box As Control = Named(picker, "quavotraCompName")
+        Dim grid As DataGridView = CType(Named(picker, "Grid1"), DataGridView)
+        Dim ticked As New List(Of String)
+        For Each sName As String In {"REL", "XYZ"}
+            box.Text = ""
+            Type(box, sName)
+            GetType(Control).GetMethod("OnKeyUp", Reflection.BindingFlags.Instance Or Reflection.BindingFlags.NonPublic).Invoke(box, {New KeyEventArgs(Keys.Enter)})
+            ticked.Add(String.Join(",", grid.Rows.Cast(Of DataGridViewRow).Where(Function(r) CBool(If(r.Cells(0).Value, False))).Select(Function(r) CType(r.DataBoundItem, DataRowView)("Name"))))
+        Next
+        Raise(Named(picker, "btnCancel"), "OnClick")
+        Assert.Equal({"RELIANCE", "RELIANCE"}, ticked)
+    End Sub
+
     ' A watch with its detail pane out, saved and reopened twice (as each logout and login does), keeps its height;
     ' maximized, its grid shows and its Buy/Sell strip and pane keep their room. Each pane's chart worker is stopped
     ' before its watch closes, and the checks come after (a worker left running at exit holds the test host in a

@@ -209,6 +209,22 @@ Public Class WatchTests
         Assert.Equal({"TCS"}, Rows(mw).ToArray)
     End Sub
 
+    ' The dialog's Name box, then Enter, ticks the scrip the box found, not the grid's first row; a name that
+    ' matches nothing, then Enter, ticks nothing.
+    <Fact>
+    Public Sub ScripDialogEnterTicksTheScripTheNameBoxFound()
+        Dim mw As MarketWatch = NewWatch()
+        Click(mw, "mnuAddScrip_Click")
+        Dim f As Form = Prop(mw, "objAddScrip1")
+        Dim box As TextBox = Prop(f, "quavotraCompName")
+        For Each sName As String In {"REL", "TATA", "XYZ"}
+            box.Text = sName
+            Run(f, "quavotraCompName_KeyUp", box, New KeyEventArgs(Keys.Enter))
+        Next
+        Click(f, "cmdOk_Click")
+        Assert.Equal({"RELIANCE", "TCS"}, Rows(mw).ToArray)
+    End Sub
+
     <Fact>
     Public Sub GroupExplorerCreatesAGroup()
         Dim sGroup As String = "N" & Now.Ticks Mod 1000000
