@@ -334,7 +334,8 @@ Partial Public Class frmReport
                 sProduct = CStr(grTrades.Rows(iSelectedRow).Cells("Product").Value)
                 sScripCode = CStr(grTrades.Rows(iSelectedRow).Cells(m_ScripCode).Value)
                 sScripName = CStr(grTrades.Rows(iSelectedRow).Cells(m_Name).Value)
-                sMTFFlag = CStr(grTrades.Rows(iSelectedRow).Cells("MTFFlag").Value)
+                ' A trade its confirmation brought has no MTF flag until the trade book's Refresh.
+                sMTFFlag = CStr(grTrades.Rows(iSelectedRow).Cells("MTFFlag").Value & "")
 
                 Dim dtOrderHistory As DataTable = Nothing
                 Dim iMktLot As Integer = 1
@@ -349,10 +350,10 @@ Partial Public Class frmReport
 
                 Dim dtOrderReqStatus As DataTable = Nothing
 
-                ' The trade's exchange order ID is matched against OrderRequestCode in the order
-                ' history. CLng throws on a non-numeric ID, and the handler only logs it.
+                ' Looks up the trade's order in the order history by its exchange order ID, as
+                ' grTrades_RowEnter does.
                 dtOrderReqStatus = g_DSOrderHistory.Tables(0).AsEnumerable().Where( _
-                                                                          Function(row) row.Field(Of Long)("OrderRequestCode") = CLng(sExchangeOrdID)).CopyToDataTable()
+                                                                          Function(row) row("ExchOrderID").ToString() = sExchangeOrdID).CopyToDataTable()
 
 
                 If (Not dtOrderReqStatus Is Nothing) AndAlso (dtOrderReqStatus.Rows.Count > 0) Then

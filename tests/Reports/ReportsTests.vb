@@ -265,6 +265,30 @@ Public Class ReportsTests
         Assert.Empty(shorts())
     End Sub
 
+    ' An intraday buy of RELIANCE (F1), its trade as the exchange's confirmation brings it (no MTF
+    ' flag until the trade book's Refresh): Trades › Convert opens the conversion window, whose OK
+    ' (the trade's quantity) books the trade as delivery.
+    <Fact>
+    Public Sub TradeConvertBooksTheIntradayTradeAsDelivery()
+        If g_DSTradesEquity.Tables.Count = 0 Then g_DSTradesEquity = MyXMLHandler.getTradesEquityDS() ' as the login sets it up
+        OrderWindowForOdin(0, 2885, False, "N", "C", 0, 0, "I", False, False)
+        objOdinBuySell.quavotraTotalQty.Text = "1"
+        objOdinBuySell.quavotraPrice.Text = "2900.00"
+        Confirm(objOdinBuySell.btnSubmit)
+        Dim o As DataRow = g_DSOrderHistory.Tables(0).Rows(g_DSOrderHistory.Tables(0).Rows.Count - 1)
+        WaitFor(Function() CStr(o("ExchOrderId")) <> "0") ' its exchange confirmation
+        Dim t As DataRow = BrokerServer.Program.Data.Trades.Select("ExchangeOrderID='" & CStr(o("ExchOrderId")) & "'").Single
+        Dim id As String = CStr(t("ExchangeTradeID"))
+        Receiver.UpdateTradeData("CLIENT1", "N", "C", 2885, "RELIANCE", 1, 1, CInt(CDbl(t("Rate")) * 100), 1, 0, CLng(t("ExchangeOrderID")), CInt(id), CInt(t("ExchangeTradeTime")), TcpReceiver.ByteResSource.InterActive, "I"c)
+        frmMDI.OpenReportWindow(1, False) ' F3, Trades
+        Dim f As frmReport = fReports
+        f.RefreshSelTab(1) ' the tab refilled from the books in memory, as after the order book's reply
+        f.grTrades.CurrentCell = f.grTrades.Rows.Cast(Of DataGridViewRow).Last(Function(r) CStr(r.Cells("Exch TradeID").Value) = id).Cells("Name")
+        Confirm(f.btnTradesConvert)
+        Books()
+        Assert.Equal("D", f.grTrades.Rows.Cast(Of DataGridViewRow).Where(Function(r) CStr(r.Cells("Exch TradeID").Value) = id).Select(Function(r) Left(CStr(r.Cells("Product").Value), 1)).Single)
+    End Sub
+
     ' The Expand cell of an executed order lists its earlier state under it.
     <Fact>
     Public Sub ExpandListsTheOrderHistory()
