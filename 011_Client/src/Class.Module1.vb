@@ -393,7 +393,9 @@ End Class
             Me.sWindowName = MarketWatch.GroupName
             Me.lLeft = MarketWatch.Left
             Me.lTop = MarketWatch.Top
-            Me.lHeight = MarketWatch.Height
+            ' A watch with its pane out is saved at its height without the pane's 314 pixels, which
+            ' the reopen adds again when PopulateGrid opens the pane.
+            Me.lHeight = MarketWatch.Height - If(MarketWatch.IsExtended, 314, 0)
             Me.lWidth = MarketWatch.Width
             Me.objGridSetting = MarketWatch.GetMyGridSetting("")
             ' Errors are logged and swallowed, so fields after a failing step keep their
@@ -454,10 +456,6 @@ End Class
                 .LoadSetting(objGridSetting)
 
                 PopulateGrid(MarketWatch)
-                ' The pane PopulateGrid opens grows the form by 314 pixels; the watch keeps the
-                ' height it was saved with (which held the pane if it was open), the pane taking
-                ' its room from the grid.
-                .Height = Me.lHeight
             End With
         Catch ex As Exception
             Client.ErrorLog(ex.StackTrace, ex.ToString)

@@ -363,12 +363,19 @@ Partial Public Class MarketWatch
     Private Sub MarketWatch_Resize(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles Me.Resize
         Try
             If m_IsExtended = True Then
-                ' While extended, Panel1 and the pane below it take 314 pixels more than the collapsed
-                ' margin, as ShowScripDetail(True) lays them out, and the grid takes the rest (none on a
-                ' form too small), so a maximized form or a watch reopened at its saved height shows all.
-                Grid.Height = Math.Max(0, Me.Height - Panel1.Height - 35 - 314)
-                Panel1.Top = Grid.Height + Grid.Top
-                PlacePane()
+                ' While extended, a maximized form gives Panel1 and the pane below it 314 pixels more
+                ' than the collapsed margin, as ShowScripDetail(True) lays them out, and the grid the
+                ' rest (none on a form too small). Any other form keeps its grid and Panel1, the pane
+                ' taking the change; within 150 pixels of Panel1's bottom the pane collapses, as
+                ' ResizeEnd's rule has it (Mono raises no ResizeEnd for an MDI child: it sizes the
+                ' form once, when the mouse is released).
+                If Me.WindowState = FormWindowState.Maximized Then
+                    Grid.Height = Math.Max(0, Me.Height - Panel1.Height - 35 - 314)
+                    Panel1.Top = Grid.Height + Grid.Top
+                    PlacePane()
+                ElseIf Me.Height <= Panel1.Height + Panel1.Top + 150 Then
+                    ShowScripDetail(False)
+                End If
 
                 ' Below 1035 pixels wide the right panel keeps its place; from 1035 up, Panel4 is
                 ' pinned to the right edge and Panel3 fills the gap.
@@ -394,6 +401,13 @@ Partial Public Class MarketWatch
 #End Region
 
 #Region "Show Right Container(Scrip Detail)"
+    ' Whether the pane is out (its 314 pixels added to the form unless maximized).
+    Friend ReadOnly Property IsExtended() As Boolean
+        Get
+            Return m_IsExtended
+        End Get
+    End Property
+
     ' The pane's panels below Panel1, to the form's bottom.
     Private Sub PlacePane()
         Panel2.Top = Panel1.Top + Panel1.Height + 4
@@ -426,7 +440,8 @@ Partial Public Class MarketWatch
                     End If
                 End If
                 ' This is set only after the height change above, so Resize runs its collapsed
-                ' branch during that change. From here on, Resize gives the grid what the pane leaves.
+                ' branch during that change. From here on, Resize gives the grid what the pane leaves
+                ' on a maximized form.
                 m_IsExtended = True
 
                 pctExpend.Image = ImageList1.Images(4)

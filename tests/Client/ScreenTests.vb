@@ -128,6 +128,8 @@ Partial Public Class ClientTests
         Dim mw As New MarketWatch With {.MdiParent = frmMDI}
         mw.Show()
         mw.PopulateDefaultGrid("N,C,1594")
+        ' sized as a user leaves it: a watch just opened keeps Mono's first layout, its strip below its bottom edge
+        mw.Height = 600
         mw.Grid.Select(1, 0)
         mw.ShowScripDetail(True)
         Dim heights As New List(Of Integer) From {mw.Height}
@@ -152,5 +154,36 @@ Partial Public Class ClientTests
         Assert.Equal(Enumerable.Repeat(heights(0), 3), heights)
         Assert.True(iGrid > 0, iGrid.ToString)
         Assert.Equal(iPane, iBelow)
+    End Sub
+
+    ' A watch saved with its pane in reopens (the pane out, as a login opens it) 314 px taller with its grid whole;
+    ' sized shorter to within 150 px of its Buy/Sell strip (as Mono sizes it when a drag ends), it collapses its pane
+    ' and is back at its saved height.
+    <Fact>
+    Public Sub CollapsedWatchReopensWholeAndCollapsesOnADragToItsStrip()
+        InfyMaster()
+        g_ClientCode = "CLIENT1" : g_OrderRequestCode = "CLIENT1"
+        frmMDI = New MainMDI
+        frmMsg = New frmMessages
+        frmMDI.Show()
+        Dim mw As New MarketWatch With {.MdiParent = frmMDI}
+        mw.Show()
+        mw.PopulateDefaultGrid("N,C,1594")
+        mw.Height = 354
+        Dim iGrid As Integer = mw.Grid.Height
+        Dim saved As New MarketWatchWindow
+        saved.CraeteMyObject(mw)
+        mw.Close()
+        mw = New MarketWatch With {.MdiParent = frmMDI}
+        mw.Show()
+        saved.SetMaketWatch(mw)
+        Dim iReopened() As Integer = {mw.Height, mw.Grid.Height}
+        mw.Height = mw.Panel1.Bottom + 100
+        Dim bExtended As Boolean = mw.IsExtended, iDragged As Integer = mw.Height
+        mw.CtlChart1.GetType.GetField("StopDeQueing", Reflection.BindingFlags.Instance Or Reflection.BindingFlags.NonPublic).SetValue(mw.CtlChart1, True)
+        mw.Close()
+        Assert.Equal({354 + 314, iGrid}, iReopened)
+        Assert.False(bExtended)
+        Assert.Equal(354, iDragged)
     End Sub
 End Class
