@@ -95,10 +95,8 @@ Partial Public Class ClientTests
         Assert.Equal(11, saved.Tables(0).Columns.Count)
     End Sub
 
-    ' Charts > Historical over the masters 011 downloads from the stand-in: the picker's Name box finds TCS by its
-    ' full name (TATA CONSULTANCY SERV LT).
-    <Fact>
-    Public Sub PickerNameBoxFindsAScripByItsFullName()
+    ' The scrip picker of Charts > Historical, over the masters 011 downloads from the stand-in.
+    Private Function HistoricalPicker() As frmNewScrip
         Dim sUrl As String = StartBroker()
         WebSerMethod.WebRefTTAdv = New JalriMex.Service With {.Url = sUrl}
         LoadMasters(sUrl)
@@ -106,7 +104,13 @@ Partial Public Class ClientTests
         frmMsg = New frmMessages
         frmMDI.Show()
         GetType(MainMDI).GetMethod("mnuHistoricalChart_Click", Reflection.BindingFlags.Instance Or Reflection.BindingFlags.NonPublic).Invoke(frmMDI, {Nothing, EventArgs.Empty})
-        Dim picker As frmNewScrip = frmMDI.MdiChildren.OfType(Of frmNewScrip).Single
+        Return frmMDI.MdiChildren.OfType(Of frmNewScrip).Single
+    End Function
+
+    ' That picker's Name box finds TCS by its full name (TATA CONSULTANCY SERV LT).
+    <Fact>
+    Public Sub PickerNameBoxFindsAScripByItsFullName()
+        Dim picker As frmNewScrip = HistoricalPicker()
         Type(Named(picker, "quavotraCompName"), "TATA")
         Dim grid As DataGridView = CType(Named(picker, "Grid1"), DataGridView)
         Assert.Equal("TCS", CType(grid.SelectedRows(0).DataBoundItem, DataRowView)("Name"))
@@ -117,14 +121,7 @@ Partial Public Class ClientTests
     ' nothing, then Enter, ticks nothing.
     <Fact>
     Public Sub PickerEnterTicksTheScripTheNameBoxFound()
-        Dim sUrl As String = StartBroker()
-        WebSerMethod.WebRefTTAdv = New JalriMex.Service With {.Url = sUrl}
-        LoadMasters(sUrl)
-        frmMDI = New MainMDI
-        frmMsg = New frmMessages
-        frmMDI.Show()
-        GetType(MainMDI).GetMethod("mnuHistoricalChart_Click", Reflection.BindingFlags.Instance Or Reflection.BindingFlags.NonPublic).Invoke(frmMDI, {Nothing, EventArgs.Empty})
-        Dim picker As frmNewScrip = frmMDI.MdiChildren.OfType(Of frmNewScrip).Single
+        Dim picker As frmNewScrip = HistoricalPicker()
         Dim box As Control = Named(picker, "quavotraCompName")
         Dim grid As DataGridView = CType(Named(picker, "Grid1"), DataGridView)
         Dim ticked As New List(Of String)
