@@ -135,34 +135,50 @@ Partial Public Class ClientTests
         Assert.Equal({"RELIANCE", "RELIANCE"}, ticked)
     End Sub
 
+    ' CLIENT1's new watch of INFY, at the height given.
+    Private Function InfyWatch(ByVal iHeight As Integer) As MarketWatch
+        InfyMaster()
+        g_ClientCode = "CLIENT1" : g_OrderRequestCode = "CLIENT1"
+        frmMDI = New MainMDI
+        frmMsg = New frmMessages
+        frmMDI.Show()
+        Dim mw As New MarketWatch With {.MdiParent = frmMDI}
+        mw.Show()
+        mw.PopulateDefaultGrid("N,C,1594")
+        mw.Height = iHeight
+        Return mw
+    End Function
+
+    ' The watch saved, closed and opened again from what was saved, as a logout and login do.
+    Private Function Reopened(ByVal mw As MarketWatch) As MarketWatch
+        Dim saved As New MarketWatchWindow
+        saved.CraeteMyObject(mw)
+        StopChart(mw)
+        mw.Close()
+        mw = New MarketWatch With {.MdiParent = frmMDI}
+        mw.Show()
+        saved.SetMaketWatch(mw)
+        Return mw
+    End Function
+
+    ' Stops the pane's chart worker, which left running at exit holds the test host in a message box.
+    Private Shared Sub StopChart(ByVal mw As MarketWatch)
+        mw.CtlChart1.GetType.GetField("StopDeQueing", Reflection.BindingFlags.Instance Or Reflection.BindingFlags.NonPublic).SetValue(mw.CtlChart1, True)
+    End Sub
+
     ' A watch with its detail pane out, saved and reopened twice (as each logout and login does), keeps its height;
     ' maximized, its grid shows and its Buy/Sell strip and pane keep their room. Each pane's chart worker is stopped
     ' before its watch closes, and the checks come after (a worker left running at exit holds the test host in a
     ' message box).
     <Fact>
     Public Sub ReopenedWatchKeepsItsHeight()
-        InfyMaster()
-        g_ClientCode = "CLIENT1" : g_OrderRequestCode = "CLIENT1"
-        frmMDI = New MainMDI
-        frmMsg = New frmMessages
-        frmMDI.Show()
-        Dim stopChart As Action(Of MarketWatch) = Sub(w) w.CtlChart1.GetType.GetField("StopDeQueing", Reflection.BindingFlags.Instance Or Reflection.BindingFlags.NonPublic).SetValue(w.CtlChart1, True)
-        Dim mw As New MarketWatch With {.MdiParent = frmMDI}
-        mw.Show()
-        mw.PopulateDefaultGrid("N,C,1594")
         ' sized as a user leaves it: a watch just opened keeps Mono's first layout, its strip below its bottom edge
-        mw.Height = 600
+        Dim mw As MarketWatch = InfyWatch(600)
         mw.Grid.Select(1, 0)
         mw.ShowScripDetail(True)
         Dim heights As New List(Of Integer) From {mw.Height}
         For i As Integer = 1 To 2
-            Dim saved As New MarketWatchWindow
-            saved.CraeteMyObject(mw)
-            stopChart(mw)
-            mw.Close()
-            mw = New MarketWatch With {.MdiParent = frmMDI}
-            mw.Show()
-            saved.SetMaketWatch(mw)
+            mw = Reopened(mw)
             heights.Add(mw.Height)
         Next
         ' the room below the strip, the pane's, as the watch has it unmaximized
@@ -171,7 +187,7 @@ Partial Public Class ClientTests
         Dim dtLaidOut As Date = Now.AddSeconds(1)
         Pump(Function() Now > dtLaidOut)
         Dim iGrid As Integer = mw.Grid.Height, iBelow As Integer = mw.ClientSize.Height - mw.Panel1.Bottom
-        stopChart(mw)
+        StopChart(mw)
         mw.Close()
         Assert.Equal(Enumerable.Repeat(heights(0), 3), heights)
         Assert.True(iGrid > 0, iGrid.ToString)
@@ -183,26 +199,13 @@ Partial Public Class ClientTests
     ' and is back at its saved height.
     <Fact>
     Public Sub CollapsedWatchReopensWholeAndCollapsesOnADragToItsStrip()
-        InfyMaster()
-        g_ClientCode = "CLIENT1" : g_OrderRequestCode = "CLIENT1"
-        frmMDI = New MainMDI
-        frmMsg = New frmMessages
-        frmMDI.Show()
-        Dim mw As New MarketWatch With {.MdiParent = frmMDI}
-        mw.Show()
-        mw.PopulateDefaultGrid("N,C,1594")
-        mw.Height = 354
+        Dim mw As MarketWatch = InfyWatch(354)
         Dim iGrid As Integer = mw.Grid.Height
-        Dim saved As New MarketWatchWindow
-        saved.CraeteMyObject(mw)
-        mw.Close()
-        mw = New MarketWatch With {.MdiParent = frmMDI}
-        mw.Show()
-        saved.SetMaketWatch(mw)
+        mw = Reopened(mw)
         Dim iReopened() As Integer = {mw.Height, mw.Grid.Height}
         mw.Height = mw.Panel1.Bottom + 100
         Dim bExtended As Boolean = mw.IsExtended, iDragged As Integer = mw.Height
-        mw.CtlChart1.GetType.GetField("StopDeQueing", Reflection.BindingFlags.Instance Or Reflection.BindingFlags.NonPublic).SetValue(mw.CtlChart1, True)
+        StopChart(mw)
         mw.Close()
         Assert.Equal({354 + 314, iGrid}, iReopened)
         Assert.False(bExtended)
