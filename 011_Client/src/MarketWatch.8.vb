@@ -366,15 +366,15 @@ Partial Public Class MarketWatch
                 ' While extended, a maximized form gives Panel1 and the pane below it 314 pixels more
                 ' than the collapsed margin, as ShowScripDetail(True) lays them out, and the grid the
                 ' rest (none on a form too small). Any other form keeps its grid and Panel1, the pane
-                ' taking the change; within 150 pixels of Panel1's bottom the pane collapses, as
-                ' ResizeEnd's rule has it (Mono raises no ResizeEnd for an MDI child: it sizes the
-                ' form once, when the mouse is released).
+                ' taking the change, and ResizeEnd's rule collapses the pane within 150 pixels of
+                ' Panel1's bottom (Mono raises no ResizeEnd for an MDI child: it sizes the form once,
+                ' when the mouse is released).
                 If Me.WindowState = FormWindowState.Maximized Then
                     Grid.Height = Math.Max(0, Me.Height - Panel1.Height - 35 - 314)
                     Panel1.Top = Grid.Height + Grid.Top
                     PlacePane()
-                ElseIf Me.Height <= Panel1.Height + Panel1.Top + 150 Then
-                    ShowScripDetail(False)
+                Else
+                    MarketWatch_ResizeEnd(sender, e)
                 End If
 
                 ' Below 1035 pixels wide the right panel keeps its place; from 1035 up, Panel4 is
