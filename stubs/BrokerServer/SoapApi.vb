@@ -458,17 +458,25 @@ Public Class SoapApi
         Dim ds As New DataSet : ds.Tables.Add(t) : Return ds
     End Function
 
-    ''' <summary>Cash holdings with the day's buys and sells against the last price.</summary>
+    ''' <summary>Cash holdings with the day's buys and sells against the last price, then the day's cash
+    ''' trades in scrips not held on that exchange (BoD quantity nil).</summary>
     Private Shared Function WireCash(ByVal client As String) As DataSet
         Dim t As DataTable = Typed("Cash", "ScripName,wirecat", "BoDQty,PreviousClose,TotalVal,Wi_HairCutVal,ADJVal,buyqty,BAP,sellqty,SAP,LASTRATE")
-        Dim pos As DataTable = D.Positions(client)
+        Dim pos As DataTable = D.Positions(client), seen As New List(Of DataRow)
         For Each h As DataRow In D.Holdings.Rows
             If CStr(h("ClientCode")) <> client Then Continue For
             Dim lst As Double = CDbl(D.LastRate(CStr(h("Exch")), CStr(h("ExchType")), CLng(h("ScripCode"))))
             Dim p As DataRow = pos.Rows.Cast(Of DataRow).FirstOrDefault(Function(r) CStr(r("ScripCode")) = CStr(h("ScripCode")) AndAlso CStr(r("Exch")) = CStr(h("Exch")))
+            If p IsNot Nothing Then seen.Add(p)
             Dim sc As DataRow = D.FindScrip(CStr(h("Exch")), CStr(h("ExchType")), CLng(h("ScripCode")))
             t.Rows.Add(If(sc Is Nothing, CStr(h("ScripCode")), CStr(sc("Name"))), "A", CDbl(h("Qty")), lst, CDbl(h("Qty")) * lst, 0.2, CDbl(h("Qty")) * lst * 0.8,
                        If(p Is Nothing, 0, CDbl(p("BuyQty"))), If(p Is Nothing, 0, CDbl(p("BuyAvgRate"))), If(p Is Nothing, 0, CDbl(p("SellQty"))), If(p Is Nothing, 0, CDbl(p("SellAvgRate"))), lst)
+        Next
+        For Each p As DataRow In pos.Rows
+            If CStr(p("ExchType")) <> "C" OrElse seen.Contains(p) Then Continue For
+            Dim lst As Double = CDbl(p("LTP"))
+            Dim sc As DataRow = D.FindScrip(CStr(p("Exch")), "C", CLng(p("ScripCode")))
+            t.Rows.Add(If(sc Is Nothing, CStr(p("ScripName")), CStr(sc("Name"))), "A", 0, lst, 0, 0.2, 0, CDbl(p("BuyQty")), CDbl(p("BuyAvgRate")), CDbl(p("SellQty")), CDbl(p("SellAvgRate")), lst)
         Next
         Dim ds As New DataSet : ds.Tables.Add(t) : Return ds
     End Function
