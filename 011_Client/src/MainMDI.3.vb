@@ -103,6 +103,11 @@ Partial Public Class MainMDI
                     ' MnuGroup_Click recreates GroupExplore only when ObjScript is Nothing, so it
                     ' must be cleared here as well as disposed.
                     ObjScript = Nothing
+                ElseIf objFrm.Name.ToUpper = "frmMFReport".ToUpper Then
+                    objFrm.Dispose()
+                    ' mnuMFReportBook_Click makes a new MF report only when MFReport is Nothing, so
+                    ' it is cleared together with the dispose.
+                    MFReport = Nothing
                 Else
                     objFrm.Dispose()
                 End If
