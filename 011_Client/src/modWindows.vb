@@ -1590,9 +1590,9 @@ Module modWindows
                 iPostion = iPostion + Marshal.SizeOf(newTick)
                 ReDim MsgBytes(Bytes.Length - iPostion)
                 Array.Copy(Bytes, iPostion, MsgBytes, 0, Bytes.Length - iPostion)
-                newIntraday(iCount).High = newTick.High
-                newIntraday(iCount).Low = newTick.Low
                 ' Rates arrive in hundredths, so 12345 shows as 123.45.
+                newIntraday(iCount).High = newTick.High / 100
+                newIntraday(iCount).Low = newTick.Low / 100
                 newIntraday(iCount).LTP = newTick.LastRate / 100
                 newIntraday(iCount).LTV = newTick.LastQty
                 newIntraday(iCount).mDateTime = Format(MyFunc.SecondsFrom1980ToDt(newTick.LastTime), "hh:mm:ss tt")
@@ -1815,7 +1815,7 @@ Module modWindows
                 iPostion = iPostion + Marshal.SizeOf(newTick)
                 ReDim MsgBytes(Bytes.Length - iPostion)
                 Array.Copy(Bytes, iPostion, MsgBytes, 0, Bytes.Length - iPostion)
-                ' Unlike CreateChart1, High and Low are divided by 100 here as well.
+                ' As in CreateChart1, High, Low and LastRate arrive in hundredths.
                 newIntraday(iCount).High = newTick.High / 100
                 newIntraday(iCount).Low = newTick.Low / 100
                 newIntraday(iCount).LTP = newTick.LastRate / 100

@@ -88,6 +88,17 @@ Public Class ChartTests
         Assert.StartsWith("[1594]INFY 1522.10 / 60", IntradayChart("23:59:59,N,C,1594,1530.00,5,,,,").Text)
     End Sub
 
+    ' Moved over the last tick of INFY's tick chart (1522.10), its readout gives the day's high and low in
+    ' rupees, 1522.10 and 1521.00 (it gave them in paise, 152210.00 and 152100.00).
+    <Fact>
+    Public Sub TickChartReadoutGivesTheHighAndLowInRupees()
+        Dim chart As MyChart.frmChart = IntradayChart()
+        Dim pic As PictureBox = chart.Controls.Find("picChart", True)(0)
+        Dim x As Single = CSng(GetType(MyChart.frmChart).GetField("DrawXWidth", Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance).GetValue(chart))
+        GetType(Control).GetMethod("OnMouseMove", Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance).Invoke(pic, {New MouseEventArgs(MouseButtons.None, 0, CInt(x), 10, 0)})
+        Assert.Contains("  H1522.10  L1521.00", chart.Controls.Find("Label2", True)(0).Text)
+    End Sub
+
     ' A trade of INFY (rate in paise, time in seconds from 6 AM) as BCastHandler stores and hands it on.
     Private Shared Sub Trade(ByVal iRate As UInteger, ByVal iQty As UInteger, ByVal iTime As UShort)
         Dim stTick As New Custom.FullTickData With {.Exch = AscW("N"c), .ExchType = AscW("C"c), .Token = 1594, .LastRate = iRate, .LastQty = iQty, .Time = iTime}
