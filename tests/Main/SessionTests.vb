@@ -283,6 +283,31 @@ Public Class SessionTests
         LoggedOut()
     End Sub
 
+    ' The dealer's order window asks MarginRequired for the client code typed in it: one not
+    ' mapped to him is refused at once (no endless round of new tokens), his client's margin comes.
+    <Fact>
+    Public Sub DealersMarginForAnUnmappedClientEnds()
+        DealerLoggedIn()
+        WebSerMethod.MServiceURLJWT = Url & "/PreOrderMargin/Service1.svc"
+        Dim margin As Func(Of String, Task(Of Custom.OrdPreMarginCalculationV2Res)) = Function(client)
+                                                                                       g_ClientCode = client
+                                                                                       Return Task.Run(Function() WebSerMethod.MarginRequired("N", "U", 1001, "0", "B", "N", 80.5, 1000, 0, "D"c, "0", "N"c))
+                                                                                   End Function
+        Try
+            Dim x As Task(Of Custom.OrdPreMarginCalculationV2Res) = margin("CLIENTX")
+            Dim ended As Boolean = x.Wait(10000)
+            If Not ended Then BrokerServer.Program.Data.CloseSession("DEALER1") ' its token is refused: the loop ends
+            Assert.True(ended AndAlso x.Result Is Nothing, "CLIENTX's margin still asked after 10 s")
+            Dim c1 As Task(Of Custom.OrdPreMarginCalculationV2Res) = margin("CLIENT1")
+            Assert.True(c1.Wait(10000) AndAlso c1.Result IsNot Nothing, Seen())
+            Assert.Equal(80500.0, c1.Result.body.ReqMargin)
+            Assert.True(c1.Result.body.AvlbMargin > 0)
+        Finally
+            g_ClientCode = g_OrderRequestCode
+            LoggedOut()
+        End Try
+    End Sub
+
     ' M-11, M-12: Reconnect is offered when the broadcast link drops and withdrawn once it is back.
     <Fact>
     Public Sub ReconnectFollowsTheBroadcastLink()
