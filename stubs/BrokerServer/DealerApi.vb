@@ -55,6 +55,8 @@ Public Class DealerApi
         Dim o As DataRow = Nothing
         If orderFor = "" Then
             msg = "Invalid request code " & code
+        ElseIf (D.HasSession(client) OrElse D.HasSession(requester)) AndAlso Not D.MappedClients(requester).Contains(client) Then
+            msg = "Client " & client & " is not mapped to " & requester
         ElseIf D.HasSession(client) OrElse D.HasSession(requester) Then
             o = D.PlaceOrder(client, requester, orderFor, exch, exchType, scrip, side, qty, disQty, price, atMarket, withSL, slRate, intraday, localId, uniqueId, oldOrder, validity, msg, validUpTo:=upTo.ToString("yyyy-MM-dd"))
         Else

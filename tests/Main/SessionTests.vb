@@ -284,7 +284,8 @@ Public Class SessionTests
     End Sub
 
     ' The dealer's order window asks MarginRequired for the client code typed in it: one not
-    ' mapped to him is refused at once (no endless round of new tokens), his client's margin comes.
+    ' mapped to him is refused at once (no endless round of new tokens), and so is an order for him;
+    ' his client's margin comes.
     <Fact>
     Public Sub DealersMarginForAnUnmappedClientEnds()
         DealerLoggedIn()
@@ -298,6 +299,9 @@ Public Class SessionTests
             Dim ended As Boolean = x.Wait(10000)
             If Not ended Then BrokerServer.Program.Data.CloseSession("DEALER1") ' its token is refused: the loop ends
             Assert.True(ended AndAlso x.Result Is Nothing, "CLIENTX's margin still asked after 10 s")
+            ' the order the window then sends for CLIENTX is refused, not booked
+            Answering(Sub() Call New OrderSender().CreateAndSend_CurrOrder("CLIENTX", 0, "SELL", "USDINR", 2000, 0, 0, 0, 0, "N", "U", "FUTCUR", 0, 0, "", False, 80.5, 0, False, False, 1001, "N", 91, False, False, False, 0, "", False, "", "D", 0))
+            Assert.False(Pump(Function() BrokerServer.Program.Data.Orders.Select("ClientCode='CLIENTX'").Length > 0), "the order for CLIENTX was booked")
             Dim c1 As Task(Of Custom.OrdPreMarginCalculationV2Res) = margin("CLIENT1")
             Assert.True(c1.Wait(10000) AndAlso c1.Result IsNot Nothing, Seen())
             Assert.Equal(80500.0, c1.Result.body.ReqMargin)
