@@ -334,7 +334,8 @@ Partial Public Class frmReport
                 sProduct = CStr(grTrades.Rows(iSelectedRow).Cells("Product").Value)
                 sScripCode = CStr(grTrades.Rows(iSelectedRow).Cells(m_ScripCode).Value)
                 sScripName = CStr(grTrades.Rows(iSelectedRow).Cells(m_Name).Value)
-                ' A trade its confirmation brought has no MTF flag until the trade book's Refresh.
+                ' A trade its confirmation brought has no MTF flag until the trade book's Refresh; its
+                ' order's flag is taken below.
                 sMTFFlag = CStr(grTrades.Rows(iSelectedRow).Cells("MTFFlag").Value & "")
 
                 Dim dtOrderHistory As DataTable = Nothing
@@ -359,6 +360,7 @@ Partial Public Class frmReport
                 If (Not dtOrderReqStatus Is Nothing) AndAlso (dtOrderReqStatus.Rows.Count > 0) Then
                     ' A trade whose order has OrderValidity 1 is not offered for conversion.
                     If dtOrderReqStatus.Rows(0)("OrderValidity") = 1 Then Exit Sub
+                    If sMTFFlag = "" Then sMTFFlag = CStr(dtOrderReqStatus.Rows(0)("MTFFlag") & "")
                 End If
 
                 If (sProduct.ToUpper.Substring(0, 1) = "D") Or (sProduct.ToUpper.Substring(0, 1) = "I") Then

@@ -289,6 +289,28 @@ Public Class ReportsTests
         Assert.Equal("D", f.grTrades.Rows.Cast(Of DataGridViewRow).Where(Function(r) CStr(r.Cells("Exch TradeID").Value) = id).Select(Function(r) Left(CStr(r.Cells("Product").Value), 1)).Single)
     End Sub
 
+    ' A pay-later buy of INFY (MTF ticked) beside a delivery one, its order in the order book and
+    ' its trade as the exchange's confirmation brings it (no MTF flag until the trade book's
+    ' Refresh): Trades › Convert refuses it and the broker converts no trade.
+    <Fact>
+    Public Sub TradeConvertRefusesThePaylaterTrade()
+        If g_DSTradesEquity.Tables.Count = 0 Then g_DSTradesEquity = MyXMLHandler.getTradesEquityDS() ' as the login sets it up
+        PlaceOrder("B", "INFY", 1594, 1, 1600) ' a delivery trade a conversion could take
+        Call New OrderSender().CreateAndSend_CashOrderV2("CLIENT1", 0, "B", "INFY", 1, 0, 0, 0, 0, "N", "EQ", 0, False, 1600, 0, False, False, False, 1594, "N", 18, False, False, False, 0, "D", False, "", False, "", Today, True) ' MTF ticked
+        Receiver.Handel_OrderBookRes(WebSerMethod.webRefReports.OrdersBookCombinedEqComm("CLIENT1", GlobalParam.stLogin.ConnectionType)) ' its order, with its MTF flag
+        Dim t As DataRow = BrokerServer.Program.Data.Trades.Select("ClientCode='CLIENT1' AND ScripCode='1594' AND MTFFlag='Y'").Last
+        Dim id As String = CStr(t("ExchangeTradeID"))
+        Receiver.UpdateTradeData("CLIENT1", "N", "C", 1594, "INFY", 1, 1, CInt(CDbl(t("Rate")) * 100), 1, 0, CLng(t("ExchangeOrderID")), CInt(id), CInt(t("ExchangeTradeTime")), TcpReceiver.ByteResSource.InterActive, "D"c)
+        frmMDI.OpenReportWindow(1, False) ' F3, Trades
+        Dim f As frmReport = fReports
+        f.RefreshSelTab(1)
+        f.grTrades.CurrentCell = f.grTrades.Rows.Cast(Of DataGridViewRow).Last(Function(r) CStr(r.Cells("Exch TradeID").Value) = id).Cells("Name")
+        Dim products As Func(Of String) = Function() String.Join(",", BrokerServer.Program.Data.Trades.Select("ClientCode='CLIENT1'").Select(Function(r) CStr(r("delvIntra"))))
+        Dim before As String = products()
+        Confirm(f.btnTradesConvert)
+        Assert.Equal(before, products())
+    End Sub
+
     ' The Expand cell of an executed order lists its earlier state under it.
     <Fact>
     Public Sub ExpandListsTheOrderHistory()
