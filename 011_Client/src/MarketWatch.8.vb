@@ -360,20 +360,30 @@ Partial Public Class MarketWatch
 #End Region
 
 #Region "Form Resize"
+    ' The grid's height before the form was maximized; 0 while the form is not maximized.
+    Private m_GridUnmaximized As Integer
+
     Private Sub MarketWatch_Resize(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles Me.Resize
         Try
+            If Me.WindowState = FormWindowState.Maximized AndAlso m_GridUnmaximized = 0 Then m_GridUnmaximized = Grid.Height
             If m_IsExtended = True Then
                 ' While extended, a maximized form gives Panel1 and the pane below it 314 pixels more
                 ' than the collapsed margin, as ShowScripDetail(True) lays them out, and the grid the
                 ' rest (none on a form too small). Any other form keeps its grid and Panel1, the pane
-                ' taking the change, and ResizeEnd's rule collapses the pane within 150 pixels of
-                ' Panel1's bottom (Mono raises no ResizeEnd for an MDI child: it sizes the form once,
-                ' when the mouse is released).
+                ' taking the change (a form that leaves the maximized state gives the grid its earlier
+                ' height again, Panel1 and the pane below it), and ResizeEnd's rule collapses the pane
+                ' within 150 pixels of Panel1's bottom (Mono raises no ResizeEnd for an MDI child: it
+                ' sizes the form once, when the mouse is released).
                 If Me.WindowState = FormWindowState.Maximized Then
                     Grid.Height = Math.Max(0, Me.Height - Panel1.Height - 35 - 314)
                     Panel1.Top = Grid.Height + Grid.Top
                     PlacePane()
                 Else
+                    If m_GridUnmaximized > 0 Then
+                        Grid.Height = m_GridUnmaximized
+                        Panel1.Top = Grid.Height + Grid.Top
+                        PlacePane()
+                    End If
                     MarketWatch_ResizeEnd(sender, e)
                 End If
 
@@ -389,6 +399,7 @@ Partial Public Class MarketWatch
                 Grid.Height = Me.Height - Panel1.Height - 35
                 Panel1.Top = Grid.Height + Grid.Top
             End If
+            If Me.WindowState <> FormWindowState.Maximized Then m_GridUnmaximized = 0
             Panel1.Width = Me.Width
 
             Grid.Width = Me.Width - 15

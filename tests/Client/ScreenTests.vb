@@ -167,9 +167,9 @@ Partial Public Class ClientTests
     End Sub
 
     ' A watch with its detail pane out, saved and reopened twice (as each logout and login does), keeps its height;
-    ' maximized, its grid shows and its Buy/Sell strip and pane keep their room. Each pane's chart worker is stopped
-    ' before its watch closes, and the checks come after (a worker left running at exit holds the test host in a
-    ' message box).
+    ' maximized, its grid shows and its Buy/Sell strip and pane keep their room; restored, grid, strip and pane are as
+    ' before. Each pane's chart worker is stopped before its watch closes, and the checks come after (a worker left
+    ' running at exit holds the test host in a message box).
     <Fact>
     Public Sub ReopenedWatchKeepsItsHeight()
         ' sized as a user leaves it: a watch just opened keeps Mono's first layout, its strip below its bottom edge
@@ -183,15 +183,21 @@ Partial Public Class ClientTests
         Next
         ' the room below the strip, the pane's, as the watch has it unmaximized
         Dim iPane As Integer = mw.ClientSize.Height - mw.Panel1.Bottom
+        Dim iBefore() As Integer = {mw.Height, mw.Grid.Height, mw.Panel1.Top, mw.Panel3.Height}
         mw.WindowState = FormWindowState.Maximized
         Dim dtLaidOut As Date = Now.AddSeconds(1)
         Pump(Function() Now > dtLaidOut)
         Dim iGrid As Integer = mw.Grid.Height, iBelow As Integer = mw.ClientSize.Height - mw.Panel1.Bottom
+        mw.WindowState = FormWindowState.Normal
+        dtLaidOut = Now.AddSeconds(1)
+        Pump(Function() Now > dtLaidOut)
+        Dim iRestored() As Integer = {mw.Height, mw.Grid.Height, mw.Panel1.Top, mw.Panel3.Height}
         StopChart(mw)
         mw.Close()
         Assert.Equal(Enumerable.Repeat(heights(0), 3), heights)
         Assert.True(iGrid > 0, iGrid.ToString)
         Assert.Equal(iPane, iBelow)
+        Assert.Equal(iBefore, iRestored)
     End Sub
 
     ' A watch saved with its pane in reopens (the pane out, as a login opens it) 314 px taller with its grid whole;
