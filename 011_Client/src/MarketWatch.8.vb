@@ -374,18 +374,12 @@ Partial Public Class MarketWatch
                 ' height again, Panel1 and the pane below it), and ResizeEnd's rule collapses the pane
                 ' within 150 pixels of Panel1's bottom (Mono raises no ResizeEnd for an MDI child: it
                 ' sizes the form once, when the mouse is released).
-                If Me.WindowState = FormWindowState.Maximized Then
-                    Grid.Height = Math.Max(0, Me.Height - Panel1.Height - 35 - 314)
+                If Me.WindowState = FormWindowState.Maximized OrElse m_GridUnmaximized > 0 Then
+                    Grid.Height = If(Me.WindowState = FormWindowState.Maximized, Math.Max(0, Me.Height - Panel1.Height - 35 - 314), m_GridUnmaximized)
                     Panel1.Top = Grid.Height + Grid.Top
                     PlacePane()
-                Else
-                    If m_GridUnmaximized > 0 Then
-                        Grid.Height = m_GridUnmaximized
-                        Panel1.Top = Grid.Height + Grid.Top
-                        PlacePane()
-                    End If
-                    MarketWatch_ResizeEnd(sender, e)
                 End If
+                If Me.WindowState <> FormWindowState.Maximized Then MarketWatch_ResizeEnd(sender, e)
 
                 ' Below 1035 pixels wide the right panel keeps its place; from 1035 up, Panel4 is
                 ' pinned to the right edge and Panel3 fills the gap.
