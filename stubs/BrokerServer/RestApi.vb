@@ -306,8 +306,9 @@ Public Class RestApi
 
     Private Shared Function PreOrderMargin(ByVal b As JObject) As String
         Dim client As String = S(b, "ClientCode").ToUpper
-        If Not D.HasSession(client) AndAlso Not D.HasSession(S(b, "OrderRequestorCode")) Then Return Reply(0, New JObject From {{"Status", 9}, {"Message", "Token expired"}})
-        If Not D.MappedClients(S(b, "OrderRequestorCode")).Contains(client) Then Return Reply(0, New JObject From {{"Status", 1}, {"Message", "Client " & client & " is not mapped to " & S(b, "OrderRequestorCode")}})
+        Dim requester As String = S(b, "OrderRequestorCode")
+        If Not D.HasSession(client) AndAlso Not D.HasSession(requester) Then Return Reply(0, New JObject From {{"Status", 9}, {"Message", "Token expired"}})
+        If Not D.MappedClients(requester).Contains(client) Then Return Reply(0, New JObject From {{"Status", 1}, {"Message", "Client " & client & " is not mapped to " & requester}})
         Dim sc As DataRow = D.FindScrip(S(b, "Exch"), S(b, "ExchType"), CLng(Val(S(b, "ScripCode"))))
         Dim price As Decimal = CDec(Val(S(b, "LimitRate")))
         If price = 0 AndAlso sc IsNot Nothing Then price = D.LastRate(S(b, "Exch"), S(b, "ExchType"), CLng(Val(S(b, "ScripCode"))))
