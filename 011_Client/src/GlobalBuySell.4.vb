@@ -163,7 +163,7 @@ Partial Public Class GlobalBuySell
 
             UserActionLog("frmOrderFOOdin", "btnSubmit_Click", g_OrderRequestCode)
             objOrderSender = New OrderSender
-            If objOrderSender.IsValidCondition(g_ClientCode, "N", "D", m_OldOrderNumber, txtClientCode, m_RequestType) = False Then
+            If objOrderSender.IsValidCondition(txtClientCode.Text, "N", "D", m_OldOrderNumber, txtClientCode, m_RequestType) = False Then
                 Exit Sub
             End If
             If IsValidOrderFO(m_RequestType) Then

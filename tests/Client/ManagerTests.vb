@@ -49,4 +49,41 @@ Partial Public Class ClientTests
         Assert.Equal(1, CInt(Assert.Single(trades)("Qty")))
     End Sub
 
+    ' F1 on a NIFTY CE watch row in MANAGER1's session, Client Code CLIENTZ (not one of his clients), Place: 011's
+    ' own refusal of the typed code, and nothing booked; the same window for CLIENT2 then (Send in the
+    ' confirmation) is booked and traded.
+    <Fact>
+    Public Sub ManagersFOOrderChecksTheClientCodeTypedInIt()
+        ManagerSession()
+        GlobalParam.AppLoginStatus = True
+        GenMWSetting()
+        Try
+            Dim mw As New MarketWatch
+            mw.Show()
+            mw.MdiParent = frmMDI
+            mw.PopulateDefaultGrid("N,D,35002")
+            mw.Grid.Select(1, 0)
+            mw.OpenOrderWindow1(0)
+            Named(frmGlobalBuySell, "quavotraLimitPriceFO").Text = "330"
+            Dim shown As New List(Of String)
+            Answer(Sub(f)
+                       shown.Add(CStr(f.GetType.GetField("msgbox_text", Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance)?.GetValue(f)))
+                       Press("OK")(f)
+                   End Sub, Press("Send"))
+            Named(frmGlobalBuySell, "txtClientCode").Text = "CLIENTZ"
+            Raise(Named(frmGlobalBuySell, "btnPlaceFO"), "OnClick")
+            Assert.Contains("not a valid client code", Assert.Single(shown))
+            Assert.Empty(Booked(g_DSOrderHistory, "ClientCode='CLIENTZ'"))
+            Named(frmGlobalBuySell, "txtClientCode").Text = "CLIENT2"
+            Raise(Named(frmGlobalBuySell, "btnPlaceFO"), "OnClick")
+            Dim trades As Func(Of DataRow()) = Function() Booked(g_DSTradesEquity, "ClientCode='CLIENT2' AND ScripCode=35002")
+            Pump(Function() trades().Length > 0)
+            modWindows.TCPWraper.SendDisconnectMessage(New Byte() {4, 0, &H20, &H79}, True)
+            Assert.Single(trades())
+            Assert.Empty(BrokerOrders("ClientCode='CLIENTZ'"))
+        Finally
+            StopReceiving()
+        End Try
+    End Sub
+
 End Class
