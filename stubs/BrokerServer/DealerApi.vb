@@ -48,6 +48,8 @@ Public Class DealerApi
         withSL = (b(60) And 128) <> 0 : atMarket = (b(61) And 1) <> 0
         intraday = b(If(latest, 160, 136)) <> 0 : uniqueId = txt(If(latest, 176, 152), 25)
         oldOrder = If(latest, txt(88, 20), BitConverter.ToInt64(b, 88).ToString)
+        ' the after-hours (AMO) flag, Y or N, as the window hands it to the packet's AfterHrs
+        Dim afterHours As String = ChrW(b(If(latest, 144, 120)))
         ' the validity flags (ioc, gtd, gtc: 012's cash packet's VTD, eos, aon: FOK) and the GTD/VTD day at 64
         Dim validity As Integer = If((b(60) And 64) <> 0, 3, If((b(60) And 4) <> 0, 1, If((b(60) And 8) <> 0, If(latest, 2, 5), If((b(60) And 32) <> 0, 4, If((b(60) And 2) <> 0, 6, 0)))))
         Dim upTo As Date = If(validity = 1 OrElse validity = 5, Date.FromOADate(BitConverter.ToDouble(b, 64)), Today)
@@ -58,7 +60,7 @@ Public Class DealerApi
         ElseIf (D.HasSession(client) OrElse D.HasSession(requester)) AndAlso Not D.MappedClients(requester).Contains(client) Then
             msg = "Client " & client & " is not mapped to " & requester
         ElseIf D.HasSession(client) OrElse D.HasSession(requester) Then
-            o = D.PlaceOrder(client, requester, orderFor, exch, exchType, scrip, side, qty, disQty, price, atMarket, withSL, slRate, intraday, localId, uniqueId, oldOrder, validity, msg, validUpTo:=upTo.ToString("yyyy-MM-dd"))
+            o = D.PlaceOrder(client, requester, orderFor, exch, exchType, scrip, side, qty, disQty, price, atMarket, withSL, slRate, intraday, localId, uniqueId, oldOrder, validity, msg, afterHours, validUpTo:=upTo.ToString("yyyy-MM-dd"))
         Else
             msg = "Session expired"
         End If

@@ -312,6 +312,20 @@ Public Class SessionTests
         End Try
     End Sub
 
+    ' The dealer's after-market order for his client (Ctrl+F2 after hours: the cash window's
+    ' AfterHours "Y" in the packet) is booked as an AMO, as the client's own is.
+    <Fact>
+    Public Sub DealersAfterMarketOrderIsBookedAsOne()
+        DealerLoggedIn()
+        Try
+            Answering(Sub() Call New OrderSender().CreateAndSend_CashOrder("CLIENT1", 0, "SELL", "RELIANCE", 1, 0, 0, 0, 0, "N", "EQ", 0, False, 2950, 0, False, False, False, 2885, "Y", 1002, False, False, False, 0, "D", False, "", False, "", Today))
+            Assert.True(Pump(Function() BrokerServer.Program.Data.Orders.Select("ClientCode='CLIENT1' AND LocalOrderId=1002").Length > 0), Seen())
+            Assert.Equal("Y", CStr(BrokerServer.Program.Data.Orders.Select("ClientCode='CLIENT1' AND LocalOrderId=1002")(0)("AfterHours")))
+        Finally
+            LoggedOut()
+        End Try
+    End Sub
+
     ' M-11, M-12: Reconnect is offered when the broadcast link drops and withdrawn once it is back.
     <Fact>
     Public Sub ReconnectFollowsTheBroadcastLink()
