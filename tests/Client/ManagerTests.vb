@@ -58,12 +58,7 @@ Partial Public Class ClientTests
         GlobalParam.AppLoginStatus = True
         GenMWSetting()
         Try
-            Dim mw As New MarketWatch
-            mw.Show()
-            mw.MdiParent = frmMDI
-            mw.PopulateDefaultGrid("N,D,35002")
-            mw.Grid.Select(1, 0)
-            mw.OpenOrderWindow1(0)
+            OrderWindowOn("N,D,35002", 0)
             Named(frmGlobalBuySell, "quavotraLimitPriceFO").Text = "330"
             Dim shown As New List(Of String)
             Answer(Sub(f)

@@ -47,6 +47,16 @@ Partial Public Class ClientTests
         End Try
     End Sub
 
+    ' A market watch holding the one scrip, its row selected and the order window opened on it (0 buy, 1 sell).
+    Private Sub OrderWindowOn(ByVal scrip As String, ByVal side As Integer)
+        Dim mw As New MarketWatch
+        mw.Show()
+        mw.MdiParent = frmMDI
+        mw.PopulateDefaultGrid(scrip)
+        mw.Grid.Select(1, 0)
+        mw.OpenOrderWindow1(side)
+    End Sub
+
     ' Sell (F2) on a GOLD watch row, one lot at 76000 with validity GTC, Place, Send, and one valid up to tomorrow
     ' (GTD) from 011's commodity sender: the commodity book 011 then fetches holds each with its validity, the GTD
     ' one with its day, as the broker booked them.
@@ -57,12 +67,7 @@ Partial Public Class ClientTests
         GenSetting(1)
         GenMWSetting()
         Try
-            Dim mw As New MarketWatch
-            mw.Show()
-            mw.MdiParent = frmMDI
-            mw.PopulateDefaultGrid("M,D,4001")
-            mw.Grid.Select(1, 0)
-            mw.OpenOrderWindow1(1)
+            OrderWindowOn("M,D,4001", 1)
             CType(Named(frmGlobalBuySell, "cmbValidityMCX"), ComboBox).SelectedItem = "GTC"
             CType(Named(frmGlobalBuySell, "nudLotSize"), NumericUpDown).Value = 1
             Named(frmGlobalBuySell, "quavotraLimitPriceMCX").Text = "76000"
