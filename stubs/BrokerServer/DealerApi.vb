@@ -57,12 +57,12 @@ Public Class DealerApi
         Dim o As DataRow = Nothing
         If orderFor = "" Then
             msg = "Invalid request code " & code
-        ElseIf (D.HasSession(client) OrElse D.HasSession(requester)) AndAlso Not D.MappedClients(requester).Contains(client) Then
-            msg = "Client " & client & " is not mapped to " & requester
-        ElseIf D.HasSession(client) OrElse D.HasSession(requester) Then
-            o = D.PlaceOrder(client, requester, orderFor, exch, exchType, scrip, side, qty, disQty, price, atMarket, withSL, slRate, intraday, localId, uniqueId, oldOrder, validity, msg, afterHours, validUpTo:=upTo.ToString("yyyy-MM-dd"))
-        Else
+        ElseIf Not D.HasSession(client) AndAlso Not D.HasSession(requester) Then
             msg = "Session expired"
+        ElseIf Not D.MappedClients(requester).Contains(client) Then
+            msg = "Client " & client & " is not mapped to " & requester
+        Else
+            o = D.PlaceOrder(client, requester, orderFor, exch, exchType, scrip, side, qty, disQty, price, atMarket, withSL, slRate, intraday, localId, uniqueId, oldOrder, validity, msg, afterHours, validUpTo:=upTo.ToString("yyyy-MM-dd"))
         End If
         Dim ok As Boolean = o IsNot Nothing AndAlso If(orderFor = "P", Not CStr(o("Status")).StartsWith("Rejected"), msg = "Order modified" OrElse msg = "Order cancelled")
         Dim r(If(latest, 147, 143)) As Byte, at As Integer = If(latest, 40, 32)

@@ -319,8 +319,9 @@ Public Class SessionTests
         DealerLoggedIn()
         Try
             Answering(Sub() Call New OrderSender().CreateAndSend_CashOrder("CLIENT1", 0, "SELL", "RELIANCE", 1, 0, 0, 0, 0, "N", "EQ", 0, False, 2950, 0, False, False, False, 2885, "Y", 1002, False, False, False, 0, "D", False, "", False, "", Today))
-            Assert.True(Pump(Function() BrokerServer.Program.Data.Orders.Select("ClientCode='CLIENT1' AND LocalOrderId=1002").Length > 0), Seen())
-            Assert.Equal("Y", CStr(BrokerServer.Program.Data.Orders.Select("ClientCode='CLIENT1' AND LocalOrderId=1002")(0)("AfterHours")))
+            Dim booked As Func(Of DataRow()) = Function() BrokerServer.Program.Data.Orders.Select("ClientCode='CLIENT1' AND LocalOrderId=1002")
+            Assert.True(Pump(Function() booked().Length > 0), Seen())
+            Assert.Equal("Y", CStr(booked()(0)("AfterHours")))
         Finally
             LoggedOut()
         End Try
