@@ -25,6 +25,7 @@ namespace ReadMSMQ
         public bool StopReceiving1;
 
         private System.Messaging.MessageQueue mqOrdersFromWS;
+        private Thread m_ReceiveThread;  // the thread currently running Receive
         private bool m_IsWorking;  //(if true, queue is receiving requests via messages)
         private string sMyIP;  // the IP of this machine
         private static ArrayList __ENCList = new ArrayList();
@@ -88,6 +89,8 @@ namespace ReadMSMQ
             StopReceiving1 = true;
             // ... if thread goes away...
             Thread.Sleep(200);
+            if (m_ReceiveThread != null && m_ReceiveThread != Thread.CurrentThread)
+                m_ReceiveThread.Join();
             try
             {
                 //read this machine's IP:
@@ -103,6 +106,7 @@ namespace ReadMSMQ
                 }
                 Thread TH_300 = new Thread(Receive);
                 TH_300.IsBackground = true;
+                m_ReceiveThread = TH_300;
                 TH_300.Start();
                 return true;
             }
