@@ -70,6 +70,8 @@ Partial Public Class MainMDI
                 ' Both timers stay stopped until the next login re-enables them.
                 Timer1.Enabled = False
                 Timer2.Enabled = False
+                ' The IVR queue's reader (client type 16) ends with the session; the next login starts its own.
+                If objTradeLineRead IsNot Nothing Then objTradeLineRead.StopReceiving1 = True
                 ' the login window comes back, as at the start
                 ShowLogin()
 
