@@ -95,7 +95,7 @@ namespace ReadMSMQ
             {
                 //read this machine's IP:
                 var MyIPHostAddr = Dns.GetHostEntry(Dns.GetHostName());
-                sMyIP = ((IPAddress)MyIPHostAddr.AddressList.GetValue(0)).ToString();
+                sMyIP = MyIPHostAddr.AddressList[0].ToString();
 
                 mqOrdersFromWS.Path = @"FormatName:DIRECT=TCP:" + MSMQServerIP + MSMQPath;
                 m_IsWorking = mqOrdersFromWS.CanRead;
@@ -104,18 +104,16 @@ namespace ReadMSMQ
                     Interaction.MsgBox("Cannot read from queue");
                     return false;
                 }
-                Thread TH_300 = new Thread(Receive);
-                TH_300.IsBackground = true;
-                m_ReceiveThread = TH_300;
-                TH_300.Start();
+                m_ReceiveThread = new Thread(Receive);
+                m_ReceiveThread.IsBackground = true;
+                m_ReceiveThread.Start();
                 return true;
             }
             catch (Exception exc)
             {
                 m_IsWorking = false;
-                var argMyException = exc;
                 if (OnReceiveErrorMessEvent != null)
-                    OnReceiveErrorMessEvent(argMyException);
+                    OnReceiveErrorMessEvent(exc);
                 return false;
             }
         }
@@ -158,17 +156,15 @@ namespace ReadMSMQ
                             try
                             {
                                 string sReceivedMSG = Conversions.ToString(message.Body);
-                                var argsMessage = sReceivedMSG;
                                 if (OnReceiveMessageEvent != null)
-                                    OnReceiveMessageEvent(argsMessage);
+                                    OnReceiveMessageEvent(sReceivedMSG);
                                 MsgEnum.RemoveCurrent();
                                 bFirstReadDone = true;
                             }
                             catch (Exception exc2)
                             {
-                                var argMyException = exc2;
                                 if (OnReceiveErrorMessEvent != null)
-                                    OnReceiveErrorMessEvent(argMyException);
+                                    OnReceiveErrorMessEvent(exc2);
                             }
                         }
                     } // SyncLock
@@ -180,16 +176,14 @@ namespace ReadMSMQ
                         MsgEnum.Reset();
                     else
                     {
-                        var argMyException = exc;
                         if (OnReceiveErrorMessEvent != null)
-                            OnReceiveErrorMessEvent(argMyException);
+                            OnReceiveErrorMessEvent(exc);
                     }
                 }
                 catch (Exception exc)
                 {
-                    var argMyException = exc;
                     if (OnReceiveErrorMessEvent != null)
-                        OnReceiveErrorMessEvent(argMyException);
+                        OnReceiveErrorMessEvent(exc);
                 }
                 // allow other threads if we haven't for a while
                 PauseCounter = (short)(PauseCounter + 1);
