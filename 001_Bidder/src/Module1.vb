@@ -176,7 +176,7 @@ Public Module Module1
     ''' </summary>
     Public Function CheckClient(ByVal ClientCode As String, ByRef ValidationMsg As String, Optional ByVal bDisplayMessage As Boolean = True) As Boolean
 
-        If GlobalParam.iClientType = 6 Or GlobalParam.iClientType = 5 Then
+        If GlobalParam.iClientType = eTerminalType.Dealer Or GlobalParam.iClientType = eTerminalType.Client Then
             If CTCLClientList.IndexOf(ClientCode.Trim) < 0 Then
                 If (bDisplayMessage = True) Then
                     ValidationMsg &= "This is not a valid client code. Please Check it" & vbNewLine
@@ -184,7 +184,7 @@ Public Module Module1
 
                 Return False
             End If
-        ElseIf (GlobalParam.iClientType = 15 Or GlobalParam.iClientType = 16 Or GlobalParam.iClientType = 14) Then
+        ElseIf (GlobalParam.iClientType = eTerminalType.SubBroker Or GlobalParam.iClientType = eTerminalType.Broker Or GlobalParam.iClientType = eTerminalType.RM) Then
             ' For these types a check that shows messages always passes; only silent checks
             ' consult the list.
             If bDisplayMessage = False Then
