@@ -160,9 +160,9 @@ Public Class AspectUADConnector
                         Case ZalteRix.EventWS.AgentEventID.CONCERTO_EVENT_SCREEN_POP
                             Dim screenPop As ZalteRix.EventWS.UDScreenPop
                             screenPop = eventSSS.payload
-                            RaiseEvent UADScreenPop(CStr(screenPop.callInfo.screenData.ani))
+                            RaiseEvent UADScreenPop(screenPop.callInfo.screenData.ani)
                             ' A screen pop is also reported through UADUnhandledResponse.
-                            RaiseEvent UADUnhandledResponse(eventSSS.eventId, CStr(eventSSS.eventDescription))
+                            RaiseEvent UADUnhandledResponse(eventSSS.eventId, eventSSS.eventDescription)
                         Case ZalteRix.EventWS.AgentEventID.CONCERTO_EVENT_CALLENDED
                             RaiseEvent UADCallEnded()
                             If g_TLVerifyCli.Count > 0 Then
@@ -170,9 +170,9 @@ Public Class AspectUADConnector
                             End If
                         Case ZalteRix.EventWS.AgentEventID.CONCERTO_EVENT_FAILED
                             Dim concFail As ZalteRix.EventWS.UDError = eventSSS.payload
-                            RaiseEvent UADCallError(concFail.failCode, CStr(concFail.failReason))
+                            RaiseEvent UADCallError(concFail.failCode, concFail.failReason)
                         Case Else
-                            RaiseEvent UADUnhandledResponse(eventSSS.eventId, CStr(eventSSS.eventDescription))
+                            RaiseEvent UADUnhandledResponse(eventSSS.eventId, eventSSS.eventDescription)
                     End Select
                 Else
                     ' An empty poll is reported as event 0 with description "*".
