@@ -76,7 +76,7 @@ Public Class MDIMain
         Next
     End Sub
 
-    Private Sub UndoToolStripMenuItem_Click(ByVal sender As Object, ByVal e As EventArgs) Handles TSmnuClientwiseSumm.Click
+    Private Sub TSmnuClientwiseSumm_Click(ByVal sender As Object, ByVal e As EventArgs) Handles TSmnuClientwiseSumm.Click
         objFrmMain.MdiParent = Me
         ' A closed form is disposed, so after the user closes this screen the menu item shows
         ' nothing until a new instance is assigned.
@@ -85,7 +85,7 @@ Public Class MDIMain
         End If
     End Sub
 
-    Private Sub MDIParent1_Load(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles MyBase.Load
+    Private Sub MDIMain_Load(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles MyBase.Load
         ' Only the ID is upper-cased, so "ab12" is shown as "AB12 -> " followed by the name.
         lbEmpID.Text = UCase(gEmpId) & " -> " & gEmpName
     End Sub
