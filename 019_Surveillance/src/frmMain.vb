@@ -467,10 +467,10 @@ Public Class frmMain
             Dim dREAL_ALB As Double
             Dim dREAL_GHV As Double
             Dim dREAL_THV As Double
-            Dim dREAL_MTM As Double
+            Dim dREAL_OPTM2M As Double
             Dim dREAL_SPAN As Double
-            Dim dREAL_EXP As Double
-            Dim dREALTOTSPAN As Double
+            Dim dREAL_OPTPREM As Double
+            Dim dREAL_OPTSP As Double
 
             Dim ds As DataSet = DsBOD
             Dim dsTB As DataSet = DsTrades
@@ -483,7 +483,7 @@ Public Class frmMain
 
             Dim dCurrRate As Double
 
-            Dim sScripCode As Integer
+            Dim iScripCode As Integer
             Dim sExch As String
             Dim dPrevPrice As Double
             Dim dTotBuyTraded As Double
@@ -497,7 +497,7 @@ Public Class frmMain
             Dim sM2MMTM As String
             Dim iBodQty As Integer
             Dim iTotPrevQty As Integer
-            Dim sBseCode As Integer
+            Dim iBseCode As Integer
             Dim iNseCode As Integer
             Dim sClientCode As String
             Dim sGroupCode As String
@@ -534,11 +534,11 @@ Public Class frmMain
             dREAL_THV = 0
             dSTHV = 0
             dREAL_SPAN = 0
-            dREAL_EXP = 0
-            dREALTOTSPAN = 0
-            dREAL_MTM = 0
+            dREAL_OPTPREM = 0
+            dREAL_OPTSP = 0
+            dREAL_OPTM2M = 0
             sScripName = ""
-            sBseCode = 0
+            iBseCode = 0
             iNseCode = 0
             iBodQty = 0
             dPrevPrice = 0
@@ -570,7 +570,7 @@ Public Class frmMain
                     dTotBuyTraded = 0
                     dTotSellTraded = 0
 
-                    sBseCode = CInt(DS_Bal(iRowBal).Item("BseCode").ToString.Trim)
+                    iBseCode = CInt(DS_Bal(iRowBal).Item("BseCode").ToString.Trim)
                     iNseCode = CInt(DS_Bal(iRowBal).Item("NseCode").ToString.Trim)
                     sScripName = DS_Bal(iRowBal).Item("ScripName").ToString.Trim
 
@@ -588,7 +588,7 @@ Public Class frmMain
                         ' A trade belongs to this holding when its ScripCode matches either the
                         ' BSE or the NSE code, so trades on both codes are summed into one
                         ' position.
-                        If CDbl(ds_Trades(iTrdScrp).Item("ScripCode").ToString.Trim) = sBseCode Or CDbl(ds_Trades(iTrdScrp).Item("ScripCode").ToString.Trim) = iNseCode Then
+                        If CDbl(ds_Trades(iTrdScrp).Item("ScripCode").ToString.Trim) = iBseCode Or CDbl(ds_Trades(iTrdScrp).Item("ScripCode").ToString.Trim) = iNseCode Then
 
                             If ds_Trades(iTrdScrp).Item("BuySell").ToString.Trim = "B" Then
                                 iBuyCount += 1
@@ -612,7 +612,7 @@ Public Class frmMain
                     ' The exchange type, strike rate, wire category and the two margins come back
                     ' through the ByRef arguments. sWireCat keeps the "D" set above when no scrip
                     ' row is found.
-                    dCurrRate = GetCurrRateSingle(sBseCode, iNseCode, dStrikeRate, sWireCat, sExch, dSpanMgn, dExposureMGN)
+                    dCurrRate = GetCurrRateSingle(iBseCode, iNseCode, dStrikeRate, sWireCat, sExch, dSpanMgn, dExposureMGN)
                     ' Net quantity is holding plus buys minus sells, e.g. 100 + 50 - 30 = 120. It
                     ' is passed as dNet and stored in the Net column.
                     iTotPrevQty = iBodQty + iBuyQty - iSellQty
@@ -624,9 +624,9 @@ Public Class frmMain
                     dREAL_THV = Calc.CalcRtTHV(iBodQty, iBuyQty, dTotBuyTraded, iSellQty, dTotSellTraded, dCurrRate, sExch)
 
                     dREAL_SPAN = Calc.CalcRTSpan(iBodQty, iBuyQty, iSellQty, iTotPrevQty, sExch, dStrikeRate, dSpanMgn, dExposureMGN)
-                    dREAL_EXP = Calc.CalcRTOptPrem(iBodQty, iBuyQty, dTotBuyTraded, iSellQty, iTotPrevQty, sExch, dStrikeRate, dSpanMgn, dExposureMGN)
-                    dREALTOTSPAN = Calc.CalcRTOPTsp(iBodQty, iBuyQty, iSellQty, iTotPrevQty, sExch, dStrikeRate, dSpanMgn, dExposureMGN)
-                    dREAL_MTM = Calc.CalcRTOPTM2M(iBodQty, iBuyQty, iSellQty, dTotSellTraded, iTotPrevQty, sExch, dStrikeRate, dSpanMgn, dExposureMGN)
+                    dREAL_OPTPREM = Calc.CalcRTOptPrem(iBodQty, iBuyQty, dTotBuyTraded, iSellQty, iTotPrevQty, sExch, dStrikeRate, dSpanMgn, dExposureMGN)
+                    dREAL_OPTSP = Calc.CalcRTOPTsp(iBodQty, iBuyQty, iSellQty, iTotPrevQty, sExch, dStrikeRate, dSpanMgn, dExposureMGN)
+                    dREAL_OPTM2M = Calc.CalcRTOPTM2M(iBodQty, iBuyQty, iSellQty, dTotSellTraded, iTotPrevQty, sExch, dStrikeRate, dSpanMgn, dExposureMGN)
 
                     ' Values are rounded to two decimals before they are stored in the table's
                     ' untyped columns.
@@ -634,12 +634,12 @@ Public Class frmMain
                     dREAL_GHV = Math.Round(dREAL_GHV, 2)
                     dREAL_THV = Math.Round(dREAL_THV, 2)
                     dREAL_SPAN = Math.Round(dREAL_SPAN, 2)
-                    dREAL_EXP = Math.Round(dREAL_EXP, 2)
-                    dREALTOTSPAN = Math.Round(dREALTOTSPAN, 2)
-                    dREAL_MTM = Math.Round(dREAL_MTM, 2)
-                    ClientScripAddRowSingle(sClientCode, sBseCode, iNseCode, sScripName, iBodQty, dPrevPrice, iTotPrevQty, iBuyQty, iSellQty, dACS, sM2MMTM, sExch, dREAL_ALB, dREAL_GHV, dREAL_THV, dREAL_SPAN, dREAL_EXP, dREALTOTSPAN, dREAL_MTM)
+                    dREAL_OPTPREM = Math.Round(dREAL_OPTPREM, 2)
+                    dREAL_OPTSP = Math.Round(dREAL_OPTSP, 2)
+                    dREAL_OPTM2M = Math.Round(dREAL_OPTM2M, 2)
+                    ClientScripAddRowSingle(sClientCode, iBseCode, iNseCode, sScripName, iBodQty, dPrevPrice, iTotPrevQty, iBuyQty, iSellQty, dACS, sM2MMTM, sExch, dREAL_ALB, dREAL_GHV, dREAL_THV, dREAL_SPAN, dREAL_OPTPREM, dREAL_OPTSP, dREAL_OPTM2M)
                     ReDim Preserve arrBseCodes(iPos)
-                    arrBseCodes(iPos - 1) = sBseCode
+                    arrBseCodes(iPos - 1) = iBseCode
                     arrBseCodes(iPos) = iNseCode
                     iPos += 2
 
@@ -648,11 +648,11 @@ Public Class frmMain
 
             If UBound(ds_Trades) >= 0 Then
                 For iTradesRow = 0 To UBound(ds_Trades)
-                    sScripCode = CInt(ds_Trades(iTradesRow).Item("ScripCode").ToString.Trim)
+                    iScripCode = CInt(ds_Trades(iTradesRow).Item("ScripCode").ToString.Trim)
                     ' A trade is handled here only when its scrip code was not yet recorded in
                     ' arrBseCodes, either by the holdings pass or by an earlier trade in this
                     ' loop. Each scrip therefore yields one row however many trades it has.
-                    If Array.IndexOf(arrBseCodes, sScripCode) < 0 Then
+                    If Array.IndexOf(arrBseCodes, iScripCode) < 0 Then
                         iBuyQty = 0
                         iSellQty = 0
                         dTotBuyTraded = 0
@@ -661,11 +661,11 @@ Public Class frmMain
                         ' Exch decides which code is filled: 'N' fills the NSE code, anything else
                         ' the BSE code, and the other stays 0.
                         If ds_Trades(iTradesRow).Item("Exch") = "N" Then
-                            iNseCode = sScripCode
-                            sBseCode = 0
+                            iNseCode = iScripCode
+                            iBseCode = 0
                         Else
                             iNseCode = 0
-                            sBseCode = sScripCode
+                            iBseCode = iScripCode
                         End If
                         sScripName = ds_Trades(iTradesRow).Item("ScripName").ToString.Trim
                         iBodQty = 0
@@ -681,7 +681,7 @@ Public Class frmMain
 
                         sWireCat = "D"
                         For iTrdScrp = 0 To UBound(ds_Trades)
-                            If CDbl(ds_Trades(iTrdScrp).Item("ScripCode").ToString.Trim) = sBseCode Or CDbl(ds_Trades(iTrdScrp).Item("ScripCode").ToString.Trim) = iNseCode Then
+                            If CDbl(ds_Trades(iTrdScrp).Item("ScripCode").ToString.Trim) = iBseCode Or CDbl(ds_Trades(iTrdScrp).Item("ScripCode").ToString.Trim) = iNseCode Then
 
                                 If ds_Trades(iTrdScrp).Item("BuySell").ToString.Trim = "B" Then
                                     iBuyCount += 1
@@ -699,7 +699,7 @@ Public Class frmMain
                         dTotSellTraded = IIf(iSellCount <= 0, 0, dTotSellTraded / iSellCount)
 
 
-                        dCurrRate = GetCurrRateSingle(sBseCode, iNseCode, dStrikeRate, sWireCat, sExch, dSpanMgn, dExposureMGN)
+                        dCurrRate = GetCurrRateSingle(iBseCode, iNseCode, dStrikeRate, sWireCat, sExch, dSpanMgn, dExposureMGN)
                         iTotPrevQty = iBodQty + iBuyQty - iSellQty
 
                         dACS = Calc.CalcM2M(iBodQty, iBuyQty, dTotBuyTraded, iSellQty, dTotSellTraded, dCurrRate, dPrevPrice, sExch)
@@ -709,27 +709,27 @@ Public Class frmMain
                         dREAL_THV = Calc.CalcRtTHV(iBodQty, iBuyQty, dTotBuyTraded, iSellQty, dTotSellTraded, dCurrRate, sExch)
 
                         dREAL_SPAN = Calc.CalcRTSpan(iBodQty, iBuyQty, iSellQty, iTotPrevQty, sExch, dStrikeRate, dSpanMgn, dExposureMGN)
-                        dREAL_EXP = Calc.CalcRTOptPrem(iBodQty, iBuyQty, dTotBuyTraded, iSellQty, iTotPrevQty, sExch, dStrikeRate, dSpanMgn, dExposureMGN)
-                        dREALTOTSPAN = Calc.CalcRTOPTsp(iBodQty, iBuyQty, iSellQty, iTotPrevQty, sExch, dStrikeRate, dSpanMgn, dExposureMGN)
-                        dREAL_MTM = Calc.CalcRTOPTM2M(iBodQty, iBuyQty, iSellQty, dTotSellTraded, iTotPrevQty, sExch, dStrikeRate, dSpanMgn, dExposureMGN)
+                        dREAL_OPTPREM = Calc.CalcRTOptPrem(iBodQty, iBuyQty, dTotBuyTraded, iSellQty, iTotPrevQty, sExch, dStrikeRate, dSpanMgn, dExposureMGN)
+                        dREAL_OPTSP = Calc.CalcRTOPTsp(iBodQty, iBuyQty, iSellQty, iTotPrevQty, sExch, dStrikeRate, dSpanMgn, dExposureMGN)
+                        dREAL_OPTM2M = Calc.CalcRTOPTM2M(iBodQty, iBuyQty, iSellQty, dTotSellTraded, iTotPrevQty, sExch, dStrikeRate, dSpanMgn, dExposureMGN)
                         ' Only in this pass, for scrips that appear in trades but not in the
                         ' holdings, real span and option premium are subtracted from real ALB. The
                         ' holdings pass above stores real ALB as CalcRTALB returns it.
-                        dREAL_ALB += -dREAL_SPAN - dREAL_EXP
+                        dREAL_ALB += -dREAL_SPAN - dREAL_OPTPREM
 
 
                         dREAL_ALB = Math.Round(dREAL_ALB, 2)
                         dREAL_GHV = Math.Round(dREAL_GHV, 2)
                         dREAL_THV = Math.Round(dREAL_THV, 2)
                         dREAL_SPAN = Math.Round(dREAL_SPAN, 2)
-                        dREAL_EXP = Math.Round(dREAL_EXP, 2)
-                        dREALTOTSPAN = Math.Round(dREALTOTSPAN, 2)
-                        dREAL_MTM = Math.Round(dREAL_MTM, 2)
-                        ClientScripAddRowSingle(sClientCode, sBseCode, iNseCode, sScripName, iBodQty, dPrevPrice, iTotPrevQty, iBuyQty, iSellQty, dACS, sM2MMTM, sExch, dREAL_ALB, dREAL_GHV, dREAL_THV, dREAL_SPAN, dREAL_EXP, dREALTOTSPAN, dREAL_MTM)
+                        dREAL_OPTPREM = Math.Round(dREAL_OPTPREM, 2)
+                        dREAL_OPTSP = Math.Round(dREAL_OPTSP, 2)
+                        dREAL_OPTM2M = Math.Round(dREAL_OPTM2M, 2)
+                        ClientScripAddRowSingle(sClientCode, iBseCode, iNseCode, sScripName, iBodQty, dPrevPrice, iTotPrevQty, iBuyQty, iSellQty, dACS, sM2MMTM, sExch, dREAL_ALB, dREAL_GHV, dREAL_THV, dREAL_SPAN, dREAL_OPTPREM, dREAL_OPTSP, dREAL_OPTM2M)
                         ' Each trade-only scrip adds one slot holding its trade scrip code, so
                         ' later trades of the same scrip are skipped by the check above.
                         ReDim Preserve arrBseCodes(iPos)
-                        arrBseCodes(iPos) = sScripCode
+                        arrBseCodes(iPos) = iScripCode
 
                         iPos += 1
 
