@@ -832,7 +832,7 @@ Public Class frmWire
 
     End Sub
 
-    Private Sub ShowClientContactInformation(ByVal sClient As ClsClient)
+    Private Sub ShowClientContactInformation(ByVal p_clsClient As ClsClient)
         Try
             With GridConact
                 .Clear()
@@ -852,16 +852,16 @@ Public Class frmWire
                 .Rows.Item(7).Item(0) = "Mobile"
                 .Rows.Item(8).Item(0) = "Email"
                 .Rows.Item(9).Item(0) = "DpDetails"
-                .Rows.Item(0).Item(1) = sClient.Name
-                .Rows.Item(1).Item(1) = sClient.Add1
-                .Rows.Item(2).Item(1) = sClient.Add2
-                .Rows.Item(3).Item(1) = sClient.Add3
-                .Rows.Item(4).Item(1) = sClient.Tel1
-                .Rows.Item(5).Item(1) = sClient.Tel2
-                .Rows.Item(6).Item(1) = sClient.Fax
-                .Rows.Item(7).Item(1) = sClient.Mobile
-                .Rows.Item(8).Item(1) = sClient.Email
-                .Rows.Item(9).Item(1) = sClient.DpDetails
+                .Rows.Item(0).Item(1) = p_clsClient.Name
+                .Rows.Item(1).Item(1) = p_clsClient.Add1
+                .Rows.Item(2).Item(1) = p_clsClient.Add2
+                .Rows.Item(3).Item(1) = p_clsClient.Add3
+                .Rows.Item(4).Item(1) = p_clsClient.Tel1
+                .Rows.Item(5).Item(1) = p_clsClient.Tel2
+                .Rows.Item(6).Item(1) = p_clsClient.Fax
+                .Rows.Item(7).Item(1) = p_clsClient.Mobile
+                .Rows.Item(8).Item(1) = p_clsClient.Email
+                .Rows.Item(9).Item(1) = p_clsClient.DpDetails
             End With
 
         Catch ex As Exception
@@ -869,7 +869,7 @@ Public Class frmWire
         End Try
 
     End Sub
-    Private Sub ShowClientBrokrageInformation(ByVal sClient As ClsClient)
+    Private Sub ShowClientBrokrageInformation(ByVal p_clsClient As ClsClient)
         Try
             With GridBrokInfo
                 .Clear()
@@ -890,18 +890,18 @@ Public Class frmWire
                 .Rows.Item(9).Item(0) = "Nse_Dlv_Min"
                 .Rows.Item(10).Item(0) = "FaoBrkg_IFBuy"
                 .Rows.Item(11).Item(0) = "FaoBrkg_IFSell"
-                .Rows.Item(0).Item(1) = sClient.InterSettChrg
-                .Rows.Item(1).Item(1) = sClient.FundChrg
-                .Rows.Item(2).Item(1) = sClient.BSE_Trd
-                .Rows.Item(3).Item(1) = sClient.BSE_Dlv
-                .Rows.Item(4).Item(1) = sClient.BSE_Trd_Min
-                .Rows.Item(5).Item(1) = sClient.BSE_Dlv_Min
-                .Rows.Item(6).Item(1) = sClient.NSE_Trd
-                .Rows.Item(7).Item(1) = sClient.NSE_Dlv
-                .Rows.Item(8).Item(1) = sClient.NSE_Trd_Min
-                .Rows.Item(9).Item(1) = sClient.NSE_Dlv_Min
-                .Rows.Item(10).Item(1) = sClient.FAOBRKG_Buy
-                .Rows.Item(11).Item(1) = sClient.FAOBRKG_Sell
+                .Rows.Item(0).Item(1) = p_clsClient.InterSettChrg
+                .Rows.Item(1).Item(1) = p_clsClient.FundChrg
+                .Rows.Item(2).Item(1) = p_clsClient.BSE_Trd
+                .Rows.Item(3).Item(1) = p_clsClient.BSE_Dlv
+                .Rows.Item(4).Item(1) = p_clsClient.BSE_Trd_Min
+                .Rows.Item(5).Item(1) = p_clsClient.BSE_Dlv_Min
+                .Rows.Item(6).Item(1) = p_clsClient.NSE_Trd
+                .Rows.Item(7).Item(1) = p_clsClient.NSE_Dlv
+                .Rows.Item(8).Item(1) = p_clsClient.NSE_Trd_Min
+                .Rows.Item(9).Item(1) = p_clsClient.NSE_Dlv_Min
+                .Rows.Item(10).Item(1) = p_clsClient.FAOBRKG_Buy
+                .Rows.Item(11).Item(1) = p_clsClient.FAOBRKG_Sell
 
             End With
         Catch ex As Exception
