@@ -37,8 +37,8 @@ Partial Public Class MarketWatch
             Dim filter As String = ""
             ' Row 0 is the header, so only data rows can open a chain.
             If Grid.Selection.r1 > 0 Then
-                Dim obj1 As Object = Grid.Rows(Grid.Selection.r1)(cTOKEN)
-                If obj1 Is Nothing Then Exit Sub
+                Dim oToken As Object = Grid.Rows(Grid.Selection.r1)(cTOKEN)
+                If oToken Is Nothing Then Exit Sub
                 ' Only cash ("C") rows have a chain. It lists exchange "N" derivatives whose name
                 ' starts with the symbol.
                 If Grid.Rows(Grid.Selection.r1)(cEXCHTYPE) = "C" Then
