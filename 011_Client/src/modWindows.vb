@@ -1867,74 +1867,74 @@ Module modWindows
     ''' </summary>
     Public Sub DisplayBindingWindow(ByVal iFirstTime As Boolean)
         Try
-            Dim _0RDBtn As New System.Windows.Forms.RadioButton
-            Dim _1RDBtn As New System.Windows.Forms.RadioButton
-            Dim _2RDBtn As New System.Windows.Forms.RadioButton
+            Dim optNoBind As New System.Windows.Forms.RadioButton
+            Dim optBind As New System.Windows.Forms.RadioButton
+            Dim optTwoMachines As New System.Windows.Forms.RadioButton
             Dim lblText As New System.Windows.Forms.Label
             Dim OkB As New System.Windows.Forms.Button
             Dim frm As New System.Windows.Forms.Form
             Dim iTemp As Short = 5
-            _0RDBtn.Name = "A1"
-            _1RDBtn.Name = "A2"
-            _2RDBtn.Name = "A3"
-            frm.Controls.Add(_0RDBtn)
-            frm.Controls.Add(_1RDBtn)
-            frm.Controls.Add(_2RDBtn)
+            optNoBind.Name = "A1"
+            optBind.Name = "A2"
+            optTwoMachines.Name = "A3"
+            frm.Controls.Add(optNoBind)
+            frm.Controls.Add(optBind)
+            frm.Controls.Add(optTwoMachines)
             frm.Controls.Add(lblText)
             frm.Controls.Add(OkB)
             frm.AcceptButton = OkB
             frm.ShowInTaskbar = False
             frm.FormBorderStyle = Windows.Forms.FormBorderStyle.FixedDialog
-            _0RDBtn.BackColor = Color.Transparent
-            _1RDBtn.BackColor = Color.Transparent
-            _2RDBtn.BackColor = Color.Transparent
+            optNoBind.BackColor = Color.Transparent
+            optBind.BackColor = Color.Transparent
+            optTwoMachines.BackColor = Color.Transparent
             lblText.BackColor = Color.Transparent
-            _0RDBtn.AutoSize = True
-            _1RDBtn.AutoSize = True
-            _2RDBtn.AutoSize = True
+            optNoBind.AutoSize = True
+            optBind.AutoSize = True
+            optTwoMachines.AutoSize = True
             lblText.AutoSize = True
             frm.Text = "Bind"
             frm.MaximizeBox = False
             frm.MinimizeBox = False
-            _0RDBtn.Text = "Do not restrict my ID to this machine"
-            _1RDBtn.Text = "Restrict my ID to this machine (Bind)"
+            optNoBind.Text = "Do not restrict my ID to this machine"
+            optBind.Text = "Restrict my ID to this machine (Bind)"
 
             ' A2 is the default choice.
-            _1RDBtn.Checked = True
+            optBind.Checked = True
 
-            _2RDBtn.Text = "Allow me to login from two different machines."
-            _2RDBtn.Text = _2RDBtn.Text & vbNewLine & "(After selecting this option the next machine you login from will become your second "
-            _2RDBtn.Text = _2RDBtn.Text & vbNewLine & "bound machine. Login from more than two machines is not allowed.)"
+            optTwoMachines.Text = "Allow me to login from two different machines."
+            optTwoMachines.Text = optTwoMachines.Text & vbNewLine & "(After selecting this option the next machine you login from will become your second "
+            optTwoMachines.Text = optTwoMachines.Text & vbNewLine & "bound machine. Login from more than two machines is not allowed.)"
 
             lblText.Text = "Note: If you want to use Trader Terminal from any where other than you selected machines than you may use same login"
             lblText.Text = lblText.Text & vbNewLine & "        and password through our browser software by just login on www.brokerportal.example."
             OkB.Name = "OK"
             OkB.Text = "&OK"
-            _0RDBtn.Left = 10
-            _0RDBtn.Top = 25
+            optNoBind.Left = 10
+            optNoBind.Top = 25
             ' When A1 is hidden, A2 moves up to top 8 (iTemp 5 + 3). Otherwise it sits 3 pixels
             ' below A1.
             If Not iFirstTime Then
-                _0RDBtn.Visible = False
+                optNoBind.Visible = False
             Else
-                iTemp = _0RDBtn.Height + _0RDBtn.Top
+                iTemp = optNoBind.Height + optNoBind.Top
             End If
 
-            _1RDBtn.Left = _0RDBtn.Left
-            _1RDBtn.Top = iTemp + 3
+            optBind.Left = optNoBind.Left
+            optBind.Top = iTemp + 3
 
-            _2RDBtn.Left = _1RDBtn.Left
-            _2RDBtn.Top = _1RDBtn.Height + _1RDBtn.Top + 3
+            optTwoMachines.Left = optBind.Left
+            optTwoMachines.Top = optBind.Height + optBind.Top + 3
             ' Client type 1 also gets the note label and a larger 600 x 210 form.
             If GlobalParam.iClientType = 1 Then
-                lblText.Left = _2RDBtn.Left
-                lblText.Top = _2RDBtn.Height + _2RDBtn.Top + 5
+                lblText.Left = optTwoMachines.Left
+                lblText.Top = optTwoMachines.Height + optTwoMachines.Top + 5
                 OkB.Top = lblText.Top + lblText.Height + 8
                 frm.Height = 180 + 30
                 frm.Width = 600
             Else
                 lblText.Visible = False
-                OkB.Top = _2RDBtn.Top + _2RDBtn.Height + 8
+                OkB.Top = optTwoMachines.Top + optTwoMachines.Height + 8
                 frm.Height = 180
                 frm.Width = 500
             End If
@@ -1958,18 +1958,18 @@ Module modWindows
     ''' </summary>
     Private Sub Ok(ByVal sender As Object, ByVal e As EventArgs)
         Try
-            Dim ONRD As RadioButton
-            Dim ONRD_1 As RadioButton
-            Dim ONRD_2 As RadioButton
+            Dim optNoBind As RadioButton
+            Dim optBind As RadioButton
+            Dim optTwoMachines As RadioButton
             Dim bMsg As Boolean = False
             Dim B As Button
             Dim frm As Form
             B = CType(sender, Button)
             frm = B.Parent
-            ONRD = CType(frm.Controls("A1"), RadioButton)
-            ONRD_1 = CType(frm.Controls("A2"), RadioButton)
-            ONRD_2 = CType(frm.Controls("A3"), RadioButton)
-            If ONRD_1.Checked Then
+            optNoBind = CType(frm.Controls("A1"), RadioButton)
+            optBind = CType(frm.Controls("A2"), RadioButton)
+            optTwoMachines = CType(frm.Controls("A3"), RadioButton)
+            If optBind.Checked Then
                 bMsg = True
                 If GlobalParam.iPLMsAllowed = 1 Then
                     frm.Close()
@@ -1979,7 +1979,7 @@ Module modWindows
                     Call WebSerMethod.setPLMsAllowed(g_OrderRequestCode, 1)
                 End If
 
-            ElseIf ONRD_2.Checked Then
+            ElseIf optTwoMachines.Checked Then
                 bMsg = True
                 If GlobalParam.iPLMsAllowed = 2 Then
                     frm.Close()
@@ -1992,10 +1992,10 @@ Module modWindows
             End If
             ' Any choice other than A1 sends both switches with (1,1). A2 also sends (0,2). The
             ' local flags are then set to bound.
-            If Not ONRD.Checked Then
+            If Not optNoBind.Checked Then
                 Call WebSerMethod.SetPLMONOFFReq(1, 1)
                 Call WebSerMethod.SetBindingONOFFReq(1, 1)
-                If ONRD_1.Checked Then
+                If optBind.Checked Then
                     Call WebSerMethod.SetPLMONOFFReq(0, 2)
                     Call WebSerMethod.SetBindingONOFFReq(0, 2)
                 End If
