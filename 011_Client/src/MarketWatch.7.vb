@@ -292,9 +292,9 @@ Partial Public Class MarketWatch
             Grid.SetCellStyle(RowNo, Grid.Cols(cLASTRATE).Index, getBColorMW(Grid.Rows(RowNo).Item(cLASTRATE), dLastRate, RowNo))
             Grid.Rows(RowNo).Item(cIndicator) = getIconMW(Grid.Rows(RowNo).Item(cLASTRATE), dLastRate)
 
-            Grid.Rows(RowNo).Item(cLASTRATE) = CDbl(dLastRate)
-            Grid.Rows(RowNo).Item(cPCHG) = CDbl(dPerCnage)
-            Grid.Rows(RowNo).Item(cPRCLOSE) = CDbl(dPreviousClose)
+            Grid.Rows(RowNo).Item(cLASTRATE) = dLastRate
+            Grid.Rows(RowNo).Item(cPCHG) = dPerCnage
+            Grid.Rows(RowNo).Item(cPRCLOSE) = dPreviousClose
             ' "hh" is the 12-hour clock and has no AM/PM marker.
             Grid.Rows(RowNo).Item(cTIME) = Format(dtTime, "hh:mm:ss")
         Catch ex As Exception

@@ -1004,18 +1004,18 @@ Module modWindows
                 Dim objOrdSender As New OrderSender
                 ' A price of 0 and a non-zero stop-loss are passed as the two flag arguments; the
                 ' same expressions go to SavePlaceOrder1 below.
-                objOrdSender.CreateAndSendCashOrder(0, CStr(sBuySell), CStr(sScrip), CInt(iQty), 0, 0, 0, 0, CStr(sExch), CStr(sSeries), CInt(lDisQty), (dPrice = 0), CDbl(dPrice), CDbl(dSLPrice), CBool(bIOC), Not (dSLPrice = 0), CInt(lScripCode), CStr(False), CInt(GlobalParam.MxLocalOrderID), True, False, False, 0, "D", False, sALIASCode, False, sLocalOrderID)
+                objOrdSender.CreateAndSendCashOrder(0, sBuySell, sScrip, iQty, 0, 0, 0, 0, sExch, sSeries, lDisQty, (dPrice = 0), dPrice, dSLPrice, bIOC, Not (dSLPrice = 0), CInt(lScripCode), CStr(False), GlobalParam.MxLocalOrderID, True, False, False, 0, "D", False, sALIASCode, False, sLocalOrderID)
             Else
                 sInstrumentType = getInstrumentType(lScripCode)
                 lExpiry = DR(0)("Expiry")
                 lStrikeRate = DR(0)("StrikeRate")
                 sCPType = CStr(DR(0)("CPType"))
                 Dim objOrdSender As New OrderSender
-                objOrdSender.CreateAndSendFOOrder(0, CStr(sBuySell), CStr(sScrip), CInt(iQty), 0, 0, 0, 0, CStr(sExch), CStr(sInstrType), CStr(sInstrumentType), CLng(lExpiry), CLng(lStrikeRate), CStr(sCPType), (dPrice = 0), CDbl(dPrice), CDbl(dSLPrice), CBool(bIOC), Not (dSLPrice = 0), CInt(lScripCode), CStr(False), CInt(GlobalParam.MxLocalOrderID), True, False, False, 0, CStr(sALIASCode), False, sLocalOrderID)
+                objOrdSender.CreateAndSendFOOrder(0, sBuySell, sScrip, iQty, 0, 0, 0, 0, sExch, sInstrType, sInstrumentType, lExpiry, lStrikeRate, sCPType, (dPrice = 0), dPrice, dSLPrice, bIOC, Not (dSLPrice = 0), CInt(lScripCode), CStr(False), GlobalParam.MxLocalOrderID, True, False, False, 0, sALIASCode, False, sLocalOrderID)
             End If
             ' The order is recorded locally after it is handed to the sender, for cash and F&O
             ' alike, with day validity.
-            Module1.SavePlaceOrder1(GlobalParam.MxLocalOrderID, (dPrice = 0), Not (dSLPrice = 0), CLng(lScripCode), CStr("P"), CStr(sScrip), CStr(sBuySell), CInt(iQty), CDbl(dPrice), CDbl(dSLPrice), CStr(sInstrType), CInt(lDisQty), CStr(sExch), False, "D", sLocalOrderID, Custom.OrderValidity.Day, Module1.GetDate)
+            Module1.SavePlaceOrder1(GlobalParam.MxLocalOrderID, (dPrice = 0), Not (dSLPrice = 0), lScripCode, "P", sScrip, sBuySell, iQty, dPrice, dSLPrice, sInstrType, lDisQty, sExch, False, "D", sLocalOrderID, Custom.OrderValidity.Day, Module1.GetDate)
             Return ""
 
         Catch ex As Exception
