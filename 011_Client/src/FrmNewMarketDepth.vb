@@ -78,7 +78,7 @@ Public Class FrmNewMarketDepth
         lblTotalQty.Text = 0
         lblvalue.Text = 0
 
-        TokenNo = CStr(Scripcode)
+        TokenNo = Scripcode
         ' Exchange is set before Symbol because the Symbol setter builds the window title from it.
         Exchange = Exch
 
@@ -86,7 +86,7 @@ Public Class FrmNewMarketDepth
         Me.ExchType = ExchType
 
         With MarketDepth
-            .TokenNo = CStr(Scripcode)
+            .TokenNo = Scripcode
             .Exchange = Exch
 
             .Symbol = Symbol

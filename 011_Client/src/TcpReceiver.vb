@@ -1410,7 +1410,7 @@ Exit_Here:
                     End If
                     frmMsg.ConfirmationsMess(strMsgSnd, False, False)
 
-                    frmMDI.Write2MsgBoard(strMsgSnd, True, CType(shtSide, Short), oBRes.ClientCode)
+                    frmMDI.Write2MsgBoard(strMsgSnd, True, shtSide, oBRes.ClientCode)
                 End If
             End If
         Catch ex As Exception
@@ -1533,7 +1533,7 @@ Exit_Here:
                         strMsg1 += "...."
                     End If
                     frmMsg.ConfirmationsMess(strMsg1, False, False)
-                    frmMDI.Write2MsgBoard(strMsg1, True, CType(shtSide, Short), ClientCode)
+                    frmMDI.Write2MsgBoard(strMsg1, True, shtSide, ClientCode)
                 End If
             End If
 

@@ -1087,7 +1087,7 @@ Public Class frmMarketAnal
                     ' Change and percent are stored as formatted strings, while PreviousClose is
                     ' stored as a Double.
                     myGrid.Rows(GridFirstIndex).Cells(cCHANGE).Value = Format((ValueChange), "#0.00")
-                    myGrid.Rows(GridFirstIndex).Cells(cPCHANGE).Value = Format(CDbl(ValueToSearch), "#0.00")
+                    myGrid.Rows(GridFirstIndex).Cells(cPCHANGE).Value = Format(ValueToSearch, "#0.00")
 
                 End If
                 GridFirstIndex = -1
@@ -1180,7 +1180,7 @@ Public Class frmMarketAnal
                             grTopGainer.Rows(GridFirstIndex).Cells(cExchType).Value = Trim(drArr(0).Item(cExchType))
                             grTopGainer.Rows(GridFirstIndex).Cells(cPreviousClose).Value = PreRate
                             grTopGainer.Rows(GridFirstIndex).Cells(cCHANGE).Value = Format((NewRate), "#0.00")
-                            grTopGainer.Rows(GridFirstIndex).Cells(cPCHANGE).Value = Format(CDbl(ValueToSearch), "#0.00")
+                            grTopGainer.Rows(GridFirstIndex).Cells(cPCHANGE).Value = Format(ValueToSearch, "#0.00")
 
                             ' The insert moves the old row down one when it sat at or after
                             ' GridFirstIndex. With no old row, index m_TopGainerNoOfRow is the row
@@ -1231,7 +1231,7 @@ Public Class frmMarketAnal
                         grTopLosser.Rows(GridFirstIndex).Cells(cExchType).Value = Trim(drArr(0).Item(cExchType))
                         grTopLosser.Rows(GridFirstIndex).Cells(cPreviousClose).Value = PreRate
                         grTopLosser.Rows(GridFirstIndex).Cells(cCHANGE).Value = Format((NewRate), "#0.00")
-                        grTopLosser.Rows(GridFirstIndex).Cells(cPCHANGE).Value = Format(CDbl(ValueToSearch), "#0.00")
+                        grTopLosser.Rows(GridFirstIndex).Cells(cPCHANGE).Value = Format(ValueToSearch, "#0.00")
 
                         If GridFirstIndex <= GridLastIndex Then
                             GridLastIndex += 1
