@@ -117,15 +117,15 @@ Partial Public Class MainMDI
                 objReportWin = activewin
                 ' Tab 0 is orders, tab 1 is trades and tab 2 is net positions. Any other tab opens
                 ' nothing.
-                If objReportWin.TabCtrl.SelectedIndex = 0 Then
+                If objReportWin.TabCtrl.SelectedIndex = enuReport.ORDERBOOK Then
                     If objReportWin.grOrders.Rows.Count <= 0 Then Exit Sub
                     objMWNode = objReportWin.grOrders.CurrentRow
-                ElseIf objReportWin.TabCtrl.SelectedIndex = 2 Then
+                ElseIf objReportWin.TabCtrl.SelectedIndex = enuReport.NETPOSITION Then
                     ' The net position grid needs at least two rows, while the orders and trades
                     ' grids need only one.
                     If objReportWin.grNetPos.Rows.Count <= 1 Then Exit Sub
                     objMWNode = objReportWin.grNetPos.CurrentRow
-                ElseIf objReportWin.TabCtrl.SelectedIndex = 1 Then
+                ElseIf objReportWin.TabCtrl.SelectedIndex = enuReport.TRADEBOOK Then
                     If objReportWin.grTrades.Rows.Count <= 0 Then Exit Sub
                     objMWNode = objReportWin.grTrades.CurrentRow
                 Else

@@ -377,13 +377,13 @@ Partial Public Class frmReport
         Try
             ' Only the orders, trades, net-position and holdings tabs have a grid to export;
             ' holdings picks the equity or commodity grid from the exchange combo.
-            If TabCtrl.SelectedIndex = 0 Then
+            If TabCtrl.SelectedIndex = enuReport.ORDERBOOK Then
                 grGrid = grOrders
-            ElseIf TabCtrl.SelectedIndex = 1 Then
+            ElseIf TabCtrl.SelectedIndex = enuReport.TRADEBOOK Then
                 grGrid = grTrades
-            ElseIf TabCtrl.SelectedIndex = 2 Then
+            ElseIf TabCtrl.SelectedIndex = enuReport.NETPOSITION Then
                 grGrid = grNetPos
-            ElseIf TabCtrl.SelectedIndex = 5 Then
+            ElseIf TabCtrl.SelectedIndex = enuReport.HOLDING Then
                 If cmbHoldingExch.SelectedIndex = 0 Then
                     grGrid = grHoldings
                 Else
@@ -395,7 +395,7 @@ Partial Public Class frmReport
                 ' On every tab but holdings an extra Expiry field is written just before the
                 ' DealerMaster.Expiry column, so the header has one more field than the grid has
                 ' columns.
-                If iRow = Custom.DealerMaster.Expiry And TabCtrl.SelectedIndex <> 5 Then
+                If iRow = Custom.DealerMaster.Expiry And TabCtrl.SelectedIndex <> enuReport.HOLDING Then
                     sValues = sValues & "Expiry" & ","
                 End If
                 sValues = sValues & grGrid.Columns(iRow).HeaderText & ","
@@ -406,7 +406,7 @@ Partial Public Class frmReport
                     If grGrid.Rows(iRow).Cells(iCol).Value Is Nothing Then
                         sValues = sValues & ","
                     Else
-                        If iCol = Custom.DealerMaster.Expiry And TabCtrl.SelectedIndex <> 5 Then
+                        If iCol = Custom.DealerMaster.Expiry And TabCtrl.SelectedIndex <> enuReport.HOLDING Then
                             'Added for Expiry Date
                             If grGrid.Rows(iRow).Cells(Custom.DealerMaster.OrderInfo.BuySell).Value = "D" Then
                                 sEqt = "ScripCode=" & grGrid.Rows(iRow).Cells(Custom.DealerMaster.ScripCode).Value
