@@ -95,11 +95,11 @@ Public Module Module1
 
     '//This function can convert a BYTE() buffier to an appropriate STRUCTURE type
     Public Function BuildStru(ByVal Buff() As Byte, ByVal MyType As Type) As Object
-        Dim hangle As GCHandle
+        Dim handle As GCHandle
         Try
-            hangle = GCHandle.Alloc(Buff, GCHandleType.Pinned)
-            BuildStru = Marshal.PtrToStructure(hangle.AddrOfPinnedObject(), MyType)
-            hangle.Free()
+            handle = GCHandle.Alloc(Buff, GCHandleType.Pinned)
+            BuildStru = Marshal.PtrToStructure(handle.AddrOfPinnedObject(), MyType)
+            handle.Free()
         Catch ex As Exception
             ' Mono cannot marshal a Date field (Tick_Data, EODResponse): MyFunc reads it field by field.
             Return Functions.MyFunc.BuildStru(Buff, MyType)

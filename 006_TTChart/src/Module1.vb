@@ -8,9 +8,9 @@ Module Module1
             ' Pinning keeps Buff from moving while its address is read. Buff must hold at least
             ' the marshaled size of MyType.
             Dim handle As GCHandle = GCHandle.Alloc(Buff, GCHandleType.Pinned)
-            Dim aa As Object = Marshal.PtrToStructure(handle.AddrOfPinnedObject(), MyType)
+            Dim packet As Object = Marshal.PtrToStructure(handle.AddrOfPinnedObject(), MyType)
             handle.Free()
-            Return aa
+            Return packet
         Catch ex As Exception
             ' Mono cannot marshal a Date field (Tick_Data, EODResponse): MyFunc reads it field by field.
             Return Functions.MyFunc.BuildStru(Buff, MyType)

@@ -310,10 +310,10 @@ EndDQ:
     Public Shared Function BuildStru(ByVal Buff() As Byte, ByVal MyType As Type) As Object
         Try
             If Buff Is Nothing OrElse Buff.Length < Marshal.SizeOf(MyType) Then Return Nothing
-            Dim handle1 As GCHandle = GCHandle.Alloc(Buff, GCHandleType.Pinned)
-            Dim obj1 As Object = Marshal.PtrToStructure(handle1.AddrOfPinnedObject, MyType)
-            handle1.Free()
-            Return obj1
+            Dim handle As GCHandle = GCHandle.Alloc(Buff, GCHandleType.Pinned)
+            Dim packet As Object = Marshal.PtrToStructure(handle.AddrOfPinnedObject, MyType)
+            handle.Free()
+            Return packet
         Catch ex As Exception
 
         End Try
