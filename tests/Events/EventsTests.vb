@@ -2,7 +2,7 @@ Imports System.Reflection
 
 <Assembly: CollectionBehavior(DisableTestParallelization:=True)>
 
-' Controls whose events had no handler joined (issue 11), driven through their events.
+' Controls whose events had no handler joined, driven through their events.
 Public Class EventsTests
 
     ''' <summary>What the login leaves for these windows: the server time and the settings.</summary>

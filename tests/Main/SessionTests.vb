@@ -166,13 +166,13 @@ Friend Module Session
     End Function
 End Module
 
-' Login and session jobs of the terminal (M-3 ... M-22), each from the login window.
+' Login and session jobs of the terminal, each from the login window.
 Public Class SessionTests
     Public Sub New()
         Session.Start()
     End Sub
 
-    ' M-3: a client code the broker does not know is refused, and the login window stays usable.
+    ' A client code the broker does not know is refused, and the login window stays usable.
     <Fact>
     Public Sub UnknownClientCodeLeavesTheLoginWindowUsable()
         LoggedOut()
@@ -184,7 +184,7 @@ Public Class SessionTests
         Assert.Equal("", g_OrderRequestCode)
     End Sub
 
-    ' M-3, M-4: a TOTP user's authenticator code moves the dialog on to the PIN, and the PIN logs in.
+    ' A TOTP user's authenticator code moves the dialog on to the PIN, and the PIN logs in.
     <Fact>
     Public Sub TotpThenPinLogsIn()
         LoggedOut()
@@ -194,7 +194,7 @@ Public Class SessionTests
         Assert.Null(frmLogin)
     End Sub
 
-    ' M-4: Forgot MPIN after the TOTP asks OTP and date of birth, then sets the new PIN twice.
+    ' Forgot MPIN after the TOTP asks OTP and date of birth, then sets the new PIN twice.
     <Fact>
     Public Sub ForgotMpinSetsANewPin()
         LoggedOut()
@@ -217,7 +217,7 @@ Public Class SessionTests
         Assert.DoesNotContain("Cannot find table", Seen())
     End Sub
 
-    ' M-6: dealers and managers log in with the manager build, each in his role.
+    ' Dealers and managers log in with the manager build, each in his role.
     <Fact>
     Public Sub DealerAndManagerLogInWithTheManagerBuild()
         AppUserRights.AppRights.MyRights = 5
@@ -327,7 +327,7 @@ Public Class SessionTests
         End Try
     End Sub
 
-    ' M-11, M-12: Reconnect is offered when the broadcast link drops and withdrawn once it is back.
+    ' Reconnect is offered when the broadcast link drops and withdrawn once it is back.
     <Fact>
     Public Sub ReconnectFollowsTheBroadcastLink()
         Dim l As New TcpListener(IPAddress.Loopback, 0)
@@ -351,7 +351,7 @@ Public Class SessionTests
         End Try
     End Sub
 
-    ' M-13: Lock, then Unlock gives the terminal back; a lock also ends with the session.
+    ' Lock, then Unlock gives the terminal back; a lock also ends with the session.
     <Fact>
     Public Sub UnlockUndoesLock()
         LoggedIn("CLIENT1", "15011990", "123456")
@@ -366,7 +366,7 @@ Public Class SessionTests
         Assert.False(g_IsLock)
     End Sub
 
-    ' M-16: My Account › Profile › Password change after an OTP login changes it on the server,
+    ' My Account › Profile › Password change after an OTP login changes it on the server,
     ' typed again after a wrong old password.
     <Fact>
     Public Sub PasswordChangeReachesTheServer()
@@ -384,7 +384,7 @@ Public Class SessionTests
         Assert.NotNull(BrokerServer.Program.Data.CheckPassword("CLIENT1", "NEWPASS77"))
     End Sub
 
-    ' M-47: the tick view and the watch's Tick List list the scrip's ticks up to now, none of the
+    ' The tick view and the watch's Tick List list the scrip's ticks up to now, none of the
     ' day's later ones.
     <Fact>
     Public Sub TickViewListsTheTicksUpToNow()
@@ -408,7 +408,7 @@ Public Class SessionTests
         End Try
     End Sub
 
-    ' M-17: the manager build's Unlock Terminal finds the client's owner and asks his IWIN password,
+    ' The manager build's Unlock Terminal finds the client's owner and asks his IWIN password,
     ' which stays his: it opens a second unlock as well.
     <Fact>
     Public Sub UnlockTerminalAsksTheOwnersPassword()
@@ -433,7 +433,7 @@ Public Class SessionTests
         Assert.Equal(2, Shown.Where(Function(s) s = "Account unlocked for CLIENT1").Count)
     End Sub
 
-    ' M-21: Settings › Links › evrera opens the broker's site (for a dealer, who types a client first).
+    ' Settings › Links › evrera opens the broker's site (for a dealer, who types a client first).
     <Fact>
     Public Sub EvreraLinkOpensTheSite()
         DealerLoggedIn()
@@ -442,7 +442,7 @@ Public Class SessionTests
         Browser("evrera Website").Close()
     End Sub
 
-    ' M-22: Market › Mutual Fund opens the fund site with the broker's one-time token.
+    ' Market › Mutual Fund opens the fund site with the broker's one-time token.
     <Fact>
     Public Sub MutualFundOpensWithAToken()
         LoggedIn("CLIENT1", "15011990", "123456")
@@ -455,7 +455,7 @@ Public Class SessionTests
         Browser("Mutual Fund").Close()
     End Sub
 
-    ' M-101, M-102: logout after Special Orders › OFS and OTB were opened brings the login window back.
+    ' Logout after Special Orders › OFS and OTB were opened brings the login window back.
     <Fact>
     Public Sub LogoutAfterOfsAndOtbShowsTheLoginWindow()
         LoggedIn("CLIENT1", "15011990", "123456")
@@ -465,7 +465,7 @@ Public Class SessionTests
         Assert.True(frmLogin IsNot Nothing AndAlso frmLogin.Visible, Seen())
     End Sub
 
-    ' M-41: the market depth (F5) and the combined snap of a watch row, left expanded last time,
+    ' The market depth (F5) and the combined snap of a watch row, left expanded last time,
     ' open as wide as the scrip's segment needs: a cash row's details pane (OHLC, DPR, pivots)
     ' shows whole, with its pivot levels, and an F&O row's as the window's expander lays it out.
     <Fact>

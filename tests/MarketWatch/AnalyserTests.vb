@@ -1,6 +1,6 @@
 Imports System.Runtime.InteropServices
 
-' The market analyser and market-status messages fed from the broadcast (M-50 ... M-52).
+' The market analyser and market-status messages fed from the broadcast.
 Public Class AnalyserTests
 
     Public Sub New()

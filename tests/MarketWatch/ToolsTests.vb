@@ -1,6 +1,6 @@
 Imports System.Runtime.InteropServices
 
-' The tool windows of the market side: option pricing and price alerts (M-55 ... M-57).
+' The tool windows of the market side: option pricing and price alerts.
 Public Class ToolsTests
 
     Public Sub New()

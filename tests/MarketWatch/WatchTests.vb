@@ -1,6 +1,6 @@
 Imports System.IO
 
-' Market-watch jobs (M-27 ... M-38) through the program's own handlers.
+' Market-watch jobs through the program's own handlers.
 Public Class WatchTests
 
     Public Sub New()

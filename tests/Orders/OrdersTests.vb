@@ -1,4 +1,4 @@
-' Order jobs (M-61 ... M-80) through the program's own order windows, senders and receivers,
+' Order jobs through the program's own order windows, senders and receivers,
 ' against the broker stand-in.
 Public Class OrdersTests
     Public Sub New()
@@ -18,7 +18,7 @@ Public Class OrdersTests
         Return g_DSOrderHistory.Tables(0).Rows(g_DSOrderHistory.Tables(0).Rows.Count - 1)
     End Function
 
-    ' M-61, M-62, M-80: the cash window opens for the scrip; Submit places the order, and the
+    ' The cash window opens for the scrip; Submit places the order, and the
     ' broker's confirmation reaches the order's row.
     <Fact>
     Public Sub CashOrderWindowPlacesTheOrder()
@@ -35,7 +35,7 @@ Public Class OrdersTests
         Assert.Equal("", Errors)
     End Sub
 
-    ' M-62: the order book's Modify and Cancel open the window on the order and change it.
+    ' The order book's Modify and Cancel open the window on the order and change it.
     <Fact>
     Public Sub CashOrderIsModifiedThenCancelled()
         PlaceCash(0, 1594, 2, "1500.00")
@@ -50,7 +50,7 @@ Public Class OrdersTests
         Assert.Equal("", Errors)
     End Sub
 
-    ' M-62: the exchange's warning on the scrip is shown before the confirmation; an order the
+    ' The exchange's warning on the scrip is shown before the confirmation; an order the
     ' broker's RMS refuses (no holding to sell) shows as rejected; one refused after a new login
     ' (same local id) is reported under itself.
     <Fact>
@@ -111,7 +111,7 @@ Public Class OrdersTests
         Return fReports
     End Function
 
-    ' M-63, M-64, M-65: the derivative window places a lot of an F&O, currency or commodity contract.
+    ' The derivative window places a lot of an F&O, currency or commodity contract.
     <Theory>
     <InlineData("N", "D", 35001L, 75)>
     <InlineData("N", "U", 1001L, 1000)>
@@ -124,7 +124,7 @@ Public Class OrdersTests
         Assert.Equal(lot, CInt(Book(code).Last()("Qty")))
     End Sub
 
-    ' M-62: an order window shows the required margin the broker computes from its quantity and
+    ' An order window shows the required margin the broker computes from its quantity and
     ' price (each look-up closes its reply, so the two connections a host allows stay free for
     ' the windows opened after it).
     <Fact>
@@ -146,7 +146,7 @@ Public Class OrdersTests
         Submit(OrderFOOdinWin, "btnSubmit_Click")
     End Sub
 
-    ' M-63, M-64, M-82: an F&O and a currency order are placed, modified and cancelled as such;
+    ' An F&O and a currency order are placed, modified and cancelled as such;
     ' a buy above the client's margin (a currency lot counted in units) comes back rejected with
     ' the broker's reason.
     <Theory>
@@ -173,7 +173,7 @@ Public Class OrdersTests
         Assert.Contains(Confirmations(), Function(m) m.Contains("Insufficient margin"))
     End Sub
 
-    ' M-66: an after-market order window says so (a normal one does not), and its order is
+    ' An after-market order window says so (a normal one does not), and its order is
     ' placed, flagged as after hours in the broker's book.
     <Fact>
     Public Sub AfterMarketOrderIsPlaced()
@@ -187,7 +187,7 @@ Public Class OrdersTests
         Assert.Equal({"2700", "Y"}, {CDec(Book(2885).Last()("Rate")).ToString("0"), CStr(Book(2885).Last()("AfterHours"))})
     End Sub
 
-    ' M-67: a bracket order places the entry with its stop-loss and profit legs; the
+    ' A bracket order places the entry with its stop-loss and profit legs; the
     ' confirmation names each leg's own prices.
     <Fact>
     Public Sub BracketOrderPlacesThreeLegs()
@@ -218,7 +218,7 @@ Public Class OrdersTests
         Return New Date(1980, 1, 1).AddSeconds(CLng(BrokerServer.Program.Data.FindScrip(exch, "D", code)("Expiry"))).ToString("ddMMMyyyy")
     End Function
 
-    ' M-69: a bracket order on a futures or an options contract opens with the contract's expiry,
+    ' A bracket order on a futures or an options contract opens with the contract's expiry,
     ' option type, strike and lot, and places the entry with its stop-loss and profit legs.
     <Theory>
     <InlineData(35001L, "24900.00", "25110.00", "25100.00", "24000.00", "", "")>
@@ -238,7 +238,7 @@ Public Class OrdersTests
         Assert.Equal({"S", "B", "B"}, Book(code).Skip(n).Select(Function(o) CStr(o("BuySell"))).ToArray)
     End Sub
 
-    ' M-67: a bracket order the broker refuses is reported under itself, not under the refused
+    ' A bracket order the broker refuses is reported under itself, not under the refused
     ' one before it, nor under an earlier login's refused one of the same local ids.
     <Fact>
     Public Sub RefusedBracketIsReportedUnderItself()
@@ -253,7 +253,7 @@ Public Class OrdersTests
         Assert.True(again.Any AndAlso again.All(Function(m) m.Contains("INFY 3000")), String.Join(vbLf, again))
     End Sub
 
-    ' M-70: the charges of the order on screen (from the brokerage calculator the settings name),
+    ' The charges of the order on screen (from the brokerage calculator the settings name),
     ' the pay-later (MTF) opt-in of the client, and a pay-later order booked as MTF.
     <Fact>
     Public Sub ChargesAndPayLaterStatusComeFromTheBroker()
@@ -272,7 +272,7 @@ Public Class OrdersTests
         Assert.Equal("Y", CStr(Book(2885).Last()("MTFFlag")))
     End Sub
 
-    ' M-73: a second basket is built after the first is placed: the client's own code is filled
+    ' A second basket is built after the first is placed: the client's own code is filled
     ' in again (a client cannot type one), so Add takes the next order.
     <Fact>
     Public Sub SecondBasketIsBuiltAfterPlace()
@@ -295,7 +295,7 @@ Public Class OrdersTests
         f.Close()
     End Sub
 
-    ' M-73: NSE > Futures > NIFTY and NSE > Options > NIFTY (its option types listed) go into the
+    ' NSE > Futures > NIFTY and NSE > Options > NIFTY (its option types listed) go into the
     ' basket, each found by its expiry as Add finds it, and Place sends both.
     <Fact>
     Public Sub BasketTakesAnNseFutureAndAnOption()
@@ -318,7 +318,7 @@ Public Class OrdersTests
         Assert.True(Pump(Function() Book(35001).Length + Book(35002).Length = n + 2), String.Join(vbLf, Shown) & Errors())
     End Sub
 
-    ' M-30: MCX > Futures > GOLD in the scrip bar lists the contract's expiry, and Add hands the
+    ' MCX > Futures > GOLD in the scrip bar lists the contract's expiry, and Add hands the
     ' contract to the watch.
     <Fact>
     Public Sub GoldFutureIsAddedFromTheScripBar()
@@ -337,7 +337,7 @@ Public Class OrdersTests
         Assert.Equal({"M", "D", "4001"}, added)
     End Sub
 
-    ' M-71: an F&O order above the exchange's 20-lot limit goes out in slices.
+    ' An F&O order above the exchange's 20-lot limit goes out in slices.
     <Fact>
     Public Sub LargeFuturesOrderIsSliced()
         Dim n As Integer = Book(35002).Length
@@ -349,7 +349,7 @@ Public Class OrdersTests
         Assert.Contains(Shown, Function(m) m.Contains("single order quantity specified by N."))
     End Sub
 
-    ' M-61: a dealer's cash order goes out as 012's binary OrderPacket through SendOrderOnWeb
+    ' A dealer's cash order goes out as 012's binary OrderPacket through SendOrderOnWeb
     ' (PlaceOrderNew) and lands in the broker's book through its RMS. The broker's replies come
     ' back on the window thread; the test waits for them, since xunit waits for a reply still
     ' queued there when the test ends, and no window loop runs then.
@@ -389,7 +389,7 @@ Public Class OrdersTests
         Assert.True(Pump(Function() modWindows.TCPWraper.IsServerConnected))
     End Sub
 
-    ' M-65, M-80, M-84: an MCX future sold, then bought back, at market on 012's broadcast link to
+    ' An MCX future sold, then bought back, at market on 012's broadcast link to
     ' the feed: the exchange's confirmation and the trade reach the trade book and the
     ' Confirmations pane.
     <Fact>
@@ -407,7 +407,7 @@ Public Class OrdersTests
             Dim lines As Func(Of String()) = Function() Confirmations().Where(Function(m) m.Contains("BUY GOLD") AndAlso (m.Contains("confirmed by exchange") OrElse m.StartsWith("Trade confirmation"))).ToArray
             Assert.True(Pump(Function() g_DSTradesEquity.Tables(0).Select("ScripCode='4001'").Length = 2 AndAlso lines().Length = 2), String.Join(vbLf, Confirmations()) & Errors())
             Assert.Contains(lines(), Function(m) m.Contains("MCX Order ID: ") AndAlso m.Contains("MCX Trade ID"))
-            ' M-73: a GTD sell above the market, as the basket places it (its date picker holds the time of day too),
+            ' A GTD sell above the market, as the basket places it (its date picker holds the time of day too),
             ' is confirmed by exchange as GTD till that day, which the order's row then holds; the basket
             ' finds the contract from MCX > Futures > GOLD and its expiry, as its Add does (GetScripCode)
             Dim f As New frmBasketOrder With {.MdiParent = frmMDI}
@@ -433,7 +433,7 @@ Public Class OrdersTests
         End Try
     End Sub
 
-    ' M-63, M-64, M-80: an F&O, a currency and a BSE currency future sold, then bought back, at
+    ' An F&O, a currency and a BSE currency future sold, then bought back, at
     ' market on 012's broadcast link to the feed: the buy's trade confirmation (in its segment's
     ' layout) shows the lot and the price it was filled at in the Confirmations pane.
     <Theory>
@@ -552,7 +552,7 @@ Public Class OrdersTests
         Assert.Equal({"5", upTo.ToString("d")}, {CStr(o("OrderValidity")), CDate(o("OrderValidityUpTo")).ToString("d")})
     End Sub
 
-    ' M-73: the basket's Total Qty shows the quantity typed in it, left of its spin buttons (Mono
+    ' The basket's Total Qty shows the quantity typed in it, left of its spin buttons (Mono
     ' draws right-aligned text of an up-down box under them).
     <Fact>
     Public Sub BasketTotalQtyShowsTheTypedQuantity()
