@@ -213,7 +213,7 @@ Public Class QUAVOTRA
             End Try
         ElseIf DataType = MyStringType.IPadd Then
             Try
-                If IPAddressPattern.IsMatch(Me.Text.ToString) = False Then
+                If IPAddressPattern.IsMatch(Me.Text) = False Then
                     Throw New Exception("Improper IP Address")
                 End If
             Catch
@@ -221,7 +221,7 @@ Public Class QUAVOTRA
             End Try
         ElseIf DataType = MyStringType.eMail Then
             Try
-                If EMailIDPattern.IsMatch(Me.Text.ToString) = False Then
+                If EMailIDPattern.IsMatch(Me.Text) = False Then
                     Throw New Exception("Improper EMail ID")
                 End If
             Catch

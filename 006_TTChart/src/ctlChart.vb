@@ -378,7 +378,7 @@ Public Class ctlChart
         Try
             stTick.LTP = LTP
             stTick.LTV = LTV
-            dtsec = SecondsFrom1980ToDt(CType(dtDateTime, Double))
+            dtsec = SecondsFrom1980ToDt(dtDateTime)
             stTick.jDate = StockChartX1.ToJulianDateEx(dtsec.Year, dtsec.Month, dtsec.Day, dtsec.Hour, dtsec.Minute, dtsec.Second, dtsec.Millisecond)
             SyncLock _SyncObj.SyncRoot
                 Me.alDataReceved.Add(stTick)
@@ -1198,7 +1198,7 @@ Public Class ctlChart
             If cnt > 1 Then
                 sndctrName = indicatorName & "^" & cnt
             End If
-            StockChartX1.AddIndicatorSeries(CType(Id, Indicator), sndctrName, CType(nPanel, Integer), True)
+            StockChartX1.AddIndicatorSeries(CType(Id, Indicator), sndctrName, nPanel, True)
             StockChartX1.Update()
 
         Catch ex As Exception
