@@ -314,10 +314,10 @@ Public Class MyFunc
                 Do
                     sFile = FileReader.ReadLine : icnt += 1
                     If icnt = 3 Then
-                        sReturn = "server=" & SSP1(sFile, "Data Source") & ";"
-                        sReturn &= "uid=" & SSP1(sFile, "User ID") & ";"
-                        sReturn &= "pwd=" & SSP1(sFile, "Password") & ";"
-                        sReturn &= "database =" & SSP1(sFile, "Initial Catalog") & ";"
+                        sReturn = "server=" & UdlValue(sFile, "Data Source") & ";"
+                        sReturn &= "uid=" & UdlValue(sFile, "User ID") & ";"
+                        sReturn &= "pwd=" & UdlValue(sFile, "Password") & ";"
+                        sReturn &= "database =" & UdlValue(sFile, "Initial Catalog") & ";"
                         sReturn &= "MultipleActiveResultSets = True;" '2008 only
                     End If
                 Loop Until sFile Is Nothing
@@ -328,7 +328,7 @@ Public Class MyFunc
 
         End Try
     End Function
-    Public Shared Function SSP1(ByVal sUDL As String, ByVal sParam As String) As String
+    Public Shared Function UdlValue(ByVal sUDL As String, ByVal sParam As String) As String
         Try
             ' The search is case-insensitive and finds the first occurrence of sParam anywhere in
             ' the line. The value runs from the next "=" up to the next ";" or the end of the

@@ -111,7 +111,7 @@ Public Class HttpFileTrf
 
     End Function
 
-    Private Function Download11(ByVal downloadUrl As String, ByVal destinationPath As String, ByVal UserID As String, ByVal Password As String) As Boolean
+    Private Function FtpDownload(ByVal downloadUrl As String, ByVal destinationPath As String, ByVal UserID As String, ByVal Password As String) As Boolean
 
         Dim objRequest As FtpWebRequest
         Dim objReader As StreamReader = Nothing

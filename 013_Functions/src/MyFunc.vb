@@ -382,10 +382,10 @@ Public Class MyFunc
                     ' ignored. The loop ends once ReadLine returns Nothing.
                     If i = 3 Then
 
-                        sConn = "server=" + SSP1(inLine, "Data Source") + ";"
-                        sConn = sConn + "uid=" + SSP1(inLine, "User ID") + ";"
-                        sConn = sConn + "pwd=" + SSP1(inLine, "Password") + ";"
-                        sConn = sConn + "database =" + SSP1(inLine, "Initial Catalog") + ";"
+                        sConn = "server=" + UdlValue(inLine, "Data Source") + ";"
+                        sConn = sConn + "uid=" + UdlValue(inLine, "User ID") + ";"
+                        sConn = sConn + "pwd=" + UdlValue(inLine, "Password") + ";"
+                        sConn = sConn + "database =" + UdlValue(inLine, "Initial Catalog") + ";"
                         ' Multiple active result sets are always switched on for this connection.
                         sConn = sConn + "MultipleActiveResultSets = True;"
                     End If
@@ -397,7 +397,7 @@ Public Class MyFunc
         End Try
     End Function
 
-    Public Shared Function SSP1(ByVal sUDL As String, sParam As String) As String
+    Public Shared Function UdlValue(ByVal sUDL As String, sParam As String) As String
         Try
             Dim sRet As String
             Dim nInd1 As Short
