@@ -540,8 +540,8 @@ Public Class ConnectionModule
             Dim Outsiz As Integer, outbuf(), tmp() As Byte
             ReDim outbuf((p_RecBytes.Length * 50))
 
-            Dim Val As Short = MyDeComp(p_RecBytes, p_RecBytes.Length, outbuf, Outsiz)
-            If Val = -6 Or Val = -4 Then
+            Dim status As Short = MyDeComp(p_RecBytes, p_RecBytes.Length, outbuf, Outsiz)
+            If status = -6 Or status = -4 Then
                 Return p_RecBytes
             Else
                 ReDim tmp(Outsiz - 1)
@@ -560,23 +560,23 @@ Public Class ConnectionModule
             Dim MyGCHandle As GCHandle = Runtime.InteropServices.GCHandle.Alloc(Buff, Runtime.InteropServices.GCHandleType.Pinned)
 
             ' Get an IntPtr to the GCHandle address, and create the structure
-            Dim Temp As Object = Marshal.PtrToStructure(MyGCHandle.AddrOfPinnedObject, MyType)
+            Dim packet As Object = Marshal.PtrToStructure(MyGCHandle.AddrOfPinnedObject, MyType)
 
             ' Free the GCHandle
             MyGCHandle.Free()
 
-            Return Temp
+            Return packet
         Catch ex As Exception
         End Try
     End Function
     Public Shared Function BuildByteArr(ByVal Buff() As Byte, ByVal MyType As Object) As Byte()
         Try
-            Dim inMarshaBUff As Integer
-            inMarshaBUff = Marshal.SizeOf(MyType)
-            Dim IntPtrBuff As IntPtr = Marshal.AllocHGlobal(inMarshaBUff)
+            Dim size As Integer
+            size = Marshal.SizeOf(MyType)
+            Dim IntPtrBuff As IntPtr = Marshal.AllocHGlobal(size)
             Marshal.StructureToPtr(MyType, IntPtrBuff, False)
-            ReDim Buff(inMarshaBUff - 1)
-            Marshal.Copy(IntPtrBuff, Buff, 0, inMarshaBUff)
+            ReDim Buff(size - 1)
+            Marshal.Copy(IntPtrBuff, Buff, 0, size)
             Marshal.FreeHGlobal(IntPtrBuff)
             Return Buff
 
