@@ -166,21 +166,21 @@ Partial Public Class ctlChart
             If MyChartIntervalForIntraDay = 0 Then
 
                 For i = 0 To Data.Count - 1
-                    StockChartX1.AppendValue(m_ScripSymbol & ".close", CDbl(Data(i).jDate), Data(i).LTP)
-                    StockChartX1.AppendValue(m_ScripSymbol & ".high", CDbl(Data(i).jDate), Data(i).High)
-                    StockChartX1.AppendValue(m_ScripSymbol & ".low", CDbl(Data(i).jDate), Data(i).Low)
+                    StockChartX1.AppendValue(m_ScripSymbol & ".close", Data(i).jDate, Data(i).LTP)
+                    StockChartX1.AppendValue(m_ScripSymbol & ".high", Data(i).jDate, Data(i).High)
+                    StockChartX1.AppendValue(m_ScripSymbol & ".low", Data(i).jDate, Data(i).Low)
 
                     If m_Open > 0 Then
-                        StockChartX1.AppendValue(m_ScripSymbol & ".open", CDbl(Data(i).jDate), m_Open)
+                        StockChartX1.AppendValue(m_ScripSymbol & ".open", Data(i).jDate, m_Open)
                     End If
                     If m_PClose > 0 Then
-                        StockChartX1.AppendValue(m_ScripSymbol & ".Pclose", CDbl(Data(i).jDate), m_PClose)
+                        StockChartX1.AppendValue(m_ScripSymbol & ".Pclose", Data(i).jDate, m_PClose)
                     End If
                     If m_Open > 0 Then
-                        StockChartX1.AppendValue(m_ScripSymbol & ".openLine", CDbl(Data(i).jDate), m_Open)
+                        StockChartX1.AppendValue(m_ScripSymbol & ".openLine", Data(i).jDate, m_Open)
                     End If
                     If m_PClose > 0 Then
-                        StockChartX1.AppendValue(m_ScripSymbol & ".closeLine", CDbl(Data(i).jDate), m_PClose)
+                        StockChartX1.AppendValue(m_ScripSymbol & ".closeLine", Data(i).jDate, m_PClose)
                     End If
 
                     ' DoEvents runs every 1000 points to keep the UI responding. Other handlers,
@@ -195,19 +195,19 @@ Partial Public Class ctlChart
                 StockChartX1.set_SeriesVisible(m_ScripSymbol & ".open", False)
                 StockChartX1.set_SeriesVisible(m_ScripSymbol & ".Pclose", False)
                 For i = 0 To DataGr.Count - 1
-                    StockChartX1.AppendValue(m_ScripSymbol & ".close", CDbl(DataGr(i).jDate), DataGr(i).Close)
-                    StockChartX1.AppendValue(m_ScripSymbol & ".high", CDbl(Data(i).jDate), DataGr(i).High)
-                    StockChartX1.AppendValue(m_ScripSymbol & ".low", CDbl(Data(i).jDate), DataGr(i).Low)
-                    StockChartX1.AppendValue(m_ScripSymbol & ".open", CDbl(Data(i).jDate), DataGr(i).Open)
-                    StockChartX1.AppendValue(m_ScripSymbol & ".Pclose", CDbl(Data(i).jDate), DataGr(i).Close)
+                    StockChartX1.AppendValue(m_ScripSymbol & ".close", DataGr(i).jDate, DataGr(i).Close)
+                    StockChartX1.AppendValue(m_ScripSymbol & ".high", Data(i).jDate, DataGr(i).High)
+                    StockChartX1.AppendValue(m_ScripSymbol & ".low", Data(i).jDate, DataGr(i).Low)
+                    StockChartX1.AppendValue(m_ScripSymbol & ".open", Data(i).jDate, DataGr(i).Open)
+                    StockChartX1.AppendValue(m_ScripSymbol & ".Pclose", Data(i).jDate, DataGr(i).Close)
                     If m_Open > 0 Then
-                        StockChartX1.AppendValue(m_ScripSymbol & ".openLine", CDbl(Data(i).jDate), m_Open)
+                        StockChartX1.AppendValue(m_ScripSymbol & ".openLine", Data(i).jDate, m_Open)
                     End If
                     If m_PClose > 0 Then
-                        StockChartX1.AppendValue(m_ScripSymbol & ".closeLine", CDbl(Data(i).jDate), m_PClose)
+                        StockChartX1.AppendValue(m_ScripSymbol & ".closeLine", Data(i).jDate, m_PClose)
                     End If
                     If m_ShowVolumePanel Then
-                        StockChartX1.AppendValue(m_ScripSymbol & ".volume", CDbl(DataGr(i).jDate), DataGr(i).Volume)
+                        StockChartX1.AppendValue(m_ScripSymbol & ".volume", DataGr(i).jDate, DataGr(i).Volume)
                     End If
                     ' Here DoEvents runs every 700 grouped points.
                     If i Mod 700 = 0 Then
@@ -294,17 +294,17 @@ Partial Public Class ctlChart
             ' An empty DataGr leaves the series added but without points.
             If DataGr.Count > 0 Then
                 For i = 0 To DataGr.Count - 1
-                    StockChartX1.AppendValue(m_ScripSymbol & ".open", CDbl(DataGr(i).jDate), DataGr(i).Open)
-                    StockChartX1.AppendValue(m_ScripSymbol & ".high", CDbl(DataGr(i).jDate), DataGr(i).High)
-                    StockChartX1.AppendValue(m_ScripSymbol & ".low", CDbl(DataGr(i).jDate), DataGr(i).Low)
-                    StockChartX1.AppendValue(m_ScripSymbol & ".close", CDbl(DataGr(i).jDate), DataGr(i).Close)
+                    StockChartX1.AppendValue(m_ScripSymbol & ".open", DataGr(i).jDate, DataGr(i).Open)
+                    StockChartX1.AppendValue(m_ScripSymbol & ".high", DataGr(i).jDate, DataGr(i).High)
+                    StockChartX1.AppendValue(m_ScripSymbol & ".low", DataGr(i).jDate, DataGr(i).Low)
+                    StockChartX1.AppendValue(m_ScripSymbol & ".close", DataGr(i).jDate, DataGr(i).Close)
                     If Me.m_ChartType = ctlChart.eChartType.IntraDay Or Me.m_ChartType = ctlChart.eChartType.LastThreeDay Then
                         If m_Open > 0 Then
-                            StockChartX1.AppendValue(m_ScripSymbol & ".openLine", CDbl(Data(i).jDate), m_Open)
+                            StockChartX1.AppendValue(m_ScripSymbol & ".openLine", Data(i).jDate, m_Open)
                         End If
                         If m_PClose > 0 Then
 
-                            StockChartX1.AppendValue(m_ScripSymbol & ".closeLine", CDbl(Data(i).jDate), m_PClose)
+                            StockChartX1.AppendValue(m_ScripSymbol & ".closeLine", Data(i).jDate, m_PClose)
                         End If
                     End If
                 Next
@@ -333,11 +333,11 @@ Partial Public Class ctlChart
             If MyChartIntervalForIntraDay = 0 Then
 
                 For i = 0 To Data.Count - 1
-                    StockChartX1.AppendValue(m_ScripSymbol & ".volume", CDbl(Data(i).jDate), Data(i).LTV)
+                    StockChartX1.AppendValue(m_ScripSymbol & ".volume", Data(i).jDate, Data(i).LTV)
                 Next
             Else
                 For i = 0 To DataGr.Count - 1
-                    StockChartX1.AppendValue(m_ScripSymbol & ".volume", CDbl(DataGr(i).jDate), DataGr(i).Volume)
+                    StockChartX1.AppendValue(m_ScripSymbol & ".volume", DataGr(i).jDate, DataGr(i).Volume)
                 Next
             End If
             ' Sets PanelY1 of panel 1 to 80% of the control height. For example, a height of 500
@@ -365,7 +365,7 @@ Partial Public Class ctlChart
             StockChartX1.set_SeriesColor(m_ScripSymbol & ".volume", RGB(0, 102, 221))
             StockChartX1.set_SeriesWeight(m_ScripSymbol & ".volume", 3)
             For i = 0 To DataGr.Count - 1
-                StockChartX1.AppendValue(m_ScripSymbol & ".volume", CDbl(DataGr(i).jDate), DataGr(i).Volume)
+                StockChartX1.AppendValue(m_ScripSymbol & ".volume", DataGr(i).jDate, DataGr(i).Volume)
             Next
             StockChartX1.set_PanelY1(1, CInt(StockChartX1.Height * 0.8))
         Catch ex As Exception
@@ -382,20 +382,20 @@ Partial Public Class ctlChart
             If MyChartIntervalForIntraDay = 0 Then
                 If Data Is Nothing OrElse Data.Count <= 1 Then Exit Sub
                 Index = Data.Count - 1
-                StockChartX1.AppendValue(m_ScripSymbol & ".close", CDbl(Data(Index).jDate), Data(Index).LTP)
-                StockChartX1.AppendValue(m_ScripSymbol & ".high", CDbl(Data(Index).jDate), Data(Index).High)
-                StockChartX1.AppendValue(m_ScripSymbol & ".low", CDbl(Data(Index).jDate), Data(Index).Low)
+                StockChartX1.AppendValue(m_ScripSymbol & ".close", Data(Index).jDate, Data(Index).LTP)
+                StockChartX1.AppendValue(m_ScripSymbol & ".high", Data(Index).jDate, Data(Index).High)
+                StockChartX1.AppendValue(m_ScripSymbol & ".low", Data(Index).jDate, Data(Index).Low)
                 If m_Open > 0 Then
-                    StockChartX1.AppendValue(m_ScripSymbol & ".open", CDbl(Data(Index).jDate), m_Open)
+                    StockChartX1.AppendValue(m_ScripSymbol & ".open", Data(Index).jDate, m_Open)
                 End If
                 If m_PClose > 0 Then
-                    StockChartX1.AppendValue(m_ScripSymbol & ".Pclose", CDbl(Data(Index).jDate), m_PClose)
+                    StockChartX1.AppendValue(m_ScripSymbol & ".Pclose", Data(Index).jDate, m_PClose)
                 End If
                 If m_Open > 0 Then
-                    StockChartX1.AppendValue(m_ScripSymbol & ".openLine", CDbl(Data(Index).jDate), m_Open)
+                    StockChartX1.AppendValue(m_ScripSymbol & ".openLine", Data(Index).jDate, m_Open)
                 End If
                 If m_PClose > 0 Then
-                    StockChartX1.AppendValue(m_ScripSymbol & ".closeLine", CDbl(Data(Index).jDate), m_PClose)
+                    StockChartX1.AppendValue(m_ScripSymbol & ".closeLine", Data(Index).jDate, m_PClose)
                 End If
             Else
                 If DataGr Is Nothing OrElse DataGr.Count <= 1 Then Exit Sub
@@ -404,21 +404,21 @@ Partial Public Class ctlChart
                 ' Otherwise the last bar is edited in place. Its open is left unchanged because it
                 ' was set by the group's first tick.
                 If m_NewTickAddedInGroup Then
-                    StockChartX1.AppendValue(m_ScripSymbol & ".high", CDbl(DataGr(Index).jDate), DataGr(Index).High)
-                    StockChartX1.AppendValue(m_ScripSymbol & ".low", CDbl(DataGr(Index).jDate), DataGr(Index).Low)
-                    StockChartX1.AppendValue(m_ScripSymbol & ".open", CDbl(DataGr(Index).jDate), DataGr(Index).Open)
-                    StockChartX1.AppendValue(m_ScripSymbol & ".close", CDbl(DataGr(Index).jDate), DataGr(Index).Close)
-                    StockChartX1.AppendValue(m_ScripSymbol & ".Pclose", CDbl(DataGr(Index).jDate), DataGr(Index).Close)
+                    StockChartX1.AppendValue(m_ScripSymbol & ".high", DataGr(Index).jDate, DataGr(Index).High)
+                    StockChartX1.AppendValue(m_ScripSymbol & ".low", DataGr(Index).jDate, DataGr(Index).Low)
+                    StockChartX1.AppendValue(m_ScripSymbol & ".open", DataGr(Index).jDate, DataGr(Index).Open)
+                    StockChartX1.AppendValue(m_ScripSymbol & ".close", DataGr(Index).jDate, DataGr(Index).Close)
+                    StockChartX1.AppendValue(m_ScripSymbol & ".Pclose", DataGr(Index).jDate, DataGr(Index).Close)
                     If m_Open > 0 Then
-                        StockChartX1.AppendValue(m_ScripSymbol & ".openLine", CDbl(Data(Index).jDate), m_Open)
+                        StockChartX1.AppendValue(m_ScripSymbol & ".openLine", Data(Index).jDate, m_Open)
                     End If
                     If m_PClose > 0 Then
-                        StockChartX1.AppendValue(m_ScripSymbol & ".closeLine", CDbl(Data(Index).jDate), m_PClose)
+                        StockChartX1.AppendValue(m_ScripSymbol & ".closeLine", Data(Index).jDate, m_PClose)
                     End If
                 Else
-                    StockChartX1.EditValue(m_ScripSymbol & ".high", CDbl(DataGr(Index).jDate), DataGr(Index).High)
-                    StockChartX1.EditValue(m_ScripSymbol & ".low", CDbl(DataGr(Index).jDate), DataGr(Index).Low)
-                    StockChartX1.EditValue(m_ScripSymbol & ".close", CDbl(DataGr(Index).jDate), DataGr(Index).Close)
+                    StockChartX1.EditValue(m_ScripSymbol & ".high", DataGr(Index).jDate, DataGr(Index).High)
+                    StockChartX1.EditValue(m_ScripSymbol & ".low", DataGr(Index).jDate, DataGr(Index).Low)
+                    StockChartX1.EditValue(m_ScripSymbol & ".close", DataGr(Index).jDate, DataGr(Index).Close)
                 End If
 
             End If
@@ -442,16 +442,16 @@ Partial Public Class ctlChart
             If MyChartIntervalForIntraDay = 0 Then
                 If Data Is Nothing OrElse Data.Count <= 1 Then Exit Sub
                 Index = Data.Count - 1
-                StockChartX1.AppendValue(m_ScripSymbol & ".volume", CDbl(Data(Index).jDate), Data(Index).LTV)
+                StockChartX1.AppendValue(m_ScripSymbol & ".volume", Data(Index).jDate, Data(Index).LTV)
             Else
                 If DataGr Is Nothing OrElse DataGr.Count <= 1 Then Exit Sub
                 Index = DataGr.Count - 1
                 If Not m_NewTickAddedInGroup Then
-                    StockChartX1.EditValue(m_ScripSymbol & ".volume", CDbl(DataGr(Index).jDate), DataGr(Index).Volume)
+                    StockChartX1.EditValue(m_ScripSymbol & ".volume", DataGr(Index).jDate, DataGr(Index).Volume)
                     ' Indicators are recalculated only when an existing bar is edited.
                     StockChartX1.RecalculateIndicators()
                 Else
-                    StockChartX1.AppendValue(m_ScripSymbol & ".volume", CDbl(DataGr(Index).jDate), DataGr(Index).Volume)
+                    StockChartX1.AppendValue(m_ScripSymbol & ".volume", DataGr(Index).jDate, DataGr(Index).Volume)
                 End If
             End If
             ' This is set before Update, so Update accepts price and volume series of unequal

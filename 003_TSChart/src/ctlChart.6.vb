@@ -313,8 +313,8 @@ Partial Public Class ctlChart
             Else
                 ' Rows are matched on the calendar date only, formatted as dd-MMM-yyyy, so the
                 ' time of day is ignored.
-                FromStartDateindex = p_TData.FindIndex(Function(ByVal p As stGroupedData) (DateTime.Parse(StockChartX1.FromJulianDate(CDbl(p.jDate)))).ToString("dd-MMM-yyyy") = LStartDate.ToString("dd-MMM-yyyy"))
-                FromEndDateindex = p_TData.FindLastIndex(Function(ByVal p As stGroupedData) (DateTime.Parse(StockChartX1.FromJulianDate(CDbl(p.jDate)))).ToString("dd-MMM-yyyy") = LEndDate.ToString("dd-MMM-yyyy"))
+                FromStartDateindex = p_TData.FindIndex(Function(ByVal p As stGroupedData) (DateTime.Parse(StockChartX1.FromJulianDate(p.jDate))).ToString("dd-MMM-yyyy") = LStartDate.ToString("dd-MMM-yyyy"))
+                FromEndDateindex = p_TData.FindLastIndex(Function(ByVal p As stGroupedData) (DateTime.Parse(StockChartX1.FromJulianDate(p.jDate))).ToString("dd-MMM-yyyy") = LEndDate.ToString("dd-MMM-yyyy"))
             End If
             If FromEndDateindex = 0 Then FromEndDateindex = p_TData.Count - 1
 
@@ -325,7 +325,7 @@ Partial Public Class ctlChart
             End If
 
             If MinDate = #12:00:00 AM# Then
-                MinDate = Date.Parse(StockChartX1.FromJulianDate(CDbl(p_TData(0).jDate)))
+                MinDate = Date.Parse(StockChartX1.FromJulianDate(p_TData(0).jDate))
                 PrevStartDate = LStartDate
                 PrevEndDate = LEndDate
             End If
