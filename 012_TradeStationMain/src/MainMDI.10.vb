@@ -202,7 +202,7 @@ Partial Public Class MainMDI
                         Dim ClientCode As String = AddClientIdtoURL(g_ClientCode)
                         ' The appended query reads "cnt=<encoded>&APP=0&Lnt=<iClientType>&LMgn="
                         ' with an empty LMgn value.
-                        URL = URL + "cnt=" + ClientCode + "&" + "APP=" + CStr("0") + "&" + "Lnt=" + CStr(GlobalParam.iClientType) + "&" + "LMgn=" + CStr("")
+                        URL = URL + "cnt=" + ClientCode + "&" + "APP=" + "0" + "&" + "Lnt=" + CStr(GlobalParam.iClientType) + "&" + "LMgn=" + ""
                     End If
                     ObjWeb.WebDisplay.ScriptErrorsSuppressed = True
                     ObjWeb.WebDisplay.Navigate(URL)
@@ -222,7 +222,7 @@ Partial Public Class MainMDI
                 ' here.
                 If Not UseSameURL AndAlso (Not URL.Contains("/login.brokerage.example") And Not URL.Contains("/tradestation.brokerage.example") And Not URL.Contains("ssologin") And Not URL.Contains("/myreports.brokerage.example")) Then
                     Dim ClientCode As String = AddClientIdtoURL(g_ClientCode)
-                    URL = URL + "cnt=" + ClientCode + "&" + "APP=" + CStr("0") + "&" + "Lnt=" + CStr(GlobalParam.iClientType) + "&" + "LMgn=" + CStr("")
+                    URL = URL + "cnt=" + ClientCode + "&" + "APP=" + "0" + "&" + "Lnt=" + CStr(GlobalParam.iClientType) + "&" + "LMgn=" + ""
                 End If
 
 

@@ -80,7 +80,7 @@ Partial Public Class OrderSender
                 ' For proprietary orders the packet carries the desk ID. sCashCode keeps whichever
                 ' code went into the packet for the status text, while the message board stays
                 ' keyed by sClientCode.
-                oDet.ClientCode = CType(g_PropriteryIDEQ, String)
+                oDet.ClientCode = g_PropriteryIDEQ
             End If
             Dim sCashCode As String = oDet.ClientCode
 

@@ -989,7 +989,7 @@ Public Class SuperMultiple
                          TextToDouble(quavotraTrigPrice.Text), _
                         False, _
                         IIf(TextToDouble(quavotraPri_TrigPrice.Text.Trim) > 0, True, False), _
-                        CInt(CStr(quavotraCode.Text)), _
+                        CInt(quavotraCode.Text), _
                         m_AfterHours, _
                         LocalOrderIDNormal, _
                          LocalOrderIDSL, _

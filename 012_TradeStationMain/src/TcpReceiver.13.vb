@@ -330,7 +330,7 @@ Partial Public Class TcpReceiver
                         frmMDI.ConfirmationsMess(BrokerConfirmationR.ClientCode & " Your modify order to " & sOrderAction & " " & sScripNAme & " " & sQty & " at " & sOrderType & sTriggerRate & " is accepted. " & BrokerConfirmationR.Msg.ToString() & sExchName & " Order ID:" & BrokerConfirmationR.ExchOrderID, False)
 
 
-                        frmMDI.Write2MsgBoard(BrokerConfirmationR.ClientCode & " Your modify order to " & sOrderAction & " " & sScripNAme & " " & sQty & " at " & sOrderType & sTriggerRate & " is accepted. " & BrokerConfirmationR.Msg.ToString().ToString() & sExchName & " Order ID:" & BrokerConfirmationR.ExchOrderID, BrokerConfirmationR.ClientCode)
+                        frmMDI.Write2MsgBoard(BrokerConfirmationR.ClientCode & " Your modify order to " & sOrderAction & " " & sScripNAme & " " & sQty & " at " & sOrderType & sTriggerRate & " is accepted. " & BrokerConfirmationR.Msg & sExchName & " Order ID:" & BrokerConfirmationR.ExchOrderID, BrokerConfirmationR.ClientCode)
                         ' Returning here skips ShowMessage1_comm and the confirmation follow-ups
                         ' below, and the function yields 0 instead of the struct size.
                         Exit Function

@@ -153,7 +153,7 @@ Partial Public Class TcpReceiver
                                     " Order ID:" & objBrokerOrderConf.ExchOrderID, False)
                         frmMDI.Write2MsgBoard(objBrokerOrderConf.ClientCode & " Your modify order to " & strBuySell & " " &
                             strScrip & " " & strQty & " at " & strRate &
-                            strExch & " is accepted. " & objBrokerOrderConf.Msg.ToString.ToString & strExchange &
+                            strExch & " is accepted. " & objBrokerOrderConf.Msg & strExchange &
                             " Order ID:" & objBrokerOrderConf.ExchOrderID, objBrokerOrderConf.ClientCode)
                         ' Leaving here skips ShowMessage1 and the confirmation requests below. The
                         ' function then returns 0, not the structure size.

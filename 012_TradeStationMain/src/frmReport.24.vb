@@ -387,7 +387,7 @@ Partial Public Class frmReport
         Try
             ' Client users can never switch, and retyping the current code does nothing.
             If ((g_ClientCode <> quavotraClientCode.Text.Trim) And (Not (GlobalParam.UserRole = UserRole.Client))) Then
-                frmMDI.ChangeManagerMapping(CStr(quavotraClientCode.Text))
+                frmMDI.ChangeManagerMapping(quavotraClientCode.Text)
                 btnUpdateMargin.Enabled = True
                 ' m_HoldingBtnStatus is raised to at least 20 here, never lowered.
                 If m_HoldingBtnStatus < 20 Then

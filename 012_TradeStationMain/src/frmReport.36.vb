@@ -149,7 +149,7 @@ Partial Public Class frmReport
                     Or sExch = "N" And sExchType = "D" Or sExch = "N" And sExchType = "U" Or sExch = "M" And sExchType = "D" _
                         Or sExch = "B" And sExchType = "U" Then
                     Dim ProdType As String = "D"
-                    If CStr(sExchTypeopr.ToString()) = "" Then
+                    If sExchTypeopr.ToString() = "" Then
 
                     Else
                         ProdType = sExchTypeopr.ToString.Substring(0, 1)
