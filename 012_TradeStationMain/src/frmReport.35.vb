@@ -213,8 +213,7 @@ Partial Public Class frmReport
 
             Dim i As Short
             Dim j As Integer = 0
-            ' Key code 65 is Keys.A.
-            If e.Control = True And e.KeyCode = 65 Then
+            If e.Control = True And e.KeyCode = Keys.A Then
                 ' The loop stops at RowCount - 2, so the last grid row is never visited.
                 For i = 0 To grNetPos.RowCount - 2
                     Dim instrname As String = "D"
