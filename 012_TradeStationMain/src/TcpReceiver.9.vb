@@ -406,12 +406,8 @@ Partial Public Class TcpReceiver
                     iBrokerIDForDayCorrection = 0
 
                     If iRMSResCode = 0 Then
-                        Dim strMessage2 As String
-                        strMessage2 = OrdStatusPrepforExch
                         strWTUser.Append(" is accepted and " & OrdStatusPrepforExch & ". evrera OrderID is " & iBrokerID)
                     ElseIf iRMSResCode = 1 Then
-                        Dim strMessage2 As String
-                        strMessage2 = OrdStatusAHPlaced
                         strWTUser.Append(" is accepted as after hours placed " & strMessage & " evrera OrderID is " & iBrokerID)
                     Else
                         strWTUser.Append(" " & strMessage & " evrera OrderID is " & iBrokerID)
@@ -423,13 +419,9 @@ Partial Public Class TcpReceiver
                     iBrokerIDForDayCorrection = 0
                     strWTUser.Replace("<<PMC>>", "modify")
                     If iRMSResCode = 0 Then
-                        Dim strMessage2 As String
-                        strMessage2 = OrdStatusPrepforExch
                         strWTUser.Append(" is accepted and " & OrdStatusPrepforExch & ". evrera OrderID is " & iBrokerID)
                     ElseIf iRMSResCode = 1 Then
 
-                        Dim strMessage2 As String
-                        strMessage2 = OrdStatusAHModified
                         strWTUser.Append(" is accepted as after hours placed " & strMessage & " evrera OrderID is " & iBrokerID)
                     Else
                         strWTUser.Append(" " & strMessage & " evrera OrderID is " & iBrokerID)
@@ -442,12 +434,8 @@ Partial Public Class TcpReceiver
                     iBrokerIDForDayCorrection = 0
                     strWTUser.Replace("<<PMC>>", "cancel")
                     If iRMSResCode = 0 Then
-                        Dim strMessage2 As String
-                        strMessage2 = OrdStatusPrepforExch
                         strWTUser.Append(" is accepted and " & OrdStatusPrepforExch & ". evrera OrderID is " & iBrokerID)
                     ElseIf iRMSResCode = 1 Then
-                        Dim strMessage2 As String
-                        strMessage2 = OrdStatusAHCancelled
                         strWTUser.Append(" is accepted as after hours placed " & strMessage & " evrera OrderID is " & iBrokerID)
                     Else
                         strWTUser.Append(" " & strMessage & " evrera OrderID is " & iBrokerID)
