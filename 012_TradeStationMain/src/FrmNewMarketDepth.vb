@@ -531,40 +531,32 @@ Public Class FrmNewMarketDepth
                 ' CDbl parses the label text. A label holding non-numeric text throws, and the
                 ' remaining levels keep their old colours.
                 If (lastRate >= CDbl(lblResistanceVal2.Text) And CDbl(lblResistanceVal2.Text) <> 0) Then
-                    Dim CustomRedBG2 As Color = ColorTranslator.FromHtml("#008001")
-                    lblResistanceVal2.BackColor = CustomRedBG2
+                    lblResistanceVal2.BackColor = ColorTranslator.FromHtml("#008001")
                     lblResistanceVal2.ForeColor = System.Drawing.Color.White
                 Else
-                    Dim CustomRedBG2 As Color = ColorTranslator.FromHtml("#00BF00")
-                    lblResistanceVal2.BackColor = CustomRedBG2
+                    lblResistanceVal2.BackColor = ColorTranslator.FromHtml("#00BF00")
                     lblResistanceVal2.ForeColor = System.Drawing.Color.White
                 End If
                 ' A resistance at or below the last rate turns darker green (#008001); otherwise
                 ' it stays the lighter green (#00BF00).
                 If (lastRate >= CDbl(lblResistanceVal1.Text) And CDbl(lblResistanceVal1.Text) <> 0) Then
-                    Dim CustomRedBG2 As Color = ColorTranslator.FromHtml("#008001")
-                    lblResistanceVal1.BackColor = CustomRedBG2
+                    lblResistanceVal1.BackColor = ColorTranslator.FromHtml("#008001")
                     lblResistanceVal1.ForeColor = System.Drawing.Color.White
                 Else
-                    Dim CustomRedBG2 As Color = ColorTranslator.FromHtml("#00BF00")
-                    lblResistanceVal1.BackColor = CustomRedBG2
+                    lblResistanceVal1.BackColor = ColorTranslator.FromHtml("#00BF00")
                     lblResistanceVal1.ForeColor = System.Drawing.Color.White
                 End If
                 ' A support at or below the last rate turns darker red (#de0000); otherwise it
                 ' uses #fd3030.
                 If (lastRate >= CDbl(lblSupportVal1.Text) And CDbl(lblSupportVal1.Text) <> 0) Then
-                    Dim Custom4 As Color = ColorTranslator.FromHtml("#de0000")
-                    lblSupportVal1.BackColor = Custom4
+                    lblSupportVal1.BackColor = ColorTranslator.FromHtml("#de0000")
                 Else
-                    Dim Custom4 As Color = ColorTranslator.FromHtml("#fd3030")
-                    lblSupportVal1.BackColor = Custom4
+                    lblSupportVal1.BackColor = ColorTranslator.FromHtml("#fd3030")
                 End If
                 If (lastRate >= CDbl(lblSupportVal2.Text) And CDbl(lblSupportVal2.Text) <> 0) Then
-                    Dim Custom4 As Color = ColorTranslator.FromHtml("#de0000")
-                    lblSupportVal2.BackColor = Custom4
+                    lblSupportVal2.BackColor = ColorTranslator.FromHtml("#de0000")
                 Else
-                    Dim Custom4 As Color = ColorTranslator.FromHtml("#fd3030")
-                    lblSupportVal2.BackColor = Custom4
+                    lblSupportVal2.BackColor = ColorTranslator.FromHtml("#fd3030")
                 End If
 
             End If

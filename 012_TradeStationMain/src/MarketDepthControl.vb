@@ -96,8 +96,7 @@ Public Class MarketDepthControl
     End Property
     Public Property Symbol() As String
         Get
-            Dim symbol__1 As String = sSymbol
-            Return symbol__1
+            Return sSymbol
         End Get
         Set(ByVal value As String)
             sSymbol = value
