@@ -112,12 +112,12 @@ Public Class frmChangePassword
                 End Try
                 stReq.PublicIP = GlobalParam.stLogin.PublicIP
 
-                Dim dummy As Byte()
+                Dim reqBytes As Byte()
                 ' The request is serialized and encrypted first, then carried as Data inside the
                 ' wrapper with a plain header.
-                dummy = MyFunc.BuildByteArr(dummy, stReq)
+                reqBytes = MyFunc.BuildByteArr(reqBytes, stReq)
                 Dim enc As Byte()
-                MySecurity.Encrypt(dummy, enc)
+                MySecurity.Encrypt(reqBytes, enc)
 
                 Dim stReqWraper As Custom.ClientPasswordChangeRequestWraper
                 stReqWraper.MsgHeader.MsgCd = Custom.MessageCodes.PasswordChangeRequest
@@ -125,14 +125,14 @@ Public Class frmChangePassword
                 stReqWraper.MsgHeader.MsgLen = Runtime.InteropServices.Marshal.SizeOf(stReqWraper)
 
                 stReqWraper.Data = enc
-                dummy = MyFunc.BuildByteArr(dummy, stReqWraper)
+                reqBytes = MyFunc.BuildByteArr(reqBytes, stReqWraper)
                 ' Both buttons stay disabled during the blocking call; a failure reply or an
                 ' exception re-enables them.
                 cmdOk.Enabled = False
                 cmdCancel.Enabled = False
                 ' Here the reply is passed in directly on the UI thread, so OnResponse runs
                 ' without the Invoke step.
-                OnResponse(WebSerMethod.PasswordChangeRequest(dummy))
+                OnResponse(WebSerMethod.PasswordChangeRequest(reqBytes))
                 frmMDI.WriteSys("Password Change Request Sent", False, False)
             End If
         Catch ex As Exception
