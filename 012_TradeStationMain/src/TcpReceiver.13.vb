@@ -355,7 +355,6 @@ Partial Public Class TcpReceiver
                 End If
             End If
             ShowMessage1_comm(BrokerConfirmationR, p_Source, 0)
-            ' Changes for Bug 741
             If BytesRes.Length > System.Runtime.InteropServices.Marshal.SizeOf(BrokerConfirmationR) AndAlso BrokerConfirmationR.Status = 0 Then
                 GetCommExchConfirmationFormBytes(BytesRes, BrokerConfirmationR)
             End If
