@@ -423,7 +423,7 @@ Partial Public Class MainMDI
                 If ScripAdd1.TxtScripCode.Text.Trim <> "" Then
                     m_MFmktwatch = CType(frm, Mutual_Fund.frmMarketWatch)
 
-                    objArrayList.Add(ScripAdd1.TxtScripCode.Text.ToString & "," & Exch)
+                    objArrayList.Add(ScripAdd1.TxtScripCode.Text & "," & Exch)
 
                     m_MFmktwatch.objAddScrip1_AddScrip(objArrayList, SegmentFlag.segMFInstrument)
 
@@ -451,12 +451,12 @@ Partial Public Class MainMDI
                     ' to it.
                     Application.DoEvents()
 
-                    objArrayList.Add(ScripAdd1.TxtScripCode.Text.ToString & "," & Exch)
+                    objArrayList.Add(ScripAdd1.TxtScripCode.Text & "," & Exch)
 
                     MFMarketWatch.objAddScrip1_AddScrip(objArrayList, SegmentFlag.segMFInstrument)
                     Application.DoEvents()
                 Else
-                    objArrayList.Add(ScripAdd1.TxtScripCode.Text.ToString & "," & Exch)
+                    objArrayList.Add(ScripAdd1.TxtScripCode.Text & "," & Exch)
                     m_MFmktwatch.objAddScrip1_AddScrip(objArrayList, SegmentFlag.segMFInstrument)
 
                     m_MFmktwatch.BringToFront()

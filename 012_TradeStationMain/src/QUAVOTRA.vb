@@ -278,7 +278,7 @@ Public Class QUAVOTRA
                 End Try
             ElseIf Me.DataType = MyStringType.IPadd Then
                 Try
-                    If Not Me.IPAddressPattern.IsMatch(Me.Text.ToString) Then
+                    If Not Me.IPAddressPattern.IsMatch(Me.Text) Then
                         Throw (New System.Exception("Improper IP Address"))
                     End If
                 Catch ex As Exception
@@ -290,7 +290,7 @@ Public Class QUAVOTRA
                 End Try
             ElseIf Me.DataType = MyStringType.eMail Then
                 Try
-                    If Not Me.EMailIDPattern.IsMatch(Me.Text.ToString) Then
+                    If Not Me.EMailIDPattern.IsMatch(Me.Text) Then
                         Throw (New System.Exception("Improper EMail ID"))
                     End If
                 Catch ex As Exception

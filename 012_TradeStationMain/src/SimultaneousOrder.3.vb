@@ -404,7 +404,7 @@ Partial Public Class SimultaneousOrder
         Try
             ' The selection covers only the trimmed length, so trailing spaces stay unselected
             ' after the text.
-            txtSymbol1.Select(0, txtSymbol1.Text.ToString.Trim.Length)
+            txtSymbol1.Select(0, txtSymbol1.Text.Trim.Length)
         Catch ex As Exception
             Call ErrorLog(ex.StackTrace, ex.ToString)
         End Try
@@ -419,7 +419,7 @@ Partial Public Class SimultaneousOrder
             cmbOrderType1.SelectedIndex = 0
             ' Prices and contract details are reset only when the symbol is found. An unknown
             ' symbol leaves the earlier fields and m_scripCode1 as they were.
-            If CheckScripInScripMaster(cmbExch.Text.Trim, cmbExchType.Text.ToString.Trim, txtSymbol1.Text.Trim) = True Then
+            If CheckScripInScripMaster(cmbExch.Text.Trim, cmbExchType.Text.Trim, txtSymbol1.Text.Trim) = True Then
                 If cmbExchType.Text.Trim = "CurrFut" Or
                    cmbExchType.Text.Trim = "CurrOpt" Then
                     txtPrice1.Text = "0.0000"

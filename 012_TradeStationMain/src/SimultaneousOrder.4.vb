@@ -8,7 +8,7 @@ Partial Public Class SimultaneousOrder
     Private Sub txtSymbol2_GotFocus(sender As Object, e As EventArgs) Handles txtSymbol2.GotFocus
         Try
             ' Selecting all the text lets a new symbol replace the old one as it is typed.
-            txtSymbol2.Select(0, txtSymbol2.Text.ToString.Trim.Length)
+            txtSymbol2.Select(0, txtSymbol2.Text.Trim.Length)
         Catch ex As Exception
             ErrorLog(ex.StackTrace, ex.ToString)
         End Try
@@ -19,7 +19,7 @@ Partial Public Class SimultaneousOrder
             ' The order type resets to the first entry each time the symbol box is left.
             cmbOrderType2.SelectedIndex = 0
 
-            If CheckScripInScripMaster(cmbExch2.Text.Trim, cmbExchType2.Text.ToString.Trim, txtSymbol2.Text.Trim) = True Then
+            If CheckScripInScripMaster(cmbExch2.Text.Trim, cmbExchType2.Text.Trim, txtSymbol2.Text.Trim) = True Then
                 ' Currency segments use four decimals ("0.0000"). All other segments use two
                 ' ("0.00"). The trigger price follows the same rule as the price.
                 If cmbExchType2.Text.Trim = "CurrFut" Or cmbExchType2.Text.Trim = "CurrOpt" Then

@@ -60,7 +60,7 @@ Partial Public Class frmBasketOrder
 
     Private Sub txtSymbol_GotFocus(ByVal sender As Object, ByVal e As System.EventArgs)
         Try
-            txtSymbol.Select(0, txtSymbol.Text.ToString.Trim.Length)
+            txtSymbol.Select(0, txtSymbol.Text.Trim.Length)
         Catch ex As Exception
             ErrorLog(ex.StackTrace, ex.ToString)
         End Try

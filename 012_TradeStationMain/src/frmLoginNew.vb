@@ -156,7 +156,7 @@ Public Class frmLoginNew
                 quavotraUsername.Focus()
                 Exit Sub
             End If
-            If Trim(quavotraUsername.Text.ToString.Contains("@")) Then
+            If Trim(quavotraUsername.Text.Contains("@")) Then
                 If AppRights.MyLoginVia = AppRights.LoginVia.Email_ID Then
                     Dim reg As String = "^([0-9a-zA-Z]([-\.\w]*[0-9a-zA-Z])*@([0-9a-zA-Z][-\w]*[0-9a-zA-Z]\.)+[a-zA-Z]{2,9})$"
                     If Not System.Text.RegularExpressions.Regex.IsMatch(Trim(quavotraUsername.Text), reg) Then
@@ -1715,7 +1715,7 @@ Public Class frmLoginNew
                 EnableDisableControls(True)
                 Exit Sub
             End If
-            If Trim(quavotraUsername.Text.ToString.Contains("@")) Then
+            If Trim(quavotraUsername.Text.Contains("@")) Then
                 If AppRights.MyLoginVia = AppRights.LoginVia.Email_ID Then
                     Dim reg As String = "^([0-9a-zA-Z]([-\.\w]*[0-9a-zA-Z])*@([0-9a-zA-Z][-\w]*[0-9a-zA-Z]\.)+[a-zA-Z]{2,9})$"
                     If Not System.Text.RegularExpressions.Regex.IsMatch(Trim(quavotraUsername.Text), reg) Then

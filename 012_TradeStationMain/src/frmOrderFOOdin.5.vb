@@ -390,7 +390,7 @@ Partial Public Class frmOrderFOOdin
             End If
             mOtherChargesRequest.body.segment = segment
             mOtherChargesRequest.body.product = Product
-            mOtherChargesRequest.body.mode = cmbCommIntraDel.Text.ToString
+            mOtherChargesRequest.body.mode = cmbCommIntraDel.Text
             ' The charges service takes quantity in lots, for example 225 shares / 75 per lot = 3.
             mOtherChargesRequest.body.quantity = CDbl(nudQty.Text) / MktLot
             ' Only the price for this order's side is set, and the other side is sent as 0.

@@ -1389,7 +1389,7 @@ GORT:
             req.body.ClientCode = quavotraClientCode.Text
             req.body.segment = "Equity"
             req.body.product = "Cash"
-            req.body.mode = cmbOrderFor.Text.ToString
+            req.body.mode = cmbOrderFor.Text
             req.body.quantity = quavotraTotalQty.Text
             ' Only one side carries the rate. The other is sent as 0.
             req.body.buyPrice = IIf(m_bBuySell = True, rate, 0)
