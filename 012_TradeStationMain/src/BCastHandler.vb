@@ -667,21 +667,21 @@ Public Class BCastHandler
             If Not alBCastdata1.ContainsKey(CStr(p_stRes.Token) & CStr(objTickData.Exch) & CStr(objTickData.ExchType)) Then
                 alBCastdata1.Add(CStr(p_stRes.Token) & CStr(objTickData.Exch) & CStr(objTickData.ExchType), objTickData)
             Else
-                Dim p1 As Integer = 100
+                Dim priceDivisor As Integer = 100
                 PrevTick = CType(alBCastdata1.Item(CStr(p_stRes.Token) & CStr(objTickData.Exch) & CStr(objTickData.ExchType)), BcastData)
                 alBCastdata1.Item(CStr(p_stRes.Token) & CStr(objTickData.Exch) & CStr(objTickData.ExchType)) = objTickData
                 If PrevTick.TotalQty >= objTickData.TotalQty Then objTickData.UseInTickList = False
                 If objTickData.Exch = "B" AndAlso objTickData.ExchType = "U" Then
-                    p1 = 10000
+                    priceDivisor = 10000
                 ElseIf objTickData.Exch = "N" AndAlso objTickData.ExchType = "U" Then
-                    p1 = 10000000
+                    priceDivisor = 10000000
                 End If
 
                 ' A high above the stored high, or a low below the stored low, is reported. A
                 ' stored value of 0 means there is no baseline, so the first tick for a scrip
                 ' never reports.
-                If (PrevTick.High > 0 AndAlso PrevTick.High < p_stRes.High / p1) Or (PrevTick.Low > 0 AndAlso PrevTick.Low > p_stRes.Low / p1) Then
-                    UpdateActionArray(objTickData.Exch, objTickData.ExchType, p_stRes.Token, objTickData.Time, p_stRes.High / p1, p_stRes.Low / p1, PrevTick.High, PrevTick.Low)
+                If (PrevTick.High > 0 AndAlso PrevTick.High < p_stRes.High / priceDivisor) Or (PrevTick.Low > 0 AndAlso PrevTick.Low > p_stRes.Low / priceDivisor) Then
+                    UpdateActionArray(objTickData.Exch, objTickData.ExchType, p_stRes.Token, objTickData.Time, p_stRes.High / priceDivisor, p_stRes.Low / priceDivisor, PrevTick.High, PrevTick.Low)
                 End If
             End If
 

@@ -220,7 +220,7 @@ Partial Public Class TcpReceiver
 
         Dim linsStru As New Custom.TradesReportRes
         Dim lMsgHeader2 As New Custom.MSG_HEADER2
-        Dim nostruct2 As Integer
+        Dim iHeaderLen As Integer
         Dim l_sFilter As String = ""
         Dim lQty As Long = 0
         Dim p_bytes() As Byte = Me.m_bTradeResBytesComm
@@ -233,12 +233,12 @@ Partial Public Class TcpReceiver
 
 
             lMsgHeader2 = BuildStru(p_bytes, lMsgHeader2.GetType)
-            nostruct2 = Runtime.InteropServices.Marshal.SizeOf(lMsgHeader2)
+            iHeaderLen = Runtime.InteropServices.Marshal.SizeOf(lMsgHeader2)
             ' ReDim takes an upper bound, so this buffer is one byte longer than the payload
             ' copied into it; that last byte stays zero. For example, 208 bytes with an 8-byte
             ' header give 201 elements, of which 200 are filled.
-            ReDim l_tempBytes(p_bytes.Length - nostruct2)
-            Array.Copy(p_bytes, nostruct2, l_tempBytes, 0, p_bytes.Length - nostruct2)
+            ReDim l_tempBytes(p_bytes.Length - iHeaderLen)
+            Array.Copy(p_bytes, iHeaderLen, l_tempBytes, 0, p_bytes.Length - iHeaderLen)
 
             ReDim l_RestBytes(l_tempBytes.Length)
             l_RestBytes = l_tempBytes
