@@ -330,7 +330,7 @@ Partial Public Class TcpReceiver
                         frmMDI.ConfirmationsMess(BrokerConfirmationR.ClientCode & " Your modify order to " & sOrderAction & " " & sScripNAme & " " & sQty & " at " & sOrderType & sTriggerRate & " is accepted. " & BrokerConfirmationR.Msg.ToString() & sExchName & " Order ID:" & BrokerConfirmationR.ExchOrderID, False)
 
 
-                        frmMDI.Write2MsgBoard(BrokerConfirmationR.ClientCode & " Your modify order to " & sOrderAction & " " & sScripNAme & " " & sQty & " at " & sOrderType & sTriggerRate & " is accepted. " & BrokerConfirmationR.Msg.ToString().ToString() & sExchName & " Order ID:" & BrokerConfirmationR.ExchOrderID, BrokerConfirmationR.ClientCode)
+                        frmMDI.Write2MsgBoard(BrokerConfirmationR.ClientCode & " Your modify order to " & sOrderAction & " " & sScripNAme & " " & sQty & " at " & sOrderType & sTriggerRate & " is accepted. " & BrokerConfirmationR.Msg & sExchName & " Order ID:" & BrokerConfirmationR.ExchOrderID, BrokerConfirmationR.ClientCode)
                         ' Returning here skips ShowMessage1_comm and the confirmation follow-ups
                         ' below, and the function yields 0 instead of the struct size.
                         Exit Function
@@ -355,7 +355,6 @@ Partial Public Class TcpReceiver
                 End If
             End If
             ShowMessage1_comm(BrokerConfirmationR, p_Source, 0)
-            ' Changes for Bug 741
             If BytesRes.Length > System.Runtime.InteropServices.Marshal.SizeOf(BrokerConfirmationR) AndAlso BrokerConfirmationR.Status = 0 Then
                 GetCommExchConfirmationFormBytes(BytesRes, BrokerConfirmationR)
             End If
