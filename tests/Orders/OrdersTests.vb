@@ -376,7 +376,7 @@ Public Class OrdersTests
     ''' <summary>012's broadcast link to the feed stand-in (started once, on the broker's data folder).</summary>
     Private Shared Sub ConnectFeed()
         If m_FeedPort = 0 Then
-            Do ' a free port and the next one, for the feed and its broadcast link; another pair if that one is taken
+            Do ' a free port and the next one, for the feed and its broadcast link; another pair if one of them is in use
                 Dim t As New Net.Sockets.TcpListener(Net.IPAddress.Loopback, 0)
                 t.Start()
                 m_FeedPort = CType(t.LocalEndpoint, Net.IPEndPoint).Port
@@ -384,7 +384,7 @@ Public Class OrdersTests
                 Try
                     BrokerFeed.Program.Start(m_FeedPort + 1, m_FeedPort, Dir, "239.1.1.1", m_FeedPort + 2, 200)
                     Exit Do
-                Catch ex As Net.Sockets.SocketException
+                Catch ex As Net.Sockets.SocketException When ex.SocketErrorCode = Net.Sockets.SocketError.AddressAlreadyInUse
                 End Try
             Loop
             modWindows.TCPWraper.StartProcessing()
