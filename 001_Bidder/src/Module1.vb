@@ -108,6 +108,8 @@ Public Module Module1
         Place = 3
     End Enum
 
+    <ThreadStatic> Private m_InErrorLogRetry As Boolean
+
     Function ErrorLog(ByVal ClassNameFunctionName As String, ByVal ErrMessage As String) As Boolean
 
         Try
@@ -121,7 +123,14 @@ Public Module Module1
 
             MyFileIO.WriteToFile(g_ErrLog, Dlm, False)
         Catch ex As Exception
-            ErrorLog(ex.StackTrace, ex.ToString)
+            If Not m_InErrorLogRetry Then
+                m_InErrorLogRetry = True
+                Try
+                    ErrorLog(ex.StackTrace, ex.ToString)
+                Finally
+                    m_InErrorLogRetry = False
+                End Try
+            End If
         End Try
 
     End Function
