@@ -34,7 +34,7 @@ Public Class ChartSetting
                 objChart.LoadChart(True, ctlChart.eChartType.IntraDay)
             End If
         Catch ex As Exception
-
+            RaiseEvent OnError(ex.StackTrace, ex.ToString)
         End Try
     End Sub
 
