@@ -58,6 +58,8 @@ Public Module Module1
             desstrm.Close()
             fs.Close()
         Catch ex As Exception
+            If fs IsNot Nothing Then fs.Close()
+            Throw
         End Try
 
     End Sub
@@ -90,6 +92,8 @@ Public Module Module1
 
             Return strData
         Catch ex As Exception
+            If fs IsNot Nothing Then fs.Close()
+            Throw
         End Try
     End Function
 
