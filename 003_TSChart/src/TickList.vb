@@ -235,9 +235,9 @@ Public Class TickList
             XL.Filter = "CSV (Comma Delimited)|*.csv"
             If XL.ShowDialog = Windows.Forms.DialogResult.OK Then
                 If Trim(XL.FileName <> "") Then
-                    ' The True argument appends, so saving over an existing file adds rows after
-                    ' its old content rather than replacing it.
-                    My.Computer.FileSystem.WriteAllText(XL.FileName, CSVStr, True)
+                    ' The False argument overwrites, so saving over an existing file replaces
+                    ' its old content.
+                    My.Computer.FileSystem.WriteAllText(XL.FileName, CSVStr, False)
                     MsgBox("Tick list saved successfully.", , "Tick List")
                 End If
             End If
