@@ -396,7 +396,7 @@ Partial Public Class ctlChart
                     If TmpArray1(ctr).ToString.IndexOf(M_StudyList.Item(bctr).ToString().Split("|")(0)) = 0 Then
                         objIndDef.IndicatorName = TmpArray1(ctr)
                         objIndDef.InstanceName = TmpArray1(ctr)
-                        ActiveIndicators.Add(objIndDef)
+                        If Not ActiveIndicators.Exists(Function(i) i.InstanceName = objIndDef.InstanceName) Then ActiveIndicators.Add(objIndDef)
                         Exit For
                     End If
                 Next
@@ -419,7 +419,7 @@ Partial Public Class ctlChart
                 MsgBox("Please enter the numeric value between 1 to 120")
                 Exit Sub
             End If
-            If CDbl(sMin) > 120 Or CDbl(sMin) < 0 Then
+            If CDbl(sMin) > 120 Or CDbl(sMin) < 1 Then
                 MsgBox("Please enter the numberic value between 1 to 120")
                 Exit Sub
             End If
