@@ -164,6 +164,11 @@ Partial Public Class ctlChart
     End Sub
     Private Sub AddTickProcessor(ByVal TData As stTickData)
         Try
+            ' The data list and the chart belong to the UI thread, so the tick is handled there.
+            If Me.InvokeRequired Then
+                Me.Invoke(New Action(Of stTickData)(AddressOf AddTickProcessor), TData)
+                Exit Sub
+            End If
             ' The chart type is checked again because it can change between queuing and
             ' processing.
             If ChartType <> eChartType.IntraDay AndAlso ChartType <> eChartType.LastThreeDay Then Exit Sub
@@ -248,10 +253,10 @@ Partial Public Class ctlChart
             Dim mystDataTick As stTickData
             ' BA already holds record 0. Each pass parses BA, then copies the following record
             ' into it, so the parse always runs one record behind the copy offset j.
-            For i As Integer = 0 To intRecordsCount - 2
+            For i As Integer = 0 To intRecordsCount - 1
                 TD = BuildStru(BA, TD.GetType)
                 j = j + IntLen
-                Array.Copy(barrHistory, j, BA, 0, IntLen)
+                If i < intRecordsCount - 1 Then Array.Copy(barrHistory, j, BA, 0, IntLen)
 
                 ' A zero High or Low in the record falls back to the last rate, so the bar is not
                 ' drawn down to zero.
@@ -322,8 +327,8 @@ Partial Public Class ctlChart
                     ' window end. On the last parsed record it also closes, partly filled, but
                     ' only once the local clock is past 3:30 PM for exchanges B and N or 4:59 PM
                     ' for M. Otherwise that partial bar is left unplotted.
-                    If dt >= GroupEndDateTime Or (i = intRecordsCount - 2 And TimeOfDay > CDate("03:30:00 PM") And (m_Exch = "B" Or m_Exch = "N")) _
-                    Or (i = intRecordsCount - 2 And TimeOfDay > CDate("04:59:00 PM") And m_Exch = "M") Then
+                    If dt >= GroupEndDateTime Or (i = intRecordsCount - 1 And TimeOfDay > CDate("03:30:00 PM") And (m_Exch = "B" Or m_Exch = "N")) _
+                    Or (i = intRecordsCount - 1 And TimeOfDay > CDate("04:59:00 PM") And m_Exch = "M") Then
                         ' The tick that closes a bar is counted in that bar and gives both its
                         ' close and its time stamp.
                         GroupedData.Close = mystDataTick.LTP
@@ -549,7 +554,7 @@ Partial Public Class ctlChart
                     chartSeriesType = SeriesType.stLineChart
             End Select
 
-            If m_Open > 0 Then StockChartX1.AddSeries(m_ScripSymbol & ".open", chartSeriesType, MainPanel)
+            If m_Open > 0 OrElse m_ChartDrawType <> enumChartDrawType.Line OrElse MyChartIntervalForIntraDay <> 0 Then StockChartX1.AddSeries(m_ScripSymbol & ".open", chartSeriesType, MainPanel)
 
             StockChartX1.AddSeries(m_ScripSymbol & ".high", chartSeriesType, MainPanel)
             StockChartX1.AddSeries(m_ScripSymbol & ".low", chartSeriesType, MainPanel)
