@@ -204,7 +204,7 @@ Partial Public Class ctlChart
         Try
             Select Case e.nChar
                 ' Zoom in
-                Case 73, 105, 122
+                Case 73, 105, 90, 122
                     StockChartX1.ZoomIn(10)
                     SetScrollBarValues()
                 Case 79, 111
@@ -253,11 +253,9 @@ Partial Public Class ctlChart
                     StockChartX1.Update()
                 End If
             ElseIf e.nChar = 90 Then
-                ' Zoom in
-                StockChartX1.ZoomIn(10)
+                ' Zoom in is done by the OnChar handler for this key
             ElseIf e.nChar = 79 Then
-                ' Zoom out
-                StockChartX1.ZoomOut(10)
+                ' Zoom out is done by the OnChar handler for this key
             End If
         Catch ex As Exception
             RaiseEvent OnError(ex.StackTrace, ex.ToString)
@@ -274,7 +272,7 @@ Partial Public Class ctlChart
             ' The last-tick marker is drawn only when real-time X labels are on. It takes the LTP
             ' of the newest record.
             If StockChartX1.RealTimeXLabels Then
-                If MyChartIntervalForIntraDay = 0 Or 2 Or 3 Or 4 Or 1 Then
+                If MyChartIntervalForIntraDay = 0 Or MyChartIntervalForIntraDay = 2 Or MyChartIntervalForIntraDay = 3 Or MyChartIntervalForIntraDay = 4 Or MyChartIntervalForIntraDay = 1 Then
                     StockChartX1.ShowLastTick(m_ScripSymbol & ".close", Data(CInt(lastIndex)).LTP)
                     StockChartX1.SetSeriesUpDownColors(m_ScripSymbol & ".close", RGB(UpColor.R, UpColor.G, UpColor.B), RGB(DownColor.R, DownColor.G, DownColor.B))
                 Else
