@@ -65,12 +65,12 @@ Partial Public Class ctlChart
     Private Sub lblCustomPeriod_Click(ByVal sender As System.Object, ByVal e As System.EventArgs)
         Try
             Dim frmPeriod As New frmCustomPeriod
+            frmPeriod.StartPosition = FormStartPosition.CenterScreen
             frmPeriod.Show()
             frmPeriod.Focus()
-            frmPeriod.StartPosition = FormStartPosition.CenterScreen
             frmPeriod.MdiParent = CType(m_SetMdiParent, Form)
         Catch ex As Exception
-
+            RaiseEvent OnError(ex.StackTrace, ex.ToString)
         End Try
     End Sub
 
