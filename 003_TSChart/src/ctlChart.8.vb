@@ -21,6 +21,7 @@ Partial Public Class ctlChart
             Dim hModule As Integer
             Try
                 hModule = LoadLibrary(DllServerPath)
+                If hModule = 0 Then Return False
                 Dim procAddress As Integer
                 ' bRegister picks the standard COM self-registration export. True means
                 ' DllRegisterServer and False means DllUnregisterServer.
@@ -29,6 +30,7 @@ Partial Public Class ctlChart
                 Else
                     procAddress = GetProcAddress(hModule, "DllUnregisterServer")
                 End If
+                If procAddress = 0 Then Return False
                 ' CallWindowProc is used to call the export with no arguments. The COM
                 ' self-registration exports return an HRESULT, and only S_OK (0) counts as
                 ' success, so any other code returns False.
