@@ -56,6 +56,7 @@ Public Class MyFileIO
         Catch Dex As DirectoryNotFoundException
             Return False
         Catch ex As Exception
+            If Not BinWriter Is Nothing Then BinWriter.Close()
             MsgBox(ex.Message)
             Return False
         End Try
@@ -72,7 +73,7 @@ Public Class MyFileIO
         Dim iStart As Long
         Try
             If File.Exists(sFile) Then
-                BinReader = New BinaryReader(File.Open(sFile, FileMode.Open))
+                BinReader = New BinaryReader(File.Open(sFile, FileMode.Open, FileAccess.Read, FileShare.ReadWrite))
                 ' This asks for one byte more than the file holds. ReadBytes returns only what is
                 ' available, so the array is exactly the file length, e.g. 100 bytes for a
                 ' 100-byte file.
@@ -126,7 +127,7 @@ Public Class MyFileIO
                 Return File.OpenText(sFile)
             End If
         Catch ex As Exception
-            WriteToFile(sFile, "," & "MyfileIO" & "," & "OpenTextFile" & "," & ex.ToString)
+            WriteToFile("ErrorLog.txt", "," & "MyfileIO" & "," & "OpenTextFile" & "," & ex.ToString)
         End Try
     End Function
     ''' <summary>
