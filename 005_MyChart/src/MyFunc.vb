@@ -212,7 +212,7 @@ Public Class MyFunc
             Dim gzipOutputStream As GZipStream = New GZipStream(memoryOutputStream, CompressionMode.Compress, True)
             gzipOutputStream.Write(buffer, 0, buffer.Length)
             gzipOutputStream.Close()
-            Return memoryOutputStream.GetBuffer
+            Return memoryOutputStream.ToArray
         Catch ex As Exception
         End Try
     End Function
@@ -277,6 +277,7 @@ Public Class MyFunc
                 If chunk <= 0 Then Exit Do
                 read += chunk
                 If read = buffer.Length Then
+                    If Not stream.DataAvailable Then Exit Do
                     Dim nextByte As Int32 = stream.ReadByte
                     ' End of stream? If so, we're done
                     If nextByte = -1 Then Return buffer
@@ -292,7 +293,7 @@ Public Class MyFunc
                 End If
             Loop
             ' Buffer is now too big. Shrink it.
-            Dim returnBuffer As Byte() = New Byte(read) {}
+            Dim returnBuffer As Byte() = New Byte(read - 1) {}
             Array.Copy(buffer, returnBuffer, read)
             Return returnBuffer
         Catch ex As Exception
