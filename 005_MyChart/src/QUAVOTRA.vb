@@ -3,6 +3,7 @@ Public Class QUAVOTRA
     Public Sub New()
         MyBase.New()
         InitializeComponent()
+        Me.ContextMenuStrip = New ContextMenuStrip()
     End Sub
 
     Private CurrencyPattern As New System.Text.RegularExpressions.Regex("^-?\d+(\.\d{2})?$")
@@ -16,7 +17,7 @@ Public Class QUAVOTRA
     ''' </summary>
     Private LoginIDPattern As New System.Text.RegularExpressions.Regex("(?!^[0-9]*$)(?!^[a-zA-Z]*$)^([0-9a-zA-Z]{4,12})$")
     Private EMailIDPattern As New System.Text.RegularExpressions.Regex("^([a-zA-Z0-9_\-\.])+@(([0-2]?[0-5]?[0-5]\.[0-2]?[0-5]?[0-5]\.[0-2]?[0-5]?[0-5]\.[0-2]?[0-5]?[0-5])|((([a-zA-Z0-9\-])+\.)+([a-zA-Z\-])+))$")
-    Private IPAddressPattern As New System.Text.RegularExpressions.Regex("((2[0-4]\d|25[0-5]|[01]?\d\d?)\.){3}(2[0-4]\d|25[0-5]|[01]?\d\d?)")
+    Private IPAddressPattern As New System.Text.RegularExpressions.Regex("^((2[0-4]\d|25[0-5]|[01]?\d\d?)\.){3}(2[0-4]\d|25[0-5]|[01]?\d\d?)$")
 
     Public Enum eCase
         Mixed = 0
@@ -217,7 +218,7 @@ Public Class QUAVOTRA
                     Throw New Exception("Improper IP Address")
                 End If
             Catch
-                If Trim(Me.Text) <> "" Then MsgBox("Invalid IP Address", MsgBoxStyle.Exclamation, "Message") : Me.Focus()
+                If Trim(Me.Text) <> "" Then MsgBox("Invalid IP Address", MsgBoxStyle.Exclamation, "Message") : Me.Focus() : e.Cancel = True
             End Try
         ElseIf DataType = MyStringType.eMail Then
             Try
@@ -228,6 +229,7 @@ Public Class QUAVOTRA
                 Throw
             End Try
         End If
+        MyBase.OnValidating(e)
     End Sub
 
     ''' <summary>
@@ -245,14 +247,14 @@ Public Class QUAVOTRA
                 ' 5-3=2, so "123.45" is allowed.
                 Return (mDecPlaces > 0 And DotPos = 0 And Me.Text.Length - Me.SelectionStart <= mDecPlaces)
             Else
-                Return (InStr(Mid(Text, Me.SelectionStart + 1, Me.SelectionLength), ".") > 0 Or Me.Text.Length - Me.SelectionStart - 1 >= mDecPlaces)
+                Return (mDecPlaces > 0 And (DotPos = 0 Or InStr(Mid(Text, Me.SelectionStart + 1, Me.SelectionLength), ".") > 0) And Me.Text.Length - Me.SelectionStart - Me.SelectionLength <= mDecPlaces)
             End If
         Else
             If DotPos > 0 Then
                 ' Only the fraction is limited. With "1.25", DotPos 2 and DecimalPlaces 2, a digit
                 ' at caret 3 is refused because 4-2=2 is not below 2, but a digit at caret 1 is
                 ' accepted.
-                Return Not (Me.Text.Length - DotPos >= mDecPlaces And Me.SelectionStart > DotPos Or Not System.Text.RegularExpressions.Regex.IsMatch(sChar, "[0-9]"))
+                Return Not (Me.Text.Length - Me.SelectionLength - DotPos >= mDecPlaces And Me.SelectionStart >= DotPos Or Not System.Text.RegularExpressions.Regex.IsMatch(sChar, "[0-9]"))
             Else
                 Return System.Text.RegularExpressions.Regex.IsMatch(sChar, "[0-9]")
             End If
