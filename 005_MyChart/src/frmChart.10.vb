@@ -47,6 +47,8 @@ Partial Public Class frmChart
                 ShowStudy = False
                 ShowStudiesToolStripMenuItem.Checked = False
                 ShowStudiesToolStripMenuItem.Enabled = False
+                tsmModifyStudy.Enabled = False
+                tsmRemoveStudy.Enabled = False
             End If
         Catch ex As Exception
             ErrorLog(Me.Name, "RemoveStudy", ex.ToString)
@@ -217,9 +219,9 @@ Partial Public Class frmChart
                 CandlestickToolStripMenuItem.Checked = False
                 LineToolStripMenuItem.Checked = True
             ElseIf ChartStyle = 1 Then
-                BarOHLCToolStripMenuItem.Checked = False
+                BarOHLCToolStripMenuItem.Checked = True
                 CandlestickToolStripMenuItem.Checked = False
-                LineToolStripMenuItem.Checked = True
+                LineToolStripMenuItem.Checked = False
             ElseIf ChartStyle = 2 Then
                 BarOHLCToolStripMenuItem.Checked = False
                 CandlestickToolStripMenuItem.Checked = True
