@@ -42,6 +42,7 @@ Partial Public Class frmChart
             End If
             trdl.Dispose()
         Catch ex As Exception
+            ErrorLog(Me.Name, "ToolStripMenuItem6_Click", ex.ToString)
         End Try
     End Sub
 
@@ -104,6 +105,8 @@ Partial Public Class frmChart
                     gr.DrawImage(picTime.Image, 0, picChart.Image.Height)
                 End If
 
+                gr.Dispose()
+                If picTMP.Image IsNot Nothing Then picTMP.Image.Dispose()
                 picTMP.Image = grImg
 
                 picTMP.Image.Save(Save.FileName, System.Drawing.Imaging.ImageFormat.Jpeg)
@@ -230,6 +233,7 @@ Partial Public Class frmChart
                     i = i + 1
                 End If
             Next
+            ReDim Preserve EODList(i)
             ' Int rounds down. For example, a Low of 101.75 becomes 101 and a High of 205.4
             ' becomes 205.
             Low = Int(Low)
@@ -460,7 +464,7 @@ Partial Public Class frmChart
         Try
             Open.Filter = "Chart Files|*.cht"
 
-            Open.ShowDialog()
+            If Open.ShowDialog() <> Windows.Forms.DialogResult.OK Then Exit Sub
             Dim tmplist As New ArrayList
 
             If ReadFromFile(Open.FileName, tmplist) Then
