@@ -119,12 +119,12 @@ Partial Public Class frmChart
 
                         End If
                         buff = EODList(RecNo).mDate
-                        str = Format(IntradayList(RecNo).LTP, "0.00")
+                        str = Format(EODList(RecNo).Close, "0.00")
                         buff = buff & "  O" & Format(m_OpenRate, "0.00") & "  H" & Format(EODList(RecNo).High, "0.00") & "  L" & Format(EODList(RecNo).Low, "0.00") & "  C" & Format(mPClose, "0.00") & "  V" & EODList(RecNo).Volume
 
-                        Dim str1 As String = "  V:" & IntradayList(RecNo).LTV & vbNewLine
-                        str1 = str1 & "H:" & Format(IntradayList(RecNo).High, "0.00")
-                        str1 = str1 & "  L:" & Format(IntradayList(RecNo).Low, "0.00")
+                        Dim str1 As String = "  V:" & EODList(RecNo).Volume & vbNewLine
+                        str1 = str1 & "H:" & Format(EODList(RecNo).High, "0.00")
+                        str1 = str1 & "  L:" & Format(EODList(RecNo).Low, "0.00")
 
                     End If
 
