@@ -75,20 +75,26 @@ Partial Public Class frmChart
                 ' The Catch then leaves the old image in place.
                 Dim i As New Bitmap(picChart.DisplayRectangle.Width, picChart.DisplayRectangle.Height)
                 Dim g As Graphics = Graphics.FromImage(i)
+                g.Dispose()
+                Dim oldImage As Image = picChart.Image
                 picChart.Image = i
+                If oldImage IsNot Nothing Then oldImage.Dispose()
             Catch ex As Exception
 
             End Try
             Try
 
                 Dim i As New Bitmap(picTime.DisplayRectangle.Width, picTime.DisplayRectangle.Height)
-                Dim g As Graphics = Graphics.FromImage(i)
+                Using g As Graphics = Graphics.FromImage(i)
                 ' Draws the pane's top rule at y=1, and the date text starts below it at y=5.
                 g.DrawLine(cLines, 0, 1, picTime.Width, 1)
                 ' EODList was just reset, so this shows the date of the default element. Any
                 ' exception here only skips the time pane image.
                 g.DrawString(EODList(0).mDate, chartFont, cTextColor, 0, 5)
+                End Using
+                Dim oldImage As Image = picTime.Image
                 picTime.Image = i
+                If oldImage IsNot Nothing Then oldImage.Dispose()
             Catch ex As Exception
 
             End Try
@@ -97,7 +103,10 @@ Partial Public Class frmChart
             Try
                 Dim i As New Bitmap(picVolume.DisplayRectangle.Width, picVolume.DisplayRectangle.Height)
                 Dim g As Graphics = Graphics.FromImage(i)
+                g.Dispose()
+                Dim oldImage As Image = picVolume.Image
                 picVolume.Image = i
+                If oldImage IsNot Nothing Then oldImage.Dispose()
             Catch ex As Exception
 
             End Try
@@ -110,7 +119,10 @@ Partial Public Class frmChart
                 End If
                 Dim i As New Bitmap(picStudy.DisplayRectangle.Width, picStudy.DisplayRectangle.Height)
                 Dim g As Graphics = Graphics.FromImage(i)
+                g.Dispose()
+                Dim oldImage As Image = picStudy.Image
                 picStudy.Image = i
+                If oldImage IsNot Nothing Then oldImage.Dispose()
             Catch ex As Exception
 
             End Try
