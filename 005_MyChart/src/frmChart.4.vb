@@ -74,15 +74,16 @@ Partial Public Class frmChart
             Dim k As Integer = -1
 
             If (Interval = Intervals.OneMinute) And (ChartType = ChartTypes.Intraday Or ChartType = ChartTypes.PowerChart) Then
-                FileOpen(1, Application.StartupPath & "/TAData" & Symbol.Trim & ".dat", OpenMode.Append, OpenAccess.Write, OpenShare.Shared)
-
                 ' This is the second-to-last element, the same last element the full write in
-                ' ProcessStudyData reaches. With a one-element array k is -1 and the access
-                ' throws, which is caught and logged below.
+                ' ProcessStudyData reaches. With a one-element array k is -1 and nothing is
+                ' written.
                 k = IntradayList.GetUpperBound(0) - 1
 
-                Print(1, IntradayList(k).mDateTime & "," & IntradayList(k).LTP & ",", IntradayList(k).LTP & "," & IntradayList(k).LTP & "," & IntradayList(k).LTP & "," & IntradayList(k).LTV & vbCr)
-                FileClose(1)
+                If k >= 0 Then
+                    FileOpen(1, Application.StartupPath & "/TAData" & Symbol.Trim & ".dat", OpenMode.Append, OpenAccess.Write, OpenShare.Shared)
+                    Print(1, IntradayList(k).mDateTime & "," & IntradayList(k).LTP & ",", IntradayList(k).LTP & "," & IntradayList(k).LTP & "," & IntradayList(k).LTP & "," & IntradayList(k).LTV & vbCr)
+                    FileClose(1)
+                End If
             Else
                 ' Unlike the other writes, this one denies other writers while the file is open.
                 FileOpen(1, Application.StartupPath & "/TAData" & Symbol.Trim & ".dat", OpenMode.Output, OpenAccess.Write, OpenShare.LockWrite)
