@@ -24,6 +24,8 @@ Partial Public Class frmChart
             ' overlay names on the main chart.
             If StudyName.Count = 0 Then
                 picStudy.Visible = False
+                GRStudy.Dispose()
+                MyBitMap.Dispose()
                 Exit Sub
             Else
             End If
@@ -143,7 +145,10 @@ Partial Public Class frmChart
             GRStudy.DrawLine(cLines, 0, 0, picStudy.Width - 60, 0)
             ' This draws the last panel's label. With a single oscillator it sits at offset 0.
             GRStudy.DrawString(StudyLabel, chartFont1, bGreen, 2, StudyHeight + 6)
+            GRStudy.Dispose()
+            Dim OldImage As Image = picStudy.Image
             picStudy.Image = MyBitMap
+            If OldImage IsNot Nothing Then OldImage.Dispose()
         Catch exp As Exception
             ErrorLog(Me.Name, "MyAllStudy", exp.ToString)
         End Try
@@ -181,6 +186,7 @@ Partial Public Class frmChart
 
             ' This section calculates the min/max values
             StudyCount = FromDB.getRecordCount
+            FromDB.CloseDatabase()
             ' VB names are not case-sensitive, so this loop variable x is the Single X declared
             ' above. That is why X is set back to 0 before the drawing loop.
             For x = 1 To StudyCount
