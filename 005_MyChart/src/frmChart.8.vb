@@ -97,14 +97,14 @@ Partial Public Class frmChart
                         myMin = myDt.Minute
                     Else
                         ' With no earlier row the baseline is minute 0, so the first row appears
-                        ' only on a tick whose minute equals Interval.
+                        ' only on a tick whose minute is at least Interval.
                         myMin = 0
                     End If
-                    ' A row is added only when the minute gap to the newest listed row equals
-                    ' Interval exactly, wrapping at the hour. For example, the last row at 10:58,
+                    ' A row is added only when the minute gap to the newest listed row is at least
+                    ' Interval, wrapping at the hour. For example, the last row at 10:58,
                     ' a tick at 11:01 and Interval 3 give (1 - 58 + 60) Mod 60 = 3, so the tick is
                     ' listed.
-                    If (tDateTime.Minute - myMin + 60) Mod 60 = Interval Then
+                    If (tDateTime.Minute - myMin + 60) Mod 60 >= Interval Then
                         frmTick.ListView1.Items.Insert(1, Format(tDateTime, "hh:mm:ss tt"))
                         frmTick.ListView1.Items.Item(1).SubItems.Add(Format(tValue, "0.00"))
                         frmTick.ListView1.Items.Item(1).SubItems.Add(tVol)
