@@ -515,6 +515,7 @@ Exit_Method:
             End If
 
             frmTick.ShowDialog()
+            HeadingFont.Dispose()
 
         Catch ex As Exception
             ErrorLog(Me.Name, "ShowTicklistingToolStripMenuItem_Click", ex.ToString())
