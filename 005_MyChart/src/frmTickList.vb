@@ -53,6 +53,7 @@ Public Class frmTickList
             Save.ShowDialog()
             If Save.FileName <> "" Then
                 FileOpen(1, Save.FileName, OpenMode.Output, OpenAccess.Write)
+                Try
                 For index As Integer = 0 To Me.ListView1.Items.Count - 1
                     ' Type 1 writes three columns and type 0 writes six. Any other value still
                     ' creates the file, but leaves it empty.
@@ -70,7 +71,9 @@ Public Class frmTickList
                     End If
                 Next
                 MsgBox(Save.FileName & " Saved.")
-                FileClose(1)
+                Finally
+                    FileClose(1)
+                End Try
             End If
         Catch ex As IO.IOException
             ' Raised when the chosen file is held open by another program.
@@ -94,6 +97,7 @@ Public Class frmTickList
         Try
             ' The widths fit the designer columns plus borders: 164+85+83+80+80+80 = 572 for six
             ' columns, and 164+85+83 = 332 for three.
+            Me.KeyPreview = True
             If Me.ChartType = 0 Then
                 Me.Width = 609
                 Me.Height = 497
