@@ -184,7 +184,7 @@ Module modSettings
             dtLogTime = dtLogTime & ErrMessage & vbNewLine
             MyFileIO.WriteToFile(g_ErrLog, dtLogTime, False)
         Catch ex As Exception
-            ErrorLog("Module1", "ErrorLog", ex.ToString)
+            System.Diagnostics.Debug.WriteLine(ex.ToString)
         End Try
     End Function
 
@@ -201,8 +201,8 @@ Module modSettings
 
         If IO.File.Exists(sFile) Then
             ' Opened outside the Try, so a failure to open propagates to the caller instead of
-            ' returning False. The stream asks for read and write access.
-            Dim fs As New FileStream(sFile, FileMode.Open)
+            ' returning False. The stream asks for read access only.
+            Dim fs As New FileStream(sFile, FileMode.Open, FileAccess.Read, FileShare.Read)
             Try
                 Dim bf As New BinaryFormatter()
                 ' Any content that is not an ArrayList throws, is logged, and gives False.
@@ -224,11 +224,19 @@ Module modSettings
         ' Serialize the arraylist
         Dim fs As FileStream = Nothing
         Try
-            ' File.Create truncates an existing file first, so a failed serialize leaves the old
-            ' content lost and a partial file behind.
-            fs = File.Create(FileName)
+            ' The list is written to a temporary file first, so a failed serialize leaves the old
+            ' content in place.
+            Dim tmpFile As String = FileName & ".tmp"
+            fs = File.Create(tmpFile)
             Dim formatter As New BinaryFormatter()
             formatter.Serialize(fs, ArrList)
+            fs.Close()
+            fs = Nothing
+            If File.Exists(FileName) Then
+                File.Replace(tmpFile, FileName, Nothing)
+            Else
+                File.Move(tmpFile, FileName)
+            End If
         Catch ex As Exception
             ' Failures are only logged; the caller is not told.
             ErrorLog("GroupHandler", "Serialize2File", ex.ToString)
