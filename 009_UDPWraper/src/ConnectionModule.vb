@@ -25,6 +25,8 @@ Public Class ConnectionModule
     Private alRecvQueue As New ArrayList
     Private Shared _SyncObj As New ArrayList
     Private m_StatarProcess As Boolean = False
+    Private m_ReceiverThread As Thread
+    Private m_DequeueThread As Thread
 
     Public ReadOnly Property IsServerConnected() As Boolean
         Get
@@ -65,6 +67,11 @@ Public Class ConnectionModule
 
             Dim McastGroup As IPAddress = IPAddress.Parse(MultiCastGroup)
 
+            StopReceiving = True
+            If m_ReceiverThread IsNot Nothing Then m_ReceiverThread.Join()
+            m_StopDequeue = True
+            If m_DequeueThread IsNot Nothing Then m_DequeueThread.Join()
+
             If UDPConnection IsNot Nothing Then UDPConnection.Close()
 
             UDPConnection = New Socket(AddressFamily.InterNetwork, _
@@ -76,9 +83,13 @@ Public Class ConnectionModule
             UDPConnection.Blocking = True
 
             Dim rt As New Thread(AddressOf Receiver_New)
+            m_ReceiverThread = rt
+            StopReceiving = False
             rt.Start()
 
             Dim rst As New Thread(AddressOf DeQueueRecv)
+            m_DequeueThread = rst
+            m_StopDequeue = False
             rst.Start()
             Return True
         Catch ex As Exception
@@ -92,7 +103,6 @@ Public Class ConnectionModule
         Dim dtCurTime As DateTime = Now
 
         Try
-            StopReceiving = False
             Dim nlen As Integer
             Dim Buffer() As Byte = New Byte(9999) {}
 
@@ -135,6 +145,8 @@ Public Class ConnectionModule
     Function DisConnect()
         Try
             StopReceiving = True
+            If m_ReceiverThread IsNot Nothing Then m_ReceiverThread.Join()
+            If UDPConnection IsNot Nothing Then UDPConnection.Close()
         Catch ex As Exception
             RaiseEvent OnError(ex.StackTrace, ex.ToString)
         End Try
@@ -159,7 +171,6 @@ Public Class ConnectionModule
             Dim p_PrevHalfPacket() As Byte = Nothing
             Dim p_ToProcessData() As Byte
             Dim p_NewHalfPacket() As Byte
-            m_StopDequeue = False
 
             Dim cnt As Short
             Do Until m_StopDequeue
