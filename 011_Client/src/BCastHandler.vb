@@ -69,8 +69,8 @@ Public Class BCastHandler
                             ' This is the rise relative to the previous rate. A bid going from 100
                             ' to 350 gives (350 - 100) / 100 = 250%, which is above 200 and is
                             ' logged.
-                            Dim BidRatePercent As Double = ((objTempBcastData.BidRate - objPrevBcastData.BidRate) / objPrevBcastData.BidRate) * 100.0
-                            Dim OffRatePercent As Double = ((objTempBcastData.OffRate - objPrevBcastData.OffRate) / objPrevBcastData.OffRate) * 100.0
+                            Dim BidRatePercent As Double = If(objPrevBcastData.BidRate <> 0, ((objTempBcastData.BidRate - objPrevBcastData.BidRate) / objPrevBcastData.BidRate) * 100.0, 0.0)
+                            Dim OffRatePercent As Double = If(objPrevBcastData.OffRate <> 0, ((objTempBcastData.OffRate - objPrevBcastData.OffRate) / objPrevBcastData.OffRate) * 100.0, 0.0)
                             If BidRatePercent > 200 Or OffRatePercent > 200 Then
                                 WriteBroadCastData(objTempBcastData.Token, objTempBcastData.LastRate, objTempBcastData.BidRate, objTempBcastData.BidQty, objTempBcastData.OffRate, objTempBcastData.OffQty, objTempBcastData.Low, objTempBcastData.High, objTempBcastData.Open, objTempBcastData.Close, objTempBcastData.TotalQty, objTempBcastData.Time, objPrevBcastData.BidRate, objPrevBcastData.BidQty, _
                                     objPrevBcastData.OffRate, objPrevBcastData.OffQty, objTempBcastData.TotalBidQty, objTempBcastData.TotalOffQty)
@@ -206,12 +206,12 @@ Public Class BCastHandler
                         objPrevBcastData = objBcastData
                     Else
                         objPrevBcastData = alBCastdata(index)
-                        alBCastdata(index) = objBcastData
                         ' The flag is cleared when total traded volume did not increase, meaning
                         ' no new trade since the previous packet.
                         If objPrevBcastData.TotalQty >= objBcastData.TotalQty Then
                             objBcastData.UseInTickList = False
                         End If
+                        alBCastdata(index) = objBcastData
 
                     End If
 
