@@ -573,7 +573,6 @@ End Class
                             Else
                                 .Item("%Chg") = 0.0
                             End If
-                            .Item("%Chg") = CDbl(bRate.LastRate - bRate.Close)
                             .Item("Value") = 0.0
                             .Item("High Open Interest") = 0
                             .Item("Low Open Interest") = 0
@@ -583,23 +582,21 @@ End Class
                 End If
             Next
 
-            ' The removal walk below expects filled row numbers in ascending order.
+            ' Filled row numbers are kept in ascending order.
             ProcessRowindx.Sort()
             'Remove Scrips 
             RowIndex = 0
             ' Rows left unfilled because their code had no master record are removed, except
             ' the -1 placeholder rows listed in Addindex. The grid row and its m_ScripCodes1
             ' entry are removed together so both stay aligned.
-            For i As Integer = 0 To ProcessRowindx.Count - 1
-                If ProcessRowindx(i) <> RowIndex + 1 Then
-                    If Addindex.IndexOf(RowIndex + 1) < 0 Then
-                        MarketWatch.Grid.Rows.Remove(RowIndex + 1)
-                        MarketWatch.m_ScripCodes1.RemoveAt(RowIndex)
-                    End If
-                    RowIndex = RowIndex + 1
+            For iRow As Integer = MarketWatch.Grid.Rows.Count - 1 To 1 Step -1
+                If ProcessRowindx.IndexOf(iRow) < 0 AndAlso Addindex.IndexOf(iRow) < 0 Then
+                    MarketWatch.Grid.Rows.Remove(iRow)
+                    MarketWatch.m_ScripCodes1.RemoveAt(iRow - 1)
                 End If
-                RowIndex = RowIndex + 1
             Next
+            ' Codes past the grid's end were not found or are appended below with their rows.
+            If MarketWatch.m_ScripCodes1.Count >= MarketWatch.Grid.Rows.Count Then MarketWatch.m_ScripCodes1.RemoveRange(MarketWatch.Grid.Rows.Count - 1, MarketWatch.m_ScripCodes1.Count - MarketWatch.Grid.Rows.Count + 1)
 
 
             'Add new Scrips 
@@ -608,6 +605,7 @@ End Class
                 ' Deferred scrips always go to the new last row, after all saved positions
                 ' have been handled.
                 MarketWatch.Grid.Rows.Add()
+                MarketWatch.m_ScripCodes1.Add(CStr(CLng(drScrips(CInt(AddScrips(i)))("ScripCode"))))
 
 
                 ScripCodeInded = Client.alBCastScripCodes.IndexOf(drScrips(CInt(AddScrips(i)))("ScripCode") & drScrips(CInt(AddScrips(i)))("Exch") & drScrips(CInt(AddScrips(i)))("ExchType"))
@@ -617,6 +615,7 @@ End Class
 
                 With MarketWatch.Grid.Rows(MarketWatch.Grid.Rows.Count - 1)
                     .Item("Token") = CLng(drScrips(CInt(AddScrips(i)))("ScripCode"))
+                    .Item("Instrument Name") = Trim(drScrips(CInt(AddScrips(i)))("Instrument"))
 
                     'Check
                     If drScrips(CInt(AddScrips(i)))("Exch") = "M" And drScrips(CInt(AddScrips(i)))("Expiry") = -315532800 Then
@@ -631,6 +630,7 @@ End Class
                     End If
 
 
+                    .Item("Scrip Name") = Trim(drScrips(CInt(AddScrips(i)))("FullName"))
                     .Item("Category") = drScrips(CInt(AddScrips(i)))("WireCat")
                     .Item("Exch") = drScrips(CInt(AddScrips(i)))("Exch")
                     .Item("Exch Type") = drScrips(CInt(AddScrips(i)))("ExchType")
@@ -662,8 +662,8 @@ End Class
                         .Item("%Chg") = 0.0
                     End If
 
-                    .Item("%Chg") = CDbl(bRate.LastRate - bRate.Close)
                     .Item("Value") = 0.0
+                    .Item("Price Quatation Unit") = Trim(drScrips(CInt(AddScrips(i)))("Units"))
 
                 End With
             Next
@@ -673,8 +673,8 @@ End Class
             ' Selection and scrip detail are attempted only when the grid holds at least one
             ' data row.
             If MarketWatch.Grid.Rows.Count > 1 Then
-                MarketWatch.Grid.Rows(0).Selected = True
-                If Not MarketWatch.Grid.Rows(0).Item("Exch").ToString.Trim = "" Then MarketWatch.ShowScripDetail(True)
+                MarketWatch.Grid.Rows(1).Selected = True
+                If Not Convert.ToString(MarketWatch.Grid.Rows(1).Item("Exch")).Trim = "" Then MarketWatch.ShowScripDetail(True)
             End If
             ' The count excludes the header row.
             MarketWatch.Text = "Market Watch :: " & sWindowName & " :: [" & MarketWatch.Grid.Rows.Count - 1 & " Scrips]"
