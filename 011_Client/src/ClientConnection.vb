@@ -47,7 +47,7 @@ Public NotInheritable Class ClientConnection
             ' PublicIP starts as Nothing, which Visual Basic's = treats as equal to String.Empty.
             ' An address is cached once found, and a failure leaves it empty so the next read
             ' retries.
-            If Me.PublicIP = String.Empty Then
+            If Me.PublicIP = String.Empty AndAlso Me.mClient IsNot Nothing Then
                 Try
                     ' RemoteEndPoint throws ObjectDisposedException once the socket is closed, and
                     ' SocketException on socket errors.
