@@ -1531,6 +1531,10 @@ Public Class CommanForm
                 Dim c As Control = CType(Me.Controls.Item(iIndx), Control)
                 If c.Name <> "cmbExch" Then
                     Me.Controls.Remove(c)
+                    ' Boxes reused by the next layout are kept; the rest are rebuilt, so release them.
+                    If c IsNot quavotraMobileNo AndAlso c IsNot quavotraPANNo AndAlso c IsNot quavotraGr AndAlso c IsNot lblLabel5 Then
+                        c.Dispose()
+                    End If
                 End If
             Next iIndx
             ' Clear the remembered values so that the next LostFocus on the symbol or series box
@@ -1694,6 +1698,7 @@ Public Class CommanForm
                         m_sExchType = lDr(0).Item("ExchType")
                         quavotraMobileNo.Text = lDr(0).Item("ScripCode")
                         quavotraGr.Text = lDr(0).Item("Series")
+                        quavotraPANNo.Text = lDr(0).Item("Name")
                         m_lToken = lDr(0).Item("ScripCode")
                         Try
                             m_DeriTickSize = lDr(0).Item("TickSize")
@@ -1778,13 +1783,13 @@ Public Class CommanForm
                 indx = alBCastScripCodes.IndexOf(m_lCashToken & lDr(0).Item("Exch") & lDr(0).Item("ExchType"))
                 If Not indx < 0 Then
                     bdr = alBCastdata(indx)
-                    ' The cash price comes from the latest broadcast: the offer rate when
-                    ' m_BuyOrSell is BUY, the bid rate otherwise. A zero or negative quote falls
-                    ' back to the close.
+                    ' The cash price comes from the latest broadcast: the bid rate when
+                    ' m_BuyOrSell is BUY (the cash leg sells), the offer rate otherwise. A zero or
+                    ' negative quote falls back to the close.
                     If m_BuyOrSell = OrderBuySell.BUY Then
-                        quavotraCashLimPrice.Text = CStr(bdr.OffRate)
-                    Else
                         quavotraCashLimPrice.Text = CStr(bdr.BidRate)
+                    Else
+                        quavotraCashLimPrice.Text = CStr(bdr.OffRate)
                     End If
                     If TextToDouble(quavotraCashLimPrice.Text) <= 0 Then
                         quavotraCashLimPrice.Text = CStr(bdr.Close)
@@ -1880,6 +1885,7 @@ Public Class CommanForm
                 m_sClientCode = quavotraClientID.Text
             End If
             If MsgBox("Are you sure, you want to place the hagging orders", MsgBoxStyle.Information + MsgBoxStyle.YesNo, "Trader Terminal") = MsgBoxResult.No Then
+                btnOk.Enabled = True
                 Exit Sub
             End If
             ' Each leg gets its own local order ID and unique ID. The unique ID is the request
@@ -1911,6 +1917,7 @@ Public Class CommanForm
             Me.DialogResult = System.Windows.Forms.DialogResult.OK
             Me.Close()
         Catch ex As Exception
+            btnOk.Enabled = True
             ErrorLog(ex.StackTrace, ex.ToString)
         End Try
     End Sub
@@ -2173,6 +2180,7 @@ Public Class CommanForm
                 ' the form grows to the box bottom plus 32.
                 Dim objGraphic As Graphics = Me.CreateGraphics()
                 Dim sizeD As SizeF = objGraphic.MeasureString(quavotraSecurityDetail.Text, quavotraSecurityDetail.Font, quavotraSecurityDetail.Size.Width)
+                objGraphic.Dispose()
                 quavotraSecurityDetail.Height = sizeD.ToSize.Height + 15
                 Me.Height = quavotraSecurityDetail.Height + quavotraSecurityDetail.Top + 32
             End If
@@ -2209,9 +2217,9 @@ Public Class CommanForm
                 End If
                 quavotraSecurityDetail.Text = "Daily price range: " & SplittedStr(3) & Space(SplittedStr(17).Length)
                 quavotraSecurityDetail.Text += "     Maturity: " & m_sExpiry
-                ' "NCDEX" also starts with "N", so NCDEX replies take this branch and are read up
-                ' to field 20. MCX takes the Else.
-                If cmbExch.Text.Trim.Substring(0, 1) = "N" Then
+                ' "NCDEX" also starts with "N", so it is excluded here and NCDEX replies take the
+                ' Else together with MCX.
+                If cmbExch.Text.Trim.Substring(0, 1) = "N" AndAlso cmbExch.Text.Trim <> "NCDEX" Then
                     quavotraSecurityDetail.Text += "Issued Capital : " & Format(CDbl(SplittedStr(10)), "#0.00") & Space(13 - Format(CDbl(SplittedStr(10)), "#0.00").Length)
                     quavotraSecurityDetail.Text += "Qty. Freeze% : " & Format(CDbl(SplittedStr(11)), "#0.00") & Space(9)
 
@@ -2286,6 +2294,7 @@ Public Class CommanForm
                 End If
                 Dim objGraphic As Graphics = Me.CreateGraphics()
                 Dim sizeD As SizeF = objGraphic.MeasureString(quavotraSecurityDetail.Text, quavotraSecurityDetail.Font, quavotraSecurityDetail.Size.Width)
+                objGraphic.Dispose()
                 quavotraSecurityDetail.Height = sizeD.ToSize.Height + 1
                 Me.Height = quavotraSecurityDetail.Height + quavotraSecurityDetail.Top + 30
             End If
