@@ -866,6 +866,7 @@ Public Module Custom
                 Return Trim(System.Text.ASCIIEncoding.ASCII.GetString(pClientCode))
             End Get
             Set(ByVal Value As String)
+                Value = Value.PadRight(11).Remove(10)
                 pClientCode = System.Text.ASCIIEncoding.ASCII.GetBytes(Value)
             End Set
         End Property
