@@ -26,6 +26,7 @@ Public Class FrmTicker
                 End If
             End If
             If m_CurrentScrip.Length = 1 Then
+                SetText(m_CurrentScrip)
                 m_CurrentScrip = ""
             ElseIf m_CurrentScrip.Length > 0 Then
                 SetText(m_CurrentScrip.Substring(0, 1))
