@@ -647,6 +647,8 @@ Partial Public Class GlobalBuySell
 
         Catch ex As Exception
             ErrorLog(ex.StackTrace, ex.ToString & " .... " & iStep)
+        Finally
+            frm.Dispose()
         End Try
         btnPlaceEQ.Enabled = True
     End Sub
