@@ -222,7 +222,7 @@ Partial Public Class GlobalBuySell
     End If
 
     If TextToDouble(quavotraCodeEQ.Text.Trim) = 0 Then
-      DispMsg("Scrip code can not be blank", quavotraCodeEQ)
+      Return DispMsg("Scrip code can not be blank", quavotraCodeEQ)
     End If
 
     Try
@@ -371,8 +371,9 @@ Partial Public Class GlobalBuySell
       ' traded with 50 entered gives 150.
       lngTotalQty = m_PreviousTradeQty + lngTotalQty
 
-      SaveModifyOrCancelOrder(LocalOrderID, ReqType, lngTotalQty, TextToDouble(txtDisQtyEQ.Text), TextToDouble(txtPriceEQ.Text), bNeedPrice, bNeedStopLossPrice, TextToDouble(txtTrigPriceEQ.Text), OrdStatusSent25p, m_OldOrderNumber, m_OldBrokerOrderID, sOrderFor, UniqueOrderID, Custom.OrderValidity.Day, GetDate())
+      Return SaveModifyOrCancelOrder(LocalOrderID, ReqType, lngTotalQty, TextToDouble(txtDisQtyEQ.Text), TextToDouble(txtPriceEQ.Text), bNeedPrice, bNeedStopLossPrice, TextToDouble(txtTrigPriceEQ.Text), OrdStatusSent25p, m_OldOrderNumber, m_OldBrokerOrderID, sOrderFor, UniqueOrderID, Custom.OrderValidity.Day, GetDate())
     Catch ex As Exception
+      ErrorLog(ex.StackTrace, ex.ToString)
       Return False
     End Try
   End Function
@@ -792,7 +793,7 @@ Partial Public Class GlobalBuySell
       lngTotalQty = TextToDouble(nudQtyFO.Text)
       lngTotalQty = m_PreviousTradeQty + lngTotalQty
 
-      SaveModifyOrCancelOrder(LocalOrderID, ReqType, lngTotalQty, 0, TextToDouble(quavotraLimitPriceFO.Text), bNeedPrice, bNeedStopLossPrice, TextToDouble(quavotraTriggerPriceFO.Text), OrdStatusSent25p, m_OldOrderNumber, m_OldBrokerOrderID, "D", sUniqueOrderID, Custom.OrderValidity.Day, GetDate())
+      Return SaveModifyOrCancelOrder(LocalOrderID, ReqType, lngTotalQty, 0, TextToDouble(quavotraLimitPriceFO.Text), bNeedPrice, bNeedStopLossPrice, TextToDouble(quavotraTriggerPriceFO.Text), OrdStatusSent25p, m_OldOrderNumber, m_OldBrokerOrderID, "D", sUniqueOrderID, Custom.OrderValidity.Day, GetDate())
     Catch ex As Exception
       Return False
     End Try
