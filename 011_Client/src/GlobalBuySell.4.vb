@@ -240,6 +240,8 @@ Partial Public Class GlobalBuySell
 
         Catch ex As Exception
             ErrorLog(ex.StackTrace, ex.ToString)
+        Finally
+            frmObj.Dispose()
         End Try
         btnPlaceFO.Enabled = True
     End Sub
