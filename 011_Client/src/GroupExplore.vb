@@ -15,8 +15,8 @@ Public Class GroupExplore
     ''' </summary>
     Private lt As ListView.SelectedListViewItemCollection
     ''' <summary>
-    ''' Texts copied by CopyScrips. Each entry is a bare scrip code from ListView1 or "code-name"
-    ''' from ListView2, depending on which list was visible at copy time.
+    ''' Texts copied by CopyScrips. Each entry is a bare scrip code, whichever list was visible at
+    ''' copy time.
     ''' </summary>
     Private SelectedList() As String
     ''' <summary>
@@ -270,7 +270,7 @@ Public Class GroupExplore
         Try
             If e.Control And e.KeyValue = Keys.C Then
                 Call CopyScrips()
-            ElseIf e.Control And e.KeyValue = Keys.P Then
+            ElseIf e.Control And e.KeyValue = Keys.V Then
                 Call PasteScrips()
             ElseIf e.KeyCode = Keys.Delete Then
                 Call mnuDeleteScrip_Click(sender, e)
@@ -422,17 +422,16 @@ Public Class GroupExplore
                         strScripCode = Split(Trim(lt.Item(i).Text), "-")(0)
                     End If
 
-                    ' The loop stops at the first scrip already in the target group. Scrips before
-                    ' it stay added, and later ones are not added.
+                    ' A scrip already in the target group is skipped, and the loop goes on with
+                    ' the rest.
                     If Array.IndexOf(strScripCodes, strScripCode) >= 0 Then
                         blnExists = True
-                        Exit For
                     Else
                         If Not (blnExists) Then
                             GroupHandler.AddScrip(strScripCode, TV1.SelectedNode.Text)
                         End If
-                        blnExists = False
                     End If
+                    blnExists = False
                 Next
                 MyXMLHandler.WriteInUserDefineGroupDetails(g_DSUserDefineDetail)
             End If
@@ -469,9 +468,8 @@ Public Class GroupExplore
     Private Sub LastSelectNo()
         Try
             For i As Integer = 0 To TV1.Nodes.Count - 1
-                ' LastSelectNode is only reselected when its Name equals the text of a top-level
-                ' node.
-                If LastSelectNode.Name.ToString = TV1.Nodes(i).Text Then
+                ' LastSelectNode is reselected when it is a top-level node or a group under one.
+                If LastSelectNode Is TV1.Nodes(i) OrElse LastSelectNode.Parent Is TV1.Nodes(i) Then
                     TV1.SelectedNode = LastSelectNode
                 End If
             Next
@@ -670,7 +668,10 @@ Public Class GroupExplore
             ReDim SelectedList(lstView.SelectedItems.Count - 1)
             If lstView.SelectedItems.Count > 0 Then
                 For i = 0 To lstView.SelectedItems.Count - 1
-                    SelectedList(i) = lstView.SelectedItems(i).Text
+                    If lstView Is ListView2 Then
+                        SelectedList(i) = Split(lstView.SelectedItems(i).Text, "-")(0)
+                    Else : SelectedList(i) = lstView.SelectedItems(i).Text
+                    End If
                 Next
             End If
         Catch exp As Exception
@@ -838,11 +839,12 @@ Public Class GroupExplore
 
     Private Sub ContextMenuStrip1_Opening(ByVal sender As System.Object, ByVal e As System.ComponentModel.CancelEventArgs) Handles ContextMenuStrip1.Opening
         Try
-            ' Copy needs a selection in ListView1.
-            If ListView1.SelectedItems.Count > 0 Then
+            ' Copy needs a selection in the visible list view.
+            If (ListView1.Visible AndAlso ListView1.SelectedItems.Count > 0) OrElse (ListView2.Visible AndAlso ListView2.SelectedItems.Count > 0) Then
                 CopyToolStripMenuItem.Enabled = True
                 mnuDeleteScrip.Enabled = True
             Else : CopyToolStripMenuItem.Enabled = False
+                mnuDeleteScrip.Enabled = False
             End If
 
 
