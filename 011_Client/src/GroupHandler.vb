@@ -46,6 +46,7 @@ Module GroupHandler
             ' Only the user-defined path writes the passed DataSet to XML. The flag defaults to
             ' True.
             If bUserDefineGroup Then MyXMLHandler.WriteInGroupMaster(DS)
+            Return True
         Catch ex As Exception
             Return False
         End Try
@@ -579,9 +580,9 @@ Module GroupHandler
             End If
             For i As Integer = 0 To RArrOW.Count - 1
                 ListOfOtherWindow = RArrOW.Item(i)
-                If ListOfOtherWindow.ClientCode = g_OrderRequestCode Then Exit For
+                If ListOfOtherWindow.ClientCode = g_OrderRequestCode Then Return ListOfOtherWindow
             Next
-            Return ListOfOtherWindow
+            Return New SaveAllOtherWindow
         Catch ex As Exception
             ErrorLog(ex.StackTrace, ex.ToString())
             ' Deleting the file here drops the other-window positions of every client stored in
