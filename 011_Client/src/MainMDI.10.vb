@@ -209,9 +209,11 @@ Partial Public Class MainMDI
     Private Sub mnuHoldingPL_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles mnuHoldingPL.Click
         Try
 
-            OpenWebLinks("http://backoffice.example/Reports/OutStandingReport.aspx? APP=0", mnuHoldingPL.Name, mnuHoldingPL.Text)
+            Dim sCntID As String = Nothing
+            sCntID = AddClientIdtoURL(g_ClientCode)
+            OpenWebLinks("http://backoffice.example/Reports/OutStandingReport.aspx?cnt=" & sCntID & "&APP=0", mnuHoldingPL.Name, mnuHoldingPL.Text)
 
-            mnuSTT.Enabled = False
+            mnuHoldingPL.Enabled = False
 
         Catch ex As Exception
             ErrorLog(ex.StackTrace, ex.ToString)
@@ -280,9 +282,9 @@ Partial Public Class MainMDI
 
     Private Sub MyIndiceStrip_MouseUp(ByVal sender As System.Object, ByVal e As System.Windows.Forms.MouseEventArgs) Handles MyIndiceStrip.MouseUp
         Try
-            ' Any left-button release on the strip opens the indices window, whichever item was
-            ' under the pointer.
-            If e.Button = Windows.Forms.MouseButtons.Left Then OpenIndiceWindow()
+            ' A left-button release on the strip opens the indices window only when no item is
+            ' under the pointer; item clicks are handled by ItemClicked.
+            If e.Button = Windows.Forms.MouseButtons.Left AndAlso MyIndiceStrip.GetItemAt(e.X, e.Y) Is Nothing Then OpenIndiceWindow()
         Catch ex As Exception
             ErrorLog(ex.StackTrace, ex.ToString)
         End Try
@@ -330,9 +332,9 @@ Partial Public Class MainMDI
             Dim sURL As String
 
             ' Only the first three characters of EmpCode are compared, and the test is
-            ' case-sensitive. The prefixes "Own" and "Man" get the shared learning page; every
-            ' other code goes to the trainee page with EmpCode appended as the UserId query value.
-            If (EmpCode.Substring(0, 3) = "Own" Or EmpCode.Substring(0, 3) = "Man") Then
+            ' case-sensitive. An empty code and the prefixes "Own" and "Man" get the shared learning
+            ' page; every other code goes to the trainee page with EmpCode appended as the UserId query value.
+            If (EmpCode = "" OrElse EmpCode.StartsWith("Own", StringComparison.Ordinal) OrElse EmpCode.StartsWith("Man", StringComparison.Ordinal)) Then
                 sURL = "http://learning.brokerhome.example/Gurukul.aspx"
             Else
                 sURL = "http://staff.brokerhome.example/surveytest/TraineeWelcome.aspx?UserId=" & EmpCode
