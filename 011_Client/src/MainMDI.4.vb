@@ -482,6 +482,7 @@ Partial Public Class MainMDI
             MyIndiceStrip.AutoSize = True
             Dim t As Integer = MyIndiceStrip.Height
             Application.DoEvents()
+            MyIndiceStrip.AutoSize = False
             MyIndiceStrip.Height = t - 5
         Catch exp As Exception
             ErrorLog(exp.StackTrace, exp.ToString)
