@@ -420,9 +420,9 @@ Partial Public Class MainMDI
 
     Private Sub SetFocusInMW()
         Try
-            If Form.ActiveForm.Name.ToUpper = "Marketwatch".ToUpper Then
+            If Me.ActiveMdiChild.Name.ToUpper = "Marketwatch".ToUpper Then
                 Dim objMw As MarketWatch
-                objMw = Form.ActiveForm
+                objMw = Me.ActiveMdiChild
                 objMw.Focus()
             End If
         Catch ex As Exception
@@ -482,18 +482,17 @@ Partial Public Class MainMDI
                         Exit For
                     End If
                 Next
-                ' A scrip is added here only when no mutual fund market watch exists. An existing
-                ' inactive one receives nothing.
+                ' When no mutual fund market watch exists, a new one is opened. The scrip is
+                ' then added to the found or new window.
                 If Mw Is Nothing Then
                     Mw = New Mutual_Fund.frmMarketWatch
                     Mw.MdiParent = Me
                     Mw.Show()
                     ' Lets the new window finish showing before scrips are added to it.
                     System.Windows.Forms.Application.DoEvents()
-                    MwScrip.Add(ScripAdd1.TxtScripCode.Text.ToString + "," + Exch)
-                    Mw.objAddScrip1_AddScrip(MwScrip, 0)
-
                 End If
+                MwScrip.Add(ScripAdd1.TxtScripCode.Text.ToString + "," + Exch)
+                Mw.objAddScrip1_AddScrip(MwScrip, 0)
 
             End If
 
