@@ -77,21 +77,22 @@ Partial Public Class MainMDI
             Else
                 ' A client code is added only once. Mutual_Fund.Module1 and the auto-fill source
                 ' are updated only for a new code.
-                If CTCLClientList.IndexOf(ClientCode) < 0 Then
+                Dim bNewCode As Boolean = CTCLClientList.IndexOf(ClientCode) < 0
+                If bNewCode Then
                     CTCLClientList.Add(ClientCode)
                     Mutual_Fund.Module1.CTCLClientList = CTCLClientList
                     g_ClientCodeForAutoFill.add(ClientCode)
                 End If
                 If objOdinBuySell IsNot Nothing Then
-                    If CTCLClientList.IndexOf(ClientCode) < 0 Then objOdinBuySell.quavotraClientCode.Text = ClientCode
+                    If bNewCode Then objOdinBuySell.quavotraClientCode.Text = ClientCode
                     objOdinBuySell.quavotraClientCode.Refresh()
                 End If
                 If OrderFOOdinWin IsNot Nothing Then
-                    If CTCLClientList.IndexOf(ClientCode) < 0 Then OrderFOOdinWin.quavotraClientCode.Text = ClientCode
+                    If bNewCode Then OrderFOOdinWin.quavotraClientCode.Text = ClientCode
                     OrderFOOdinWin.quavotraClientCode.Refresh()
                 End If
                 If fReports IsNot Nothing Then
-                    If CTCLClientList.IndexOf(ClientCode) < 0 Then fReports.quavotraClientCode.Text = ClientCode
+                    If bNewCode Then fReports.quavotraClientCode.Text = ClientCode
                     fReports.UpdateMappClientInfo(ClientCode)
                 End If
             End If
@@ -258,7 +259,7 @@ Partial Public Class MainMDI
                         End If
 
                         If bForModify Then
-                            If objBook.lstvGrid.Items.Count <= 0 Then Exit Sub
+                            If objBook.lstvGrid.Items.Count <= 0 Then Continue For
                             iStrIndx = objBook.lstvGrid.Columns(sColumnName).Index
                             For i = 0 To objBook.lstvGrid.Items.Count - 1
                                 ' The match is on exact text, so the ID column must hold the plain
@@ -280,9 +281,6 @@ Partial Public Class MainMDI
                             ' Index 0 puts the newest confirmation at the top of the book.
                             objBook.lstvGrid.Items.Insert(0, lvwitem)
                         End If
-                        ' Pending window messages are pumped here, so other UI events can run
-                        ' after the row exists but before its fields are written.
-                        Application.DoEvents()
                         If lvwitem IsNot Nothing Then
                             With objBook.lstvGrid
                                 lvwitem.SubItems(.Columns("ClientCode").Index).Text = DR("ClientCode")
@@ -376,6 +374,8 @@ Partial Public Class MainMDI
                         End If
                     End If
                 Next
+                ' Pending window messages are pumped once every book has been written.
+                Application.DoEvents()
             End If
 
         Catch ex As Exception
