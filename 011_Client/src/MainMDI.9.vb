@@ -31,7 +31,7 @@ Partial Public Class MainMDI
                 objSecurityInfo = New CommanForm
             End If
 
-            If ChildForm.Name.ToUpper = "MarketWatch".ToUpper Then
+            If ChildForm IsNot Nothing AndAlso ChildForm.Name.ToUpper = "MarketWatch".ToUpper Then
                 Dim objMarketWatch As MarketWatch
                 Dim objTok As Object
                 objMarketWatch = CType(ChildForm, MarketWatch)
@@ -305,10 +305,12 @@ Partial Public Class MainMDI
     Public Sub DrawBroadServerStatus(ByVal p_Color As Brush)
         Try
             Dim Bm As New Bitmap(PictureBox1.DisplayRectangle.Width, PictureBox1.DisplayRectangle.Height)
-            Dim G As Graphics = Graphics.FromImage(Bm)
-
-            G.FillEllipse(p_Color, 0, 0, PictureBox1.Width - 2, PictureBox1.Height - 2)
+            Using G As Graphics = Graphics.FromImage(Bm)
+                G.FillEllipse(p_Color, 0, 0, PictureBox1.Width - 2, PictureBox1.Height - 2)
+            End Using
+            Dim OldImage As Image = PictureBox1.Image
             PictureBox1.Image = Bm
+            If OldImage IsNot Nothing Then OldImage.Dispose()
         Catch ex As Exception
             ErrorLog(ex.StackTrace, ex.ToString)
         End Try
