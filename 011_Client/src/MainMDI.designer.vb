@@ -1162,7 +1162,7 @@ Partial Class MainMDI
         Me.KeyPreview = True
         Me.Name = "MainMDI"
         Me.Text = "Trader Terminal"
-        Me.TransparencyKey = System.Drawing.Color.White
+        Me.TransparencyKey = System.Drawing.Color.Empty
         Me.WindowState = System.Windows.Forms.FormWindowState.Maximized
         Me.grbMessageBox.ResumeLayout(False)
         Me.grbMessageBox.PerformLayout()
