@@ -253,7 +253,7 @@ Partial Public Class MarketWatch
             filname += "_HTML"
             SDialog1.FileName = filname
             SDialog1.Filter = "HTML File|*.Html"
-            SDialog1.ShowDialog()
+            If SDialog1.ShowDialog() <> Windows.Forms.DialogResult.OK Then Exit Sub
 
             If Trim(SDialog1.FileName <> "") Then ' Check the file name is blank or not
                 strbuffer = Grid2String("", "</TD>", "</TR>", "<TD>", "<TR style=gridstyle>")
@@ -351,8 +351,8 @@ Partial Public Class MarketWatch
 
         Try
             If g_OrderRequestCode.ToUpper = "GUEST" Then
-                ' A guest is blocked only when the list holds exactly 5 codes.
-                If m_ScripCodes1.Count = 5 Then
+                ' A guest is blocked once the list holds 5 or more codes.
+                If m_ScripCodes1.Count >= 5 Then
                     MsgBox("With guest login id you cannot add or delete the scrip from the market watch", MsgBoxStyle.Information, "Message")
                     Exit Sub
                 End If
