@@ -60,11 +60,11 @@ Partial Public Class MarketWatch
                 Dim iStartRow As Integer = 1
                 ' Chr of 65-90 gives upper-case letters, and the comparison below is
                 ' case-sensitive. Only symbols stored in upper case can match typed letters.
-                If (e.KeyCode >= 65 And e.KeyCode <= 91) Or _
+                If (e.KeyCode >= 65 And e.KeyCode <= 90) Or _
                     (e.KeyCode >= 96 And e.KeyCode <= 105) Or _
                     e.KeyCode = Keys.Space Then
 
-                    SearchStr &= Chr(e.KeyCode)
+                    SearchStr &= Chr(IIf(e.KeyCode >= 96 And e.KeyCode <= 105, e.KeyCode - 48, e.KeyCode))
                     iStartRow = 1
 
                 ElseIf e.KeyCode = Keys.Down And Not SearchStr = "" Then
@@ -229,11 +229,12 @@ StartAgain:
     Private Sub mnuShowColumnLine_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles mnuShowColumnLine.Click
         Try
             If MyCellStyle.Border.Style = BorderStyleEnum.None Then
+                MyCellStyle.Border.Style = BorderStyleEnum.Flat
                 MyCellStyle.Border.Direction = BorderDirEnum.Vertical
             ElseIf MyCellStyle.Border.Direction = (BorderDirEnum.Both) Then
                 MyCellStyle.Border.Style = BorderStyleEnum.None
             ElseIf MyCellStyle.Border.Direction = (BorderDirEnum.Horizontal) Then
-                MyCellStyle.Border.Direction = (BorderDirEnum.Vertical)
+                MyCellStyle.Border.Direction = (BorderDirEnum.Both)
             ElseIf MyCellStyle.Border.Direction = (BorderDirEnum.Vertical) Then
                 MyCellStyle.Border.Direction = (BorderDirEnum.Horizontal)
             End If
@@ -249,11 +250,12 @@ StartAgain:
         Try
             With Grid
                 If MyCellStyle.Border.Style = BorderStyleEnum.None Then
-                    MyCellStyle.Border.Direction = BorderDirEnum.Vertical
+                    MyCellStyle.Border.Style = BorderStyleEnum.Flat
+                    MyCellStyle.Border.Direction = BorderDirEnum.Horizontal
                 ElseIf MyCellStyle.Border.Direction = (BorderDirEnum.Vertical) Then
-                    MyCellStyle.Border.Style = BorderStyleEnum.None
-                ElseIf MyCellStyle.Border.Direction = (BorderDirEnum.Horizontal) Then
                     MyCellStyle.Border.Direction = (BorderDirEnum.Both)
+                ElseIf MyCellStyle.Border.Direction = (BorderDirEnum.Horizontal) Then
+                    MyCellStyle.Border.Style = BorderStyleEnum.None
                 ElseIf MyCellStyle.Border.Direction = (BorderDirEnum.Both) Then
                     MyCellStyle.Border.Direction = (BorderDirEnum.Horizontal)
                 End If
