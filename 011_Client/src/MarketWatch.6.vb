@@ -100,7 +100,7 @@ Partial Public Class MarketWatch
     Sub FillGridFromDS(ByVal DR() As DataRow, ByVal RowExist As Int64, ByVal InEnd As Boolean, ByVal lScripExistedonlocation As Long)
         Dim lCount As Integer = 0
         Try
-            Dim iIndex As Short
+            Dim iIndex As Integer
             Dim udtBcastData As BcastData
             Dim dPerChange As Double
 
@@ -185,6 +185,7 @@ Partial Public Class MarketWatch
                 Grid.Row = lScripExistedonlocation + 1
             End If
         Catch ex1 As IndexOutOfRangeException
+            ErrorLog(ex1.StackTrace, ex1.ToString)
         Catch ex As ArgumentException
             ErrorLog(ex.StackTrace, ex.ToString)
             MsgBox("Your scrip master is corrupt. Please do a full download of the scripmaster")
@@ -235,6 +236,7 @@ Partial Public Class MarketWatch
                         End If
                         iind1 = alBCastScripCodes.IndexOf(DR(lCount)("ScripCode") & DR(lCount)(cEXCH) & DR(lCount)("ExchType"))
                         If iind1 >= 0 Then udtBcastData = CType(alBCastdata.Item(iind1), BcastData)
+                        If alScripCodesIndex.IndexOf(iind + 1) < 0 Then alScripCodesIndex.Add(iind + 1)
                         With Grid.Rows(iind + 1)
                             .Item(cTOKEN) = CLng(DR(lCount)("ScripCode"))
                             .Item(cCATEGORY) = DR(lCount)("WireCat")
@@ -366,6 +368,7 @@ Partial Public Class MarketWatch
                 Me.Text = "Market Watch :: " & mGroupName & " :: [" & Grid.Rows.Count - 1 & " Scrips]"
             End If
         Catch ex1 As IndexOutOfRangeException
+            ErrorLog(ex1.StackTrace, ex1.ToString)
         Catch ex As ArgumentException
             ErrorLog(ex.StackTrace, ex.ToString)
             MsgBox("Your scrip master is corrupt. Please do a full download of the scripmaster")
