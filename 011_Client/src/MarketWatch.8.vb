@@ -12,7 +12,7 @@ Partial Public Class MarketWatch
         Try
 
             Dim sFile As String = "Document1.gsc"
-            Dim sData As String
+            Dim sData As String = String.Empty
             Dim sList As New System.Text.ASCIIEncoding
             Dim iCnt As Long
             Dim ChgPass As Byte()
@@ -32,7 +32,7 @@ Partial Public Class MarketWatch
             SDialog1.Reset()
             SDialog1.FileName = sFile
             SDialog1.Filter = "gsc (Encrypt File)|*.gsc"
-            SDialog1.ShowDialog()
+            If SDialog1.ShowDialog() <> System.Windows.Forms.DialogResult.OK Then Exit Sub
 
             ' Nothing is written when the dialog leaves a blank file name.
             If Trim(SDialog1.FileName) <> "" Then
