@@ -96,6 +96,7 @@ Public Class MastersDownload
         strFileName = ""
         FileUpdateType = ""
         Dim SettlementDate As Date
+        Dim blnBackup As Boolean = False
 
         Try
             Call EnableDisableControls(False)
@@ -163,8 +164,10 @@ Public Class MastersDownload
             End If
 
             ' Any older copy is removed first, so the file read after the download comes only from
-            ' this download.
+            ' this download. A copy is kept aside and put back if the download fails.
             If System.IO.File.Exists(Startup) Then
+                System.IO.File.Copy(Startup, Startup & ".bak", True)
+                blnBackup = True
                 System.IO.File.Delete(Startup)
             End If
 
@@ -173,8 +176,17 @@ Public Class MastersDownload
             ' A failed download ends the chain here. Commands still queued stay in DnldQueue until
             ' the next click clears them.
             If blnReturn = False Then
+                If blnBackup Then
+                    System.IO.File.Copy(Startup & ".bak", Startup, True)
+                    System.IO.File.Delete(Startup & ".bak")
+                End If
                 MsgBox("Error in downloading master file from server", MsgBoxStyle.Critical)
+                Call EnableDisableControls(True)
                 Exit Sub
+            End If
+            If blnBackup Then
+                System.IO.File.Delete(Startup & ".bak")
+                blnBackup = False
             End If
 
             ' The date is recorded per update type only after a successful download.
@@ -186,6 +198,7 @@ Public Class MastersDownload
 
         Catch ex As Exception
             ErrorLog(ex.StackTrace, ex.ToString)
+            Call EnableDisableControls(True)
         End Try
 
     End Sub
