@@ -16,6 +16,7 @@ Public Class McastConnect
 
     Private bClsInitilized As Boolean = False
     Private socMW As Net.Sockets.Socket
+    Private thReceiver As Threading.Thread, thDeQueue As Threading.Thread
     Private Shared _SyncObj As New ArrayList
     Private alRecvQueue As New ArrayList
     Public StopDeQueue As Boolean = False
@@ -46,10 +47,13 @@ Public Class McastConnect
             socMW.Blocking = True
 
             bClsInitilized = True
+            StopReceiving = False
 
             th = New Threading.Thread(AddressOf Receiver_New)
+            thReceiver = th
             th.Start()
             th = New Threading.Thread(AddressOf DeQueueRecv)
+            thDeQueue = th
             th.Start()
             Init = True
         Catch ex As Exception
@@ -62,7 +66,7 @@ Public Class McastConnect
     Public Function IsConnected() As Boolean
         Try
             If Not socMW Is Nothing Then
-                IsConnected = socMW.Connected
+                IsConnected = socMW.IsBound AndAlso Not StopReceiving
             Else
                 IsConnected = False
             End If
@@ -77,7 +81,11 @@ Public Class McastConnect
         Try
             StopReceiving = True
             StopDeQueue = True
-            socMW.Shutdown(SocketShutdown.Both)
+            Try
+                socMW.Shutdown(SocketShutdown.Both)
+            Finally
+                socMW.Close()
+            End Try
             Disconnect = True
 
         Catch ex As Exception
@@ -100,7 +108,7 @@ Public Class McastConnect
             If bClsInitilized = False Then Throw New Exception("Init procedure not called.")
             StopReceiving = False
             ReDim tmpMsgBytes(1024)
-            Do Until StopReceiving
+            Do Until StopReceiving OrElse Not Threading.Thread.CurrentThread Is thReceiver
                 Try
                     SyncLock _SyncObj.SyncRoot
                         If socMW.Available > 0 Then
@@ -109,7 +117,7 @@ Public Class McastConnect
                             BytesRead = socMW.Receive(tmpMsgBytes)
                             If Not ObjAppDiagnosisT Is Nothing Then
                                 If ObjAppDiagnosisT.m_ConnectionFlag Then
-                                    ObjAppDiagnosisT.ReceivedBytes = tmpMsgBytes.Length
+                                    ObjAppDiagnosisT.ReceivedBytes = BytesRead
                                 End If
                             End If
 
@@ -138,7 +146,7 @@ Public Class McastConnect
                 End If
 
             Loop
-            StopDeQueue = True
+            If Threading.Thread.CurrentThread Is thReceiver Then StopDeQueue = True
         Catch ex As Exception
             ErrorLog(ex.StackTrace, ex.ToString)
         End Try
@@ -149,7 +157,7 @@ Public Class McastConnect
         Try
             Dim BytesRes As Byte()
             StopDeQueue = False
-            Do Until StopDeQueue
+            Do Until StopDeQueue OrElse Not Threading.Thread.CurrentThread Is thDeQueue
                 Try
                     SyncLock alRecvQueue
                         If alRecvQueue.Count > 0 Then
