@@ -452,6 +452,7 @@ Partial Public Module Module1
 
             If Not fReports Is Nothing Then fReports.AddRecordInOrderGrid(dataRow(0), True, 0, newBrokerOrderId, 0)
             frmMDI.UpdateConfirmationInOrderWidow(dataRow(0), True, 0, newBrokerOrderId, 0)
+            Return True
         Catch ex As Exception
             Return False
         End Try
@@ -530,7 +531,7 @@ Partial Public Module Module1
             End If
         Catch ex As Exception
             ErrorLog(ex.StackTrace, ex.ToString & valueHeader & " - " & dValue)
-            DRow(0)("DateValue") = GetDate()
+            If DRow IsNot Nothing AndAlso DRow.Length > 0 Then DRow(0)("DateValue") = GetDate()
             g_DSMaxDate.AcceptChanges()
             MyXMLHandler.WriteInMaxDate(g_DSMaxDate)
             Return
