@@ -373,16 +373,19 @@ skip:
                 If Array.IndexOf(_ColumnName, ActualColumnList(NnewColumnIndex)) >= 0 Then
                     GridColIndex = Array.IndexOf(_ColumnName, ActualColumnList(NnewColumnIndex))
                     i = GridColIndex
-                    ' A saved index past the end of the rebuilt arrays goes into the first empty
-                    ' slot instead. mystringarray(0) is Nothing, so IndexOf finds the first slot
-                    ' not yet filled.
-                    If GridColIndex > newcolreverseindex Then
+                    ' A saved index past the slots left for kept columns, or a slot already taken,
+                    ' goes into the first empty slot instead. mystringarray(0) is Nothing, so
+                    ' IndexOf finds the first slot not yet filled.
+                    If GridColIndex > newcolreverseindex OrElse _TempColumnName(i) IsNot Nothing Then
                         i = Array.IndexOf(_TempColumnName, mystringarray(0))
                     End If
                     _TempColumnName(i) = _ColumnName(GridColIndex)
                     _TempCol(i) = _col(GridColIndex)
                     _TempColWidth(i) = _colWidth(GridColIndex)
                 Else
+                    Do While _TempColumnName(newcolreverseindex) IsNot Nothing
+                        newcolreverseindex = newcolreverseindex - 1
+                    Loop
                     _TempColumnName(newcolreverseindex) = ActualColumnList(NnewColumnIndex)
                     _TempCol(newcolreverseindex) = "1"
                     _TempColWidth(newcolreverseindex) = "30"
