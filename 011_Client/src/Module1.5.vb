@@ -46,22 +46,22 @@ Partial Public Module Module1
 
             If HttpDnld.Download(GlobalParam.ExeDownloadPath, Application.StartupPath & "\" & ExeName, 90000000) Then
                 If System.Reflection.Assembly.GetExecutingAssembly.GetName().Name.ToUpper = "Client".ToUpper() Then
-                    If My.Computer.FileSystem.FileExists("TTManagerOLD.exe") = True Then
-                        My.Computer.FileSystem.DeleteFile("TTManagerOLD.exe")
+                    If My.Computer.FileSystem.FileExists(Application.StartupPath & "\TTManagerOLD.exe") = True Then
+                        My.Computer.FileSystem.DeleteFile(Application.StartupPath & "\TTManagerOLD.exe")
                     End If
-                    If My.Computer.FileSystem.FileExists(filename) = True Then
-                        My.Computer.FileSystem.RenameFile(filename, "TTManagerOLD.exe")
+                    If My.Computer.FileSystem.FileExists(Application.StartupPath & "\" & filename) = True Then
+                        My.Computer.FileSystem.RenameFile(Application.StartupPath & "\" & filename, "TTManagerOLD.exe")
                     End If
 
-                    My.Computer.FileSystem.RenameFile("TTManager.dat", filename)
+                    My.Computer.FileSystem.RenameFile(Application.StartupPath & "\" & ExeName, filename)
                     MsgBox("New exe has been downloaded. Please restart Trader Terminal", MsgBoxStyle.OkOnly)
                     End
                 Else
-                    If My.Computer.FileSystem.FileExists("TraderTerminalOLD.exe") = True Then
-                        My.Computer.FileSystem.DeleteFile("TraderTerminalOLD.exe")
+                    If My.Computer.FileSystem.FileExists("TTManagerOLD.exe") = True Then
+                        My.Computer.FileSystem.DeleteFile("TTManagerOLD.exe")
                     End If
-                    If My.Computer.FileSystem.FileExists("TraderTerminal.exe") = True Then
-                        My.Computer.FileSystem.RenameFile("TraderTerminal.exe", "TraderTerminalOLD.exe")
+                    If My.Computer.FileSystem.FileExists("TTManager.exe") = True Then
+                        My.Computer.FileSystem.RenameFile("TTManager.exe", "TTManagerOLD.exe")
                     End If
                     My.Computer.FileSystem.RenameFile("TTManager.dat", "TTManager.exe")
                     MsgBox("New exe has been downloaded. Please restart Trader Terminal", MsgBoxStyle.OkOnly)
@@ -226,14 +226,15 @@ Partial Public Module Module1
             frmMsg.WriteSys("Downloading Supporting file " & sFileName, False, False)
 
             frmMDI.ProgressBar1.Visible = True
-            If HttpDnld.Download(GlobalParam.SupportingFile & sFileName, Application.StartupPath & "\" & sFileName, 90000000) = False Then
+            Dim bDownloaded As Boolean = HttpDnld.Download(GlobalParam.SupportingFile & sFileName, Application.StartupPath & "\" & sFileName, 90000000)
+            If bDownloaded = False Then
                 MsgBox("Problem in downloading " & sFileName)
             End If
 
             frmMDI.grbMessageBox.Height = 38
             frmMDI.ProgressBar1.Visible = False
 
-            Return True
+            Return bDownloaded
         Catch ex As Exception
             ErrorLog(ex.StackTrace, ex.ToString())
             Return False
@@ -354,6 +355,7 @@ Partial Public Module Module1
             Else
                 GroupHandler.AddGroupInDS(g_DSUserDefineGroupMaster, 0, GroupName, Scope, True)
             End If
+            Return True
         Catch ex As Exception
             ErrorLog(ex.StackTrace, ex.ToString())
         End Try
@@ -367,16 +369,17 @@ Partial Public Module Module1
             If g_DSUserDefineDetail.Tables.Count <= 0 Then
                 MyXMLHandler.CreateGroupDetail(TempString, True)
                 g_DSUserDefineDetail = MyXMLHandler.ReadFromUserDefineGroupDetails
-                Exit Function
+                Return True
             End If
 
             If g_DSUserDefineDetail.Tables(0).Rows.Count <= 0 Then
                 MyXMLHandler.CreateGroupDetail(TempString, True)
                 g_DSUserDefineDetail = MyXMLHandler.ReadFromUserDefineGroupDetails
-                Exit Function
+                Return True
             End If
 
             GroupHandler.AddScripInDS(g_DSUserDefineDetail, GroupName, ScripCode)
+            Return True
         Catch ex As Exception
             ErrorLog(ex.StackTrace, ex.ToString())
         End Try
