@@ -455,6 +455,7 @@ Partial Public Module Module1
                         .cmbProCliEQ.SelectedIndex = 0
                     End If
 
+                    .quavotraSeriesEQ.Items.Clear()
                     .quavotraSeriesEQ.Items.Add(Series)
                     .quavotraSeriesEQ.SelectedIndex = 0
                     .OldOrderNumber = OldOrderNumber
@@ -553,9 +554,10 @@ Partial Public Module Module1
             End If
 
         Catch ex As Exception
-            ' Every failure is only logged; the user gets no message and the window can stay shown
-            ' with part of its fields set.
+            ' Every failure is logged, the user is told, and the partly filled window is hidden.
             ErrorLog(ex.StackTrace, ex.ToString)
+            If frmGlobalBuySell IsNot Nothing Then frmGlobalBuySell.Hide()
+            MsgBox("Unable to open the order window.", MsgBoxStyle.Critical, "Trader Terminal")
         End Try
     End Sub
 
