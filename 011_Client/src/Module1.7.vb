@@ -82,10 +82,10 @@ Partial Module Module1
 
                 lotsize = GetLotSize(ScripCode)
                 .MarketLot = lotsize
-                Dim sarray As String() = Split(arrStockRows(0)("Units"), " ")
-
-                .lblPrice.Text = "Price(" & arrStockRows(0)("Units") & ")"
                 If arrStockRows IsNot Nothing AndAlso arrStockRows.GetUpperBound(0) >= 0 Then
+                    Dim sarray As String() = Split(arrStockRows(0)("Units"), " ")
+
+                    .lblPrice.Text = "Price(" & arrStockRows(0)("Units") & ")"
                     .TickSize = arrStockRows(0)("Ticksize")
                 Else
                     .TickSize = 5 ' default value.
@@ -186,7 +186,9 @@ Partial Module Module1
                 strFiler = "ScripCode=" & "'" & ScripCode & "'"
                 arrStockRows = GetDataRow(g_DSScripMaster, strFiler)
 
-                frmGlobalBuySell.lblFullName.Text = arrStockRows(0)("FullName")
+                If arrStockRows IsNot Nothing AndAlso arrStockRows.GetUpperBound(0) >= 0 Then
+                    frmGlobalBuySell.lblFullName.Text = arrStockRows(0)("FullName")
+                End If
                 frmGlobalBuySell.TokenNoMd = ScripCode
 
                 WebSerMethod.ReqForScripDetail(ScripCode, Exch, ExchType)
@@ -476,17 +478,22 @@ Partial Module Module1
             Else
                 wcWebClient.DownloadFile(My.Settings.LocalIPPage, strDTFile)
             End If
-            Dim fs As New IO.FileStream(strDTFile, IO.FileMode.Open)
-            Dim sr As New IO.StreamReader(fs)
-            Dim strAllLines As String = sr.ReadToEnd
-            Dim iIndex As Integer = strAllLines.IndexOf("IP")
-            Dim strIP As String
-            ' This takes 15 characters starting 4 past "IP". If the page holds fewer characters
-            ' after that point, Substring throws and the address becomes "No IP".
-            strIP = strAllLines.Substring(iIndex + 4, 15)
-            sr.Close()
-            fs.Close()
-            Kill(strDTFile)
+            Dim strIP As String = ""
+            Try
+                Using fs As New IO.FileStream(strDTFile, IO.FileMode.Open)
+                    Using sr As New IO.StreamReader(fs)
+                        Dim strAllLines As String = sr.ReadToEnd
+                        Dim iIndex As Integer = strAllLines.IndexOf("IP")
+                        ' This takes 15 characters starting 4 past "IP". If the page holds fewer characters
+                        ' after that point, Substring throws and the address becomes "No IP".
+                        strIP = strAllLines.Substring(iIndex + 4, 15)
+                        sr.Close()
+                        fs.Close()
+                    End Using
+                End Using
+            Finally
+                If File.Exists(strDTFile) Then Kill(strDTFile)
+            End Try
             m_sPublicIP = strIP
         Catch ex As Exception
             ErrorLog(ex.StackTrace, ex.ToString)
