@@ -163,7 +163,7 @@ Partial Public Module Module1
             End If
 
             'add new window with CTRL key
-            If IsCtrlPress = True And MyChart.frmChart.ActivePreChartList.Count > 0 Then
+            If IsCtrlPress = True And iCount > 0 Then
                 ' With Ctrl held, a new window is added. Without it, a non-matching scrip or day
                 ' reuses the last window visited by the loop above, which is cleared and redrawn.
                 MyPreviousChart = New MyChart.frmChart
@@ -502,9 +502,9 @@ ByVal lTotalBidQty As Long, ByVal lTotalOffQty As Long)
                     frmOrderB = frmOrderBook.ActiveOrderBook.Item(iCount)
                     If frmOrderB.WindowType = OdinOrderOrTradeWin.OrderBook Then
 
-                        ' An empty order book list leaves the whole method, so order book windows
-                        ' after it in ActiveOrderBook are not updated.
-                        If frmOrderB.lstvGrid.Items.Count <= 0 Then Exit Sub
+                        ' An empty order book list is skipped, so order book windows after it in
+                        ' ActiveOrderBook are still updated.
+                        If frmOrderB.lstvGrid.Items.Count <= 0 Then Continue For
                         iOrdID = frmOrderB.lstvGrid.Columns.Item("LocalOrderID").Index
                         For iPos = 0 To frmOrderB.lstvGrid.Items.Count - 1
                             If frmOrderB.lstvGrid.Items.Item(iPos).SubItems(iOrdID).Text = iLocalOrderID Then
@@ -557,6 +557,7 @@ ByVal lTotalBidQty As Long, ByVal lTotalOffQty As Long)
             Dim drive As String = pathKey.Substring(0, 1)
             Dim test As Microsoft.Win32.RegistryKey = Microsoft.Win32.Registry.ClassesRoot.OpenSubKey(pathKey, False)
             Dim val As Object = test.GetValue(Nothing, Nothing)
+            test.Close()
 
             Dim fullname As String = CStr(val)
 
