@@ -20,8 +20,8 @@ Public Class QUAVOTRA
         ''' The login ID must be 4 to 12 letters or digits and must mix both kinds.
         ''' </summary>
         Private LoginIDPattern As Regex = New Regex("(?!^[0-9]*$)(?!^[a-zA-Z]*$)^([0-9a-zA-Z]{4,12})$")
-        Private EMailIDPattern As Regex = New Regex("^([a-zA-Z0-9_\-\.])+@(([0-2]?[0-5]?[0-5]\.[0-2]?[0-5]?[0-5]\.[0-2]?[0-5]?[0-5]\.[0-2]?[0-5]?[0-5])|((([a-zA-Z0-9\-])+\.)+([a-zA-Z\-])+))$")
-        Private IPAddressPattern As Regex = New Regex("((2[0-4]\d|25[0-5]|[01]?\d\d?)\.){3}(2[0-4]\d|25[0-5]|[01]?\d\d?)")
+        Private EMailIDPattern As Regex = New Regex("^([a-zA-Z0-9_\-\.])+@((((2[0-4]\d|25[0-5]|[01]?\d\d?)\.){3}(2[0-4]\d|25[0-5]|[01]?\d\d?))|((([a-zA-Z0-9\-])+\.)+([a-zA-Z\-])+))$")
+        Private IPAddressPattern As Regex = New Regex("^((2[0-4]\d|25[0-5]|[01]?\d\d?)\.){3}(2[0-4]\d|25[0-5]|[01]?\d\d?)$")
 
 #Region " New properties to override standard to Proper case "
     ' Enumeration defining type of cases
@@ -220,8 +220,8 @@ Public Class QUAVOTRA
 
     ''' <summary>
     ''' Only one check runs, and Required takes precedence over the IP and email checks. Blank and
-    ''' email failures throw out of Validating instead of setting e.Cancel. An IP failure shows a
-    ''' message and refocuses, and empty IP text passes.
+    ''' email failures show a message and set e.Cancel. An IP failure shows a message, refocuses
+    ''' and sets e.Cancel, and empty IP text passes.
     ''' </summary>
     Protected Overrides Sub OnValidating(ByVal e As System.ComponentModel.CancelEventArgs)
         If mRequired = True Then
@@ -229,8 +229,9 @@ Public Class QUAVOTRA
                 If Trim(Me.Text) = "" Then
                     Throw (New Exception("Cannot be left blank"))
                 End If
-            Catch
-                Throw
+            Catch ex As Exception
+                MsgBox(ex.Message, MsgBoxStyle.Exclamation, "Message")
+                e.Cancel = True
             Finally
             End Try
         ElseIf (Me.DataType = MyStringType.IPadd) Then
@@ -242,6 +243,7 @@ Public Class QUAVOTRA
                 If Trim(Me.Text) <> "" Then
                     MsgBox("Invalid IP Address", MsgBoxStyle.Exclamation, "Message")
                     Me.Focus()
+                    e.Cancel = True
                 End If
             Finally
             End Try
@@ -250,11 +252,13 @@ Public Class QUAVOTRA
                 If Not (EMailIDPattern.IsMatch(Me.Text.ToString)) Then
                     Throw (New Exception("Improper EMail ID"))
                 End If
-            Catch
-                Throw
+            Catch ex As Exception
+                MsgBox(ex.Message, MsgBoxStyle.Exclamation, "Message")
+                e.Cancel = True
             Finally
             End Try
         End If
+        MyBase.OnValidating(e)
     End Sub
 
 #Region " Procedures to implement character pattern based on type of characters allowed in the field "
@@ -264,7 +268,7 @@ Public Class QUAVOTRA
 
         If (sChar = "-") Then
             ' A minus sign is accepted only at the start, and only when AllowNegative is set.
-            Return (mAllowNegative And (Me.SelectionStart = 0))
+            Return (mAllowNegative And (Me.SelectionStart = 0) And Not (Me.Text.StartsWith("-") And Me.SelectionLength = 0))
         ElseIf (sChar = ".") Then
             If (Me.SelectionLength = 0) Then
                 ' With no selection, a dot is accepted only if decimals are allowed, there is no
@@ -272,13 +276,13 @@ Public Class QUAVOTRA
                 ' "12345" with 2 places and the caret at 3 is accepted.
                 Return (((mDecPlaces > 0) And (iDotIndex = 0)) And (Me.Text.Length - Me.SelectionStart) <= mDecPlaces)
             Else
-                Return ((InStr(Mid(Me.Text, Me.SelectionStart + 1, Me.SelectionLength), ".") > 0) Or ((Me.Text.Length - Me.SelectionStart - 1) >= mDecPlaces))
+                Return ((mDecPlaces > 0) And ((InStr(Mid(Me.Text, Me.SelectionStart + 1, Me.SelectionLength), ".") > 0) Or (iDotIndex = 0)) And ((Me.Text.Length - Me.SelectionStart - Me.SelectionLength) <= mDecPlaces))
             End If
         Else
             If iDotIndex > 0 Then
                 ' For example, "1.25" with 2 places and the caret at the end gives 4 - 2 >= 2 with
                 ' the caret past the dot, so a third decimal is refused.
-                Return Not ((((Me.Text.Length - iDotIndex) >= mDecPlaces) And (Me.SelectionStart > iDotIndex)) Or Not (System.Text.RegularExpressions.Regex.IsMatch(sChar, "[0-9]")))
+                Return Not ((((Me.Text.Length - Me.SelectionLength - iDotIndex) >= mDecPlaces) And (Me.SelectionStart >= iDotIndex)) Or Not (System.Text.RegularExpressions.Regex.IsMatch(sChar, "[0-9]")))
             Else
                 Return (System.Text.RegularExpressions.Regex.IsMatch(sChar, "[0-9]"))
             End If
@@ -291,7 +295,7 @@ Public Class QUAVOTRA
         ' The first character of the field is always uppercased.
         If (Me.SelectionStart = 0) Then
             sChar = sChar.ToString.ToUpper
-        ElseIf (InStr(Chr(44) & Chr(46) & Chr(32), Mid(Me.Text, Me.SelectionStart)) <> 0) Then
+        ElseIf (InStr(Chr(44) & Chr(46) & Chr(32), Mid(Me.Text, Me.SelectionStart, 1)) <> 0) Then
             sChar = sChar.ToString.ToUpper
         End If
 
@@ -301,10 +305,10 @@ Public Class QUAVOTRA
     Private Function TxtMkSentence(ByVal sChar As Char) As Char
         If (Me.SelectionStart = 0) Then
             sChar = sChar.ToString.ToUpper
-        ElseIf (InStr(Chr(46), Mid(Me.Text, Me.SelectionStart)) <> 0) Then
+        ElseIf (InStr(Chr(46), Mid(Me.Text, Me.SelectionStart, 1)) <> 0) Then
             sChar = sChar.ToString.ToUpper
         ElseIf (Me.SelectionStart > 1) Then
-            If (InStr(Chr(46) & Chr(32), Mid(Me.Text, Me.SelectionStart - 1)) <> 0) Then
+            If (InStr(Chr(46) & Chr(32), Mid(Me.Text, Me.SelectionStart - 1, 2)) <> 0) Then
                 sChar = sChar.ToString.ToUpper
             End If
         End If
