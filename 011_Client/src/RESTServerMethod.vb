@@ -55,25 +55,33 @@ Module RESTServerMethod
         '----- #7 Add Content Length
         objRequest.ContentLength = bytes.Length
         '----- #8 Get Request Write Stream and Write Bytes.
-        Dim stRequestStream As System.IO.Stream = objRequest.GetRequestStream()
-        stRequestStream.Write(bytes, 0, bytes.Length)
+        Using stRequestStream As System.IO.Stream = objRequest.GetRequestStream()
+            stRequestStream.Write(bytes, 0, bytes.Length)
+        End Using
         strPost = Nothing
         '----- #9 Make get response.
         objResponse = CType(objRequest.GetResponse, HttpWebResponse)
-        srReader = New StreamReader(objResponse.GetResponseStream)
-        strPost = srReader.ReadToEnd()
+        Try
+            srReader = New StreamReader(objResponse.GetResponseStream)
+            strPost = srReader.ReadToEnd()
+            srReader.Close()
+        Finally
+            objResponse.Close()
+        End Try
         Return strPost
 
     End Function
 
     Public Sub SendOrderToREST_Thread(ByVal p_sClientcode As String, ByVal p_iLocalOrderID As Int32, ByVal bytes() As Byte, ByVal p_bProcClient As Boolean)
         Try
-            m_OrderValues.sClientCode = p_sClientcode
-            m_OrderValues.iLocalOrderID = p_iLocalOrderID
-            m_OrderValues.bByteData = bytes
-            m_OrderValues.bProcClient = p_bProcClient
+            Dim oOrder As OrderPacket
+            oOrder.sClientCode = p_sClientcode
+            oOrder.iLocalOrderID = p_iLocalOrderID
+            oOrder.bByteData = bytes
+            oOrder.bProcClient = p_bProcClient
+            m_OrderValues = oOrder
 
-            Dim oThreadOrdToRest As New System.Threading.Thread(AddressOf SendOrderToREST)
+            Dim oThreadOrdToRest As New System.Threading.Thread(Sub() SendOrderToREST(oOrder))
             oThreadOrdToRest.Priority = Threading.ThreadPriority.AboveNormal
             oThreadOrdToRest.Name = "SendOrderToREST_Thread"
             oThreadOrdToRest.Start()
@@ -83,19 +91,23 @@ Module RESTServerMethod
     End Sub
 
     Public Sub SendOrderToREST()
+        SendOrderToREST(m_OrderValues)
+    End Sub
+
+    Private Sub SendOrderToREST(ByVal p_oOrder As OrderPacket)
         Try
             Dim paramNames(5) As String
             Dim paramValues(5) As String
             paramNames(0) = "ClientCode"
-            paramValues(0) = m_OrderValues.sClientCode
+            paramValues(0) = p_oOrder.sClientCode
             paramNames(1) = "LocalOrderID"
-            paramValues(1) = CStr(m_OrderValues.iLocalOrderID)
+            paramValues(1) = CStr(p_oOrder.iLocalOrderID)
             paramNames(2) = "OrdBytes"
-            paramValues(2) = Byte2Str(m_OrderValues.bByteData)
+            paramValues(2) = Byte2Str(p_oOrder.bByteData)
             paramNames(3) = "LocalIP"
             paramValues(3) = GlobalParam.InteractiveLocalIP
             paramNames(4) = "PropriteryOrd"
-            paramValues(4) = CStr(m_OrderValues.bProcClient)
+            paramValues(4) = CStr(p_oOrder.bProcClient)
             paramNames(5) = "OrderRequesterType"
             paramValues(5) = CStr(GlobalParam.iClientType)
 
