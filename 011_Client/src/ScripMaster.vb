@@ -108,6 +108,7 @@ Public Class ScripMaster
             Dim gScripChange As New NewlyAddScrips
             Dim RecordCount As Integer = (ScripChangeByte.Length - MsgHeaderSize) \ Marshal.SizeOf(GetType(NewlyAddScrips))
             If MsgHeader2.NoOfRecords < RecordCount Then RecordCount = CInt(MsgHeader2.NoOfRecords)
+            SyncLock _syncObj
             For i = 0 To RecordCount - 1
                 gScripChange = CType(BuildStru(MyScripChangeByte, gScripChange.GetType), NewlyAddScrips)
                 TempSize = TempSize + Marshal.SizeOf(gScripChange)
@@ -142,6 +143,7 @@ Public Class ScripMaster
             If i > 0 Then
                 MyXMLHandler.WriteInScripMaster(g_DSScripMaster)
             End If
+            End SyncLock
         Catch ex As Exception
             ErrorLog(ex.StackTrace, ex.ToString)
         End Try
