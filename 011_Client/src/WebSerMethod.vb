@@ -1548,7 +1548,7 @@ Module WebSerMethod
             ErrorLog(ex.StackTrace, ex.ToString)
         Catch ex As Exception
             ErrorLog(ex.StackTrace, ex.ToString)
-            BulkOrderCount = ex.Message.ToString
+            BulkOrderCount = 0
         End Try
     End Function
 #End Region
