@@ -154,7 +154,7 @@ Public Class XMLHandler
             g_PriceAlertDS.Tables(0).AcceptChanges()
             g_PriceAlertDS.AcceptChanges()
 
-            WriteInPriceAlert(g_PriceAlertDS)
+            If Not WriteInPriceAlert(g_PriceAlertDS) Then Return False
 
             Return True
         Catch ex As Exception
@@ -284,6 +284,7 @@ Public Class XMLHandler
             g_PriceAlertDS = ReadFromPriceAlert()
             Return True
         Catch ex As Exception
+            MyWriter.Close()
             Return False
         End Try
     End Function
@@ -343,6 +344,7 @@ Public Class XMLHandler
             MyWriter.Close()
             Return True
         Catch ex As Exception
+            MyWriter.Close()
             Return False
         End Try
     End Function
@@ -354,6 +356,7 @@ Public Class XMLHandler
     Public Function CreateGroupMaster(ByVal Data As String, ByVal Scope As String, ByVal bUserDefineGroup As Boolean) As Boolean
         Dim sFileName As String = ""
         Dim sClient As String = ""
+        Dim MyWriter As XmlTextWriter = Nothing
         Try
             If bUserDefineGroup Then
                 sFileName = FUserDefineGroupMaster
@@ -365,7 +368,7 @@ Public Class XMLHandler
 
             ' The writer is created inside the Try here, so a bad path returns False rather than
             ' throwing.
-            Dim MyWriter As New XmlTextWriter(sFileName, Nothing)
+            MyWriter = New XmlTextWriter(sFileName, Nothing)
 
             Dim PArr() As String
             PArr = Split(Data, ",")
@@ -406,6 +409,7 @@ Public Class XMLHandler
             MyWriter.Close()
             Return True
         Catch ex As Exception
+            If MyWriter IsNot Nothing Then MyWriter.Close()
             Return False
         End Try
     End Function
