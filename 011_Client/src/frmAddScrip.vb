@@ -298,6 +298,7 @@ Public Class frmAddScrip
             For i = 0 To dr.GetUpperBound(0)
                 RowAdded = Grid1.Rows.Add
                 If m_AllowMultiSelect = False And Grid1.RowCount > 1 Then
+                    Grid1.Rows.RemoveAt(RowAdded)
                     MsgBox("You can not add more than one scrip", MsgBoxStyle.Information, "Message")
                     Exit Sub
                 End If
