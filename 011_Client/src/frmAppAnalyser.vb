@@ -198,8 +198,10 @@ Public Class frmAppAnalyser
         While m_PingReqFlag = True
             Try
                 lPingCount = lPingCount + 1
-                Dim myPing As New System.Net.NetworkInformation.Ping()
-                Dim pReply As System.Net.NetworkInformation.PingReply = myPing.Send(p_sPingServerName)
+                Dim pReply As System.Net.NetworkInformation.PingReply
+                Using myPing As New System.Net.NetworkInformation.Ping()
+                    pReply = myPing.Send(p_sPingServerName)
+                End Using
                 If pReply.Status = System.Net.NetworkInformation.IPStatus.Success Then
                     sPingRes = lPingCount & " Replay From : " & pReply.Address.ToString & " bytes=" & pReply.Buffer.Length & " Time=" & pReply.RoundtripTime & " TTL : " & pReply.Options.Ttl
                     d_String = d_String & lPingCount & ","
@@ -343,10 +345,10 @@ Public Class frmAppAnalyser
             Dim d_Reader As IO.StreamReader
             txtNetStatRes.Text = ""
             Dim d_Line As String
-            Dim sOutputFile As String = "C:\NetTemp.txt"
+            Dim sOutputFile As String = System.IO.Path.Combine(System.IO.Path.GetTempPath(), "NetTemp.txt")
             ' The command box text is passed to cmd as typed, with its output redirected to a
             ' fixed file.
-            Dim d_Process As System.Diagnostics.Process = System.Diagnostics.Process.Start("cmd", "/c " & txtNetStatComm.Text.Trim() & " > " & sOutputFile)
+            Dim d_Process As System.Diagnostics.Process = System.Diagnostics.Process.Start("cmd", "/c " & txtNetStatComm.Text.Trim() & " > """ & sOutputFile & """")
             ' Waits at most 30 seconds. The file is then read even if the command is still
             ' running, so the output may be partial.
             If d_Process IsNot Nothing Then d_Process.WaitForExit(30000)
