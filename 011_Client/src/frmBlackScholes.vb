@@ -79,9 +79,8 @@ Public Class frmBlackScholes
             AbsX = Abs(X)
             K = 1 / (1 + 0.2316419 * AbsX)
             ' X/AbsX is the sign of X, so a negative input returns 1 minus the result for its
-            ' absolute value. X = 0 gives 0/0, which is NaN in Double arithmetic and raises no
-            ' exception.
-            NormalDist = 0.5 + (X / AbsX) * (0.5 - Exp(-X * X / 2) / 2.506628 * K * (0.3193815 + K * (-0.3565638 + K * (1.7814779 + K * (-1.821256 + K * 1.3302744)))))
+            ' absolute value. X = 0 takes a sign of zero, so the result is exactly 0.5.
+            NormalDist = 0.5 + If(X = 0, 0.0, X / AbsX) * (0.5 - Exp(-X * X / 2) / 2.506628 * K * (0.3193815 + K * (-0.3565638 + K * (1.7814779 + K * (-1.821256 + K * 1.3302744)))))
         Catch objE As ArithmeticException
             MsgBox(objE.ToString)
             NormalDist = 0
