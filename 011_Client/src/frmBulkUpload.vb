@@ -164,20 +164,21 @@ Public Class frmBulkUpload
                 Exit Try
             Else
                 sFileData = srInPutFile.ReadToEnd
-                ' IsValidFile has already reset the controls, so only the cursor is restored here.
+                ' IsValidFile has already reset the controls, so only the cursor is restored and the file closed here.
                 If IsValidFile(sFileData) = False Then
                     MsgBox("This is not a valid file format!", MsgBoxStyle.Critical, "Trader Treminal")
                     Me.Cursor = Cursors.Default
+                    srInPutFile.Close()
                     Exit Sub
                 End If
 
             End If
             If sFileData IsNot Nothing Then
                 Try
-                    ' Blank lines, including the empty piece after a final CRLF, count toward
-                    ' Length. For example, three order lines that each end in CRLF give 4 pieces,
-                    ' and all 4 are counted against m_BulkOrderCnt.
-                    sDataArr = Split(sFileData, vbCrLf)
+                    ' Blank lines inside the file count toward Length, but trailing line breaks
+                    ' are dropped first. For example, three order lines that each end in CRLF give
+                    ' 3 pieces, and all 3 are counted against m_BulkOrderCnt.
+                    sDataArr = Split(sFileData.TrimEnd(ControlChars.Cr, ControlChars.Lf), vbCrLf)
 
                     If sDataArr.Length > m_BulkOrderCnt And GlobalParam.iClientType <> ClientType.eFund Then ' actual condition is Not FUND
                         MsgBox("Only " & m_BulkOrderCnt & " orders are allowed to be uploaded using single file." & vbCrLf & "There are " & (sDataArr.Length) & " orders in your File.", MsgBoxStyle.Information, "Trader Terminal")
@@ -288,10 +289,9 @@ Public Class frmBulkUpload
         Dim iErrCount As Int32
         Dim nCount As Long
         Dim i As Integer
-        ' "hh" is the 12-hour clock, so a send at 14:05:09 gets the time part 020509, and the same
-        ' name comes back twelve hours later.
-        Dim sOrdFile As String = Application.StartupPath & "\Logs\UploadFile" & Format(GetDate(), "yyyyMMddhhmmss") & ".txt"
-        Dim sErrlogFile As String = Application.StartupPath & "\Logs\UploadErrFile" & Format(GetDate(), "yyyyMMddhhmmss") & ".txt"
+        ' "HH" is the 24-hour clock, so a send at 14:05:09 gets the time part 140509.
+        Dim sOrdFile As String = Application.StartupPath & "\Logs\UploadFile" & Format(GetDate(), "yyyyMMddHHmmss") & ".txt"
+        Dim sErrlogFile As String = Application.StartupPath & "\Logs\UploadErrFile" & Format(GetDate(), "yyyyMMddHHmmss") & ".txt"
         Dim vOrdNo As String = ""
         Try
             If MsgBox("Do you want to send the bulk order file?", MsgBoxStyle.YesNo + MsgBoxStyle.Information, "Message") = MsgBoxResult.No Then
@@ -326,16 +326,19 @@ Public Class frmBulkUpload
                                 ' earlier lines stay sent.
                                 If sDataArr.GetUpperBound(0) <> 7 And sDataArr.GetUpperBound(0) <> 8 Then
                                     MsgBox("This is not a valid file format", MsgBoxStyle.Critical, "Message")
+                                    srInFile.Close()
+                                    DGView.Enabled = True
+                                    btnCreateNSend.Enabled = True
+                                    btnSave.Enabled = True
+                                    EnableDisableControls(True)
                                     Exit Sub
                                 End If
                                 ' When a ninth field exists and is blank, Continue For skips the
-                                ' blank check for every field on the line, so a blank field
-                                ' elsewhere in such a line is not logged here and reaches the
-                                ' conversions below, where it fails into the catch.
+                                ' blank check for that field only, so an empty alias is allowed.
                                 For j As Int16 = 0 To sDataArr.Length - 1
                                     If sDataArr.GetUpperBound(0) = 8 Then
                                         If Trim(sDataArr(8).ToUpper) = "" Then
-                                            Continue For
+                                            If j = 8 Then Continue For
                                         ElseIf Len(sDataArr(8)) > 10 Then
                                             iErrCount = iErrCount + 1
 
@@ -421,10 +424,9 @@ Public Class frmBulkUpload
                             End Try
 skipCheck:
                             lstr_DataRow = srInFile.ReadLine
-                            ' The thread sleeps on the UI thread between orders, and this loop has
-                            ' no DoEvents. For example, 100 orders at 200 ms each freeze the
-                            ' dialog for about 20 seconds. The counts on the labels may not
-                            ' repaint until the loop ends.
+                            ' The thread sleeps on the UI thread between orders, and messages are
+                            ' pumped first so the counts on the labels repaint between orders.
+                            System.Windows.Forms.Application.DoEvents()
                             System.Threading.Thread.Sleep(GeneralSetting.BulkUploadTime)
                         End If
                     Loop
@@ -450,6 +452,10 @@ skipCheck:
             ErrorLog(ex.StackTrace, ex.ToString)
 
             If Not srInFile Is Nothing Then srInFile.Close()
+            EnableDisableControls(True)
+            DGView.Enabled = True
+            btnCreateNSend.Enabled = True
+            btnSave.Enabled = True
 
         End Try
 
@@ -574,13 +580,19 @@ skipCheck:
                         sDataArr = Split(Str_Row, ",")
                         If sDataArr.GetUpperBound(0) <> 7 And sDataArr.GetUpperBound(0) <> 8 Then
                             MsgBox("This is not a valid file format", MsgBoxStyle.Critical, "Message")
+                            srInfile.Close()
+                            EnableDisableControls(True)
+                            DGView.Enabled = True
+                            btnCreateNSend.Enabled = True
+                            btnSave.Enabled = True
+                            Me.Cursor = Cursors.Default
                             Exit Sub
                         End If
 
                         For j As Int16 = 0 To sDataArr.Length - 1
                             ' Field 8 is read on every pass, so an 8-field line throws here and is
                             ' counted by the catch. A blank alias skips the blank check for the
-                            ' whole line, as in the upload send loop.
+                            ' whole line.
                             If Trim(sDataArr(8).ToUpper) = "" Then
                                 Continue For
                             End If
@@ -618,7 +630,7 @@ skipCheck:
                             iErrCount = iErrCount + 1
                             lblErrCount.Text = "Error Count : " & iErrCount
                             MyFileIO.WriteToFile(sErrlogFile, sDataArr(0) & "," & sDataArr(1) & "," & CLng(sDataArr(2)) & "," & CInt(sDataArr(3)) & "," & CDbl(sDataArr(4)) & "," _
-                            & CInt(sDataArr(5)) & "," & CDbl(sDataArr(6)) & "," & lb_LastFlag & "," & sDataArr(8) & vOrd_No & vbCrLf, False)
+                            & CInt(sDataArr(5)) & "," & CDbl(sDataArr(6)) & "," & lb_LastFlag & "," & sDataArr(8) & "," & vOrd_No & vbCrLf, False)
                         End If
 
                     Catch ex As Exception
@@ -632,8 +644,7 @@ skipCheck:
                     End Try
 SkipError:
                     Str_Row = srInfile.ReadLine
-                    ' Unlike the upload send loop, this loop pumps messages, so the counts repaint
-                    ' between orders.
+                    ' This loop pumps messages, so the counts repaint between orders.
                     System.Windows.Forms.Application.DoEvents()
                     System.Threading.Thread.Sleep(GeneralSetting.BulkUploadTime)
                 End If
@@ -835,7 +846,7 @@ SkipError:
             If e.ColumnIndex = 6 Or e.ColumnIndex = 7 Then
                 ' The IOC check box stores "1" when ticked, and an IOC tick is removed when a stop
                 ' loss rate is present.
-                If DGView.Rows(e.RowIndex).Cells(6).Value <> "" And DGView.Rows(e.RowIndex).Cells(7).Value = 1 Then
+                If Val(DGView.Rows(e.RowIndex).Cells(6).Value & "") <> 0 And DGView.Rows(e.RowIndex).Cells(7).Value = 1 Then
                     MsgBox("IOC not allowed with Stop Loss!", MsgBoxStyle.Critical, "Trader Terminal")
                     DGView.Rows(e.RowIndex).Cells(7).Value = Nothing
                 End If
@@ -922,6 +933,7 @@ SkipError:
             Dim ltrec_Rect As RectangleF = e.Bounds
             ' code added on 23042010
             Dim bhSelected As New SolidBrush(clrDARKRED)
+            Dim fntBold As New Font(e.Font, FontStyle.Bold)
             Dim sfAligntext As New StringFormat
             sfAligntext.Alignment = StringAlignment.Center
             sfAligntext.LineAlignment = StringAlignment.Center
@@ -929,14 +941,16 @@ SkipError:
             If (e.State And DrawItemState.Selected) <> 0 Then
                 e.Graphics.FillRectangle(bhSelected, e.Bounds)
                 e.Graphics.DrawString(TabControl.TabPages(e.Index).Text, _
-                    New Font(e.Font, FontStyle.Bold), Brushes.White, _
+                    fntBold, Brushes.White, _
                     e.Bounds, sfAligntext)
             Else
                 e.Graphics.FillRectangle(Brushes.White, e.Bounds)
                 e.Graphics.DrawString(TabControl.TabPages(e.Index).Text, _
-                     New Font(e.Font, FontStyle.Bold), Brushes.DarkRed, _
+                     fntBold, Brushes.DarkRed, _
                      e.Bounds, sfAligntext)
             End If
+            fntBold.Dispose()
+            bhSelected.Dispose()
 
         Catch ex As Exception
             ErrorLog(ex.StackTrace, ex.ToString)
