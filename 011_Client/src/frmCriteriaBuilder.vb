@@ -57,7 +57,7 @@ Public Class frmCriteriaBuilder
                 If iSelectionStart = 0 Then
                     .SelectionStart = .TextLength
                 Else
-                    .SelectionStart = iSelectionStart + sText.Length + 2
+                    .SelectionStart = iSelectionStart + sText.Length + 1
                 End If
             End With
         Catch ex As Exception
@@ -114,7 +114,7 @@ Public Class frmCriteriaBuilder
                     Me.lstValues.Items.AddRange(aValues1)
                 ElseIf lst.SelectedIndex = 1 Then
                     Me.lstValues.Items.AddRange(aValues2)
-                ElseIf lst.SelectedIndex = 6 Then
+                ElseIf lst.SelectedIndex = 4 Then
                     Me.lstValues.Items.AddRange(aValues3)
                 ElseIf lst.SelectedIndex = 14 Then
                     Me.lstValues.Items.AddRange(aValues4)
