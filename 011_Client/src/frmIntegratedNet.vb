@@ -297,8 +297,8 @@ Public Class frmIntegratedNet
 
             dtScrip = g_DSTradesEquity.Tables(0)
             For iLoop = 0 To dtScrip.Rows.Count - 1
-                ' Entries are "name code" and appear once each. Other code splits this text on the
-                ' first space to get the code.
+                ' Entries are "name code" and appear once each. Other code takes the text after the
+                ' last space as the code.
                 If cmbSymbol.Items.IndexOf(dtScrip.Rows(iLoop).Item("ScripName") & " " & dtScrip.Rows(iLoop).Item("ScripCode")) < 0 Then
                     cmbSymbol.Items.Add(dtScrip.Rows(iLoop).Item("ScripName") & " " & dtScrip.Rows(iLoop).Item("ScripCode"))
                 End If
@@ -343,8 +343,10 @@ Public Class frmIntegratedNet
         Dim sExchTyp As String
         Dim iLItemLoop As Integer
         Dim iRItemLoop As Integer
+        Dim bAddFooter As Boolean
         Try
 
+            bAddFooter = (sClientCode = "" Or lsvGrid.Items.Count = 0)
             sExchange = ""
             sExchType = ""
             sExch = ""
@@ -471,7 +473,6 @@ Public Class frmIntegratedNet
                                 kItem = lsvGrid.Items(iRowNo)
                             End If
                         End If
-                        Application.DoEvents()
                         With lsvGrid
                             ' Any exchange other than N is displayed as BSE.
                             kItem.SubItems(.Columns.Item(m_Exch).Index).Text = IIf(sExchange = "N", "NSE", "BSE")
@@ -531,9 +532,9 @@ Public Class frmIntegratedNet
                 Next
             Next
 
-            ' AddFooter runs only after a full rebuild. Partial updates must keep the two footer
-            ' rows last for UpdateFooter to work.
-            If sClientCode = "" Then
+            ' AddFooter runs after a full rebuild or a build into an empty grid. Partial updates
+            ' must keep the two footer rows last for UpdateFooter to work.
+            If bAddFooter Then
                 'Putting Footer at the end of list view
                 AddFooter(lTotBuyQty, lTotSellQty, dTotBuyVal, dTotSellVal, lTotNetQty, dTotNetVal, dTotMTMVP, dTotMTMGL)
             Else
@@ -661,7 +662,7 @@ Public Class frmIntegratedNet
             Else
                 ' A single selected symbol bypasses the client's own trade rows, and its code is
                 ' taken from the combo text.
-                alScripList.Add(Split(cmbSymbol.Text, " ")(1))
+                alScripList.Add(cmbSymbol.Text.Substring(cmbSymbol.Text.LastIndexOf(" ") + 1))
             End If
         Catch ex As Exception
             ErrorLog(ex.StackTrace, ex.ToString)
@@ -678,9 +679,9 @@ Public Class frmIntegratedNet
         Try
             If cmbClient.SelectedIndex = 0 Then
                 If cmbSymbol.SelectedIndex > 0 Then
-                    ' The scrip code is the text after the first space, following the "name code"
+                    ' The scrip code is the text after the last space, following the "name code"
                     ' entries built in AddScripName.
-                    sCriteria = "ScripCode='" & Split(cmbSymbol.Text, " ")(1) & "'"
+                    sCriteria = "ScripCode='" & cmbSymbol.Text.Substring(cmbSymbol.Text.LastIndexOf(" ") + 1) & "'"
                 End If
                 If sExch <> "" Then
                     sCriteria &= " AND Exch='" & sExch & "'"
@@ -907,12 +908,11 @@ Public Class frmIntegratedNet
                     sPropFlag = "Y"
                 End If
 
-                dFOPrice = getCurrentRate(.SubItems(lsvGrid.Columns(m_ScripCode).Index).Text, IIf(kSide = 0, OrderBuySell.BUY, OrderBuySell.SELL), sExchange1, sExchangeType)
-
-
                 ' A positive net quantity sets kSide to 1, the opposite side of the open position.
                 ' Zero was rejected above, so a negative net stays at 0.
                 If .SubItems(lsvGrid.Columns(m_NetQty).Index).Text > 0 Then kSide = 1
+
+                dFOPrice = getCurrentRate(.SubItems(lsvGrid.Columns(m_ScripCode).Index).Text, IIf(kSide = 0, OrderBuySell.BUY, OrderBuySell.SELL), sExchange1, sExchangeType)
 
                 ' N and B go to the equity, derivative and currency order window, and M goes to
                 ' the commodity window.
@@ -1059,16 +1059,18 @@ Public Class frmIntegratedNet
                 sColWidth = sColWidth & lsvGrid.Columns(iCounter).Name _
                     & "|" & lsvGrid.Columns(iCounter).Width & "|"
                 ' This event is raised before DisplayIndex values change, so the moved column is
-                ' stored with NewDisplayIndex. When it moves right, the column that held that
-                ' index is stored one place to the left.
+                ' stored with NewDisplayIndex. Columns between its old and new places are stored
+                ' one place toward its old place.
                 If e.Header.Name = lsvGrid.Columns(iCounter).Name Then
                     sColWidth = sColWidth & e.NewDisplayIndex & ","
                     If e.NewDisplayIndex > e.OldDisplayIndex Then
                         IndexOfChangedColumn = e.NewDisplayIndex
                     End If
                 Else
-                    If IndexOfChangedColumn = lsvGrid.Columns(iCounter).DisplayIndex Then
-                        sColWidth = sColWidth & lsvGrid.Columns(iCounter).DisplayIndex - 1 & ","
+                    If e.NewDisplayIndex > e.OldDisplayIndex And lsvGrid.Columns(iCounter).DisplayIndex > e.OldDisplayIndex And lsvGrid.Columns(iCounter).DisplayIndex <= e.NewDisplayIndex Then
+                        sColWidth = sColWidth & (lsvGrid.Columns(iCounter).DisplayIndex - 1) & ","
+                    ElseIf e.NewDisplayIndex < e.OldDisplayIndex And lsvGrid.Columns(iCounter).DisplayIndex >= e.NewDisplayIndex And lsvGrid.Columns(iCounter).DisplayIndex < e.OldDisplayIndex Then
+                        sColWidth = sColWidth & (lsvGrid.Columns(iCounter).DisplayIndex + 1) & ","
                     Else
                         sColWidth = sColWidth & lsvGrid.Columns(iCounter).DisplayIndex & ","
                     End If
