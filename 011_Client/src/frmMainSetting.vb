@@ -78,7 +78,9 @@ Public Class frmMainSetting
             ' colour for the first status.
             cmbRepWinStatus.SelectedIndex = 0
             txtReportwinSetting.Font = CType(GeneralSetting.OrdReportFont, Font)
-            txtReportwinSetting.BackColor = GeneralSetting.OrdRepColorSetting.RowColor(System.Array.IndexOf(GeneralSetting.OrdRepColorSetting.RowStatus, cmbRepWinStatus.Text))
+            If System.Array.IndexOf(GeneralSetting.OrdRepColorSetting.RowStatus, cmbRepWinStatus.Text) >= 0 Then
+                txtReportwinSetting.BackColor = GeneralSetting.OrdRepColorSetting.RowColor(System.Array.IndexOf(GeneralSetting.OrdRepColorSetting.RowStatus, cmbRepWinStatus.Text))
+            End If
             ' getGenSetting below overrides this selection from the saved ReportType.
             cmbReportWinlook.SelectedIndex = 0
             getGenSetting()
@@ -114,6 +116,7 @@ Public Class frmMainSetting
     Private Sub getMWSetting()
         Dim ColName() As String
         Dim ColAlignStatus() As String
+        Dim ColWidth() As String
         Dim i As Short
         Dim iIndex As Integer = -1
         Try
@@ -136,7 +139,8 @@ Public Class frmMainSetting
             ' ColumnName, ColVisible and ColWidth are comma lists matched by position.
             ColName = Split(GeneralMWSetting.ColumnName, ",")
             ColAlignStatus = Split(GeneralMWSetting.ColVisible, ",")
-            m_ColWidth = Split(GeneralMWSetting.ColWidth, ",")
+            ColWidth = Split(GeneralMWSetting.ColWidth, ",")
+            ReDim m_ColWidth(ColName.GetUpperBound(0))
             ' "Hair Cut" is not listed, so iIndex counts only added items while i indexes the
             ' source lists. SetMWSetting rebuilds the lists from the list box, so that column is
             ' not written back.
@@ -144,6 +148,7 @@ Public Class frmMainSetting
                 If ColName(i) <> "Hair Cut" Then
                     iIndex = iIndex + 1
                     lstColumnName.Items.Add(ColName(i))
+                    m_ColWidth(iIndex) = ColWidth(i)
                     ' "1" means visible; any other value leaves the column unchecked.
                     If ColAlignStatus(i) = "1" Then
                         lstColumnName.SetItemChecked(iIndex, True)
@@ -405,10 +410,12 @@ Public Class frmMainSetting
             strWidth = m_ColWidth(i)
             m_ColWidth(i) = m_ColWidth(i - 1)
             m_ColWidth(i - 1) = strWidth
-            ' Re-inserting adds the item unchecked, so the moved column's visibility tick is not
-            ' carried over.
+            ' Re-inserting adds the item unchecked, so the moved column's visibility tick is
+            ' restored after the insert.
+            Dim bChecked As Boolean = lstColumnName.GetItemChecked(i)
             lstColumnName.Items.RemoveAt(i)
             lstColumnName.Items.Insert(i - 1, Str)
+            lstColumnName.SetItemChecked(i - 1, bChecked)
             ' Setting SelectedIndex raises SelectedIndexChanged, which updates the up/down button
             ' states for the new position.
             lstColumnName.SelectedIndex = i - 1
@@ -450,8 +457,10 @@ Public Class frmMainSetting
             strWidth = m_ColWidth(i)
             m_ColWidth(i) = m_ColWidth(i + 1)
             m_ColWidth(i + 1) = strWidth
+            Dim bChecked As Boolean = lstColumnName.GetItemChecked(i)
             lstColumnName.Items.RemoveAt(i)
             lstColumnName.Items.Insert(i + 1, Str)
+            lstColumnName.SetItemChecked(i + 1, bChecked)
             lstColumnName.SelectedIndex = i + 1
         Catch ex As Exception
             ErrorLog(ex.StackTrace, ex.ToString)
