@@ -680,9 +680,6 @@ Public Class frmMarketAnal
             Fill52WeekHighLow(g_52WeekLowToken, g_52WeekLow, gr52WeekLow, False)
             ' Sizes the tab control and saves the window position once, before any user resize.
             frmMarketAnal_ResizeEnd(sender, e)
-            ' Setting RowCount removes rows from the end down to one, or adds one blank row to an
-            ' empty grid.
-            grActionWatch.RowCount = 1
 
         Catch ex As Exception
             ErrorLog(ex.StackTrace, ex.ToString)
@@ -967,6 +964,9 @@ Public Class frmMarketAnal
                     myGrid.Rows.Insert(RowToIns, New Object() {})
                     If TypeOfrequest = 0 Then
                         myGrid.Rows.RemoveAt(RowToRem)
+                        If GridIndex > -1 And GridIndex < RowToIns Then
+                            RowToIns -= 1
+                        End If
                     End If
                     ' Single-trade grids keep at most 251 rows here. The newest row is at the top
                     ' and the oldest is trimmed.
@@ -1079,6 +1079,9 @@ Public Class frmMarketAnal
                         GridLastIndex += 1
                     End If
                     myGrid.Rows.RemoveAt(IIf(GridLastIndex = -1, GridRows, GridLastIndex))
+                    If GridLastIndex > -1 And GridLastIndex < GridFirstIndex Then
+                        GridFirstIndex -= 1
+                    End If
                     myGrid.Rows(GridFirstIndex).Cells(cCODE).Value = stRes.Data(iCnt).Token
                     myGrid.Rows(GridFirstIndex).Cells(cSYMBOL).Value = Trim(drArr(0).Item("Name"))
                     myGrid.Rows(GridFirstIndex).Cells(cEXCH).Value = Trim(drArr(0).Item(cEXCH))
@@ -1605,6 +1608,7 @@ Public Class frmMarketAnal
         Dim ItemRect As RectangleF = CType(e.Bounds, System.Drawing.RectangleF)
         Dim sel As New SolidBrush(clrDARKRED)
         Dim StrFormat As New StringFormat()
+        Dim BoldFont As New Font(e.Font, FontStyle.Bold)
         Try
             'Center align the text in the tabs
             StrFormat.Alignment = StringAlignment.Center
@@ -1613,13 +1617,17 @@ Public Class frmMarketAnal
             'If this tab is selected, print white text, otherwise print dark red text.
             If (e.State And DrawItemState.Selected) <> 0 Then
                 e.Graphics.FillRectangle(sel, e.Bounds)
-                e.Graphics.DrawString(tabCont1.TabPages(e.Index).Text, New Font(e.Font, FontStyle.Bold), Brushes.White, ItemRect, StrFormat)
+                e.Graphics.DrawString(tabCont1.TabPages(e.Index).Text, BoldFont, Brushes.White, ItemRect, StrFormat)
             Else
                 e.Graphics.FillRectangle(Brushes.White, e.Bounds)
-                e.Graphics.DrawString(tabCont1.TabPages(e.Index).Text, New Font(e.Font, FontStyle.Bold), Brushes.DarkRed, ItemRect, StrFormat)
+                e.Graphics.DrawString(tabCont1.TabPages(e.Index).Text, BoldFont, Brushes.DarkRed, ItemRect, StrFormat)
             End If
         Catch ex As Exception
             ErrorLog(ex.StackTrace, ex.ToString)
+        Finally
+            BoldFont.Dispose()
+            StrFormat.Dispose()
+            sel.Dispose()
         End Try
 
     End Sub
