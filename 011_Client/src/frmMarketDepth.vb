@@ -374,7 +374,7 @@ Public Class frmMarketDepth
         Try
             oLbl = keyLabel
 
-            oLbl.Font = New Font(F.FontFamily, F.Size)
+            oLbl.Font = F
             If bData Then
                 oLbl.BackColor = clrLIGHTRED  'data cell color
                 oLbl.ForeColor = Color.Black
@@ -441,8 +441,8 @@ Public Class frmMarketDepth
                 ' 5.00. A zero close gives Infinity or NaN rather than an exception.
                 perChg = ((prev - net) / net) * 100
                 If perChg > 0 Then
-                    Me.lblMD(cLBLLASTTRD1).Text = CStr(Data.LastQty) & "@ Rs" & Format(Data.LastRate, "#,##.00") & " at " & Format(Data.Time, "hh:mm:ss") & ", %:" & Format(perChg, "#0.00")
-                Else : Me.lblMD(cLBLLASTTRD1).Text = CStr(Data.LastQty) & "@ Rs" & Format(Data.LastRate, "#,##.00") & " at " & Format(Data.Time, "hh:mm:ss") & ", %:" & Format(perChg, "#0.00")
+                    Me.lblMD(cLBLLASTTRD1).Text = CStr(Data.LastQty) & "@ Rs" & Format(Data.LastRate, "#,##.00") & " at " & Format(Data.Time, "HH:mm:ss") & ", %:" & Format(perChg, "#0.00")
+                Else : Me.lblMD(cLBLLASTTRD1).Text = CStr(Data.LastQty) & "@ Rs" & Format(Data.LastRate, "#,##.00") & " at " & Format(Data.Time, "HH:mm:ss") & ", %:" & Format(perChg, "#0.00")
                 End If
 
                 Me.lblMD(cLBLOPEN1).Text = Format(Data.Open, "#,###.00")
