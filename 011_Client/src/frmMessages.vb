@@ -182,8 +182,6 @@ Public Class frmMessages
         End Try
     End Sub
 #Region "Messages "
-    Private m_sPopUp5PCall As String
-
     ''' <summary>
     ''' Routes by exchange code: C goes to equity calls, D to F&amp;O calls, Q and P to the System
     ''' tab, and any other code to market news.
@@ -204,11 +202,10 @@ Public Class frmMessages
             End If
 
             If bIsPopUp Then
-                m_sPopUp5PCall = sMessage
                 ' The message box is shown on its own thread so MsgBox does not block the caller.
-                ' The thread reads m_sPopUp5PCall when it runs.
+                ' The message is handed to the thread when it starts.
                 Dim oThdPopUp5PCall As New System.Threading.Thread(AddressOf PopUp5PCall)
-                oThdPopUp5PCall.Start()
+                oThdPopUp5PCall.Start(sMessage)
             End If
 
         Catch ex As Exception
@@ -216,9 +213,9 @@ Public Class frmMessages
         End Try
     End Sub
 
-    Private Sub PopUp5PCall()
+    Private Sub PopUp5PCall(ByVal oMessage As Object)
         Try
-            MsgBox(m_sPopUp5PCall, MsgBoxStyle.Information, "Trader Terminal.")
+            MsgBox(CStr(oMessage), MsgBoxStyle.Information, "Trader Terminal.")
         Catch ex As Exception
             ErrorLog(ex.StackTrace, ex.ToString)
         End Try
@@ -352,6 +349,7 @@ Public Class frmMessages
             If (My.Computer.FileSystem.FileExists(g_HoEquityCalls)) Then
                 Dim sMessage As String
                 Dim str As System.IO.StreamReader = ReadFile(g_HoEquityCalls)
+                Dim sShown As String = txt5pcalls.Text
                 sMessage = str.ReadLine()
                 While Not (sMessage Is Nothing)
                     sDate = Replace(sMessage, vbNullChar, "") & vbCrLf & sDate
@@ -360,7 +358,9 @@ Public Class frmMessages
                     ' lets other queued events run in the middle of the load.
                     System.Windows.Forms.Application.DoEvents()
                 End While
-                txt5pcalls.Text = sDate
+                Dim sLive As String = ""
+                If txt5pcalls.Text.EndsWith(sShown) Then sLive = txt5pcalls.Text.Substring(0, txt5pcalls.Text.Length - sShown.Length)
+                txt5pcalls.Text = sLive & sDate
                 str.Close()
             End If
 
