@@ -281,7 +281,7 @@ Public Class frmOdinNetposition
                 If iColumnIndex >= 0 Then
                     iOldIndex = CInt(Split(sColValue(iCnt), "|")(c_ColumnIndex))
                     iWidth = CInt(Split(sColValue(iCnt), "|")(c_ColumnWidth))
-                    If iColumnIndex <> iOldIndex Then
+                    If iColumnIndex <> iOldIndex And iOldIndex < lsvGrid.Columns.Count Then
                         objClm = lsvGrid.Columns(iColumnIndex)
                         lsvGrid.Columns.RemoveAt(iColumnIndex)
                         ' Removing and then inserting shifts the other columns. That is why the
@@ -340,7 +340,7 @@ Public Class frmOdinNetposition
                             ' loop and rebuild the grid for another type. Checking CurrentGridType
                             ' on every pass stops the old loop from writing rows into a grid with
                             ' different columns.
-                            If CurrentGridType <> GridType.AllClient Then Exit For
+                            If CurrentGridType <> GridType.AllClient OrElse trvHeader.SelectedNode IsNot e.Node Then Exit For
                             AllClient(e.Node, e.Node.Nodes(lClintNodeIndex).Name, "B")
                         Next
 
@@ -350,12 +350,13 @@ Public Class frmOdinNetposition
                             CurrentGridType = GridType.AllSecurity
                         End If
                         lsvGrid.Items.Clear()
+                        m_arrContrainScrip.Clear()
                         For lSecurityNodeIndex = 0 To e.Node.Nodes.Count - 1
                             If CurrentGridType <> GridType.AllSecurity Then Exit For
                             ' AllScrip returns the scrips it found without a ticker rate. These
                             ' are collected across all securities and requested in one
                             ' SendScripDetail call.
-                            nodelist.AddRange(AllScrip(CLng(Split(e.Node.Nodes(lSecurityNodeIndex).Name, " ")(1)), -1))
+                            nodelist.AddRange(AllScrip(CLng(e.Node.Nodes(lSecurityNodeIndex).Name.ToString.Substring(e.Node.Nodes(lSecurityNodeIndex).Name.ToString.LastIndexOf(" "))), -1))
                         Next
                         SendScripDetail(nodelist)
                     End If
@@ -369,7 +370,7 @@ Public Class frmOdinNetposition
                         End If
                         lsvGrid.Items.Clear()
                         For lClintNodeIndex = 0 To e.Node.Nodes.Count - 1
-                            If CurrentGridType <> GridType.AllClient Then Exit For
+                            If CurrentGridType <> GridType.AllClient OrElse trvHeader.SelectedNode IsNot e.Node Then Exit For
                             AllClient(e.Node, e.Node.Nodes(lClintNodeIndex).Name, "N")
                         Next
                     Else
@@ -378,6 +379,7 @@ Public Class frmOdinNetposition
                             CurrentGridType = GridType.AllSecurity
                         End If
                         lsvGrid.Items.Clear()
+                        m_arrContrainScrip.Clear()
                         lStrBeginPoint = -1
                         For lSecurityNodeIndex = 0 To e.Node.Nodes.Count - 1
                             If CurrentGridType <> GridType.AllSecurity Then Exit For
@@ -409,7 +411,7 @@ Public Class frmOdinNetposition
                             CreateGrid(GridType.SingleSecurity)
                             CurrentGridType = GridType.SingleSecurity
                         End If
-                        SingleScrip(CLng(Split(e.Node.Name.ToString, " ")(1)))
+                        SingleScrip(CLng(e.Node.Name.ToString.Substring(e.Node.Name.ToString.LastIndexOf(" "))))
                     End If
                 ElseIf e.Node.Parent.Parent.Name = m_NodeNSEDaily Then
                     m_sSelectedExch = "N"
@@ -656,7 +658,7 @@ Public Class frmOdinNetposition
                 For lRowNo = 0 To row.GetUpperBound(0)
                     sScripNameAndCode = Trim(row(lRowNo)("ScripName")) & " " & row(lRowNo)(m_ScripCode)
                     If (ChildNode.Nodes.IndexOfKey(sScripNameAndCode) < 0) Then
-                        ChildNode.Nodes.Add(sScripNameAndCode)
+                        ChildNode.Nodes.Add(sScripNameAndCode, sScripNameAndCode)
                     End If
                 Next
             Else
@@ -751,7 +753,7 @@ Public Class frmOdinNetposition
     End Sub
     ''' <summary>
     ''' Fills rows for one scrip code and returns the "code|exch|exchtype" entries that had no
-    ''' ticker rate. m_arrContrainScrip is cleared on every call.
+    ''' ticker rate. The caller clears m_arrContrainScrip before a fill.
     ''' </summary>
     Function AllScrip(ByVal lScripCode As Long, Optional ByVal iRowNo As Integer = -1) As ArrayList
         Dim lBFQty As Long
@@ -792,7 +794,6 @@ Public Class frmOdinNetposition
             sScripName = ""
             sExchType = ""
             sScripNameAndCode = ""
-            m_arrContrainScrip.Clear()
             strFilter = strFilter & "ScripCode='" & lScripCode & "'"
             row = GetDataRow(g_DSTradesEquity, strFilter)
             For lRowNo = 0 To row.GetUpperBound(0)
@@ -1075,9 +1076,9 @@ Public Class frmOdinNetposition
 
                 bFound = False
                 For Each nd In ParentNode.Nodes(m_NodeBSecurityWise).Nodes
-                    ' An existing security node matches on the code after the first space,
+                    ' An existing security node matches on the code after the last space,
                     ' compared as a number.
-                    If CDbl(Split(nd.Name, " ")(1)) = lScripCode Then
+                    If CDbl(nd.Name.Substring(nd.Name.LastIndexOf(" "))) = lScripCode Then
                         bFound = True
                     End If
                 Next
@@ -1098,7 +1099,7 @@ Public Class frmOdinNetposition
                 End If
                 bFound = False
                 For Each nd In ParentNode.Nodes(m_NodeNSecurityWise).Nodes
-                    If CDbl(Split(nd.Name, " ")(1)) = lScripCode Then
+                    If CDbl(nd.Name.Substring(nd.Name.LastIndexOf(" "))) = lScripCode Then
                         bFound = True
                     End If
                 Next
@@ -1139,6 +1140,7 @@ Public Class frmOdinNetposition
                 Me.Invoke(objNewCurrentRate, New Object() {iScripCode, Exch, ExchType})
                 Return m_bReturnValue
             End If
+            m_bReturnValue = False
             lRowNo = 0
             ' The lookup key is the scrip code followed directly by the exchange and exchange-type
             ' characters. An unknown key gives index -1, the lookup throws into the Catch, and no
@@ -1169,7 +1171,7 @@ Public Class frmOdinNetposition
                 ElseIf CurrentGridType = GridType.SingleSecurity Then
                     ' Every row in a SingleSecurity grid is the selected scrip, so the scrip is
                     ' matched against the code in the selected node's text, not against a column.
-                    If CDbl(Split(trvHeader.SelectedNode.Text, " ")(1)) = Bcast.Token Then
+                    If CDbl(trvHeader.SelectedNode.Text.Substring(trvHeader.SelectedNode.Text.LastIndexOf(" "))) = Bcast.Token Then
                         For lRowNo = 0 To lsvGrid.Items.Count - 1
                             With lsvGrid.Items.Item(lRowNo)
                                 .SubItems(lsvGrid.Columns.Item(m_CurrRate).Index).Text = Format(Bcast.LastRate, "#0.00")
@@ -1356,11 +1358,11 @@ Public Class frmOdinNetposition
                     strSendersCode = "Y"
                 End If
 
-                curRate = getCurrentRate(CLng(.SubItems(lsvGrid.Columns.Item(m_ScripCode).Index).Text), IIf(iBuySell = 0, OrderBuySell.BUY, OrderBuySell.SELL), Exch, Exchtype)
                 ' A long net position is squared off by a sell (1). Otherwise iBuySell stays 0.
                 If CDbl(.SubItems(lsvGrid.Columns.Item(m_NetQty).Index).Text) > 0 Then
                     iBuySell = 1
                 End If
+                curRate = getCurrentRate(CLng(.SubItems(lsvGrid.Columns.Item(m_ScripCode).Index).Text), IIf(iBuySell = 0, OrderBuySell.BUY, OrderBuySell.SELL), Exch, Exchtype)
 
                 ' If the scrip is not in the scrip master, Exch stays empty and no window opens.
                 If Exch = "N" Or Exch = "B" Then
@@ -1445,19 +1447,21 @@ Public Class frmOdinNetposition
                 ' stay the same in both places.
                 sColVisibleIndex &= lsvGrid.Columns(i).Name & "|" & lsvGrid.Columns(i).Width & "|"
                 ' The event fires before DisplayIndex is updated, so the moved column's new place
-                ' comes from e.NewDisplayIndex. When a column moves right, the column now sitting
-                ' at the target index is recorded one place to the left.
+                ' comes from e.NewDisplayIndex. Each column between the old and new places is
+                ' recorded one place toward the old place.
                 If e.Header.Name = lsvGrid.Columns(i).Name Then
                     sColVisibleIndex &= e.NewDisplayIndex & ","
                     If e.NewDisplayIndex > e.OldDisplayIndex Then
                         iMaxDisplayIndex = e.NewDisplayIndex
                     End If
                 Else
-                    If iMaxDisplayIndex = lsvGrid.Columns(i).DisplayIndex Then
-                        sColVisibleIndex &= (lsvGrid.Columns(i).DisplayIndex - 1) & ","
-                    Else
-                        sColVisibleIndex &= lsvGrid.Columns(i).DisplayIndex & ","
+                    iIndex = lsvGrid.Columns(i).DisplayIndex
+                    If e.NewDisplayIndex > e.OldDisplayIndex And iIndex > e.OldDisplayIndex And iIndex <= e.NewDisplayIndex Then
+                        iIndex -= 1
+                    ElseIf e.NewDisplayIndex < e.OldDisplayIndex And iIndex >= e.NewDisplayIndex And iIndex < e.OldDisplayIndex Then
+                        iIndex += 1
                     End If
+                    sColVisibleIndex &= iIndex & ","
                 End If
 
             Next
