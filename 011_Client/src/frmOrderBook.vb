@@ -79,7 +79,7 @@ Public Class frmOrderBook
             Try
                 If WS = WaitSignCloseStatus.Open Then
                     lblWaitSign.BackColor = clrLIGHTRED
-                    If My.Computer.FileSystem.FileExists(Application.StartupPath & "\" & g_WaitSign) Then
+                    If lblWaitSign.Image Is Nothing AndAlso My.Computer.FileSystem.FileExists(Application.StartupPath & "\" & g_WaitSign) Then
                         lblWaitSign.Image = Image.FromFile(Application.StartupPath & "\" & g_WaitSign)
                     End If
                     lblWaitSign.Width = 35
@@ -155,8 +155,9 @@ Public Class frmOrderBook
         End Get
         Set(ByVal value As String)
             m_sExchType = value
-            ' Relies on the NSE list built in cmbExch_SelectedIndexChanged: index 1 is "E" and
-            ' index 2 is "F+O". "C" or "E" picks index 1 and any other type picks index 2. For a
+            ' Relies on the NSE list built in cmbExch_SelectedIndexChanged: index 1 is "E",
+            ' index 2 is "F+O" and index 3 is "Currency". "C" or "E" picks index 1, "U" picks
+            ' index 3 and any other type picks index 2. For a
             ' non-NSE exchange the list holds only "ALL".
             If m_sExch = "N" Then
                 If m_sExchType = "ALL" Then
@@ -164,6 +165,8 @@ Public Class frmOrderBook
                 Else
                     If m_sExchType = "C" Or m_sExchType = "E" Then
                         cmbInstrType.SelectedIndex = 1
+                    ElseIf m_sExchType = "U" Then
+                        cmbInstrType.SelectedIndex = 3
                     Else
                         cmbInstrType.SelectedIndex = 2
                     End If
@@ -707,11 +710,11 @@ Public Class frmOrderBook
     End Sub
 
     ''' <summary>
-    ''' Always rebuilds through GenerateOrderReport, whatever the window type.
+    ''' Rebuilds through UpdateOrderBookReport, which picks the report for the window type.
     ''' </summary>
     Public Sub ChangeGridSetting()
         Try
-            GenerateOrderReport()
+            UpdateOrderBookReport()
         Catch ex As Exception
             ErrorLog(ex.StackTrace, ex.ToString)
         End Try
