@@ -377,8 +377,9 @@ Public Class frmOrderFOOdin
             ' The same traded-plus-entered total as in SendOrder. For example, 50 traded and 25
             ' entered gives 75.
             DiscQty = m_PreviousTradeQty + DiscQty
-            SaveModifyOrCancelOrder(LocalOrderID, ReqType, DiscQty, 0, TextToDouble(quavotraLimitPrice.Text), sMarketOrder, sOrdType, TextToDouble(quavotraTriggerPrice.Text), OrdStatusSent25p, m_OldOrderNumber, m_OldBrokerOrderID, "D", sUniqueOrderID, Custom.OrderValidity.Day, GetDate())
+            Return SaveModifyOrCancelOrder(LocalOrderID, ReqType, DiscQty, 0, TextToDouble(quavotraLimitPrice.Text), sMarketOrder, sOrdType, TextToDouble(quavotraTriggerPrice.Text), OrdStatusSent25p, m_OldOrderNumber, m_OldBrokerOrderID, "D", sUniqueOrderID, Custom.OrderValidity.Day, GetDate())
         Catch ex As Exception
+            ErrorLog(ex.StackTrace, ex.ToString)
             Return False
         End Try
     End Function
@@ -554,7 +555,7 @@ Public Class frmOrderFOOdin
                         SavePlaceOrder1(LocalOrderID, TextToDouble(quavotraLimitPrice.Text) = 0, cmbOrderType.Text = "SL", m_ScripCode, "P", quavotraSymbol.Text, (IIf(m_BuySell = OrderBuySell.BUY, "BUY", "SELL")), CLng(TextToDouble(nudQty.Value)), TextToDouble(quavotraLimitPrice.Text), TextToDouble(quavotraTriggerPrice.Text), "D", 0, "N", cmbProCli.SelectedIndex = 1, "D", sUniqueOrderID, Custom.OrderValidity.Day, GetDate())
 
                     Else
-                        ModifyOrCancelOrder(LocalOrderID, IIf(m_RequestType = 1, "M", "C"), sUniqueOrderID)
+                        If Not ModifyOrCancelOrder(LocalOrderID, IIf(m_RequestType = 1, "M", "C"), sUniqueOrderID) Then Exit Try
                     End If
 
                     SendOrder(LocalOrderID, bIsDuplicateOrder, sUniqueOrderID)
@@ -574,6 +575,8 @@ Public Class frmOrderFOOdin
             End If
         Catch ex As Exception
             ErrorLog(ex.StackTrace, ex.ToString)
+        Finally
+            objConfirmationForm.Dispose()
         End Try
         btnSubmit.Enabled = True
     End Sub
