@@ -649,7 +649,7 @@ Public Class frmOrderOdin
             Return DispMsg("Scrip cannot be blank", quavotraSymbol)
         End If
 
-        If TextToDouble(quavotraCode.Text.Trim) = 0 Then DispMsg("Scrip code can not be blank", quavotraCode)
+        If TextToDouble(quavotraCode.Text.Trim) = 0 Then Return DispMsg("Scrip code can not be blank", quavotraCode)
 
         Try
             #Region "Check Symbol"
