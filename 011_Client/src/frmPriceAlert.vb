@@ -64,6 +64,7 @@ Public Class frmPriceAlert
             Dim iRowCount As Integer = 0
             Dim sIndicator As String = ""
             Dim sData As String
+            Dim sAlertTime As String
             Dim iIndicator As Int16
 
             If Trim(quavotraScrip.Text) = "" Then
@@ -101,8 +102,9 @@ Public Class frmPriceAlert
             ' The alert is saved as one comma-separated record. Its first seven fields are in the
             ' order that UpdateGridInformation reads back by index: exchange, code, name,
             ' indicator, rate, time, message. The trailing 0 is the Executed flag.
+            sAlertTime = Format(CDate(GetDateTimeF()), "dd/MMM/yyyy hh:mm:ss tt")
             sData = m_sExch & "," & m_sCode & "," & quavotraScrip.Text.Trim & "," & iIndicator & "," & QuavotraRate.Text & ","
-            sData &= Format(CDate(GetDateTimeF()), "dd/MMM/yyyy hh:mm:ss tt") & "," & quavotraMessage.Text & "," & 0
+            sData &= sAlertTime & "," & quavotraMessage.Text & "," & 0
             ' A new XML store is created when there is no table or the table has no rows.
             ' Otherwise the record is added to the existing dataset.
             If g_PriceAlertDS.Tables.Count <= 0 Then
@@ -123,7 +125,7 @@ Public Class frmPriceAlert
             Grid1.Rows(iRowCount).Cells(4).Value = QuavotraRate.Text
             ' btnDelete_Click parses this cell to find the stored row, so it must keep the format
             ' used in sData.
-            Grid1.Rows(iRowCount).Cells(5).Value = Format(CDate(GetDateTimeF()), "dd/MMM/yyyy hh:mm:ss tt")
+            Grid1.Rows(iRowCount).Cells(5).Value = sAlertTime
             Grid1.Rows(iRowCount).Cells(6).Value = quavotraMessage.Text
 
             ClearControls()
