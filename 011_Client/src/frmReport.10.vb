@@ -46,7 +46,9 @@ Partial Public Class frmReport
             ' The DeepPink backdrop marks every pixel the wait image leaves uncovered. Those
             ' pixels are found below and cut out of the label.
             ig.FillRectangle(New SolidBrush(Color.DeepPink), New Rectangle(0, 0, lblNetPositionWait.Width, lblNetPositionWait.Height))
-            ig.DrawImage(Bitmap.FromFile(System.Windows.Forms.Application.StartupPath + "\" + g_WaitSign), 0, 0)
+            Using imgWait As Image = Bitmap.FromFile(System.Windows.Forms.Application.StartupPath + "\" + g_WaitSign)
+                ig.DrawImage(imgWait, 0, 0)
+            End Using
 
             Dim gp As New Drawing2D.GraphicsPath
             ' Short counters overflow if the label is wider or taller than 32767 pixels.
@@ -89,7 +91,9 @@ Partial Public Class frmReport
             Dim ig As Graphics = Graphics.FromImage(bmp)
 
             ig.FillRectangle(New SolidBrush(Color.DeepPink), New Rectangle(0, 0, lblHoldingWait.Width, lblHoldingWait.Height))
-            ig.DrawImage(Bitmap.FromFile(System.Windows.Forms.Application.StartupPath + "\" + g_WaitSign), 0, 0)
+            Using imgWait As Image = Bitmap.FromFile(System.Windows.Forms.Application.StartupPath + "\" + g_WaitSign)
+                ig.DrawImage(imgWait, 0, 0)
+            End Using
 
             Dim gp As New Drawing2D.GraphicsPath
             Dim iX As Short, iY As Short
