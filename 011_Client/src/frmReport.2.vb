@@ -17,9 +17,15 @@ Partial Public Class frmReport
                     lblNetPositionWait.BackColor = Color.Gray
                     ' If the image file is missing, the sign shows as a plain gray square.
                     If My.Computer.FileSystem.FileExists(Application.StartupPath & "\" & g_WaitSign) Then
+                        Dim oldOrderImage As Image = lblOrderWait.Image
+                        Dim oldTradeImage As Image = lblTradeWait.Image
+                        Dim oldNetPositionImage As Image = lblNetPositionWait.Image
                         lblOrderWait.Image = Image.FromFile(Application.StartupPath & "\" & g_WaitSign)
                         lblTradeWait.Image = Image.FromFile(Application.StartupPath & "\" & g_WaitSign)
                         lblNetPositionWait.Image = Image.FromFile(Application.StartupPath & "\" & g_WaitSign)
+                        If oldOrderImage IsNot Nothing Then oldOrderImage.Dispose()
+                        If oldTradeImage IsNot Nothing Then oldTradeImage.Dispose()
+                        If oldNetPositionImage IsNot Nothing Then oldNetPositionImage.Dispose()
                     End If
                     lblOrderWait.Width = 30
                     lblOrderWait.Height = 30
@@ -57,7 +63,9 @@ Partial Public Class frmReport
                 If value = WaitSignCloseStatus.StartForHolding Then
                     lblHoldingWait.BackColor = Color.Gray
                     If My.Computer.FileSystem.FileExists(Application.StartupPath & "\" & g_WaitSign) Then
+                        Dim oldHoldingImage As Image = lblHoldingWait.Image
                         lblHoldingWait.Image = Image.FromFile(Application.StartupPath & "\" & g_WaitSign)
+                        If oldHoldingImage IsNot Nothing Then oldHoldingImage.Dispose()
                     End If
                     lblHoldingWait.Width = 30
                     lblHoldingWait.Height = 40
