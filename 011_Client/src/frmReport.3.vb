@@ -38,6 +38,7 @@ Partial Public Class frmReport
                 Invoke(d, New Object() {iScripCode, Exch, ExchType})
                 Return m_bReturnValue
             End If
+            m_bReturnValue = False
             Dim iCnt As Integer = 0
             Dim dAvgRate As Double = 0
             Dim dTotNetMtM As Double = 0
