@@ -30,12 +30,14 @@ Partial Public Class frmReport
                     .Rows(11).Cells(1).Value = stRes.Mgn4Position
                     .Rows(12).Cells(1).Value = stRes.Mgn4PendOrd
                     .Rows(13).Cells(1).Value = stRes.AvailableMargin
+                    Dim OldBoldFont As Font = grMargin.Rows(5).DefaultCellStyle.Font
                     Dim DcsBlod As New DataGridViewCellStyle
                     DcsBlod.Font = New Font(grMargin.Font, FontStyle.Bold)
                     ' Rows 5, 10 and 13 (ALB, gross margin and available margin) are shown bold.
                     grMargin.Rows(5).DefaultCellStyle = DcsBlod
                     grMargin.Rows(10).DefaultCellStyle = DcsBlod
                     grMargin.Rows(13).DefaultCellStyle = DcsBlod
+                    If OldBoldFont IsNot Nothing Then OldBoldFont.Dispose()
                 End With
             End If
         Catch ex As Exception
@@ -202,7 +204,7 @@ Partial Public Class frmReport
 
     ''' <summary>
     ''' One handler serves all seven filter combos and refreshes whichever tab is selected. Errors
-    ''' are swallowed without logging, and the cursor is always restored.
+    ''' are logged, and the cursor is always restored.
     ''' </summary>
     Private Sub cmbOrderStatus_SelectedIndexChanged(ByVal sender As Object, ByVal e As System.EventArgs) Handles cmbOrderStatus.SelectedIndexChanged, _
         cmbOrderExchange.SelectedIndexChanged, cmbOrderInstrument.SelectedIndexChanged, _
@@ -212,6 +214,7 @@ Partial Public Class frmReport
         Try
             RefreshSelTab(TabCtrl.SelectedIndex)
         Catch ex As Exception
+            ErrorLog(ex.StackTrace, ex.ToString)
 
         Finally
             Me.Cursor = Cursors.Default
