@@ -404,6 +404,7 @@ Partial Public Class frmReport
             For iRow = 0 To grGrid.Rows.Count - 1
                 For iCol = 0 To grGrid.Columns.Count - 1
                     If grGrid.Rows(iRow).Cells(iCol).Value Is Nothing Then
+                        If iCol = Custom.DealerMaster.Expiry And TabCtrl.SelectedIndex <> enuReport.HOLDING Then sValues = sValues & ","
                         sValues = sValues & ","
                     Else
                         If iCol = Custom.DealerMaster.Expiry And TabCtrl.SelectedIndex <> enuReport.HOLDING Then
@@ -428,8 +429,7 @@ Partial Public Class frmReport
             Next
             SDialog1.Filter = "CSV (Comma Delimited)|*.csv"
 
-            SDialog1.ShowDialog()
-            If Trim(SDialog1.FileName <> "") Then
+            If SDialog1.ShowDialog() = System.Windows.Forms.DialogResult.OK AndAlso Trim(SDialog1.FileName <> "") Then
                 If Not MyFileIO.WriteToFile(SDialog1.FileName, sValues, True) Then
                     MsgBox("Unable to write data into file", MsgBoxStyle.Information, "Message")
                 End If
