@@ -280,9 +280,9 @@ Partial Public Class frmReport
                                 SenderID = tmpDataRow(0)("TerminalID")
                                 orderFor = tmpDataRow(0)(m_OrderFor)
                                 AfterHours = tmpDataRow(0)("AfterHours")
+                                ' "N" means not proprietary. Any other value is sent as proprietary.
+                                strProprietoryOrd = IIf(tmpDataRow(0)("PropriteryOrd") = "N", False, True)
                             End If
-                            ' "N" means not proprietary. Any other value is sent as proprietary.
-                            strProprietoryOrd = IIf(tmpDataRow(0)("PropriteryOrd") = "N", False, True)
 
                             ' The local order ID is incremented before every send, so each
                             ' cancellation gets a new value. The request code is
@@ -339,6 +339,7 @@ Partial Public Class frmReport
             ' Finally restores the cursor on every exit, including the early Exit Sub paths inside
             ' Try.
             Me.Cursor = Cursors.Default
+            frm.Dispose()
         End Try
     End Sub
 
