@@ -199,9 +199,10 @@ Partial Public Class frmReport
             Dim iQty As Integer
             Dim sFilterExpr1 As String
             Dim icnt As Short
+            Dim dCommHoldingTotal As Double = 0
 
-            ' The factors start at 1 and are not reset per row. When no master row matches, the
-            ' factors from the last matched row are reused, or 1 before any match.
+            ' The factors start at 1 and are reset to 1 for each row. When no master row matches,
+            ' the row is valued with factors of 1.
             dNumera = 1
             dDenume = 1
             iMkt = 1
@@ -213,6 +214,11 @@ Partial Public Class frmReport
                     'Value in the rate columns are not equal to 0 then only
                     If .Rows(icnt).Cells(m_QtyToSell).Value <> 0 Then
                         iQty = .Rows(icnt).Cells(m_QtyToSell).Value
+                        dNumera = 1
+                        dDenume = 1
+                        iMkt = 1
+                        dGenNum = 1
+                        dGenDenum = 1
                         ' The scrip code is quoted as a string in the filter expression.
                         sFilterExpr1 = "ScripCode='" & .Rows(icnt).Cells(m_ScripCode).Value & "'"
                         DrArr1 = GetDataRow(g_DSScripMaster, sFilterExpr1)
@@ -228,15 +234,15 @@ Partial Public Class frmReport
                         ' ratio. For example, qty -2 at 1500.5 with lot 10 and both ratios 1/1
                         ' gives 30010.
                         .Rows(icnt).Cells(m_value).Value = (Math.Abs(iQty) * MyFunc.TextToDouble(CStr(.Rows(icnt).Cells(m_CurrRate).Value)) * iMkt * (dNumera / dDenume) * (dGenNum / dGenDenum))
-                        ' Commodity values are added onto the derivative long total, so the figure
-                        ' shown for index 1 includes the derivative long value as well.
-                        dDeriHoldingLongTotal += .Rows(icnt).Cells(m_value).Value
+                        ' Commodity values are added to their own total, which is the figure
+                        ' shown for index 1.
+                        dCommHoldingTotal += .Rows(icnt).Cells(m_value).Value
                     End If
                 Next
             End With
 
             If Me.cmbHoldingExch.SelectedIndex = 1 Then
-                atbholding.Text = CLng(dDeriHoldingLongTotal)
+                atbholding.Text = CLng(dCommHoldingTotal)
             End If
         Catch ex As Exception
             ErrorLog(ex.StackTrace, ex.ToString)
@@ -484,7 +490,9 @@ Partial Public Class frmReport
             Dim bmp As New Bitmap(lblOrderWait.Width, lblOrderWait.Height)
             Dim g As Graphics = Graphics.FromImage(bmp)
             g.FillRectangle(New SolidBrush(Color.DeepPink), New Rectangle(0, 0, lblOrderWait.Width, lblOrderWait.Height))
-            g.DrawImage(Image.FromFile(Application.StartupPath & "\" & g_WaitSign), 0, 0)
+            Using imgWait As Image = Image.FromFile(Application.StartupPath & "\" & g_WaitSign)
+                g.DrawImage(imgWait, 0, 0)
+            End Using
 
             Dim Path As New System.Drawing.Drawing2D.GraphicsPath()
             Dim i As Short
@@ -525,7 +533,9 @@ Partial Public Class frmReport
             Dim bmp As New Bitmap(lblTradeWait.Width, lblTradeWait.Height)
             Dim g As Graphics = Graphics.FromImage(bmp)
             g.FillRectangle(New SolidBrush(Color.DeepPink), New Rectangle(0, 0, lblTradeWait.Width, lblTradeWait.Height))
-            g.DrawImage(Image.FromFile(Application.StartupPath & "\" & g_WaitSign), 0, 0)
+            Using imgWait As Image = Image.FromFile(Application.StartupPath & "\" & g_WaitSign)
+                g.DrawImage(imgWait, 0, 0)
+            End Using
 
             Dim Path As New System.Drawing.Drawing2D.GraphicsPath()
             Dim i As Short
