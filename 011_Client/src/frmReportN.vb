@@ -479,10 +479,27 @@ Partial Public Class frmReport
             strMessage1 = ""
 
             strMessage1 = "ClientCode='" & g_ClientCode & "'"
-            ' Only client and scrip code are filtered here. Trades of this code on every exchange
-            ' and type are summed, not just those that passed the combo filters in
-            ' FillNetPositionData.
+            ' Client and scrip code are filtered here, together with the same exchange and
+            ' instrument combo filters as FillNetPositionData.
             strMessage1 = strMessage1 & " AND ScripCode='" & lScripCode & "'"
+            If cmbNetPosExchange.SelectedIndex = 2 Then 'BSE
+                strMessage1 = strMessage1 & " AND Exch='B'"
+            ElseIf cmbNetPosExchange.SelectedIndex = 1 Then 'NSE
+                strMessage1 = strMessage1 & " AND Exch='N'"
+            ElseIf cmbNetPosExchange.SelectedIndex = 3 Then 'MCX
+                strMessage1 = strMessage1 & " AND Exch='M'"
+            End If
+            If cmbNetPosInstrument.SelectedIndex = 1 Then    'Instrument=Cash
+                strMessage1 = strMessage1 & " AND ExchType='C'"
+            ElseIf cmbNetPosInstrument.SelectedIndex = 2 Then   'Instrument=Future
+                If cmbNetPosExchange.SelectedIndex = 0 Then
+                    strMessage1 = strMessage1 & " AND Exch='N' AND ExchType='D'"
+                Else
+                    strMessage1 = strMessage1 & " AND ExchType='D'"
+                End If
+            ElseIf cmbNetPosInstrument.SelectedIndex = 3 Then    'Instrument=Currency
+                strMessage1 = strMessage1 & " AND ExchType='U'"
+            End If
 
             Arr_LastSignal = GetDataRow(g_DSTradesEquity, strMessage1)
             If Arr_LastSignal.GetUpperBound(0) >= 0 Then
