@@ -56,10 +56,12 @@ Partial Public Class frmReport
     End Sub
     
     Private Sub frmReport_FormClosing(ByVal sender As Object, ByVal e As System.Windows.Forms.FormClosingEventArgs) Handles Me.FormClosing
-        ' Closing is cancelled and the form is hidden instead, so the same instance and its grids
-        ' survive to be shown again.
-        e.Cancel = True
-        Me.Hide()
+        ' When the user closes the form, closing is cancelled and the form is hidden instead, so
+        ' the same instance and its grids survive to be shown again.
+        If e.CloseReason = CloseReason.UserClosing Then
+            e.Cancel = True
+            Me.Hide()
+        End If
     End Sub
 
     Private Sub frmReport_KeyDown(ByVal sender As Object, ByVal e As System.Windows.Forms.KeyEventArgs) Handles Me.KeyDown
@@ -322,7 +324,9 @@ Partial Public Class frmReport
                             lAvgTradedQty += dr(j).Item(m_Qty)
                         Next
                     End If
-                    grOrders.Rows(i).Cells(m_AvgTradedRate).Value = MyFunc.TextToDouble(Format((dTradeValInt / lAvgTradedQty), "#,#0.00"))
+                    If lAvgTradedQty <> 0 Then
+                        grOrders.Rows(i).Cells(m_AvgTradedRate).Value = MyFunc.TextToDouble(Format((dTradeValInt / lAvgTradedQty), "#,#0.00"))
+                    End If
                     grOrders.Rows(i).Cells(m_PendingQty).Value = lRemainingVol
                     ' The traded quantity is added only if the total stays within the order
                     ' quantity. A confirmation that would push it past the order quantity leaves
