@@ -262,6 +262,7 @@ Public Class frmScripView
     ''' </summary>
     Private Sub FillGrid()
         Dim lstrQuery As String = ""
+        Dim lstrCommon As String = ""
 
 
         Me.Cursor = Cursors.WaitCursor
@@ -299,6 +300,9 @@ Public Class frmScripView
                     lstrQuery = lstrQuery & "AND Wirecat='" & txt_Cat.Text.Trim() & "' "
                 End If
             End If
+
+            ' Exchange, series and category conditions, reused for the futures alternative below.
+            lstrCommon = lstrQuery
 
             ' Cash
             If chkT2T.Checked = True And (chkNSECash.Checked = True Or chkBSECash.Checked = True) And (chkPut.Checked = True Or chkCall.Checked = True) Then
@@ -583,8 +587,9 @@ Public Class frmScripView
 
             ' Cash with futures
             If chkCall.Checked = False And chkPut.Checked = False And (chkBSECash.Checked = True Or chkNSECash.Checked = True) And chkNSCDeriv.Checked = True Then
-                ' Cash with futures: cash rows plus derivative rows that are not options.
-                lstrQuery = lstrQuery & "AND (ExchType='C' OR (ExchType='D' AND CPType NOT IN('CE','CA','PE','PA'))) "
+                ' Cash with futures: cash rows plus derivative rows that are neither options nor
+                ' futures; futures are added below with their own conditions.
+                lstrQuery = lstrQuery & "AND (ExchType='C' OR (ExchType='D' AND CPType NOT IN('CE','CA','PE','PA','XX'))) "
             ElseIf (chkBSECash.Checked = True Or chkNSECash.Checked = True) And (chkCall.Checked = False And chkPut.Checked = False) Then
                 ' Cash only, reached when neither option box nor the futures box is checked.
                 lstrQuery = lstrQuery & "AND ExchType='C' "
@@ -592,7 +597,7 @@ Public Class frmScripView
 
             ' Futures
             If (chkBSECash.Checked = True Or chkNSECash.Checked = True) And chkNSCDeriv.Checked = True Then
-                lstrQuery = lstrQuery & "OR  ExchType='D' AND CPType = 'XX' "
+                lstrQuery = lstrQuery & "OR  (" & lstrCommon.Substring(4) & "AND ExchType='D' AND CPType = 'XX' "
                 If chkexp.Checked = True Then
                     lstrQuery = lstrQuery & "AND  expiry in (1"
                     If chkNear.Checked = True Then
@@ -606,6 +611,7 @@ Public Class frmScripView
                     End If
                     lstrQuery = lstrQuery & ") "
                 End If
+                lstrQuery = lstrQuery & ") "
             ElseIf chkNSCDeriv.Checked = True Then
                 ' Without a cash box, futures narrow the rows to CPType 'XX' on the exchange
                 ' chosen above.
@@ -874,6 +880,7 @@ Public Class frmScripView
         Dim lCounter As Integer, lCount As Integer, lIndex As Integer
         Dim iCount As Integer
         Dim oFileDialog As New SaveFileDialog
+        Dim sw As IO.StreamWriter = Nothing
         sFile = "ScripView"
         Try
             ' The whole form is disabled during export; each exit path below enables it again.
@@ -888,7 +895,7 @@ Public Class frmScripView
             End If
 
             sFile = oFileDialog.FileName
-            Dim sw As New IO.StreamWriter(sFile)
+            sw = New IO.StreamWriter(sFile)
 
             If Grid1 IsNot Nothing AndAlso Grid1.Rows.Count > 0 Then
 
@@ -909,7 +916,7 @@ Public Class frmScripView
                 For lCounter = 0 To lCount - 1
                     sData = ""
                     For lIndex = 0 To iCount - 1
-                        sData = sData & (Grid1.Rows(lCounter).Cells(lIndex).Value & ",")
+                        sData = sData & (CsvField(Grid1.Rows(lCounter).Cells(lIndex).Value) & ",")
                     Next
                     sw.WriteLine(sData)
                 Next
@@ -921,8 +928,18 @@ Public Class frmScripView
             ErrorLog(Ex.StackTrace, Ex.ToString)
             EnableDisableControls(True)
             Exit Sub
+        Finally
+            If sw IsNot Nothing Then sw.Close()
         End Try
         EnableDisableControls(True)
     End Sub
+
+    Private Function CsvField(ByVal oValue As Object) As String
+        Dim sValue As String = Convert.ToString(oValue)
+        If sValue.IndexOfAny(New Char() {","c, """"c, ControlChars.Cr, ControlChars.Lf}) >= 0 Then
+            Return """" & sValue.Replace("""", """""") & """"
+        End If
+        Return sValue
+    End Function
 
 End Class
