@@ -151,9 +151,10 @@ Public Class frmSelectFNO
         Dim sActiveFltr As String = ""
         Try
             If chkSymbolFilter.Checked Then
-                ' Prefix match on Name, so every Name beginning with the selected text is listed.
+                ' Match on the first space-separated word of Name, so only Names whose symbol is
+                ' the selected text are listed.
                 ' Quotes are doubled to keep the filter expression valid.
-                sSymbolFltr = " name like '" & cmbSymbol.Text.Replace("'", "''") & "%' "
+                sSymbolFltr = " (name like '" & cmbSymbol.Text.Replace("'", "''") & " %' OR name = '" & cmbSymbol.Text.Replace("'", "''") & "') "
             End If
             If chkTypeFilter.Checked Then
                 sTypeFltr = " cptype IN ("
