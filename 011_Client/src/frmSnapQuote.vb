@@ -230,7 +230,7 @@ Public Class frmSnapQuote
         Try
             If m_bIsConditionApplyed Then Exit Sub
             If Trim(quavotraName.Text) = "" Then Exit Sub
-            sSQL = CreateEquityCondition1(SERIES_CODE, "N", 0, quavotraName.Text, quavotraSeries.Text)
+            sSQL = CreateEquityCondition1(SERIES_CODE, cmbExch.Text.Substring(0, 1), 0, quavotraName.Text, quavotraSeries.Text)
             If sSQL <> "" Then
                 FillEquityData(sSQL)
             End If
@@ -786,6 +786,7 @@ Public Class frmSnapQuote
         Catch ex As Exception
             ErrorLog(ex.StackTrace, ex.ToString)
         End Try
+        m_bInCondition = False
     End Sub
 
     Private Sub lblSellQty_MouseEnter(ByVal sender As Object, ByVal e As System.EventArgs) Handles lblSellQty.MouseEnter
