@@ -486,7 +486,7 @@ Module modWindows
     Public Function UserActionLog(ByVal ClassName As String, ByVal FunctionName As String, ByVal sMessage As String) As Boolean
         Try
             Dim sData As String
-            sData = Format(GetDate(), "dd/MM/yyyy hh:mm:ss") & " : " & ClassName & ",--> " & FunctionName & ", --> "
+            sData = Format(GetDate(), "dd/MM/yyyy HH:mm:ss") & " : " & ClassName & ",--> " & FunctionName & ", --> "
             sData = sData & sMessage & vbCrLf
             MyFileIO.WriteToFile(g_DailyAtivityLow, sData, False)
 
@@ -540,7 +540,7 @@ Module modWindows
             If (KeyCode = Keys.Up) Then
                 QUAVOTRACntrol.Text = Format(MyFunc.TextToDouble(QUAVOTRACntrol.Text) + (TickSize / 100), "#0.00")
             ElseIf (KeyCode = Keys.Down) Then
-                If (MyFunc.TextToDouble(QUAVOTRACntrol.Text) - 0.05 > 0) Then
+                If (MyFunc.TextToDouble(QUAVOTRACntrol.Text) - (TickSize / 100) > 0) Then
                     QUAVOTRACntrol.Text = Format(MyFunc.TextToDouble(QUAVOTRACntrol.Text) - (TickSize / 100), "#0.00")
                 End If
             End If
@@ -651,7 +651,7 @@ Module modWindows
             ' Index 0 of the exchange box means every exchange; otherwise its first letter is
             ' matched to Exch.
             If (oOrderBook.cmbExch.SelectedIndex > 0 And oOrderBook.cmbExch.Text.Substring(0, 1) <> DR("Exch")) Then Return False
-            If (Not oOrderBook.cmbBS.Text = "ALL" And oOrderBook.cmbBS.Text = DR("BuySell")) Then Return False
+            If (Not oOrderBook.cmbBS.Text = "ALL" And oOrderBook.cmbBS.Text <> DR("BuySell")) Then Return False
             ' The client filter is not applied for branch clients.
             If (Not GlobalParam.iClientType = ClientType.Branch AndAlso (Not oOrderBook.cmbClientCode.Text = "ALL" And oOrderBook.cmbClientCode.Text <> DR("ClientCode"))) Then Return False
             If (oOrderBook.WindowType = OdinOrderOrTradeWin.OrderBook) Then
