@@ -20,6 +20,7 @@ Public NotInheritable Class ClientConnection
             Me.Client = client
         Catch ex As Exception
             ErrorLog(ex.StackTrace, ex.ToString)
+            Throw
         End Try
     End Sub
 
@@ -54,6 +55,7 @@ Public NotInheritable Class ClientConnection
 
                 Try
 
+                    If Client Is Nothing Then Return String.Empty
                     Dim remoteEP As IPEndPoint = Client.Client.RemoteEndPoint
 
                     If remoteEP IsNot Nothing Then
