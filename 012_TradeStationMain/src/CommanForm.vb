@@ -224,12 +224,16 @@ Partial Public Class CommanForm
                 ' this name, the exchange picker would be removed along with everything else when
                 ' the exchange changes.
                 cmbExch.Name = "cmbExch"
-                ' These entries sit at index 0 (NSE), 1 (BSE) and 2 (MCX). Nothing else is built
+                ' These entries sit at index 0 (NSE), 1 (BSE), 2 (MCX), 3 (NCDEX), 4 (MCX-SX) and
+                ' 5 (NSEL). Nothing else is built
                 ' here. The equity or commodity layout appears only when an exchange is selected,
                 ' through cmbExch_SelectedIndexChanged.
                 cmbExch.Items.Add("NSE")
                 cmbExch.Items.Add("BSE")
                 cmbExch.Items.Add("MCX")
+                cmbExch.Items.Add("NCDEX")
+                cmbExch.Items.Add("MCX-SX")
+                cmbExch.Items.Add("NSEL")
                 cmbExch.DropDownStyle = ComboBoxStyle.DropDownList
                 Me.Controls.Add(cmbExch)
                 cmbExch.Width = 55
@@ -1807,12 +1811,15 @@ Partial Public Class CommanForm
             Dim strExchange As String = cmbExch.Text
             ' The loop walks backwards because each Remove shifts the later controls down one
             ' index. Walking forwards would skip the control after every removal. Removed controls
-            ' are not disposed, and the shared field controls are added back by the layout
-            ' routines.
+            ' that the layout routines create anew are disposed, and the shared field controls
+            ' are kept and added back by the layout routines.
             For i As Integer = Me.Controls.Count - 1 To 0 Step -1
                 Dim ctr As Control = Me.Controls(i)
                 If ctr.Name <> "cmbExch" Then
                     Me.Controls.Remove(ctr)
+                    If ctr IsNot quavotraMobileNo AndAlso ctr IsNot quavotraPANNo AndAlso ctr IsNot quavotraGr AndAlso ctr IsNot lblLabel5 Then
+                        ctr.Dispose()
+                    End If
                 End If
             Next
 
@@ -2307,7 +2314,10 @@ Partial Public Class CommanForm
             End If
 
             ' Answering No here leaves without sending either leg.
-            If MsgBox("Are you sure, you want to place the hagging orders", MsgBoxStyle.YesNo Or MsgBoxStyle.Information, "Trade Station") = MsgBoxResult.No Then Exit Sub
+            If MsgBox("Are you sure, you want to place the hagging orders", MsgBoxStyle.YesNo Or MsgBoxStyle.Information, "Trade Station") = MsgBoxResult.No Then
+                btnOk.Enabled = True
+                Exit Sub
+            End If
 
             ' MxLocalOrderID is raised before each leg, so the cash and F&O legs never share a
             ' local ID or a request code.
@@ -2722,8 +2732,10 @@ Partial Public Class CommanForm
                 ' The text box height follows the measured, wrapped text plus 15, and the form
                 ' height follows the box. A measured 120 with the box at Top 100 gives a box of
                 ' 135 and a form height of 290.
-                size = Me.CreateGraphics.MeasureString(quavotraSecurityDetail.Text, _
-                        quavotraSecurityDetail.Font, quavotraSecurityDetail.Size.Width)
+                Using g As System.Drawing.Graphics = Me.CreateGraphics
+                    size = g.MeasureString(quavotraSecurityDetail.Text, _
+                            quavotraSecurityDetail.Font, quavotraSecurityDetail.Size.Width)
+                End Using
                 quavotraSecurityDetail.Height = size.ToSize.Height + 15
                 Me.Height = quavotraSecurityDetail.Height + quavotraSecurityDetail.Top + 55
             End If
