@@ -17,8 +17,13 @@ Public Class ConfigOpt
             mConfigFileName = ConfigFile
             DSoptions = New DataSet("ConfigOpt")
             If System.IO.File.Exists(ConfigFile) Then
-                DSoptions.ReadXml(ConfigFile)
-            Else
+                Try
+                    DSoptions.ReadXml(ConfigFile)
+                Catch exRead As Exception
+                    DSoptions = New DataSet("ConfigOpt")
+                End Try
+            End If
+            If DSoptions.Tables("ConfigValues") Is Nothing Then
                 'we need to configure some basic tables
                 Dim dtable As DataTable
                 dtable = New DataTable("ConfigValues")
@@ -35,6 +40,7 @@ Public Class ConfigOpt
         Try
             Store(mConfigFileName)
         Catch ex As Exception
+            Throw
 
         End Try
 
@@ -44,6 +50,7 @@ Public Class ConfigOpt
             mConfigFileName = ConfigFile
             DSoptions.WriteXml(ConfigFile)
         Catch ex As Exception
+            Throw
 
         End Try
 
