@@ -75,8 +75,8 @@ Partial Public Module Custom
                 ClientCode = Trim(System.Text.Encoding.ASCII.GetString(pClientCode))
             End Get
             Set(ByVal Value As String)
-                ' There is no padding or cutting here, so the array is exactly as long as the
-                ' input. The caller must supply exactly 10 characters to fill the fixed field.
+                ' The value is padded or cut to exactly 10 characters to match SizeConst.
+                Value = Value.PadRight(10 + 1).Remove(10)
                 pClientCode = System.Text.Encoding.ASCII.GetBytes(Value)
             End Set
         End Property
@@ -617,8 +617,8 @@ Partial Public Module Custom
                 Return Trim(System.Text.Encoding.ASCII.GetString(pBrokerID))
             End Get
             Set(ByVal Value As String)
-                ' There is no padding or cutting here, so the array is exactly as long as the
-                ' input. The caller must supply exactly 5 characters to fill the fixed field.
+                ' The value is padded or cut to exactly 5 characters to match SizeConst.
+                Value = Value.PadRight(5 + 1).Remove(5)
                 pBrokerID = System.Text.Encoding.ASCII.GetBytes(Value)
             End Set
         End Property
