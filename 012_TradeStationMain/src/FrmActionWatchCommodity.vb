@@ -164,8 +164,8 @@ Public Class FrmActionWatchCommodity
                         ' Rounds to two decimals before storing, e.g. 7.5 is stored as 7.5 and
                         ' shown as 7.50 by the column format.
                         grActionWatch.Rows(0).Cells(cCURRENTRATE).Value = CDbl(Format(LastRate, "#0.00"))
-                        ' "hh" is a 12-hour clock, so 14:05:09 shows as 02:05:09 with no AM/PM.
-                        grActionWatch.Rows(0).Cells(cTIME).Value = Format(Time, "hh:mm:ss")
+                        ' "HH" is a 24-hour clock, so 14:05:09 shows as 14:05:09.
+                        grActionWatch.Rows(0).Cells(cTIME).Value = Format(Time, "HH:mm:ss")
                     End If
                 End If
             End If
