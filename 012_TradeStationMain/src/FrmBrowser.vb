@@ -132,11 +132,11 @@ Public Class FrmBrowser
 
             ' Addresses on these three hosts get no client parameters. psWithCntNew then stays
             ' Nothing and the plain p_Url is loaded.
-            If (m_IsForClass = True And pURL.Contains("/login.evrera.com") = False And pURL.Contains("/tradestation.evrera.com") = False And pURL.Contains("/storage.googleapis.com") = False) Then
+            If (pURL IsNot Nothing AndAlso (m_IsForClass = True And pURL.Contains("/login.evrera.com") = False And pURL.Contains("/tradestation.evrera.com") = False And pURL.Contains("/storage.googleapis.com") = False)) Then
                 retstr = MainMDI.AddClientIdtoURLV2(atbclientcode.Text.ToUpper())
                 ' p_Url is joined straight to "cnt=", so it must already end in "?" or "&".
                 psWithCntNew = p_Url & "cnt=" & retstr & "&Page=" & m_PageVal
-            ElseIf m_IsForClass = False And pURL.Contains("/login.evrera.com") = False And pURL.Contains("/tradestation.evrera.com") = False And pURL.Contains("/storage.googleapis.com") = False Then
+            ElseIf pURL IsNot Nothing AndAlso (m_IsForClass = False And pURL.Contains("/login.evrera.com") = False And pURL.Contains("/tradestation.evrera.com") = False And pURL.Contains("/storage.googleapis.com") = False) Then
                 retstr = MainMDI.AddClientIdtoURL(atbclientcode.Text.ToUpper())
                 strEDISMerge = MainMDI.AddClientIdtoURL(g_OrderRequestCode)
                 psWithCntNew = p_Url & "cnt=" & retstr & "&APP=0&Lnt=" & GlobalParam.iClientType & "&LMgn=" & strEDISMerge
@@ -149,7 +149,12 @@ Public Class FrmBrowser
                 oChrome.pClientcode = atbclientcode.Text.ToUpper()
             End If
 
-            oChrome.Navigate()
+            ' Non-blank Html takes precedence over pURL.
+            If (_html IsNot Nothing AndAlso _html.Trim() <> "") Then
+                oChrome.NavigateWithHtml()
+            Else
+                oChrome.Navigate()
+            End If
 
 
         Catch ex As Exception
