@@ -596,7 +596,7 @@ Public Class FrmMarketAnalCommodity
             Fill52WeekHighLow(g_52WeekHigh1, gr52WeekHigh, True)
 
             Fill52WeekHighLow(g_52WeekLow1, gr52WeekLow, False)
-            grActionWatch.RowCount = 1
+            If grActionWatch.RowCount < 1 Then grActionWatch.RowCount = 1
             ' The User Defined tab is built and then taken off the tab control, so its controls
             ' exist but are not shown.
             tabCont1.TabPages.Remove(TabPage8)
@@ -949,9 +949,9 @@ Public Class FrmMarketAnalCommodity
                             ' LastRate is shown as passed in. Unlike the broadcast handlers, it is
                             ' not divided by 100.
                             grActionWatch.Rows(0).Cells(cCURRENTRATE).Value = CDbl(Format((LastRate), "#0.00"))
-                            ' "hh" is the 12-hour clock with no AM/PM marker, so 14:05:09 and
-                            ' 02:05:09 both show as 02:05:09.
-                            grActionWatch.Rows(0).Cells(cTIME).Value = Format(Time, "hh:mm:ss")
+                            ' "HH" is the 24-hour clock, so 14:05:09 and 02:05:09 show
+                            ' distinctly.
+                            grActionWatch.Rows(0).Cells(cTIME).Value = Format(Time, "HH:mm:ss")
                         End If
                     End If
                 End If
@@ -1171,6 +1171,7 @@ Public Class FrmMarketAnalCommodity
         Dim tabrect As RectangleF = e.Bounds
         Dim Brush As New SolidBrush(clrDARKRED)
         Dim sf As New StringFormat
+        Dim boldFont As New Font(e.Font, FontStyle.Bold)
         Try
             sf.Alignment = StringAlignment.Center
             sf.LineAlignment = StringAlignment.Center
@@ -1178,14 +1179,18 @@ Public Class FrmMarketAnalCommodity
             If ((e.State And DrawItemState.Selected) <> 0) Then
                 e.Graphics.FillRectangle(Brush, e.Bounds)
                 e.Graphics.DrawString(tabCont1.TabPages(e.Index).Text, _
-                    New Font(e.Font, FontStyle.Bold), Brushes.White, tabrect, sf)
+                    boldFont, Brushes.White, tabrect, sf)
             Else
                 e.Graphics.FillRectangle(Brushes.White, e.Bounds)
                 e.Graphics.DrawString(tabCont1.TabPages(e.Index).Text, _
-                        New Font(e.Font, FontStyle.Bold), Brushes.DarkRed, tabrect, sf)
+                        boldFont, Brushes.DarkRed, tabrect, sf)
             End If
         Catch ex As Exception
             ErrorLog(ex.StackTrace, ex.ToString)
+        Finally
+            boldFont.Dispose()
+            sf.Dispose()
+            Brush.Dispose()
         End Try
     End Sub
     ''' <summary>
