@@ -439,11 +439,11 @@ Public Class FrmNewMarketDepth
                 ' shown.
                 If alBCastdata1.ContainsKey(CStr(iScripCode & Exch & ExchType)) = True Then
                     Dim crnt As BcastData = alBCastdata1.Item(CStr(iScripCode & Exch & ExchType))
-                    Close = Close
-                    Open = Open
+                    Close = crnt.Close
+                    Open = crnt.Open
                     Heigh = crnt.High
-                    Low = Low
-                    AvgRate = AvgRate
+                    Low = crnt.Low
+                    AvgRate = crnt.AvgRate
                 Else
                     Exit Sub
                 End If
@@ -506,7 +506,7 @@ Public Class FrmNewMarketDepth
                         lblvalue.Text = Format(AvgRate * (ctrScripMasterHashTbl.PriceNumerator / ctrScripMasterHashTbl.PriceDenominator) * TotalQty * ctrScripMasterHashTbl.MktLot / 100000, "#0.00")
                     End If
                 Else
-                    lblvalue.Text = Format(CDbl(TotalQty) * AvgRate, ouput) & " K"
+                    lblvalue.Text = Format(CDbl(TotalQty) * AvgRate / 1000, ouput) & " K"
                 End If
             Else
                 ' Example: TotalQty 1,500 at AvgRate 250.00 gives 375,000 / 1000 = 375.00 K.
