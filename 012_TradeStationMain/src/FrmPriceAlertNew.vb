@@ -121,6 +121,7 @@ Public Class FrmPriceAlertNew
             Dim dDate As Date
             Dim sVInd As String = ""
             Dim sCInd As String = ""
+            Dim sChange As String = ""
 
             ' lblScripName is filled only by OnScripAdd and emptied by ClearControls. Because of
             ' that, a security must be picked again before each add.
@@ -170,12 +171,12 @@ Public Class FrmPriceAlertNew
             End If
 
             If QuavotraChange.Text <> "" Then
-                ' The chosen sign is prepended to the text box itself, so the stored PerChange and
+                ' The chosen sign is prepended to the entered value, so the stored PerChange and
                 ' grid cell 10 both carry it. For example, "-" and "2.50" become "-2.50". The box
-                ' keeps the sign until ClearControls runs.
-                QuavotraChange.Text = cmbSign.SelectedItem + QuavotraChange.Text
+                ' itself keeps the unsigned value.
+                sChange = cmbSign.SelectedItem + QuavotraChange.Text
                 sCInd = IIf(rdbChnGrater.Checked = True, ">=", IIf(rdbChnLess.Checked = True, "<=", "<="))
-                PriAlert.PerChange = QuavotraChange.Text
+                PriAlert.PerChange = sChange
                 If rdbChnGrater.Checked Then
                     PriAlert.PerChangeIndicator = 1
                 ElseIf rdbChnLess.Checked Then
@@ -232,7 +233,7 @@ Public Class FrmPriceAlertNew
             Grid1.Rows(iRow).Cells(7).Value = sVInd
             Grid1.Rows(iRow).Cells(8).Value = QuavotraVolume.Text
             Grid1.Rows(iRow).Cells(9).Value = sCInd
-            Grid1.Rows(iRow).Cells(10).Value = QuavotraChange.Text
+            Grid1.Rows(iRow).Cells(10).Value = sChange
             ' This uses the same display format as UpdateGridInformation, so added rows and
             ' rebuilt rows match.
             Grid1.Rows(iRow).Cells(11).Value = Format(dDate, "dd/MMM/yyyy hh:mm:ss tt")
@@ -309,6 +310,7 @@ Public Class FrmPriceAlertNew
         Finally
             ' This runs in Finally, so the grid is rebuilt from the store even after an error.
             UpdateGridInformation()
+            EnableDelete()
             Cursor = Cursors.Default
         End Try
     End Sub
