@@ -76,7 +76,7 @@ Partial Public Class frmReport
                             Else
                                 Me.grHoldings.Rows(m_rowIndex).Cells(m_ScripCode).Value = (l_ScripCode.Item(0).Split("|")(1) & "/" & l_ScripCode.Item(1).Split("|")(1))
                             End If
-                            m_CurrScripCode = l_ScripCode.Item(1).Split("|")(1)
+                            m_CurrScripCode = If(l_ScripCode.Item(1).Split("|")(0) = "N", l_ScripCode.Item(1), l_ScripCode.Item(0)).Split("|")(1)
                             m_CurrExch = "N"
                         Else
                             Me.grHoldings.Rows(m_rowIndex).Cells(m_ScripCode).Value = l_ScripCode.Item(0).Split("|")(1)
@@ -186,6 +186,7 @@ Partial Public Class frmReport
                         End If
 
                     End If
+                    If dtTradeBook Is Nothing Then dtTradeBook = New List(Of TradeBookSummary)
                     m_QtysBought = (From s In (dtTradeBook) Where s.BuySell = "B").Sum(Function(x) x.TradedBuyQty)
                     m_QtysSold = (From s In (dtTradeBook) Where s.BuySell = "S").Sum(Function(x) x.TradedSellQty)
                     m_TotQtysBought = (From s In (dtTradeBook) Where s.BuySell = "B").Sum(Function(x) x.TotQty)
