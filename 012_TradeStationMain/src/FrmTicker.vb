@@ -44,6 +44,7 @@ Public Class FrmTicker
             ' Each tick emits at most one character; once the buffer is emptied, the next tick
             ' loads the following row.
             If m_CurrentScrip.Length = 1 Then
+                Me.SetText(m_CurrentScrip)
                 m_CurrentScrip = ""
             ElseIf m_CurrentScrip.Length > 0 Then
                 Me.SetText(m_CurrentScrip.Substring(0, 1))
