@@ -214,7 +214,7 @@ Public Class FrmWebChart
             ' Cash scrips send the full Name as symbol and no expiry. The derivative branches send
             ' only the text before the first space in Name.
             If ExchType = "C" Then
-                GenerateURL = "https://charts.tradehost.example/ChartIQ_8.3/advance.html?type=overview&period=1&exchange=" & exchcustom.ToLower() & "&exchType=" & ExchType & "&range=d&symbol=" & row(0).Item("Name") & "&scripCode=" & Scripcode & "&appName=iiflmarkets&appVer&appVer=" & My.Application.Info.Version.ToString & "&osName=WINDOWS&loginId=" & g_OrderRequestCode & "&searchFlag=False"
+                GenerateURL = "https://charts.tradehost.example/ChartIQ_8.3/advance.html?type=overview&period=1&exchange=" & exchcustom.ToLower() & "&exchType=" & ExchType & "&range=d&symbol=" & HttpUtility.UrlEncode(row(0).Item("Name").ToString()) & "&scripCode=" & Scripcode & "&appName=iiflmarkets&appVer&appVer=" & My.Application.Info.Version.ToString & "&osName=WINDOWS&loginId=" & g_OrderRequestCode & "&searchFlag=False"
             Else
                 ' A CpType of XX marks a future; any other CpType is built as an option. Only CE
                 ' maps to ce, and every other value becomes pe.
@@ -258,6 +258,7 @@ Public Class FrmWebChart
                 m_AddScripSetting = AddScripSetting.None
             End If
             m_ScripCode = 0
+            ChartArr.Remove(Me)
             ' The form is disposed here, so nothing after FormClosing may touch its controls.
             Me.Dispose()
         Catch ex As Exception
