@@ -284,7 +284,7 @@ Public Class GroupExplore
         Try
             If e.Control = True And e.KeyValue = Keys.C Then
                 CopyScrips()
-            ElseIf e.Control = True And e.KeyValue = Keys.P Then
+            ElseIf e.Control = True And e.KeyValue = Keys.V Then
                 PasteScrips()
             ElseIf e.KeyCode = Keys.Delete Then
                 mnuDeleteScrip_Click(sender, e)
@@ -489,7 +489,7 @@ Public Class GroupExplore
         Dim i As Integer
         Try
             For i = 0 To TV1.Nodes.Count - 1
-                If LastSelectNode.Name.ToString = TV1.Nodes(i).Text Then
+                If TV1.Nodes(i) Is LastSelectNode OrElse TV1.Nodes(i).Nodes.Contains(LastSelectNode) Then
                     TV1.SelectedNode = LastSelectNode
                 End If
             Next
@@ -863,8 +863,8 @@ Public Class GroupExplore
                             End If
                             If GroupHandler.DeleteScrip(strScripCode, TV1.SelectedNode.Text) Then
                                 m_ScripMaster.RemoveAt(m_ScripMaster.IndexOf(strScripCode))
-                                ListView1.Items(i).Remove()
-                                ListView2.Items(i).Remove()
+                                ObjList.Items(i).Remove()
+                                RemoveFromOtherList(ObjList, strScripCode)
                             End If
                         End If
                         i = i - 1
@@ -878,14 +878,30 @@ Public Class GroupExplore
         End Try
     End Sub
 
+    Private Sub RemoveFromOtherList(ByVal ObjList As ListView, ByVal strScripCode As String)
+        Dim OtherList As ListView
+        If ObjList Is ListView1 Then
+            OtherList = ListView2
+        Else
+            OtherList = ListView1
+        End If
+        For k As Integer = OtherList.Items.Count - 1 To 0 Step -1
+            If Split(OtherList.Items(k).Text, "-")(0) = strScripCode Then
+                OtherList.Items(k).Remove()
+                Exit For
+            End If
+        Next k
+    End Sub
+
     Private Sub ContextMenuStrip1_Opening(ByVal sender As System.Object, ByVal e As System.ComponentModel.CancelEventArgs) Handles ContextMenuStrip1.Opening
         Try
-            ' Copy is enabled from ListView1's selection, even while ListView2 is shown.
-            If ListView1.SelectedItems.Count > 0 Then
+            ' Copy is enabled from the selection of the visible list.
+            If (ListView1.Visible And ListView1.SelectedItems.Count > 0) Or (Not ListView1.Visible And ListView2.SelectedItems.Count > 0) Then
                 CopyToolStripMenuItem.Enabled = True
                 mnuDeleteScrip.Enabled = True
             Else
                 CopyToolStripMenuItem.Enabled = False
+                mnuDeleteScrip.Enabled = False
             End If
         Catch ex As Exception
             ErrorLog(ex.StackTrace, ex.ToString)
@@ -985,6 +1001,7 @@ Public Class GroupExplore
                 ListView1.Columns.Add("Category")
             End If
             ListView2.Clear()
+            m_ScripMaster.Clear()
         Catch ex As Exception
             ErrorLog(ex.StackTrace, ex.ToString)
         End Try
