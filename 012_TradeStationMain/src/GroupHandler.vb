@@ -41,6 +41,7 @@ Module GroupHandler
             If bUserDefineGroup = True Then  'Changed for Signal Group Addition
                 MyXMLHandler.WriteInGroupMaster(DS)
             End If
+            Return True
         Catch ex As Exception
             Return False
         End Try
@@ -48,7 +49,7 @@ Module GroupHandler
 
     Public Function GroupExists(ByVal GroupName As String) As Short ' 1=Existing User Group but 2= Preloaded Group
         Try
-            Dim strSearchCriteria As String = "GroupName='" & GroupName & "'"
+            Dim strSearchCriteria As String = "GroupName='" & GroupName.Replace("'", "''") & "'"
             strSearchCriteria += "AND (ClientCode='" & g_OrderRequestCode & "'"
             strSearchCriteria += " OR ClientCode='ALL')"
             Dim Rows() As DataRow = GetDataRow(g_DSGroupMaster, strSearchCriteria, "")
@@ -91,7 +92,7 @@ Module GroupHandler
             FilteredData = GetDataRow(g_DSGroupDetails, FilterString, "")
 
             For i = 0 To FilteredData.GetUpperBound(0)
-                If ScripList.IndexOf("," & FilteredData(i).Item("ScripCode") & ",") >= 0 Then Continue For
+                If ScripList.IndexOf("'" & FilteredData(i).Item("ScripCode").ToString.Trim & "|") >= 0 Then Continue For
                 ' Near, next and far future groups always report exchange "N" and type "D",
                 ' whatever the row holds.
                 If GroupName.ToUpper = "NEARFUTURE".ToUpper Or _
@@ -575,8 +576,8 @@ Module GroupHandler
     ''' ToSerialize ArrayList
     ''' </summary>
     Public Sub Serialize2File(ByVal ArrList As ArrayList, ByVal FileName As String)
-        ' File.Create truncates any existing file before writing. Errors are logged and swallowed,
-        ' so a caller that returns True afterwards has not proved the file was written.
+        ' File.Create truncates any existing file before writing. Errors are logged and passed on
+        ' to the caller, so a caller that returns True afterwards has written the file.
         Dim fs As System.IO.FileStream
         Try
             ' The file may live in a folder (Settings) that a fresh install does not have yet.
@@ -586,6 +587,7 @@ Module GroupHandler
             bf.Serialize(fs, ArrList)
         Catch ex As Exception
             ErrorLog(ex.StackTrace, ex.ToString)
+            Throw
         Finally
             If fs IsNot Nothing Then
                 fs.Close()
@@ -670,10 +672,10 @@ Module GroupHandler
             For i As Integer = 0 To ArrList.Count - 1
                 ObjSaveAllWindow = ArrList(i)
                 If ObjSaveAllWindow.ClientCode = g_OrderRequestCode Then
-                    Exit For
+                    Return ObjSaveAllWindow
                 End If
             Next
-            Return ObjSaveAllWindow
+            Return New SaveAllOtherWindow
         Catch ex As Exception
             ErrorLog(ex.StackTrace, ex.ToString)
             ' If the file holds an older layout whose elements are not SaveAllOtherWindow, the
