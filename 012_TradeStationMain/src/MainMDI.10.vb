@@ -351,7 +351,7 @@ Partial Public Class MainMDI
         Try
             ' Both handled items open the window with the Acc item's name and text. Only
             ' mnuMyAccountSummary is disabled.
-            OpenWebLinks("https://myreports.brokerage.example/Portfolio/Summary", mnuMyAccountSummaryAcc.Name, mnuMyAccountSummaryAcc.Text, True, False)
+            OpenWebLinks("https://myreports.brokerage.example/Portfolio/Summary?", mnuMyAccountSummaryAcc.Name, mnuMyAccountSummaryAcc.Text, True, False)
             mnuMyAccountSummary.Enabled = False
         Catch ex As Exception
             ErrorLog(ex.StackTrace, ex.ToString)
@@ -362,7 +362,7 @@ Partial Public Class MainMDI
         Try
             'Added to add the client code in the header of URL
             Dim ClientCode As String = AddClientIdtoURL(g_ClientCode)
-            OpenWebLinksV2("https://emodify.brokerage.example/customer-dashboard/client-profile", mnuMydetailsAcc.Name, mnuMydetailsAcc.Text, True, False, "MD")
+            OpenWebLinksV2("https://emodify.brokerage.example/customer-dashboard/client-profile?", mnuMydetailsAcc.Name, mnuMydetailsAcc.Text, True, False, "MD")
             mnuContactdetails.Enabled = False
         Catch ex As Exception
             ErrorLog(ex.StackTrace, ex.ToString)
@@ -393,7 +393,7 @@ Partial Public Class MainMDI
     Private Sub mnuFundTransfer_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles mnuFundTransfer.Click, btnFundTransfer.Click
         Try
             ' This item is not disabled, so each click opens another window.
-            OpenWebLinks("https://newweb.brokerage.example/ssofund?redirect=/ssofund", mnuFundTransfer.Name, mnuFundTransfer.Text, True, False)
+            OpenWebLinks("https://newweb.brokerage.example/ssofund?redirect=/ssofund&", mnuFundTransfer.Name, mnuFundTransfer.Text, True, False)
         Catch ex As Exception
             ErrorLog(ex.StackTrace, ex.ToString)
         End Try
@@ -426,7 +426,7 @@ Partial Public Class MainMDI
 
     Private Sub mnuDPProfile_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles mnuDPProfile.Click, mnuProfileAcc.Click
         Try
-            OpenWebLinksV2("https://emodify.brokerage.example/customer-dashboard/client-profile", mnuProfileAcc.Name, mnuProfileAcc.Text, True, False, "DPF")
+            OpenWebLinksV2("https://emodify.brokerage.example/customer-dashboard/client-profile?", mnuProfileAcc.Name, mnuProfileAcc.Text, True, False, "DPF")
             mnuDPProfile.Enabled = False
         Catch ex As Exception
             ErrorLog(ex.StackTrace, ex.ToString)
@@ -613,6 +613,7 @@ Partial Public Class MainMDI
             ' ShowDialog blocks until the settings window closes. The field is cleared afterwards,
             ' so no closed form is kept.
             objMainSetting.ShowDialog()
+            objMainSetting.Dispose()
             objMainSetting = Nothing
         Catch ex As Exception
             ErrorLog(ex.StackTrace, ex.ToString)
@@ -692,10 +693,9 @@ Partial Public Class MainMDI
     Private Sub mnuGurukul_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles mnuGurukul.Click
         Try
             Dim URL As String
-            ' An EmpCode shorter than three characters makes Substring throw, and the Catch logs
-            ' it so no window opens. Because Or does not short-circuit, both Substring calls
-            ' always run.
-            If EmpCode.Substring(0, 3) = "Own" Or EmpCode.Substring(0, 3) = "Man" Then
+            ' An EmpCode shorter than three characters matches neither prefix. Because Or does
+            ' not short-circuit, both StartsWith calls always run.
+            If EmpCode.StartsWith("Own", StringComparison.Ordinal) Or EmpCode.StartsWith("Man", StringComparison.Ordinal) Then
                 URL = "http://staffreports.brokergroup.example/Gurukul.aspx"
             Else
                 ' The employee code goes into the query as it is, with no encoding.
