@@ -89,18 +89,17 @@ Partial Public Class MainMDI
             ' The popup is raised after routing, so the message is already in its tab or file when
             ' the box appears.
             If bIsPopUp Then
-                m_sPopUp5PCall = sMessage
                 ' The message box is shown on a pool thread, so neither the UI thread nor the
                 ' caller waits while it is open.
-                System.Threading.ThreadPool.QueueUserWorkItem(Sub() PopUp5PCall())
+                System.Threading.ThreadPool.QueueUserWorkItem(Sub() PopUp5PCall(sMessage))
             End If
         Catch ex As Exception
             ErrorLog(ex.StackTrace, ex.ToString)
         End Try
     End Sub
-    Private Sub PopUp5PCall()
+    Private Sub PopUp5PCall(ByVal sText As String)
         Try
-            MsgBox(m_sPopUp5PCall, MsgBoxStyle.Information, "Trade Station.")
+            MsgBox(sText, MsgBoxStyle.Information, "Trade Station.")
         Catch ex As Exception
             ErrorLog(ex.StackTrace, ex.ToString)
         End Try
@@ -380,8 +379,9 @@ Partial Public Class MainMDI
                 g_LastKPressTime = GetDate()
                 MWForm.Grid2File("CSV (Comma Delimited)|*.csv", ",", vbNewLine)
             End If
-        Catch
-
+        Catch ex As Exception
+            ErrorLog(ex.StackTrace, ex.ToString)
+            MsgBox("Unable to write data into file", MsgBoxStyle.Information, "Trade Station")
         End Try
         sender = Nothing
     End Sub
@@ -407,8 +407,7 @@ Partial Public Class MainMDI
                 SDialog1.FileName = sHtm
                 SDialog1.Filter = "HTML File|*.Html"
 
-                SDialog1.ShowDialog()
-                If Trim(SDialog1.FileName <> "") Then
+                If SDialog1.ShowDialog() = System.Windows.Forms.DialogResult.OK AndAlso Trim(SDialog1.FileName <> "") Then
                     ' HTML tag strings are passed to Grid2String as its delimiters, so each grid
                     ' row becomes a table row.
                     outputString = ActiveForm.Grid2String("", "</TD>", "</TR>", "<TD>", "<TR style=gridstyle>")
@@ -438,8 +437,9 @@ Partial Public Class MainMDI
                 g_LastKPressTime = GetDate()
                 MWForm.Grid2File("txt (Text File)|*.txt", vbTab, vbNewLine)
             End If
-        Catch
-
+        Catch ex As Exception
+            ErrorLog(ex.StackTrace, ex.ToString)
+            MsgBox("Unable to write data into file", MsgBoxStyle.Information, "Trade Station")
         End Try
         sender = Nothing
     End Sub

@@ -256,12 +256,6 @@ Partial Public Class MainMDI
     Dim sfsize As String
 
     ''' <summary>
-    ''' This starts as Nothing. The VB = operator treats Nothing and an empty string as equal, but
-    ''' calling a member such as Length on it throws NullReferenceException.
-    ''' </summary>
-    Dim m_sPopUp5PCall As String
-
-    ''' <summary>
     ''' A Short holds only -32768 to 32767, so assigning an Integer coordinate outside that range
     ''' raises OverflowException unless the project turns off integer overflow checks.
     ''' </summary>
