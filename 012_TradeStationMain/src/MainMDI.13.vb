@@ -118,7 +118,7 @@ Partial Public Class MainMDI
 
             ObjWeb.WebDisplay.Dock = DockStyle.Fill
             ObjWeb.WebDisplay.Navigate("http://trade.brokerhub.example/circulars/Pre-Market.html")
-            ObjWeb.ShowingCont = mnuForexMantra.Name
+            ObjWeb.ShowingCont = mnuPreMarketCM.Name
             ObjWeb.Show()
         Catch ex As Exception
             ErrorLog(ex.StackTrace, ex.ToString())
@@ -135,7 +135,7 @@ Partial Public Class MainMDI
 
             ObjWeb.WebDisplay.Dock = DockStyle.Fill
             ObjWeb.WebDisplay.Navigate("http://trade.brokerhub.example/circulars/Morning-Session.html")
-            ObjWeb.ShowingCont = mnuForexMantra.Name
+            ObjWeb.ShowingCont = mnuMorningsession.Name
             ObjWeb.Show()
         Catch ex As Exception
             ErrorLog(ex.StackTrace, ex.ToString())
@@ -152,7 +152,7 @@ Partial Public Class MainMDI
 
             ObjWeb.WebDisplay.Dock = DockStyle.Fill
             ObjWeb.WebDisplay.Navigate("http://trade.brokerhub.example/circulars/Afternoon-Session.html")
-            ObjWeb.ShowingCont = mnuForexMantra.Name
+            ObjWeb.ShowingCont = mnuAfternoonsession.Name
             ObjWeb.Show()
         Catch ex As Exception
             ErrorLog(ex.StackTrace, ex.ToString())
@@ -170,7 +170,7 @@ Partial Public Class MainMDI
 
             ObjWeb.WebDisplay.Dock = DockStyle.Fill
             ObjWeb.WebDisplay.Navigate("http://trade.brokerhub.example/circulars/Evening-Session.html")
-            ObjWeb.ShowingCont = mnuForexMantra.Name
+            ObjWeb.ShowingCont = mnuEveningSession.Name
             ObjWeb.Show()
         Catch ex As Exception
             ErrorLog(ex.StackTrace, ex.ToString())
@@ -285,6 +285,7 @@ Partial Public Class MainMDI
         Try
             Dim objFrm As New frmMarketStatus
             objFrm.ShowDialog()
+            objFrm.Dispose()
         Catch ex As Exception
             ErrorLog(ex.StackTrace, ex.ToString())
         End Try
@@ -429,14 +430,14 @@ Partial Public Class MainMDI
 
             Dim m_dDiff As Long
             If Not g_AuothDateial Is Nothing Then
-                m_dDiff = DateDiff(DateInterval.Minute, GetDate(), g_AuothDateial.UpdateDateTime)
+                m_dDiff = DateDiff(DateInterval.Minute, g_AuothDateial.UpdateDateTime, GetDate())
                 If m_dDiff < 150 Then Exit Sub
             End If
 
             If m_weboAuth Is Nothing Then
                 m_weboAuth = New WebBrowser
                 Try
-                    File.Delete(Environment.SpecialFolder.Cookies.ToString & "classreginfoccc")
+                    File.Delete(Path.Combine(Environment.GetFolderPath(Environment.SpecialFolder.Cookies), "classreginfoccc"))
                 Catch ex As Exception
                 End Try
             End If
