@@ -133,8 +133,7 @@ Partial Public Class MainMDI
             ' does not break the enumeration.
             For Each ChildForm As Form In frmMDI.MdiChildren
                 If ChildForm.Name.ToUpper = "frmMessages".ToUpper Then
-                    frmMDI.Dispose()
-                    frmMDI = Nothing
+                    ChildForm.Dispose()
                 ElseIf ChildForm.Name.ToUpper = "frmReport".ToUpper Then
                     ChildForm.Dispose()
                     fReports = Nothing
