@@ -32,6 +32,10 @@ Partial Public Class MainMDI
             frmMarketWatch = New MarketWatch
             frmMarketWatch.MdiParent = frmMDI
 
+            If g_LastMWSetting Is Nothing And (g_OrderRequestCode.ToUpper() = "GUEST") Then
+                frmMarketWatch.StartPosition = FormStartPosition.CenterScreen
+            End If
+
             frmMarketWatch.Show()
 
             If g_LastMWSetting Is Nothing And (g_OrderRequestCode.ToUpper() = "GUEST") Then
@@ -335,11 +339,22 @@ Partial Public Class MainMDI
     End Sub
 
     ''' <summary>
-    ''' Unlike the AMO buy handler, this opens the sell window whatever child is active.
+    ''' Like the AMO buy handler, this is ignored while a SuperMultiple or TraderMultipleFO window is active.
     ''' </summary>
     Private Sub mnuAMOSell_Click(ByVal sender As Object, ByVal e As System.EventArgs) Handles mnuAMOSell.Click, SellToolStripMenuItem1.Click
         Try
             Call UserActionLog("MainMDI", "mnuAMOSell_Click", g_OrderRequestCode)
+
+            Dim mdichild As Form
+            mdichild = ActiveMdiChild
+
+            If mdichild IsNot Nothing Then
+                If mdichild.Name = "SuperMultiple" Or mdichild.Name = "TraderMultipleFO" Then
+                    Call UserActionLog("MainMDI", "mnuAMOSell_Click: ActiveMdiChild = Super Multiple", g_OrderRequestCode)
+                    Exit Sub
+                End If
+            End If
+
             g_LastKPressTime = GetDate()
             OpenBuyWindow(OrderBuySell.SELL, "D", False, True)
         Catch ex As Exception
