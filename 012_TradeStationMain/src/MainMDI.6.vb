@@ -118,9 +118,9 @@ Partial Public Class MainMDI
         Try
             ' OpenOrCreate creates an empty file if none exists, and loading an empty file throws.
             ' MDI_Load only calls this when the file already exists.
-            Dim xfs As New FileStream(Application.StartupPath & "\Settings\LayOut.Xml", FileMode.OpenOrCreate, FileAccess.ReadWrite)
-            xmlDoc.Load(xfs)
-            xfs.Close()
+            Using xfs As New FileStream(Application.StartupPath & "\Settings\LayOut.Xml", FileMode.OpenOrCreate, FileAccess.ReadWrite)
+                xmlDoc.Load(xfs)
+            End Using
             nodeFolder2 = xmlDoc.GetElementsByTagName("DockingTabPages")
             For i = 0 To nodeFolder2.Count - 1
                 For m = 0 To nodeFolder2.Item(i).ChildNodes.Count - 1
