@@ -396,9 +396,9 @@ Partial Public Class MainMDI
                         MyXMLHandler.createActivitylogInDS(str, sSplittedData(1), Now)
                     End If
                     If Not fReports Is Nothing Then
-                        ' "hh" is a 12-hour clock with no AM/PM marker, so 01:05:00 can mean
-                        ' either half of the day.
-                        fReports.AddActivityLog(Format(GetDate(), "hh:mm:ss") & "  " & str, sSplittedData(1))
+                        ' "HH" is a 24-hour clock, so 01:05:00 and 13:05:00 name different
+                        ' halves of the day.
+                        fReports.AddActivityLog(Format(GetDate(), "HH:mm:ss") & "  " & str, sSplittedData(1))
                     End If
                 End If
             End If
