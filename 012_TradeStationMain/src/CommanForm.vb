@@ -2813,8 +2813,10 @@ Partial Public Class CommanForm
 
                 quavotraSecurityDetail.Text += "Spread Benefit : " & IIf(sArr(24) = "0", "NA", "Available")
                 Dim size As SizeF
-                size = Me.CreateGraphics.MeasureString(quavotraSecurityDetail.Text, _
-                        quavotraSecurityDetail.Font, quavotraSecurityDetail.Size.Width)
+                Using g As System.Drawing.Graphics = Me.CreateGraphics
+                    size = g.MeasureString(quavotraSecurityDetail.Text, _
+                            quavotraSecurityDetail.Font, quavotraSecurityDetail.Size.Width)
+                End Using
                 quavotraSecurityDetail.Height = size.ToSize.Height + 1
                 Me.Height = quavotraSecurityDetail.Height + quavotraSecurityDetail.Top + 30
             End If
@@ -2911,8 +2913,10 @@ Partial Public Class CommanForm
                     quavotraSecurityDetail.Text += "Initial Sell Margin : " & Format(TextToDouble(sArr(11)), "#0.00") & sInitBuy & "                    Sell Special Margin : " & Format(TextToDouble(sArr(13)), "#0.00") & sbSplemi & vbCrLf & vbCrLf
 
                     Dim size As SizeF
-                    size = Me.CreateGraphics.MeasureString(quavotraSecurityDetail.Text, _
-                            quavotraSecurityDetail.Font, quavotraSecurityDetail.Size.Width)
+                    Using g As System.Drawing.Graphics = Me.CreateGraphics
+                        size = g.MeasureString(quavotraSecurityDetail.Text, _
+                                quavotraSecurityDetail.Font, quavotraSecurityDetail.Size.Width)
+                    End Using
                     quavotraSecurityDetail.Height = size.ToSize.Height + 1
                     Me.Height = quavotraSecurityDetail.Height + quavotraSecurityDetail.Top + 30
 
@@ -2965,8 +2969,10 @@ Partial Public Class CommanForm
                     quavotraSecurityDetail.Text += "Initial Buy Margin : " & Format(TextToDouble(sArr(14)), "#0.00") & sEmi & "                    Buy Special Margin : " & Format(TextToDouble(sArr(17)), "#0.00") & sEms & vbCrLf & vbCrLf
                     quavotraSecurityDetail.Text += "Initial Sell Margin : " & Format(TextToDouble(sArr(15)), "#0.00") & sEmi & "                    Sell Special Margin : " & Format(TextToDouble(sArr(18)), "#0.00") & sEms & vbCrLf & vbCrLf
                     Dim size As SizeF
-                    size = Me.CreateGraphics.MeasureString(quavotraSecurityDetail.Text, _
-                            quavotraSecurityDetail.Font, quavotraSecurityDetail.Size.Width)
+                    Using g As System.Drawing.Graphics = Me.CreateGraphics
+                        size = g.MeasureString(quavotraSecurityDetail.Text, _
+                                quavotraSecurityDetail.Font, quavotraSecurityDetail.Size.Width)
+                    End Using
                     quavotraSecurityDetail.Height = size.ToSize.Height + 1
                     Me.Height = quavotraSecurityDetail.Height + quavotraSecurityDetail.Top + 30
                 End If
