@@ -224,8 +224,8 @@ Partial Public Class frmActionWatchEquity
                         grActionWatch.Rows(0).Cells(cACTIONSTATUS).Value = Status
                         ' Rounds to two decimals before storing, so 123.456 is stored as 123.46.
                         grActionWatch.Rows(0).Cells(cCURRENTRATE).Value = CDbl(Format(LastRate, "#0.00"))
-                        ' "hh" is a 12-hour clock with no AM/PM, so 13:05:09 shows as 01:05:09.
-                        grActionWatch.Rows(0).Cells(cTIME).Value = Format(Time, "hh:mm:ss")
+                        ' "HH" is a 24-hour clock, so 13:05:09 shows as 13:05:09.
+                        grActionWatch.Rows(0).Cells(cTIME).Value = Format(Time, "HH:mm:ss")
                     End If
                 End If
             End If

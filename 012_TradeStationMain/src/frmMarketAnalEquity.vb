@@ -1072,9 +1072,8 @@ Public Class frmMarketAnalEquity
                         grActionWatch.Rows(0).Cells(cCURRENTRATE).Value = CDbl(Format(LastRate, "#0.00"))
                     End If
 
-                    ' "hh" is the 12-hour clock with no AM/PM marker, so 14:05:09 and 02:05:09
-                    ' both show as 02:05:09.
-                    grActionWatch.Rows(0).Cells(cTIME).Value = Format(Time, "hh:mm:ss")
+                    ' "HH" is the 24-hour clock, so 14:05:09 and 02:05:09 show distinctly.
+                    grActionWatch.Rows(0).Cells(cTIME).Value = Format(Time, "HH:mm:ss")
 
                 End If
 
