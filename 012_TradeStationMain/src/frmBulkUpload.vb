@@ -1283,16 +1283,20 @@ k_Last:
 
             Dim brushBack As New SolidBrush(clrDARKRED)
             Dim drawFormat As New StringFormat
+            Dim boldFont As New Font(e.Font, FontStyle.Bold)
             drawFormat.Alignment = StringAlignment.Center
             drawFormat.LineAlignment = StringAlignment.Center
 
             If (e.State And DrawItemState.Selected) = DrawItemState.Selected Then
                 e.Graphics.FillRectangle(brushBack, e.Bounds)
-                e.Graphics.DrawString(Me.TabControl.TabPages(e.Index).Text, New Font(e.Font, FontStyle.Bold), Brushes.White, rLBR, drawFormat)
+                e.Graphics.DrawString(Me.TabControl.TabPages(e.Index).Text, boldFont, Brushes.White, rLBR, drawFormat)
             Else
                 e.Graphics.FillRectangle(Brushes.White, e.Bounds)
-                e.Graphics.DrawString(Me.TabControl.TabPages(e.Index).Text, New Font(e.Font, FontStyle.Bold), Brushes.DarkRed, rLBR, drawFormat)
+                e.Graphics.DrawString(Me.TabControl.TabPages(e.Index).Text, boldFont, Brushes.DarkRed, rLBR, drawFormat)
             End If
+            boldFont.Dispose()
+            drawFormat.Dispose()
+            brushBack.Dispose()
         Catch ex As Exception
             Call ErrorLog(ex.StackTrace, ex.ToString)
         End Try

@@ -1504,6 +1504,7 @@ Public Class frmMarketAnalEquity
         Dim TabRect As RectangleF = e.Bounds
         Dim MahaBrush As SolidBrush = New SolidBrush(clrDARKRED)
         Dim SF As StringFormat = New StringFormat()
+        Dim BoldFont As New Font(e.Font, FontStyle.Bold)
         Try
 
             SF.Alignment = StringAlignment.Center
@@ -1512,13 +1513,17 @@ Public Class frmMarketAnalEquity
             ' fill with dark red bold text.
             If ((e.State And DrawItemState.Selected) <> 0) Then
                 e.Graphics.FillRectangle(MahaBrush, e.Bounds)
-                e.Graphics.DrawString(tabCont1.TabPages(e.Index).Text, New Font(e.Font, FontStyle.Bold), Brushes.White, TabRect, SF)
+                e.Graphics.DrawString(tabCont1.TabPages(e.Index).Text, BoldFont, Brushes.White, TabRect, SF)
             Else
                 e.Graphics.FillRectangle(Brushes.White, e.Bounds)
-                e.Graphics.DrawString(tabCont1.TabPages(e.Index).Text, New Font(e.Font, FontStyle.Bold), Brushes.DarkRed, TabRect, SF)
+                e.Graphics.DrawString(tabCont1.TabPages(e.Index).Text, BoldFont, Brushes.DarkRed, TabRect, SF)
             End If
         Catch ex As Exception
             ErrorLog(ex.StackTrace, ex.ToString)
+        Finally
+            BoldFont.Dispose()
+            SF.Dispose()
+            MahaBrush.Dispose()
         End Try
     End Sub
 
