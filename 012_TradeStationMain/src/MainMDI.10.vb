@@ -712,9 +712,9 @@ Partial Public Class MainMDI
     Private Sub mnuBAQTTest_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles mnuBAQTTest.Click
         Try
             Dim URL As String
-            ' An empty EmpCode goes to the Gurukul page, and OrElse stops the Substring calls from
-            ' running on it. A code of one or two characters still throws.
-            If EmpCode = "" OrElse EmpCode.Substring(0, 3) = "Own" OrElse EmpCode.Substring(0, 3) = "Man" Then
+            ' An empty EmpCode goes to the Gurukul page. A code of one or two characters matches
+            ' neither prefix.
+            If EmpCode = "" OrElse EmpCode.StartsWith("Own", StringComparison.Ordinal) OrElse EmpCode.StartsWith("Man", StringComparison.Ordinal) Then
                 URL = "http://staffreports.brokergroup.example/Gurukul.aspx"
             Else
                 URL = "http://attendance.brokergroup.example/surveytest/onlinelogin.aspx"
