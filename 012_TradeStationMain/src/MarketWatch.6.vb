@@ -152,8 +152,7 @@ Partial Public Class MarketWatch
             SDialog1.Reset()
             SDialog1.FileName = FileName
             SDialog1.Filter = sFilter
-            SDialog1.ShowDialog()
-            If Trim(SDialog1.FileName <> "") Then
+            If SDialog1.ShowDialog() = System.Windows.Forms.DialogResult.OK AndAlso Trim(SDialog1.FileName <> "") Then
                 ' No column or row prefix is passed, so no HTML header or footer is produced.
                 CSVStr = Grid2String(sColSep, "", sRowSep, , )
                 If MyFileIO.WriteToFile(SDialog1.FileName, CSVStr, True) = False Then
