@@ -181,4 +181,15 @@ Public Class BrowseTests
         Assert.True(Pump(Function() CType(Win("g_arrTickerDetail"), ArrayList).Contains("TCS,3900.00") AndAlso box.Text.Contains("(NSE)")), "ticker " & box.Text)
         NoErrors()
     End Sub
+
+    ' Each entry runs to its last character: the price's closing digit is not cut off.
+    <Fact>
+    Public Sub TickerShowsTheLastCharacterOfAnEntry()
+        Click(frmMDI, "MnuTicker_Click")
+        NewWatch().objAddScrip1_AddScrip(Scrips("11536|N|C"))
+        BcastRecv.ProcessBytesRes(LiveTests.Tick("N"c, "C"c, 11536, 390000, 380000))
+        Dim box As Control = Prop(Prop(frmMDI, "objTiker"), "txtTicker")
+        Assert.True(Pump(Function() box.Text.Contains("TCS,3900.00")), "ticker " & box.Text)
+        NoErrors()
+    End Sub
 End Class
