@@ -368,13 +368,16 @@ Public Class frmMessages
                 sDate = GetDate()
                 Dim sMessage As String = ""
                 Dim str As System.IO.StreamReader = ReadFile(g_HoFOCalls)
+                Dim sShown As String = txtFOCalls.Text
                 sMessage = str.ReadLine()
                 While Not (sMessage Is Nothing)
                     sDate = Replace(sMessage, vbNullChar, "") & vbCrLf & sDate
                     sMessage = str.ReadLine()
                     System.Windows.Forms.Application.DoEvents()
                 End While
-                txtFOCalls.Text = sDate
+                Dim sLive As String = ""
+                If txtFOCalls.Text.EndsWith(sShown) Then sLive = txtFOCalls.Text.Substring(0, txtFOCalls.Text.Length - sShown.Length)
+                txtFOCalls.Text = sLive & sDate
                 str.Close()
             End If
 
@@ -382,13 +385,16 @@ Public Class frmMessages
                 sDate = GetDate()
                 Dim sMessage As String = ""
                 Dim str As System.IO.StreamReader = ReadFile(g_MarketNews)
+                Dim sShown As String = txtMarketNews.Text
                 sMessage = str.ReadLine()
                 While Not (sMessage Is Nothing)
                     sDate = Replace(sMessage, vbNullChar, "") & vbCrLf & sDate
                     sMessage = str.ReadLine()
                     System.Windows.Forms.Application.DoEvents()
                 End While
-                txtMarketNews.Text = sDate
+                Dim sLive As String = ""
+                If txtMarketNews.Text.EndsWith(sShown) Then sLive = txtMarketNews.Text.Substring(0, txtMarketNews.Text.Length - sShown.Length)
+                txtMarketNews.Text = sLive & sDate
                 str.Close()
             End If
 
