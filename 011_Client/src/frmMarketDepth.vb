@@ -478,7 +478,7 @@ Public Class frmMarketDepth
             If Time <> "" Then
                 ' Time must parse with CDate; if it doesn't, the exception skips every label below
                 ' for this call.
-                Me.lblMD(cLBLLASTTRD1).Text = CStr(LastQty) & "@ Rs" & Format(LastRate, "#,##.00") & " at " & Format(CDate(Time), "hh:mm:ss")
+                Me.lblMD(cLBLLASTTRD1).Text = CStr(LastQty) & "@ Rs" & Format(LastRate, "#,##.00") & " at " & Format(CDate(Time), "HH:mm:ss")
             Else
                 Me.lblMD(cLBLLASTTRD1).Text = CStr(LastQty) & "@ Rs" & Format(LastRate, "#,##.00")
             End If
