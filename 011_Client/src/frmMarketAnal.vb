@@ -1376,9 +1376,7 @@ Public Class frmMarketAnal
                     grActionWatch.Rows(0).Cells(cEXCH).Value = Trim(drArr(0).Item(cEXCH))
                     grActionWatch.Rows(0).Cells(cACTIONSTATUS).Value = Status
                     grActionWatch.Rows(0).Cells(cCURRENTRATE).Value = CDbl(Format(LastRate, "#0.00"))
-                    ' "hh" is the 12-hour clock with no AM/PM marker, so 14:05:09 is shown as
-                    ' 02:05:09.
-                    grActionWatch.Rows(0).Cells(cTIME).Value = Format(Time, "hh:mm:ss")
+                    grActionWatch.Rows(0).Cells(cTIME).Value = Format(Time, "HH:mm:ss")
 
                 End If
             End If
