@@ -199,8 +199,7 @@ Public Class frmActionWatch
                 ' This rounds to two decimals before storing, e.g. 123.456 becomes "123.46" and
                 ' then 123.46.
                 grActionWatch.Rows(0).Cells(cCURRENTRATE).Value = CDbl(Format(LastRate, "#0.00"))
-                ' "hh" is a 12-hour clock with no AM/PM, so 14:05:09 shows as "02:05:09".
-                grActionWatch.Rows(0).Cells(cTIME).Value = Format(Time, "hh:mm:ss")
+                grActionWatch.Rows(0).Cells(cTIME).Value = Format(Time, "HH:mm:ss")
 
             End If
 
