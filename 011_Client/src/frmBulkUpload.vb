@@ -553,8 +553,8 @@ skipCheck:
             Dim iErrCount As Int32
             Dim nCount As Int32
             Dim i As Integer
-            Dim sOrdFile As String = Application.StartupPath & "\Logs\CreateUpload" & Format(GetDate(), "yyyyMMddhhmmss") & ".txt"
-            Dim sErrlogFile As String = Application.StartupPath & "\Logs\CreateUploadErr" & Format(GetDate(), "yyyyMMddhhmmss") & ".txt"
+            Dim sOrdFile As String = Application.StartupPath & "\Logs\CreateUpload" & Format(GetDate(), "yyyyMMddHHmmss") & ".txt"
+            Dim sErrlogFile As String = Application.StartupPath & "\Logs\CreateUploadErr" & Format(GetDate(), "yyyyMMddHHmmss") & ".txt"
             Dim srInfile As StreamReader
             Dim Str_Row As String
             Dim vOrd_No As String = ""
