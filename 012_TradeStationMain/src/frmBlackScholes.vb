@@ -72,7 +72,7 @@ Public Class frmBlackScholes
             K = 1 / (1 + 0.2316419 * L)
             ' Polynomial approximation of the standard normal cumulative probability; X / L
             ' supplies the sign, so a negative X yields one minus the upper tail.
-            NormalDist = 0.5 + X / L * (0.5 - Math.Exp(-X * X / 2) / 2.506628 * (K * (0.3193815 + K * (-0.3565638 + K * (1.7814779 + K * (-1.821256 + K * 1.3302744))))))
+            NormalDist = 0.5 + If(X = 0, 0.0, X / L) * (0.5 - Math.Exp(-X * X / 2) / 2.506628 * (K * (0.3193815 + K * (-0.3565638 + K * (1.7814779 + K * (-1.821256 + K * 1.3302744))))))
         Catch ex As ArithmeticException
             MsgBox(ex.ToString())
             NormalDist = 0
