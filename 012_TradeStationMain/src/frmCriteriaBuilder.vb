@@ -65,7 +65,7 @@ Public Class frmCriteriaBuilder
                 If iStartPosition = 0 Then
                     .SelectionStart = .TextLength
                 Else
-                    .SelectionStart = iStartPosition + sText.Length + 2
+                    .SelectionStart = iStartPosition + sText.Length + 1
                 End If
             End With
         Catch ex As Exception
@@ -125,7 +125,7 @@ Public Class frmCriteriaBuilder
                     lstValues.Items.AddRange(aValues1)
                 ElseIf oListBox.SelectedIndex = 1 Then
                     lstValues.Items.AddRange(aValues2)
-                ElseIf oListBox.SelectedIndex = 6 Then
+                ElseIf oListBox.SelectedIndex = 4 Then
                     lstValues.Items.AddRange(aValues3)
                 ElseIf oListBox.SelectedIndex = 14 Then
                     lstValues.Items.AddRange(aValues4)
