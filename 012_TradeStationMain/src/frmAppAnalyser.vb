@@ -196,8 +196,10 @@ Public Class frmAppAnalyser
         While m_PingReqFlag
             Try
                 lCount += 1
-                Dim MyPing As Ping = New Ping()
-                Dim pReply As PingReply = MyPing.Send(p_sPingServerName)
+                Dim pReply As PingReply
+                Using MyPing As Ping = New Ping()
+                    pReply = MyPing.Send(p_sPingServerName)
+                End Using
                 If pReply.Status = IPStatus.Success Then
                     sTextData = lCount & " " & "Replay From : " & pReply.Address.ToString & " bytes=" & pReply.Buffer.Length & " Time=" & pReply.RoundtripTime & " TTL : " & pReply.Options.Ttl
                     sPQCountData = sPQCountData & lCount & ","
@@ -322,8 +324,8 @@ Public Class frmAppAnalyser
         Try
             Dim sArgument As String, sTempFilePath As String, sData As String = ""
             txtNetStatRes.Text = ""
-            sTempFilePath = "C:\NetTemp.txt"
-            sArgument = "/c " & txtNetStatComm.Text.Trim & " > " & sTempFilePath
+            sTempFilePath = IO.Path.Combine(IO.Path.GetTempPath(), "NetTemp.txt")
+            sArgument = "/c " & txtNetStatComm.Text.Trim & " > """ & sTempFilePath & """"
             Dim objProcess As System.Diagnostics.Process = System.Diagnostics.Process.Start("cmd", sArgument)
             If objProcess IsNot Nothing Then
                 objProcess.WaitForExit(30000)
