@@ -123,8 +123,9 @@ Partial Public Class frmActionWatchEquity
 
             GridSetting(grActionWatch)
             grActionWatch.ScrollBars = ScrollBars.Both
+            grActionWatch.Top = grbGroupExch.Bottom
             grActionWatch.Width = Me.Width - 8
-            grActionWatch.Height = Me.Height - 55
+            grActionWatch.Height = Me.ClientSize.Height - grActionWatch.Top
             grActionWatch.MultiSelect = False
 
 
