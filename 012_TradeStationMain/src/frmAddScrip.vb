@@ -292,6 +292,7 @@ Public Class frmAddScrip
                 j = Grid1.Rows.Add
                 ' In single-select mode, filling stops once the grid holds more than one row.
                 If m_AllowMultiSelect = False And Grid1.RowCount > 1 Then
+                    Grid1.Rows.RemoveAt(j)
                     MsgBox("You cannot add more than one scrip", MsgBoxStyle.Information, "Message")
                     Return
                 End If
