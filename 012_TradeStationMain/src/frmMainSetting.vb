@@ -91,10 +91,10 @@ Public Class frmMainSetting
 
             cmbRepWinStatus.SelectedIndex = 0
             txtReportwinSetting.Font = GeneralSetting.OrdReportFont
-            ' The selected status must exist in GeneralSetting.OrdRepColorSetting.RowStatus.
-            ' Otherwise IndexOf gives -1, the indexer throws, and the Catch skips every remaining
-            ' Load step.
-            txtReportwinSetting.BackColor = GeneralSetting.OrdRepColorSetting.RowColor(Array.IndexOf(GeneralSetting.OrdRepColorSetting.RowStatus, cmbRepWinStatus.Text))
+            ' A status missing from GeneralSetting.OrdRepColorSetting.RowStatus keeps the default colour.
+            If Array.IndexOf(GeneralSetting.OrdRepColorSetting.RowStatus, cmbRepWinStatus.Text) >= 0 Then
+                txtReportwinSetting.BackColor = GeneralSetting.OrdRepColorSetting.RowColor(Array.IndexOf(GeneralSetting.OrdRepColorSetting.RowStatus, cmbRepWinStatus.Text))
+            End If
             cmbReportWinlook.SelectedIndex = 0
 
             ' Must run after "Type1" is added to cmbReportWinlook, because getGenSetting sets its
