@@ -419,8 +419,10 @@ Public Class frmMainSetting
             strWidth = m_ColWidth(i)
             m_ColWidth(i) = m_ColWidth(i - 1)
             m_ColWidth(i - 1) = strWidth
+            Dim bChecked As Boolean = lstColumnName.GetItemChecked(i)
             lstColumnName.Items.RemoveAt(i)
             lstColumnName.Items.Insert(i - 1, strColName)
+            lstColumnName.SetItemChecked(i - 1, bChecked)
             ' Setting SelectedIndex raises SelectedIndexChanged, which re-enables or disables the
             ' up and down buttons for the new position.
             lstColumnName.SelectedIndex = i - 1
@@ -457,8 +459,10 @@ Public Class frmMainSetting
             strWidth = m_ColWidth(i)
             m_ColWidth(i) = m_ColWidth(i + 1)
             m_ColWidth(i + 1) = strWidth
+            Dim bChecked As Boolean = lstColumnName.GetItemChecked(i)
             lstColumnName.Items.RemoveAt(i)
             lstColumnName.Items.Insert(i + 1, strColName)
+            lstColumnName.SetItemChecked(i + 1, bChecked)
             lstColumnName.SelectedIndex = i + 1
         Catch ex As Exception
             ErrorLog(ex.StackTrace, ex.ToString)
