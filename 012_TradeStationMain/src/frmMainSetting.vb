@@ -165,11 +165,13 @@ Public Class frmMainSetting
             ' at 0 and LTP at 1, both checked.
             strColName = Split(GeneralMWSetting.ColumnName, ",")
             strColVisible = Split(GeneralMWSetting.ColVisible, ",")
-            m_ColWidth = Split(GeneralMWSetting.ColWidth, ",")
+            Dim strColWidth() As String = Split(GeneralMWSetting.ColWidth, ",")
+            ReDim m_ColWidth(strColName.GetUpperBound(0))
             For i = 0 To CInt(strColName.GetUpperBound(0))
                 If strColName(i) = "Hair Cut" Then Continue For
                 intAvail = intAvail + 1
                 lstColumnName.Items.Add(strColName(i))
+                m_ColWidth(intAvail) = strColWidth(i)
                 If strColVisible(i) = "1" Then
                     lstColumnName.SetItemChecked(intAvail, True)
                 Else
