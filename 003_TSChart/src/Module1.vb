@@ -188,7 +188,7 @@ Public Module Module1
         Dim df As System.Runtime.Serialization.Formatters.Binary.BinaryFormatter
 
         If System.IO.File.Exists(sFile) Then
-            FS = New System.IO.FileStream(sFile, IO.FileMode.Open)
+            FS = New System.IO.FileStream(sFile, IO.FileMode.Open, IO.FileAccess.Read, IO.FileShare.Read)
             Try
                 df = New System.Runtime.Serialization.Formatters.Binary.BinaryFormatter()
                 ArrList = df.Deserialize(FS)
