@@ -564,9 +564,16 @@ Module GroupHandler
 
 
         Try
-            FStreammwmain = System.IO.File.Create(FileName)
+            FStreammwmain = System.IO.File.Create(FileName & ".tmp")
             Dim BFormatter As New Runtime.Serialization.Formatters.Binary.BinaryFormatter
             BFormatter.Serialize(FStreammwmain, ArrList)
+            FStreammwmain.Close()
+            FStreammwmain = Nothing
+            If System.IO.File.Exists(FileName) Then
+                System.IO.File.Replace(FileName & ".tmp", FileName, Nothing)
+            Else
+                System.IO.File.Move(FileName & ".tmp", FileName)
+            End If
         Catch ex As Exception
             ErrorLog(ex.StackTrace, ex.ToString)
         Finally
@@ -586,7 +593,7 @@ Module GroupHandler
     Private Function ReadBinaryFile(ByVal sFile As String, ByRef ArrList As ArrayList) As Boolean
         If System.IO.File.Exists(sFile) = True Then
 
-            Dim FStreammwmain As New FileStream(sFile, FileMode.Open)
+            Dim FStreammwmain As New FileStream(sFile, FileMode.Open, FileAccess.Read, FileShare.Read)
 
             Try
                 Dim Bformatter As New Runtime.Serialization.Formatters.Binary.BinaryFormatter
