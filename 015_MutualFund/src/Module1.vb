@@ -465,6 +465,8 @@ Public Module Module1
 #Region "Function For Error log and Change Variables "
 
 
+    <ThreadStatic> Private m_InErrorLogRetry As Boolean
+
     Public Function ErrorLog(ByVal ClassNameFunctionName As String, ByVal ErrMessage As String) As Boolean
         Try
             ' Each entry starts on a new line with the session time, then the caller text and the
@@ -474,7 +476,14 @@ Public Module Module1
             sData = sData & ErrMessage & Chr(13) + Chr(10)
             MyFileIO.WriteToFile(g_ErrLog, sData, False)
         Catch ex As Exception
-            ErrorLog(ex.StackTrace, ex.ToString)
+            If Not m_InErrorLogRetry Then
+                m_InErrorLogRetry = True
+                Try
+                    ErrorLog(ex.StackTrace, ex.ToString)
+                Finally
+                    m_InErrorLogRetry = False
+                End Try
+            End If
         End Try
     End Function
     Public Function Activitylog(ByVal sData As String) As Boolean
