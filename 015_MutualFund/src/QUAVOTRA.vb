@@ -13,7 +13,7 @@ Partial Public Class QUAVOTRA
     Private PasswordPattern As New Regex("(?!^[0-9]*$)(?!^[a-zA-Z]*$)^(\S{6,10})$")
     Private LoginIDPattern As New Regex("(?!^[0-9]*$)(?!^[a-zA-Z]*$)^([0-9a-zA-Z]{4,12})$")
     Private EMailIDPattern As New Regex("^([a-zA-Z0-9_\-\.])+@(([0-2]?[0-5]?[0-5]\.[0-2]?[0-5]?[0-5]\.[0-2]?[0-5]?[0-5]\.[0-2]?[0-5]?[0-5])|((([a-zA-Z0-9\-])+\.)+([a-zA-Z\-])+))$")
-    Private IPAddressPattern As New Regex("((2[0-4]\d|25[0-5]|[01]?\d\d?)\.){3}(2[0-4]\d|25[0-5]|[01]?\d\d?)")
+    Private IPAddressPattern As New Regex("^((2[0-4]\d|25[0-5]|[01]?\d\d?)\.){3}(2[0-4]\d|25[0-5]|[01]?\d\d?)$")
 
     Public Enum eCase
         Mixed = 0
@@ -45,6 +45,7 @@ Partial Public Class QUAVOTRA
     Public Sub New()
         MyBase.New()
         InitializeComponent()
+        Me.ContextMenuStrip = New ContextMenuStrip()
     End Sub
 
     Public Property CaseType() As eCase
@@ -176,6 +177,7 @@ Partial Public Class QUAVOTRA
                 Catch
                     MsgBox("Invalid IP Address", MsgBoxStyle.Exclamation, "Message")
                     Me.Focus()
+                    e.Cancel = True
                 End Try
             ElseIf DataType = MyStringType.eMail Then
                 Try
@@ -199,10 +201,10 @@ Partial Public Class QUAVOTRA
             If Me.SelectionLength = 0 Then
                 Return (mDecPlaces > 0 And iPos = 0 And Text.Length - Me.SelectionStart <= mDecPlaces)
             Else
-                Return (InStr(Mid(Text, Me.SelectionStart + 1, Me.SelectionLength), ".") > 0 Or Text.Length - Me.SelectionStart - 1 >= mDecPlaces)
+                Return (mDecPlaces > 0 And (iPos = 0 Or InStr(Mid(Text, Me.SelectionStart + 1, Me.SelectionLength), ".") > 0) And Text.Length - Me.SelectionStart - Me.SelectionLength <= mDecPlaces)
             End If
         ElseIf iPos > 0 Then  ' We have a decimal point
-            Return Not ((Text.Length - iPos >= mDecPlaces) And Me.SelectionStart > iPos)
+            Return Not ((Text.Length - Me.SelectionLength - iPos >= mDecPlaces) And Me.SelectionStart >= iPos)
         Else
             Return Regex.IsMatch(CStr(sChar), "[0-9]")  ' Let's do our numeric thing
         End If
