@@ -253,9 +253,8 @@ Public Class MyFunc
             Dim cstream As New System.IO.Compression.GZipStream(ms, System.IO.Compression.CompressionMode.Compress, True)
             cstream.Write(buffer, 0, buffer.Length())
             cstream.Close()
-            ' GetBuffer returns the stream's whole backing array, which can be longer than
-            ' ms.Length.
-            Return ms.GetBuffer()
+            ' ToArray returns only the ms.Length bytes written, not the spare capacity.
+            Return ms.ToArray()
         Catch ex As Exception
         End Try
     End Function
