@@ -356,9 +356,14 @@ Partial Public Class frmChart
             objGraphicsS.DrawLine(cLines, 0, 0, picStudy.Width - 60, 0)
 
 
+            objGraphics.Dispose() : objGraphicsT.Dispose() : objGraphicsV.Dispose() : objGraphicsS.Dispose() : myBitmapS.Dispose()
+            Dim oldImages() As Image = {picTime.Image, picVolume.Image, picChart.Image}
             picTime.Image = myBitmapT
             picVolume.Image = myBitmapV
             picChart.Image = myBitmap
+            For Each oldImage As Image In oldImages
+                If oldImage IsNot Nothing Then oldImage.Dispose()
+            Next
         Catch ex As Exception
         End Try
 

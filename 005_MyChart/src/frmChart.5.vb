@@ -610,9 +610,14 @@ nextii:
                 grV.DrawString(ii, chartFont, cTextColor, picVolume.Width - 50, picVolume.Height - ii * 10 * DrawYWidthV)
             Next
 
+            gr.Dispose() : grTime.Dispose() : grV.Dispose()
+            Dim oldImages() As Image = {picTime.Image, picVolume.Image, picChart.Image}
             picTime.Image = TimeBitmap
             picVolume.Image = VMyBitmap
             picChart.Image = MyBitmap
+            For Each oldImage As Image In oldImages
+                If oldImage IsNot Nothing Then oldImage.Dispose()
+            Next
 
         Catch ex As Exception
             modSettings.ErrorLog("frmChart", "DrawChartRealtime Main", ex.ToString)
