@@ -158,6 +158,22 @@ Public Class ChartsTests
         Assert.Equal({105.0, 108, 111, 114, 117, 120}, records.Select(Function(r) CDbl(r.Split(","c)(4))))
     End Sub
 
+    ' A study's price box of two decimals holding 1.25 takes no third decimal typed right after the
+    ' dot, but a digit typed over the two selected decimals replaces them.
+    <Fact>
+    Public Sub StudyBoxTakesNoDecimalBeyondItsPlaces()
+        Using box As New MyChart.QUAVOTRA With {.DataType = MyChart.QUAVOTRA.MyStringType.Numeric, .DecimalPlaces = 2, .Text = "1.25"}
+            Dim typed = Function(iStart As Integer, iLength As Integer) As Boolean
+                            box.Select(iStart, iLength)
+                            Dim e As New KeyPressEventArgs("3"c)
+                            GetType(Control).GetMethod("OnKeyPress", Reflection.BindingFlags.Instance Or Reflection.BindingFlags.NonPublic).Invoke(box, {e})
+                            Return Not e.Handled
+                        End Function
+            Assert.False(typed(2, 0))
+            Assert.True(typed(2, 2))
+        End Using
+    End Sub
+
     ' Ten minutes at 100 then ten at 200 (each minute opening 1 under, closing 1 over), as 1 Minute candles: a
     ' simple moving average of 2 (drawn magenta) first reaches 201 on the twelfth minute, whose average it is,
     ' where that minute's volume line is (the first minute's candle has none).
@@ -380,6 +396,7 @@ Public Class ChartsTests
             Assert.Equal(3, sx.RecordCount)
         End Using
     End Sub
+
 
     <Fact>
     Public Sub TSChartKeepsTakingTicksAfterAnIndicatorFromItsMenu()
