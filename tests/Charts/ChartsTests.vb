@@ -397,6 +397,22 @@ Public Class ChartsTests
         End Using
     End Sub
 
+    ' The newest record of the buffer is drawn too: the tick at 9:16:10 closes the bar opened at 9:15.
+    <Fact>
+    Public Sub TSChartDrawsTheBarItsLastTickCloses()
+        Using form As New Form, chart As New TSChart.ctlChart
+            form.Controls.Add(chart)
+            form.Show()
+            Dim sx = chart.Controls.Find("StockChartX1", True).OfType(Of AxSTOCKCHARTXLib.AxStockChartX).Single
+            chart.ChartType = TSChart.ctlChart.eChartType.IntraDay
+            chart.ScripSymbol = "ABC"
+            chart.SetDefaultSetting()
+            chart.ChartData = Reply(TickBytes(7, #3/2/2026 9:15:00 AM#, 10000, 5), TickBytes(7, #3/2/2026 9:15:30 AM#, 10250, 3),
+                                    TickBytes(7, #3/2/2026 9:16:10 AM#, 9900, 8))
+            chart.LoadIntraDayChartNew(True)
+            Assert.Equal(1, sx.RecordCount)
+        End Using
+    End Sub
 
     <Fact>
     Public Sub TSChartKeepsTakingTicksAfterAnIndicatorFromItsMenu()
