@@ -399,6 +399,11 @@ Public Class ctlChart
     ''' has to run before ticks arrive.
     ''' </summary>
     Private Sub AddTickProcessor(ByVal TData As stTickData)
+        ' The data list and the chart belong to the UI thread, so the tick is handled there.
+        If Me.InvokeRequired Then
+            Me.Invoke(New Action(Of stTickData)(AddressOf AddTickProcessor), TData)
+            Exit Sub
+        End If
         If Me.TickHigh < TData.LTP Then
             Me.TickHigh = TData.LTP
         End If
