@@ -352,7 +352,7 @@ Public Class frmOdinNetposition
                         lsvGrid.Items.Clear()
                         m_arrContrainScrip.Clear()
                         For lSecurityNodeIndex = 0 To e.Node.Nodes.Count - 1
-                            If CurrentGridType <> GridType.AllSecurity Then Exit For
+                            If CurrentGridType <> GridType.AllSecurity OrElse trvHeader.SelectedNode IsNot e.Node Then Exit For
                             ' AllScrip returns the scrips it found without a ticker rate. These
                             ' are collected across all securities and requested in one
                             ' SendScripDetail call.
@@ -382,7 +382,7 @@ Public Class frmOdinNetposition
                         m_arrContrainScrip.Clear()
                         lStrBeginPoint = -1
                         For lSecurityNodeIndex = 0 To e.Node.Nodes.Count - 1
-                            If CurrentGridType <> GridType.AllSecurity Then Exit For
+                            If CurrentGridType <> GridType.AllSecurity OrElse trvHeader.SelectedNode IsNot e.Node Then Exit For
                             lStrBeginPoint = e.Node.Nodes(lSecurityNodeIndex).Name.ToString.LastIndexOf(" ")
                             ' Takes the text after the last space, so a scrip name with spaces
                             ' still yields the code. Example: key "ABC LTD 22" gives " 22", and
