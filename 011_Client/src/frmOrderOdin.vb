@@ -514,7 +514,7 @@ Public Class frmOrderOdin
                                         sUniqueOrderID, Custom.OrderValidity.Day, GetDate)
                     Else
                         ' Request type 1 is saved as "M"; any other non-zero type is saved as "C".
-                        ModifyOrCancelOrder(lMxLocalOrderId, IIf(m_RequestType = 1, "M", "C"), sOrderFor, sUniqueOrderID)
+                        If Not ModifyOrCancelOrder(lMxLocalOrderId, IIf(m_RequestType = 1, "M", "C"), sOrderFor, sUniqueOrderID) Then Exit Try
                     End If
 
                     SendOrder(lMxLocalOrderId, bDuplicateOrder, sUniqueOrderID)
@@ -771,7 +771,9 @@ Public Class frmOrderOdin
             DecTotalQty = m_PreviousTradeQty + DecTotalQty
             SaveModifyOrCancelOrder(LocalOrderID, ReqType, DecTotalQty, TextToDouble(quavotraDisqty.Text), TextToDouble(quavotraPrice.Text), sMarketOrder, sISO, TextToDouble(quavotraTrigPrice.Text), OrdStatusSent25p, m_OldOrderNumber, m_OldBrokerOrderID, sOrderFor, _
                                     UniqueOrderID, Custom.OrderValidity.Day, GetDate)
+            Return True
         Catch ex As Exception
+            ErrorLog(ex.StackTrace, ex.ToString)
             Return False
         End Try
     End Function
