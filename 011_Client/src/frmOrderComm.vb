@@ -598,7 +598,7 @@ Public Class frmOrderComm
                         TextToDouble(quavotraTriggerPrice.Text), "D", TextToDouble(quavotraDisLot.Text), m_Exch, False, "D", sUniqueOrderID, cmbValidity.SelectedIndex, dtValidUpTo.Value)
 
                     Else
-                        Call ModifyOrCancelOrder(lLocalOrderId, IIf(m_RequestType = 1, "M", "C"), sUniqueOrderID)
+                        If Not ModifyOrCancelOrder(lLocalOrderId, IIf(m_RequestType = 1, "M", "C"), sUniqueOrderID) Then Exit Try
                     End If
                     ' The order is recorded locally before it is sent.
                     Call SendOrder(lLocalOrderId, bIsDuplicateOrder, sUniqueOrderID)
