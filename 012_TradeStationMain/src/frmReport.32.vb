@@ -193,7 +193,9 @@ Partial Public Class frmReport
             ' image is drawn is treated as background. The image must therefore not use DeepPink
             ' in its visible pixels, or those pixels become holes too.
             myGraphics.FillRectangle(New SolidBrush(Color.DeepPink), New Rectangle(0, 0, lblOrderWait.Width, lblOrderWait.Height))
-            myGraphics.DrawImage(Image.FromFile(Application.StartupPath & "\" & g_WaitSign), 0, 0)
+            Using imgWait As Image = Image.FromFile(Application.StartupPath & "\" & g_WaitSign)
+                myGraphics.DrawImage(imgWait, 0, 0)
+            End Using
             Dim imgx As Short
             Dim imgy As Short
             ' One GetPixel call per pixel, so the cost grows with Width × Height. The Short
@@ -229,7 +231,9 @@ Partial Public Class frmReport
             Dim mybitmap As New Bitmap(lblTradeWait.Width, lblTradeWait.Height)
             Dim myGraphics = Graphics.FromImage(mybitmap)
             myGraphics.FillRectangle(New SolidBrush(Color.DeepPink), New Rectangle(0, 0, lblTradeWait.Width, lblTradeWait.Height))
-            myGraphics.DrawImage(Image.FromFile(Application.StartupPath & "\" & g_WaitSign), 0, 0)
+            Using imgWait As Image = Image.FromFile(Application.StartupPath & "\" & g_WaitSign)
+                myGraphics.DrawImage(imgWait, 0, 0)
+            End Using
             Dim imgx As Short
             Dim imgy As Short
             For imgx = 0 To lblTradeWait.Width - 1
@@ -259,7 +263,9 @@ Partial Public Class frmReport
             Dim mybitmap As New Bitmap(lblNetPositionWait.Width, lblNetPositionWait.Height)
             Dim myGraphics = Graphics.FromImage(mybitmap)
             myGraphics.FillRectangle(New SolidBrush(Color.DeepPink), New Rectangle(0, 0, lblNetPositionWait.Width, lblNetPositionWait.Height))
-            myGraphics.DrawImage(Image.FromFile(Application.StartupPath & "\" & g_WaitSign), 0, 0)
+            Using imgWait As Image = Image.FromFile(Application.StartupPath & "\" & g_WaitSign)
+                myGraphics.DrawImage(imgWait, 0, 0)
+            End Using
             Dim imgx As Short
             Dim imgy As Short
             For imgx = 0 To lblNetPositionWait.Width - 1
@@ -289,7 +295,9 @@ Partial Public Class frmReport
             Dim mybitmap As New Bitmap(lblHoldingWait.Width, lblHoldingWait.Height)
             Dim myGraphics = Graphics.FromImage(mybitmap)
             myGraphics.FillRectangle(New SolidBrush(Color.DeepPink), New Rectangle(0, 0, lblHoldingWait.Width, lblHoldingWait.Height))
-            myGraphics.DrawImage(Image.FromFile(Application.StartupPath & "\" & g_WaitSign), 0, 0)
+            Using imgWait As Image = Image.FromFile(Application.StartupPath & "\" & g_WaitSign)
+                myGraphics.DrawImage(imgWait, 0, 0)
+            End Using
             Dim imgx As Short
             Dim imgy As Short
             For imgx = 0 To lblHoldingWait.Width - 1
