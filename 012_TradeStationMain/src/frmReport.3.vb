@@ -23,9 +23,15 @@ Partial Public Class frmReport
                     ' If the image file is missing, the label still appears as a plain gray
                     ' square.
                     If My.Computer.FileSystem.FileExists(Application.StartupPath & "\" & g_WaitSign) Then
+                        Dim oldOrderImage As Image = lblOrderWait.Image
+                        Dim oldTradeImage As Image = lblTradeWait.Image
+                        Dim oldNetPositionImage As Image = lblNetPositionWait.Image
                         lblOrderWait.Image = Image.FromFile(Application.StartupPath & "\" & g_WaitSign)
                         lblTradeWait.Image = Image.FromFile(Application.StartupPath & "\" & g_WaitSign)
                         lblNetPositionWait.Image = Image.FromFile(Application.StartupPath & "\" & g_WaitSign)
+                        If oldOrderImage IsNot Nothing Then oldOrderImage.Dispose()
+                        If oldTradeImage IsNot Nothing Then oldTradeImage.Dispose()
+                        If oldNetPositionImage IsNot Nothing Then oldNetPositionImage.Dispose()
 
                     End If
 
@@ -74,7 +80,9 @@ Partial Public Class frmReport
                     lblHoldingWait.BackColor = Color.Gray
 
                     If My.Computer.FileSystem.FileExists(Application.StartupPath & "\" & g_WaitSign) Then
+                        Dim oldHoldingImage As Image = lblHoldingWait.Image
                         lblHoldingWait.Image = Image.FromFile(Application.StartupPath & "\" & g_WaitSign)
+                        If oldHoldingImage IsNot Nothing Then oldHoldingImage.Dispose()
                     End If
 
                     lblHoldingWait.Width = 30
