@@ -255,9 +255,15 @@ Partial Public Class frmMFReport
                     ' The image is loaded only if the file exists; without it the labels still
                     ' show as grey 30x30 squares.
                     If My.Computer.FileSystem.FileExists(Application.StartupPath & "\" & g_WaitSign) Then
+                        Dim oldOrderImage As Image = lblOrderWait.Image
+                        Dim oldTradeImage As Image = lblTradeWait.Image
+                        Dim oldNetPositionImage As Image = lblNetPositionWait.Image
                         lblOrderWait.Image = Image.FromFile(Application.StartupPath & "\" & g_WaitSign)
                         lblTradeWait.Image = Image.FromFile(Application.StartupPath & "\" & g_WaitSign)
                         lblNetPositionWait.Image = Image.FromFile(Application.StartupPath & "\" & g_WaitSign)
+                        If oldOrderImage IsNot Nothing Then oldOrderImage.Dispose()
+                        If oldTradeImage IsNot Nothing Then oldTradeImage.Dispose()
+                        If oldNetPositionImage IsNot Nothing Then oldNetPositionImage.Dispose()
                     End If
                     lblOrderWait.Width = 30
                     lblOrderWait.Height = 30
@@ -298,7 +304,9 @@ Partial Public Class frmMFReport
                 ElseIf Value = WaitSignCloseStatus.StartForHolding Then
                     lblHoldingWait.BackColor = Color.Gray
                     If My.Computer.FileSystem.FileExists(Application.StartupPath & "\" & g_WaitSign) Then
+                        Dim oldHoldingImage As Image = lblHoldingWait.Image
                         lblHoldingWait.Image = Image.FromFile(Application.StartupPath & "\" & g_WaitSign)
+                        If oldHoldingImage IsNot Nothing Then oldHoldingImage.Dispose()
                     End If
 
                     lblHoldingWait.Width = 30
@@ -1858,7 +1866,9 @@ Partial Public Class frmMFReport
             ' drawn on top, and pixels still DeepPink are cut from the label's Region so only the
             ' image shows. An image pixel that is exactly DeepPink is cut out too.
             g.FillRectangle(New SolidBrush(Color.DeepPink), New Rectangle(0, 0, lblOrderWait.Width, lblOrderWait.Height))
-            g.DrawImage(Image.FromFile(Application.StartupPath & "\" & g_WaitSign), 0, 0)
+            Using imgWait As Image = Image.FromFile(Application.StartupPath & "\" & g_WaitSign)
+                g.DrawImage(imgWait, 0, 0)
+            End Using
 
             Dim grap As New System.Drawing.Drawing2D.GraphicsPath()
             Dim i As Short
