@@ -18,10 +18,12 @@ Public Class frmSelectFNO
     Public Event AddScrips(ByVal sScripCodes As System.Collections.ArrayList)
 
     Private Sub frmSelectFNO_FormClosing(ByVal sender As Object, ByVal e As System.Windows.Forms.FormClosingEventArgs) Handles Me.FormClosing
-        ' Closing is cancelled and the form only hidden, so the same instance is reused and Load
-        ' runs only once per instance.
-        e.Cancel = True
-        Me.Hide()
+        ' When the user closes the form, closing is cancelled and the form only hidden, so the
+        ' same instance is reused and Load runs only once per instance.
+        If e.CloseReason = CloseReason.UserClosing Then
+            e.Cancel = True
+            Me.Hide()
+        End If
     End Sub
 
     Private Sub frmSelectFNO_Load(ByVal sender As Object, ByVal e As System.EventArgs) Handles Me.Load
