@@ -448,11 +448,12 @@ Partial Public Class frmReport
 
     Private Sub frmReport_FormClosing(ByVal sender As Object, ByVal e As System.Windows.Forms.FormClosingEventArgs) Handles Me.FormClosing
         Try
-            ' Cancel is set whatever the CloseReason, so every close request, including those
-            ' raised during application shutdown, only hides the window. The same instance, with
-            ' its grids and data, stays alive and can be shown again.
-            e.Cancel = True
-            Hide()
+            ' A close by the user only hides the window; application exit or shutdown closes it.
+            ' The hidden instance, with its grids and data, stays alive and can be shown again.
+            If e.CloseReason = CloseReason.UserClosing Then
+                e.Cancel = True
+                Hide()
+            End If
         Catch ex As Exception
             ErrorLog(ex.StackTrace, ex.ToString)
         End Try
