@@ -528,8 +528,10 @@ Public Class frmDashBoard
             modWindows.UserActionLog(Me.Name, System.Reflection.MethodInfo.GetCurrentMethod.Name, g_OrderRequestCode)
 
             SetControls()
-            e.Cancel = True
-            Me.Hide()
+            If e.CloseReason = CloseReason.UserClosing Then
+                e.Cancel = True
+                Me.Hide()
+            End If
         Catch ex As Exception
             ErrorLog(Me.Name & " : frmDashBoard_FormClosing : ", ex.ToString)
         End Try
