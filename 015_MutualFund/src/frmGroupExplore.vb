@@ -66,13 +66,15 @@ Public Class frmGroupExplore
         End Set
     End Property
     ''' <summary>
-    ''' Closing is always cancelled and the form is only hidden. The same instance keeps its copied
+    ''' A close by the user is cancelled and the form only hidden. The same instance keeps its copied
     ''' schemes, selection and scheme list across shows, and Escape or opening a market watch only
     ''' hides it.
     ''' </summary>
     Private Sub GroupExplore_FormClosing(ByVal sender As System.Object, ByVal e As System.Windows.Forms.FormClosingEventArgs) Handles Me.FormClosing
-        e.Cancel = True
-        Me.Hide()
+        If e.CloseReason = CloseReason.UserClosing Then
+            e.Cancel = True
+            Me.Hide()
+        End If
     End Sub
     Private Sub GroupExplore_KeyDown(ByVal sender As System.Object, ByVal e As System.Windows.Forms.KeyEventArgs) Handles Me.KeyDown
         Try
