@@ -863,10 +863,12 @@ Partial Public Class frmMFReport
     End Sub
 
     Private Sub frmReport_FormClosing(ByVal sender As Object, ByVal e As System.Windows.Forms.FormClosingEventArgs) Handles Me.FormClosing
-        ' The close is cancelled and the form hidden, so the instance and its grids stay alive;
+        ' A close by the user is cancelled and the form hidden, so the instance and its grids stay alive;
         ' ApplicationClose is still called.
-        e.Cancel = True
-        Me.Hide()
+        If e.CloseReason = CloseReason.UserClosing Then
+            e.Cancel = True
+            Me.Hide()
+        End If
         ApplicationClose(True)
     End Sub
 
