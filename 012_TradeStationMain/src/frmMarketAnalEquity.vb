@@ -629,11 +629,13 @@ Public Class frmMarketAnalEquity
             ' Load, which runs once per instance, so showing the hidden form again sends no new
             ' start from this form.
             RequestForBroadCast(False)
-            ' Cancelling the close and hiding keeps this instance and its window handle alive. The
+            ' Cancelling a user's close and hiding keeps this instance and its window handle alive. The
             ' Invoke-based update methods keep working, and the grids keep their rows while
             ' hidden.
-            e.Cancel = True
-            Me.Hide()
+            If e.CloseReason = CloseReason.UserClosing Then
+                e.Cancel = True
+                Me.Hide()
+            End If
         Catch ex As Exception
             ErrorLog(ex.StackTrace, ex.ToString)
         End Try
