@@ -126,15 +126,17 @@ Public Class frmNewScrip
     End Sub
 
     ''' <summary>
-    ''' Closing is always cancelled and the form hidden, so the same instance is reused. The
+    ''' A close by the user is cancelled and the form hidden, so the same instance is reused. The
     ''' window's close button drops the pending selection, while btnCancel (also Esc) only hides and
     ''' keeps it.
     ''' </summary>
     Private Sub frmNewScrip_FormClosing(ByVal sender As Object, ByVal e As System.Windows.Forms.FormClosingEventArgs) Handles Me.FormClosing
         Try
             m_sSelectdCodes.Clear()
-            e.Cancel = True
-            Me.Hide()
+            If e.CloseReason = CloseReason.UserClosing Then
+                e.Cancel = True
+                Me.Hide()
+            End If
         Catch ex As Exception
             ErrorLog(ex.StackTrace, ex.ToString)
         End Try
