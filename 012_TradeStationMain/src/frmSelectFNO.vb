@@ -20,10 +20,12 @@ Public Class frmSelectFNO
 
     Private Sub frmSelectFNO_FormClosing(ByVal sender As Object, ByVal e As System.Windows.Forms.FormClosingEventArgs) Handles Me.FormClosing
         Try
-            ' Closing only hides the form, so the same instance keeps its grid, filters and
+            ' A close by the user only hides the form, so the same instance keeps its grid, filters and
             ' AddScrips handlers for the next time it is shown.
-            e.Cancel = True
-            Me.Hide()
+            If e.CloseReason = CloseReason.UserClosing Then
+                e.Cancel = True
+                Me.Hide()
+            End If
         Catch ex As Exception
             ErrorLog(ex.StackTrace, ex.ToString)
         End Try
