@@ -28,7 +28,7 @@ Public Class frmAddScrip
     End Sub
 
     ''' <summary>
-    ''' Closing is cancelled and the form is hidden so the same instance can be shown again. All
+    ''' A close by the user is cancelled and the form hidden so the same instance can be shown again. All
     ''' state is reset first so the next showing starts empty.
     ''' </summary>
     Private Sub frmAddScrip_FormClosing(sender As Object, e As System.Windows.Forms.FormClosingEventArgs) Handles MyBase.FormClosing
@@ -40,8 +40,10 @@ Public Class frmAddScrip
             ChkAllExp.Checked = False
             txtName.Text = ""
             lblCount.Text = "Count: " & CStr(Grid1.Rows.Count)
-            e.Cancel = True
-            Me.Hide()
+            If e.CloseReason = CloseReason.UserClosing Then
+                e.Cancel = True
+                Me.Hide()
+            End If
         Catch ex As Exception
             ErrorLog(ex.StackTrace, ex.ToString)
         End Try
