@@ -619,6 +619,8 @@ Public Class frmOrderComm
 
         Catch ex As Exception
             ErrorLog(ex.StackTrace, ex.ToString)
+        Finally
+            frmConfirm.Dispose()
         End Try
 
         btnSubmit.Enabled = True
