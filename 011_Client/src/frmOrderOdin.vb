@@ -535,6 +535,8 @@ Public Class frmOrderOdin
         Catch ex As Exception
             ' iStep shows how far the submit got before the exception.
             ErrorLog(ex.StackTrace, ex.ToString & " .... " & iStep)
+        Finally
+            objConfirmation.Dispose()
         End Try
         btnSubmit.Enabled = True
 
