@@ -238,6 +238,7 @@ Partial Public Class frmReport
 
         Finally
             Me.Cursor = Cursors.Default
+            m_confirm.Dispose()
         End Try
 
     End Sub
