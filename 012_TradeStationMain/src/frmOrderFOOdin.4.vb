@@ -329,6 +329,7 @@ Partial Public Class frmOrderFOOdin
             ErrorLog(ex.StackTrace, ex.ToString())
         Finally
             m_OrderInProgress = False
+            CustomOrder.Dispose()
         End Try
 
         ' Reached only when no Exit Sub fired. The exits after the button was disabled either
