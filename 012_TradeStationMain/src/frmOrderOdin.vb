@@ -955,6 +955,7 @@ GORT:
             ErrorLog(ex.StackTrace, ex.ToString + " .... " + CStr(intCounter))
         Finally
             m_OrderInProgress = False
+            fNewOrder.Dispose()
         End Try
         btnSubmit.Enabled = True
     End Sub
