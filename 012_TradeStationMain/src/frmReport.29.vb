@@ -91,8 +91,8 @@ Partial Public Class frmReport
                                     m_dtRow = GetDataRow(g_DSOrderHistory, m_Key, "")
 
                                     ' When no history row matches, ExcOrdTime, terminalID,
-                                    ' disclosedQuantity, clientType, sExchAfterHours and
-                                    ' dtExchangeOrderVal keep the values from the previous row,
+                                    ' disclosedQuantity, clientType, sExchAfterHours,
+                                    ' dtExchangeOrderVal and bln_IsProprietary keep the values from the previous row,
                                     ' because they are declared outside the loop.
                                     If m_dtRow.GetUpperBound(0) >= 0 Then
                                         ExcOrdTime = m_dtRow(0).Item("exchordertime")
@@ -105,11 +105,10 @@ Partial Public Class frmReport
                                         If Not IsDBNull(m_dtRow(0).Item("OrderValidityUpto")) Then
                                             dtExchangeOrderVal = m_dtRow(0).Item("OrderValidityUpto")
                                         End If
+                                        ' Any PropriteryOrd value other than "N" counts as
+                                        ' proprietary.
+                                        bln_IsProprietary = IIf(m_dtRow(0).Item("PropriteryOrd") = "N", False, True)
                                     End If
-
-                                    ' Any PropriteryOrd value other than "N" counts as
-                                    ' proprietary.
-                                    bln_IsProprietary = IIf(m_dtRow(0).Item("PropriteryOrd") = "N", False, True)
 
                                     ' Each cancellation takes a new local id. m_Row1 holds it for
                                     ' the sender and for the follow-up record.
