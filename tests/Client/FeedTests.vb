@@ -182,6 +182,27 @@ Partial Public Class ClientTests
         End Try
     End Sub
 
+    ' The Odin net position window's BSE Daily > Security Wise lists 10 TATA STEEL bought on BSE, a scrip whose
+    ' name has two words.
+    <Fact>
+    Public Sub OdinNetPositionListsASecurityWhoseNameHasTwoWords()
+        WebSession("CLIENT1")
+        GlobalParam.iClientType = Custom.ClientType.Trader
+        Try
+            Receiver.UpdateTradeData("CLIENT1", "B", "C", 500470, "TATA STEEL", 1, 10, 15000, 10, 0, 1100000000041, 5000041, 0, TcpReceiver.ByteResSource.Web)
+            GenSetting(1)
+            Dim f As New frmOdinNetposition
+            f.Show()
+            Dim tree As TreeView = CType(Field(f, "trvHeader"), TreeView), grid As ListView = CType(Field(f, "lsvGrid"), ListView)
+            tree.SelectedNode = tree.Nodes(frmOdinNetposition.m_NodeBSEDaily).Nodes(frmOdinNetposition.m_NodeBSecurityWise)
+            Dim codes() As String = grid.Items.Cast(Of ListViewItem).Select(Function(i) i.SubItems(grid.Columns(frmOdinNetposition.m_ScripCode).Index).Text).ToArray
+            f.Close()
+            Assert.Equal({"500470"}, codes)
+        Finally
+            StopReceiving()
+        End Try
+    End Sub
+
     ' The report window's Activity Log lists each line of the day, newest first.
     <Fact>
     Public Sub ActivityLogListsEachLine()
