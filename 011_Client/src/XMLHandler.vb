@@ -453,6 +453,7 @@ Public Class XMLHandler
     Public Function CreateGroupDetail(ByVal Data As String, ByVal IsUserDefineGroup As Boolean) As Boolean
         Dim sFileName As String = ""
         Dim sClient As String = ""
+        Dim MyWriter As XmlTextWriter = Nothing
         Try
             If IsUserDefineGroup Then
                 sFileName = FUserDefineGroupDetails
@@ -462,7 +463,7 @@ Public Class XMLHandler
                 sClient = "ALL"
             End If
 
-            Dim MyWriter As New XmlTextWriter(sFileName, Nothing)
+            MyWriter = New XmlTextWriter(sFileName, Nothing)
 
             Dim PArr() As String
             PArr = Split(Data, ",")
@@ -501,6 +502,7 @@ Public Class XMLHandler
             MyWriter.Close()
             Return True
         Catch ex As Exception
+            If MyWriter IsNot Nothing Then MyWriter.Close()
             Return False
         End Try
     End Function
