@@ -474,6 +474,7 @@ Public Class XMLHandler
             g_PriceAlertDS = ReadFromPriceAlert()
             CreatePriceAlertInXML1 = True
         Catch ex As Exception
+            ObjXML.Close()
             CreatePriceAlertInXML1 = False
         End Try
     End Function
@@ -506,13 +507,14 @@ Public Class XMLHandler
             ObjXML1.Close()
             CreateGroupMasterHeader = True
         Catch ex As Exception
+            ObjXML1.Close()
             CreateGroupMasterHeader = False
         End Try
     End Function
 
     Public Function CreateGroupMaster(ByVal Data As String, ByVal Scope As String, ByVal bUserDefineGroup As Boolean) As Boolean
         Dim sFileName As String = ""
-        Dim ObjXML As XmlTextWriter
+        Dim ObjXML As XmlTextWriter = Nothing
         Dim ClientCode As String = ""
 
         Try
@@ -554,6 +556,7 @@ Public Class XMLHandler
             ObjXML.Close()
             CreateGroupMaster = True
         Catch ex As Exception
+            If ObjXML IsNot Nothing Then ObjXML.Close()
             CreateGroupMaster = False
         End Try
     End Function
@@ -590,6 +593,7 @@ Public Class XMLHandler
 
         Dim sFileName As String = ""
         Dim ClientCode As String = ""
+        Dim ObjXML As XmlTextWriter = Nothing
 
 
         Try
@@ -603,7 +607,7 @@ Public Class XMLHandler
                 ClientCode = "ALL"
             End If
 
-            Dim ObjXML As XmlTextWriter = New XmlTextWriter(sFileName, Nothing)
+            ObjXML = New XmlTextWriter(sFileName, Nothing)
 
 
             Dim SplitVal() As String = Split(Data, ",")
@@ -640,6 +644,7 @@ Public Class XMLHandler
             ObjXML.Close()
             CreateGroupDetail = True
         Catch ex As Exception
+            If ObjXML IsNot Nothing Then ObjXML.Close()
             CreateGroupDetail = False
         End Try
     End Function
