@@ -252,8 +252,8 @@ Partial Public Class MarketWatch
         Dim aryData() As DataRow
 
         Try
-            ' The guest limit is checked only when exactly five scrips are listed.
-            If g_OrderRequestCode.ToUpper() = "GUEST" AndAlso m_ScripCodes1.Count = 5 Then
+            ' A guest is blocked once five or more scrips are listed.
+            If g_OrderRequestCode.ToUpper() = "GUEST" AndAlso m_ScripCodes1.Count >= 5 Then
                 MsgBox("With guest login id you cannot add or delete the scrip from the market watch", MsgBoxStyle.Information, "Message")
                 Exit Sub
             End If
