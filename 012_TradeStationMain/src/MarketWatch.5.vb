@@ -441,7 +441,7 @@ Partial Public Class MarketWatch
                 MsgBox("You have already cross the limit of adding 750 scrip in one market watch." & vbNewLine & "To quickly view scrip details for many scrips please use the F5 key to open Snap Quote/Market Depth window.", vbInformation, "Trade Station")
                 Exit Sub
             End If
-            If g_OrderRequestCode.ToUpper = "GUEST" AndAlso m_ScripCodes1.Count = 5 Then
+            If g_OrderRequestCode.ToUpper = "GUEST" AndAlso m_ScripCodes1.Count >= 5 Then
                 MsgBox("With guest login id you cannot add or delete a scrip from the market watch", vbInformation, "Trade Station")
                 Exit Sub
             End If

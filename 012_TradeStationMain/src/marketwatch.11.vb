@@ -210,8 +210,8 @@ Partial Public Class MarketWatch
         Try
 
             If g_OrderRequestCode.ToUpper = "GUEST" Then
-                ' The guest block applies only when the list holds exactly five entries.
-                If m_ScripCodes1.Count = 5 Then
+                ' The guest block applies once the list holds five or more entries.
+                If m_ScripCodes1.Count >= 5 Then
                     MsgBox("With guest login id you cannot add or delete a scrip from the market watch", MsgBoxStyle.Information, "Trade Station")
                     Exit Try
                 End If
