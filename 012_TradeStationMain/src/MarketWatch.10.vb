@@ -463,7 +463,7 @@ Partial Public Class MarketWatch
 
             SDialog1.FileName = SaveFileName
             SDialog1.Filter = "gsc (Encrypt File)|*.gsc"
-            SDialog1.ShowDialog()
+            If SDialog1.ShowDialog() <> Windows.Forms.DialogResult.OK Then Exit Sub
             If Trim(SDialog1.FileName) <> "" Then
                 If Not Functions.MyFileIO.Write2Bin(SDialog1.FileName, bytArr, True) Then
                     MsgBox("Unable to write scrip list into file", MsgBoxStyle.Information + MsgBoxStyle.OkOnly, "Trade Station")

@@ -312,7 +312,7 @@ Partial Public Class MarketWatch
             sFName = sFName & "_HTML"
             SDialog1.FileName = sFName
             SDialog1.Filter = "HTML File|*.Html"
-            SDialog1.ShowDialog()
+            If SDialog1.ShowDialog() <> Windows.Forms.DialogResult.OK Then Exit Sub
 
             If Trim(SDialog1.FileName <> "") Then
                 strHTML = Grid2String("", "</TD>", "</TR>", "<TD>", "<TR style=gridstyle>")
