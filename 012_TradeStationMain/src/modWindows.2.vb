@@ -316,9 +316,8 @@ Partial Module modWindows
     Public Function UserActionLog(ByVal ClassName As String, ByVal FunctionName As String, ByVal sMessage As String) As Boolean
         Dim sData As String
         Try
-            ' Each line reads "date time : Class,--> Function, --> message". The hh format
-            ' gives a 12-hour clock with no AM/PM marker.
-            sData = Format(GetDate(), "dd/MM/yyyy hh:mm:ss") & " : " & ClassName & ",--> " & FunctionName & ", --> "
+            ' Each line reads "date time : Class,--> Function, --> message", on a 24-hour clock.
+            sData = Format(GetDate(), "dd/MM/yyyy HH:mm:ss") & " : " & ClassName & ",--> " & FunctionName & ", --> "
             sData = sData & sMessage & vbCrLf
             MyFileIO.WriteToFile(g_DailyAtivityLow, sData, False)
         Catch ex As Exception
@@ -378,26 +377,25 @@ Partial Module modWindows
 
                 End If
             ElseIf KeyCode = Keys.Down Then
-                ' A down step is taken only while the price minus a fixed 0.0005 (type U) or
-                ' 0.05 (others) stays above zero. This guard does not use the scaled tick
-                ' size.
+                ' A down step is taken only while the price minus the scaled tick size stays
+                ' above zero.
                 If GeneralSetting.WindowType = OrderWindowType.InstantOrder Then
                     If ExchType = "U" Then
-                        If MyFunc.TextToDouble(QUAVOTRACntrol.Text) - 0.0005 > 0 Then
+                        If MyFunc.TextToDouble(QUAVOTRACntrol.Text) - TickSIze > 0 Then
                             QUAVOTRACntrol.Text = Format((MyFunc.TextToDouble(QUAVOTRACntrol.Text) - TickSIze), "#0.0000")
                         End If
                     Else
-                        If MyFunc.TextToDouble(QUAVOTRACntrol.Text) - 0.05 > 0 Then
+                        If MyFunc.TextToDouble(QUAVOTRACntrol.Text) - TickSIze > 0 Then
                             QUAVOTRACntrol.Text = Format((MyFunc.TextToDouble(QUAVOTRACntrol.Text) - TickSIze), "#0.00")
                         End If
                     End If
                 ElseIf GeneralSetting.WindowType = OrderWindowType.Regular Then
                     If ExchType = "U" Then
-                        If MyFunc.TextToDouble(QUAVOTRACntrol.Text) - 0.0005 > 0 Then
+                        If MyFunc.TextToDouble(QUAVOTRACntrol.Text) - TickSIze > 0 Then
                             QUAVOTRACntrol.Text = Format((MyFunc.TextToDouble(QUAVOTRACntrol.Text) - TickSIze), "#0.0000")
                         End If
                     Else
-                        If MyFunc.TextToDouble(QUAVOTRACntrol.Text) - 0.05 > 0 Then
+                        If MyFunc.TextToDouble(QUAVOTRACntrol.Text) - TickSIze > 0 Then
                             QUAVOTRACntrol.Text = Format((MyFunc.TextToDouble(QUAVOTRACntrol.Text) - TickSIze), "#0.00")
                         End If
                     End If
@@ -416,7 +414,7 @@ Partial Module modWindows
             If KeyCode = Keys.Up Then
                 QUAVOTRACntrol.Text = Format((MyFunc.TextToDouble(QUAVOTRACntrol.Text) + (TickSize / 100)), "#0.00")
             ElseIf KeyCode = Keys.Down Then
-                If MyFunc.TextToDouble(QUAVOTRACntrol.Text) - 0.05 > 0 Then
+                If MyFunc.TextToDouble(QUAVOTRACntrol.Text) - (TickSize / 100) > 0 Then
                     QUAVOTRACntrol.Text = Format((MyFunc.TextToDouble(QUAVOTRACntrol.Text) - (TickSize / 100)), "#0.00")
                 End If
             End If
