@@ -57,13 +57,13 @@ Partial Public Module Module1
                     MsgBox("New exe has been downloaded. Please restart Trader Terminal", MsgBoxStyle.OkOnly)
                     End
                 Else
-                    If My.Computer.FileSystem.FileExists("TTManagerOLD.exe") = True Then
-                        My.Computer.FileSystem.DeleteFile("TTManagerOLD.exe")
+                    If My.Computer.FileSystem.FileExists(Application.StartupPath & "\TTManagerOLD.exe") = True Then
+                        My.Computer.FileSystem.DeleteFile(Application.StartupPath & "\TTManagerOLD.exe")
                     End If
-                    If My.Computer.FileSystem.FileExists("TTManager.exe") = True Then
-                        My.Computer.FileSystem.RenameFile("TTManager.exe", "TTManagerOLD.exe")
+                    If My.Computer.FileSystem.FileExists(Application.StartupPath & "\TTManager.exe") = True Then
+                        My.Computer.FileSystem.RenameFile(Application.StartupPath & "\TTManager.exe", "TTManagerOLD.exe")
                     End If
-                    My.Computer.FileSystem.RenameFile("TTManager.dat", "TTManager.exe")
+                    My.Computer.FileSystem.RenameFile(Application.StartupPath & "\" & ExeName, "TTManager.exe")
                     MsgBox("New exe has been downloaded. Please restart Trader Terminal", MsgBoxStyle.OkOnly)
                     End
                 End If
