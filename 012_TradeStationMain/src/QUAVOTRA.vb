@@ -68,8 +68,8 @@ Public Class QUAVOTRA
     ''' 4 to 12 letters or digits, not all of one kind: "ab12" matches, "abcd" does not.
     ''' </summary>
     Private LoginIDPattern As New Regex("(?!^[0-9]*$)(?!^[a-zA-Z]*$)^([0-9a-zA-Z]{4,12})$")
-    Private EMailIDPattern As New Regex("^([a-zA-Z0-9_\-\.])+@(([0-2]?[0-5]?[0-5]\.[0-2]?[0-5]?[0-5]\.[0-2]?[0-5]?[0-5]\.[0-2]?[0-5]?[0-5])|((([a-zA-Z0-9\-])+\.)+([a-zA-Z\-])+))$")
-    Private IPAddressPattern As New Regex("((2[0-4]\d|25[0-5]|[01]?\d\d?)\.){3}(2[0-4]\d|25[0-5]|[01]?\d\d?)")
+    Private EMailIDPattern As New Regex("^([a-zA-Z0-9_\-\.])+@((((2[0-4]\d|25[0-5]|[01]?\d\d?)\.){3}(2[0-4]\d|25[0-5]|[01]?\d\d?))|((([a-zA-Z0-9\-])+\.)+([a-zA-Z\-])+))$")
+    Private IPAddressPattern As New Regex("^((2[0-4]\d|25[0-5]|[01]?\d\d?)\.){3}(2[0-4]\d|25[0-5]|[01]?\d\d?)$")
 
     Public Sub New()
         Try
@@ -82,6 +82,7 @@ Public Class QUAVOTRA
             mRequired = False
             mTabOnReturnKey = True
             InitializeComponent()
+            Me.ContextMenuStrip = New ContextMenuStrip()
         Catch ex As Exception
             ErrorLog(ex.StackTrace, ex.ToString)
         End Try
@@ -286,6 +287,7 @@ Public Class QUAVOTRA
                     If Trim(Me.Text) <> "" Then
                         MsgBox("Invalid IP Address", MsgBoxStyle.Exclamation, "Message")
                         Me.Focus()
+                        e.Cancel = True
                     End If
                 End Try
             ElseIf Me.DataType = MyStringType.eMail Then
@@ -297,6 +299,7 @@ Public Class QUAVOTRA
                     Throw
                 End Try
             End If
+            MyBase.OnValidating(e)
         Catch ex As Exception
 
             ' Rethrown errors end here and are only logged; e.Cancel is never set, so focus leaves
@@ -317,7 +320,7 @@ Public Class QUAVOTRA
             If CStr(sChar) = "-" Then
                 ' A minus is accepted only as the first character and only when AllowNegative is
                 ' set.
-                result = Me.mAllowNegative And (Me.SelectionStart = 0)
+                result = Me.mAllowNegative And (Me.SelectionStart = 0) And Not (Me.Text.StartsWith("-") And Me.SelectionLength = 0)
             Else
                 If CStr(sChar) = "." Then
                     If Me.SelectionLength = 0 Then
@@ -326,13 +329,13 @@ Public Class QUAVOTRA
                         ' caret at 2 it is refused.
                         result = (Me.mDecPlaces > 0) And (iDec = 0) And (Me.Text.Length - Me.SelectionStart <= Me.mDecPlaces)
                     Else
-                        result = InStr(Mid(Me.Text, Me.SelectionStart + 1, Me.SelectionLength), ".") > 0 Or Me.Text.Length - Me.SelectionStart - 1 >= Me.mDecPlaces
+                        result = (Me.mDecPlaces > 0) And (InStr(Mid(Me.Text, Me.SelectionStart + 1, Me.SelectionLength), ".") > 0 Or iDec = 0) And Me.Text.Length - Me.SelectionStart - Me.SelectionLength <= Me.mDecPlaces
                     End If
                 Else
                     If iDec > 0 Then
                         ' Text "1.25", iDec 2, DecimalPlaces 2: the fraction is full, so a digit
-                        ' with the caret at 3 or 4 is refused, while one at 0 or 1 still goes in.
-                        If (Me.Text.Length - iDec >= Me.mDecPlaces) And (Me.SelectionStart > iDec) Or Not Regex.IsMatch(CStr(sChar), "[0-9]") Then
+                        ' with the caret at 2, 3 or 4 is refused, while one at 0 or 1 still goes in.
+                        If (Me.Text.Length - Me.SelectionLength - iDec >= Me.mDecPlaces) And (Me.SelectionStart >= iDec) Or Not Regex.IsMatch(CStr(sChar), "[0-9]") Then
                             result = False
                         Else
                             result = True
@@ -358,10 +361,9 @@ Public Class QUAVOTRA
             If Me.SelectionStart = 0 Then
                 sChar = sChar.ToString.ToUpper
             Else
-                ' Mid from SelectionStart starts at the character before the caret, and that tail
-                ' is found in ",. " only near the end. Typing at the end of "ab " uppercases;
-                ' typing inside "ab cd" does not.
-                If InStr(",. ", Mid(Me.Text, Me.SelectionStart)) Then
+                ' The character before the caret is looked up in ",. ", so typing after the space
+                ' of "ab " or inside "ab cd" uppercases.
+                If InStr(",. ", Mid(Me.Text, Me.SelectionStart, 1)) Then
                     sChar = sChar.ToString.ToUpper
                 End If
             End If
@@ -382,11 +384,11 @@ Public Class QUAVOTRA
             Else
                 ' Typing at the end after "." uppercases; the next check looks one character
                 ' further back so ". " also triggers it.
-                If InStr(".", Mid(Me.Text, Me.SelectionStart)) Then
+                If InStr(".", Mid(Me.Text, Me.SelectionStart, 1)) Then
                     sChar = sChar.ToString.ToUpper
                 Else
                     If Me.SelectionStart > 1 Then
-                        If InStr(". ", Mid(Me.Text, Me.SelectionStart - 1)) Then
+                        If InStr(". ", Mid(Me.Text, Me.SelectionStart - 1, 2)) Then
                             sChar = sChar.ToString.ToUpper
                         End If
                     End If
