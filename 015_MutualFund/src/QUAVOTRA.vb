@@ -12,7 +12,7 @@ Partial Public Class QUAVOTRA
     Private NumericPattern As New Regex("^(\+|-)?[0-9][0-9]*(\.[0-9]*)?$")
     Private PasswordPattern As New Regex("(?!^[0-9]*$)(?!^[a-zA-Z]*$)^(\S{6,10})$")
     Private LoginIDPattern As New Regex("(?!^[0-9]*$)(?!^[a-zA-Z]*$)^([0-9a-zA-Z]{4,12})$")
-    Private EMailIDPattern As New Regex("^([a-zA-Z0-9_\-\.])+@(([0-2]?[0-5]?[0-5]\.[0-2]?[0-5]?[0-5]\.[0-2]?[0-5]?[0-5]\.[0-2]?[0-5]?[0-5])|((([a-zA-Z0-9\-])+\.)+([a-zA-Z\-])+))$")
+    Private EMailIDPattern As New Regex("^([a-zA-Z0-9_\-\.])+@((((2[0-4]\d|25[0-5]|[01]?\d\d?)\.){3}(2[0-4]\d|25[0-5]|[01]?\d\d?))|((([a-zA-Z0-9\-])+\.)+([a-zA-Z\-])+))$")
     Private IPAddressPattern As New Regex("^((2[0-4]\d|25[0-5]|[01]?\d\d?)\.){3}(2[0-4]\d|25[0-5]|[01]?\d\d?)$")
 
     Public Enum eCase
@@ -195,7 +195,7 @@ Partial Public Class QUAVOTRA
     Private Function isNumeric(ByVal sChar As Char) As Boolean
         Dim iPos As Short = InStr(Text, ".")
         If sChar = "-" Then
-            Return (mAllowNegative And Me.SelectionStart = 0)
+            Return (mAllowNegative And Me.SelectionStart = 0 And Not (Text.StartsWith("-") And Me.SelectionLength = 0))
         ElseIf sChar = "." Then
             'There will only be one period and it will not be the leading char
             If Me.SelectionLength = 0 Then
