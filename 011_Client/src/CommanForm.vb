@@ -1572,6 +1572,8 @@ Public Class CommanForm
                     m_sExch = lDr(0).Item("Exch")
                     m_sExchType = lDr(0).Item("ExchType")
                     quavotraMobileNo.Text = lDr(0).Item("ScripCode")
+                    quavotraGr.Text = lDr(0).Item("Series")
+                    quavotraPANNo.Text = lDr(0).Item("Name")
                     m_lToken = lDr(0).Item("ScripCode")
                     Try
                         ' If the TickSize column is missing or cannot be read as Short, exchange N
