@@ -201,7 +201,7 @@ Partial Public Class GlobalBuySell
         Dim bMarketOrder As String = IIf(MyFunc.TextToDouble(quavotraLimitPriceMCX.Text) = 0, "Y", "N")
         Dim bStopLoss As String = IIf(cmbOrderType.Text = "SL", "Y", "N")
         Try
-            SaveModifyOrCancelOrder(LocalOrderID, ReqType, CLng(nudLotSize.Value), MyFunc.TextToDouble(quavotraDisLotMCX.Text), MyFunc.TextToDouble(quavotraLimitPriceMCX.Text) _
+            Return SaveModifyOrCancelOrder(LocalOrderID, ReqType, CLng(nudLotSize.Value), MyFunc.TextToDouble(quavotraDisLotMCX.Text), MyFunc.TextToDouble(quavotraLimitPriceMCX.Text) _
                    , bMarketOrder, bStopLoss, MyFunc.TextToDouble(quavotraTriggerPriceMCX.Text), OrdStatusSent25p, m_OldOrderNumber, m_OldBrokerOrderID, _
                    "D", sUniqueOrderID, [Enum].Parse(GetType(OrderValidity), cmbValidityMCX.Text, True), dtValidUpTo.Value)
         Catch ex As Exception
