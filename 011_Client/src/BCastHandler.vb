@@ -76,8 +76,8 @@ Public Class BCastHandler
                                     objPrevBcastData.OffRate, objPrevBcastData.OffQty, objTempBcastData.TotalBidQty, objTempBcastData.TotalOffQty)
 
                             End If
-                            BidRatePercent = ((objPrevBcastData.BidRate - objTempBcastData.BidRate) / objTempBcastData.BidRate) * 100.0
-                            OffRatePercent = ((objPrevBcastData.OffRate - objTempBcastData.OffRate) / objTempBcastData.OffRate) * 100.0
+                            BidRatePercent = If(objTempBcastData.BidRate <> 0, ((objPrevBcastData.BidRate - objTempBcastData.BidRate) / objTempBcastData.BidRate) * 100.0, 0.0)
+                            OffRatePercent = If(objTempBcastData.OffRate <> 0, ((objPrevBcastData.OffRate - objTempBcastData.OffRate) / objTempBcastData.OffRate) * 100.0, 0.0)
                             If BidRatePercent > 200 Or OffRatePercent > 200 Then
                                 WriteBroadCastData(objTempBcastData.Token, objTempBcastData.LastRate, objTempBcastData.BidRate, objTempBcastData.BidQty, objTempBcastData.OffRate, objTempBcastData.OffQty, objTempBcastData.Low, objTempBcastData.High, objTempBcastData.Open, objTempBcastData.Close, objTempBcastData.TotalQty, objTempBcastData.Time, objPrevBcastData.BidRate, objPrevBcastData.BidQty, _
                                     objPrevBcastData.OffRate, objPrevBcastData.OffQty, objTempBcastData.TotalBidQty, objTempBcastData.TotalOffQty)
