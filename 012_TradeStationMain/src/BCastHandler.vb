@@ -936,12 +936,10 @@ Public Class BCastHandler
                     alBCastdata1.Item(CStr(Rec.Token) & CStr(Exch) & CStr(ExchType)) = currentTick
                     If PrevTick.TotalQty >= currentTick.TotalQty Then currentTick.UseInTickList = False
 
-                    ' These are Double divisions, so no exception is raised. A zero previous rate
-                    ' gives Infinity, which is logged when the new rate is positive, or NaN, which
-                    ' never passes the test. For example, a previous bid of 100 and a new bid of
-                    ' 350 give 250, which is logged.
-                    Dim BidQtyPercent As Double = ((currentTick.BidRate - PrevTick.BidRate) / PrevTick.BidRate) * 100
-                    Dim OffQtyPercent As Double = ((currentTick.OffRate - PrevTick.OffRate) / PrevTick.OffRate) * 100
+                    ' A zero previous rate (no orders on that side) counts as no rise. For example,
+                    ' a previous bid of 100 and a new bid of 350 give 250, which is logged.
+                    Dim BidQtyPercent As Double = If(PrevTick.BidRate <> 0, ((currentTick.BidRate - PrevTick.BidRate) / PrevTick.BidRate) * 100, 0)
+                    Dim OffQtyPercent As Double = If(PrevTick.OffRate <> 0, ((currentTick.OffRate - PrevTick.OffRate) / PrevTick.OffRate) * 100, 0)
 
                     If BidQtyPercent > 200 Or OffQtyPercent > 200 Then
                         WriteBroadCastData(currentTick.Token, currentTick.LastRate, currentTick.BidRate, _
@@ -953,9 +951,9 @@ Public Class BCastHandler
                     End If
 
                     ' The reverse ratio catches falls: a previous rate of 350 and a new rate of
-                    ' 100 also give 250. A zero new rate gives Infinity or NaN in the same way.
-                    BidQtyPercent = ((PrevTick.BidRate - currentTick.BidRate) / currentTick.BidRate) * 100
-                    OffQtyPercent = ((PrevTick.OffRate - currentTick.OffRate) / currentTick.OffRate) * 100
+                    ' 100 also give 250. A zero new rate counts as no fall.
+                    BidQtyPercent = If(currentTick.BidRate <> 0, ((PrevTick.BidRate - currentTick.BidRate) / currentTick.BidRate) * 100, 0)
+                    OffQtyPercent = If(currentTick.OffRate <> 0, ((PrevTick.OffRate - currentTick.OffRate) / currentTick.OffRate) * 100, 0)
 
                     If BidQtyPercent > 200 Or OffQtyPercent > 200 Then
                         WriteBroadCastData(currentTick.Token, currentTick.LastRate, currentTick.BidRate, _
