@@ -3450,7 +3450,7 @@ Partial Class MainMDI
         Me.MainMenuStrip = Me.MenuStrip
         Me.Name = "MainMDI"
         Me.Text = "Trader Station"
-        Me.TransparencyKey = System.Drawing.Color.White
+        Me.TransparencyKey = System.Drawing.Color.Empty
         Me.WindowState = System.Windows.Forms.FormWindowState.Maximized
         Me.grbMessageBox.ResumeLayout(False)
         Me.grbMessageBox.PerformLayout()
