@@ -436,6 +436,8 @@ Partial Public Class GlobalBuySell
             Me.Close()
         Catch ex As Exception
             ErrorLog(ex.StackTrace, ex.ToString)
+        Finally
+            fC.Dispose()
         End Try
         btnSubmitMCX.Enabled = True
     End Sub
