@@ -217,4 +217,31 @@ Partial Public Class ClientTests
         Assert.False(bExtended)
         Assert.Equal(354, iDragged)
     End Sub
+
+    ' A watch saved as INFY, two codes no longer in the master, then TCS reopens with INFY's % change from its cached
+    ' close (1521 on 1500: 1.4) and its codes in row order (as its delete and save read them).
+    <Fact>
+    Public Sub ReopenedWatchShowsThePerCentChangeAndKeepsItsCodesInRowOrder()
+        Dim mw As MarketWatch = InfyWatch(354)
+        g_DSScripMaster.Tables(0).Rows.Add("11536", "A", "N", "C", "", "TCS", "TATA CONSULTANCY SERV LT", "EQ", "", 0, 1)
+        Dim i As Integer = alBCastScripCodes.IndexOf("1594NC")
+        If i < 0 Then alBCastScripCodes.Add("1594NC") : alBCastdata.Add(Nothing) : i = alBCastdata.Count - 1
+        alBCastdata(i) = New BcastData With {.Token = 1594, .Exch = "N"c, .ExchType = "C"c, .LastRate = 1521, .Close = 1500}
+        Dim saved As New MarketWatchWindow
+        saved.CraeteMyObject(mw)
+        GetType(MarketWatchWindow).GetField("sScripCode", Reflection.BindingFlags.Instance Or Reflection.BindingFlags.NonPublic).SetValue(saved, "1594,998,999,11536")
+        StopChart(mw)
+        mw.Close()
+        mw = New MarketWatch With {.MdiParent = frmMDI}
+        mw.Show()
+        saved.SetMaketWatch(mw)
+        Dim dChg As Double = CDbl(mw.Grid.Rows(1)(MarketWatch.cPCHG))
+        Dim rows As List(Of String) = Enumerable.Range(1, mw.Grid.Rows.Count - 1).Select(Function(r) CStr(mw.Grid.Rows(r)("Token"))).ToList
+        Dim codes As List(Of String) = mw.m_ScripCodes1.Cast(Of String).ToList
+        StopChart(mw)
+        mw.Close()
+        Assert.Equal(1.4, dChg, 2)
+        Assert.Equal({"1594", "11536"}, rows)
+        Assert.Equal(rows, codes)
+    End Sub
 End Class
