@@ -318,7 +318,6 @@ Imports Functions
                             Else
                                 .Item("%Chg") = 0.0
                             End If
-                            .Item("%Chg") = blrdcst.LastRate - blrdcst.Close
                             .Item("Value") = 0.0
                             .Item("High Open Interest") = 0
                             .Item("Low Open Interest") = 0
@@ -397,7 +396,6 @@ Imports Functions
                                     Else
                                         .Item("%Chg") = 0.0
                                     End If
-                                    .Item("%Chg") = blrdcst.LastRate - blrdcst.Close
                                     .Item("Value") = 0.0
                                     .Item("High Open Interest") = 0
                                     .Item("Low Open Interest") = 0
@@ -481,7 +479,6 @@ Imports Functions
                     Else
                         .Item("%Chg") = 0.0
                     End If
-                    .Item("%Chg") = blrdcst1.LastRate - blrdcst1.Close
                     .Item("Value") = 0.0
                     If IsDBNull(rowTrds(i1).Item("Units")) Then
                         .Item("Price Quatation Unit") = ""
@@ -495,7 +492,7 @@ Imports Functions
             MarketWatch.RequestForRate(rowTrds, True)
 
             If MarketWatch.Grid.Rows.Count > 1 Then
-                MarketWatch.Grid.Rows(0).Selected = True
+                MarketWatch.Grid.Rows(1).Selected = True
             End If
             ' The count excludes the header row.
             MarketWatch.Text = "Market Watch :: " & Me.sWindowName & " :: " & "[" & CInt(MarketWatch.Grid.Rows.Count - 1) & " Scrips] |"
