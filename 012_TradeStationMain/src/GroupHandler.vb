@@ -576,15 +576,23 @@ Module GroupHandler
     ''' ToSerialize ArrayList
     ''' </summary>
     Public Sub Serialize2File(ByVal ArrList As ArrayList, ByVal FileName As String)
-        ' File.Create truncates any existing file before writing. Errors are logged and passed on
-        ' to the caller, so a caller that returns True afterwards has written the file.
+        ' The list is written to a temporary file first, so a failed save leaves the old file as
+        ' it was. Errors are logged and passed on to the caller, so a caller that returns True
+        ' afterwards has written the file.
         Dim fs As System.IO.FileStream
         Try
             ' The file may live in a folder (Settings) that a fresh install does not have yet.
             System.IO.Directory.CreateDirectory(System.IO.Path.GetDirectoryName(FileName))
-            fs = System.IO.File.Create(FileName)
+            fs = System.IO.File.Create(FileName & ".tmp")
             Dim bf As New System.Runtime.Serialization.Formatters.Binary.BinaryFormatter
             bf.Serialize(fs, ArrList)
+            fs.Close()
+            fs = Nothing
+            If System.IO.File.Exists(FileName) Then
+                System.IO.File.Replace(FileName & ".tmp", FileName, Nothing)
+            Else
+                System.IO.File.Move(FileName & ".tmp", FileName)
+            End If
         Catch ex As Exception
             ErrorLog(ex.StackTrace, ex.ToString)
             Throw
@@ -600,9 +608,9 @@ Module GroupHandler
     ''' </summary>
     Private Function ReadBinaryFile(ByVal sFile As String, ByRef ArrList As ArrayList) As Boolean
         If File.Exists(sFile) Then
-            ' The stream is opened outside the Try. A failure to open an existing file therefore
-            ' propagates to the caller instead of returning False.
-            Dim fs As New IO.FileStream(sFile, IO.FileMode.Open)
+            ' The stream is opened outside the Try, for reading only. A failure to open an existing
+            ' file therefore propagates to the caller instead of returning False.
+            Dim fs As New IO.FileStream(sFile, IO.FileMode.Open, IO.FileAccess.Read, IO.FileShare.Read)
             Try
                 Dim bf As New BinaryFormatter
                 ' ArrList is replaced only when deserialization succeeds. On a False result the
@@ -627,9 +635,16 @@ Module GroupHandler
         Try
             ' The file may live in a folder (Settings) that a fresh install does not have yet.
             System.IO.Directory.CreateDirectory(System.IO.Path.GetDirectoryName(FileName))
-            fs = System.IO.File.Create(FileName)
+            fs = System.IO.File.Create(FileName & ".tmp")
             Dim bf As New System.Runtime.Serialization.Formatters.Binary.BinaryFormatter
             bf.Serialize(fs, HashTbl)
+            fs.Close()
+            fs = Nothing
+            If System.IO.File.Exists(FileName) Then
+                System.IO.File.Replace(FileName & ".tmp", FileName, Nothing)
+            Else
+                System.IO.File.Move(FileName & ".tmp", FileName)
+            End If
         Catch ex As Exception
             ErrorLog(ex.StackTrace, ex.ToString)
         Finally
@@ -646,7 +661,7 @@ Module GroupHandler
         ' Same contract as ReadBinaryFile: False for a missing or unreadable file, and HashTbl is
         ' assigned only on success.
         If File.Exists(sFile) Then
-            Dim fs As New IO.FileStream(sFile, IO.FileMode.Open)
+            Dim fs As New IO.FileStream(sFile, IO.FileMode.Open, IO.FileAccess.Read, IO.FileShare.Read)
             Try
                 Dim bf As New BinaryFormatter
                 HashTbl = bf.Deserialize(fs)
