@@ -227,6 +227,7 @@ Public Class frmBulkUpload
                 MsgBox("This is not a valid file format!", MsgBoxStyle.Critical, "Trade Station")
                 Call modWindows.UserActionLog("frmBulkUpload", "btnPreview_Click", "msg shown, This is not a valid file format!")
                 Me.Cursor = Cursors.Default
+                objReader.Close()
                 Exit Sub
             End If
 
@@ -236,10 +237,10 @@ Public Class frmBulkUpload
                     Dim sample() As String
                     Dim iCnt As Integer
                     Dim jj As Integer
-                    ' Every CRLF-separated entry counts toward the limit, blank ones included.
-                    ' Five orders that each end in CRLF split into 6 entries, so a file at exactly
-                    ' the limit with a trailing newline goes over it.
-                    line = Split(sAllOrders, vbCrLf)
+                    ' Every CRLF-separated entry counts toward the limit, blank ones inside the
+                    ' file included, but trailing line breaks are dropped first. Five orders that
+                    ' each end in CRLF split into 5 entries.
+                    line = Split(sAllOrders.TrimEnd(ControlChars.Cr, ControlChars.Lf), vbCrLf)
 
                     'TO CHECK NO OF ORDERS FOR CLIENT'S BULK UPLOAD
                     If line.Length > m_BulkOrderCnt And Not GlobalParam.iClientType = 15 Then
@@ -284,6 +285,8 @@ Public Class frmBulkUpload
                                     MsgBox("Kindly check the file parameters again, contains invalid Client code.", MsgBoxStyle.Critical, "Trade Station")
                                     Call modWindows.UserActionLog("frmBulkUpload", "btnPreview_Click", "msg shown, Kindly check the file parameters again, contains invalid Client code.")
                                     Me.Cursor = Cursors.Default
+                                    objReader.Close()
+                                    ReturnFalse()
                                     Exit Sub
                                 End If
                             End If
@@ -313,6 +316,7 @@ Public Class frmBulkUpload
                 End Try
 
             End If
+            objReader.Close()
             EnableDisableControls(True)
 
             btnPreview.Enabled = False
@@ -540,6 +544,11 @@ Public Class frmBulkUpload
                         If line.GetUpperBound(0) <> 9 And line.GetUpperBound(0) <> 10 Then
                             MsgBox("This is not a valid file format", MsgBoxStyle.Critical, "Trade Station")
                             Call modWindows.UserActionLog("frmBulkUpload", "btnSend_Click", "msg shown, This is not a valid file format")
+                            objReader.Close()
+                            DGView.Enabled = True
+                            btnCreateNSend.Enabled = True
+                            btnSave.Enabled = True
+                            EnableDisableControls(True)
                             Exit Sub
                         Else
                             ' Alias codes are allowed only for client type 15. Any other type with
@@ -547,6 +556,11 @@ Public Class frmBulkUpload
                             If Not GlobalParam.iClientType = 15 And line.GetUpperBound(0) = 10 AndAlso Not line(10).ToString = "" Then
                                 MsgBox("This is not a valid file format, kindly check." & vbCrLf & "You may have insufficient rights to use this file format!", MsgBoxStyle.Critical, "Trade Station")
                                 Call modWindows.UserActionLog("frmBulkUpload", "btnSend_Click", "msg shown, This is not a valid file format, kindly check." & vbCrLf & "You may have insufficient rights to use this file format! Alias Code (" & line(10).ToString & ") used by " & GlobalParam.stLogin.ClientCode)
+                                objReader.Close()
+                                DGView.Enabled = True
+                                btnCreateNSend.Enabled = True
+                                btnSave.Enabled = True
+                                EnableDisableControls(True)
                                 Exit Sub
                             Else
                                 'Validating the length of AliasCode only when ClientType is 15
@@ -635,8 +649,10 @@ Public Class frmBulkUpload
 ' orders.
 k_Last:
                     sRow = objReader.ReadLine()
-                    ' The pause blocks the UI thread between orders. With BulkUploadTime at 200, a
-                    ' file of 50 orders takes at least 10 seconds.
+                    ' The pause blocks the UI thread between orders, and messages are pumped first
+                    ' so the counts repaint. With BulkUploadTime at 200, a file of 50 orders takes
+                    ' at least 10 seconds.
+                    System.Windows.Forms.Application.DoEvents()
                     System.Threading.Thread.Sleep(GeneralSetting.BulkUploadTime)
                 End While
 
@@ -665,6 +681,10 @@ k_Last:
             If Not objReader Is Nothing Then
                 objReader.Close()
             End If
+            EnableDisableControls(True)
+            DGView.Enabled = True
+            btnCreateNSend.Enabled = True
+            btnSave.Enabled = True
 
         End Try
     End Sub
@@ -801,6 +821,12 @@ k_Last:
                     line = Split(Row, ",")
                     If line.GetUpperBound(0) <> 9 And line.GetUpperBound(0) <> 10 Then
                         MsgBox("This is not a valid file format", MsgBoxStyle.Critical, "Trader Station")
+                        objReader.Close()
+                        EnableDisableControls(True)
+                        DGView.Enabled = True
+                        btnCreateNSend.Enabled = True
+                        btnSave.Enabled = True
+                        Me.Cursor = Cursors.Default
                         Exit Sub
                     Else
                         For iCnt As Int16 = 0 To line.Length - 1
@@ -834,7 +860,7 @@ k_Last:
                         Else
                             iErrorCount += 1
                             lblErrCount.Text = "Error Count : " & iErrorCount
-                            MyFileIO.WriteToFile(sErrorFilePath, Trim(line(0).ToUpper) & "," & Trim(line(1).ToUpper) & "," & CLng(line(2)) & "," & CInt(line(3)) & "," & Trim(line(4).ToUpper) & "," & Trim(line(5).ToUpper) & "," & CDbl(line(6)) & "," & CInt(line(7)) & "," & CDbl(line(8)) & "," & IIf(bIsIOC = True, "1", "0") & "," & Trim(line(10).ToUpper) & sMessage & vbCrLf, False)
+                            MyFileIO.WriteToFile(sErrorFilePath, Trim(line(0).ToUpper) & "," & Trim(line(1).ToUpper) & "," & CLng(line(2)) & "," & CInt(line(3)) & "," & Trim(line(4).ToUpper) & "," & Trim(line(5).ToUpper) & "," & CDbl(line(6)) & "," & CInt(line(7)) & "," & CDbl(line(8)) & "," & IIf(bIsIOC = True, "1", "0") & "," & Trim(line(10).ToUpper) & "," & sMessage & vbCrLf, False)
                         End If
 
                     End If
@@ -1193,8 +1219,8 @@ k_Last:
             End If
 
 
-            ' Any non-blank stop loss, "0" included, blocks IOC on the same row.
-            If (e.ColumnIndex = 8 Or e.ColumnIndex = 9) AndAlso (DGView.Rows(e.RowIndex).Cells("SL_Rate").Value <> "" And DGView.Rows(e.RowIndex).Cells("ChkIOC").Value = 1) Then
+            ' A non-zero stop loss blocks IOC on the same row; "0" means no stop loss.
+            If (e.ColumnIndex = 8 Or e.ColumnIndex = 9) AndAlso (Val(DGView.Rows(e.RowIndex).Cells("SL_Rate").Value & "") <> 0 And DGView.Rows(e.RowIndex).Cells("ChkIOC").Value = 1) Then
                 MsgBox("IOC not allowed with Stop Loss!", MsgBoxStyle.Critical, "Trade Station")
                 DGView.Rows(e.RowIndex).Cells("ChkIOC").Value = Nothing
                 Exit Sub
