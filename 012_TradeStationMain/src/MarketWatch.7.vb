@@ -89,10 +89,10 @@ Partial Public Class MarketWatch
 
                 ' For these exchanges the time is updated only when the row has an expiry value.
                 If Grid.Rows(iIndex)(cExpiry) IsNot Nothing Then
-                    Grid.Rows(iIndex)(cTIME) = Format(Time, "hh:mm:ss")
+                    Grid.Rows(iIndex)(cTIME) = Format(Time, "HH:mm:ss")
                 End If
             Else
-                Grid.Rows(iIndex)(cTIME) = Format(Time, "hh:mm:ss")
+                Grid.Rows(iIndex)(cTIME) = Format(Time, "HH:mm:ss")
                 ' Example: AvgRate 250.5, TotalQty 4000 gives 1002.00.
                 Grid.Rows(iIndex)(cVALUE) = Format(AvgRate * TotalQty / 1000, sPriceFormat)
             End If
