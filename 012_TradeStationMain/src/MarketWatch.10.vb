@@ -194,8 +194,8 @@ Partial Public Class MarketWatch
                 ' The percentage arrives as a fraction, so 0.0125 shows as "1.25".
                 .Rows(RowNo).Item(cPCHG) = Format(dPerCnage * 100, "#0.00")
                 .Rows(RowNo).Item(cPRCLOSE) = CDbl(dPreviousClose)
-                ' "hh" is a 12-hour clock with no AM/PM marker, so 14:05:09 shows as 02:05:09.
-                .Rows(RowNo).Item(cTIME) = Format(dtTime, "hh:mm:ss")
+                ' "HH" is a 24-hour clock, so 14:05:09 shows as 14:05:09.
+                .Rows(RowNo).Item(cTIME) = Format(dtTime, "HH:mm:ss")
 
             End With
         Catch ex As Exception
