@@ -430,9 +430,9 @@ Public Class FrmNewMarketDepth
             Dim sScripKey As String
             Dim ctrScripMasterHashTbl As New ScripMasterForHashTbl
 
-            ' "hh" is the 12-hour clock. An empty time is left empty. An unparsable time throws,
+            ' "HH" is the 24-hour clock. An empty time is left empty. An unparsable time throws,
             ' and the update is dropped after logging.
-            If dtTime <> "" Then dtTime = Format(Convert.ToDateTime(dtTime), "hh:mm:ss")
+            If dtTime <> "" Then dtTime = Format(Convert.ToDateTime(dtTime), "HH:mm:ss")
             If Close = 0 Then
                 ' The key is code, then exchange, then segment, e.g. 500325 & "B" & "C" =
                 ' "500325BC". With no previous close and no cached entry, this update is not
