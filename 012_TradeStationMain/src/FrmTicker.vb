@@ -9,7 +9,7 @@ Public Class FrmTicker
             If m_TimeShown = False Then
                 ' Assigning Text replaces any earlier contents, so this runs before any quote is
                 ' appended.
-                txtTicker.Text = Format(GetDate(), "dd/MMM/yyyy hh:mm:ss") + "  -->   "
+                txtTicker.Text = Format(GetDate(), "dd/MMM/yyyy HH:mm:ss") + "  -->   "
                 m_TimeShown = True
             End If
             Dim Exchnage As Char
