@@ -1357,7 +1357,7 @@ Public Class SuperMultiple
                 sFormat = "#,#0.0000"
             End If
 
-            lblLTR.Text = "Last Trade " & LastQty & "@ Rs" & Format(LastRate, sFormat) & " at " & Format(Time, "hh:mm:ss")
+            lblLTR.Text = "Last Trade " & LastQty & "@ Rs" & Format(LastRate, sFormat) & " at " & Format(Time, "HH:mm:ss")
             lblPercentage.Text = p_sSign & Format(Difference, sFormat) & " (" & Format(Percent, "#0.00") & "% )"
             lblLastRate.Text = Format(LastRate, sFormat)
 
