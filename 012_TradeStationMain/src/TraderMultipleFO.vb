@@ -1067,8 +1067,8 @@ Public Class TraderMultipleFO
                     sFormat = "#,#0.0000"
                 End If
 
-                ' "hh" is a 12-hour clock with no AM/PM.
-                lblLTR.Text = "Last Trade " & LastQty & "@ Rs" & Format(LastRate, sFormat) & " at " & Format(Time, "hh:mm:ss")
+                ' "HH" is a 24-hour clock.
+                lblLTR.Text = "Last Trade " & LastQty & "@ Rs" & Format(LastRate, sFormat) & " at " & Format(Time, "HH:mm:ss")
 
                 lblPercentage.Text = sPrefix & Format(iChange, sFormat) & " (" & Format(pChange, "#0.00") & "% )"
                 lblLastRate.Text = Format(LastRate, sFormat)
