@@ -35,6 +35,24 @@ Public Class OrdersTests
         Assert.Equal("", Errors)
     End Sub
 
+    ' In the cash window the quantity, all selected as on entering it, takes no dot, and a price of
+    ' two decimals takes no third typed right after the dot; a digit over the selected decimals goes in.
+    <Fact>
+    Public Sub CashOrderBoxesTakeNoDecimalBeyondTheirPlaces()
+        OrderWindowForOdin(0, 2885, False, "N", "C", 2875, 0, "D", False, False)
+        Dim typed = Function(box As QUAVOTRA, c As Char, iStart As Integer, iLength As Integer) As Boolean
+                        box.Select(iStart, iLength)
+                        Dim e As New KeyPressEventArgs(c)
+                        GetType(Control).GetMethod("OnKeyPress", Reflection.BindingFlags.Instance Or Reflection.BindingFlags.NonPublic).Invoke(box, {e})
+                        Return Not e.Handled
+                    End Function
+        objOdinBuySell.quavotraTotalQty.Text = "3"
+        Assert.False(typed(objOdinBuySell.quavotraTotalQty, "."c, 0, 1))
+        objOdinBuySell.quavotraPrice.Text = "2800.25"
+        Assert.False(typed(objOdinBuySell.quavotraPrice, "3"c, 5, 0))
+        Assert.True(typed(objOdinBuySell.quavotraPrice, "3"c, 5, 2))
+    End Sub
+
     ' The order book's Modify and Cancel open the window on the order and change it.
     <Fact>
     Public Sub CashOrderIsModifiedThenCancelled()
