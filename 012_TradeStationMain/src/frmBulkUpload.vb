@@ -765,7 +765,7 @@ k_Last:
             ' Answering No leaves nothing written or sent.
             If MsgBox("Do you want to send the bulk orders?", MsgBoxStyle.YesNo + MsgBoxStyle.Information, "Trader Station") = MsgBoxResult.No Then Exit Sub
             Dim objSaveFile As New SaveFileDialog
-            Dim sDefaultName As String = "BulkUpload" & Format(GetDate(), "yyyyMMdd_hhmmss")
+            Dim sDefaultName As String = "BulkUpload" & Format(GetDate(), "yyyyMMdd_HHmmss")
             Me.Cursor = Cursors.WaitCursor
             objSaveFile.Filter = "txt files (*.txt)|*.txt"
             objSaveFile.FileName = sDefaultName
@@ -1003,7 +1003,7 @@ k_Last:
                 Exit Sub
             End If
             Dim objSaveFile As New SaveFileDialog
-            Dim sDefaultName As String = "BulkUpload" & Format(GetDate(), "yyyyMMddhhmmss")
+            Dim sDefaultName As String = "BulkUpload" & Format(GetDate(), "yyyyMMddHHmmss")
             Me.Cursor = Cursors.WaitCursor
             objSaveFile.Filter = "txt files (*.txt)|*.txt"
             objSaveFile.FileName = sDefaultName
