@@ -474,17 +474,24 @@ Module GroupHandler
         End Try
     End Function
     ''' <summary>
-    ''' IO.File.Create truncates an existing file before serializing, so a failure partway leaves it
-    ''' empty or partial. Errors are only logged, never rethrown, so callers still return True.
+    ''' The list is written to a temporary file first, so a failure partway leaves the old file as it
+    ''' was. Errors are only logged, never rethrown, so callers still return True.
     ''' </summary>
     Public Sub Serialize2File(ByVal ArrList As ArrayList, ByVal FileName As String)
         'serialize
         Dim fs As IO.FileStream = Nothing
         Dim bf As System.Runtime.Serialization.Formatters.Binary.BinaryFormatter
         Try
-            fs = IO.File.Create(FileName)
+            fs = IO.File.Create(FileName & ".tmp")
             bf = New System.Runtime.Serialization.Formatters.Binary.BinaryFormatter
             bf.Serialize(fs, ArrList)
+            fs.Close()
+            fs = Nothing
+            If IO.File.Exists(FileName) Then
+                IO.File.Replace(FileName & ".tmp", FileName, Nothing)
+            Else
+                IO.File.Move(FileName & ".tmp", FileName)
+            End If
         Catch ex As Exception
             ErrorLog(ex.StackTrace, ex.ToString())
         Finally
@@ -494,7 +501,7 @@ Module GroupHandler
     ' Function to Read from the file
     Private Function ReadBinaryFile(ByVal sFile As String, ByRef ArrList As ArrayList) As Boolean
         If IO.File.Exists(sFile) = True Then
-            Dim fs As New IO.FileStream(sFile, System.IO.FileMode.Open)
+            Dim fs As New IO.FileStream(sFile, System.IO.FileMode.Open, System.IO.FileAccess.Read, System.IO.FileShare.Read)
             Try
                 Dim bf As New System.Runtime.Serialization.Formatters.Binary.BinaryFormatter
 
