@@ -370,6 +370,8 @@ Partial Public Module Module1
 #End Region
 
 #Region "Public Function ErrorLog(), ActivityLogger()"
+    <ThreadStatic> Private m_InErrorLogRetry As Boolean
+
     Public Function ErrorLog(ByVal ClassNameFunctionName As String, ByVal ErrMessage As String) As Boolean
         Dim sErrMsg As String
         Try
@@ -380,7 +382,14 @@ Partial Public Module Module1
             Functions.MyFileIO.WriteToFile(g_ErrLog & "\ErrLog" & Format(Now, "yyyyMMdd") & ".txt", sErrMsg, False)
 
         Catch ex As Exception
-            ErrorLog(ex.StackTrace, ex.ToString)
+            If Not m_InErrorLogRetry Then
+                m_InErrorLogRetry = True
+                Try
+                    ErrorLog(ex.StackTrace, ex.ToString)
+                Finally
+                    m_InErrorLogRetry = False
+                End Try
+            End If
         End Try
     End Function
 
