@@ -24,7 +24,7 @@ Partial Public Class MainMDI
                 Dim bColor As Int16 = -1
                 Dim sMessage As String = ""
                 If bDisplay Then
-                    sMessage = Format(GetDate, "hh:mm:ss") & "  " & sData
+                    sMessage = Format(GetDate, "HH:mm:ss") & "  " & sData
                     ' Trims the board before adding, so its length stays bounded.
                     RemoveMessage()
                     UpdateConfirmation(sMessage)
@@ -47,7 +47,7 @@ Partial Public Class MainMDI
                         End If
                     End If
                     If fReports IsNot Nothing Then
-                        fReports.AddActivityLog(Format(GetDate, "hh:mm:ss") & "  " & sMessage, sClientCode)
+                        fReports.AddActivityLog(Format(GetDate, "HH:mm:ss") & "  " & sMessage, sClientCode)
                     End If
                 End If
 
