@@ -408,11 +408,11 @@ Partial Public Class GlobalBuySell
                 ' A change of exactly zero takes the else branch. It is shown in red with no plus
                 ' sign.
                 If dChange > 0 Then
-                    lblLTR.Text = "Last Trade " & BcastData.LastQty & "@ Rs" & Format(BcastData.LastRate, "#,##.00") & " at " & Format(BcastData.Time, "hh:mm:ss")
+                    lblLTR.Text = "Last Trade " & BcastData.LastQty & "@ Rs" & Format(BcastData.LastRate, "#,##.00") & " at " & Format(BcastData.Time, "HH:mm:ss")
                     lblPercentage.Text = "+" & Format(dChange, "#0.00") & " (" & Format(dChangePercent, "#0.00") & "% )"
                     lblPercentage.ForeColor = System.Drawing.Color.Green
                 Else
-                    lblLTR.Text = "Last Trade " & BcastData.LastQty & "@ Rs" & Format(BcastData.LastRate, "#,##.00") & " at " & Format(BcastData.Time, "hh:mm:ss")
+                    lblLTR.Text = "Last Trade " & BcastData.LastQty & "@ Rs" & Format(BcastData.LastRate, "#,##.00") & " at " & Format(BcastData.Time, "HH:mm:ss")
                     lblPercentage.Text = Format(dChange, "#0.00") & " (" & Format(dChangePercent, "#0.00") & "% )"
                     lblPercentage.ForeColor = System.Drawing.Color.Red
                 End If
