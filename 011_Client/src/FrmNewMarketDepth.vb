@@ -130,9 +130,9 @@ Public Class FrmNewMarketDepth
                 changeper = changeper / oDataBcast.Close * 100
 
                 If changeper > 0 Then
-                    LblLastRate.Text = oDataBcast.LastQty & "@ Rs" & Format(oDataBcast.LastRate, "#,##.00") & " at " & Format(oDataBcast.Time, "hh:mm:ss") & ", %:" & Format(changeper, "#0.00")
+                    LblLastRate.Text = oDataBcast.LastQty & "@ Rs" & Format(oDataBcast.LastRate, "#,##.00") & " at " & Format(oDataBcast.Time, "HH:mm:ss") & ", %:" & Format(changeper, "#0.00")
                 Else
-                    LblLastRate.Text = oDataBcast.LastQty & "@ Rs" & Format(oDataBcast.LastRate, "#,##.00") & " at " & Format(oDataBcast.Time, "hh:mm:ss") & ", %:" & Format(changeper, "#0.00")
+                    LblLastRate.Text = oDataBcast.LastQty & "@ Rs" & Format(oDataBcast.LastRate, "#,##.00") & " at " & Format(oDataBcast.Time, "HH:mm:ss") & ", %:" & Format(changeper, "#0.00")
                 End If
 
                 lblChangeP.Text = Format(changeper, "#0.00")
