@@ -193,7 +193,7 @@ Partial Public Class MarketWatch
                 ' Only broadcasts whose total quantity has grown refresh the row, so repeated or
                 ' older packets are skipped. Rows whose exchange is "N" refresh on every packet.
                 If Grid.Rows(iRowNo).Item(cTOTQTY) < brCash.TotalQty Or Grid.Rows(iRowNo).Item(cEXCH) = "N" Then
-                    Grid.Rows(iRowNo).Item(cTIME) = Format(brCash.Time, "hh:mm:ss")
+                    Grid.Rows(iRowNo).Item(cTIME) = Format(brCash.Time, "HH:mm:ss")
 
                     If Grid.Rows(iRowNo).Item(cEXCH) = "M" Then
                         strFilter = "ScripCode='" & brCash.Token & "'"
