@@ -295,8 +295,8 @@ Partial Public Class MarketWatch
             Grid.Rows(RowNo).Item(cLASTRATE) = dLastRate
             Grid.Rows(RowNo).Item(cPCHG) = dPerCnage
             Grid.Rows(RowNo).Item(cPRCLOSE) = dPreviousClose
-            ' "hh" is the 12-hour clock and has no AM/PM marker.
-            Grid.Rows(RowNo).Item(cTIME) = Format(dtTime, "hh:mm:ss")
+            ' "HH" is the 24-hour clock, so morning and afternoon times differ.
+            Grid.Rows(RowNo).Item(cTIME) = Format(dtTime, "HH:mm:ss")
         Catch ex As Exception
             Client.Module1.ErrorLog(ex.StackTrace, ex.ToString)
         End Try
