@@ -341,9 +341,9 @@ Partial Public Class MainMDI
 
                                 lvwitem.SubItems(.Columns("Broker OrderID").Index).Text = CLng(DR("BrokerOrderId"))
                                 lvwitem.SubItems(.Columns("Exchange OrderID").Index).Text = DR("ExchOrderId")
-                                ' ExchOrderTime is a count of seconds since 1980. "hh" is the
-                                ' 12-hour clock, so 14:05:09 shows as 02:05:09.
-                                lvwitem.SubItems(.Columns("Exchange Time").Index).Text = Format(Functions.MyFunc.SecondsFrom1980ToDt(CUInt(DR("ExchOrderTime"))), "hh:mm:ss")
+                                ' ExchOrderTime is a count of seconds since 1980. "HH" is the
+                                ' 24-hour clock, so 14:05:09 shows as 14:05:09.
+                                lvwitem.SubItems(.Columns("Exchange Time").Index).Text = Format(Functions.MyFunc.SecondsFrom1980ToDt(CUInt(DR("ExchOrderTime"))), "HH:mm:ss")
 
                                 ' With a DBNull validity both validity cells keep their previous
                                 ' text. Only GTD fills a date.
