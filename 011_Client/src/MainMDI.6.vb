@@ -196,10 +196,10 @@ Partial Public Class MainMDI
                     lstv = Nothing
 
                 ElseIf objFoNetposwindow.CurrentGridType = frmOdinNetposition.GridType.SingleSecurity Then
-                    ' The scrip code is the second space-separated word of the selected node. Text
-                    ' with fewer than two words throws and is logged. For any other grid type the
-                    ' code stays 0, yet the window still opens.
-                    intScripCode = Split(objFoNetposwindow.trvHeader.SelectedNode.Text, " ")(1)
+                    ' The scrip code is the last space-separated word of the selected node ("Name
+                    ' Code"; a name may hold spaces). For any other grid type the code stays 0, yet
+                    ' the window still opens.
+                    intScripCode = objFoNetposwindow.trvHeader.SelectedNode.Text.Substring(objFoNetposwindow.trvHeader.SelectedNode.Text.LastIndexOf(" "))
                 End If
                 dblRate = 0
                 bOpenWindow = True
