@@ -252,9 +252,9 @@ Partial Public Class MainMDI
                         If DR("ClientCode") <> frmIntOrdBk.cmbClient.Text Then Continue For
 
                     ElseIf frmIntOrdBk.cmbSymbol.SelectedIndex > 0 Then
-                        ' The second space-separated token of the symbol text is taken as the
-                        ' scrip code.
-                        If DR("ScripCode") <> Split(frmIntOrdBk.cmbSymbol.Text, " ")(1) Then Continue For
+                        ' The last space-separated token of the symbol text ("Name Code"; a name
+                        ' may hold spaces) is taken as the scrip code.
+                        If DR("ScripCode") <> frmIntOrdBk.cmbSymbol.Text.Substring(frmIntOrdBk.cmbSymbol.Text.LastIndexOf(" ") + 1) Then Continue For
                     End If
 
                     ' The last two rows of the grid are never compared against the trade.
