@@ -795,6 +795,7 @@ Partial Public Class GlobalBuySell
 
       Return SaveModifyOrCancelOrder(LocalOrderID, ReqType, lngTotalQty, 0, TextToDouble(quavotraLimitPriceFO.Text), bNeedPrice, bNeedStopLossPrice, TextToDouble(quavotraTriggerPriceFO.Text), OrdStatusSent25p, m_OldOrderNumber, m_OldBrokerOrderID, "D", sUniqueOrderID, Custom.OrderValidity.Day, GetDate())
     Catch ex As Exception
+      ErrorLog(ex.StackTrace, ex.ToString)
       Return False
     End Try
   End Function
