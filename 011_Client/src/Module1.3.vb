@@ -454,6 +454,7 @@ Partial Public Module Module1
             frmMDI.UpdateConfirmationInOrderWidow(dataRow(0), True, 0, newBrokerOrderId, 0)
             Return True
         Catch ex As Exception
+            ErrorLog(ex.StackTrace, ex.ToString)
             Return False
         End Try
     End Function
