@@ -78,10 +78,12 @@ Public Class GroupExplore
     End Property
 
     Private Sub GroupExplore_FormClosing(ByVal sender As Object, ByVal e As System.Windows.Forms.FormClosingEventArgs) Handles Me.FormClosing
-        ' Cancelling and hiding keeps this instance alive. Escape and TV1_DoubleClick both call
-        ' Me.Close and so only hide the form.
-        e.Cancel = True
-        Me.Hide()
+        ' When the user closes the form, cancelling and hiding keeps this instance alive. Escape
+        ' and TV1_DoubleClick both call Me.Close and so only hide the form.
+        If e.CloseReason = CloseReason.UserClosing Then
+            e.Cancel = True
+            Me.Hide()
+        End If
     End Sub
 
     Private Sub GroupExplore_KeyDown(ByVal sender As Object, ByVal e As System.Windows.Forms.KeyEventArgs) Handles Me.KeyDown
