@@ -431,7 +431,7 @@ Public Class ScripAdd
                         CmdAdd_Click(sender, e)
                     End If
                 Else
-                    sFilter = CreateEquityCondition1(2, "N", 0, TxtScripName.Text, CmbSeries.Text)
+                    sFilter = CreateEquityCondition1(2, CmbExch.Text.Substring(0, 1), 0, TxtScripName.Text, CmbSeries.Text)
                     If sFilter <> "" Then
                         FillEquityDataOnMDI(sFilter)
 
