@@ -106,7 +106,7 @@ Partial Public Module Module1
     End Function
 
     Public Function GetTimeF() As String
-        GetTimeF = Format(GetDate(), "hh:mm:ss")
+        GetTimeF = Format(GetDate(), "HH:mm:ss")
     End Function
 #End Region
 
