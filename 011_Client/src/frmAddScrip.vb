@@ -34,7 +34,7 @@ Public Class frmAddScrip
     End Sub
 
     ''' <summary>
-    ''' The close is cancelled and the form is hidden, so the caller can show the same instance
+    ''' A close by the user is cancelled and the form is hidden, so the caller can show the same instance
     ''' again. Load does not run again, so all state is reset here before hiding.
     ''' </summary>
     Private Sub frmAddScrip_FormClosing(ByVal sender As Object, ByVal e As System.Windows.Forms.FormClosingEventArgs) Handles Me.FormClosing
@@ -46,8 +46,10 @@ Public Class frmAddScrip
             ChkAllExp.Checked = False
             txtName.Text = ""
             lblCount.Text = "Count: " & Grid1.Rows.Count
-            e.Cancel = True
-            Me.Hide()
+            If e.CloseReason = CloseReason.UserClosing Then
+                e.Cancel = True
+                Me.Hide()
+            End If
         Catch ex As Exception
             ErrorLog(ex.StackTrace, ex.ToString)
         End Try
