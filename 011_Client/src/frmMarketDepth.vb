@@ -179,10 +179,12 @@ Public Class frmMarketDepth
 #Region " Events "
 
     Private Sub frmMarketDepth_FormClosing(ByVal sender As System.Object, ByVal e As System.Windows.Forms.FormClosingEventArgs) Handles MyBase.FormClosing
-        ' Closing only hides the form, so this instance and its labels are reused; Escape ends up
+        ' A close by the user only hides the form, so this instance and its labels are reused; Escape ends up
         ' here too.
-        e.Cancel = True
-        Me.Hide()
+        If e.CloseReason = CloseReason.UserClosing Then
+            e.Cancel = True
+            Me.Hide()
+        End If
     End Sub
 
     Private Sub Form1_KeyDown(ByVal sender As Object, ByVal e As System.Windows.Forms.KeyEventArgs) Handles MyBase.KeyDown
