@@ -10,10 +10,12 @@ Public Class frmMessages
     Private Delegate Sub cbWriteSys2(ByVal sData As String, ByVal bSelectTab As Boolean, ByVal bShowPopup As Boolean)
 #Region "Hide On Closing"
     Private Sub frmMessages_FormClosing(ByVal sender As Object, ByVal e As System.Windows.Forms.FormClosingEventArgs) Handles Me.FormClosing
-        ' Cancelling the close keeps this instance and its text alive so it can be shown again.
+        ' Cancelling a user's close keeps this instance and its text alive so it can be shown again.
         ' KeyPreview in the designer lets Escape reach the form first.
-        e.Cancel = True
-        Me.Hide()
+        If e.CloseReason = CloseReason.UserClosing Then
+            e.Cancel = True
+            Me.Hide()
+        End If
     End Sub
 
     Private Sub frmMessages_KeyDown(ByVal sender As Object, ByVal e As System.Windows.Forms.KeyEventArgs) Handles Me.KeyDown
