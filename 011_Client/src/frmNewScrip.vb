@@ -201,11 +201,13 @@ Public Class frmNewScrip
 
     Private Sub frmNewScrip_FormClosing(ByVal sender As Object, ByVal e As System.Windows.Forms.FormClosingEventArgs) Handles Me.FormClosing
         Try
-            ' Closing is cancelled and the form hidden, so the same instance is reused. Unlike
+            ' A close by the user is cancelled and the form hidden, so the same instance is reused. Unlike
             ' Cancel, closing through the window also drops the selected codes.
             m_sSelectdCodes.Clear()
-            e.Cancel = True
-            Me.Hide()
+            If e.CloseReason = CloseReason.UserClosing Then
+                e.Cancel = True
+                Me.Hide()
+            End If
         Catch ex As Exception
             ErrorLog(ex.StackTrace, ex.ToString)
         End Try
