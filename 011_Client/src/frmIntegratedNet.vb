@@ -775,6 +775,7 @@ Public Class frmIntegratedNet
                 Dim d As New cUpdateCurrentRate(AddressOf UpdatecurrentRate)
                 Me.Invoke(d, New Object() {iScripCode, Exch, ExchType})
             Else
+                m_bReturnValue = False
                 iLoop = 0
 
                 ' Broadcast entries are keyed by scrip code, exchange and segment run together.
