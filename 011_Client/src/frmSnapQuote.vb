@@ -259,9 +259,9 @@ Public Class frmSnapQuote
                 lblSellQty.Text = SellQty
                 lblSellPrice.Text = CDbl(Format(SellPrice / 100, "#0.00"))
                 lblCurrentPrice.Text = Format(LastRate / 100, "#0.00")
-                ' "hh" is the 12-hour hour, so 14:05:09 is kept as 02:05:09. This is the time that
+                ' "HH" is the 24-hour hour, so 14:05:09 stays 14:05:09. This is the time that
                 ' F5 passes on to market depth.
-                m_Time = Format(CDate(sTime), "hh:mm:ss")
+                m_Time = Format(CDate(sTime), "HH:mm:ss")
             End If
         Catch ex As Exception
             ErrorLog(ex.StackTrace, ex.ToString)
@@ -290,7 +290,7 @@ Public Class frmSnapQuote
                     lblSellQty.Text = stArrExch.OffQty
                     lblSellPrice.Text = stArrExch.OffRate
                     lblCurrentPrice.Text = stArrExch.LastRate
-                    m_Time = Format(stArrExch.Time, "hh:mm:ss")
+                    m_Time = Format(stArrExch.Time, "HH:mm:ss")
                 End If
             End If
         Catch ex As Exception
