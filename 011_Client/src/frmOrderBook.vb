@@ -664,9 +664,8 @@ Public Class frmOrderBook
                         End If
                         NewIt.SubItems(lstvGrid.Columns(m_BrokerOrderID).Index).Text = CLng(.Item("BrokerOrderId"))
                         NewIt.SubItems(lstvGrid.Columns(m_ExchangeOrderID).Index).Text = .Item("ExchOrderId")
-                        ' The value is seconds counted from 1980. "hh" is the 12-hour clock and no
-                        ' AM/PM is written.
-                        NewIt.SubItems(lstvGrid.Columns(m_LastExchangeTime).Index).Text = Format(MyFunc.SecondsFrom1980ToDt(.Item("ExchOrderTime")), "hh:mm:ss")
+                        ' The value is seconds counted from 1980. "HH" is the 24-hour clock.
+                        NewIt.SubItems(lstvGrid.Columns(m_LastExchangeTime).Index).Text = Format(MyFunc.SecondsFrom1980ToDt(.Item("ExchOrderTime")), "HH:mm:ss")
                         ' A null validity leaves both cells empty. Only GTD fills the date, from
                         ' OrderValidityUpTo.
                         If Not IsDBNull(.Item(m_OrderValidity)) Then
