@@ -530,7 +530,7 @@ skipCheck:
 
             Dim lSFD As SaveFileDialog
             Dim FileName As String
-            Dim sFileName As String = "BulkUpload" & Format(GetDate(), "yyyyMMdd_hhmmss")
+            Dim sFileName As String = "BulkUpload" & Format(GetDate(), "yyyyMMdd_HHmmss")
 
             Me.Cursor = Cursors.WaitCursor
             lSFD = New SaveFileDialog()
@@ -758,7 +758,7 @@ SkipError:
 
             Dim lSFD As SaveFileDialog
             Dim FileName As String
-            Dim sFileName As String = "BulkUpload" & Format(GetDate(), "yyyyMMddhhmmss")
+            Dim sFileName As String = "BulkUpload" & Format(GetDate(), "yyyyMMddHHmmss")
 
             Me.Cursor = Cursors.WaitCursor
             lSFD = New SaveFileDialog()
