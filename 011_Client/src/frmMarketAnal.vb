@@ -649,13 +649,15 @@ Public Class frmMarketAnal
     End Sub
 
     ''' <summary>
-    ''' Closing only hides the form and stops the analyzer broadcast; the instance is kept and
+    ''' A close by the user only hides the form and stops the analyzer broadcast; the instance is kept and
     ''' reused. VisibleChanged restarts the broadcast when the form is shown again.
     ''' </summary>
     Private Sub frmMarketAnal_FormClosing(ByVal sender As Object, ByVal e As System.Windows.Forms.FormClosingEventArgs) Handles Me.FormClosing
-        RequestForBroadCast(False)
-        e.Cancel = True
-        Me.Visible = False
+        If e.CloseReason = CloseReason.UserClosing Then
+            RequestForBroadCast(False)
+            e.Cancel = True
+            Me.Visible = False
+        End If
     End Sub
 
     Private Sub frmMarketAnal_Load(ByVal sender As Object, ByVal e As System.EventArgs) Handles MyBase.Load
