@@ -232,11 +232,7 @@ Module modSettings
             formatter.Serialize(fs, ArrList)
             fs.Close()
             fs = Nothing
-            If File.Exists(FileName) Then
-                File.Replace(tmpFile, FileName, Nothing)
-            Else
-                File.Move(tmpFile, FileName)
-            End If
+            MyFileIO.ReplaceFile(tmpFile, FileName)
         Catch ex As Exception
             ' Failures are only logged; the caller is not told.
             ErrorLog("GroupHandler", "Serialize2File", ex.ToString)

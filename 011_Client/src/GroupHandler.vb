@@ -487,11 +487,7 @@ Module GroupHandler
             bf.Serialize(fs, ArrList)
             fs.Close()
             fs = Nothing
-            If IO.File.Exists(FileName) Then
-                IO.File.Replace(FileName & ".tmp", FileName, Nothing)
-            Else
-                IO.File.Move(FileName & ".tmp", FileName)
-            End If
+            MyFileIO.ReplaceFile(FileName & ".tmp", FileName)
         Catch ex As Exception
             ErrorLog(ex.StackTrace, ex.ToString())
         Finally

@@ -588,11 +588,7 @@ Module GroupHandler
             bf.Serialize(fs, ArrList)
             fs.Close()
             fs = Nothing
-            If System.IO.File.Exists(FileName) Then
-                System.IO.File.Replace(FileName & ".tmp", FileName, Nothing)
-            Else
-                System.IO.File.Move(FileName & ".tmp", FileName)
-            End If
+            MyFileIO.ReplaceFile(FileName & ".tmp", FileName)
         Catch ex As Exception
             ErrorLog(ex.StackTrace, ex.ToString)
             Throw
@@ -640,11 +636,7 @@ Module GroupHandler
             bf.Serialize(fs, HashTbl)
             fs.Close()
             fs = Nothing
-            If System.IO.File.Exists(FileName) Then
-                System.IO.File.Replace(FileName & ".tmp", FileName, Nothing)
-            Else
-                System.IO.File.Move(FileName & ".tmp", FileName)
-            End If
+            MyFileIO.ReplaceFile(FileName & ".tmp", FileName)
         Catch ex As Exception
             ErrorLog(ex.StackTrace, ex.ToString)
         Finally

@@ -140,4 +140,14 @@ Public Class MyFileIO
         End Try
         Return False
     End Function
+    ''' <summary>
+    ''' Puts sNewFile in the place of sFile, which need not exist yet.
+    ''' </summary>
+    Public Shared Sub ReplaceFile(ByVal sNewFile As String, ByVal sFile As String)
+        If File.Exists(sFile) Then
+            File.Replace(sNewFile, sFile, Nothing)
+        Else
+            File.Move(sNewFile, sFile)
+        End If
+    End Sub
 End Class

@@ -569,11 +569,7 @@ Module GroupHandler
             BFormatter.Serialize(FStreammwmain, ArrList)
             FStreammwmain.Close()
             FStreammwmain = Nothing
-            If System.IO.File.Exists(FileName) Then
-                System.IO.File.Replace(FileName & ".tmp", FileName, Nothing)
-            Else
-                System.IO.File.Move(FileName & ".tmp", FileName)
-            End If
+            MyFileIO.ReplaceFile(FileName & ".tmp", FileName)
         Catch ex As Exception
             ErrorLog(ex.StackTrace, ex.ToString)
         Finally
