@@ -73,12 +73,7 @@ Public Class FrmBrowser
 
                 oChrome.pURL = p_Url
                 oChrome.Html = _html
-                ' Non-blank Html takes precedence over pURL.
-                If (_html IsNot Nothing AndAlso _html.Trim() <> "") Then
-                    oChrome.NavigateWithHtml()
-                Else
-                    oChrome.Navigate()
-                End If
+                NavigateBrowser()
             Else
                 lblClientCode.Visible = True
                 atbclientcode.Visible = True
@@ -149,17 +144,23 @@ Public Class FrmBrowser
                 oChrome.pClientcode = atbclientcode.Text.ToUpper()
             End If
 
-            ' Non-blank Html takes precedence over pURL.
-            If (_html IsNot Nothing AndAlso _html.Trim() <> "") Then
-                oChrome.NavigateWithHtml()
-            Else
-                oChrome.Navigate()
-            End If
+            NavigateBrowser()
 
 
         Catch ex As Exception
             ErrorLog(ex.StackTrace, ex.ToString)
         End Try
+    End Sub
+
+    ''' <summary>
+    ''' Non-blank Html takes precedence over pURL.
+    ''' </summary>
+    Private Sub NavigateBrowser()
+        If (_html IsNot Nothing AndAlso _html.Trim() <> "") Then
+            oChrome.NavigateWithHtml()
+        Else
+            oChrome.Navigate()
+        End If
     End Sub
 
 End Class
