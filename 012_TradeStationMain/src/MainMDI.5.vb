@@ -38,9 +38,7 @@ Partial Public Class MainMDI
 
             frmMarketWatch.Show()
 
-            If g_LastMWSetting Is Nothing And (g_OrderRequestCode.ToUpper() = "GUEST") Then
-                frmMarketWatch.StartPosition = FormStartPosition.CenterScreen
-            ElseIf g_LastMWSetting IsNot Nothing Then
+            If g_LastMWSetting IsNot Nothing Then
                 ' The saved layout is applied once, to this window only, and then cleared, so
                 ' later new market watches open without it.
                 g_LastMWSetting.ScripCodesSet = ""
