@@ -360,9 +360,7 @@ Public Class frmMessages
                     ' lets other queued events run in the middle of the load.
                     System.Windows.Forms.Application.DoEvents()
                 End While
-                Dim sLive As String = ""
-                If txt5pcalls.Text.EndsWith(sShown) Then sLive = txt5pcalls.Text.Substring(0, txt5pcalls.Text.Length - sShown.Length)
-                txt5pcalls.Text = sLive & sDate
+                txt5pcalls.Text = LinesAddedSince(txt5pcalls.Text, sShown) & sDate
                 str.Close()
             End If
 
@@ -377,9 +375,7 @@ Public Class frmMessages
                     sMessage = str.ReadLine()
                     System.Windows.Forms.Application.DoEvents()
                 End While
-                Dim sLive As String = ""
-                If txtFOCalls.Text.EndsWith(sShown) Then sLive = txtFOCalls.Text.Substring(0, txtFOCalls.Text.Length - sShown.Length)
-                txtFOCalls.Text = sLive & sDate
+                txtFOCalls.Text = LinesAddedSince(txtFOCalls.Text, sShown) & sDate
                 str.Close()
             End If
 
@@ -394,9 +390,7 @@ Public Class frmMessages
                     sMessage = str.ReadLine()
                     System.Windows.Forms.Application.DoEvents()
                 End While
-                Dim sLive As String = ""
-                If txtMarketNews.Text.EndsWith(sShown) Then sLive = txtMarketNews.Text.Substring(0, txtMarketNews.Text.Length - sShown.Length)
-                txtMarketNews.Text = sLive & sDate
+                txtMarketNews.Text = LinesAddedSince(txtMarketNews.Text, sShown) & sDate
                 str.Close()
             End If
 
@@ -404,6 +398,14 @@ Public Class frmMessages
             ErrorLog(ex.StackTrace, ex.ToString)
         End Try
     End Sub
+
+    ''' <summary>
+    ''' The lines added at the top of a box since its text was sShown, so a reload keeps them.
+    ''' </summary>
+    Private Function LinesAddedSince(ByVal sNow As String, ByVal sShown As String) As String
+        If sNow.EndsWith(sShown) Then Return sNow.Substring(0, sNow.Length - sShown.Length)
+        Return ""
+    End Function
 
     Private Sub frmMessages_ResizeEnd(ByVal sender As Object, ByVal e As System.EventArgs) Handles MyBase.ResizeEnd
         Try
