@@ -394,8 +394,7 @@ Public Class frmOrderComm
         sMarketOrder = IIf(TextToDouble(quavotraLimitPrice.Text) = 0, "Y", "N")
         sStopLossOrder = IIf(cmbOrderType.Text = "SL", "Y", "N")
         Try
-            SaveModifyOrCancelOrder(LocalOrderID, ReqType, nudLotSize.Value, TextToDouble(quavotraDisLot.Text), TextToDouble(quavotraLimitPrice.Text), sMarketOrder, sStopLossOrder, TextToDouble(quavotraTriggerPrice.Text), OrdStatusSent25p, m_OldOrderNumber, m_OldBrokerOrderID, "D", sUniqueOrderID, cmbValidity.SelectedIndex, dtValidUpTo.Value)
-            ModifyOrCancelOrder = True
+            ModifyOrCancelOrder = SaveModifyOrCancelOrder(LocalOrderID, ReqType, nudLotSize.Value, TextToDouble(quavotraDisLot.Text), TextToDouble(quavotraLimitPrice.Text), sMarketOrder, sStopLossOrder, TextToDouble(quavotraTriggerPrice.Text), OrdStatusSent25p, m_OldOrderNumber, m_OldBrokerOrderID, "D", sUniqueOrderID, cmbValidity.SelectedIndex, dtValidUpTo.Value)
         Catch ex As Exception
             ErrorLog(ex.StackTrace, ex.ToString)
             ModifyOrCancelOrder = False

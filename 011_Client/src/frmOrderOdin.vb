@@ -771,9 +771,8 @@ Public Class frmOrderOdin
             ' traded quantity plus the quantity entered. For example, 40 already traded and 60
             ' entered gives 100.
             DecTotalQty = m_PreviousTradeQty + DecTotalQty
-            SaveModifyOrCancelOrder(LocalOrderID, ReqType, DecTotalQty, TextToDouble(quavotraDisqty.Text), TextToDouble(quavotraPrice.Text), sMarketOrder, sISO, TextToDouble(quavotraTrigPrice.Text), OrdStatusSent25p, m_OldOrderNumber, m_OldBrokerOrderID, sOrderFor, _
+            Return SaveModifyOrCancelOrder(LocalOrderID, ReqType, DecTotalQty, TextToDouble(quavotraDisqty.Text), TextToDouble(quavotraPrice.Text), sMarketOrder, sISO, TextToDouble(quavotraTrigPrice.Text), OrdStatusSent25p, m_OldOrderNumber, m_OldBrokerOrderID, sOrderFor, _
                                     UniqueOrderID, Custom.OrderValidity.Day, GetDate)
-            Return True
         Catch ex As Exception
             ErrorLog(ex.StackTrace, ex.ToString)
             Return False
