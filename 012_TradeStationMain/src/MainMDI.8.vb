@@ -343,11 +343,11 @@ Partial Public Class MainMDI
     End Sub
     Private Sub SetFocusInMW()
         Try
-            ' When no form of the application is active, ActiveForm is Nothing and the resulting
+            ' When no MDI child is active, ActiveMdiChild is Nothing and the resulting
             ' exception is only logged.
-            If Form.ActiveForm.Name.ToUpper = "Marketwatch".ToUpper Then
+            If Me.ActiveMdiChild.Name.ToUpper = "Marketwatch".ToUpper Then
                 Dim frmM As MarketWatch
-                frmM = Form.ActiveForm
+                frmM = CType(Me.ActiveMdiChild, MarketWatch)
                 frmM.Focus()
             End If
         Catch ex As Exception
