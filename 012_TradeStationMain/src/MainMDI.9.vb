@@ -237,8 +237,9 @@ Partial Public Class MainMDI
 
         Try
 
-            ' Each click opens a fresh mapping window. The earlier reference is only released.
+            ' Each click opens a fresh mapping window. The earlier window is closed first.
             If objMapClient IsNot Nothing Then
+                objMapClient.Close()
                 objMapClient = Nothing
             End If
 
@@ -426,6 +427,7 @@ Partial Public Class MainMDI
             ' outage can open a new one.
             frmMessageForm.ShowDialog()
 
+            frmMessageForm.Dispose()
             frmMessageForm = Nothing
 
         Catch ex As Exception
