@@ -56,8 +56,10 @@ Public Class MarginTransfer
             If m_IsFormLoading Then Return
             If e.ColumnIndex = 0 And e.RowIndex >= 0 Then
                 For Each row As DataGridViewRow In grdauthorize.Rows
-                    Total += grdauthorize.Rows.Item(e.RowIndex).Cells("TransferQty").Value
-                    TotalValue += grdauthorize.Rows.Item(e.RowIndex).Cells("MarginQty").Value * grdauthorize.Rows.Item(e.RowIndex).Cells("Rate").Value
+                    If Convert.ToBoolean(row.Cells("All").Value) = True Then
+                        Total += row.Cells("TransferQty").Value
+                        TotalValue += row.Cells("TransferQty").Value * row.Cells("Rate").Value
+                    End If
                 Next
                 ' The tick is copied from EditedFormattedValue into Value so the check below reads
                 ' the state just clicked. Together with the commit in
@@ -93,7 +95,11 @@ Public Class MarginTransfer
 
                 Else
                     updatedvalue -= grdauthorize.Rows.Item(e.RowIndex).Cells("TransferQty").Value * grdauthorize.Rows.Item(e.RowIndex).Cells("Rate").Value
-                    lblvalidation.Text = ""
+                    If TotalValue > 200000 Then
+                        lblvalidation.Text = "You can only authorise upto 2Lacs value at a time"
+                    Else
+                        lblvalidation.Text = ""
+                    End If
                     lblmrgnval.Text = "Total Margin transfer value " + Format(Math.Round(updatedvalue, 2), "#,##0.00") & vbCrLf & "You can only authorise upto 2Lacs value at a time"
 
 
@@ -134,9 +140,9 @@ Public Class MarginTransfer
                 ElseIf intValueRun > 0 Or intValueRun <= intValueAvailQty Then
                     grdauthorize.Rows.Item(e.RowIndex).Cells("TransferQty").Value = intValueRun
                     grdauthorize.Rows.Item(e.RowIndex).Cells("AuthorizeValue").Value = Format((intValueRun * grdauthorize.Rows.Item(e.RowIndex).Cells("Rate").Value), "#,##0.00")
+                    updatedvalue = 0
                     For Each dr As DataGridViewRow In grdauthorize.Rows
                         If Convert.ToBoolean(dr.Cells("All").Value) = True Then
-                            updatedvalue = 0
                             updatedvalue1 += dr.Cells("TransferQty").Value * dr.Cells("Rate").Value
                             updatedvalue += dr.Cells("TransferQty").Value * dr.Cells("Rate").Value
                             lblmrgnval.Text = "Total Margin transfer value " + Format(Math.Round(updatedvalue, 2), "#,##0.00") & vbCrLf & "You can only authorise upto 2Lacs value at a time"
@@ -261,26 +267,32 @@ Public Class MarginTransfer
                 newStream.Write(byteData, 0, byteData.Length)
                 newStream.Close()
             End Using
-            Dim Httpresponse As HttpWebResponse = URI.GetResponse()
-            ' The reply is decoded as Windows-1252, even though the request body is UTF-8.
-            Dim enc As System.Text.Encoding = System.Text.Encoding.GetEncoding(1252)
-            Dim loResponseStream As StreamReader = New StreamReader(Httpresponse.GetResponseStream, enc)
-            Dim Response As String = loResponseStream.ReadToEnd
+            Dim Response As String
+            Using Httpresponse As HttpWebResponse = URI.GetResponse()
+                ' The reply is decoded as Windows-1252, even though the request body is UTF-8.
+                Dim enc As System.Text.Encoding = System.Text.Encoding.GetEncoding(1252)
+                Using loResponseStream As StreamReader = New StreamReader(Httpresponse.GetResponseStream, enc)
+                    Response = loResponseStream.ReadToEnd
+                End Using
+            End Using
             Dim js As New JavaScriptSerializer()
             Dim objResp As Custom.PostDataToCDSLRes = js.Deserialize(Of Custom.PostDataToCDSLRes)(Response)
             Dim frmwebBrowser As New frmwebBrowser
             Dim result As String
             ' Only Status 0 opens the depository page in an MDI child browser. Any other status,
-            ' or an empty reply, shows the user nothing.
+            ' or an empty reply, shows the user a message.
             If objResp IsNot Nothing AndAlso objResp.body.Status = 0 Then
                 result = My.Forms.MainMDI.RedirectAndPOSTPostDataToCDSL(objResp.body.PostURL, objResp)
                 frmwebBrowser.MdiParent = frmMDI
                 frmwebBrowser.Show()
                 frmwebBrowser.thrOpenPostFormeDIS(result)
+            Else
+                MsgBox("Unable to process your authorization request.Please try later.")
             End If
 
         Catch ex As Exception
             Call ErrorLog(ex.StackTrace, ex.ToString)
+            MsgBox("Unable to process your authorization request.Please try later.")
         End Try
     End Sub
 
@@ -333,10 +345,13 @@ Public Class MarginTransfer
                 newStream.Write(byteData, 0, byteData.Length)
                 newStream.Close()
             End Using
-            Dim Httpresponse As HttpWebResponse = URI.GetResponse()
-            Dim enc As System.Text.Encoding = System.Text.Encoding.GetEncoding(1252)
-            Dim loResponseStream As StreamReader = New StreamReader(Httpresponse.GetResponseStream, enc)
-            Dim Response As String = loResponseStream.ReadToEnd
+            Dim Response As String
+            Using Httpresponse As HttpWebResponse = URI.GetResponse()
+                Dim enc As System.Text.Encoding = System.Text.Encoding.GetEncoding(1252)
+                Using loResponseStream As StreamReader = New StreamReader(Httpresponse.GetResponseStream, enc)
+                    Response = loResponseStream.ReadToEnd
+                End Using
+            End Using
             Dim js As New JavaScriptSerializer()
             Dim objResp As Custom.DPHoldingRes = js.Deserialize(Of Custom.DPHoldingRes)(Response)
             If objResp IsNot Nothing Then
@@ -363,9 +378,11 @@ Public Class MarginTransfer
             ' Only the "mnuMargint" menu value goes on to calculateMargin. Any other value fills
             ' the grid without showing the form.
             If (menu = "mnuMargint") Then
-                ' If the reply is null, objResp.body throws here and the form is never shown. A
+                ' If the reply is null, a message is shown and the form is not shown. A
                 ' count above 5 neither closes the form nor shows it.
-                If objResp.body.NoOfTimeTrans = 5 Then
+                If objResp Is Nothing Then
+                    MsgBox("Unable to fetch your holdings.Please try later.")
+                ElseIf objResp.body.NoOfTimeTrans = 5 Then
                     MsgBox("You have exceeded maximum limit of 5 transactions a day set by CDSL.Please try to transfer tomorrow.")
                     Me.Close()
 
@@ -492,10 +509,13 @@ Public Class MarginTransfer
                     newStream.Write(byteData, 0, byteData.Length)
                     newStream.Close()
                 End Using
-                Dim Httpresponse As HttpWebResponse = URI.GetResponse()
-                Dim enc As System.Text.Encoding = System.Text.Encoding.GetEncoding(1252)
-                Dim loResponseStream As StreamReader = New StreamReader(Httpresponse.GetResponseStream, enc)
-                Dim Response As String = loResponseStream.ReadToEnd
+                Dim Response As String
+                Using Httpresponse As HttpWebResponse = URI.GetResponse()
+                    Dim enc As System.Text.Encoding = System.Text.Encoding.GetEncoding(1252)
+                    Using loResponseStream As StreamReader = New StreamReader(Httpresponse.GetResponseStream, enc)
+                        Response = loResponseStream.ReadToEnd
+                    End Using
+                End Using
                 Dim js As New JavaScriptSerializer()
 
                 Dim objResp As Custom.GenerateBOPinRes = js.Deserialize(Of Custom.GenerateBOPinRes)(Response)
