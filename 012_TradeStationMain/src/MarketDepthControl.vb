@@ -181,11 +181,11 @@ Public Class MarketDepthControl
             CreateLabel(lblMD(cLBLBIDHDR), aColPosn(nC), nY, nHdrWidth - 4, nHeight, ContentAlignment.MiddleCenter)
             ' The font is set after CreateLabel, which would otherwise reset it to the plain table
             ' font.
-            lblMD(cLBLBIDHDR).Font = New Font(F.FontFamily, F.Size + 1, FontStyle.Bold)
+            SetLabelFont(lblMD(cLBLBIDHDR), New Font(F.FontFamily, F.Size + 1, FontStyle.Bold))
             lblMD(cLBLBIDHDR).BringToFront()
             nC = 3
             CreateLabel(lblMD(cLBLASKHDR), aColPosn(nC), nY, nTableSize - 1 - nHdrWidth + 6, nHeight, ContentAlignment.MiddleCenter)
-            lblMD(cLBLASKHDR).Font = New Font(F.FontFamily, F.Size + 1, FontStyle.Bold)
+            SetLabelFont(lblMD(cLBLASKHDR), New Font(F.FontFamily, F.Size + 1, FontStyle.Bold))
             For nCol = 0 To 5
                 ' Each row starts nHeight - 2 below the previous one, plus 1 for the first two
                 ' rows, so rows overlap. With nHeight 15, rows start at 14, 28, 41, 54, 67 and 80.
@@ -206,7 +206,7 @@ Public Class MarketDepthControl
     Private Sub CreateLabel(ByVal keyLabel As System.Windows.Forms.Label, ByVal nX As Int16, ByVal nY As Int16, ByVal nW As Int16, ByVal nH As Int16, Optional ByVal nAlignment As Int32 = ContentAlignment.MiddleRight, Optional ByVal bData As Boolean = False)
         Try
             With keyLabel
-                .Font = New Font(F.FontFamily, F.Size)
+                SetLabelFont(keyLabel, New Font(F.FontFamily, F.Size))
                 If bData = True Then
                     .BackColor = Color.FromArgb(255, 255, 255, 255)
                     .ForeColor = Color.FromArgb(50, 53, 58)
@@ -223,6 +223,11 @@ Public Class MarketDepthControl
         Catch ex As Exception
             Call ErrorLog(ex.StackTrace, ex.ToString)
         End Try
+    End Sub
+    Private Sub SetLabelFont(ByVal keyLabel As Label, ByVal newFont As Font)
+        Dim oldFont As Font = keyLabel.Font
+        keyLabel.Font = newFont
+        If oldFont IsNot Nothing AndAlso oldFont IsNot keyLabel.Font AndAlso oldFont IsNot Panel1.Font Then oldFont.Dispose()
     End Sub
     Private Sub PopulateLabelsOnce()
         Try
@@ -410,6 +415,7 @@ Public Class MarketDepthControl
         Dim objLabel As Label, nCtr As Int32
         Try
 
+            F.Dispose()
             F = New Font("Arial", nFontSize)
             nTableSize = CShort(nDefnTableSize * nFontSize / 8)
             nHeight = 20
@@ -470,6 +476,7 @@ Public Class MarketDepthControl
             'in case font size is changed, the column widths are maxintained in the form of ratio
             'The ratio is checked from column array and maintained. Additionally, font size is made
             'operational by DefnTableSize making it reader before the constants values change
+            F.Dispose()
             F = New Font("Arial", nFontSize)
             nTableSize = CShort(nDefnTableSize * nFontSize / 8)
             nHeight = CShort(F.Height)
