@@ -219,16 +219,16 @@ Partial Public Class MarketWatch
             Dim strForm As New StringBuilder()
 
             strForm.Append("<form id='" & formID & "' name='" & formID & "' action=")
-            strForm.Append("'" & url & "'")
+            strForm.Append("'" & HtmlAttributeEncode(url) & "'")
             strForm.Append(" method='post' >")
             Dim key As String
             For Each key In data
                 strForm.Append("<input type='hidden' name=")
-                strForm.Append("'" & key.Trim() & "' ")
+                strForm.Append("'" & HtmlAttributeEncode(key.Trim()) & "' ")
                 strForm.Append(" value= ")
                 ' NameValueCollection.Get joins repeated keys with commas. A key whose value is
                 ' Nothing makes Trim throw, and the error goes to the catch below.
-                strForm.Append("'" & data.[Get](key).Trim() & "' ")
+                strForm.Append("'" & HtmlAttributeEncode(data.[Get](key).Trim()) & "' ")
                 strForm.Append("/>")
             Next key
 
@@ -338,6 +338,9 @@ Partial Public Class MarketWatch
             End If
         Catch ex As Exception
             Module1.ErrorLog(ex.StackTrace, ex.ToString)
+        Finally
+            chartingfont.Dispose()
+            Cursor = Cursors.Default
         End Try
     End Sub
 
