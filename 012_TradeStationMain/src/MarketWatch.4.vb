@@ -239,6 +239,7 @@ Partial Public Class MarketWatch
                         End If
                         StrNewFromat = StrNewFromat & ". Please try to add the scrip excluding this."
                         MsgBox(Trim(StrNewFromat))
+                        g_TotalScripsInAllMW = g_TotalScripsInAllMW - (iCounter + 1)
                         Exit Sub
                     End If
                 Next
