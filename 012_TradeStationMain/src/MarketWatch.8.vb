@@ -287,6 +287,7 @@ Partial Public Class MarketWatch
             ' ResetMarketGrid runs on a pool thread with this form as its state.
             ThreadPool.QueueUserWorkItem(AddressOf ResetMarketGrid, New Object() {Me})
         Catch ex As IndexOutOfRangeException
+            ErrorLog(ex.StackTrace, ex.ToString)
 
         Catch ex As ArgumentException
             ' A missing column in a scrip master row raises ArgumentException, so the user is
