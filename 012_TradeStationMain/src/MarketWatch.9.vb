@@ -344,7 +344,8 @@ Partial Public Class MarketWatch
                 ' Scrips without broadcast rights are skipped and use no batch slot.
                 If modWindows.RightsForBCast(CChar(DR(index)(cEXCH)), CChar(DR(index)("ExchType"))) = True Then
                     ' Slots 0 to 98 fill without sending. The scrip that lands in slot 99 fills
-                    ' the 100-entry array and sends the batch with DownloadComplete 0. For
+                    ' the 100-entry array and sends the batch with DownloadComplete 0, or 1 when
+                    ' no permitted scrips follow. For
                     ' example, 250 permitted scrips go out as two batches of 100 with flag 0, then
                     ' a final batch of 50 with flag 1.
                     If ii < 99 Then
@@ -361,7 +362,11 @@ Partial Public Class MarketWatch
                         ii += 1
 
                         stScripDetailReq.NoOfScrips = ii
-                        stScripDetailReq.DownloadComplete = 0
+                        If HasMoreBCastScrips(DR, index + 1) Then
+                            stScripDetailReq.DownloadComplete = 0
+                        Else
+                            stScripDetailReq.DownloadComplete = 1
+                        End If
 
                         BuildStr = MyFunc.BuildByteArr(BuildStr, stScripDetailReq)
 
@@ -384,7 +389,7 @@ Partial Public Class MarketWatch
             Next
             ' Nothing more is sent when no permitted scrips remain after the last full batch. That
             ' covers a count that is an exact multiple of 100, and the case where no scrips are
-            ' permitted. Then no batch carries DownloadComplete 1.
+            ' permitted. In the first case the last full batch already carried DownloadComplete 1.
             If ii = 0 Then Exit Sub
             stScripDetailReq.NoOfScrips = ii
             stScripDetailReq.DownloadComplete = 1
@@ -405,5 +410,12 @@ Partial Public Class MarketWatch
 
 
     End Sub
+
+    Private Function HasMoreBCastScrips(ByVal DR() As DataRow, ByVal start As Integer) As Boolean
+        For k As Integer = start To DR.GetUpperBound(0)
+            If modWindows.RightsForBCast(CChar(DR(k)(cEXCH)), CChar(DR(k)("ExchType"))) = True Then Return True
+        Next
+        Return False
+    End Function
 
 End Class
