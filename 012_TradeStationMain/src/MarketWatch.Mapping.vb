@@ -70,10 +70,23 @@ Partial Public Class MarketWatch
 
             ' The old export is deleted so SaveAs writes to a fresh path. Each export replaces the
             ' previous file.
-            If FileIO.FileSystem.FileExists(strFileName) = True Then
-                FileIO.FileSystem.DeleteFile(strFileName)
-            End If
-            wsSheet1.SaveAs(strFileName)
+            Try
+                If FileIO.FileSystem.FileExists(strFileName) = True Then
+                    FileIO.FileSystem.DeleteFile(strFileName)
+                End If
+                wsSheet1.SaveAs(strFileName)
+            Catch
+                Try
+                    wbBook.Close(False)
+                    objExcel.Quit()
+                Catch ex As Exception
+
+                End Try
+                releaseObject(objExcel)
+                releaseObject(wbBook)
+                releaseObject(wsSheet1)
+                Throw
+            End Try
 
 
             ' Close and Quit failures are ignored so that the COM objects are still released and
@@ -247,10 +260,11 @@ Partial Public Class MarketWatch
             End If
             frmMarketWatch = New MarketWatch
             frmMarketWatch.MdiParent = frmMDI
-            frmMarketWatch.Show()
             If g_LastMWSetting Is Nothing And g_OrderRequestCode.ToUpper = "GUEST" Then
                 frmMarketWatch.StartPosition = FormStartPosition.CenterScreen
-            ElseIf g_LastMWSetting IsNot Nothing Then
+            End If
+            frmMarketWatch.Show()
+            If g_LastMWSetting IsNot Nothing Then
                 ' The saved layout is applied to one new window only and then cleared.
                 g_LastMWSetting.SetMaketWatch(frmMarketWatch)
                 g_LastMWSetting = Nothing
