@@ -91,8 +91,8 @@ Partial Public Class MarketWatch
                     Dim StartPos As Integer = 1
                     If (e.KeyCode >= Keys.A And e.KeyCode <= Keys.LWin) Or (e.KeyCode >= Keys.NumPad0 And e.KeyCode <= Keys.NumPad9) Or (e.KeyCode = Keys.Space) Then
                         ' Chr of the key code gives the key's character; letters arrive as
-                        ' uppercase.
-                        SearchStr = SearchStr & Chr(e.KeyCode)
+                        ' uppercase. Keypad digits are mapped to the characters "0" to "9".
+                        SearchStr = SearchStr & IIf(e.KeyCode >= Keys.NumPad0 And e.KeyCode <= Keys.NumPad9, Chr(CInt(e.KeyCode) - CInt(Keys.NumPad0) + Asc("0"c)), Chr(e.KeyCode))
                         ' Row 0 is the header, so typed searches start at row 1.
                         StartPos = 1
                     ElseIf (e.KeyCode = Keys.Down) And (SearchStr <> "") Then
@@ -261,7 +261,8 @@ L:
     Private Sub mnuShowColumnLine_Click(sender As System.Object, e As System.EventArgs) Handles mnuShowColumnLine.Click
         Try
             If MyCellStyle.Border.Style = BorderStyleEnum.None Then
-                MyCellStyle.Border.Direction = BorderDirEnum.Horizontal
+                MyCellStyle.Border.Style = BorderStyleEnum.Flat
+                MyCellStyle.Border.Direction = BorderDirEnum.Vertical
             ElseIf MyCellStyle.Border.Direction = BorderDirEnum.Vertical Then
                 MyCellStyle.Border.Style = BorderStyleEnum.None
             ElseIf MyCellStyle.Border.Direction = BorderDirEnum.Both Then
@@ -279,6 +280,7 @@ L:
         Try
 
             If MyCellStyle.Border.Style = BorderStyleEnum.None Then
+                MyCellStyle.Border.Style = BorderStyleEnum.Flat
                 MyCellStyle.Border.Direction = BorderDirEnum.Horizontal
             ElseIf MyCellStyle.Border.Direction = BorderDirEnum.Horizontal Then
                 MyCellStyle.Border.Style = BorderStyleEnum.None
@@ -364,6 +366,7 @@ L:
         End Try
         ' Placed after the Try block so the wait cursor is cleared even when an error is logged.
         Me.Cursor = Cursors.Default
+        l_font.Dispose()
     End Sub
 
 
