@@ -214,6 +214,7 @@ Public Class MastersDownload
                 FrmDownload.StopDownloading()
                 FrmDownload.FormType = DownLoadFrmType.MessageWindowScrip
                 FrmDownload.Visible = False
+                EnableDisableControls(True)
 
                 Exit Sub
             End If
@@ -222,6 +223,7 @@ Public Class MastersDownload
             SetMaxDate(TaskName, currentTime)
             DownloadComplete1()
         Catch exp As Exception
+            EnableDisableControls(True)
             FrmDownload.StopDownloading()
             FrmDownload.FormType = DownLoadFrmType.MessageWindowScrip
             FrmDownload.Visible = False
