@@ -117,8 +117,8 @@ Public Class OTPVerification
                 atbotp.Focus()
                 Exit Sub
             End If
-            ' The date of birth is required only when TwoFA is "N".
-            If TwoFA = "N" Then
+            ' The date of birth is required when TwoFA is "N" or on the Forgot MPIN path.
+            If TwoFA = "N" OrElse CallerfromForgotMPIN Then
                 If atbdob.Text = "" Then
                     MsgBox("Please enter the DOB", MsgBoxStyle.Information, "Trade Station")
                     atbdob.Text = ""
@@ -483,7 +483,7 @@ Public Class OTPVerification
                         ' loginV2 attaches WebSerMethod.CookieToken, so it has to run after the
                         ' loop above has stored the session cookie.
                         _ds2 = loginV2()
-                        If Not _ds2 Is Nothing AndAlso _ds2.Tables.Count > 0 AndAlso _ds2.Tables(0).Rows.Count > 0 Then
+                        If Not _ds2 Is Nothing AndAlso _ds2.Tables.Count > 0 AndAlso _ds2.Tables(0).Rows.Count > 0 AndAlso Val(_ds2.Tables(0).Rows(0)("Status").ToString()) = 0 Then
                             ' loginV2 parses its reply under the root name "body", and
                             ' Tables("body") depends on that name. Status is dropped because the
                             ' loop below adds every column of objds.Tables(0), and
@@ -538,7 +538,8 @@ Public Class OTPVerification
     End Function
     ''' <summary>
     ''' For every column name held by both tables, this finds the rows of dataTable2 whose value in
-    ''' that column equals row1's value. It then copies every shared column from each match into
+    ''' that column equals row1's value, or all of its rows when row1's value is DBNull. It then
+    ''' copies every shared column from each match into
     ''' row1. Example: row1 with ClientCode "AB12" and a dataTable2 row with ClientCode "AB12"
     ''' receives all shared columns from that row. The work is columns × rows1 × rows2, with one
     ''' Select per pair.
@@ -563,8 +564,8 @@ Public Class OTPVerification
 
                     ' Column names go into the filter without brackets, so they must be plain
                     ' identifiers or Select fails to parse. Apostrophes in the value are doubled
-                    ' to keep the quoted literal intact, and a DBNull value turns into ''.
-                    For Each row2 As DataRow In dataTable2.Select(String.Format("{0} = '{1}'", col.ColumnName, primaryKeyValue.ToString().Replace("'", "''")))
+                    ' to keep the quoted literal intact, and a DBNull value matches every row.
+                    For Each row2 As DataRow In dataTable2.Select(If(IsDBNull(primaryKeyValue), "", String.Format("{0} = '{1}'", col.ColumnName, primaryKeyValue.ToString().Replace("'", "''"))))
 
                         For Each col2 As DataColumn In dataTable1.Columns
                             If dataTable2.Columns.Contains(col2.ColumnName) Then
@@ -710,9 +711,10 @@ Public Class OTPVerification
                     atbsetPin.Visible = False
                     lblconfirmPIN.Text = "Enter PIN"
                     progressStatus = 3
-                    ' The nested call returns here and the rest of state 0 still runs, so the size
-                    ' and AcceptButton set below are the ones that remain.
+                    ' The nested call has laid out state 3, so the rest of state 0 is skipped and
+                    ' the size and AcceptButton of state 3 remain.
                     reDrawUI()
+                    Exit Sub
                 End If
                 If CallerfromForgotMPIN Then
                     btnforgotPIN.Visible = False
@@ -882,6 +884,7 @@ Public Class OTPVerification
             ElseIf atbsetPin.Text.Trim.Length = 6 AndAlso atbconfirmPin.Text.Trim.Length = 6 Then
                 If Not IsNumeric(atbsetPin.Text.Trim) Or Not IsNumeric(atbconfirmPin.Text.Trim) Then
                     MsgBox("Please enter the pin in Numeric format.", MsgBoxStyle.Information, "Trade Station")
+                    Exit Sub
                 End If
             ElseIf atbsetPin.Text.Trim.Length < 6 AndAlso atbsetPin.Visible Then
                 MsgBox("Please enter 6 digit pin", MsgBoxStyle.Information, "Trade Station")
@@ -901,7 +904,7 @@ Public Class OTPVerification
             End If
 
             If objres Is Nothing OrElse objres.body.Status <> 0 OrElse objres.head.status <> 0 Then
-                MsgBox(objres.body.Message, MsgBoxStyle.Information, "Trade Station")
+                MsgBox(If(objres Is Nothing, "Unable to set the PIN. Please try again.", objres.body.Message), MsgBoxStyle.Information, "Trade Station")
             End If
         Catch ex As Exception
             ErrorLog(ex.StackTrace, ex.ToString)
@@ -1071,7 +1074,7 @@ Public Class OTPVerification
                 ' For example, 65 seconds left shows "Resend OTP In 00:01:05".
                 lblresentOTP.Text = "Resend OTP In " & TS.ToString("hh") & ":" & TS.ToString("mm") & ":" & TS.ToString("ss")
                 lblresentOTP.Enabled = False
-            ElseIf TS.Hours = 0 AndAlso TS.Minutes = 0 AndAlso TS.Seconds = 0 Then
+            Else
 
                 lblresentOTP.Text = "Resend OTP "
                 lblresentOTP.Visible = True
@@ -1376,7 +1379,7 @@ Public Class OTPVerification
                 End If
                 Me.Close()
             Else
-                MsgBox(objres.body.Message, MsgBoxStyle.Information, "Trade Station")
+                MsgBox(If(objres Is Nothing, "Unable to verify the PIN. Please try again.", objres.body.Message), MsgBoxStyle.Information, "Trade Station")
             End If
         Catch ex As Exception
             ErrorLog(ex.StackTrace, ex.ToString)
