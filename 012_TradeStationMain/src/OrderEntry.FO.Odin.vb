@@ -73,7 +73,7 @@ Partial Public Class frmOrderFOOdin
                 .sUniqueOrderID = ""
                 ' Orders for "S" or "C" pass that code through; otherwise the product is the first
                 ' character of the combo text, and empty combo text throws.
-                .sOrdProduct = IIf(m_sOrderFor <> "S" AndAlso m_sOrderFor <> "C", cmbCommIntraDel.Text.Substring(0, 1), m_sOrderFor)
+                .sOrdProduct = If(m_sOrderFor <> "S" AndAlso m_sOrderFor <> "C", cmbCommIntraDel.Text.Substring(0, 1), m_sOrderFor)
                 .lDisQty = 0
                 .SliceEnable = SliceEnable
                 .Qtylimit = Qtylimit
@@ -86,8 +86,8 @@ Partial Public Class frmOrderFOOdin
                 .orderinprogress = m_OrderInProgress
                 .realrate = m_CurrentRate
                 .oldbrokerorderid = m_OldBrokerOrderID
-                ' CDbl throws on blank or non-numeric trail text, so that input ends in Nothing.
-                .Trail = CDbl(QuavotraTrail.Text.Trim)
+                ' Blank trail text gives 0; CDbl throws on non-numeric trail text, so that input ends in Nothing.
+                .Trail = If(QuavotraTrail.Text.Trim = "", 0.0, CDbl(QuavotraTrail.Text.Trim))
                 ' Text matching none of these leaves OrdValidity at its default.
                 If cmbValidity.SelectedItem = "DAY" Then : .OrdValidity = OrderValidity.Day
                 ElseIf cmbValidity.SelectedItem = "GTD" Then : .OrdValidity = OrderValidity.GTD
