@@ -173,14 +173,18 @@ Partial Public Class OrderSender
                 If (sExch = "M") And (sExchType = "U") Then
                     If WebSerMethod.SendOrderOnWeb(byrOrderPacket, sClientCode, False, LocalOrderID, True) = False Then
                         FailedToSendOrder(LocalOrderID)
-                        frmMDI.Write2MsgBoard("Failed to send. Reason: Due to connection fail, Application not able to place this order", OrderPacket.ClientCode)
+                        frmMDI.Write2MsgBoard("Failed to send. Reason: Due to connection fail, Application not able to place this order", sClientCode)
                         frmMDI.ConfirmationsMess("Failed to send. Reason: Due to connection fail, Application not able to place this order", False)
+                    Else
+                        lRet = True
                     End If
                 Else
                     If WebSerMethod.SendOrderOnWeb(byrOrderPacket, sClientCode, False, LocalOrderID, False) = False Then
                         FailedToSendOrder(LocalOrderID)
-                        frmMDI.Write2MsgBoard("Failed to send. Reason: Due to connection fail, Application not able to place this order", OrderPacket.ClientCode)
+                        frmMDI.Write2MsgBoard("Failed to send. Reason: Due to connection fail, Application not able to place this order", sClientCode)
                         frmMDI.ConfirmationsMess("Failed to send. Reason: Due to connection fail, Application not able to place this order", False)
+                    Else
+                        lRet = True
                     End If
 
                 End If
