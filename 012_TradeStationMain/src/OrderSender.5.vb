@@ -240,7 +240,7 @@ Partial Public Class OrderSender
             ' For a Buy, the stop trigger must not exceed the initial limit. For example, trigger
             ' 95, initial 100 and profit 110 satisfies both ordering checks.
             If OrderType = BuySell.Buy And dblTriggerPrice > dblLimitPriceInitail _
-            AndAlso dblLimitPriceInitail <> 0 AndAlso dblProfitPrice <> 0 Then
+            AndAlso dblLimitPriceInitail <> 0 Then
                 ValidationMsg &= "For a Buy Order, Initial Limit Price should be greater than stoploss Trigger Price." & vbCrLf
             ElseIf OrderType = BuySell.Sell And dblTriggerPrice < dblLimitPriceInitail AndAlso dblLimitPriceInitail <> 0 Then
                 ValidationMsg &= "For a Sell Order, Initial Limit Price should be less than stoploss Trigger Price." & vbCrLf
@@ -366,7 +366,7 @@ Partial Public Class OrderSender
             Return True
         Catch ex As Exception
             ErrorLog(ex.StackTrace, ex.ToString)
-            Return True
+            Return False
         End Try
     End Function
     Public Function CreateAndSendSpreadOrder(ByVal ClientCode As String, ByVal OrderRequesterCode As String _
@@ -497,6 +497,8 @@ Partial Public Class OrderSender
                     FailedToSendOrder(LocalOrderID)
                     frmMDI.Write2MsgBoard("Failed to send. Reason: Due to connection fail, Application not able to place this order", objSpreadOrderSend.ClientCode)
                     frmMDI.ConfirmationsMess("Failed to send. Reason: Due to connection fail, Application not able to place this order", False)
+                Else
+                    CreateAndSendSpreadOrder = True
                 End If
 
             Catch ex As Exception
