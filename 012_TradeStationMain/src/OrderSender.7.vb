@@ -38,6 +38,7 @@ Partial Public Class OrderSender
         Dim sLogMess As String = Module1.OrdStatusSent25p
 
         Dim IsSessionExp As Boolean = False
+        Dim bReplyRouted As Boolean = False
 
         ' This runs outside the Try, so a Nothing symbol faults the returned task instead of being
         ' logged.
@@ -160,18 +161,25 @@ Partial Public Class OrderSender
                     frmMDI.Write2MsgBoard("Failed to send. Reason: Due to connection fail, Application not able to place this order", sClientCode)
                     frmMDI.ConfirmationsMess("Failed to send. Reason: Due to connection fail, Application not able to place this order", False)
                 ElseIf ordRes.head.status <> 0 Then
+                    IsSessionExp = True
                     FailedToSendOrder(LocalOrderID)
                     frmMDI.Write2MsgBoard("Session Expired, Application not able to place this order", sClientCode)
                     frmMDI.ConfirmationsMess("Session Expired, Application not able to place this order", False)
                 Else
                     ' Only status 0 reaches the order handler. OrderFor tells it whether this
                     ' reply answers a place, modify or cancel.
+                    bReplyRouted = True
                     Receiver.Handle_RMSConfirmationV2(ordRes, ordReq.body.OrderFor, "", TcpReceiver.ByteResSource.Web)
                 End If
 
             Catch ex As Exception
                 ' Exceptions from sending or parsing stop here, so the caller sees no exception.
                 ErrorLog(ex.StackTrace, ex.ToString)
+                If Not bReplyRouted Then
+                    FailedToSendOrder(LocalOrderID)
+                    frmMDI.Write2MsgBoard("Failed to send. Application not able to place this order", sClientCode)
+                    frmMDI.ConfirmationsMess("Failed to send. Application not able to place this order", False)
+                End If
             End Try
 
         Catch ex As Exception
@@ -219,6 +227,7 @@ Partial Public Class OrderSender
         Dim sLogMess As String = Module1.OrdStatusSent25p
 
         Dim IsSessionExp As Boolean = False
+        Dim bReplyRouted As Boolean = False
 
         Try
 
@@ -323,14 +332,21 @@ Partial Public Class OrderSender
                     frmMDI.Write2MsgBoard("Failed to send. Reason: Due to connection fail, Application not able to place this order", sClientCode)
                     frmMDI.ConfirmationsMess("Failed to send. Reason: Due to connection fail, Application not able to place this order", False)
                 ElseIf ordRes.head.status <> 0 Then
+                    IsSessionExp = True
                     FailedToSendOrder(LocalOrderID)
                     frmMDI.Write2MsgBoard("Session Expired, Application not able to place this order", sClientCode)
                     frmMDI.ConfirmationsMess("Session Expired, Application not able to place this order", False)
                 Else
+                    bReplyRouted = True
                     Receiver.Handle_RMSConfirmationV2(ordRes, ordReq.body.OrderFor, "", TcpReceiver.ByteResSource.Web)
                 End If
             Catch ex As Exception
                 ErrorLog(ex.StackTrace, ex.ToString)
+                If Not bReplyRouted Then
+                    FailedToSendOrder(LocalOrderID)
+                    frmMDI.Write2MsgBoard("Failed to send. Application not able to place this order", sClientCode)
+                    frmMDI.ConfirmationsMess("Failed to send. Application not able to place this order", False)
+                End If
             End Try
         Catch ex As Exception
             ErrorLog(ex.StackTrace, ex.ToString)
