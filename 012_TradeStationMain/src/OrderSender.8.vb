@@ -156,9 +156,12 @@ Partial Public Class OrderSender
                 Call Receiver.Handle_RMSConfirmationV2(objResult, req.body.OrderFor, "", TcpReceiver.ByteResSource.Web)
 
             Catch ex As Exception
-                ' Exceptions from sending or parsing are only logged here. The order is left in
-                ' whatever state it had.
+                ' Exceptions from sending or parsing are logged here, and the order is marked
+                ' failed.
                 ErrorLog(ex.StackTrace, ex.ToString)
+                FailedToSendOrder(LocalOrderID)
+                frmMDI.Write2MsgBoard("Failed to send. Reason: Due to connection fail, Application not able to place this order", sClientCode)
+                frmMDI.ConfirmationsMess("Failed to send. Reason: Due to connection fail, Application not able to place this order", False)
             End Try
 
             Exit Function
@@ -300,6 +303,9 @@ Partial Public Class OrderSender
 
             Catch ex As Exception
                 ErrorLog(ex.StackTrace, ex.ToString)
+                FailedToSendOrder(LocalOrderID)
+                frmMDI.Write2MsgBoard("Failed to send. Reason: Due to connection fail, Application not able to place this order", sClientCode)
+                frmMDI.ConfirmationsMess("Failed to send. Reason: Due to connection fail, Application not able to place this order", False)
             End Try
 
             Exit Function
