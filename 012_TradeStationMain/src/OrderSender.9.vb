@@ -56,6 +56,8 @@ Partial Public Class OrderSender
             Return objCommonRawResp
         Catch ex As Exception
             ErrorLog(ex.StackTrace, ex.ToString)
+        Finally
+            client.Dispose()
         End Try
 
         Return objCommonRawResp
