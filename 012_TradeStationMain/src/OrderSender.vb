@@ -174,7 +174,7 @@ Partial Public Class OrderSender
 
                 If sent = False Then
                     FailedToSendOrder(CStr(LocalOrderID))
-                    frmMDI.Write2MsgBoard("Failed to send. Reason: Due to connection fail, Application not able to place this order", oDet.ClientCode)
+                    frmMDI.Write2MsgBoard("Failed to send. Reason: Due to connection fail, Application not able to place this order", sClientCode)
                     frmMDI.ConfirmationsMess("Failed to send. Reason: Due to connection fail, Application not able to place this order", False)
                 End If
 
@@ -410,7 +410,7 @@ Partial Public Class OrderSender
     End Function
     ''' <summary>
     ''' Posts the order as JSON and returns the parsed reply. If any step throws, the error is
-    ''' logged and the result is the fresh OrderV2Res built on entry, not Nothing.
+    ''' logged and the result is Nothing.
     ''' </summary>
     Function SendOrderRequestV2(OrdCash As OrderReqV2) As OrderV2Res
         Dim sResult As OrderV2Res = New OrderV2Res()
@@ -449,7 +449,7 @@ Partial Public Class OrderSender
             Dim myContainerCollection As CookieCollection = WebSerMethod.CookieToken.GetCookies(myCoockies)
 
             ' GetResponse throws on a non-success HTTP status. The outer Catch logs that case and
-            ' the empty reply is returned.
+            ' Nothing is returned.
             Using reader As StreamReader = New StreamReader(CType(request.GetResponse(), HttpWebResponse).GetResponseStream)
 
                 Dim jresult As String = reader.ReadToEnd
@@ -464,6 +464,7 @@ Partial Public Class OrderSender
             End Using
         Catch ex As Exception
             ErrorLog(ex.StackTrace, ex.ToString())
+            sResult = Nothing
         End Try
         Return sResult
     End Function

@@ -84,6 +84,20 @@ Public Class ReportsTests
         Assert.Contains(f.grOrders.Rows.Cast(Of DataGridViewRow), Function(r) CStr(r.Cells("Qty").Value) = "7")
     End Sub
 
+    ' A cash order whose post cannot reach the broker is marked failed to send, not taken as sent.
+    <Fact>
+    Public Sub UnreachedCashOrderIsMarkedFailedToSend()
+        Dim sUrl As String = WebSerMethod.MServiceURL
+        SavePlaceOrder1(91, False, False, 2885, "P", "RELIANCE", "BUY", 1, 2700, 0, "C", 0, "N", False, "D", "", OrderValidity.Day, Today)
+        WebSerMethod.MServiceURL = "http://127.0.0.1:9"
+        Try
+            Call New OrderSender().CreateAndSend_CashOrderV2("CLIENT1", 0, "B", "RELIANCE", 1, 0, 0, 0, 0, "N", "EQ", 0, False, 2700, 0, False, False, False, 2885, "N", 91, False, False, False, 0, "D", False, "", False, "", Today, False)
+        Finally
+            WebSerMethod.MServiceURL = sUrl
+        End Try
+        Assert.Equal(OrdStatusFailedToSend, CStr(GetDataRow(g_DSOrderHistory, "LocalOrderId='91'")(0)("Status")))
+    End Sub
+
     ' An MCX order cancelled and one the broker refuses (over the margin) show so after Refresh, not
     ' as executed.
     <Fact>
