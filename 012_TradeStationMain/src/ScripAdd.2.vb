@@ -3,7 +3,7 @@ Partial Public Class ScripAdd
 
     Public Property MarketAnalyasisToolVisible() As Boolean
         Get
-            Me.MenuStripMktTool.Visible = True
+            Return Me.MenuStripMktTool.Visible
         End Get
         Set(ByVal value As Boolean)
             ' Shows or hides the market analysis tools menu.
