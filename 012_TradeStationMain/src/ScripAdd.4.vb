@@ -166,7 +166,10 @@ Partial Public Class ScripAdd
                     ' search key, so "FUND A | 123" searches "123". Text without "|" is not looked
                     ' up.
                     sWord = Split(TxtMFScripNameNse.Text, "|")
-                    If UBound(sWord) < 1 Then Exit Sub
+                    If UBound(sWord) < 1 Then
+                        m_bInCondition = False
+                        Exit Sub
+                    End If
                     ' Only the first character of the exchange text is passed as the exchange.
                     sSQL = CreateMutualFundCondition(1, CmbExch.Text.Substring(0, 1), 0, sWord(1).ToString.Trim, "")
                     If sSQL <> "" Then
@@ -218,7 +221,10 @@ Partial Public Class ScripAdd
                     m_bInCondition = True
                     Dim sWord() As String
                     sWord = Split(TxtMfScripnameBse.Text, "|")
-                    If UBound(sWord) < 1 Then Exit Sub
+                    If UBound(sWord) < 1 Then
+                        m_bInCondition = False
+                        Exit Sub
+                    End If
                     sSQL = CreateMutualFundCondition(1, CmbExch.Text.Substring(0, 1), 0, sWord(1).ToString.Trim, "")
                     If sSQL <> "" Then
                         CmbSeries.Items.Clear()
@@ -368,9 +374,11 @@ Partial Public Class ScripAdd
     Private Sub TxtScripNameNcdex_LostFocus(sender As Object, e As EventArgs) Handles TxtScripNameNcdex.LostFocus
         Dim sSQL As String = ""
         Try
-            ' This box does not clear CmbExpiry first, so GetDistinctExpiry runs only when the
-            ' list is already empty.
+            ' CmbExpiry is cleared first, so GetDistinctExpiry loads the dates for the new
+            ' name.
             If TxtScripNameNcdex.Text.Trim = TypedName Then Exit Sub
+            CmbExpiry.DataSource = Nothing
+            CmbExpiry.Items.Clear()
             If TxtScripNameNcdex.Text = "" Then Exit Sub
 
             If cmbExchType.SelectedIndex = 0 Then
@@ -486,6 +494,7 @@ Partial Public Class ScripAdd
             End If
             ' Recorded even when no rows matched, so the same text will not be looked up again
             ' until it changes.
+            m_bInCondition = False
             TypedName = TxtScripNameMcxSx.Text.Trim
 
         Catch ex As Exception
