@@ -126,9 +126,12 @@ Partial Public Class ScripAdd
         Dim sSQL As String = ""
         Try
             If TxtScripNameNSEL.Text = "" Then Exit Sub
-            ' Single quotes are doubled to escape them in the row filter. A row must match both
-            ' the typed name and the current code.
-            sSQL = "Exch='N' AND [Name] ='" & Trim(TxtScripNameNSEL.Text).Replace("'", "''") & "' AND [ScripCode] = '" & TxtScripCode.Text.Replace("'", "''") & "'"
+            ' Single quotes are doubled to escape them in the row filter. A row must match the
+            ' typed name, and also the current code when that code belongs to the name, as
+            ' fillScripAddControl sets it.
+            sSQL = "Exch='N' AND [Name] ='" & Trim(TxtScripNameNSEL.Text).Replace("'", "''") & "'"
+            Dim sCodeSQL As String = " AND [ScripCode] = '" & TxtScripCode.Text.Replace("'", "''") & "'"
+            If TxtScripCode.Text <> "" AndAlso GetDataRow(g_DSScripMaster, sSQL & sCodeSQL, "").GetUpperBound(0) >= 0 Then sSQL &= sCodeSQL
             If sSQL <> "" Then
                 ' This is cleared so that FillNSELDataOnMDI, which fills only an empty list,
                 ' rebuilds it.
