@@ -100,7 +100,7 @@ Partial Public Class ScripAdd
                     TxtScripNameNcdex.Text = Symbol
                     TxtScripNameNcdex_LostFocus(0, Nothing)
                     ' A symbol without expiry words leaves the expiry blank.
-                    If UBound(ar) > 1 Then
+                    If UBound(ar) > 2 Then
                         CmbExpiry.Text = ar(1).ToString.Trim + ar(2).ToString.Trim + ar(3).ToString.Trim
                     Else
                         CmbExpiry.Text = ""
@@ -198,7 +198,7 @@ Partial Public Class ScripAdd
                 TxtScripNameComm_LostFocus(0, Nothing)
                 TypedName = TxtScripNameComm.Text.Trim
                 TxtScripNameComm.Focus()
-                If UBound(ar) > 1 Then
+                If UBound(ar) > 2 Then
                     ' This expiry from the symbol words is overwritten below in both branches, by
                     ' the formatted value of the expiry field.
                     CmbExpiry.Text = ar(1).ToString.Trim + ar(2).ToString.Trim + ar(3).ToString.Trim
