@@ -244,6 +244,7 @@ Partial Public Class ScripAdd
             ' The data source is cleared before refilling, so an empty result leaves the combo
             ' empty.
             CmbStrikeRate.DataSource = Nothing
+            CmbStrikeRate.AutoCompleteCustomSource.Clear()
 
             If dtStrikes IsNot Nothing AndAlso dtStrikes.Rows.Count > 0 Then
                 For iRow = 0 To dtStrikes.Rows.Count - 1
