@@ -118,7 +118,7 @@ Partial Public Class ScripAdd
                         txtFOSpreadScripName.Text = ""
                         txtFOSpreadScripName.Left = cmbContractType.Left + cmbContractType.Width + 5
                     End If
-                    CmbExpiry.Left = TxtDerivScripName.Left + TxtDerivScripName.Width + 5
+                    CmbExpiry.Left = If(cmbContractType.SelectedIndex = 0, TxtDerivScripName.Left + TxtDerivScripName.Width, txtFOSpreadScripName.Left + txtFOSpreadScripName.Width) + 5
                     TxtScripCode.Left = CmbExpiry.Left + CmbExpiry.Width + 5
 
                     CmdAdd.Left = TxtScripCode.Left
@@ -167,7 +167,7 @@ Partial Public Class ScripAdd
                         txtFOSpreadScripName.Text = ""
                         txtFOSpreadScripName.Left = cmbContractType.Left + cmbContractType.Width + 5
                     End If
-                    CmbExpiry.Left = txtBSEDeriv.Left + txtBSEDeriv.Width + 5
+                    CmbExpiry.Left = If(cmbContractType.SelectedIndex = 0, txtBSEDeriv.Left + txtBSEDeriv.Width, txtFOSpreadScripName.Left + txtFOSpreadScripName.Width) + 5
 
                     CmdAdd.Left = CmbExpiry.Left + CmbExpiry.Width + 5
                 ElseIf cmbExchType.Text.ToUpper = "CurrFut".ToUpper Then
@@ -265,7 +265,7 @@ Partial Public Class ScripAdd
                         txtFOSpreadScripName.Text = ""
                         txtFOSpreadScripName.Left = cmbContractType.Left + cmbContractType.Width + 5
                     End If
-                    CmbExpiry.Left = txtBSEDeriv.Left + txtBSEDeriv.Width + 5
+                    CmbExpiry.Left = If(cmbContractType.SelectedIndex = 0, txtBSEDeriv.Left + txtBSEDeriv.Width, txtFOSpreadScripName.Left + txtFOSpreadScripName.Width) + 5
 
                     CmdAdd.Left = CmbExpiry.Left + CmbExpiry.Width + 5
                 End If
