@@ -125,6 +125,10 @@ Public Class ScripMaster
             If My.Computer.FileSystem.FileExists(sFileMCX & ".gz") Then
                 DataSetCodec.DecompressFile(sFileMCX & ".gz", sFileMCX & ".bin")
             End If
+
+            If My.Computer.FileSystem.FileExists(sFileNCDEX & ".gz") Then
+                DataSetCodec.DecompressFile(sFileNCDEX & ".gz", sFileNCDEX & ".bin")
+            End If
         Catch ex As IO.FileNotFoundException
             MsgBox("Could not find masters to upload at the client terminal!..", , "Trade Station")
         Catch ex As Exception
