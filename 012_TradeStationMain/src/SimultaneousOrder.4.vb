@@ -254,6 +254,7 @@ Partial Public Class SimultaneousOrder
                 End If
             End If
             TypedName = txtSymbol1.Text.Trim
+            m_bInCondition = False
         Catch ex As Exception
             ErrorLog(ex.StackTrace, ex.ToString)
         End Try
@@ -268,7 +269,7 @@ Partial Public Class SimultaneousOrder
             sSQL = CreateCurrencyCondition(1, "", txtSymbol1.Text.Trim, "", 0, "")
 
             If sSQL <> "" Then
-                If cmbExchType.Text.ToUpper = "OPTIONS".ToUpper Then
+                If cmbExchType.Text.ToUpper = "CurrOpt".ToUpper Then
                     cmbOptType1.Items.Clear()
                 End If
                 GetCurrencyDataForFirstOrder(sSQL)
@@ -363,6 +364,7 @@ Partial Public Class SimultaneousOrder
             cmbStrikePrice1.AutoCompleteSource = AutoCompleteSource.CustomSource
             cmbStrikePrice1.AutoCompleteMode = AutoCompleteMode.SuggestAppend
             cmbStrikePrice1.DataSource = Nothing
+            cmbStrikePrice1.AutoCompleteCustomSource.Clear()
 
             If Not dt Is Nothing Then
                 If dt.Rows.Count > 0 Then
