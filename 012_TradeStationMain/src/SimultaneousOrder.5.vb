@@ -157,6 +157,7 @@ Partial Public Class SimultaneousOrder
                 End If
             End If
             TypedName2 = txtSymbol2.Text.Trim
+            m_bInCondition = False
 
         Catch ex As Exception
             ErrorLog(ex.StackTrace, ex.ToString)
@@ -272,6 +273,7 @@ Partial Public Class SimultaneousOrder
             dtStrie = FilterTable(g_DSScripMaster.Tables(0), Sql, "")
             cmbStrikePrice2.AutoCompleteSource = AutoCompleteSource.CustomSource
             cmbStrikePrice2.AutoCompleteMode = AutoCompleteMode.SuggestAppend
+            cmbStrikePrice2.AutoCompleteCustomSource.Clear()
 
             cmbStrikePrice2.DataSource = Nothing
             If Not dtStrie Is Nothing Then
