@@ -20,7 +20,7 @@ Partial Public Class SimultaneousOrder
         Dim AtValidity As Custom.OrderValidity
         Dim strAtDate As DateTime
         Dim ClientOrderRefNo As String
-        Dim blnDuplicateOrder As Boolean
+        Dim blnDuplicateOrder As Boolean, blnDuplicateOrder1 As Boolean
         Dim blnValidateOrder As Boolean, blnPlaceOrder1 As Boolean, blnPlaceOrder2 As Boolean
         Try
             objOrderSender = New OrderSender
@@ -194,6 +194,7 @@ Partial Public Class SimultaneousOrder
 
                     ''Check duplicate order..
                     blnDuplicateOrder = CheckForDuplicateOrder(GlobalParam.MxLocalOrderID, m_scripCode1, cmbBuySell1.Text, CLng(TextToDouble(quavotraTotalQty1.Text)), (TextToDouble(txtPrice1.Text) = 0), TextToDouble(txtPrice1.Text), g_ClientCode, 0)
+                    blnDuplicateOrder1 = blnDuplicateOrder
                     ' The duplicate prompt defaults to No, so pressing Enter does not place the
                     ' order. Answering No abandons both orders.
                     If blnDuplicateOrder = True Then
@@ -207,6 +208,10 @@ Partial Public Class SimultaneousOrder
                     ' waits until order 2 has been checked too.
                     blnPlaceOrder1 = True
 
+                Else
+                    MsgBox("Order 1" & "::" & "Order validation failed. " & MsgString, MsgBoxStyle.Exclamation, "Required fields for the order")
+                    btnPlace.Enabled = True
+                    Exit Sub
                 End If
             End If
             '_____________________________________________________________________________________Second Order
@@ -244,6 +249,7 @@ Partial Public Class SimultaneousOrder
                     iReturn2 = "U" : ScripName2 = txtSymbol2.Text.Trim() & " " & cmbExpiry2.Text.Trim() & " " & cmbOptType2.Text.Trim() & " " & cmbStrikePrice2.Text.Trim()
                 End If
 
+                blnValidateOrder = False
                 ' Order 2 uses the same routing as order 1: NSE/BSE segments go to IsValidOrder,
                 ' NCDEX and MCX go to IsValidOrderMCX.
                 If (iExchange2 = "N" Or iExchange2 = "B") And (iReturn2 = "D" Or iReturn2 = "U" Or iReturn2 = "C") Then
@@ -300,6 +306,10 @@ Partial Public Class SimultaneousOrder
                         End If
                     End If
                     blnPlaceOrder2 = True
+                Else
+                    MsgBox("Order 2" & "::" & "Order validation failed. " & MsgString, MsgBoxStyle.Exclamation, "Required fields for the order")
+                    btnPlace.Enabled = True
+                    Exit Sub
                 End If
             End If
 
@@ -352,21 +362,21 @@ Partial Public Class SimultaneousOrder
 
                     ' An order counts as a market order when its price is not above zero. This
                     ' rule is the same in every send call.
-                    objOrderSender.CreateAndSend_CashOrder(quavotraClientCode.Text.Trim, 0, cmbBuySell1.Text.Trim().ToUpper, ScripName1, CLng(quavotraTotalQty1.Text), 0, 0, 0, 0, iExchange1, cmbSeries1.Text, CLng(TextToDouble(iDiscQty)), IIf(TextToDouble(txtPrice1.Text) > 0, False, True), brVal, TextToDouble(txtTriggerPrice1.Text), IIf(cmbValidity1.Text = "IOC", True, False), IIf(cmbValidity1.Text = "VTD", True, False), IIf(cmbOrderType1.Text = "SL", True, False), m_scripCode1, "N", mValue, False, blnDuplicateOrder, False, 0, "D", False, "", False, ClientOrderRefNo, quavotraValidUpTo1.Value)
+                    objOrderSender.CreateAndSend_CashOrder(quavotraClientCode.Text.Trim, 0, cmbBuySell1.Text.Trim().ToUpper, ScripName1, CLng(quavotraTotalQty1.Text), 0, 0, 0, 0, iExchange1, cmbSeries1.Text, CLng(TextToDouble(iDiscQty)), IIf(TextToDouble(txtPrice1.Text) > 0, False, True), brVal, TextToDouble(txtTriggerPrice1.Text), IIf(cmbValidity1.Text = "IOC", True, False), IIf(cmbValidity1.Text = "VTD", True, False), IIf(cmbOrderType1.Text = "SL", True, False), m_scripCode1, "N", mValue, False, blnDuplicateOrder1, False, 0, "D", False, "", False, ClientOrderRefNo, quavotraValidUpTo1.Value)
 
                 ElseIf (iExchange1 = "N" Or iExchange1 = "B") And (iReturn = "D") Then
 
-                    objOrderSender.CreateAndSend_FOOrder(quavotraClientCode.Text.Trim, 0, cmbBuySell1.Text.Trim().ToUpper, ScripName1, CLng(quavotraTotalQty1.Text), 0, 0, 0, 0, iExchange1, "D", "", lExpiryDt, TextToDouble(cmbStrikePrice1.Text), cmbOptType1.Text.Trim(), IIf(TextToDouble(txtPrice1.Text) > 0, False, True), TextToDouble(txtPrice1.Text), TextToDouble(txtTriggerPrice1.Text), cmbValidity1.Text = "IOC", cmbOrderType1.Text = "SL", m_scripCode1, "N", mValue, False, blnDuplicateOrder, False, 0, "", False, ClientOrderRefNo, "D", CLng(iDiscQty))
+                    objOrderSender.CreateAndSend_FOOrder(quavotraClientCode.Text.Trim, 0, cmbBuySell1.Text.Trim().ToUpper, ScripName1, CLng(quavotraTotalQty1.Text), 0, 0, 0, 0, iExchange1, "D", "", lExpiryDt, TextToDouble(cmbStrikePrice1.Text), cmbOptType1.Text.Trim(), IIf(TextToDouble(txtPrice1.Text) > 0, False, True), TextToDouble(txtPrice1.Text), TextToDouble(txtTriggerPrice1.Text), cmbValidity1.Text = "IOC", cmbOrderType1.Text = "SL", m_scripCode1, "N", mValue, False, blnDuplicateOrder1, False, 0, "", False, ClientOrderRefNo, "D", CLng(iDiscQty))
 
                 ElseIf (iExchange1 = "N" Or iExchange1 = "B") And (iReturn = "U") Then
 
-                    objOrderSender.CreateAndSend_CurrOrder(quavotraClientCode.Text.Trim, 0, cmbBuySell1.Text.Trim().ToUpper, ScripName1, CLng(quavotraTotalQty1.Text), 0, 0, 0, 0, iExchange1, "U", "", lExpiryDt, TextToDouble(cmbStrikePrice1.Text), cmbOptType1.Text.Trim(), IIf(TextToDouble(txtPrice1.Text) > 0, False, True), TextToDouble(txtPrice1.Text), TextToDouble(txtTriggerPrice1.Text), cmbValidity1.Text = "IOC", cmbOrderType1.Text = "SL", m_scripCode1, "N", mValue, False, blnDuplicateOrder, False, 0, "", False, ClientOrderRefNo, "D", CLng(iDiscQty))
+                    objOrderSender.CreateAndSend_CurrOrder(quavotraClientCode.Text.Trim, 0, cmbBuySell1.Text.Trim().ToUpper, ScripName1, CLng(quavotraTotalQty1.Text), 0, 0, 0, 0, iExchange1, "U", "", lExpiryDt, TextToDouble(cmbStrikePrice1.Text), cmbOptType1.Text.Trim(), IIf(TextToDouble(txtPrice1.Text) > 0, False, True), TextToDouble(txtPrice1.Text), TextToDouble(txtTriggerPrice1.Text), cmbValidity1.Text = "IOC", cmbOrderType1.Text = "SL", m_scripCode1, "N", mValue, False, blnDuplicateOrder1, False, 0, "", False, ClientOrderRefNo, "D", CLng(iDiscQty))
 
                 Else
 
                     ' This branch covers the MCX and NCDEX commodity orders. Disclosed quantity,
                     ' market lot and validity are passed directly here.
-                    objOrderSender.CreateAndSend_CommOrder(quavotraClientCode.Text.Trim, 0, cmbBuySell1.Text.Trim().ToUpper, ScripName1, CLng(quavotraTotalQty1.Text), CLng(iDiscQty), 0, 0, 0, 0, iExchange1, iReturn, lExpiryDt, IIf(TextToDouble(txtPrice1.Text) > 0, False, True), TextToDouble(txtPrice1.Text), TextToDouble(txtTriggerPrice1.Text), cmbValidity1.Text = "IOC", cmbOrderType1.Text = "SL", m_scripCode1, "N", mValue, False, blnDuplicateOrder, False, 0, m_MarketLot, AtValidity, quavotraValidUpTo1.Value, False, ClientOrderRefNo, "D")
+                    objOrderSender.CreateAndSend_CommOrder(quavotraClientCode.Text.Trim, 0, cmbBuySell1.Text.Trim().ToUpper, ScripName1, CLng(quavotraTotalQty1.Text), CLng(iDiscQty), 0, 0, 0, 0, iExchange1, iReturn, lExpiryDt, IIf(TextToDouble(txtPrice1.Text) > 0, False, True), TextToDouble(txtPrice1.Text), TextToDouble(txtTriggerPrice1.Text), cmbValidity1.Text = "IOC", cmbOrderType1.Text = "SL", m_scripCode1, "N", mValue, False, blnDuplicateOrder1, False, 0, m_MarketLot, AtValidity, quavotraValidUpTo1.Value, False, ClientOrderRefNo, "D")
 
                 End If
 
@@ -439,8 +449,11 @@ Partial Public Class SimultaneousOrder
             ' and the dialog stays open.
             Me.Close()
         Catch ex As Exception
-            ' The error is only logged, with its stack trace; the user sees no message.
+            ' The error is logged with its stack trace, shown to the user, and the button is
+            ' turned back on.
             ErrorLog(ex.StackTrace, ex.ToString())
+            MsgBox(ex.Message, MsgBoxStyle.Exclamation, "Trade Station")
+            btnPlace.Enabled = True
         End Try
 
     End Sub
