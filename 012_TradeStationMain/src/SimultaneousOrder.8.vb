@@ -26,9 +26,9 @@ Partial Public Class SimultaneousOrder
                 strScripFilter &= "Exch='" & Exch.Substring(0, 1) & "' AND ExchType='D' AND Expiry='" & SecondsFrom01011980(Format(CDate(Expiry.Trim & " 2:30:00 PM"), "dd/MMM/yyyy hh:mm:ss tt")) & "' AND CPtype='XX' and Name like '" & Symbol.Trim & " %'"
 
             ElseIf Exch.Trim = "NSE" And ExchType.Trim = "Options" Then
-                ' There is no space after the symbol here, unlike the other segments, so any name
-                ' that begins with the symbol also matches.
-                strScripFilter &= "Exch='" & Exch.Substring(0, 1) & "' AND ExchType='D' AND Expiry='" & SecondsFrom01011980(Format(CDate(Expiry.Trim & " 2:30:00 PM"), "dd/MMM/yyyy hh:mm:ss tt")) & "' AND CPtype='" & OptionTyp.Trim & "' and StrikeRate='" & StrikeRate.Trim & "' and Name Like '" & Symbol.Trim & "%'"
+                ' As in the other segments, the symbol is followed by a space, so only names
+                ' whose first word is the symbol match.
+                strScripFilter &= "Exch='" & Exch.Substring(0, 1) & "' AND ExchType='D' AND Expiry='" & SecondsFrom01011980(Format(CDate(Expiry.Trim & " 2:30:00 PM"), "dd/MMM/yyyy hh:mm:ss tt")) & "' AND CPtype='" & OptionTyp.Trim & "' and StrikeRate='" & StrikeRate.Trim & "' and Name Like '" & Symbol.Trim & " %'"
             ElseIf Exch.Trim = "BSE" And ExchType.Trim = "Futures" Then
                 strScripFilter &= "Exch='" & Exch.Substring(0, 1) & "' AND ExchType='D' AND Expiry='" & SecondsFrom01011980(Format(CDate(Expiry.Trim), "dd/MMM/yyyy hh:mm:ss tt")) & "' AND CPtype='XX' and Name like '" & Symbol.Trim & " %'"
 
