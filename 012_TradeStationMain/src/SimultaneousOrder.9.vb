@@ -171,7 +171,7 @@ Partial Public Class SimultaneousOrder
             If cmbExch.Text = "MCX" Or cmbExch.Text = "NCDEX" Then
                 ChangeQUAVOTRAValueForPriceForComm(KeyCode, txtPrice1, TickSize)
             Else
-                ChangeQUAVOTRAValueForPrice(KeyCode, txtPrice1, sExch, sExchType, m_scripCode1, TickSize)
+                ChangeQUAVOTRAValueForPrice(KeyCode, txtPrice1, sExchType, sExch, m_scripCode1, TickSize)
             End If
         Catch ex As Exception
             ErrorLog(ex.StackTrace, ex.ToString)
@@ -252,7 +252,7 @@ Partial Public Class SimultaneousOrder
             If cmbExch.Text = "MCX" Or cmbExch.Text = "NCDEX" Then
                 ChangeQUAVOTRAValueForPriceForComm(KeyCode, txtTriggerPrice1, TickSize)
             Else
-                ChangeQUAVOTRAValueForPrice(KeyCode, txtTriggerPrice1, sExch, sExchType, m_scripCode1, TickSize)
+                ChangeQUAVOTRAValueForPrice(KeyCode, txtTriggerPrice1, sExchType, sExch, m_scripCode1, TickSize)
             End If
 
         Catch ex As Exception
