@@ -187,6 +187,15 @@ ByVal Qty As Long, ByVal DisQty As Long, ByVal order As Custom.CashorderDetails)
                 Exit Function
             End If
             Dim orderresplist As New List(Of Custom.OrderResV2Body)
+            If orderresp Is Nothing Then
+                For Each ord As Custom.OrderReqBulkData In WebSerMethod.OrdBulkCash
+                    FailedToSendOrder(ord.OrderID)
+                    frmMDI.Write2MsgBoard("Failed to send. Reason: Due to connection fail, Application not able to place this order", ord.ClientCode)
+                Next
+                frmMDI.ConfirmationsMess("Failed to send. Reason: Due to connection fail, Application not able to place this order", False)
+                WebSerMethod.OrdBulkCash.Clear()
+                Exit Function
+            End If
             Dim dt As DataTable = ConvertToDataTable(Of Custom.OrderResV2Body)(orderresp.body.OrderResponseData)
             Dim ds As New DataSet
             ds.Tables.Add(dt)
@@ -204,9 +213,7 @@ ByVal Qty As Long, ByVal DisQty As Long, ByVal order As Custom.CashorderDetails)
                         Dim i As Long = orderresp.body.OrderResponseData.Count - 1
                         ii = 0
                         Do While ii <= i
-                            For iObj = 0 To WebSerMethod.OrdBulkCash.Count - 1
-                                Receiver.Handle_RMSConfirmationV3(orderresp.body.OrderResponseData.Item(CInt(ii)), WebSerMethod.OrdBulkCash.Item(iObj).OrderFor, "", TcpReceiver.ByteResSource.Web)
-                            Next
+                            Receiver.Handle_RMSConfirmationV3(orderresp.body.OrderResponseData.Item(CInt(ii)), WebSerMethod.OrdBulkCash.Item(CInt(ii)).OrderFor, "", TcpReceiver.ByteResSource.Web)
                             ii = ii + 1
                         Loop
                         ' The inner loops already handled every response entry, so later rows are
