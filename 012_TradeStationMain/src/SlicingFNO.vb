@@ -9,6 +9,11 @@ Public Class SlicingFNO
     ''' against WebSerMethod.OrdBulkFNO.Count.
     ''' </summary>
     Private m_ordercountFNO As Long = 0
+    ''' <summary>
+    ''' Local order ids of the slices counted in m_ordercountFNO, used to mark them failed when the
+    ''' bulk submit returns nothing to match them against.
+    ''' </summary>
+    Private m_bulkLocalIdsFNO As New List(Of Long)
 #End Region
 #Region "PublicPropertyFNO"
     Public Property ordercountFNO As Long
@@ -60,6 +65,7 @@ Public Class SlicingFNO
                         ordersDetails.iOldTradedQty = 0
                         QtySlice = 0
                         QtySlice = GetQtySliceFO(Qty, ordersDetails)
+                        If QtySlice <= 0 Then Exit While
                         GlobalParam.MxLocalOrderID += 1
                         LocalOrderId = GlobalParam.MxLocalOrderID
                         sUniqueOrderId = g_OrderRequestCode.Trim & Format(GetDate(), "ddHHmmssff") & GlobalParam.MxLocalOrderID
@@ -143,6 +149,7 @@ Public Class SlicingFNO
                 order1.ModifySLProfitOrders(c, order.iRequestType, buysell, order.sSymbol, tQty, order.dOldOrderNumber, order.iOldOrderVolume, order.iOldTradedQty, order.lExchOrderTime, order.sExch, "D", order.sInstrument, order.lDisQty, False, order.dLimitRate, order.dTriggerRate, order.bIOC, order.bStopLoss, order.iScripCode, order.sAfterHours, LocalOrderID, sUniqueOrderID, False, bIsDuplicateOrder, afterhrs, order.lTerminalID, order.sOrdProduct, False, order.p_sALIASCode, order.SLTriggered, order.dLimitRate, 0, order.dTriggerRate, 0, 0, order.Trail)
             ElseIf GlobalParam.UserRole = Module1.UserRole.Client Then
                 m_ordercountFNO += 1
+                m_bulkLocalIdsFNO.Add(LocalOrderID)
                 order1.CreateAndSend_FOOrderV2Slicing(order.sClientCode, order.iRequestType, buysell, order.sSymbol, tQty, order.dOldOrderNumber, order.iOldOrderVolume, order.iOldTradedQty, order.lExchOrderTime, order.sExch, "D", order.sInstrument, order.lExpiryDt, order.dStrikePrice, order.sOptionType, order.bAtMarket, order.dLimitRate, order.dTriggerRate, order.bIOC, order.bStopLoss, order.iScripCode, order.sAfterHours, LocalOrderID, False, bIsDuplicateOrder, order.bProCli, order.lTerminalID, order.p_sALIASCode, order.SLTriggered, sUniqueOrderID, order.sOrdProduct, 0)
             Else
                 order1.CreateAndSend_FOOrder(c, order.iRequestType, buysell, order.sSymbol, tQty, order.dOldOrderNumber, order.iOldOrderVolume, order.iOldTradedQty, order.lExchOrderTime, order.sExch, "D", order.sInstrument, order.lExpiryDt, order.dStrikePrice, order.sOptionType, order.bAtMarket, order.dLimitRate, order.dTriggerRate, order.bIOC, order.bStopLoss, order.iScripCode, order.sAfterHours, LocalOrderID, False, bIsDuplicateOrder, order.bProCli, order.lTerminalID, order.p_sALIASCode, order.SLTriggered, sUniqueOrderID, order.sOrdProduct, 0)
@@ -163,6 +170,20 @@ Public Class SlicingFNO
                 orderresp = BulkorderAPI(WebSerMethod.OrdBulkFNO)
                 ' Reset before handling the response so the next sliced order counts from zero.
                 ordercountFNO = 0
+                If orderresp Is Nothing OrElse orderresp.body Is Nothing Then
+                    Dim sReason As String = "Failed to send. Reason: Due to connection fail, Application not able to place this order"
+                    If orderresp IsNot Nothing AndAlso orderresp.head IsNot Nothing AndAlso orderresp.head.status <> 0 Then
+                        sReason = "Session Expired, Application not able to place this order"
+                    End If
+                    For Each sentId As Long In m_bulkLocalIdsFNO
+                        FailedToSendOrder(sentId)
+                        frmMDI.Write2MsgBoard(sReason, g_ClientCode)
+                    Next
+                    frmMDI.ConfirmationsMess(sReason, False)
+                    m_bulkLocalIdsFNO.Clear()
+                    WebSerMethod.OrdBulkFNO.Clear()
+                    Exit Function
+                End If
             Else
                 Exit Function
             End If
@@ -184,9 +205,7 @@ Public Class SlicingFNO
                         Dim i As Long = orderresp.body.OrderResponseData.Count - 1
                         ii = 0
                         Do While ii <= i
-                            For iObj = 0 To WebSerMethod.OrdBulkFNO.Count - 1
-                                Receiver.Handle_RMSConfirmationV3(orderresp.body.OrderResponseData.Item(CInt(ii)), WebSerMethod.OrdBulkFNO.Item(iObj).OrderFor, "", TcpReceiver.ByteResSource.Web)
-                            Next
+                            Receiver.Handle_RMSConfirmationV3(orderresp.body.OrderResponseData.Item(CInt(ii)), WebSerMethod.OrdBulkFNO.Item(CInt(ii)).OrderFor, "", TcpReceiver.ByteResSource.Web)
                             ii = ii + 1
                         Loop
                         ' Every response entry was handled above, so remaining rows are skipped.
@@ -195,6 +214,7 @@ Public Class SlicingFNO
                 Next
             Next
             ' Emptied only after the responses are handled, ready for the next bulk.
+            m_bulkLocalIdsFNO.Clear()
             WebSerMethod.OrdBulkFNO.Clear()
 
         Catch ex As Exception
