@@ -18,20 +18,29 @@ Public Class SysInfo
             objOSDetail = New ManagementObjectSearcher("SELECT * FROM Win32_OperatingSystem")
             objCSDetail = New ManagementObjectSearcher("SELECT * FROM Win32_ComputerSystem")
             ' If WMI returns several instances, the values of the last one are kept.
-            For Each objMO In objOSDetail.Get()
+            Using colOS As ManagementObjectCollection = objOSDetail.Get()
+            For Each objMO In colOS
                 m_strOSName = objMO("name").ToString
                 m_strOSVersion = objMO("version").ToString
                 m_strComputerName = objMO("csname").ToString
                 m_strWindowsDir = objMO("windowsdirectory").ToString
+                objMO.Dispose()
             Next
-            For Each objMO In objCSDetail.Get()
+            End Using
+            Using colCS As ManagementObjectCollection = objCSDetail.Get()
+            For Each objMO In colCS
                 m_strManufacturer = objMO("manufacturer").ToString
                 m_StrModel = objMO("model").ToString
                 m_strSystemType = objMO("systemtype").ToString
                 m_strTPM = objMO("totalphysicalmemory").ToString
+                objMO.Dispose()
             Next
+            End Using
         Catch ex As Exception
             ErrorLog(ex.StackTrace, ex.ToString)
+        Finally
+            If objOSDetail IsNot Nothing Then objOSDetail.Dispose()
+            If objCSDetail IsNot Nothing Then objCSDetail.Dispose()
         End Try
     End Sub
     Public ReadOnly Property ComputerName()
@@ -95,12 +104,13 @@ Public Class SysInfo
 
             ' The version list is read from the local machine's registry through the remote-key
             ' API, using this host's DNS name.
-            Using RegistryKey As Microsoft.Win32.RegistryKey = Microsoft.Win32.RegistryKey.OpenRemoteBaseKey(Microsoft.Win32.RegistryHive.LocalMachine, GetComputerName()).OpenSubKey("SOFTWARE\Microsoft\NET Framework Setup\NDP\")
+            Using BaseKey As Microsoft.Win32.RegistryKey = Microsoft.Win32.RegistryKey.OpenRemoteBaseKey(Microsoft.Win32.RegistryHive.LocalMachine, GetComputerName())
+            Using RegistryKey As Microsoft.Win32.RegistryKey = BaseKey.OpenSubKey("SOFTWARE\Microsoft\NET Framework Setup\NDP\")
                 For Each strSubKeyName As String In RegistryKey.GetSubKeyNames()
                     ' Only subkeys starting with "v" are versions; other subkeys under NDP are
                     ' skipped.
                     If strSubKeyName.StartsWith("v") Then
-                        Dim RegistrySubKey As Microsoft.Win32.RegistryKey = RegistryKey.OpenSubKey(strSubKeyName)
+                        Using RegistrySubKey As Microsoft.Win32.RegistryKey = RegistryKey.OpenSubKey(strSubKeyName)
 
                         Dim Version As String = DirectCast(RegistrySubKey.GetValue("Version", ""), String)
                         Dim SP As String = RegistrySubKey.GetValue("SP", "").ToString
@@ -128,8 +138,10 @@ Public Class SysInfo
 
                             End If
                         End If
+                        End Using
                     End If
                 Next
+            End Using
             End Using
             ' Every entry ends in a comma, e.g. "v2.0,v3.0,v4.0,"; an empty string means nothing
             ' matched or the lookup failed.
