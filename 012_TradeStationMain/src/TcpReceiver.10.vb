@@ -248,7 +248,7 @@ Partial Public Class TcpReceiver
                 ExchName = "NSE"
             ElseIf Exch = "N" And ExchType = "X" Then 'NSE Commodity
                 ExchName = "NCDEX"
-            ElseIf Exch = "M" And ExchType = "D" Then 'Mcx Commodity
+            ElseIf Exch = "M" And (ExchType = "D" Or ExchType = "U") Then 'Mcx Commodity
                 ExchName = "MCX"
             End If
 
@@ -364,6 +364,9 @@ Partial Public Class TcpReceiver
                 If g_arrConQueue.IndexOf(Trim(WMsg.ToString)) < 0 Then
                     SyncLock (g_arrConQueue)
                         g_arrConQueue.Add(Trim(WMsg.ToString))
+                        If g_arrConQueue.Count >= 50 Then
+                            g_arrConQueue.RemoveAt(0)
+                        End If
                     End SyncLock
                     If p_MessageSource = ByteResSource.Broadcast Then
                         WMsg.Append(" .")
