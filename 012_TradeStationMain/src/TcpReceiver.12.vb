@@ -119,6 +119,8 @@ Partial Public Class TcpReceiver
             Dim udtSpreadOrders As DataRow()
             Dim udtSpreadDetails As DataRow()
             Dim strFilter As String
+            SyncLock g_DSSpreadOrderHistory
+            SyncLock g_DSSpreadOrderDetails
             ' Every spread order in the history is re-evaluated, not only the ones in this report.
             udtSpreadOrders = GetDataRow(g_DSSpreadOrderHistory)
             For iTrd As Integer = 0 To udtSpreadOrders.GetUpperBound(0)
@@ -143,6 +145,8 @@ Partial Public Class TcpReceiver
                 ' Commits the BeginEdit/EndEdit changes made above, so the rows no longer show as
                 ' modified.
                 g_DSSpreadOrderHistory.AcceptChanges()
+            End SyncLock
+            End SyncLock
             End SyncLock
 
             If Not frmSpreadOrdBook Is Nothing Then
@@ -344,13 +348,13 @@ Partial Public Class TcpReceiver
                 If dsMapping.Tables.Count > 0 Then
                     ' Only a first table named "Mapping" is accepted; any other name ends the
                     ' handler with the no-mapping message.
-                    If Not (dsMapping.Tables(0).TableName = "Mapping") Or (dsMapping.Tables(0).Rows.Count < 0) Then
+                    If Not (dsMapping.Tables(0).TableName = "Mapping") Or (dsMapping.Tables(0).Rows.Count = 0) Then
                         frmMDI.WriteSys("No Mapping for this Manager", False)
                         Exit Sub
                     End If
                     frmMDI.WriteSys("Mapping detail download complete.", False)
-                    ' With zero rows, CULng(-1) raises OverflowException. The Catch logs it and no
-                    ' client is added.
+                    ' Zero rows end the handler above with the no-mapping message, so at least one
+                    ' row is present here.
                     For lTempCounter = 0 To CULng(dsMapping.Tables(0).Rows.Count - 1)
                         If CTCLClientList.Count = 0 Then
                             frmMDI.ChangeManagerMapping(dsMapping.Tables(0).Rows(CInt(lTempCounter)).Item("ClientCode"))
@@ -419,6 +423,8 @@ Partial Public Class TcpReceiver
             End If
         Catch ex As Exception
             ErrorLog(ex.StackTrace, ex.ToString)
+        Finally
+            If Not sr Is Nothing Then sr.Close()
         End Try
         ' Runs even after an exception above, so the activity and order log steps always follow
         ' the error log for the same day offset.
@@ -511,6 +517,8 @@ Partial Public Class TcpReceiver
             End If
         Catch ex As Exception
             ErrorLog(ex.StackTrace, ex.ToString)
+        Finally
+            If Not lpSR Is Nothing Then lpSR.Close()
         End Try
     End Sub
 
