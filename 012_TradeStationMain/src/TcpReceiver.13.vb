@@ -244,8 +244,8 @@ Partial Public Class TcpReceiver
                     CreateOrderDetail(sOrderViewToUpdate, drJNOrders(0), OrdStatusPrepforExch, GetDate(), ConfirmationType.RMSConfirmation)
                 ElseIf BrokerConfirmationR.Status = 1 Then ' Order Accepted by Exch.
                     ' ExchOrderID is filled only when iOrderType is 0. Status takes the text
-                    ' chosen from the message code, while the detail entry below always records
-                    ' OrdStatusAHPlaced.
+                    ' chosen from the message code, and the detail entry below records the same
+                    ' text.
                     If iOrderType = 0 Then drJNOrders(0).Item("ExchOrderID") = BrokerConfirmationR.BrokerOrderID
                     drJNOrders(0).Item("Status") = sAHStatusMess
                     drJNOrders(0).Item("AfterHours") = "Y"
@@ -257,7 +257,7 @@ Partial Public Class TcpReceiver
                     ' DoEvents pumps pending window messages, so other UI handlers can run before
                     ' the detail entry is created.
                     Application.DoEvents()
-                    CreateOrderDetail(sOrderViewToUpdate, drJNOrders(0), OrdStatusAHPlaced, GetDate(), ConfirmationType.RMSConfirmation)
+                    CreateOrderDetail(sOrderViewToUpdate, drJNOrders(0), sAHStatusMess, GetDate(), ConfirmationType.RMSConfirmation)
 
                 ElseIf BrokerConfirmationR.Status = 2 Then
 
