@@ -29,9 +29,8 @@ Partial Public Class TcpReceiver
             Dim clientCode As String = smo.body.ClientCode.Trim
             Dim sClientStatus As String = ""
             If Not CheckClient(clientCode, sClientStatus, False) Then Exit Sub
-            ' CShort throws for a LocalOrderID outside -32768..32767, which ends the method
-            ' through the Catch block before any row is looked up.
-            Dim LocalOrderID As Short = CShort(smo.body.LocalOrderID)
+            ' The local order ID is held as an Integer so values above 32767 are accepted.
+            Dim LocalOrderID As Integer = CInt(smo.body.LocalOrderID)
             ' A reply with no broker order ID, or with a status other than 0 or 1, is matched on
             ' the local keys. Otherwise it is matched on the exchange order ID alone.
             If (smo.body.BrokerOrderID = 0 Or (smo.body.Status <> 0 And smo.body.Status <> 1)) Then
@@ -88,17 +87,21 @@ Partial Public Class TcpReceiver
                 ' The check and the queue entry use the text before the source suffix is added.
                 ' The same reply arriving over both TCP and UDP therefore matches and is shown
                 ' only once.
-                If (g_arrConQueue.IndexOf(Trim(sConfirmationMsg)) < 0) Then
-                    If NoPrint = False Then
-                        SyncLock (g_arrConQueue)
+                Dim bIsNewMsg As Boolean = False
+                SyncLock (g_arrConQueue)
+                    If (g_arrConQueue.IndexOf(Trim(sConfirmationMsg)) < 0) Then
+                        bIsNewMsg = True
+                        If NoPrint = False Then
                             g_arrConQueue.Add(Trim(sConfirmationMsg))
                             ' The oldest entry is dropped once the count reaches 50, so the queue
                             ' holds at most 49 recent messages.
                             If (g_arrConQueue.Count >= 50) Then
                                 g_arrConQueue.RemoveAt(0)
                             End If
-                        End SyncLock
+                        End If
                     End If
+                End SyncLock
+                If bIsNewMsg Then
                     ' The trailing dots mark which channel delivered the reply: Broadcast " .",
                     ' TCP "..", UDP "...", Web "....".
                     If p_MessageSource = ByteResSource.Broadcast Then
