@@ -280,7 +280,7 @@ Partial Public Class TcpReceiver
                     ' entries the oldest one is dropped, so it holds at most 49.
                     If IsAllow = True AndAlso g_arrConQueue.IndexOf(Trim(p_Message)) < 0 Then
                         SyncLock g_arrConQueue
-                            g_arrConQueue.Add(p_Message)
+                            g_arrConQueue.Add(Trim(p_Message))
                             If g_arrConQueue.Count >= 50 Then
                                 g_arrConQueue.RemoveAt(0)
                             End If
@@ -329,7 +329,7 @@ Partial Public Class TcpReceiver
 
                     If IsAllow = True AndAlso g_arrConQueue.IndexOf(Trim(p_Message)) < 0 Then
                         SyncLock g_arrConQueue
-                            g_arrConQueue.Add(p_Message)
+                            g_arrConQueue.Add(Trim(p_Message))
                             If g_arrConQueue.Count >= 50 Then
                                 g_arrConQueue.RemoveAt(0)
                             End If
@@ -344,7 +344,7 @@ Partial Public Class TcpReceiver
             End If
 
             ' The order book grid is refreshed from the history row whatever the status was.
-            If frmSpreadOrdBook IsNot Nothing Then
+            If frmSpreadOrdBook IsNot Nothing AndAlso drHistOrder.GetUpperBound(0) >= 0 Then
                 frmSpreadOrdBook.AddRecordInOrderGrid(drHistOrder(0), True, 0, 0, p_UniqueOrderId)
             End If
 
