@@ -355,7 +355,9 @@ Partial Public Class TcpReceiver
                     End If
                 End If
 
-                CreateSpreadOrderDetail(msgCode, r(0), r2(0), OrdStatusConfByExch, GetDate, ConfirmationType.ExchConfirmation)
+                If r2.GetUpperBound(0) >= 0 Then
+                    CreateSpreadOrderDetail(msgCode, r(0), r2(0), OrdStatusConfByExch, GetDate, ConfirmationType.ExchConfirmation)
+                End If
                 If Not frmSpreadOrdBook Is Nothing Then
                     If msgCode = "Place" Then
                         ' Place rows are keyed in the grid by BrokerOrderID, later changes by
@@ -380,11 +382,15 @@ Partial Public Class TcpReceiver
                 ' The queue is trimmed once it reaches 50, so it holds at most 49 recent texts. A
                 ' repeat still updates the stored rows above; only the alert and board entry are
                 ' skipped.
-                If g_arrConQueue.IndexOf(Trim(Msg.ToString)) < 0 Then
-                    SyncLock (g_arrConQueue)
+                Dim IsNewConf As Boolean = False
+                SyncLock (g_arrConQueue)
+                    If g_arrConQueue.IndexOf(Trim(Msg.ToString)) < 0 Then
                         g_arrConQueue.Add(Msg.ToString.Trim)
                         If g_arrConQueue.Count >= 50 Then g_arrConQueue.RemoveAt(0)
-                    End SyncLock
+                        IsNewConf = True
+                    End If
+                End SyncLock
+                If IsNewConf Then
 
                     ' The dots are appended after the text is queued, so the duplicate check
                     ' compares the bare text. The same confirmation arriving by Broadcast (" ."),
