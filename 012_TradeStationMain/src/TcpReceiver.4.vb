@@ -131,7 +131,7 @@ Partial Public Class TcpReceiver
                 ' DoEvents runs pending window messages, so other handlers on this thread can run
                 ' before the order detail is written.
                 System.Windows.Forms.Application.DoEvents()
-                Module1.CreateOrderDetail(OrdStatusConfByExch, dr(0), Module1.OrdStatusConfByExch, GetDate(), ConfirmationType.ExchConfirmation)
+                Module1.CreateOrderDetail(If(OrderType = OrderChangeStatus.Place, "Place", If(OrderType = OrderChangeStatus.Modify, "Modify", "Cancel")), dr(0), OrdStatusConfByExch, GetDate(), ConfirmationType.ExchConfirmation)
 
             Else
                 Dim st As String = ""
@@ -624,7 +624,9 @@ Partial Public Class TcpReceiver
                 dr(0).BeginEdit()
                 dr(0)("Status") = OrdStatusCanceled
                 dr(0).EndEdit()
-                g_DSOrderHistory.Tables(0).AcceptChanges()
+                SyncLock g_DSOrderHistory
+                    g_DSOrderHistory.Tables(0).AcceptChanges()
+                End SyncLock
                 System.Windows.Forms.Application.DoEvents()
                 Module1.CreateOrderDetail("Kill", dr(0), "KilledByExch", GetDate(), ConfirmationType.ExchConfirmation)
             End If
