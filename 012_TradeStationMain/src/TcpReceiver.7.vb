@@ -163,7 +163,7 @@ Partial Public Class TcpReceiver
             ' again.
             If g_arrConQueue.IndexOf(Trim(Conf)) < 0 Then
                 SyncLock g_arrConQueue
-                    g_arrConQueue.Add(Conf)
+                    g_arrConQueue.Add(Trim(Conf))
                 End SyncLock
             Else
                 GoTo L2
