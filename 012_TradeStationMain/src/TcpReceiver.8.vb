@@ -95,7 +95,7 @@ Partial Public Class TcpReceiver
             ' Price arrives in hundredths, so 12345 is shown as "Rs. 123.45". With the "#00.00"
             ' format, 5 is shown as "Rs. 00.05".
             strRate = "Rs. " & Format(CDbl(oBRes.Price / 100), "#00.00")
-            strSL = " with SL Rs." & Format(CDbl(oBRes.TriggerPrice), "#00.00")
+            strSL = " with SL Rs." & Format(CDbl(oBRes.TriggerPrice / 100), "#00.00")
             ' The entry text shows the side opposite to the row's BuySell: a "B" row reads "SELL".
             lsPlaceMessage = oBRes.ClientCode & " your " & "<<PMC>> Bracket " & IIf(iLsSide = 1, "SELL", "BUY") & " order request to " & IIf(iLsSide = 1, "SELL", "BUY") & " " & strSecurity & " " & strQty & " at "
             lsPlaceMessageSL = oBRes.ClientCode & " your " & "<<PMC>> Bracket " & " cover order request to " & strSide & " " & strSecurity & " " & strQty & " at "
@@ -176,6 +176,7 @@ Partial Public Class TcpReceiver
             lsPlaceMessageSL = oBRes.ClientCode & " your " & "<<PMC>> Bracket cover order request to " & strSide & " " & strSecurity & " " & strQty & " at "
             lsPlaceMessage = lsPlaceMessage & "Market"
             lsPlaceMessageSL = lsPlaceMessageSL & strRate & strSL
+            Dim lsSLCoverText As String = lsPlaceMessageSL
 
             If eMessageCode = Custom.MessageCodes.OrderPlaceRMS Then
                 lsPlaceMessage = Replace(lsPlaceMessage, "<<PMC>>", "place")
@@ -244,14 +245,13 @@ Partial Public Class TcpReceiver
                 End If
             End If
 
-            ' Only the texts built in this last block reach the screen, because the earlier texts
-            ' are overwritten. Side, security, quantity, rate and SL here all come from the profit
-            ' row.
+            ' Only the texts set in this last block reach the screen. The cover text is the one
+            ' built from the SL row. Side, security, quantity, rate and SL of the other texts come
+            ' from the profit row.
             lsPlaceMessage = oBRes.ClientCode & " your " & "<<PMC>> Bracket " & IIf(iLsSide = 1, "SELL", "BUY") & " order request to " & IIf(iLsSide = 1, "SELL", "BUY") & " " & strSecurity & " " & strQty & " at "
-            lsPlaceMessageSL = oBRes.ClientCode & " your " & "<<PMC>> Bracket cover order request to " & strSide & " " & strSecurity & " " & strQty & " at "
+            lsPlaceMessageSL = lsSLCoverText
             lsPlaceMessageProfit = oBRes.ClientCode & " your " & "<<PMC>> Bracket " & strSide & " order request to " & strSide & " " & strSecurity & " " & strQty & " at "
             lsPlaceMessage = lsPlaceMessage & "Market"
-            lsPlaceMessageSL = lsPlaceMessageSL & strRate & strSL
 
             ' ProfitPrice is in hundredths with no "Rs." prefix, so 2550 gives "25.50".
             lsPlaceMessageProfit = lsPlaceMessageProfit & Format(CDbl(oBRes.ProfitPrice / 100), "#0.00")
@@ -297,6 +297,7 @@ Partial Public Class TcpReceiver
                             If bFromMessageGenerater = False Then
                                 ' The add and trim are done under a lock on the shared queue.
                                 SyncLock g_arrConQueue
+                                    If g_arrConQueue.IndexOf(Trim(lsPlaceMessage)) >= 0 OrElse g_arrConQueue.IndexOf(Trim(lsPlaceMessageSL)) >= 0 OrElse g_arrConQueue.IndexOf(Trim(lsPlaceMessageProfit)) >= 0 Then Exit Sub
                                     g_arrConQueue.Add(Trim(lsPlaceMessage))
                                     ' The add happens before the check, so a queue of 49 grows to
                                     ' 50 and drops its oldest entry. After each add it holds at
