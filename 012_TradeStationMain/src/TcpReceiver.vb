@@ -110,8 +110,12 @@ Partial Public Class TcpReceiver
                 Case Custom.MessageCodes.OFS_PlaceOrderResponse, Custom.MessageCodes.OFS_ModifyOrderResponse, Custom.MessageCodes.OFS_CancelOrderResponse,
                      Custom.MessageCodes.OrderAdd_Response_OTB, Custom.MessageCodes.OrderMod_Response_OTB, Custom.MessageCodes.OrderCancel_Response_OTB
                     Call Handel_OFS_OrderExchConf(BytesRes, p_ByteSource)
-                Case Custom.MessageCodes.OrderPlaceRMSLatest, Custom.MessageCodes.OrderModifyRMSLatest, Custom.MessageCodes.OrderCancelRMSLatest
+                Case Custom.MessageCodes.OrderPlaceRMSLatest
                     g_GenOrderId = Handel_OrderPlaceRMSComm(BytesRes, OrderType.Place, p_ByteSource)
+                Case Custom.MessageCodes.OrderModifyRMSLatest
+                    g_GenOrderId = Handel_OrderPlaceRMSComm(BytesRes, OrderType.Modify, p_ByteSource)
+                Case Custom.MessageCodes.OrderCancelRMSLatest
+                    g_GenOrderId = Handel_OrderPlaceRMSComm(BytesRes, OrderType.Cancel, p_ByteSource)
                 Case Custom.MessageCodes.ScripMasterResponse
                     ' This code is recognised but ignored, so it returns 0 the same way an
                     ' unlisted code does.
@@ -248,7 +252,7 @@ Partial Public Class TcpReceiver
             objReader = New XmlTextReader(New System.IO.StringReader(strResp)) With {.DtdProcessing = DtdProcessing.Prohibit, .XmlResolver = Nothing}
             DS.ReadXml(objReader)
 
-            If (Not DS Is Nothing AndAlso DS.Tables.Count > 0) And DS.Tables(0).Rows.Count > 0 Then
+            If (Not DS Is Nothing AndAlso DS.Tables.Count > 0) AndAlso DS.Tables(0).Rows.Count > 0 Then
                 ' A GEResult table is an error reply. It is rebuilt as a GeneralError structure
                 ' and sent through the same handler as binary error messages.
                 If DS.Tables(0).TableName = "GEResult" Then
