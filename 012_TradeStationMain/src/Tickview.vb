@@ -53,7 +53,7 @@ Public Class Tickview
                         ' Row fields 0, 1 and 3 are shown as time, last rate and volume; field 2
                         ' is not displayed.
                         lvi = New ListViewItem((ob_item(0)).ToString)
-                        lvi.SubItems.Add(ob_item(1).ToString)
+                        lvi.SubItems.Add(Format(Val(ob_item(1)), NumberFormater))
                         lvi.SubItems.Add(ob_item(3).ToString)
 
                         .Items.Add(lvi)
