@@ -69,6 +69,7 @@ Public Class TraderMultipleFO
     Dim m_SetStrikePrice As Boolean = False
     Dim m_MaxStrike As String = ""
     Dim m_MinStrike As String = ""
+    Private m_HideMDToolTip As ToolTip
 
     ''' <summary>
     ''' The default of 5 is used until a symbol lookup writes the scrip's tick size.
@@ -666,7 +667,10 @@ Public Class TraderMultipleFO
                     Else
                         ' RequestType 1 is sent as modify; any other non-place value is sent as
                         ' cancel.
-                        ModifyOrCancelOrder(iLocalOrderID, IIf(m_RequestType = 1, "M", "C"), OrderFor, sUniqueOrderIDNormal, g_ClientCode, Exch, ExchType)
+                        If Not ModifyOrCancelOrder(iLocalOrderID, IIf(m_RequestType = 1, "M", "C"), OrderFor, sUniqueOrderIDNormal, g_ClientCode, Exch, ExchType) Then
+                            Me.Close()
+                            Exit Sub
+                        End If
                     End If
                     SendOrder(iLocalOrderID, iLocalOrderID_SL, bIsAllreadyPresent, sUniqueOrderIDNormal, sUniqueOrderIDSL, iLocalOrderID_Limit, sUniqueOrderIDLimit)
                     If GlobalParam.UserRole = Module1.UserRole.SupperUser Then
@@ -856,17 +860,19 @@ Public Class TraderMultipleFO
     End Function
 
     Public Function ModifyOrCancelOrder(ByVal LocalOrderID As Integer, ByVal ReqType As String, ByVal sOrderFor As String, ByVal UniqueOrderID As String, ByVal p_sClientCode As String, ByVal Exch As String, ByVal ExchType As String) As Boolean
-        Dim LimBool As String = IIf(TextToDouble(atbpri_limitprice.Text.Trim = 0), "Y", "N")
+        Dim LimBool As String = IIf(TextToDouble(atbpri_limitprice.Text.Trim) = 0, "Y", "N")
         Dim SL_Yn As String = IIf(atbpri_trigprice.Text.Trim > 0, "Y", "N")
         Try
             Dim FinalTotalQty As Long
             FinalTotalQty = TextToDouble(cmbTotalQty.Text)
             ' On modify or cancel, the quantity sent is the traded part plus the entered
-            ' remainder, e.g. 50 traded and 100 entered sends 150. The caller does not read the
-            ' return value.
+            ' remainder, e.g. 50 traded and 100 entered sends 150. The caller does not send the
+            ' order when False is returned.
             FinalTotalQty = m_PreviousTradeQty + FinalTotalQty
             SaveModifyOrCancelOrder(LocalOrderID, ReqType, FinalTotalQty, 0, TextToDouble(atbpri_limitprice.Text), LimBool, SL_Yn, TextToDouble(atbpri_trigprice.Text), OrdStatusSent25p, m_OldOrderNumber, m_OldBrokerOrderID, sOrderFor, UniqueOrderID, Custom.OrderValidity.Day, GetDate, p_sClientCode, "", TextToDouble(quavotraPrice.Text), TextToDouble(QuavotraLimitPrice.Text), TextToDouble(quavotraTrigPrice.Text), TextToDouble(atbtrail.Text))
-        Catch
+            Return True
+        Catch ex As Exception
+            ErrorLog(ex.StackTrace, ex.ToString)
             Return False
         End Try
     End Function
@@ -910,8 +916,8 @@ Public Class TraderMultipleFO
             End If
 
             ' The exchange comes from the radio buttons and is only "N" or "B". Exchange type is
-            ' always "D" here.
-            ObjOrder.CreateAndSendSMOrderAdvanced(m_sClientCode, m_RequestType, BuySell, quavotraSymbolFO.Text, iQty, m_OldOrderNumber, m_OldOrderVolume, m_OldTradedQty, m_ExchOrderTime, IIf(rdbNSE.Checked, "N", "B"), "D", "", 0, LimBool, RatePrice, TextToDouble(quavotraTrigPrice.Text), False, IIf(TextToDouble(atbpri_trigprice.Text.Trim) > 0, True, False), ScripCode, m_AfterHours, LocalOrderIDNormal, LocalOrderIDSL, False, bIsDuplicateOrder, SL_Yn, m_lTerminalID, OrderFor, bIsConditionalOrder, "", m_bSLTriggered, sUniqueOrderIDNormal, sUniqueOrderIDSL, sUniqueOrderIDLimit, LocalOrderIDLimit, TextToDouble(QuavotraLimitPrice.Text), TextToDouble(quavotraPrice.Text), TextToDouble(quavotraTrigPrice.Text), TextToDouble(atbpri_limitprice.Text), Ordertype, TextToDouble(atbpri_trigprice.Text), TextToDouble(atbtrail.Text))
+            ' "U" for currency and "D" otherwise.
+            ObjOrder.CreateAndSendSMOrderAdvanced(m_sClientCode, m_RequestType, BuySell, quavotraSymbolFO.Text, iQty, m_OldOrderNumber, m_OldOrderVolume, m_OldTradedQty, m_ExchOrderTime, IIf(rdbNSE.Checked, "N", "B"), IIf(m_ExchType = enumExchType.Currency, "U", "D"), "", 0, LimBool, RatePrice, TextToDouble(quavotraTrigPrice.Text), False, IIf(TextToDouble(atbpri_trigprice.Text.Trim) > 0, True, False), ScripCode, m_AfterHours, LocalOrderIDNormal, LocalOrderIDSL, False, bIsDuplicateOrder, SL_Yn, m_lTerminalID, OrderFor, bIsConditionalOrder, "", m_bSLTriggered, sUniqueOrderIDNormal, sUniqueOrderIDSL, sUniqueOrderIDLimit, LocalOrderIDLimit, TextToDouble(QuavotraLimitPrice.Text), TextToDouble(quavotraPrice.Text), TextToDouble(quavotraTrigPrice.Text), TextToDouble(atbpri_limitprice.Text), Ordertype, TextToDouble(atbpri_trigprice.Text), TextToDouble(atbtrail.Text))
 
         Catch ex As Exception
             ErrorLog(ex.StackTrace, ex.ToString)
@@ -1001,8 +1007,11 @@ Public Class TraderMultipleFO
 
             itemBrush = New SolidBrush(itemBackColor)
             e.Graphics.FillRectangle(itemBrush, e.Bounds)
+            itemBrush.Dispose()
             itemBrush = New SolidBrush(itemForeColor)
             e.Graphics.DrawString(CType(cmbBuySell.Items(e.Index), String), myfont, itemBrush, New RectangleF(e.Bounds.X, e.Bounds.Y, e.Bounds.Width, e.Bounds.Height))
+            itemBrush.Dispose()
+            myfont.Dispose()
             e.DrawFocusRectangle()
         Catch ex As Exception
             ErrorLog(ex.StackTrace, ex.ToString)
@@ -1082,13 +1091,13 @@ Public Class TraderMultipleFO
         Try
             Dim ToolTip1 As New ToolTip()
 
-            ' Only widths of exactly 387 and 720 toggle. Any other width, including the 390 set in
-            ' Load, leaves the panel as it is.
-            If Me.Width = 387 Then
+            ' A width of exactly 720 collapses the panel; any other width, including the 390 set
+            ' in Load, expands it.
+            If Me.Width <> 720 Then
                 pbHideMD.BackgroundImage = IL_Hide_Unhide.Images(0)
                 Me.Width = 720
                 HideMD = False
-            ElseIf Me.Width = 720 Then
+            Else
                 pbHideMD.BackgroundImage = IL_Hide_Unhide.Images(1)
                 Me.Width = 387
                 HideMD = True
@@ -1101,9 +1110,10 @@ Public Class TraderMultipleFO
 
     Private Sub pbHideMD_MouseHover(ByVal sender As Object, ByVal e As System.EventArgs) Handles pbHideMD.MouseHover
         Try
-            Dim ToolTip1 As New ToolTip()
+            If m_HideMDToolTip Is Nothing Then m_HideMDToolTip = New ToolTip()
+            Dim ToolTip1 As ToolTip = m_HideMDToolTip
 
-            If Me.Width = 387 Then
+            If Me.Width <> 720 Then
                 ToolTip1.SetToolTip(Me.pbHideMD, "Show Market Depth")
             ElseIf Me.Width = 720 Then
                 ToolTip1.SetToolTip(Me.pbHideMD, "Hide Market Depth")
@@ -1112,6 +1122,13 @@ Public Class TraderMultipleFO
         Catch ex As Exception
             ErrorLog(ex.StackTrace, ex.ToString)
         End Try
+    End Sub
+
+    Private Sub TraderMultipleFO_FormClosed(ByVal sender As Object, ByVal e As FormClosedEventArgs) Handles Me.FormClosed
+        If m_HideMDToolTip IsNot Nothing Then
+            m_HideMDToolTip.Dispose()
+            m_HideMDToolTip = Nothing
+        End If
     End Sub
 
     Private Sub pbHideMD_MouseLeave(ByVal sender As Object, ByVal e As System.EventArgs) Handles pbHideMD.MouseLeave
@@ -1880,13 +1897,16 @@ Public Class TraderMultipleFO
                 dataStream.Close()
             End Using
 
-            Dim response As HttpWebResponse = req.GetResponse()
+            Dim result As String
+            Using response As HttpWebResponse = req.GetResponse()
 
-            ' The response is decoded as code page 1252, while the request body is sent as UTF-8.
-            Dim enc As Encoding = System.Text.Encoding.GetEncoding(1252)
+                ' The response is decoded as code page 1252, while the request body is sent as UTF-8.
+                Dim enc As Encoding = System.Text.Encoding.GetEncoding(1252)
 
-            Dim result As String = New StreamReader(response.GetResponseStream(), enc).ReadToEnd
-            response.Close()
+                Using reader As New StreamReader(response.GetResponseStream(), enc)
+                    result = reader.ReadToEnd
+                End Using
+            End Using
 
             Dim js1 As New JavaScriptSerializer
             Dim AllowTMOOptionScripRes As Custom.AllowTMOOptionScripRes = js1.Deserialize(Of Custom.AllowTMOOptionScripRes)(result)
