@@ -30,8 +30,8 @@ Public Class WebAPIIntraction
 
             request.Headers("UserID") = WebSerMethod.MUserID
             request.Headers("Password") = WebSerMethod.MPassword
-            ' Must be set before BeginGetRequestStream, because GetAPIStreamCallback reads the
-            ' body from this field rather than from the request.
+            ' GetAPIStreamCallback takes the body from the callback state passed to
+            ' BeginGetRequestStream, not from this field.
             m_PostData = postData
             request.ContentType = "application/json"
 
@@ -40,7 +40,7 @@ Public Class WebAPIIntraction
 
             ' Returns at once. The body is written and the response read in the two callbacks
             ' below, each of which raises APIResponse on its own failure.
-            request.BeginGetRequestStream(New AsyncCallback(AddressOf GetAPIStreamCallback), request)
+            request.BeginGetRequestStream(New AsyncCallback(AddressOf GetAPIStreamCallback), Tuple.Create(request, postData))
         Catch ex As Exception
             RaiseEvent APIResponse(-1, "Error While fetching Data")
         End Try
@@ -51,13 +51,14 @@ Public Class WebAPIIntraction
 
     Private Sub GetAPIStreamCallback(ByVal asynchronousResult As IAsyncResult)
         Try
-            Dim request As HttpWebRequest = DirectCast(asynchronousResult.AsyncState, HttpWebRequest)
+            Dim state As Tuple(Of HttpWebRequest, String) = DirectCast(asynchronousResult.AsyncState, Tuple(Of HttpWebRequest, String))
+            Dim request As HttpWebRequest = state.Item1
 
             Dim postStream As Stream = request.EndGetRequestStream(asynchronousResult)
 
             ' The byte count, not the character count, goes on the wire. For example, "é" is one
             ' character but two UTF-8 bytes.
-            Dim byteArray() As Byte = Encoding.UTF8.GetBytes(m_PostData)
+            Dim byteArray() As Byte = Encoding.UTF8.GetBytes(state.Item2)
 
             postStream.Write(byteArray, 0, byteArray.Length)
 
@@ -171,15 +172,17 @@ Public Class WebAPIIntraction
             dataStream.Close()
         End Using
 
-        Dim response As HttpWebResponse = DirectCast(request.GetResponse(), HttpWebResponse)
-        ' The response is decoded as code page 1252, so non-Latin characters in the reply may not
-        ' survive.
-        Dim enc As Encoding = Encoding.GetEncoding(1252)
-        Dim loResponseStream As StreamReader = New StreamReader(response.GetResponseStream(), enc)
-        Dim Result As String = loResponseStream.ReadToEnd()
-        loResponseStream.Close()
-        response.Close()
-        m_resultData = Result
+        Using response As HttpWebResponse = DirectCast(request.GetResponse(), HttpWebResponse)
+            ' The response is decoded as code page 1252, so non-Latin characters in the reply may not
+            ' survive.
+            Dim enc As Encoding = Encoding.GetEncoding(1252)
+            Using loResponseStream As StreamReader = New StreamReader(response.GetResponseStream(), enc)
+                Dim Result As String = loResponseStream.ReadToEnd()
+                loResponseStream.Close()
+                response.Close()
+                m_resultData = Result
+            End Using
+        End Using
     End Sub
 
     ''' <summary>
@@ -204,7 +207,7 @@ Public Class WebAPIIntraction
             SendSyncWebAPIRequest("V1/OrderHistory", strSerilize, ClientCode)
             Return m_resultData
         Catch ex As Exception
-
+            Throw
         End Try
     End Function
 
