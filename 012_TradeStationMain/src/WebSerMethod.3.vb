@@ -82,17 +82,19 @@ Partial Module WebSerMethod
             If xmlDs Is Nothing = False AndAlso xmlDs.Tables.Count > 0 Then
 
                 ' Only a first table named "Holding" is passed on to the receiver.
-                If xmlDs.Tables(0).TableName <> "Holding" Or xmlDs.Tables(0).Rows.Count < 0 Then
+                If xmlDs.Tables(0).TableName <> "Holding" Or xmlDs.Tables(0).Rows.Count = 0 Then
                     bError = True
                     frmMDI.WriteSys("No holding for this ID", False, False)
                 Else
                     frmMDI.WriteSys("Holding detail download complete.", False, False)
                     Receiver.Handel_HoldingResponseWeb(xmlDs)
                     ' bError is set on success too, so the Finally block closes the holding wait
-                    ' sign on every handled path. If the reply has no tables, bError stays False
-                    ' and the wait sign is not closed.
+                    ' sign on every handled path. A reply with no tables also sets bError, so the
+                    ' wait sign is closed then as well.
                     bError = True
                 End If
+            Else
+                bError = True
             End If
         Catch ex As System.Reflection.TargetInvocationException
             bError = True
@@ -147,10 +149,10 @@ Partial Module WebSerMethod
                             arrCode = g_ClientCode.Split(","c)
                             g_ClientCode = arrCode(0)
                             For iIndex As Int16 = 0 To arrCode.GetUpperBound(0)
-                                If Not g_TLClientCode.ContainsKey(arrCode(iIndex)) Then g_TLClientCode.Add(Trim(arrCode(iIndex)), "")
+                                If Not g_TLClientCode.ContainsKey(Trim(arrCode(iIndex))) Then g_TLClientCode.Add(Trim(arrCode(iIndex)), "")
                             Next iIndex
                         Else
-                            If Not g_TLClientCode.ContainsKey(e.Result) Then g_TLClientCode.Add(Trim(e.Result), "")
+                            If Not g_TLClientCode.ContainsKey(Trim(e.Result)) Then g_TLClientCode.Add(Trim(e.Result), "")
                         End If
                         WriteAgentMessage("Clentcode Received : " & g_ClientCode)
                         frmMDI.ChangeManagerMapping(g_ClientCode)
@@ -377,8 +379,10 @@ Partial Module WebSerMethod
         Catch ex As System.Reflection.TargetInvocationException
             ErrorLog(ex.StackTrace, ex.ToString)
             WebDownMess(ex.Message)
+            RemoveWaitSineFromMarketWatch(True)
         Catch ex As Exception
             ErrorLog(ex.StackTrace, ex.ToString)
+            RemoveWaitSineFromMarketWatch(True)
         End Try
     End Sub
 
