@@ -52,6 +52,11 @@ Partial Module WebSerMethod
                 ' read the client code and order ID back from positions 1 and 2, so this layout
                 ' must be kept.
                 WebRefTTAdv.SMOOrderEntryRequestWithReplyAsync(sClientCode, iLocalOrderIDNormal, Bytes, InteractiveLocalIP, bProCli, TCPReceiver.ReportRqFor.Equity, GetRandomNum("Order|" & sClientCode & "|" & iLocalOrderIDNormal & "|"))
+            Else
+                FailedToSendOrder(iLocalOrderIDNormal)
+                FailedToSendOrder(iLocalOrderIDSL)
+                FailedToSendOrder(iLocalOrderIDLimit)
+                Return False
             End If
             ' True only means the async request was queued. The placement result arrives later in
             ' WebRefTTAdv_SMOOrderEntryRequestWithReplyCompleted.
@@ -409,7 +414,7 @@ Partial Module WebSerMethod
             WebRefTTAdv.CookieContainer.Add(uri, cook)
             dtLastWebAcc = GetDate()
             g_dtLastAccessOfZalbevan = GetDate()
-            WebRefTTAdv.GetIndiceValue()
+            WebRefTTAdv.GetIndiceValueAsync()
 
         Catch ex As WebException
             WebDownMess(ex.Message)
