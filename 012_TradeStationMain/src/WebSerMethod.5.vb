@@ -164,7 +164,7 @@ Module WebSerMethod
             WebRefTTAdv.CheckBlockSellAsync(sClientCode, GetRandomNum("ClientBlock"))
         Catch Ex As Reflection.TargetInvocationException
             ErrorLog(Ex.StackTrace, Ex.ToString)
-            WebDownMess(Ex.StackTrace)
+            WebDownMess(Ex.Message)
         Catch Ex As Exception
             ErrorLog(Ex.StackTrace, Ex.ToString)
         End Try
@@ -493,7 +493,9 @@ Module WebSerMethod
             frm_SecondFactor.StartPosition = FormStartPosition.CenterScreen
             ' This blocks until the dialog closes, and only then are IsValidOTP and sReplyMsg
             ' copied into the ByRef results.
-            frm_SecondFactor.ShowDialog()
+            Dim frmShown As Form = frm_SecondFactor
+            frmShown.ShowDialog()
+            frmShown.Dispose()
 
             If IsValidOTP Then
                 sMsg = ""
