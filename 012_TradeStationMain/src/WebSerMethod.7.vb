@@ -55,7 +55,7 @@ Partial Module WebSerMethod
             g_dtLastAccessOfZalbevan = GetDate()
 
             cookieSoapservicesTTADV(sClientCode)
-            WebRefTTAdv.PlaceOrderNewSpreadAsync(sClientCode, iLocalOrderID, Bytes, bProCli, CShort(GlobalParam.iClientType), OrderInputBy.Web, "")
+            WebRefTTAdv.PlaceOrderNewSpreadAsync(sClientCode, iLocalOrderID, Bytes, bProCli, CShort(GlobalParam.iClientType), OrderInputBy.Web, "", "Spread|" & sClientCode & "|" & iLocalOrderID)
 
             Return True
         Catch WebEx As WebException
@@ -451,7 +451,7 @@ Partial Module WebSerMethod
             End If
 
             If ds IsNot Nothing AndAlso ds.Tables.Count > 0 Then
-                If ds.Tables(0).TableName <> "Holding" Or ds.Tables(0).Rows.Count < 0 Then
+                If ds.Tables(0).TableName <> "Holding" Or ds.Tables(0).Rows.Count = 0 Then
                     bError = True
                     frmMDI.WriteSys("No holding for this ID", False, False)
                 Else
