@@ -111,7 +111,7 @@ Partial Module WebSerMethod
             ErrorLog(webEx.StackTrace, webEx.ToString())
         Catch ex As Exception
             ErrorLog(ex.StackTrace, ex.ToString())
-            Return ex.Message.ToString
+            Return 0
         End Try
     End Function
 
@@ -301,10 +301,10 @@ Partial Module WebSerMethod
                         alBCastdata1.Add(CStr(stUDPData.Token) & Chr(stUDPData.Exch) & Chr(stUDPData.ExchType), stBcastData)
                     Else
                         Dim stOldBCast As BcastData = CType(alBCastdata1(CStr(stUDPData.Token) & Chr(stUDPData.Exch) & Chr(stUDPData.ExchType)), BcastData)
-                        alBCastdata1(CStr(stUDPData.Token) & Chr(stUDPData.Exch) & Chr(stUDPData.ExchType)) = stBcastData
                         If stOldBCast.TotalQty >= stBcastData.TotalQty Then
                             stBcastData.UseInTickList = False
                         End If
+                        alBCastdata1(CStr(stUDPData.Token) & Chr(stUDPData.Exch) & Chr(stUDPData.ExchType)) = stBcastData
                     End If
 
                     ' The raw record is handed on only after the cache has been updated.
