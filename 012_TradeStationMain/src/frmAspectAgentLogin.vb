@@ -127,6 +127,8 @@ Public Class frmAspectAgentLogin
             g_TLlogin = New ZalteRix.AspectUADConnector
             g_TLlogin.RegisterOnUAD(QuavotraPortalName.Text, QuavotraUserName.Text, QuavotraDomain.Text)
         Catch ex As Exception
+            btnLogin.Enabled = True
+            txtMessage.Text = ex.Message
             ErrorLog(ex.StackTrace, ex.ToString)
         End Try
     End Sub
@@ -202,12 +204,12 @@ Public Class frmAspectAgentLogin
                 mdiChildFrm.Show()
                 WriteAgentMessage("Show temp Form : " & p_Clientcode)
                 Application.DoEvents()
-                ' This uses the width before it is set to 122. With an MDI width of 1000 and a
-                ' form width of 300, Left is 680.
-                mdiChildFrm.Left = frmMDI.Width - mdiChildFrm.Width - 20
-                mdiChildFrm.Top = 5
+                ' This uses the width after it is set to 122. With an MDI width of 1000,
+                ' Left is 858.
                 mdiChildFrm.Height = 111
                 mdiChildFrm.Width = 122
+                mdiChildFrm.Left = frmMDI.Width - mdiChildFrm.Width - 20
+                mdiChildFrm.Top = 5
                 mdiChildFrm.Visible = True
 
             End If
