@@ -141,15 +141,17 @@ Public Class frmAuthorization
                 Dim respEncoding As Encoding = Encoding.GetEncoding(1252)
                 Dim loResponseStream As New StreamReader(HttpWResp.GetResponseStream(), respEncoding)
                 Dim strJSONResponse As String = loResponseStream.ReadToEnd()
+                loResponseStream.Close()
+                HttpWResp.Close()
                 Dim js1 As New JavaScriptSerializer()
                 Dim apiresponse = js1.Deserialize(Of Custom.GetScripWiseDPHoldingRes)(strJSONResponse)
                 Dim web1 As New frmwebBrowser
-                If apiresponse IsNot Nothing And apiresponse.body.Status = 0 Then
+                If apiresponse IsNot Nothing AndAlso apiresponse.body.Status = 0 Then
                     Dim strpost As String = MainMDI.RedirectAndPOST(apiresponse.body.PostURL, apiresponse)
                     web1.MdiParent = frmMDI
                     web1.Show()
                     web1.thrOpenPostFormeDIS(strpost)
-                ElseIf apiresponse.body.Status = 3 Then
+                ElseIf apiresponse IsNot Nothing AndAlso apiresponse.body.Status = 3 Then
                     MsgBox("Authorization required for completing sell transaction, please provide one time sell authorization.")
                     Me.Close()
                 End If
@@ -175,9 +177,12 @@ Public Class frmAuthorization
             Ws.Timeout = 5000
             Ws.ContentLength = jsonBytes.Length
             ' webrequest
-            Ws.GetRequestStream().Write(jsonBytes, 0, jsonBytes.Length)
+            Using reqStream As Stream = Ws.GetRequestStream()
+                reqStream.Write(jsonBytes, 0, jsonBytes.Length)
+            End Using
 
             Dim responseStream As HttpWebResponse = Ws.GetResponse()
+            responseStream.Close()
         Catch ex As Exception
             ErrorLog(ex.StackTrace, ex.ToString)
         End Try
@@ -216,6 +221,8 @@ Public Class frmAuthorization
             Dim respEncoding As Encoding = Encoding.GetEncoding(1252)
             Dim loResponseStream As New StreamReader(HttpWResp.GetResponseStream(), respEncoding)
             Dim strJSONResponse As String = loResponseStream.ReadToEnd()
+            loResponseStream.Close()
+            HttpWResp.Close()
             Dim js1 As New JavaScriptSerializer()
             Dim apiresponse As Custom.GenerateBOPinRes = js1.Deserialize(Of Custom.GenerateBOPinRes)(strJSONResponse)
             If apiresponse.body.Status = 0 Then
@@ -278,6 +285,8 @@ Public Class frmAuthorization
             Dim respEncoding As Encoding = Encoding.GetEncoding(1252)
             Dim loResponseStream As New StreamReader(HttpWResp.GetResponseStream(), respEncoding)
             Dim strJSONResponse As String = loResponseStream.ReadToEnd()
+            loResponseStream.Close()
+            HttpWResp.Close()
             Dim js1 As New JavaScriptSerializer()
             Dim apiresponse As Custom.DPHoldingRes = js1.Deserialize(Of Custom.DPHoldingRes)(strJSONResponse)
             If (apiresponse IsNot Nothing) Then
@@ -488,10 +497,12 @@ Public Class frmAuthorization
             Dim respEncoding As Encoding = Encoding.GetEncoding(1252)
             Dim loResponseStream As New StreamReader(HttpWResp.GetResponseStream(), respEncoding)
             Dim strJSONResponse As String = loResponseStream.ReadToEnd()
+            loResponseStream.Close()
+            HttpWResp.Close()
             Dim js1 As New JavaScriptSerializer()
             Dim apiresponse As Custom.PostDataToCDSLRes = js1.Deserialize(Of Custom.PostDataToCDSLRes)(strJSONResponse)
             Dim web1 As New frmwebBrowser
-            If apiresponse IsNot Nothing And apiresponse.body.Status = 0 Then
+            If apiresponse IsNot Nothing AndAlso apiresponse.body.Status = 0 Then
                 Dim strpost As String = MainMDI.RedirectAndPOSTPostDataToCDSL(apiresponse.body.PostURL, apiresponse)
                 web1.MdiParent = frmMDI
                 web1.Show()
@@ -538,6 +549,7 @@ Public Class frmAuthorization
                 If sum > 100 Then
                     lblvalidation.Visible = True
                     lblvalidation.Text = "You can select only 100 scrip at a time"
+                    Exit Sub
                 Else
                     lblvalidation.Visible = False
                 End If
@@ -593,7 +605,7 @@ Public Class frmAuthorization
                         MsgBox("Quantity cannot be zero")
                     End If
 
-                    If updatedvalue > 10000000 Then
+                    If Me.updatedvalue > 10000000 Then
                         lblvalidation.Visible = True
                         lblvalidation.Text = ""
                         lblvalidation.Text = "You can only authorise upto 1 Cr value at a time"
