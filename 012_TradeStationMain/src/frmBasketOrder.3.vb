@@ -101,8 +101,8 @@ Partial Public Class frmBasketOrder
                     Exit Sub
                 End If
             End If
-            ' The SQL is stored before the fill. If the fill then fails, a retry with the same SQL
-            ' is skipped.
+            ' The SQL is stored before the fill. If the fill then fails, it is cleared so a retry
+            ' with the same SQL runs again.
             m_LastStrikeFillSQL = Sql
 
             dt = FilterTable(g_DSScripMaster.Tables(0), Sql, "")
@@ -131,6 +131,7 @@ Partial Public Class frmBasketOrder
             ' combo took it.
             cmbOptType.Focus()
         Catch ex As Exception
+            m_LastStrikeFillSQL = ""
             ErrorLog(ex.StackTrace, ex.ToString)
         End Try
     End Sub
@@ -253,7 +254,7 @@ Partial Public Class frmBasketOrder
 
             Dim TotalQty As Double = MyFunc.TextToDouble(quavotraTotalQty.Value)
             If txtSymbol.Text <> "" Then
-                If txtScripCode.Text = 0 Then
+                If txtScripCode.Text = "" OrElse txtScripCode.Text = 0 Then
                     MsgBox("Scrip is not valid.")
                     lblMsg.Visible = False
                     Exit Sub
