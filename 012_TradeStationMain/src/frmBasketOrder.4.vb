@@ -28,7 +28,7 @@ Partial Public Class frmBasketOrder
                 ' from 01/01/1980. BSE expiries use the bare date, which is midnight.
                 st = st & "Exch='" & cmbExch.Text.Substring(0, 1) & "' AND ExchType='D' AND Expiry='" & SecondsFrom01011980(Format(CDate(cmbExpiry.Text.Trim & " 2:30:00 PM"), "dd/MMM/yyyy hh:mm:ss tt")) & "' AND CPtype='XX' and " & m_Name & " like '" & txtSymbol.Text.Trim & " %'"
             ElseIf cmbExch.Text.Trim = "NSE" And cmbExchType.Text.Trim = "Options" Then
-                st = st & "Exch='" & cmbExch.Text.Substring(0, 1) & "' AND ExchType='D' AND Expiry='" & SecondsFrom01011980(Format(CDate(cmbExpiry.Text.Trim & " 2:30:00 PM"), "dd/MMM/yyyy hh:mm:ss tt")) & "' AND CPtype='" & cmbOptType.Text.Trim & "' and StrikeRate='" & cmbStrikePrice.Text.Trim & "' and " & m_Name & " Like '" & txtSymbol.Text.Trim & "%'"
+                st = st & "Exch='" & cmbExch.Text.Substring(0, 1) & "' AND ExchType='D' AND Expiry='" & SecondsFrom01011980(Format(CDate(cmbExpiry.Text.Trim & " 2:30:00 PM"), "dd/MMM/yyyy hh:mm:ss tt")) & "' AND CPtype='" & cmbOptType.Text.Trim & "' and StrikeRate='" & cmbStrikePrice.Text.Trim & "' and " & m_Name & " Like '" & txtSymbol.Text.Trim & " %'"
             ElseIf cmbExch.Text.Trim = "BSE" And cmbExchType.Text.Trim = "Futures" Then
                 st = st & "Exch='" & cmbExch.Text.Substring(0, 1) & "' AND ExchType='D' AND Expiry='" & SecondsFrom01011980(Format(CDate(cmbExpiry.Text.Trim), "dd/MMM/yyyy hh:mm:ss tt")) & "' AND CPtype='XX' and " & m_Name & " like '" & txtSymbol.Text.Trim & " %'"
             ElseIf cmbExch.Text.Trim = "BSE" And cmbExchType.Text.Trim = "Options" Then
@@ -83,6 +83,10 @@ Partial Public Class frmBasketOrder
                 lblMsg.Text = "Scrip not found."
             End If
         Catch ex As Exception
+            txtScripCode.Text = "0"
+            lblMsg.Visible = True
+            lblMsg.Text = "Scrip not found."
+            ErrorLog(ex.StackTrace, ex.ToString())
 
         End Try
     End Sub
