@@ -57,7 +57,7 @@ Partial Public Class frmBasketOrder
 
                     '*******************************************************************************
                     aryLine = Split(strLine, vbCrLf)
-                    ' Only non-empty lines are counted, so a trailing CrLf does not add a row. For
+                    ' Only non-empty lines are counted, so a trailing CrLf does not add an order. For
                     ' example, "a" & vbCrLf & "b" & vbCrLf splits into 3 items and gives a count
                     ' of 2.
                     TotalCount = aryLine.Count(Function(x) Not String.IsNullOrEmpty(x))
@@ -80,10 +80,10 @@ Partial Public Class frmBasketOrder
                             Exit Sub
                         End If
                     Else
-                        ' The grid is sized once for every counted line. A line with more than 19
+                        ' The grid is sized once for every line of the file. A line with more than 19
                         ' fields throws when it is written, and the inner Catch stops the fill
                         ' with m_FileImported left unset.
-                        grdOrderData.RowCount = TotalCount
+                        grdOrderData.RowCount = aryLine.Length
                         grdOrderData.ColumnCount = 19
                     End If
 
@@ -91,7 +91,7 @@ Partial Public Class frmBasketOrder
 
                     Dim intFillCount As Integer = 0
                     'Fill Order details in Grid.
-                    For i As Integer = 0 To TotalCount - 1
+                    For i As Integer = 0 To UBound(aryLine)
 
                         'Ignore Blank Lines in File.
                         If aryLine(i).Trim <> "" Then
@@ -155,6 +155,11 @@ Partial Public Class frmBasketOrder
                     m_OrderCount = intFillCount
                 Catch ex As Exception
                     ErrorLog(ex.StackTrace, ex.ToString)
+                    grdOrderData.Rows.Clear()
+                    m_OrderCount = 0
+                    lblOrdCount.Text = ""
+                    MsgBox("Kindly check the file parameters again, a line has an invalid number of fields.", MsgBoxStyle.Critical, "Trader Station")
+                    UserActionLog("frmBasketUpload", "btnBrowse_Click", "msg shown, Kindly check the file parameters again, a line has an invalid number of fields.")
                     Cursor = Cursors.Default
                 End Try
             End If
@@ -232,17 +237,25 @@ Partial Public Class frmBasketOrder
                         lblCount.Visible = True
                         lblCount.Text = "Sent Count : " & sendCount
                         ' A non-numeric scrip code, quantity, rate, disclosed quantity or trigger
-                        ' rate makes these conversions throw after the order has already been
-                        ' sent. The outer Catch then ends the loop, so later rows are not sent and
-                        ' no summary is shown.
-                        WriteToFile(SuccessLogFile, .Rows(i).Cells(m_ClientCode).Value & "," & .Rows(i).Cells(m_BuySell).Value & "," & CLng(.Rows(i).Cells(m_ScripCode).Value) & "," & CInt(.Rows(i).Cells(m_Qty).Value) & "," & .Rows(i).Cells(m_Exch).Value & "," & .Rows(i).Cells(m_ExchType).Value & "," & IIf(.Rows(i).Cells(m_AtMarket).Value = "Y", True, False) & "," & CDbl(.Rows(i).Cells(m_Rate).Value) & "," & CInt(.Rows(i).Cells(m_DiscQty).Value) & "," & IIf(.Rows(i).Cells(m_WithSL).Value = "Y", True, False) & "," & CDbl(.Rows(i).Cells(m_TriggerRate).Value) & "," & IIf(.Rows(i).Cells(m_Validity).Value = "IOC", True, False) & "," & .Rows(i).Cells(m_OrderFor).Value & "," & IIf(.Rows(i).Cells(m_Validity).Value = "GTC", True, False) & "," & .Rows(i).Cells(m_ValidityDate).Value.ToString.Trim & "," & "" & vbCrLf, False)
+                        ' rate, or an empty validity date, makes these conversions throw after the
+                        ' order has already been sent. The error is logged and the loop goes on to
+                        ' the next row.
+                        Try
+                            WriteToFile(SuccessLogFile, .Rows(i).Cells(m_ClientCode).Value & "," & .Rows(i).Cells(m_BuySell).Value & "," & CLng(.Rows(i).Cells(m_ScripCode).Value) & "," & CInt(.Rows(i).Cells(m_Qty).Value) & "," & .Rows(i).Cells(m_Exch).Value & "," & .Rows(i).Cells(m_ExchType).Value & "," & IIf(.Rows(i).Cells(m_AtMarket).Value = "Y", True, False) & "," & CDbl(.Rows(i).Cells(m_Rate).Value) & "," & CInt(.Rows(i).Cells(m_DiscQty).Value) & "," & IIf(.Rows(i).Cells(m_WithSL).Value = "Y", True, False) & "," & CDbl(.Rows(i).Cells(m_TriggerRate).Value) & "," & IIf(.Rows(i).Cells(m_Validity).Value = "IOC", True, False) & "," & .Rows(i).Cells(m_OrderFor).Value & "," & IsAfterHour & "," & .Rows(i).Cells(m_ValidityDate).Value.ToString.Trim & "," & "" & vbCrLf, False)
+                        Catch ex As Exception
+                            ErrorLog(ex.StackTrace, ex.ToString)
+                        End Try
 
                     Else
                         'write Fail file
                         ErrorCount = ErrorCount + 1
                         lblErrorCount.Visible = True
                         lblErrorCount.Text = "Error(s) in File: " & ErrorCount
-                        WriteToFile(ErrLogFile, .Rows(i).Cells(m_ClientCode).Value & "," & .Rows(i).Cells(m_BuySell).Value & "," & CLng(.Rows(i).Cells(m_ScripCode).Value) & "," & CInt(.Rows(i).Cells(m_Qty).Value) & "," & .Rows(i).Cells(m_Exch).Value & "," & .Rows(i).Cells(m_ExchType).Value & "," & IIf(.Rows(i).Cells(m_AtMarket).Value = "Y", True, False) & "," & CDbl(.Rows(i).Cells(m_Rate).Value) & "," & CInt(.Rows(i).Cells(m_DiscQty).Value) & "," & IIf(.Rows(i).Cells(m_WithSL).Value = "Y", True, False) & "," & CDbl(.Rows(i).Cells(m_TriggerRate).Value) & "," & IIf(.Rows(i).Cells(m_Validity).Value = "IOC", True, False) & "," & .Rows(i).Cells(m_OrderFor).Value & "," & IIf(.Rows(i).Cells(m_Validity).Value = "GTC", True, False) & "," & .Rows(i).Cells(m_ValidityDate).Value.ToString.Trim & "," & "" & "," & OrderStatus & vbCrLf, False)
+                        Try
+                            WriteToFile(ErrLogFile, .Rows(i).Cells(m_ClientCode).Value & "," & .Rows(i).Cells(m_BuySell).Value & "," & CLng(.Rows(i).Cells(m_ScripCode).Value) & "," & CInt(.Rows(i).Cells(m_Qty).Value) & "," & .Rows(i).Cells(m_Exch).Value & "," & .Rows(i).Cells(m_ExchType).Value & "," & IIf(.Rows(i).Cells(m_AtMarket).Value = "Y", True, False) & "," & CDbl(.Rows(i).Cells(m_Rate).Value) & "," & CInt(.Rows(i).Cells(m_DiscQty).Value) & "," & IIf(.Rows(i).Cells(m_WithSL).Value = "Y", True, False) & "," & CDbl(.Rows(i).Cells(m_TriggerRate).Value) & "," & IIf(.Rows(i).Cells(m_Validity).Value = "IOC", True, False) & "," & .Rows(i).Cells(m_OrderFor).Value & "," & IsAfterHour & "," & .Rows(i).Cells(m_ValidityDate).Value.ToString.Trim & "," & "" & "," & OrderStatus & vbCrLf, False)
+                        Catch ex As Exception
+                            ErrorLog(ex.StackTrace, ex.ToString)
+                        End Try
 
                     End If
 
