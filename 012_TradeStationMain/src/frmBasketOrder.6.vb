@@ -121,7 +121,7 @@ Partial Public Class frmBasketOrder
                     End If
                     If sString1(9).ToString <> "" Then
                         For Each c As Char In sString1(9).ToString
-                            If Char.IsLetter(c) = False And (c.ToString.ToUpper <> "B" Or c.ToString.ToUpper <> "S") Then Return False
+                            If Char.IsLetter(c) = False Or (c.ToString.ToUpper <> "B" And c.ToString.ToUpper <> "S") Then Return False
                         Next
                     End If
                     If sString1(11).ToString <> "" Then
