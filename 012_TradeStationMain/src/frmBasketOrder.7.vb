@@ -23,9 +23,9 @@ Partial Public Class frmBasketOrder
                 ' strike selects CPtype 'XX'.
                 searchString = searchString & "Exch='" & exch & "' AND ExchType='D' AND Expiry='" & MyFunc.SecondsFrom01011980(Format(CDate(expiry & " 2:30:00 PM"), "dd/MMM/yyyy hh:mm:ss tt")) & "' AND CPtype='XX' and Name like '" & scripname & " %'"
             ElseIf exch = "N" And exchtype = "D" And strikePrice <> "" Then
-                ' Unlike the other derivative branches, this name pattern has no space before the
+                ' Like the other derivative branches, this name pattern has a space before the
                 ' wildcard.
-                searchString = searchString & "Exch='" & exch & "' AND ExchType='D' AND Expiry='" & MyFunc.SecondsFrom01011980(Format(CDate(expiry & " 2:30:00 PM"), "dd/MMM/yyyy hh:mm:ss tt")) & "' AND CPtype='" & CPtype & "' and StrikeRate='" & strikePrice & "' and Name Like '" & scripname & "%'"
+                searchString = searchString & "Exch='" & exch & "' AND ExchType='D' AND Expiry='" & MyFunc.SecondsFrom01011980(Format(CDate(expiry & " 2:30:00 PM"), "dd/MMM/yyyy hh:mm:ss tt")) & "' AND CPtype='" & CPtype & "' and StrikeRate='" & strikePrice & "' and Name Like '" & scripname & " %'"
             ElseIf exch = "B" And exchtype = "D" And strikePrice = "" Then
                 ' BSE derivatives add no time to expiry, so CDate takes the time from expiry
                 ' itself or uses midnight.
