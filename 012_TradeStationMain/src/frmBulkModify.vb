@@ -123,10 +123,12 @@ Public Class frmBulkModify
 
                 If Not drRows Is Nothing Then
                     With drRows(0)
-                        ' The validity date is replaced only for codes 1 and 5. Otherwise it keeps
-                        ' the previous order's date, or GetDate() for the first order.
+                        ' The validity date is taken from the row only for codes 1 and 5. Otherwise
+                        ' it is the current date.
                         If .Item("OrderValidity") = "1" Or .Item("OrderValidity") = "5" Then
                             iValidityDate = Date.Parse(.Item("OrderValidityUpTo"))
+                        Else
+                            iValidityDate = GetDate()
                         End If
 
                         If .Item("OrderValidity") = 1 Then
@@ -198,6 +200,8 @@ Public Class frmBulkModify
             Me.Close()
         Catch Exp As Exception
             ErrorLog(Exp.StackTrace, Exp.ToString)
+            MsgBox("Modify could not be completed: " & Exp.Message, MsgBoxStyle.OkOnly + MsgBoxStyle.Exclamation)
+            btnModify.Enabled = True
         End Try
     End Sub
 
