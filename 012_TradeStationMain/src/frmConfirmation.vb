@@ -3,6 +3,7 @@ Public Class frmConfirmation
     Dim m_sExchtype As String
     Dim m_sproduct As String
     Private m_width As Int32 = -1
+    Private Shared ReadOnly m_BoldFont As New System.Drawing.Font("Courier New", 8.35!, System.Drawing.FontStyle.Bold)
 
     Private m_IsDuplicateOrder As Boolean
     Public Property IsDuplicateOrder() As Boolean
@@ -101,12 +102,11 @@ Public Class frmConfirmation
             ' unstyled.
             If lPos > 0 Then
 
-                Dim fNew As New System.Drawing.Font("Courier New", 8.35!, System.Drawing.FontStyle.Bold)
                 txtMessage.SelectionStart = lPos
                 ' The selection runs to the end of the text, so everything from "Traded Qty"
                 ' onward is bolded and colored.
                 txtMessage.SelectionLength = txtMessage.Text.Length - lPos
-                txtMessage.SelectionFont = fNew
+                txtMessage.SelectionFont = m_BoldFont
 
 
                 If m_sBuySell = "B" Then
@@ -126,7 +126,7 @@ Public Class frmConfirmation
                 Me.Width = 337
             Else
                 chkpledge.Visible = False
-                Me.Width = 337
+                If m_width <= 0 Then Me.Width = 337
                 Me.Height = 231
             End If
             lblIsDuplicate.Visible = m_IsDuplicateOrder
