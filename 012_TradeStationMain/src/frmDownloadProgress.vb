@@ -5,6 +5,7 @@
 Public Class frmDownloadProgress
     Private m_FormType As DownLoadFrmType
     Private m_URl As String
+    Private m_TopFont As Font
     ''' <summary>
     ''' Both timers are enabled in the designer, so these counters start ticking as soon as the form
     ''' is created, before any Start call.
@@ -37,7 +38,7 @@ Public Class frmDownloadProgress
     ''' </summary>
     Public Sub SetForm()
         Try
-            Dim RegularFont As New Font("Arial", 9, FontStyle.Regular)
+            Dim RegularFont As Font = Nothing
 
             LblBotmsg1.Text = "If you still have a problem while updating, you can use the following link to update " & vbCrLf & "Trade Station"
 
@@ -171,7 +172,10 @@ Public Class frmDownloadProgress
 
             ' Applied after the branches so every layout, including an unmatched type, gets an
             ' explicit font.
+            If RegularFont Is Nothing Then RegularFont = New Font("Arial", 9, FontStyle.Regular)
             LblTopMsg1.Font = RegularFont
+            If m_TopFont IsNot Nothing Then m_TopFont.Dispose()
+            m_TopFont = RegularFont
 
         Catch ex As Exception
             ErrorLog(ex.StackTrace, ex.ToString)
