@@ -33,6 +33,8 @@ Public Class frmFilter
                 chkBSEEQ.Checked = False
                 grbSymbol.Enabled = False
                 optAll.Checked = False
+            Else
+                grbSymbol.Enabled = True
             End If
             ' While Order No. is checked, the trader ID and segment boxes keep whatever enabled
             ' state they already have.
