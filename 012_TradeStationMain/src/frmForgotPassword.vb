@@ -255,6 +255,12 @@ Public Class frmForgotPassword
                 btnSubmit.Enabled = True
                 ' After a failed OTP request the address is cleared and must be typed again.
                 txtEmailID.Text = ""
+                btnSubmit.Text = "Send OTP"
+                txtOTP.Visible = False
+                lblOTP.Visible = False
+                btnResentOTP.Visible = False
+                btnSubmit.Location = New Point(106, 50)
+                Me.Size = New Size(382, 136)
                 txtEmailID.Focus()
 
             ElseIf progressStatus = 1 Then
@@ -355,6 +361,10 @@ Public Class frmForgotPassword
                     reDrawErrorUI()
                 End If
 
+            Else
+                messageShow = "Error Changing Password"
+                progressStatus = 4
+                reDrawErrorUI()
             End If
         Catch ex As Exception
             reDrawErrorUI()
