@@ -72,12 +72,17 @@ Public Class frmIncrementalDownload
                 ' Accepting changes first means the rows copied into the files carry Unchanged
                 ' state.
                 g_DSScripMaster.Tables(0).AcceptChanges()
-                WriteToFile(Application.StartupPath & "\" & "ScripMasterNseCash.bin", g_DSScripMaster.Tables(0).Select("Exch='N' AND ExchType='C'"))
-                WriteToFile(Application.StartupPath & "\" & "ScripMasterBseCash.bin", g_DSScripMaster.Tables(0).Select("Exch='B' AND ExchType='C'"))
+                If Not WriteToFile(Application.StartupPath & "\" & "ScripMasterNseCash.bin", g_DSScripMaster.Tables(0).Select("Exch='N' AND ExchType='C'")) Then
+                    Throw New IOException("Could not write ScripMasterNseCash.bin")
+                End If
+                If Not WriteToFile(Application.StartupPath & "\" & "ScripMasterBseCash.bin", g_DSScripMaster.Tables(0).Select("Exch='B' AND ExchType='C'")) Then
+                    Throw New IOException("Could not write ScripMasterBseCash.bin")
+                End If
                 ProgressBar1.Value = 100
             End If
         Catch ex As Exception
             ErrorLog(ex.StackTrace, ex.ToString)
+            Throw
         End Try
     End Sub
     Private Delegate Sub dUpdateScripMasterNew(p_Table As DataTable)
@@ -103,9 +108,10 @@ Public Class frmIncrementalDownload
 
                 mem = DSCompression.DataSetCodec.CompressDataSet(oDS)
 
-                Dim newFile = New FileStream(FileName, FileMode.Create)
-                newFile.Write(mem, 0, mem.Length)
-                newFile.Close()
+                Using newFile As New FileStream(FileName, FileMode.Create)
+                    newFile.Write(mem, 0, mem.Length)
+                    newFile.Close()
+                End Using
 
             End If
 
