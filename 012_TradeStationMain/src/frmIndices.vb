@@ -278,12 +278,12 @@ Public Class frmIndices
         Dim IDecimal As Integer
         Dim sFormat As String
         Try
-            ' Here only DecimalPlace 2 gives two places; any other value shows four.
+            ' Only DecimalPlace 4 gives four places; any other value shows two.
             IDecimal = (CType(g_HashIndexId(IndiceID.ToString), IndexMasterHash).DecimalPlace)
-            If IDecimal = 2 Then
-                sFormat = "#0.00"
-            Else
+            If IDecimal = 4 Then
                 sFormat = "#0.0000"
+            Else
+                sFormat = "#0.00"
             End If
             ' Returns False only for an id beyond the grid; errors are logged and still return
             ' True.
@@ -427,6 +427,7 @@ Public Class frmIndices
                 ' The name column takes up the whole width change, e.g. a form 30 pixels wider
                 ' gives a column 30 pixels wider.
                 Grid1.Columns(1).Width = Grid1.Columns(1).Width + (Me.Width - LastWindowSize)
+                LastWindowSize = Me.Width
             End If
         Catch ex As Exception
             ErrorLog(ex.StackTrace, ex.ToString)
