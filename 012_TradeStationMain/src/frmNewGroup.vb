@@ -40,7 +40,7 @@ Public Class frmNewGroup
         Try
             Dim sCriteria As String
 
-            sCriteria = "GroupName='" & OldGroupName & "'"
+            sCriteria = "GroupName='" & Replace(OldGroupName, "'", "''") & "'"
             sCriteria = sCriteria & " AND ClientCode='" & g_OrderRequestCode & "'"
             ' A scope of "V" means private and any other value means public. If the lookup throws,
             ' the error is logged and the buttons keep their state (private from the designer).
