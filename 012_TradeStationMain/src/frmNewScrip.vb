@@ -556,17 +556,17 @@ Public Class frmNewScrip
         Try
             If sColumnName = "ScripCode" Then
                 nCollNo = cSCRIPCODE
-                m_DV.Sort = "ScripCode"
+                If Grid1.DataSource Is m_DV1 Then m_DV1.Sort = "ScripCode" Else m_DV.Sort = "ScripCode"
                 sScripCodeName = Trim(txtCodeName.Text).ToUpper
             ElseIf sColumnName = "FullName" Then
                 nCollNo = cFULLNAME
                 m_DV.Sort = "FullName"
                 sScripCodeName = Trim(quavotraCompName.Text).ToUpper
             ElseIf sColumnName = "Name" Then
-                ' Grid column cSYMBOL holds the Name column, so the sort key and the scanned
-                ' column match.
+                ' Grid column cSYMBOL holds the Name column (Symbol in the spread view), so the
+                ' sort key and the scanned column match.
                 nCollNo = cSYMBOL
-                m_DV.Sort = "Name"
+                If Grid1.DataSource Is m_DV1 Then m_DV1.Sort = "Symbol" Else m_DV.Sort = "Name"
                 sScripCodeName = Trim(txtCodeName.Text).ToUpper
             End If
 
