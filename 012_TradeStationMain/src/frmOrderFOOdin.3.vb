@@ -411,6 +411,7 @@ Partial Public Class frmOrderFOOdin
                               IIf(order.bAtMarket, "Y", "N"), IIf(order.bStopLoss, "Y", "N"), order.dTriggerRate,
                               OrdStatusSent25p, order.dOldOrderNumber, m_OldBrokerOrderID, order.sOrdProduct, sUniqueOrderID, OrdValidity,
                               Module1.GetDate(), p_sClientCode, "", 0.0, 0, 0, QuavotraTrail.Text)
+            Return True
 
         Catch ex As Exception
             Return False
