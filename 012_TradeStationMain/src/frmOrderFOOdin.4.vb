@@ -115,10 +115,10 @@ Partial Public Class frmOrderFOOdin
                         CustomOrder.IsDuplicateOrder = False
                     End If
 
-                    ' Warnings are shown only for new and modify orders. This branch looks them up
-                    ' with g_ClientCode, the one below with objVal.sClientCode.
+                    ' Warnings are shown only for new and modify orders. Both branches look them up
+                    ' with objVal.sClientCode.
                     If (objVal.iRequestType = 0 Or objVal.iRequestType = 1) Then
-                        DisplayOrderWarning((WebSerMethod.GetOrderWarning(g_ClientCode, objVal.sExch, objVal.sExchType, objVal.iScripCode)), objVal.sSymbol)
+                        DisplayOrderWarning((WebSerMethod.GetOrderWarning(objVal.sClientCode, objVal.sExch, objVal.sExchType, objVal.iScripCode)), objVal.sSymbol)
                     End If
 
                     Dim lclquantityF As Long = objVal.lQty
@@ -198,10 +198,9 @@ Partial Public Class frmOrderFOOdin
                                     WebSerMethod.OnlySingleOrder = False
                                 End If
 
-                                ' In this branch "N"/"S" matches none of these cases, so nothing
-                                ' is sent for it. The branch at the matching spot below routes
-                                ' "N"/"S" to SendOrderMCX.
-                                If (objVal.sExch = "M" AndAlso objVal.sExchType = "D") OrElse (objVal.sExch = "N" AndAlso objVal.sExchType = "X") Then
+                                ' "N"/"S" goes to SendOrderMCX here, as in the branch at the
+                                ' matching spot below.
+                                If (objVal.sExch = "M" AndAlso objVal.sExchType = "D") OrElse (objVal.sExch = "N" AndAlso objVal.sExchType = "X") OrElse (objVal.sExch = "N" AndAlso objVal.sExchType = "S") Then
 
                                     SendOrderMCX(LocalID, DuplicateOrder, uniqueOrderID)
                                 ElseIf (objVal.sExchType = "D") Then
