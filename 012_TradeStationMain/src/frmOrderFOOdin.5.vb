@@ -125,7 +125,7 @@ Partial Public Class frmOrderFOOdin
 
         Try
             SendOrderMCX = False
-            IsPro = False
+            IsPro = (cmbProCli.SelectedIndex <> 0)
 
             If Not (m_PreForExch) Then
                 Dim obj As New OrderSender
@@ -338,7 +338,7 @@ Partial Public Class frmOrderFOOdin
         If quavotraDisLot.Text <> Nothing And quavotraDisLot.Text <> "" Then
             ' Disclosed quantity follows the same lots times market lot rule. An empty lot box
             ' resets it to 0.
-            quavotraDisQty.Text = CDbl(quavotraDisLot.Text) * m_MarketLot
+            quavotraDisQty.Text = TextToDouble(quavotraDisLot.Text) * m_MarketLot
         Else
             quavotraDisQty.Text = 0
         End If
