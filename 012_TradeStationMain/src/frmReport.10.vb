@@ -90,13 +90,13 @@ Partial Public Class frmReport
                 If strFiltdr(0) = "N" Then
 
                     INse = strFiltdr(2)
-                    If strFiltdr(4).Trim <> 0 Then
+                    If Val(strFiltdr(4).Trim) <> 0 Then
                         IBse = strFiltdr(4)
 
                     End If
                 ElseIf strFiltdr(0) = "B" Then
                     IBse = strFiltdr(2)
-                    If strFiltdr(3).Trim <> 0 Then
+                    If Val(strFiltdr(3).Trim) <> 0 Then
                         INse = strFiltdr(3)
                     End If
                 ElseIf strFiltdr(0) = "M" Then
@@ -140,9 +140,10 @@ Partial Public Class frmReport
 
                 End If
             End If
-            ' The key is built from the passed cExch, not myExchange. On a miss, TT, Name and
+            ' The key is built from the exchange whose code lScripCode now holds. On a miss, TT, Name and
             ' Series are left as they were.
-            sKey += cExch & cExchType & lScripCode
+            Dim cKeyExch As String = If(myExchange <> "", myExchange, cExch.ToString())
+            sKey += cKeyExch & cExchType & lScripCode
             If g_ScripInHash.ContainsKey(sKey) Then
                 objScripsInHash = g_ScripInHash.Item(sKey)
                 grNetPos.Rows(iRowNo).Cells(m_TT).Value = objScripsInHash.TradeforTrade
@@ -155,8 +156,8 @@ Partial Public Class frmReport
 
             ' Unless the scrip is both requested and cached, ret_struct keeps its default values,
             ' and so does the Close used below.
-            If g_RequestedScrip1.ContainsKey(lScripCode) AndAlso alBCastdata1.ContainsKey(lScripCode & cExch & cExchType) Then
-                ret_struct = alBCastdata1(lScripCode & cExch & cExchType)
+            If g_RequestedScrip1.ContainsKey(lScripCode) AndAlso alBCastdata1.ContainsKey(lScripCode & cKeyExch & cExchType) Then
+                ret_struct = alBCastdata1(lScripCode & cKeyExch & cExchType)
             End If
             ' The lot size is fetched only for MCX derivatives; in every other case it stays 0.
             ' The division further down runs only on that same branch.
@@ -226,7 +227,7 @@ Partial Public Class frmReport
             ' The trade totals are still their initial zeros here.
             grNetPos.Rows(iRowNo).Cells(m_BuyQty).Value = lBuyQty
             grNetPos.Rows(iRowNo).Cells(m_SellQty).Value = lSellQty
-            If myExchange = "U" Then
+            If cExchType = "U" Then
                 grNetPos.Rows(iRowNo).Cells(m_AvgBuyRate).Style.Format = "#0.0000"
                 grNetPos.Rows(iRowNo).Cells(m_AvgSellRate).Style.Format = "#0.0000"
                 grNetPos.Rows(iRowNo).Cells(m_AvgBuyRate).Value = CDbl(nAvgBuyRate)
@@ -245,7 +246,7 @@ Partial Public Class frmReport
             End If
 
             ' "U" uses four decimals for rates and P&L.
-            If myExchange = "U" Then
+            If cExchType = "U" Then
                 grNetPos.Rows(iRowNo).Cells(m_BookedPL).Style.Format = "#0.0000"
                 grNetPos.Rows(iRowNo).Cells(m_MtmPL).Style.Format = "#0.0000"
                 grNetPos.Rows(iRowNo).Cells(m_CurrRate).Style.Format = "#0.0000"
