@@ -10,10 +10,10 @@ Partial Public Class frmReport
         Dim nBuyQty As Long = 0
         Dim nAvgBuyRate As Double = 0
 
-        Dim nAvgBuyRate1 As Single = 0
+        Dim nAvgBuyRate1 As Double = 0
         Dim nSellQty As Long = 0
         Dim nAvgSellRate As Double = 0
-        Dim nAvgSellRate1 As Single = 0
+        Dim nAvgSellRate1 As Double = 0
         Dim nBuyRate As Double = 0
 
         Dim sSearchKey As String = ""
@@ -140,7 +140,7 @@ Partial Public Class frmReport
                     i = i - 1
 
                     ' Both branches of IIf are evaluated, so 0/0 still runs when there are no
-                    ' buys, but 0 is kept. The result is stored as a Single. Example: 1650 / 15 =
+                    ' buys, but 0 is kept. The result is stored as a Double. Example: 1650 / 15 =
                     ' 110.
                     nAvgBuyRate1 = IIf(nBuyQty = 0, 0, nAvgBuyRate / nBuyQty)
                     nAvgSellRate1 = IIf(nSellQty = 0, 0, nAvgSellRate / nSellQty)
@@ -219,7 +219,7 @@ Partial Public Class frmReport
 
 
                                         Dim Abs_BuySellQty As Long = 0
-                                        Dim Abs_nAvgSellRate1 As Single = 0
+                                        Dim Abs_nAvgSellRate1 As Double = 0
 
                                         grNetPos.Rows(drupdateRow.Index).Cells(m_BuyValue).Value = nAvgBuyRate * (nPriceNumerator / nPriceDenominator) * nMktLot * (nGeneralNumerator / nGeneralDenominator)
                                         grNetPos.Rows(drupdateRow.Index).Cells(m_SellValue).Value = nAvgSellRate * (nPriceNumerator / nPriceDenominator) * nMktLot * (nGeneralNumerator / nGeneralDenominator)
@@ -230,7 +230,7 @@ Partial Public Class frmReport
                                         ' (120 - 105) = 75.
                                         If nBodQty > 0 Then
                                             Abs_BuySellQty = nBodQty + nBuyQty
-                                            Abs_nAvgSellRate1 = ((nBuyRate * nBodQty * nMktLot + nAvgBuyRate) / Abs_BuySellQty) / nMktLot
+                                            Abs_nAvgSellRate1 = ((nBuyRate * nBodQty * nMktLot + nAvgBuyRate * nMktLot) / Abs_BuySellQty) / nMktLot
                                             nBookedPL = Math.Min(Abs_BuySellQty, nSellQty) * (nAvgSellRate1 - Abs_nAvgSellRate1) * (nPriceNumerator / nPriceDenominator) * nMktLot * (nGeneralNumerator / nGeneralDenominator)
 
 
@@ -241,7 +241,7 @@ Partial Public Class frmReport
                                         ' average buy rate.
                                         If nBodQty < 0 Then
                                             Abs_BuySellQty = Math.Abs(nBodQty) + nSellQty
-                                            Abs_nAvgSellRate1 = ((nBuyRate * Math.Abs(nBodQty) * nMktLot + nAvgSellRate) / Abs_BuySellQty) / nMktLot
+                                            Abs_nAvgSellRate1 = ((nBuyRate * Math.Abs(nBodQty) * nMktLot + nAvgSellRate * nMktLot) / Abs_BuySellQty) / nMktLot
                                             nBookedPL = Math.Min(Abs_BuySellQty, nBuyQty) * (Abs_nAvgSellRate1 - nAvgBuyRate1) * (nPriceNumerator / nPriceDenominator) * nMktLot * (nGeneralNumerator / nGeneralDenominator)
 
                                         End If
