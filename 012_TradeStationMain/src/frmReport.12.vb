@@ -156,6 +156,7 @@ Partial Public Class frmReport
                                     cScrip = p(1)
                                 Else
                                     cKey = grNetPos.Rows(row.Index).Cells(m_key).Value
+                                    cScrip = ""
                                 End If
 
                                 ' The Key cell may hold "key/scrip". A match on either half
