@@ -84,7 +84,7 @@ Partial Public Class frmReport
                         grNetPos.Rows(i).Cells(m_Exch).Value = dr(i)(m_Exch).ToString()
                         ' Shows "Paylater" only when OrderFor is D and MTFFlag is Y. Otherwise the
                         ' raw OrderFor text is shown.
-                        grNetPos.Rows(i).Cells("Product").Value = IIf(dr(i)("OrderFor").ToString() = "D" AndAlso dr(i)("MTFFlag") = "Y", "Paylater", dr(i)("OrderFor").ToString())
+                        grNetPos.Rows(i).Cells("Product").Value = IIf(dr(i)("OrderFor").ToString() = "D" AndAlso dr(i)("MTFFlag").ToString() = "Y", "Paylater", dr(i)("OrderFor").ToString())
                         grNetPos.Rows(i).Cells(m_PrevRate).Value = dr(i)("PreviousClose").ToString()
                         ' BOD quantity is always shown as "0" here, whatever the data holds.
                         grNetPos.Rows(i).Cells(m_BodQty).Value = "0"
@@ -159,7 +159,7 @@ Partial Public Class frmReport
                     grNetPos.Rows(i).Cells(m_Name).Value = drow("ScripName").ToString()
                     grNetPos.Rows(i).Cells(m_Exch).Value = drow(m_Exch).ToString()
 
-                    grNetPos.Rows(i).Cells("Product").Value = IIf(drow("OrderFor").ToString() = "D" AndAlso drow("MTFFlag") = "Y", "Paylater", drow("OrderFor").ToString())
+                    grNetPos.Rows(i).Cells("Product").Value = IIf(drow("OrderFor").ToString() = "D" AndAlso drow("MTFFlag").ToString() = "Y", "Paylater", drow("OrderFor").ToString())
                     grNetPos.Rows(i).Cells(m_PrevRate).Value = drow("PreviousClose").ToString()
                     grNetPos.Rows(i).Cells(m_BodQty).Value = "0"
                     grNetPos.Rows(i).Cells(m_BuyQty).Value = drow("BuyQty").ToString()
