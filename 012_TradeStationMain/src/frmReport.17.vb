@@ -172,7 +172,7 @@ Partial Class frmReport
             request.head.requestCode = "5PHoldingV7"
             request.head.osName = "WINDOWS"
 
-            request.body.ClientCode = g_ClientCode
+            request.body.ClientCode = clientcode
 
             Dim json As Object = JsonConvert.SerializeObject(request)
             ' ContentLength must be the UTF-8 byte count, not the string length, and it has to be
@@ -195,8 +195,8 @@ Partial Class frmReport
 
                 holdingobj = jss.Deserialize(Of Custom.HoldingV7Res)(result)
 
-                ' A null response or an empty Data list leaves the grid and g_DSHoldingAPI holding
-                ' whatever the previous fill put there.
+                ' A null response leaves the grid and g_DSHoldingAPI holding whatever the previous
+                ' fill put there. An empty Data list clears the grid and g_DSHoldingAPI.
                 If Not holdingobj Is Nothing AndAlso holdingobj.body.Data.Count > 0 Then
 
                     Dim holdingList As New List(Of Custom.HoldingRecordV7)
@@ -274,6 +274,9 @@ Partial Class frmReport
 
 
                     End If
+                ElseIf Not holdingobj Is Nothing Then
+                    g_DSHoldingAPI = holdingobj.body.Data
+                    grHoldingsAPI.Rows.Clear()
                 End If
             End Using
         Catch ex As Exception
@@ -406,9 +409,8 @@ Partial Class frmReport
             btnTransfer.AutoSize = True
             btnSaveHReport.AutoSize = True
 
-            ' With grid Left 0, grid Width 790 and button Width 120, the update button lands at
-            ' Left 680, 10 pixels below the grid.
-            btnUpdateHoldings.Left = grHoldingsAPI.Left + grHoldingsAPI.Width - btnUpdateHoldings.Width + 10
+            ' With grid Left 0, the update button lands at Left 0, 10 pixels below the grid.
+            btnUpdateHoldings.Left = grHoldingsAPI.Left
             btnUpdateHoldings.Top = grHoldingsAPI.Top + grHoldingsAPI.Height + 10
 
             btnTransfer.Anchor = AnchorStyles.Bottom Or AnchorStyles.Right
