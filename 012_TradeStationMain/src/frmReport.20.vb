@@ -223,9 +223,9 @@ Partial Public Class frmReport
                 ' combo. If the fetch returns Nothing, the method exits, so totals and holdings
                 ' stay as they were.
                 If cmbNetPosType.SelectedIndex = 0 Then
-                    grNetPos.Rows.Clear()
                     Dim g_DSNetPos As DataSet = NetpositionDataAPInewNetwise()
                     If g_DSNetPos Is Nothing Then Exit Sub
+                    grNetPos.Rows.Clear()
                     NetwiseFill(g_DSNetPos)
                 Else
                     Dim dspos As DataSet = NetpositionDataDaywise()
@@ -269,7 +269,7 @@ Partial Public Class frmReport
                 Dim lBoughtPos As Long = 0, lSoldPos As Long = 0, lHoldQty As Long = 0
                 Dim lCurBoughQty As Long = 0, lCurSoldQty As Long = 0, lTotalQty As Long = 0
 
-                If g_ClientCode = sClientCode Then
+                If g_ClientCode.Trim = sClientCode.Trim Then
                     ' MCX derivatives and NSE "X" are handled by a separate routine, and none of
                     ' the holdings logic below runs for them.
                     If (Exch = "M" And ExchType = "D") OrElse (Exch = "N" And ExchType = "X") Then
