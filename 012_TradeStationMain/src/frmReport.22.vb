@@ -178,7 +178,7 @@ Partial Public Class frmReport
                 LstBuy = (From n In Buy _
                           Group n By Key = New With {.BuySell = n.Item(m_BuySell)} _
                           Into g = Group _
-                          Select New TradeBookSummary With {.BuySell = Key.BuySell}).ToList
+                          Select New TradeBookSummary With {.BuySell = Key.BuySell, .TotQty = g.Sum(Function(x) CInt(IIf(x("OrderFor") = "D", IIf(x("RequestType") = "C", x("TradedQty"), x(m_Qty)), 0)))}).ToList
 
             End If
 
@@ -198,7 +198,7 @@ Partial Public Class frmReport
                 LstSell = (From n In dttsh _
                            Group n By Key = New With {.BuySell = n.Item(m_BuySell)} _
                            Into g = Group _
-                           Select New TradeBookSummary With {.BuySell = Key.BuySell}).ToList
+                           Select New TradeBookSummary With {.BuySell = Key.BuySell, .TotQty = g.Sum(Function(x) CInt(IIf(x("DelvIntra") = "Delivery", x(m_Qty), 0)))}).ToList
 
                 ' For a side present in both orders and trades, the trade total becomes the traded
                 ' quantity of the order summary, and both entries are flagged as merged.
