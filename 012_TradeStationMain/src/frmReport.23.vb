@@ -90,7 +90,6 @@ Partial Public Class frmReport
                         .Items.Add("NSE")
                         .Items.Add("BSE")
                         .Value = "NSE"
-                        .Value = "BSE"
                     End With
                     AddScripCodeInArr(pDataR("BSECode"), "B", pDataR("ExchType").ToString)
                     AddScripCodeInArr(pDataR("NSECode"), "N", pDataR("ExchType").ToString)
