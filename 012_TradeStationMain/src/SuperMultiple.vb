@@ -50,6 +50,7 @@ Public Class SuperMultiple
 
     Dim m_Exchange As String
     Private m_bIsALIASWindow As Boolean = False
+    Private m_tipHideMD As ToolTip
 
     ''' <summary>
     ''' Must match the parameters of PopulateOtherLabels_NonInvoke for Invoke.
@@ -653,7 +654,10 @@ Public Class SuperMultiple
                         ' limit, or CurrentRate when the limit is 0.
                         SavePlaceOrder1(iLocalOrderIDNormalOrder, (IIf(TextToDouble(QuavotraPri_LimitPrice.Text.Trim) > 0, False, True)), (IIf(TextToDouble(quavotraPri_TrigPrice.Text.Trim) > 0, True, False)), CLng(quavotraCode.Text), "P", quavotraSymbol.Text, IIf(m_bBuySell = True, "BUY", "SELL"), CLng(TextToDouble(quavotraTotalQty.Text)), IIf(TextToDouble(QuavotraPri_LimitPrice.Text.Trim) > 0, TextToDouble(QuavotraPri_LimitPrice.Text.Trim), CurrentRate), TextToDouble(quavotraPri_TrigPrice.Text), "C", 0, sExchange, False, OrderFor, sUniquOrderIDNrm, Custom.OrderValidity.Day, GetDate, "", TextToDouble(quavotraPrice.Text), TextToDouble(QuavotraLimitPrice.Text), TextToDouble(quavotraTrigPrice.Text), CDbl(quavotraTrail.Text))
                     Else
-                        ModifyOrCancelOrder(iLocalOrderIDNormalOrder, IIf(m_RequestType = Module1.RequestType.Modify, "M", "C"), OrderFor, sUniquOrderIDNrm, g_ClientCode, sExch, m_ExchType)
+                        If Not ModifyOrCancelOrder(iLocalOrderIDNormalOrder, IIf(m_RequestType = Module1.RequestType.Modify, "M", "C"), OrderFor, sUniquOrderIDNrm, g_ClientCode, sExch, m_ExchType) Then
+                            Me.Close()
+                            Exit Sub
+                        End If
                     End If
 
                     SendOrder(iLocalOrderIDNormalOrder, iLocalOrderIDSL, bIsDuplicateOrder, sUniquOrderIDNrm, sUniquOrderIDSL, iLocalOrderIDLimit, sUniquOrderIDLmt)
@@ -917,8 +921,10 @@ Public Class SuperMultiple
             p_lTotConfirmedQty, TextToDouble(QuavotraPri_LimitPrice.Text), p_bIsLmt, p_bIsMkt, _
             TextToDouble(quavotraPri_TrigPrice.Text), OrdStatusSent25p, _
             m_OldOrderNumber, m_OldBrokerOrderID, sOrderFor, UniqueOrderID, Custom.OrderValidity.Day, GetDate, p_sClientCode, "", TextToDouble(quavotraPrice.Text), TextToDouble(QuavotraLimitPrice.Text), TextToDouble(quavotraTrigPrice.Text), TextToDouble(quavotraTrail.Text))
+            Return True
 
         Catch ex As Exception
+            ErrorLog(ex.StackTrace, ex.ToString)
             Return False
         End Try
     End Function
@@ -1261,12 +1267,17 @@ Public Class SuperMultiple
             ' changes the background to WhiteSmoke.
             If (e.Index + 1) Mod 2 = 1 Then
                 p_clrMyColor2 = Color.Green
+            Else
+                p_clrMyColor2 = Color.Red
             End If
 
             Dim p_Brush As Brush = New SolidBrush(p_clrMyColor1)
             e.Graphics.FillRectangle(p_Brush, e.Bounds)
+            p_Brush.Dispose()
             p_Brush = New SolidBrush(p_clrMyColor2)
             e.Graphics.DrawString(Me.cmbBuySell.Items(e.Index), p_MyFont, p_Brush, New RectangleF(e.Bounds.X, e.Bounds.Y, e.Bounds.Width, e.Bounds.Height))
+            p_Brush.Dispose()
+            p_MyFont.Dispose()
             e.DrawFocusRectangle()
         Catch ex As Exception
             ErrorLog(ex.StackTrace, ex.ToString)
@@ -1389,7 +1400,8 @@ Public Class SuperMultiple
     Private Sub pbHideMD_MouseHover(sender As Object, e As EventArgs) Handles pbHideMD.MouseHover
         Try
 
-            Dim tip As ToolTip = New ToolTip
+            If m_tipHideMD Is Nothing Then m_tipHideMD = New ToolTip
+            Dim tip As ToolTip = m_tipHideMD
             If (Me.Width = 387) Then
                 tip.SetToolTip(Me.pbHideMD, "Show Market Depth")
             ElseIf (Me.Width = 720) Then
@@ -1401,6 +1413,13 @@ Public Class SuperMultiple
         Catch ex As Exception
             ErrorLog(ex.StackTrace, ex.ToString)
         End Try
+    End Sub
+
+    Private Sub SuperMultiple_FormClosed(sender As Object, e As FormClosedEventArgs) Handles Me.FormClosed
+        If Not m_tipHideMD Is Nothing Then
+            m_tipHideMD.Dispose()
+            m_tipHideMD = Nothing
+        End If
     End Sub
 
     Private Sub pbHideMD_MouseLeave(sender As Object, e As EventArgs) Handles pbHideMD.MouseLeave
