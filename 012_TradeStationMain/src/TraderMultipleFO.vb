@@ -1003,6 +1003,8 @@ Public Class TraderMultipleFO
             ' The item at index 0 ("Buy") is always drawn green, whatever the selection.
             If (e.Index + 1) Mod 2 = 1 Then
                 itemForeColor = Color.Green
+            Else
+                itemForeColor = Color.Red
             End If
 
             itemBrush = New SolidBrush(itemBackColor)
