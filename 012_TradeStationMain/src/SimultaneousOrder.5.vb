@@ -180,7 +180,7 @@ Partial Public Class SimultaneousOrder
             SQL = CreateCurrencyCondition(1, "", txtSymbol2.Text.Trim, "", 0.0, "")
 
             If SQL <> "" Then
-                If cmbExchType2.Text.ToUpper = "OPTIONS".ToUpper Then
+                If cmbExchType2.Text.ToUpper = "CurrOpt".ToUpper Then
                     cmbOptType2.Items.Clear()
                 End If
                 GetCurrencyDataForSecondOrder(SQL)
