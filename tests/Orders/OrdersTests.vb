@@ -256,6 +256,19 @@ Public Class OrdersTests
         Assert.Equal({"S", "B", "B"}, Book(code).Skip(n).Select(Function(o) CStr(o("BuySell"))).ToArray)
     End Sub
 
+    ' The derivative bracket window opens without its market depth; the picture beside it shows the
+    ' depth, and a second click hides it again.
+    <Fact>
+    Public Sub DerivativeBracketWindowShowsAndHidesItsDepth()
+        SuperMiltipleOrder(0, 35001L, "N", "D", False, 24900, 75, "S", False, False)
+        Dim w As TraderMultipleFO = frmTradeMultiplefo
+        Run(w, "pbHideMD_Click", w.pbHideMD, EventArgs.Empty)
+        Assert.Equal(720, w.Width)
+        Run(w, "pbHideMD_Click", w.pbHideMD, EventArgs.Empty)
+        Assert.Equal(387, w.Width)
+        w.Close()
+    End Sub
+
     ' A bracket order the broker refuses is reported under itself, not under the refused
     ' one before it, nor under an earlier login's refused one of the same local ids.
     <Fact>
