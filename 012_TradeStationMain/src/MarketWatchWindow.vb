@@ -337,7 +337,7 @@ Imports Functions
 
 
             If Not rowSpread Is Nothing Then
-                If rowSpread.GetUpperBound(0) > 0 Then
+                If rowSpread.GetUpperBound(0) >= 0 Then
                     For i1 = 0 To rowSpread.GetUpperBound(0)
                         Dim blrdcst As New BcastData
                         intIndxUnknown = ALScripCodes1.IndexOf(rowSpread(i1).Item("ScripCode") & "|" & rowSpread(i1).Item("Exch") & "|" & rowSpread(i1).Item("ExchType"))
@@ -353,10 +353,10 @@ Imports Functions
 
                                 With MarketWatch.Grid.Rows(intIndxUnknown + 1)
                                     .Item("Token") = CLng(rowSpread(i1).Item("ScripCode"))
-                                    If IsDBNull(rowTrds(i1).Item("Instrument")) Then
+                                    If IsDBNull(rowSpread(i1).Item("Instrument")) Then
                                         .Item("Instrument Name") = ""
                                     Else
-                                        .Item("Instrument Name") = Trim(rowTrds(i1).Item("Instrument"))
+                                        .Item("Instrument Name") = Trim(rowSpread(i1).Item("Instrument"))
                                     End If
 
                                     .Item("Symbol") = Trim(rowSpread(i1).Item("Symbol")) & " " & Trim(rowSpread(i1).Item("Expiry"))
