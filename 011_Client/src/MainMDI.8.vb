@@ -286,9 +286,9 @@ Partial Public Class MainMDI
 
     Private Sub mnuClientMapView_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles mnuClientMapView.Click
         Try
-            ' Clearing the field does not close an earlier mapped-client window. It stays open but
-            ' its events are no longer handled, and each click opens another window.
+            ' An earlier mapped-client window is closed first, so each click opens a fresh one.
             If Not (Me.objMapClient Is Nothing) Then
+                Me.objMapClient.Close()
                 Me.objMapClient = Nothing
             End If
             Me.objMapClient = New frmNewGroup
