@@ -442,6 +442,7 @@ Partial Public Class MainMDI
             frmMessageForm.StartPosition = FormStartPosition.CenterScreen
 
             frmMessageForm.ShowDialog()
+            frmMessageForm.Dispose()
             frmMessageForm = Nothing
         Catch ex As Exception
             ErrorLog(ex.StackTrace, ex.ToString)
