@@ -205,10 +205,10 @@ Public Class MarketDepthControl
             ' 32 is ContentAlignment.MiddleCenter; the default 64 is MiddleRight, and the 16 used
             ' for the last total is MiddleLeft.
             CreateLabel(lblMD(cLBLBIDHDR), aColPosn(0), nY, nBuySellHdrHeight, nHeight, cLBLASKQTY4)
-            lblMD(cLBLBIDHDR).Font = New Drawing.Font(F.FontFamily, (F.Size + 1), FontStyle.Bold)
+            SetLabelFont(lblMD(cLBLBIDHDR), New Drawing.Font(F.FontFamily, (F.Size + 1), FontStyle.Bold))
             lblMD(cLBLBIDHDR).BringToFront()
             CreateLabel(lblMD(cLBLASKHDR), aColPosn(3), nY, nTableSize - 1 - nBuySellHdrHeight, nHeight, cLBLASKQTY4)
-            lblMD(cLBLASKHDR).Font = New Drawing.Font(F.FontFamily, (F.Size + 1), FontStyle.Bold)
+            SetLabelFont(lblMD(cLBLASKHDR), New Drawing.Font(F.FontFamily, (F.Size + 1), FontStyle.Bold))
 
             ' the column titles and the 5 rows of bids and asks
             For j As Int16 = 0 To 5
@@ -252,7 +252,7 @@ Public Class MarketDepthControl
            Optional ByVal bData As Boolean = False)
         Try
             With keyLabel
-                .Font = New Drawing.Font(F.FontFamily, F.Size)
+                SetLabelFont(keyLabel, New Drawing.Font(F.FontFamily, F.Size))
                 If bData = True Then
                     .BackColor = Color.FromArgb(255, 255, 255, 255)
                     .ForeColor = Color.FromArgb(50, 53, 58)
@@ -271,6 +271,11 @@ Public Class MarketDepthControl
             ErrorLog(ex.StackTrace, ex.ToString)
         End Try
 
+    End Sub
+    Private Sub SetLabelFont(ByVal keyLabel As Label, ByVal newFont As Font)
+        Dim oldFont As Font = keyLabel.Font
+        keyLabel.Font = newFont
+        If oldFont IsNot Nothing AndAlso oldFont IsNot keyLabel.Font AndAlso oldFont IsNot Panel1.Font Then oldFont.Dispose()
     End Sub
 
     ''' <summary>
@@ -522,6 +527,7 @@ Public Class MarketDepthControl
         Try
             Dim i As Int16
 
+            F.Dispose()
             F = New Font("Arial", nFontSize)
             ' At font 10 the table is 256 * 10 / 8 = 320 pixels wide and the control is 325.
             nTableSize = CInt(nDefnTableSize * nFontSize / 8)
