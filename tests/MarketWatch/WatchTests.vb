@@ -79,6 +79,30 @@ Public Class WatchTests
         NoErrors()
     End Sub
 
+    ' A saved watch holding one spread scrip reopens with it, named from the spread master.
+    <Fact>
+    Public Sub SavedWatchReopensWithItsSpreadScrip()
+        Dim before As DataSet = g_DSSpreadScripMaster
+        g_DSSpreadScripMaster = New DataSet
+        g_DSSpreadScripMaster.Tables.Add("SpreadScripMaster")
+        For Each c As String In {"ScripCode", "Exch", "ExchType", "Symbol", "Expiry", "Series1", "Instrument"}
+            g_DSSpreadScripMaster.Tables(0).Columns.Add(c)
+        Next
+        g_DSSpreadScripMaster.Tables(0).Rows.Add("5001", "N", "P", "NIFTY", "26Dec2026", "", "FUTIDX")
+        Try
+            Dim saved As New MarketWatchWindow
+            saved.CraeteMyObject(NewWatch())
+            saved.ScripCodesSet = "1594|N|C,5001|N|P"
+            Dim mw As MarketWatch = NewWatch()
+            saved.SetMaketWatch(mw)
+            Assert.Equal({"INFY", "NIFTY 26Dec2026"}, Rows(mw).ToArray)
+            Assert.Equal("FUTIDX", CStr(Grid(mw).Rows(2)(MarketWatch.cINSTRUMENT)))
+        Finally
+            g_DSSpreadScripMaster = before
+        End Try
+        NoErrors()
+    End Sub
+
     <Fact>
     Public Sub GroupsSavedOverSessionsAreListedOnceAndLoad()
         Dim login As Object = Win("frmLogin")
