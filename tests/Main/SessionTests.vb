@@ -217,6 +217,27 @@ Public Class SessionTests
         Assert.DoesNotContain("Cannot find table", Seen())
     End Sub
 
+    ' A master download the server cannot serve leaves the download dialog usable, to try again.
+    <Fact>
+    Public Sub FailedMasterDownloadLeavesTheDialogUsable()
+        LoggedIn("CLIENT1", "15011990", "123456")
+        Dim sUrl As String = WebSerMethod.ScripMasterFileURL, bUsable As Boolean = False
+        WebSerMethod.ScripMasterFileURL = Url & "/NoSuchFolder/"
+        Try
+            Answering(AddressOf DownloadWindow, Sub(f)
+                                                    Dim md As MastersDownload = CType(f, MastersDownload)
+                                                    md.chkNSECash.Checked = True
+                                                    md.btnDownload.PerformClick()
+                                                    bUsable = md.btnDownload.Enabled
+                                                    md.Close()
+                                                End Sub)
+        Finally
+            WebSerMethod.ScripMasterFileURL = sUrl
+        End Try
+        Assert.Contains("Error in downloading master file from server", Shown)
+        Assert.True(bUsable)
+    End Sub
+
     ' Dealers and managers log in with the manager build, each in his role.
     <Fact>
     Public Sub DealerAndManagerLogInWithTheManagerBuild()
