@@ -49,7 +49,7 @@ Partial Public Class MarketWatch
 
                                 GCtr += 1
                                 ScripDetailReq.NoOfScrips = GCtr
-                                ScripDetailReq.DownloadComplete = 0
+                                ScripDetailReq.DownloadComplete = IIf(HasMoreBCastScrips(DR, MyIndex + 1), 0, 1)
                                 g_byte = Functions.MyFunc.BuildByteArr(g_byte, ScripDetailReq)
                                 AddRequestedScripCode(ScripDetailReq)
                                 If stLogin.ConnectionType = Custom.ClientConnectionTypes.VSAT Then
@@ -63,7 +63,7 @@ Partial Public Class MarketWatch
                     End With
                 Next
                 ' When the eligible rows are an exact multiple of 100, the last packet sent had
-                ' DownloadComplete = 0 and no further packet follows. When no row passed
+                ' DownloadComplete = 1 and no further packet follows. When no row passed
                 ' RightsForBCast, nothing is sent at all.
                 If GCtr = 0 Then Exit Sub
                 ScripDetailReq.NoOfScrips = GCtr
@@ -315,14 +315,14 @@ Partial Public Class MarketWatch
             Dim indexVal As Integer
             Dim MyScripCode As String = ""
             Dim DRCash() As DataRow
-            ' Codes are matched on any exchange here, because the filter has no Exch test. Nothing
+            ' Codes are matched on NSE cash only, as AddPremiumScrip paired them. Nothing
             ' is returned when there are no pairs or when an error occurs.
             For indexVal = 0 To g_CashPremiumScrip.Count - 1
                 MyScripCode &= g_CashPremiumScrip.Item(indexVal) & ","
             Next
             If Trim(MyScripCode) <> "" Then
                 MyScripCode = MyScripCode.Substring(0, MyScripCode.Length - 1)
-                DRCash = GetDataRow(g_DSScripMaster, "ScripCode in (" & MyScripCode & ")", "")
+                DRCash = GetDataRow(g_DSScripMaster, "Exch='N' AND ExchType='C' AND ScripCode in (" & MyScripCode & ")", "")
                 RequestForPreScrip = DRCash
             Else
                 RequestForPreScrip = Nothing
@@ -356,7 +356,6 @@ Partial Public Class MarketWatch
             End If
             If iRowMove1 > 0 And Grid.RowSel >= 1 Then
 
-                If Grid.MouseRow < 0 Then Exit Sub
                 If Grid.MouseRow < 0 Then
                     iRowMove2 = Grid.Rows.Count - 1
                 Else
@@ -405,10 +404,7 @@ Partial Public Class MarketWatch
             Dim arrAsc As New System.Text.ASCIIEncoding
             Dim tScripCd As String = ""
 
-            ' The watch is emptied before the dialog opens, so cancelling the import still leaves
-            ' only the header row.
-            m_ScripCodes1.Clear()
-            Grid.Rows.Count = 1
+            ' The watch is emptied only once the chosen file yields scrips to load.
 
             ' Reset clears FileName, so a cancelled dialog leaves it empty and no file is read.
             ODialog.Reset()
@@ -423,6 +419,8 @@ Partial Public Class MarketWatch
                     ' The string from GetScripFromString is used as the row filter.
                     objDrScrip = GetDataRow(g_DSScripMaster, tScripCd, "")
                     If objDrScrip.GetUpperBound(0) >= 0 Then
+                        m_ScripCodes1.Clear()
+                        Grid.Rows.Count = 1
                         ' Rates are requested before the grid is filled.
                         RequestForRate(objDrScrip, True)
                         FillGridFromDS1(objDrScrip, tmpStr)
