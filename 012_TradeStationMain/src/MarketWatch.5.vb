@@ -137,7 +137,7 @@ Partial Public Class MarketWatch
 
     Private Sub Grid_AfterDragColumn(ByVal sender As Object, ByVal e As DragRowColEventArgs) Handles Grid.AfterDragColumn
         Try
-            If mGroupName IsNot Nothing Or mGroupName <> "" Then GroupHandler.SetMWGridSetting(GetMyGridSetting(mGroupName))
+            If mGroupName IsNot Nothing AndAlso mGroupName <> "" Then GroupHandler.SetMWGridSetting(GetMyGridSetting(mGroupName))
             m_IsSaveGroup = True
         Catch ex As Exception
             ErrorLog(ex.StackTrace, ex.ToString)
@@ -511,6 +511,7 @@ Partial Public Class MarketWatch
                         End If
                         strMsg &= ". Please try to add the scrip excluding this."
                         MsgBox(Trim(strMsg))
+                        g_TotalScripsInAllMW -= intTmp + 1
                         Exit Sub
                     End If
                 Next
