@@ -18,7 +18,7 @@ Partial Public Class MarketWatch
                 ' GetMyHeaderSetting. Only "1" makes a column visible.
                 Grid.Cols(j + 1).Visible = IIf(ColHeaders(j, 1) = "1", True, False)
             Next
-            If mGroupName IsNot Nothing Or mGroupName <> "" Then
+            If mGroupName IsNot Nothing AndAlso mGroupName <> "" Then
                 GroupHandler.SetMWGridSetting(GetMyGridSetting(mGroupName))
             End If
 
@@ -43,7 +43,7 @@ Partial Public Class MarketWatch
         Try
             singleUpdate = True
             LoadSetting(ReturnedSetting)
-            If mGroupName IsNot Nothing Or mGroupName <> "" Then
+            If mGroupName IsNot Nothing AndAlso mGroupName <> "" Then
                 GroupHandler.SetMWGridSetting(GetMyGridSetting(mGroupName))
             End If
 
@@ -71,7 +71,7 @@ Partial Public Class MarketWatch
             End If
             With ObjMWGridSet
                 .ClientCode = g_OrderRequestCode
-                .GroupName = mGroupName
+                .GroupName = MyGroupName
                 .GridBColor = Grid.BackColor
                 .GridAlterColor = Grid.Styles.Alternate.BackColor
                 .GridFcolor = MyCellStyle.ForeColor
