@@ -148,6 +148,9 @@ Partial Public Class MarketWatch
                 iCashToken = CInt(g_CashPremiumScrip.Item(iDeriPremiumIndex))
 
                 If alBCastdata1.ContainsKey(iCashToken & Exch & "C") = False Then
+                    If (m_ExtendScrip = Exch & ExchType & ScripCode) Then
+                        FillDateInScripDetail(iIndex)
+                    End If
                     Exit Sub
                 End If
 
@@ -155,7 +158,12 @@ Partial Public Class MarketWatch
                 sFilter = Split(Grid.Rows(iIndex)(cSYMBOL), " ")
 
                 ' A non-positive derivative price leaves the premium unchanged.
-                If CDbl(Grid.Rows(iIndex)(cLASTRATE)) <= 0 Then Exit Sub
+                If CDbl(Grid.Rows(iIndex)(cLASTRATE)) <= 0 Then
+                    If (m_ExtendScrip = Exch & ExchType & ScripCode) Then
+                        FillDateInScripDetail(iIndex)
+                    End If
+                    Exit Sub
+                End If
 
                 ' With more than five space-separated words in the symbol, the last word is parsed
                 ' as a number and added to the derivative price. Example: last 1010, added 5, cash
@@ -279,10 +287,10 @@ Partial Public Class MarketWatch
             ' The icon is computed from the previous last rate, so it must run before the cell is
             ' overwritten on the next line.
             Grid.Rows(iIndex)(cIndicator) = getIconMW(Grid.Rows(iIndex)(cLASTRATE), LastRate)
-            Grid.Rows(iIndex)(cLASTRATE) = Format(LastRate, "##0.00")
+            Grid.Rows(iIndex)(cLASTRATE) = Format(LastRate, IIf(ExchType = "U", "##0.0000", "##0.00"))
 
             If LastRate > 0 And Grid.Rows(iIndex)(cPRCLOSE) > 0 Then
-                Grid.Rows(iIndex)(cCHANGE) = Format(LastRate - Grid.Rows(iIndex)(cPRCLOSE), "##0.00")
+                Grid.Rows(iIndex)(cCHANGE) = Format(LastRate - Grid.Rows(iIndex)(cPRCLOSE), IIf(ExchType = "U", "##0.0000", "##0.00"))
             End If
 
             Grid.Rows(iIndex)(cTOTQTY) = TotalQty
