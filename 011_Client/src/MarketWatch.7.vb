@@ -71,8 +71,8 @@ Partial Public Class MarketWatch
                         ObjScripDetailrequest.NoOfScrips = Cnt
                         ' 0 marks a batch that is not the last one. For 250 rows: 100 and 100 go
                         ' with 0, then the remaining 50 go with 1. When the count is an exact
-                        ' multiple of 100, no batch goes out with 1.
-                        ObjScripDetailrequest.DownloadComplete = 0
+                        ' multiple of 100, the last full batch goes out with 1.
+                        ObjScripDetailrequest.DownloadComplete = IIf(I = DR.GetUpperBound(0), 1, 0)
 
                         BuildArr = MyFunc.BuildByteArr(BuildArr, ObjScripDetailrequest)
 
