@@ -399,7 +399,7 @@ Partial Public Class MarketWatch
             If (Trim(strScriptoken) <> "") Then
                 ' Drop the trailing comma, for example "101,102," becomes "101,102".
                 strScriptoken = strScriptoken.Substring(0, strScriptoken.Length - 1)
-                DR = GetDataRow(g_DSScripMaster, "ScripCode in (" & strScriptoken & ")")
+                DR = GetDataRow(g_DSScripMaster, "Exch='N' AND ExchType='C' AND ScripCode in (" & strScriptoken & ")")
                 ' False, so this request does not start another premium lookup.
                 RequestForRate(DR, False)
             End If
@@ -434,7 +434,7 @@ Partial Public Class MarketWatch
             Next
             If Trim(Str) <> "" Then
                 Str = Str.Substring(0, Str.Length - 1)
-                DR = GetDataRow(g_DSScripMaster, "ScripCode in (" & Str & ")")
+                DR = GetDataRow(g_DSScripMaster, "Exch='N' AND ExchType='C' AND ScripCode in (" & Str & ")")
                 RequestForRate(DR, False)
             End If
         Catch ex As Exception
