@@ -501,9 +501,7 @@ Partial Public Class MarketWatch
 
             Dim DR() As DataRow
 
-            ' The watch is emptied before the dialog opens, so cancelling leaves it empty.
-            m_ScripCodes1.Clear()
-            Grid.Rows.Count = 1
+            ' The watch is emptied only once the chosen file yields scrips to load.
 
             ODialog.Reset()
             ODialog.Filter = "gsc (Encrypt File)|*.gsc"
@@ -522,6 +520,8 @@ Partial Public Class MarketWatch
                 If Str.Trim <> "" Then
                     DR = GetDataRow(g_DSScripMaster, "ScripCode in(" & Str & ")")
                     If DR.GetUpperBound(0) >= 0 Then
+                        m_ScripCodes1.Clear()
+                        Grid.Rows.Count = 1
 
                         ' True also starts the premium cash scrip lookup for derivative rows.
                         RequestForRate(DR, True)
