@@ -251,6 +251,9 @@ Partial Public Class MarketWatch
                             ' the incoming scrip.
                             iCash = alBCastScripCodes.IndexOf(CStr(iTempCash) & CStr(Exch) & CStr(ExchType))
                             If iCash < 0 Then
+                                If (m_ExtendScrip = CStr(brCash.Exch) & CStr(brCash.ExchType) & CStr(brCash.Token)) Then
+                                    FillDateInScripDetail(iRowNo)
+                                End If
                                 Return
                             End If
                             brDeri = alBCastdata(iCash)
@@ -258,8 +261,11 @@ Partial Public Class MarketWatch
                             sCashSplitArr = Split(Grid.Rows(iRowNo).Item(cSYMBOL), " ")
 
                             ' When the last rate is zero or negative, no premium is computed and
-                            ' the rest of the update is skipped, including FillDateInScripDetail.
+                            ' the rest of the update is skipped, except FillDateInScripDetail.
                             If CDbl(Grid.Rows(iRowNo).Item(cLASTRATE)) <= 0 Then
+                                If (m_ExtendScrip = CStr(brCash.Exch) & CStr(brCash.ExchType) & CStr(brCash.Token)) Then
+                                    FillDateInScripDetail(iRowNo)
+                                End If
                                 Return
                             End If
                             ' A symbol with more than five space-separated parts has its last part
