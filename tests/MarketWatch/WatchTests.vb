@@ -207,6 +207,17 @@ Public Class WatchTests
         NoErrors()
     End Sub
 
+    ' Cancelling the import's file dialog leaves the watch as it was.
+    <Fact>
+    Public Sub CancelledImportKeepsTheWatch()
+        Dim mw As MarketWatch = NewWatch()
+        mw.objAddScrip1_AddScrip(Scrips("11536|N|C"))
+        Answer(Press("Cancel"))
+        Click(mw, "mnuImportScripList_Click")
+        Assert.Equal({"TCS"}, Rows(mw).ToArray)
+        NoErrors()
+    End Sub
+
     <Fact>
     Public Sub HiddenColumnStaysHiddenForTheGroup()
         Dim mw As MarketWatch = NewWatch()
