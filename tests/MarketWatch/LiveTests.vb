@@ -40,6 +40,20 @@ Public Class LiveTests
         NoErrors()
     End Sub
 
+    ' A BSE currency touchline keeps the four decimals of its rate.
+    <Fact>
+    Public Sub BseCurrencyTouchlineKeepsFourDecimals()
+        Dim mw As MarketWatch = NewWatch()
+        mw.objAddScrip1_AddScrip(Scrips("2001|B|U"))
+        Dim tl As BseTouchline
+        tl.MsgHeader.MsgCd = Custom.MessageCodes.BSETouchLine
+        tl.MsgHeader.MsgLen = Marshal.SizeOf(tl)
+        tl.Exch = AscW("B"c) : tl.ExchType = AscW("U"c) : tl.Token = 2001 : tl.LastRate = 909612
+        BcastRecv.ProcessBytesRes(Functions.MyFunc.BuildByteArr(Nothing, tl))
+        Assert.True(Pump(Function() CStr(Grid(mw).Rows(1)(MarketWatch.cLASTRATE)) = "90.9612"), "last rate " & CStr(Grid(mw).Rows(1)(MarketWatch.cLASTRATE)))
+        NoErrors()
+    End Sub
+
     <Fact>
     Public Sub FiveBestReachTheDepthWindow()
         Dim mw As MarketWatch = NewWatch()
