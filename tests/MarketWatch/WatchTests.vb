@@ -321,6 +321,18 @@ Public Class WatchTests
         Assert.True(Pump(Function() frmMDI.ActiveMdiChild.Text = sTitle), frmMDI.ActiveMdiChild.Text)
     End Sub
 
+    ' The watch's cursor comes back after the menu's Tick View opens.
+    <Fact>
+    Public Sub TickViewGivesTheCursorBack()
+        Dim mw As MarketWatch = NewWatch()
+        mw.objAddScrip1_AddScrip(Scrips("1594|N|C"))
+        Grid(mw).Select(1, 5)
+        Click(mw, "mnuticklistnew_Click")
+        Assert.Equal(Cursors.Default, mw.Cursor)
+        frmMDI.MdiChildren.OfType(Of Tickview).First.Close()
+        NoErrors()
+    End Sub
+
     ' The scrip bar's Add takes the future of the chosen expiry, not the first one listed.
     <Fact>
     Public Sub ScripBarAddsTheFutureOfTheChosenExpiry()
