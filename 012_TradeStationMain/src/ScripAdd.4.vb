@@ -472,6 +472,8 @@ Partial Public Class ScripAdd
         Dim sSQL As String = ""
         Try
             If TxtScripNameMcxSx.Text.Trim = TypedName Then Exit Sub
+            CmbExpiry.DataSource = Nothing
+            CmbExpiry.Items.Clear()
             If TxtScripNameMcxSx.Text = "" Then Exit Sub
             m_bInCondition = True
             ' MCX/SX always uses mode 1 with a "0" strike and no option type; option types are
