@@ -368,7 +368,7 @@ Partial Public Class OrderSender
 
         Catch ex As Exception
             ErrorLog(ex.StackTrace, ex.ToString)
-            Return True
+            Return False
         End Try
         Return True
     End Function
