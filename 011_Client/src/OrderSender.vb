@@ -618,6 +618,7 @@ Public Class OrderSender
 
         Catch ex As Exception
             ErrorLog(ex.StackTrace, ex.ToString)
+            Return False
         End Try
         Return True
     End Function
@@ -767,10 +768,9 @@ Public Class OrderSender
 
         Catch ex As Exception
             ErrorLog(ex.StackTrace, ex.ToString)
-            GoTo OK_STEP
+            Return False
         End Try
 
-OK_STEP:
         Return True
     End Function
 End Class
