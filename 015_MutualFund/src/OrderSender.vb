@@ -53,7 +53,7 @@ Public Class OrderSender
             End If
         Catch ex As Exception
             Call ErrorLog(ex.StackTrace, ex.ToString())
-            Return True
+            Return False
         End Try
         Return True
     End Function
