@@ -511,7 +511,7 @@ Partial Public Class TcpReceiver
             ' Only a newly recorded fill reaches the reports view.
             If isFind = False Then
                 If fReports IsNot Nothing Then
-                    fReports.UpdateTradeConfirmation(sClientCode, lScripCode, lExchangeTradeID, lExchangeOrderID, lFillQty, lPendingQty, lFillPrice / 100, strActivity.Substring(0, 1), sExch, sExchType, OrderFor)
+                    fReports.UpdateTradeConfirmation(sClientCode, lScripCode, lExchangeTradeID, lExchangeOrderID, lFillQty, lPendingQty, IIf(sExch = "N" And sExchType = "U", lFillPrice / 10000000, IIf((sExch = "B" Or sExch = "M") And sExchType = "U", lFillPrice / 10000, lFillPrice / 100)), strActivity.Substring(0, 1), sExch, sExchType, OrderFor)
                 End If
             End If
 
