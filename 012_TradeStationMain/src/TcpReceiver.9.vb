@@ -452,15 +452,19 @@ Partial Public Class TcpReceiver
                 fReports.AddRecordInOrderGrid(drBucket(0), True, 0, iBrokerIDForDayCorrection, iLocalID)
             End If
 
-            If blnIsUserRoleClient AndAlso g_arrConQueue.IndexOf(Trim(strWTUser.ToString)) < 0 Then
-                If Not blnNoStrToAdd Then
-                    SyncLock g_arrConQueue
+            Dim blnShowConfirmation As Boolean = False
+            SyncLock g_arrConQueue
+                If blnIsUserRoleClient AndAlso g_arrConQueue.IndexOf(Trim(strWTUser.ToString)) < 0 Then
+                    blnShowConfirmation = True
+                    If Not blnNoStrToAdd Then
                         g_arrConQueue.Add(strWTUser.ToString())
                         If g_arrConQueue.Count >= 50 Then
                             g_arrConQueue.RemoveAt(0)
                         End If
-                    End SyncLock
+                    End If
                 End If
+            End SyncLock
+            If blnShowConfirmation Then
 
                 If p_MessageSource = ByteResSource.Broadcast Then
                     strWTUser.Append(" .")
