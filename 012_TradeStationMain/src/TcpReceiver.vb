@@ -175,7 +175,7 @@ Partial Public Class TcpReceiver
 
             DS.ReadXml(objReader)
 
-            If (Not DS Is Nothing AndAlso DS.Tables.Count > 0) And DS.Tables(0).Rows.Count > 0 Then
+            If (Not DS Is Nothing AndAlso DS.Tables.Count > 0) AndAlso DS.Tables(0).Rows.Count > 0 Then
                 If DS.Tables(0).TableName = "GEResult" Then
                     g_StGeneralError.ClientCode = DS.Tables(0).Rows(0).Item("ClientCode")
                     g_StGeneralError.ErrNo = CType(DS.Tables(0).Rows(0).Item("ErrNo"), Custom.ErrorCodes)
