@@ -55,11 +55,10 @@ Partial Public Class TcpReceiver
             If CheckClient(lsClientCode, strError, False) = False Then Exit Sub
             If Chr(oBRes.Exch) <> "B" AndAlso Chr(oBRes.Exch) <> "N" AndAlso Chr(oBRes.Exch) <> "M" Then
             End If
-            ' CShort throws OverflowException for values outside -32768 to 32767. The handler
-            ' below then logs the error, and nothing is processed.
-            Dim liLocalOrderIDNormal As Short = CShort(oBRes.LocalOrderIDNormal)
-            Dim liLocalOrderIDSL As Short = CShort(oBRes.LocalOrderIDSL)
-            Dim liLocalOrderIDProfit As Short = CShort(oBRes.LocalOrderIDProfit)
+            ' The local order IDs are held as Integers so values above 32767 are accepted.
+            Dim liLocalOrderIDNormal As Integer = CInt(oBRes.LocalOrderIDNormal)
+            Dim liLocalOrderIDSL As Integer = CInt(oBRes.LocalOrderIDSL)
+            Dim liLocalOrderIDProfit As Integer = CInt(oBRes.LocalOrderIDProfit)
             ' And binds tighter than Or, so the local order ID, client and exchange are used when
             ' the broker ID is zero or the status is anything other than 0 or 1. Otherwise the
             ' lookup is by BrokerOrderID alone. The same rule applies to the other two legs.
