@@ -289,8 +289,10 @@ Partial Public Class TcpReceiver
                         frmMDI.Write2MsgBoard(p_Message, p_ClientCode)
                     End If
 
-                    CreateSpreadOrderDetail(strRaiseOrderHOType, drHistOrder(0), dRSpreadDetails(0), OrdStatusPrepforExch,
-                                 GetDate, ConfirmationType.RMSConfirmation)
+                    If dRSpreadDetails.GetUpperBound(0) >= 0 Then
+                        CreateSpreadOrderDetail(strRaiseOrderHOType, drHistOrder(0), dRSpreadDetails(0), OrdStatusPrepforExch,
+                                     GetDate, ConfirmationType.RMSConfirmation)
+                    End If
                 Else
                     ' A rejected placement still records the broker order ID on both legs. Modify
                     ' and cancel rejections go through OrderRejectedby5P_Spread instead.
@@ -338,8 +340,10 @@ Partial Public Class TcpReceiver
                         frmMDI.Write2MsgBoard(p_Message, p_ClientCode)
                     End If
 
-                    CreateSpreadOrderDetail(strRaiseOrderHOType, drHistOrder(0), dRSpreadDetails(0), OrdStatusRejBy5p,
-                                      GetDate, ConfirmationType.RMSConfirmation)
+                    If dRSpreadDetails.GetUpperBound(0) >= 0 Then
+                        CreateSpreadOrderDetail(strRaiseOrderHOType, drHistOrder(0), dRSpreadDetails(0), OrdStatusRejBy5p,
+                                          GetDate, ConfirmationType.RMSConfirmation)
+                    End If
                 End If
             End If
 
