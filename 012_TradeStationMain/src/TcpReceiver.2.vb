@@ -85,7 +85,7 @@ Partial Public Class TcpReceiver
                     ' DoEvents lets the grid repaint before the detail is written. It also lets
                     ' other queued UI events run at this point.
                     Application.DoEvents()
-                    CreateOrderDetail(strRaiseOrderHOType, drHistOrder(0), OrdStatusAHPlaced,
+                    CreateOrderDetail(strRaiseOrderHOType, drHistOrder(0), strOrderStatus,
                                       GetDate(), ConfirmationType.RMSConfirmation)
                 ElseIf objBrokerOrderConf.Status = 2 Then
                     If Chr(objBrokerOrderConf.Exch) = "M" And Chr(objBrokerOrderConf.ExchType) = "D" Or _
@@ -467,7 +467,7 @@ Partial Public Class TcpReceiver
                             g_DSOrderHistory.Tables(0).AcceptChanges()
                         End SyncLock
                         Application.DoEvents()
-                        CreateOrderDetail(strRaiseOrderHOType, drHistOrder(0), OrdStatusAHPlaced, GetDate, ConfirmationType.RMSConfirmation)
+                        CreateOrderDetail(strRaiseOrderHOType, drHistOrder(0), strOrderStatus, GetDate, ConfirmationType.RMSConfirmation)
                     Else
                         If iOrderType = OrderType.Place Then
                             drHistOrder(0)("Status") = OrdStatusRejBy5p
