@@ -370,7 +370,7 @@ Public Class TcpReceiver
                     rowOrder(0).EndEdit()
                     g_DSOrderHistory.Tables(0).AcceptChanges()
                     System.Windows.Forms.Application.DoEvents()
-                    CreateOrderDetail(strDetails, rowOrder(0), OrdStatusAHPlaced, GetDate, ConfirmationType.RMSConfirmation)
+                    CreateOrderDetail(strDetails, rowOrder(0), strNewStatus, GetDate, ConfirmationType.RMSConfirmation)
                 Else
                     If iOrderType = OrderType.Place Then
                         rowOrder(0).Item("Status") = OrdStatusRejBy5p
