@@ -2295,6 +2295,8 @@ Exit_Here:
             End If
         Catch ex As Exception
             ErrorLog(ex.StackTrace, ex.ToString)
+        Finally
+            If Not objRead Is Nothing Then objRead.Close()
         End Try
         ' These calls sit outside the Try, so the activity log and then the order log are sent
         ' even if the error-log step failed.
@@ -2383,6 +2385,8 @@ Exit_Here:
             End If
         Catch ex As Exception
             ErrorLog(ex.StackTrace, ex.ToString)
+        Finally
+            If Not objRead Is Nothing Then objRead.Close()
         End Try
 
     End Sub
