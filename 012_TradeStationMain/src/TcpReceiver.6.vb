@@ -235,13 +235,10 @@ Partial Public Class TcpReceiver
             ' The check uses the text before the source dots are added, so the same fill arriving
             ' by broadcast, TCP, UDP and web is shown once. A repeat exits here and skips the
             ' beep, the display and the reports update.
-            If g_arrConQueue.IndexOf(Trim(strconfTrade)) < 0 Then
-                SyncLock g_arrConQueue
-                    g_arrConQueue.Add(Trim(strconfTrade))
-                End SyncLock
-            Else
-                Exit Sub
-            End If
+            SyncLock g_arrConQueue
+                If g_arrConQueue.IndexOf(Trim(strconfTrade)) >= 0 Then Exit Sub
+                g_arrConQueue.Add(Trim(strconfTrade))
+            End SyncLock
 
             ' The dots record where the fill came from: " ." for broadcast, ".." for TCP, "..."
             ' for UDP and "...." for web.
@@ -481,13 +478,10 @@ Partial Public Class TcpReceiver
 
             ' The check uses the text before the source dots are added, so the same fill arriving
             ' by several channels is shown once.
-            If g_arrConQueue.IndexOf(Trim(strconfTrade)) < 0 Then
-                SyncLock g_arrConQueue
-                    g_arrConQueue.Add(Trim(strconfTrade))
-                End SyncLock
-            Else
-                Exit Sub
-            End If
+            SyncLock g_arrConQueue
+                If g_arrConQueue.IndexOf(Trim(strconfTrade)) >= 0 Then Exit Sub
+                g_arrConQueue.Add(Trim(strconfTrade))
+            End SyncLock
 
             If p_MessageSource = TcpReceiver.ByteResSource.Broadcast Then
                 strconfTrade = strconfTrade & " ."
