@@ -161,13 +161,10 @@ Partial Public Class TcpReceiver
             Conf = Conf & " " & loc_Exchange & " Order ID: " & ExchOrdID
             ' If an identical confirmation is already queued, it is neither queued nor shown
             ' again.
-            If g_arrConQueue.IndexOf(Trim(Conf)) < 0 Then
-                SyncLock g_arrConQueue
-                    g_arrConQueue.Add(Trim(Conf))
-                End SyncLock
-            Else
-                GoTo L2
-            End If
+            SyncLock g_arrConQueue
+                If g_arrConQueue.IndexOf(Trim(Conf)) >= 0 Then GoTo L2
+                g_arrConQueue.Add(Trim(Conf))
+            End SyncLock
             frmMDI.ConfirmationsMess(Conf, False)
             frmMDI.Write2MsgBoard(Conf, loc_Account)
 
