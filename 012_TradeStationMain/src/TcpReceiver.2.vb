@@ -278,13 +278,16 @@ Partial Public Class TcpReceiver
 
                     ' The queue suppresses repeats of a message already shown. Once it reaches 50
                     ' entries the oldest one is dropped, so it holds at most 49.
-                    If IsAllow = True AndAlso g_arrConQueue.IndexOf(Trim(p_Message)) < 0 Then
-                        SyncLock g_arrConQueue
+                    SyncLock g_arrConQueue
+                        If g_arrConQueue.IndexOf(Trim(p_Message)) >= 0 Then IsAllow = False
+                        If IsAllow = True Then
                             g_arrConQueue.Add(Trim(p_Message))
                             If g_arrConQueue.Count >= 50 Then
                                 g_arrConQueue.RemoveAt(0)
                             End If
-                        End SyncLock
+                        End If
+                    End SyncLock
+                    If IsAllow = True Then
                         frmMDI.ConfirmationsMess(p_Message, False)
                         frmMDI.Write2MsgBoard(p_Message, p_ClientCode)
                     End If
@@ -329,13 +332,16 @@ Partial Public Class TcpReceiver
                         IsAllow = False
                     End If
 
-                    If IsAllow = True AndAlso g_arrConQueue.IndexOf(Trim(p_Message)) < 0 Then
-                        SyncLock g_arrConQueue
+                    SyncLock g_arrConQueue
+                        If g_arrConQueue.IndexOf(Trim(p_Message)) >= 0 Then IsAllow = False
+                        If IsAllow = True Then
                             g_arrConQueue.Add(Trim(p_Message))
                             If g_arrConQueue.Count >= 50 Then
                                 g_arrConQueue.RemoveAt(0)
                             End If
-                        End SyncLock
+                        End If
+                    End SyncLock
+                    If IsAllow = True Then
                         frmMDI.ConfirmationsMess(p_Message, False)
                         frmMDI.Write2MsgBoard(p_Message, p_ClientCode)
                     End If
