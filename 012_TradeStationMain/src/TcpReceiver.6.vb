@@ -238,6 +238,7 @@ Partial Public Class TcpReceiver
             SyncLock g_arrConQueue
                 If g_arrConQueue.IndexOf(Trim(strconfTrade)) >= 0 Then Exit Sub
                 g_arrConQueue.Add(Trim(strconfTrade))
+                If g_arrConQueue.Count >= 50 Then g_arrConQueue.RemoveAt(0)
             End SyncLock
 
             ' The dots record where the fill came from: " ." for broadcast, ".." for TCP, "..."
@@ -481,6 +482,7 @@ Partial Public Class TcpReceiver
             SyncLock g_arrConQueue
                 If g_arrConQueue.IndexOf(Trim(strconfTrade)) >= 0 Then Exit Sub
                 g_arrConQueue.Add(Trim(strconfTrade))
+                If g_arrConQueue.Count >= 50 Then g_arrConQueue.RemoveAt(0)
             End SyncLock
 
             If p_MessageSource = TcpReceiver.ByteResSource.Broadcast Then
