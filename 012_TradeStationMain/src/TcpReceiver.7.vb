@@ -164,6 +164,7 @@ Partial Public Class TcpReceiver
             SyncLock g_arrConQueue
                 If g_arrConQueue.IndexOf(Trim(Conf)) >= 0 Then GoTo L2
                 g_arrConQueue.Add(Trim(Conf))
+                If g_arrConQueue.Count >= 50 Then g_arrConQueue.RemoveAt(0)
             End SyncLock
             frmMDI.ConfirmationsMess(Conf, False)
             frmMDI.Write2MsgBoard(Conf, loc_Account)
