@@ -409,6 +409,7 @@ Public Class XMLHandler
             dtTable.Columns.Add("Executed", GetType(Integer))
             DS.Tables.Add(dtTable)
             g_PriceAlertDS = DS
+            CreatePriceAlertDS = True
 
         Catch ex As Exception
             ErrorLog(ex.StackTrace, ex.ToString)
