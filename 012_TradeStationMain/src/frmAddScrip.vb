@@ -259,11 +259,11 @@ Public Class frmAddScrip
                     ' expiries are wanted.
                     sOrderString &= " AND expiry IN (-315532800 "
 
-                    ' CheckedItems is indexed up to Items.Count, so every item must already be
-                    ' checked. ChkAllExp_CheckedChanged checks them all before it calls this.
+                    ' Every item in the list is included, whether or not it is currently checked.
+                    ' ChkAllExp_CheckedChanged checks them all before it calls this.
                     For i = 0 To ChkListBox.Items.Count - 1
-                        If ChkListBox.CheckedItems(i) <> "" Then
-                            sOrderString &= ", " & SecondsFrom01011980(ChkListBox.CheckedItems(i) & " 23:59:59") & ", " & SecondsFrom01011980(ChkListBox.CheckedItems(i) & " 17:34:59") & ", " & SecondsFrom01011980(ChkListBox.CheckedItems(i) & " 14:30:00") & ", " & SecondsFrom01011980(ChkListBox.CheckedItems(i) & " 16:59:59")
+                        If ChkListBox.Items(i) <> "" Then
+                            sOrderString &= ", " & SecondsFrom01011980(ChkListBox.Items(i) & " 23:59:59") & ", " & SecondsFrom01011980(ChkListBox.Items(i) & " 17:34:59") & ", " & SecondsFrom01011980(ChkListBox.Items(i) & " 14:30:00") & ", " & SecondsFrom01011980(ChkListBox.Items(i) & " 16:59:59")
                         End If
                     Next
                     sOrderString &= ") "
@@ -296,7 +296,7 @@ Public Class frmAddScrip
                 If m_AllowMultiSelect = False And Grid1.RowCount > 1 Then
                     Grid1.Rows.RemoveAt(j)
                     MsgBox("You cannot add more than one scrip", MsgBoxStyle.Information, "Message")
-                    Return
+                    Exit For
                 End If
                 Grid1.Rows(j).Cells(cEXCHANGE).Value = aryList(i).Item("Exch")
                 Grid1.Rows(j).Cells(cSCRIPCODE).Value = aryList(i).Item("ScripCode")
