@@ -201,7 +201,7 @@ Public Class frmAppAnalyser
                     pReply = MyPing.Send(p_sPingServerName)
                 End Using
                 If pReply.Status = IPStatus.Success Then
-                    sTextData = lCount & " " & "Replay From : " & pReply.Address.ToString & " bytes=" & pReply.Buffer.Length & " Time=" & pReply.RoundtripTime & " TTL : " & pReply.Options.Ttl
+                    sTextData = lCount & " " & "Replay From : " & pReply.Address.ToString & " bytes=" & pReply.Buffer.Length & " Time=" & pReply.RoundtripTime & " TTL : " & If(pReply.Options IsNot Nothing, pReply.Options.Ttl.ToString, "")
                     sPQCountData = sPQCountData & lCount & ","
                     sPKTValData = sPKTValData & pReply.RoundtripTime & ","
                     If Split(sPQCountData, ",").GetUpperBound(0) > 10 Then
@@ -329,6 +329,7 @@ Public Class frmAppAnalyser
             Dim objProcess As System.Diagnostics.Process = System.Diagnostics.Process.Start("cmd", sArgument)
             If objProcess IsNot Nothing Then
                 objProcess.WaitForExit(30000)
+                objProcess.Dispose()
             End If
             Application.DoEvents()
             Dim FileRead As IO.StreamReader = MyFileIO.ReadFile(sTempFilePath)
