@@ -203,7 +203,7 @@ Public Class frmAppAnalyser
                     pReply = myPing.Send(p_sPingServerName)
                 End Using
                 If pReply.Status = System.Net.NetworkInformation.IPStatus.Success Then
-                    sPingRes = lPingCount & " Replay From : " & pReply.Address.ToString & " bytes=" & pReply.Buffer.Length & " Time=" & pReply.RoundtripTime & " TTL : " & pReply.Options.Ttl
+                    sPingRes = lPingCount & " Replay From : " & pReply.Address.ToString & " bytes=" & pReply.Buffer.Length & " Time=" & pReply.RoundtripTime & " TTL : " & If(pReply.Options IsNot Nothing, pReply.Options.Ttl.ToString, "")
                     d_String = d_String & lPingCount & ","
                     d_Time = d_Time & pReply.RoundtripTime & ","
                     If Split(d_String, ",").GetUpperBound(0) > 10 Then
@@ -352,6 +352,7 @@ Public Class frmAppAnalyser
             ' Waits at most 30 seconds. The file is then read even if the command is still
             ' running, so the output may be partial.
             If d_Process IsNot Nothing Then d_Process.WaitForExit(30000)
+            If d_Process IsNot Nothing Then d_Process.Dispose()
             Application.DoEvents()
             d_Reader = MyFileIO.ReadFile(sOutputFile)
 
