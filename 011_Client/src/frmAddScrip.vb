@@ -302,7 +302,7 @@ Public Class frmAddScrip
                 If m_AllowMultiSelect = False And Grid1.RowCount > 1 Then
                     Grid1.Rows.RemoveAt(RowAdded)
                     MsgBox("You can not add more than one scrip", MsgBoxStyle.Information, "Message")
-                    Exit Sub
+                    Exit For
                 End If
 
                 ' Cell indices follow the column order in InitializeComponent and the
