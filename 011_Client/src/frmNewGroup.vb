@@ -34,7 +34,7 @@ Public Class frmNewGroup
         Try
             Dim sResult As DataRow()
             Dim sFilter As String
-            sFilter = "GroupName='" & OldGroupName & "'"
+            sFilter = "GroupName='" & Replace(OldGroupName, "'", "''") & "'"
             sFilter = sFilter & " AND ClientCode='" & g_OrderRequestCode & "'"
             sResult = GetDataRow(g_DSGroupMaster, sFilter)
             ' Only "V" selects Private; any other stored value selects Public.
