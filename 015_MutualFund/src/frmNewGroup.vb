@@ -45,7 +45,7 @@ Public Class frmNewGroup
 
         Try
             ' The group is looked up by both its name and the current g_OrderRequestCode client.
-            SearchString = "GroupName='" & OldGroupName & "'"
+            SearchString = "GroupName='" & Replace(OldGroupName, "'", "''") & "'"
             SearchString = SearchString & " AND ClientCode='" & g_OrderRequestCode & "'"
             drScope = GetDataRow(g_DSGroupMaster, SearchString)
 
