@@ -90,6 +90,7 @@ Public Class XMLHandler
             xmlWriter.Close()
             Return True
         Catch ex As Exception
+            If xmlWriter IsNot Nothing Then xmlWriter.Close()
             Return False
         End Try
 
@@ -140,6 +141,7 @@ Public Class XMLHandler
             xmlWriter.Close()
             Return True
         Catch ex As Exception
+            If xmlWriter IsNot Nothing Then xmlWriter.Close()
             Return False
         End Try
 
@@ -220,6 +222,7 @@ Public Class XMLHandler
             xmlWriter.Close()
             Return True
         Catch ex As Exception
+            If xmlWriter IsNot Nothing Then xmlWriter.Close()
             Return False
         End Try
 
