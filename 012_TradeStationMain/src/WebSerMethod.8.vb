@@ -18,7 +18,7 @@ Partial Module WebSerMethod
             Dim xmlreader As New XmlTextReader(stringReader)
             ds.ReadXml(xmlreader)
             If Not ds Is Nothing AndAlso ds.Tables.Count > 0 Then
-                If ds.Tables(0).TableName <> "Holding" Or ds.Tables(0).Rows.Count < 0 Then
+                If ds.Tables(0).TableName <> "Holding" Or ds.Tables(0).Rows.Count = 0 Then
                     doneit = True
                     frmMDI.WriteSys("No holding in commodity for this ID.", False, False)
                 Else
