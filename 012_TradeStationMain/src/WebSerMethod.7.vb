@@ -461,6 +461,8 @@ Partial Module WebSerMethod
                     Receiver.Handel_NonPOAHoldingResponseWeb(ds)
                     bError = True
                 End If
+            Else
+                bError = True
             End If
 
         Catch ex As Reflection.TargetInvocationException
