@@ -1308,7 +1308,7 @@ Module WebSerMethod
             webRefOtherRep.CheckBlockSellNewAsync(sClientCode, GetRandomNum("ClientBlock"))
         Catch ex As System.Reflection.TargetInvocationException
             ErrorLog(ex.StackTrace, ex.ToString)
-            WebDownMess(ex.StackTrace)
+            WebDownMess(ex.Message)
         Catch ex As Exception
             ErrorLog(ex.StackTrace, ex.ToString)
         End Try
