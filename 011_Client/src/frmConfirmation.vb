@@ -6,6 +6,7 @@ Public Class frmConfirmation
     ''' showing.
     ''' </summary>
     Dim m_width As Integer = -1
+    Private Shared ReadOnly m_BoldFont As New Font("Courier New", 8.35!, FontStyle.Bold)
     Dim m_IsDuplicateOrder As Boolean
     Public Property IsDuplicateOrder() As Boolean
         Get
@@ -67,12 +68,11 @@ Public Class frmConfirmation
             ' Find returns -1 when the text is absent; a match at index 0 also fails this test and
             ' stays unformatted.
             If nPos > 0 Then
-                Dim myFont As New Font("Courier New", 8.35!, FontStyle.Bold)
                 txtMessage.SelectionStart = nPos
                 ' Selection runs from the label to the end of the text, so everything after
                 ' "Traded Qty" gets the bold colour.
                 txtMessage.SelectionLength = txtMessage.Text.Length - nPos
-                txtMessage.SelectionFont = myFont
+                txtMessage.SelectionFont = m_BoldFont
                 If m_sBuySell = "B" Then
                     txtMessage.SelectionColor = Color.Red
                 Else
