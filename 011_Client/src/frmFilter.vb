@@ -15,6 +15,8 @@ Public Class frmFilter
             chkBSEEQ.Checked = False
             grbSymbol.Enabled = False
             optAll.Checked = False
+        Else
+            grbSymbol.Enabled = True
         End If
         ' While Order No. is checked, these controls keep their current enabled state.
         If chkOrderNo.Checked = False Then
