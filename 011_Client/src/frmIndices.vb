@@ -381,8 +381,9 @@ Public Class frmIndices
         Try
             If LastWindowSize > 0 Then
                 ' The name column absorbs the change in window width, measured from the width
-                ' recorded at Load or at the last ResizeEnd.
+                ' recorded at Load or at the last Resize.
                 Grid1.Columns(cINDEXNAME).Width += (Me.Width - LastWindowSize)
+                LastWindowSize = Me.Width
             End If
         Catch ex As Exception
             ErrorLog(ex.StackTrace, ex.ToString)
