@@ -349,6 +349,22 @@ Public Class OrdersTests
         Assert.True(Pump(Function() Book(35001).Length + Book(35002).Length = n + 2), String.Join(vbLf, Shown) & Errors())
     End Sub
 
+    ' A basket file with a blank line between its two orders loads both, and Place sends both.
+    <Fact>
+    Public Sub BasketFileWithABlankLinePlacesEveryOrder()
+        Dim f As New frmBasketOrder With {.MdiParent = frmMDI}
+        f.Show()
+        Dim file As String = IO.Path.Combine(IO.Path.GetTempPath, "BasketOrdersTests.txt")
+        Dim line As String = g_ClientCode & ",N,C,1594,INFY,EQ,,,0,B,1500,1,0,N,N,0,D,DAY," & Format(Today, "dd-MMM-yyyy")
+        IO.File.WriteAllText(file, line & vbCrLf & vbCrLf & line & vbCrLf)
+        CType(Field(f, "txtUploadFile"), Control).Text = file
+        Run(f, "FillOrderInGridFromFile")
+        Dim n As Integer = Book(1594).Length
+        Submit(f, "btnPlace_Click")
+        f.Close()
+        Assert.True(Pump(Function() Book(1594).Length = n + 2), String.Join(vbLf, Shown) & Errors())
+    End Sub
+
     ' MCX > Futures > GOLD in the scrip bar lists the contract's expiry, and Add hands the
     ' contract to the watch.
     <Fact>
