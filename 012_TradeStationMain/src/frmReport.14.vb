@@ -99,7 +99,7 @@ Partial Public Class frmReport
                         grNetPos.Rows(i).Cells(m_Name).Value = dRow(i)("ScripName").ToString
                         grNetPos.Rows(i).Cells(m_Exch).Value = dRow(i)(m_Exch).ToString
                         ' AndAlso means MTFFlag is read only for delivery ("D") rows.
-                        grNetPos.Rows(i).Cells("Product").Value = IIf(dRow(i)("OrderFor").ToString = "D" AndAlso dRow(i)("MTFFlag") = "Y", "Paylater", dRow(i)("OrderFor").ToString)
+                        grNetPos.Rows(i).Cells("Product").Value = IIf(dRow(i)("OrderFor").ToString = "D" AndAlso dRow(i)("MTFFlag").ToString = "Y", "Paylater", dRow(i)("OrderFor").ToString)
                         ' A positive average rate is shown in the Previous Close column. Zero or
                         ' negative falls back to the previous close.
                         If dRow(i)("AvgRate") > 0 Then
@@ -177,7 +177,7 @@ Partial Public Class frmReport
                     grNetPos.Rows(iRowNdx).Cells(m_Name).Value = dRows("ScripName").ToString
                     grNetPos.Rows(iRowNdx).Cells(m_Exch).Value = dRows(m_Exch).ToString
                     ' Same rule as the filtered branch.
-                    grNetPos.Rows(iRowNdx).Cells("Product").Value = IIf(dRows("OrderFor").ToString = "D" AndAlso dRows("MTFFlag") = "Y", "Paylater", dRows("OrderFor").ToString)
+                    grNetPos.Rows(iRowNdx).Cells("Product").Value = IIf(dRows("OrderFor").ToString = "D" AndAlso dRows("MTFFlag").ToString = "Y", "Paylater", dRows("OrderFor").ToString)
                     If dRows("AvgRate") > 0 Then
                         grNetPos.Rows(iRowNdx).Cells(m_PrevRate).Value = (dRows("AvgRate").ToString)
                     Else
