@@ -13,6 +13,7 @@ Public Class frmMarketAnalEquity
     Public InternalQuery As String = ""
     Private WithEvents btnCriteriaB As Button
     Private Flag As Boolean = True
+    Private m_bBcastStopped As Boolean = False
     ''' <summary>
     ''' Scratch holder reused by every update method, and its content only means something within
     ''' one call. All writers run on the UI thread through Invoke, so calls do not interleave.
@@ -625,10 +626,10 @@ Public Class frmMarketAnalEquity
 
     Private Sub frmMarketAnalEquity_FormClosing(ByVal sender As Object, ByVal e As System.Windows.Forms.FormClosingEventArgs) Handles Me.FormClosing
         Try
-            ' The stop request is sent on every close attempt. The start request is sent only from
-            ' Load, which runs once per instance, so showing the hidden form again sends no new
-            ' start from this form.
+            ' The stop request is sent on every close attempt. The start request is sent from
+            ' Load, and again from VisibleChanged when the hidden form is shown after a stop.
             RequestForBroadCast(False)
+            m_bBcastStopped = True
             ' Cancelling a user's close and hiding keeps this instance and its window handle alive. The
             ' Invoke-based update methods keep working, and the grids keep their rows while
             ' hidden.
@@ -650,6 +651,10 @@ Public Class frmMarketAnalEquity
                 Me.Top = m_Top
                 Me.Height = m_Height
                 Me.Width = m_Width
+            End If
+            If Me.Visible AndAlso m_bBcastStopped Then
+                m_bBcastStopped = False
+                RequestForBroadCast(True)
             End If
         Catch ex As Exception
             ErrorLog(ex.StackTrace, ex.ToString)
@@ -722,6 +727,7 @@ Public Class frmMarketAnalEquity
                 InternalQuery = frmCriteriaB.m_sBuildQuery
                 txtControl.Text = frmCriteriaB.txtQuery.Text
             End If
+            frmCriteriaB.Dispose()
             frmCriteriaB = Nothing
         Catch ex As Exception
             ErrorLog(ex.StackTrace, ex.ToString)
@@ -1159,9 +1165,9 @@ Public Class frmMarketAnalEquity
                     iIndex = Grid.Rows.Add()
                     Grid.Rows(iIndex).Cells(cEXCH).Value = de.Key.ToString.Split("|")(0)
                     Grid.Rows(iIndex).Cells(cExchType).Value = de.Key.ToString.Split("|")(1)
-                    ' The Token cell receives the whole pipe-joined key, not the token part alone,
-                    ' and a drag from these rows carries that text.
-                    Grid.Rows(iIndex).Cells(cCODE).Value = de.Key
+                    ' The Token cell receives the token part of the key, and a drag from these
+                    ' rows carries that text.
+                    Grid.Rows(iIndex).Cells(cCODE).Value = de.Key.ToString.Split("|")(2)
                     Grid.Rows(iIndex).Cells(cSYMBOL).Value = objScripsInHash.Name
                     If IsWeekHigh Then
                         Grid.Rows(iIndex).Cells(cWEEKHIGH).Value = de.Value
