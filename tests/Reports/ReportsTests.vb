@@ -260,6 +260,22 @@ Public Class ReportsTests
         Assert.Equal(expected, infy())
     End Sub
 
+    ' ... and with the Equity segment picked the pay-later row is named as in the other views.
+    <Fact>
+    Public Sub NetWiseEquitySegmentNamesThePaylaterRow()
+        Call New OrderSender().CreateAndSend_CashOrderV2("CLIENT1", 0, "B", "INFY", 2, 0, 0, 0, 0, "N", "EQ", 0, False, 1600, 0, False, False, False, 1594, "N", 19, False, False, False, 0, "D", False, "", False, "", Today, True)
+        Dim t As DataRow = BrokerServer.Program.Data.Trades.Select("ClientCode='CLIENT1' AND ScripCode='1594' AND MTFFlag='Y'").Last
+        Dim f As frmReport = Books()
+        f.cmbNetPosType.SelectedIndex = 0
+        f.cmbNetPosSegment.SelectedIndex = 1
+        Try
+            f.UpdateTradeConfirmation("CLIENT1", 1594, CLng(t("ExchangeTradeID")), CLng(t("ExchangeOrderID")), 2, 0, CDbl(t("Rate")), "B", "N"c, "C"c, "D"c)
+            Assert.Contains("Paylater", f.grNetPos.Rows.Cast(Of DataGridViewRow).Where(Function(r) CStr(r.Cells("Name").Value) = "INFY").Select(Function(r) CStr(r.Cells("Product").Value)))
+        Finally
+            f.cmbNetPosSegment.SelectedIndex = 0
+        End Try
+    End Sub
+
     ' Two intraday shorts ticked and squared off together (Square Off): each is bought back. TCS and
     ' USDINR, whose positions no other test reads.
     <Fact>
