@@ -175,7 +175,7 @@ Partial Public Class OrderSender
                     FailedToSendOrder(LocalOrderIDNormal)
                     FailedToSendOrder(LocalOrderIDSL)
                     FailedToSendOrder(LocalOrderIDLimit)
-                    frmMDI.Write2MsgBoard("Failed to send. Reason: Due to connection fail, Application not able to place this order", SendSMOrdRec.ClientCode)
+                    frmMDI.Write2MsgBoard("Failed to send. Reason: Due to connection fail, Application not able to place this order", sClientCode)
                     frmMDI.ConfirmationsMess("Failed to send. Reason: Due to connection fail, Application not able to place this order", False)
                 End If
             Catch ex As Exception
@@ -360,7 +360,7 @@ Partial Public Class OrderSender
 
                 If WebSerMethod.SendOrderOnWeb(arrOrder, sClientCode, False, LocalOrderID, True) = False Then
                     FailedToSendOrder(LocalOrderID)
-                    frmMDI.Write2MsgBoard("Failed to send. Reason: Due to connection fail, Application not able to place this order", SendOrdRec.ClientCode)
+                    frmMDI.Write2MsgBoard("Failed to send. Reason: Due to connection fail, Application not able to place this order", sClientCode)
                     frmMDI.ConfirmationsMess("Failed to send. Reason: Due to connection fail, Application not able to place this order", False)
                 End If
 
