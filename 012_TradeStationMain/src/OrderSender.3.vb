@@ -299,7 +299,7 @@ Partial Public Class OrderSender
                 ' session-expiry check and no confirmation handler call.
                 If WebSerMethod.SendOrderOnWeb(arr, sClientCode, False, LocalOrderID, True) = False Then
                     FailedToSendOrder(LocalOrderID)
-                    frmMDI.Write2MsgBoard("Failed to send. Reason: Due to connection fail, Application not able to place this order", outReq.ClientCode)
+                    frmMDI.Write2MsgBoard("Failed to send. Reason: Due to connection fail, Application not able to place this order", sClientCode)
                     frmMDI.ConfirmationsMess("Failed to send. Reason: Due to connection fail, Application not able to place this order")
                 End If
 
