@@ -125,6 +125,7 @@ Public Class SlicingFNO
         Try
 
             SaveModifyOrCancelOrder(LocalOrderID, ReqType, Qty + order.iOldTradedQty, 0, order.dLimitRate, IIf(order.bAtMarket = True, "Y", "N"), IIf(order.bStopLoss = True, "Y", "N"), order.dTriggerRate, OrdStatusSent25p, order.dOldOrderNumber, order.oldbrokerorderid, order.sOrdProduct, sUniqueOrderID, OrdValidity, GetDate, p_sClientCode, "", 0, 0, 0, order.Trail)
+            ModifyOrCancelOrder = True
         Catch ex As Exception
             ModifyOrCancelOrder = False
         End Try
