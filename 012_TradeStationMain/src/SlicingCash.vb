@@ -104,6 +104,7 @@ ByVal Qty As Long, ByVal DisQty As Long, ByVal order As Custom.CashorderDetails)
         Try
             SaveModifyOrCancelOrder(LocalOrderID, ReqType, Qty + order.lOldTradedQty, DisQty, order.dCurrentRate, IIf(order.bAtMarket = True, "Y", "N"), IIf(order.bStopLoss = True, "Y", "N"), order.dTriggerRate, OrdStatusSent25p, order.dOldOrderNumber, order.oldbrokerorderid, order.sOrderFor,
                                  UniqueOrderID, OrdValidity, dtValidUpto, p_sClientCode, "", 0, 0, 0, order.Trail)
+            ModifyOrCancelOrder = True
         Catch ex As Exception
             ModifyOrCancelOrder = False
         End Try
