@@ -1199,6 +1199,7 @@ GORT:
             ' return False.
             SaveModifyOrCancelOrder(LocalOrderID, ReqType, Qty + order.lOldTradedQty, DisQty, TextToDouble(quavotraPrice.Text), _
                     IIf(order.bAtMarket, "Y", "N"), IIf(order.bStopLoss, "Y", "N"), order.dTriggerRate, OrdStatusSent25p, order.dOldOrderNumber, m_OldBrokerOrderID, order.sOrderFor, UniqueOrderID, OrdValidity, dtValidUpto, p_sClientCode, "", 0, 0, 0, CDbl(QuavotraTrail.Text))
+            Return True
         Catch ex As Exception
             Return False
         End Try
