@@ -667,7 +667,7 @@ Public Class frmOrderOdin
             order.orderinprogress = m_OrderInProgress
             order.realrate = m_CurrentRate
             order.oldbrokerorderid = m_OldBrokerOrderID
-            order.Trail = QuavotraTrail.Text.Trim
+            order.Trail = If(QuavotraTrail.Text.Trim = "", 0.0, CDbl(QuavotraTrail.Text.Trim))
             ' IOC gives IOC validity. Anything else is Day, valid up to today.
             If cmbValidity.SelectedItem = "IOC" Then
                 order.sOrdValidity = Custom.OrderValidity.IOC
@@ -1195,10 +1195,10 @@ GORT:
     Public Function ModifyOrCancelOrder(ByVal LocalOrderID As Integer, ByVal ReqType As String, ByVal sOrderFor As String, ByVal UniqueOrderID As String, _
                             ByVal p_sClientCode As String, ByVal OrdValidity As Custom.OrderValidity, ByVal dtValidUpto As Date, ByVal Qty As Long, ByVal DisQty As Long, ByVal order As Custom.CashorderDetails) As Boolean
         Try
-            ' CDbl on the trail box throws if its text is not numeric. The exception makes this
+            ' A blank trail box gives 0; CDbl throws on other non-numeric text. The exception makes this
             ' return False.
             SaveModifyOrCancelOrder(LocalOrderID, ReqType, Qty + order.lOldTradedQty, DisQty, TextToDouble(quavotraPrice.Text), _
-                    IIf(order.bAtMarket, "Y", "N"), IIf(order.bStopLoss, "Y", "N"), order.dTriggerRate, OrdStatusSent25p, order.dOldOrderNumber, m_OldBrokerOrderID, order.sOrderFor, UniqueOrderID, OrdValidity, dtValidUpto, p_sClientCode, "", 0, 0, 0, CDbl(QuavotraTrail.Text))
+                    IIf(order.bAtMarket, "Y", "N"), IIf(order.bStopLoss, "Y", "N"), order.dTriggerRate, OrdStatusSent25p, order.dOldOrderNumber, m_OldBrokerOrderID, order.sOrderFor, UniqueOrderID, OrdValidity, dtValidUpto, p_sClientCode, "", 0, 0, 0, If(QuavotraTrail.Text.Trim = "", 0.0, CDbl(QuavotraTrail.Text)))
             Return True
         Catch ex As Exception
             Return False
