@@ -410,7 +410,7 @@ Partial Public Class frmOrderFOOdin
             SaveModifyOrCancelOrder(LocalOrderID, ReqType, Qty + order.iOldTradedQty, 0, order.dLimitRate,
                               IIf(order.bAtMarket, "Y", "N"), IIf(order.bStopLoss, "Y", "N"), order.dTriggerRate,
                               OrdStatusSent25p, order.dOldOrderNumber, m_OldBrokerOrderID, order.sOrdProduct, sUniqueOrderID, OrdValidity,
-                              Module1.GetDate(), p_sClientCode, "", 0.0, 0, 0, QuavotraTrail.Text)
+                              Module1.GetDate(), p_sClientCode, "", 0.0, 0, 0, TextToDouble(QuavotraTrail.Text))
             Return True
 
         Catch ex As Exception
