@@ -2,6 +2,7 @@ Public Class frm_Confirm
     Dim m_sBuySell As String
     Dim m_width As Int32 = -1
     Dim m_IsDuplicateOrder As Boolean
+    Private Shared ReadOnly m_BoldFont As New Font("Courier New", 8.35, FontStyle.Bold)
 
     Public Sub New()
 
@@ -68,11 +69,10 @@ Public Class frm_Confirm
             intIndex = txtMessage.Find("Traded Qty")
             ' Find returns -1 when the text is absent; this test also skips a match at index 0.
             If intIndex > 0 Then
-                Dim myFont1 As New Font("Courier New", 8.35, FontStyle.Bold)
                 txtMessage.SelectionStart = intIndex
                 ' Bolds and colours everything from "Traded Qty" to the end of the text.
                 txtMessage.SelectionLength = txtMessage.Text.Length - intIndex
-                txtMessage.SelectionFont = myFont1
+                txtMessage.SelectionFont = m_BoldFont
                 If m_sBuySell = "B" Then
                     txtMessage.SelectionColor = Color.Red
                 Else
