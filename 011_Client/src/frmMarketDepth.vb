@@ -256,7 +256,10 @@ Public Class frmMarketDepth
     Private Sub RedefineSizes()
         Dim nCol As Int16
         Try
-            F = New Font("Arial", nFontSize)
+            If F.Size <> nFontSize Then
+                F.Dispose()
+                F = New Font("Arial", nFontSize)
+            End If
             ' This scales the table width of 256 by the font size over 8, e.g. size 12 gives 384.
             ' The Double result is rounded into Int16.
             nTableSize = nDefnTableSize * nFontSize / 8
@@ -317,7 +320,7 @@ Public Class frmMarketDepth
             Dim nAnoth As Integer = 71 * nFontSize / 8
             Call CreateLabel(lblMD(cLBLLASTTRD0), nX, nY, nAnoth - 3, nH, ContentAlignment.MiddleLeft, True)
             ' This must come after CreateLabel, which resets every label's font to F.
-            lblMD(cLBLLASTTRD0).Font = New Font(F.FontFamily, F.Size - 1, FontStyle.Bold)
+            SetLabelFont(lblMD(cLBLLASTTRD0), New Font(F.FontFamily, F.Size - 1, FontStyle.Bold))
 
             nX = CInt(nAnoth - nAnoth / 4.5)  'last trade 
             Call CreateLabel(lblMD(cLBLLASTTRD1), nX, nY, nTableSize - 1 - nAnoth + (nAnoth / 2), nH, ContentAlignment.MiddleLeft, True)
@@ -326,11 +329,11 @@ Public Class frmMarketDepth
             nY += nHeight + 1
             nX = aColPosn(0)
             Call CreateLabel(lblMD(cLBLBIDHDR), nX, nY, nW, nH, ContentAlignment.MiddleCenter, False)
-            lblMD(cLBLBIDHDR).Font = New Font(F.FontFamily, F.Size + 1, FontStyle.Bold)
+            SetLabelFont(lblMD(cLBLBIDHDR), New Font(F.FontFamily, F.Size + 1, FontStyle.Bold))
 
             nX = aColPosn(3)
             Call CreateLabel(lblMD(cLBLASKHDR), nX, nY, nTableSize - 1 - nW, nH, ContentAlignment.MiddleCenter, False)
-            lblMD(cLBLASKHDR).Font = New Font(F.FontFamily, F.Size + 1, FontStyle.Bold)
+            SetLabelFont(lblMD(cLBLASKHDR), New Font(F.FontFamily, F.Size + 1, FontStyle.Bold))
 
             Dim i, j As Int16
             For j = 0 To 5
@@ -376,7 +379,7 @@ Public Class frmMarketDepth
         Try
             oLbl = keyLabel
 
-            oLbl.Font = F
+            SetLabelFont(oLbl, F)
             If bData Then
                 oLbl.BackColor = clrLIGHTRED  'data cell color
                 oLbl.ForeColor = Color.Black
@@ -392,6 +395,11 @@ Public Class frmMarketDepth
         Catch ex As Exception
             ErrorLog(ex.StackTrace, ex.ToString)
         End Try
+    End Sub
+    Private Sub SetLabelFont(ByVal keyLabel As Label, ByVal newFont As Font)
+        Dim oldFont As Font = keyLabel.Font
+        keyLabel.Font = newFont
+        If oldFont IsNot keyLabel.Font AndAlso oldFont IsNot F AndAlso oldFont IsNot Panel1.Font Then oldFont.Dispose()
     End Sub
 
     Private Sub PopulateLabelsOnce()
