@@ -9,11 +9,6 @@ Public Class SlicingFNO
     ''' against WebSerMethod.OrdBulkFNO.Count.
     ''' </summary>
     Private m_ordercountFNO As Long = 0
-    ''' <summary>
-    ''' Local order ids of the slices counted in m_ordercountFNO, used to mark them failed when the
-    ''' bulk submit returns nothing to match them against.
-    ''' </summary>
-    Private m_bulkLocalIdsFNO As New List(Of Long)
 #End Region
 #Region "PublicPropertyFNO"
     Public Property ordercountFNO As Long
@@ -150,7 +145,6 @@ Public Class SlicingFNO
                 order1.ModifySLProfitOrders(c, order.iRequestType, buysell, order.sSymbol, tQty, order.dOldOrderNumber, order.iOldOrderVolume, order.iOldTradedQty, order.lExchOrderTime, order.sExch, "D", order.sInstrument, order.lDisQty, False, order.dLimitRate, order.dTriggerRate, order.bIOC, order.bStopLoss, order.iScripCode, order.sAfterHours, LocalOrderID, sUniqueOrderID, False, bIsDuplicateOrder, afterhrs, order.lTerminalID, order.sOrdProduct, False, order.p_sALIASCode, order.SLTriggered, order.dLimitRate, 0, order.dTriggerRate, 0, 0, order.Trail)
             ElseIf GlobalParam.UserRole = Module1.UserRole.Client Then
                 m_ordercountFNO += 1
-                m_bulkLocalIdsFNO.Add(LocalOrderID)
                 order1.CreateAndSend_FOOrderV2Slicing(order.sClientCode, order.iRequestType, buysell, order.sSymbol, tQty, order.dOldOrderNumber, order.iOldOrderVolume, order.iOldTradedQty, order.lExchOrderTime, order.sExch, "D", order.sInstrument, order.lExpiryDt, order.dStrikePrice, order.sOptionType, order.bAtMarket, order.dLimitRate, order.dTriggerRate, order.bIOC, order.bStopLoss, order.iScripCode, order.sAfterHours, LocalOrderID, False, bIsDuplicateOrder, order.bProCli, order.lTerminalID, order.p_sALIASCode, order.SLTriggered, sUniqueOrderID, order.sOrdProduct, 0)
             Else
                 order1.CreateAndSend_FOOrder(c, order.iRequestType, buysell, order.sSymbol, tQty, order.dOldOrderNumber, order.iOldOrderVolume, order.iOldTradedQty, order.lExchOrderTime, order.sExch, "D", order.sInstrument, order.lExpiryDt, order.dStrikePrice, order.sOptionType, order.bAtMarket, order.dLimitRate, order.dTriggerRate, order.bIOC, order.bStopLoss, order.iScripCode, order.sAfterHours, LocalOrderID, False, bIsDuplicateOrder, order.bProCli, order.lTerminalID, order.p_sALIASCode, order.SLTriggered, sUniqueOrderID, order.sOrdProduct, 0)
@@ -176,12 +170,11 @@ Public Class SlicingFNO
                     If orderresp IsNot Nothing AndAlso orderresp.head IsNot Nothing AndAlso orderresp.head.status <> 0 Then
                         sReason = "Session Expired, Application not able to place this order"
                     End If
-                    For Each sentId As Long In m_bulkLocalIdsFNO
-                        FailedToSendOrder(sentId)
+                    For Each ord As Custom.OrderReqBulkData In WebSerMethod.OrdBulkFNO
+                        FailedToSendOrder(ord.OrderID)
                         frmMDI.Write2MsgBoard(sReason, g_ClientCode)
                     Next
                     frmMDI.ConfirmationsMess(sReason, False)
-                    m_bulkLocalIdsFNO.Clear()
                     WebSerMethod.OrdBulkFNO.Clear()
                     Exit Function
                 End If
@@ -215,7 +208,6 @@ Public Class SlicingFNO
                 Next
             Next
             ' Emptied only after the responses are handled, ready for the next bulk.
-            m_bulkLocalIdsFNO.Clear()
             WebSerMethod.OrdBulkFNO.Clear()
 
         Catch ex As Exception
