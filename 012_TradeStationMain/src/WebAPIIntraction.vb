@@ -11,7 +11,6 @@ Imports System.Web.Script.Serialization
 ''' </summary>
 Public Class WebAPIIntraction
 
-    Dim m_PostData As String
     Dim m_resultData As String
     ''' <summary>
     ''' Raised on a thread-pool thread by the async callbacks, so Windows Forms handlers must
@@ -30,9 +29,6 @@ Public Class WebAPIIntraction
 
             request.Headers("UserID") = WebSerMethod.MUserID
             request.Headers("Password") = WebSerMethod.MPassword
-            ' GetAPIStreamCallback takes the body from the callback state passed to
-            ' BeginGetRequestStream, not from this field.
-            m_PostData = postData
             request.ContentType = "application/json"
 
             request.UserAgent = "Mozilla/5.0 (compatible; MSIE 10.0; Windows NT 6.2; WOW64; Trident/6.0; Touch)"
@@ -157,7 +153,6 @@ Public Class WebAPIIntraction
             End If
         End If
 
-        m_PostData = postData
         request.ContentType = "application/json"
 
         request.UserAgent = "Mozilla/5.0 (compatible; MSIE 10.0; Windows NT 6.2; WOW64; Trident/6.0; Touch)"
@@ -178,8 +173,6 @@ Public Class WebAPIIntraction
             Dim enc As Encoding = Encoding.GetEncoding(1252)
             Using loResponseStream As StreamReader = New StreamReader(response.GetResponseStream(), enc)
                 Dim Result As String = loResponseStream.ReadToEnd()
-                loResponseStream.Close()
-                response.Close()
                 m_resultData = Result
             End Using
         End Using
