@@ -174,8 +174,8 @@ Public Class frmDownloadProgress
             ' explicit font.
             If RegularFont Is Nothing Then RegularFont = New Font("Arial", 9, FontStyle.Regular)
             LblTopMsg1.Font = RegularFont
-            If m_TopFont IsNot Nothing Then m_TopFont.Dispose()
-            m_TopFont = RegularFont
+            If m_TopFont IsNot Nothing AndAlso m_TopFont IsNot LblTopMsg1.Font Then m_TopFont.Dispose()
+            m_TopFont = LblTopMsg1.Font
 
         Catch ex As Exception
             ErrorLog(ex.StackTrace, ex.ToString)
