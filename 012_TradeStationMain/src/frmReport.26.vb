@@ -54,7 +54,7 @@ Partial Public Class frmReport
                     ' Column 4 is never short-circuited here even when its cell is empty, so its
                     ' Expiry field is always written. The empty cell itself is then handled
                     ' further down.
-                    If gr.Rows(iRow).Cells(iCol).Value Is Nothing AndAlso iCol <> 4 Then
+                    If gr.Rows(iRow).Cells(iCol).Value Is Nothing AndAlso iCol <> 4 AndAlso Not (TabCtrl.SelectedIndex = 2 AndAlso gr.Columns(iCol).Visible = False) Then
                         mStrContBuilder.Append(",")
                     Else
                         If TabCtrl.SelectedIndex = 2 AndAlso gr.Columns(iCol).Visible = False Then
@@ -114,7 +114,7 @@ Partial Public Class frmReport
             Next
 
             SDialog1.Filter = "CSV (Comma Delimited)|*.csv"
-            SDialog1.ShowDialog()
+            If SDialog1.ShowDialog() <> System.Windows.Forms.DialogResult.OK Then Exit Sub
 
             If Trim(SDialog1.FileName <> "") Then
                 If Not MyFileIO.WriteToFile(SDialog1.FileName, mStrContBuilder.ToString, True) = True Then
@@ -202,7 +202,7 @@ Partial Public Class frmReport
 
                         ' Because Nothing compares equal to "" for strings here, a missing scrip
                         ' code fails this test, and both flags stay True.
-                        If Not scripcode Is Nothing Or scripcode <> "" Then
+                        If Not scripcode Is Nothing AndAlso scripcode <> "" Then
                             ' A code such as "1234/567" carries the NSE code before the slash and
                             ' the BSE code after it. Each half is checked against its own
                             ' exchange.
@@ -230,6 +230,7 @@ Partial Public Class frmReport
                         ' its code, or for either half of a "/" pair. A row whose rates were all
                         ' found, or whose scrip code is empty, adds nothing to the request.
                         If Not (bSendFlag1 = True And bSendFlag2 = True) Then
+                            stScripDetailReq.ScripMktDetails(iColCounter).Token = 0
 
                             If eGridType = GridType.HoldingGrid Then
                                 m = gr.Rows(iRowCounter).Cells(m_Exchange).Value
@@ -284,7 +285,7 @@ Partial Public Class frmReport
                                         stScripDetailReq.ScripMktDetails(iColCounter).Token = lNSEScripCode
                                         stScripDetailReq.ScripMktDetails(iColCounter).Exch = Asc("N")
                                         stScripDetailReq.ScripMktDetails(iColCounter).ExchType = Asc(ExchType)
-                                        AddScripCodeInArr(lBSEScripCode, "N", ExchType)
+                                        AddScripCodeInArr(lNSEScripCode, "N", ExchType)
                                     ElseIf ExchType = "U" Then
                                         If lNSEScripCode > 0 Then
                                             stScripDetailReq.ScripMktDetails(iColCounter).Token = lNSEScripCode
@@ -345,7 +346,7 @@ Partial Public Class frmReport
                                         stScripDetailReq.ScripMktDetails(iColCounter).Exch = Asc("N")
                                         stScripDetailReq.ScripMktDetails(iColCounter).ExchType = Asc(ExchType)
                                         r.Add("N" & ExchType & lNSEScripCode & "OIB")
-                                        AddScripCodeInArr(lBSEScripCode, "N", ExchType)
+                                        AddScripCodeInArr(lNSEScripCode, "N", ExchType)
                                     ElseIf ExchType = "U" Then
                                         If lNSEScripCode > 0 Then
                                             stScripDetailReq.ScripMktDetails(iColCounter).Token = lNSEScripCode
@@ -396,13 +397,13 @@ Partial Public Class frmReport
                                         AddScripCodeInArr(CLng(gr.Rows(iRowCounter).Cells(m_ScripCode).Value), CChar(gr.Rows(iRowCounter).Cells(m_Exch).Value), Chr(stScripDetailReq.ScripMktDetails(iColCounter).ExchType))
                                     End If
                                 Else
-                                    ' The slot is still counted even without broadcast rights. An
+                                    ' Without broadcast rights no token is written, so the slot is not counted. An
                                     ' exchange type of 0 marks that slot in the request.
                                     stScripDetailReq.ScripMktDetails(iColCounter).ExchType = 0
                                 End If
                             End If
 
-                            iColCounter += 1
+                            If stScripDetailReq.ScripMktDetails(iColCounter).Token <> 0 Then iColCounter += 1
                         End If
 
                     Else 'only 100 scrips can be sent in one request
