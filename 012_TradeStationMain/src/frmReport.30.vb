@@ -68,12 +68,12 @@ Partial Public Class frmReport
                 qty = grHoldings.Rows(e.RowIndex).Cells(m_QtyToSell).Value
                 Dim intBuyOrSell As Integer
                 If qty < 0 Then    'Means Holding Qty is Negative So it is Net Short Holding
-                    intBuyOrSell = OrderBuySell.SELL
-                    limit = getCurrentRate(glExchCodeForDeri, OrderBuySell.SELL, lsExchType, lsBuySell)
-                    qty = Math.Abs(qty)
-                ElseIf qty > 0 Then
                     intBuyOrSell = OrderBuySell.BUY
                     limit = getCurrentRate(glExchCodeForDeri, OrderBuySell.BUY, lsExchType, lsBuySell)
+                    qty = Math.Abs(qty)
+                ElseIf qty > 0 Then
+                    intBuyOrSell = OrderBuySell.SELL
+                    limit = getCurrentRate(glExchCodeForDeri, OrderBuySell.SELL, lsExchType, lsBuySell)
                 End If
 
                 ' The flag is raised only around this call so the order window can tell a
@@ -232,12 +232,12 @@ Partial Public Class frmReport
                     'updating current value for each scrip
                     If sMCXSXRate > 0 Then
                         ' Value column is always positive. CLng rounds half to even, and for "U"
-                        ' rows it rounds before the lot is applied: qty 3, rate 75.25, lot 1000
-                        ' gives CLng(225.75) = 226, times 1000 = 226000, not 225750.
+                        ' rows it rounds after the lot is applied: qty 3, rate 75.25, lot 1000
+                        ' gives CLng(225750) = 225750.
                         grHoldings.Rows(I).Cells(m_value).Value = CLng(Math.Abs(qty) * sMCXSXRate)
                     Else
                         If exchType = "U" Then
-                            grHoldings.Rows(I).Cells(m_value).Value = CLng(Math.Abs(qty) * Math.Max(sBSERate, sNSERate)) * lot
+                            grHoldings.Rows(I).Cells(m_value).Value = CLng(Math.Abs(qty) * Math.Max(sBSERate, sNSERate) * lot)
                         Else
                             grHoldings.Rows(I).Cells(m_value).Value = CLng(Math.Abs(qty) * Math.Max(sBSERate, sNSERate))
                         End If
@@ -253,24 +253,9 @@ Partial Public Class frmReport
                 lot = 1
             Next
 
-            'updating total current value for holding
-            If cmbHoldingExch.SelectedIndex = 0 Then
-                Me.atbholding.Text = CLng(cashValueShort + cashValueLong + futureShort + futureLong + currentLong + currentShort)
-            End If
-
-            ' The labels and the total above are set before the commodity loop, so the commodity
-            ' values added to futureLong below do not appear in them.
-            mlblCashShortHolding.Text = CLng(cashValueShort)
-            mlblCashLongHolding.Text = CLng(cashValueLong)
-
-            mlblDeriShortHolding.Text = CLng(futureShort)
-            mlblDeriLongHolding.Text = CLng(futureLong)
-
-            mlblCurrShortHolding.Text = CLng(currentShort)
-            mlblCurrLongHolding.Text = CLng(currentLong)
             ' Defaults of 1 keep the ratios neutral when a scrip is missing from g_ScripInHash.
-            ' They are not reset per row, so a missing scrip reuses the previous found row's lot
-            ' and ratios.
+            ' They are reset per row, so a missing scrip does not reuse the previous found row's
+            ' lot and ratios.
             Dim numer As Double = 1
             Dim denom As Double = 1
             Dim multiplier As Integer = 1
@@ -313,8 +298,29 @@ Partial Public Class frmReport
                     ' added here.
                     futureLong += grHoldingsComm.Rows(I).Cells(m_value).Value
                 End If
+                numer = 1
+                denom = 1
+                multiplier = 1
+                generalNumer = 1
+                generalDenum = 1
 
             Next
+
+            'updating total current value for holding
+            If cmbHoldingExch.SelectedIndex = 0 Then
+                Me.atbholding.Text = CLng(cashValueShort + cashValueLong + futureShort + futureLong + currentLong + currentShort)
+            End If
+
+            ' The labels and the total are set after the commodity loop, so the commodity
+            ' values added to futureLong appear in them.
+            mlblCashShortHolding.Text = CLng(cashValueShort)
+            mlblCashLongHolding.Text = CLng(cashValueLong)
+
+            mlblDeriShortHolding.Text = CLng(futureShort)
+            mlblDeriLongHolding.Text = CLng(futureLong)
+
+            mlblCurrShortHolding.Text = CLng(currentShort)
+            mlblCurrLongHolding.Text = CLng(currentLong)
 
         Catch ex As Exception
             ErrorLog(ex.StackTrace, ex.ToString)
