@@ -210,9 +210,9 @@ Partial Public Class frmReport
                 If sPutFilter = m_Rate Then
 
                     ' A rate with more than two decimals is kept as displayed text. Otherwise it
-                    ' goes through CDbl, so "12.50" becomes "12.5". A rate with no "." makes
-                    ' Split(".")(1) throw. The error is logged and no filter is added.
-                    If row.Cells(m_Rate).Value.ToString.Split(".")(1).Length > 2 Then
+                    ' goes through CDbl, so "12.50" becomes "12.5". A rate with no "." also
+                    ' goes through CDbl.
+                    If row.Cells(m_Rate).Value.ToString.Contains(".") AndAlso row.Cells(m_Rate).Value.ToString.Split(".")(1).Length > 2 Then
                         arrFilter.Add("Rate='" & row.Cells(m_Rate).Value & "'")
                     Else
                         arrFilter.Add("Rate='" & CDbl(row.Cells(m_Rate).Value) & "'")
@@ -332,6 +332,7 @@ Partial Public Class frmReport
                 grHoldingsNonPOA.Rows(e.RowIndex).Cells(e.ColumnIndex).Value = True
                 TryCast(grHoldingsNonPOA.Rows(e.RowIndex).Cells(e.ColumnIndex), DataGridViewCheckBoxCell).Value = True
                 grHoldingsNonPOA.RefreshEdit()
+                e.Cancel = True
             End If
         End If
     End Sub
