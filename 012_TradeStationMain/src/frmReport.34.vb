@@ -117,7 +117,7 @@ Partial Public Class frmReport
                                             End If
                                             ' The date must match "M/d/yyyy h:m:s tt" exactly; any
                                             ' other text throws and ends the handler.
-                                            grOrders.Rows(ssCell.RowIndex + 1).Cells(m_OrderValidityDate).Value = DateTime.ParseExact(DetailsOrder.body.OrderHistoryDetails(DetaiOrderCount).OrderValidUpto, "M/d/yyyy h:m:s tt", Nothing).ToString("dd/MMM/yyyy")
+                                            grOrders.Rows(ssCell.RowIndex + 1).Cells(m_OrderValidityDate).Value = DateTime.ParseExact(DetailsOrder.body.OrderHistoryDetails(DetaiOrderCount).OrderValidUpto, "M/d/yyyy h:m:s tt", System.Globalization.CultureInfo.InvariantCulture).ToString("dd/MMM/yyyy")
                                         ElseIf DetailsOrder.body.OrderHistoryDetails(DetaiOrderCount).OrderValidity = 3 Then
                                             grOrders.Rows(ssCell.RowIndex + 1).Cells(m_OrderValidity).Value = "IOC"
                                         End If
@@ -144,10 +144,10 @@ Partial Public Class frmReport
                         Dim lst_RemoveIndex As New ArrayList
                         Dim ExchOrderID As String = grOrders.Rows(ssCell.RowIndex).Cells(m_ExchangeOrderID).Value
                         Dim Scripcode As String = grOrders.Rows(ssCell.RowIndex).Cells(m_ScripCode).Value
-                        ' Collects every row sharing the parent's exchange order ID and scrip
-                        ' code, the parent included, in grid order.
+                        ' Collects the parent and the history rows the expand put directly below
+                        ' it (empty tooltip), in grid order.
                         For Each ObjRow As DataGridViewRow In grOrders.Rows
-                            If CLng(grOrders.Rows(ObjRow.Index).Cells(m_ExchangeOrderID).Value) = CLng(ExchOrderID) And grOrders.Rows(ObjRow.Index).Cells(m_ScripCode).Value = Scripcode Then
+                            If ObjRow.Index = ssCell.RowIndex OrElse (ObjRow.Index > ssCell.RowIndex AndAlso ObjRow.Index = CInt(lst_RemoveIndex(lst_RemoveIndex.Count - 1)) + 1 AndAlso ObjRow.Cells("Expand").ToolTipText = "") Then
                                 lst_RemoveIndex.Add(grOrders.Rows(ObjRow.Index).Index)
                             End If
                         Next
