@@ -37,7 +37,7 @@ Partial Public Class frmReport
     Public Sub SquareOfAll(ByVal obj As List(Of Custom.SquareOffALL))
 
         Try
-            Dim sFilename As String = Application.StartupPath & "\Logs\SquareoffOrders" & Format(GetDate(), "yyyymmddhhmmss") & ".txt"
+            Dim sFilename As String = Application.StartupPath & "\Logs\SquareoffOrders" & Format(GetDate(), "yyyyMMddHHmmss") & ".txt"
 
             Dim objs As New OrderSender
             Dim ScripsByExchTypeSym As String = ""
@@ -94,11 +94,14 @@ Partial Public Class frmReport
                                     sentslicedqty = 0
                                     TotSlicedQty = 0
 
-                                    ' Every cash slice shares the single iLocalOrderID and
-                                    ' ISlicedOrderNo made before the branch. sentslicedqty and
+                                    ' Each cash slice gets its own iLocalOrderID and
+                                    ' ISlicedOrderNo after this call. sentslicedqty and
                                     ' TotSlicedQty are reset before this call and read after it as
                                     ' the slice to send and the running total.
                                     GetQtySlice(iQtyCash, 0, sentslicedqty, TotSlicedQty)
+                                    GlobalParam.MxLocalOrderID = GlobalParam.MxLocalOrderID + 1
+                                    iLocalOrderID = GlobalParam.MxLocalOrderID
+                                    ISlicedOrderNo = g_OrderRequestCode.Trim & Format(GetDate(), "ddHHmmssff") & GlobalParam.MxLocalOrderID
 
                                     SavePlaceOrder1(iLocalOrderID, True, False, CType(obj(IX).scripcode, Long), "P", obj(IX).sScripName, IIf(obj(IX).sBuySell = 0, "BUY", "SELL"), sentslicedqty, 0, 0, "C", TotSlicedQty, obj(IX).sExch, False, obj(IX).sOrderFor, ISlicedOrderNo, Custom.OrderValidity.Day, GetDate())
                                     objs.CreateAndSend_CashOrderV2(obj(IX).clientcode, 0, IIf(obj(IX).sBuySell = 0, "BUY", "SELL"), obj(IX).sScripName, sentslicedqty, 0, 0, 0, 0, obj(IX).sExch, Series, TotSlicedQty, True, 0, MyFunc.TextToDouble(0), False, False, False, obj(IX).scripcode, "N", iLocalOrderID, False, False, False, 0, obj(IX).sOrderFor, False, "", False, ISlicedOrderNo, GetDate(), obj(IX).sOrderFor = "M" Or obj(IX).sOrderFor = "P")
@@ -267,9 +270,9 @@ Partial Public Class frmReport
                 Dim iresult As Boolean
                 ' iresult becomes True if any visited row is unchecked, so the click checks every
                 ' eligible row. It clears them only when all rows were already checked. The scan
-                ' also covers S, C and zero-quantity rows.
+                ' skips S, C and zero-quantity rows, as the loop below does.
                 For iRow = 0 To grNetPos.RowCount - 2
-                    If Convert.ToBoolean(grNetPos.Rows(iRow).Cells("SquareOffALL").EditedFormattedValue) = False Then
+                    If Convert.ToBoolean(grNetPos.Rows(iRow).Cells("SquareOffALL").EditedFormattedValue) = False AndAlso grNetPos.Rows(iRow).Cells(m_NetQty).Value <> 0 AndAlso Not (grNetPos.Rows(iRow).Cells("Product").Value.ToString.Trim <> "" AndAlso "SC".Contains(grNetPos.Rows(iRow).Cells("Product").Value.ToString.Substring(0, 1))) Then
                         iresult = True
                         Exit For
                     End If
