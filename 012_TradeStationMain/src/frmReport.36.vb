@@ -345,7 +345,7 @@ Partial Public Class frmReport
                     sExch = "BSE"
                     sExchType = grHoldingsAPI.Rows(e.RowIndex).Cells(m_ExchType).Value
                 ElseIf grHoldingsAPI.Columns(m_SellIn).Index = e.ColumnIndex And grHoldingsAPI.Rows(e.RowIndex).Cells(m_Exchange).Value.ToString.ToUpper() = "M" Then
-                    iScripCode = iBseScripCode
+                    iScripCode = iNseScripCode
                     sExch = "M"
                     sExchType = "U"
                 ElseIf grHoldingsAPI.Columns(m_SellIn).Index = e.ColumnIndex And grHoldingsAPI.Rows(e.RowIndex).Cells(m_Exchange).Value.ToString.ToUpper() = "N" Then
