@@ -70,7 +70,7 @@ Partial Public Class frmReport
                                 .Cells(m_CurrRate).Value = LastRate
                                 ' Previous Close shows the same base rate that the MtM above was
                                 ' computed from, so the two columns agree.
-                                If drHolding.GetUpperBound(0) >= 0 Then
+                                If drHolding.GetUpperBound(0) >= 0 AndAlso sExch = "N" AndAlso m_NetPosDropdownText <> "D" Then
                                     .Cells(m_PrevRate).Value = IIf(drHolding(0)("AvgRate") = 0, PrevClose, drHolding(0)("AvgRate"))
                                 Else
                                     .Cells(m_PrevRate).Value = PrevClose
