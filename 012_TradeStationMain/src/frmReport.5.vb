@@ -163,9 +163,9 @@ Partial Public Class frmReport
                             ssNSECodeHold = grHoldings.Rows(rw).Cells(m_ScripCode).Value
                         End If
 
-                        ' The row matches on either code, but for type C only the column of the
-                        ' tick's own exchange is written.
-                        If ssBSECodeHold = iScripCode Or ssNSECodeHold = iScripCode Then
+                        ' The row matches on the code of the tick's own exchange, and for type C
+                        ' only the column of that exchange is written.
+                        If (ssBSECodeHold = iScripCode And Exch <> "N") Or (ssNSECodeHold = iScripCode And Exch = "N") Then
                             If grHoldings.Rows(rw).Cells(m_ExchType).Value = "C" Then
                                 If ssBSECodeHold > 0 And Exch = "B" Then
                                     ' The cell receives formatted text, so 123.456 is stored as
@@ -305,7 +305,7 @@ Partial Public Class frmReport
             If Me.InvokeRequired Then
                 Invoke(New Action(Of DataRow, Boolean, Long, Integer, Short)(AddressOf SafeAddRecordInOrderGrid), DR, bForModify, ExchOrderID, BrokerOrderID, LocalOrderID)
             Else
-                AddRecordInOrderGrid(DR, bForModify, 0, BrokerOrderID, 0)
+                AddRecordInOrderGrid(DR, bForModify, ExchOrderID, BrokerOrderID, LocalOrderID)
             End If
         Catch ex As Exception
             ErrorLog(ex.StackTrace, ex.ToString)
