@@ -57,22 +57,22 @@ Partial Public Class frmReport
                 cmbTradesInstrument.Visible = True
             ElseIf cmbTradesExchange.SelectedIndex = 3 Then
                 Filter = Filter & " AND Exch='M'"
-                cmbOrderInstrument.SelectedIndex = 0
+                cmbTradesInstrument.SelectedIndex = 0
                 TabTrades.Controls("lblInstrument").Visible = False
                 cmbTradesInstrument.Visible = False
             ElseIf cmbTradesExchange.SelectedIndex = 4 Then
                 Filter = Filter & " AND Exch='N' AND ExchType='X'"
-                cmbOrderInstrument.SelectedIndex = 0
+                cmbTradesInstrument.SelectedIndex = 0
                 TabTrades.Controls("lblInstrument").Visible = False
                 cmbTradesInstrument.Visible = False
             ElseIf cmbTradesExchange.SelectedIndex = 5 Then
                 Filter = Filter & " AND Exch='M' AND ExchType='U'"
-                cmbOrderInstrument.SelectedIndex = 0
+                cmbTradesInstrument.SelectedIndex = 0
                 TabTrades.Controls("lblInstrument").Visible = False
                 cmbTradesInstrument.Visible = False
             ElseIf cmbTradesExchange.SelectedIndex = 6 Then
                 Filter = Filter & " AND Exch='N' AND ExchType='S'"
-                cmbOrderInstrument.SelectedIndex = 0
+                cmbTradesInstrument.SelectedIndex = 0
                 TabTrades.Controls("lblInstrument").Visible = False
                 cmbTradesInstrument.Visible = False
             Else
