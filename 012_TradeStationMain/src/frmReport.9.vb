@@ -104,7 +104,7 @@ Partial Public Class frmReport
                 Dim wherecond As String = ""
                 dtRows = GetDataRow(g_DSTradesEquity, strFilter, "")
                 For n = 0 To dtRows.GetUpperBound(0)
-                    wherecond = "ExchType ='" & dtRows(n)("ExchType") & "' And UniqueKey='" & dtRows(n)("UniqueKey") & "'"
+                    wherecond = "ExchType ='" & dtRows(n)("ExchType") & "' And UniqueKey='" & dtRows(n)("UniqueKey") & "' And ClientCode='" & g_ClientCode & "'"
                     dtrowsholding = GetDataRow(g_DSHolding, wherecond, "")
                     If dtrowsholding.GetUpperBound(0) >= 0 Then
                         dr = dtrowsholding(0)
