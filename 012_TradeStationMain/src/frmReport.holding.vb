@@ -250,9 +250,11 @@ Partial Class frmReport
 
                     ' Rows 5, 10 and 13 (ALB, GrossMargin, AvailableMargin) are bolded. A new
                     ' style object is created on each call.
+                    Dim oldFont As Font = grMargin.Rows(5).DefaultCellStyle.Font
                     grMargin.Rows(5).DefaultCellStyle = style
                     grMargin.Rows(10).DefaultCellStyle = style
                     grMargin.Rows(13).DefaultCellStyle = style
+                    If oldFont IsNot Nothing AndAlso oldFont IsNot font AndAlso oldFont IsNot grMargin.Font Then oldFont.Dispose()
                     ' Mono sizes the DisplayedCells columns only when the mode is set, before
                     ' these values: they are sized again to show them.
                     .AutoResizeColumns(DataGridViewAutoSizeColumnsMode.DisplayedCells)
@@ -302,9 +304,11 @@ Partial Class frmReport
                     style = New DataGridViewCellStyle
                     style.Font = font
 
+                    Dim oldFont As Font = grMarginComm.Rows(5).DefaultCellStyle.Font
                     grMarginComm.Rows(5).DefaultCellStyle = style
                     grMarginComm.Rows(10).DefaultCellStyle = style
                     grMarginComm.Rows(13).DefaultCellStyle = style
+                    If oldFont IsNot Nothing AndAlso oldFont IsNot font AndAlso oldFont IsNot grMargin.Font AndAlso oldFont IsNot grMarginComm.Font Then oldFont.Dispose()
 
 
                 End With
@@ -351,9 +355,11 @@ Partial Class frmReport
                     style = New DataGridViewCellStyle
                     style.Font = font
 
+                    Dim oldFont As Font = grMarginComm.Rows(5).DefaultCellStyle.Font
                     grMarginComm.Rows(5).DefaultCellStyle = style
                     grMarginComm.Rows(10).DefaultCellStyle = style
                     grMarginComm.Rows(13).DefaultCellStyle = style
+                    If oldFont IsNot Nothing AndAlso oldFont IsNot font AndAlso oldFont IsNot grMargin.Font AndAlso oldFont IsNot grMarginComm.Font Then oldFont.Dispose()
 
 
                 End With
