@@ -56,11 +56,11 @@ Partial Public Class frmReport
 
                     BuySell = 0
 
-                    If Not grNetPos.Rows(iLoop).Cells("Product").Value.ToString.Trim = "" Then
+                    If Not Convert.ToString(grNetPos.Rows(iLoop).Cells("Product").Value).Trim = "" Then
 
                         ' Only the first character of Product decides. S or C rows are never
                         ' squared off.
-                        ordFor = grNetPos.Rows(iLoop).Cells("Product").Value.ToString.Substring(0, 1)
+                        ordFor = Convert.ToString(grNetPos.Rows(iLoop).Cells("Product").Value).Substring(0, 1)
 
                         If ordFor = "S" Or ordFor = "C" Then
                             ExistingQty += 1
@@ -130,6 +130,7 @@ Partial Public Class frmReport
             ' Any exception inside the loop lands here before SquareOfAll runs, so no orders are
             ' sent.
             ErrorLog(ex.StackTrace, ex.ToString)
+            MessageBox.Show(Me, "Square Off could not be completed. Please check your open positions.", "TradeStation", MessageBoxButtons.OK, MessageBoxIcon.Error)
 
         End Try
 
