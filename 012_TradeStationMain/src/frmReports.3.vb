@@ -138,10 +138,11 @@ Partial Public Class frmReport
                     lngSellQty = 0
                     fltSellAvgRate = 0
                     dblSellValue = 0
-                    ' Adds up consecutive rows while their UniqueKey matches the argument. The
+                    ' Adds up consecutive rows while their UniqueKey matches the argument, or every
+                    ' row when the argument is empty. The
                     ' outer loop's i advances here, so each run of matching rows forms one group
                     ' with its own totals.
-                    Do While myrows(i).Item("UniqueKey").Trim = UniqueKey.Trim
+                    Do While UniqueKey.Trim = "" OrElse myrows(i).Item("UniqueKey").Trim = UniqueKey.Trim
                         If myrows(i).Item(m_BuySell).ToString.ToUpper = "B" Then
                             lngBuyQty += myrows(i).Item(m_Qty)
                             dblTotalValue += CLng(myrows(i).Item(m_Qty)) * CDbl(myrows(i).Item(m_Rate))
@@ -184,9 +185,9 @@ Partial Public Class frmReport
                                 strFilter = "ClientCode='" & g_ClientCode & "' AND Exch='" & strEx & "'"
                                 strFilter &= " AND ExchType='" & cExchType & "'"
                                 strFilter &= " AND ScripCode='" & strBseCode & "'"
-                                myrows = GetDataRow(g_DSHolding, strFilter, "")
-                                If myrows.GetUpperBound(0) >= 0 Then
-                                    grNetPos.Rows(iRowNo).Cells(m_PrevRate).Value = IIf(myrows(0).Item("AvgRate") = 0, bcData.Close, myrows(0).Item("AvgRate"))
+                                myrowsb = GetDataRow(g_DSHolding, strFilter, "")
+                                If myrowsb.GetUpperBound(0) >= 0 Then
+                                    grNetPos.Rows(iRowNo).Cells(m_PrevRate).Value = IIf(myrowsb(0).Item("AvgRate") = 0, bcData.Close, myrowsb(0).Item("AvgRate"))
                                 Else
                                     grNetPos.Rows(iRowNo).Cells(m_PrevRate).Value = bcData.Close
                                 End If
