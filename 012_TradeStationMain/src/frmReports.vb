@@ -46,6 +46,7 @@ Partial Public Class frmReport
         Dim i As Int16, j As Integer
         Dim strVal As String = ""
         Dim value As Long = 0
+        Dim bInserted As Boolean = False
         Try
             ' Confirmations arrive on the link's threads: the grid is written on its own.
             If Me.InvokeRequired Then
@@ -79,6 +80,7 @@ Partial Public Class frmReport
             Else
                 ' New orders go to index 0 so the latest one is shown first.
                 grOrders.Rows.Insert(0, 1)
+                bInserted = True
                 i = 0
                 ' The Expand cell as FillOrderData sets it: Cancel All sends only rows with its
                 ' tooltip.
@@ -238,12 +240,14 @@ Partial Public Class frmReport
                 End If
 
             End With
+            bInserted = False
 
             ' Label positions are refreshed after every insert or update.
             LabelPosition(GridType.OrderGrid)
 
         Catch ex As Exception
-            ' Errors are logged and swallowed. A row inserted above may stay only partly filled.
+            ' Errors are logged and swallowed. A row inserted above is removed if filling it fails.
+            If bInserted Then grOrders.Rows.RemoveAt(0)
             ErrorLog(ex.StackTrace, ex.ToString)
         End Try
 
@@ -356,7 +360,7 @@ Partial Public Class frmReport
                             ' the history table must keep that column order.
                             arrOrdReqCode.Add(drs(i).ItemArray(1).ToString.Trim())
                         Else
-                            If arrOrdReqCode.Contains(drs(i).ItemArray(1).ToString.Trim.ToUpper) = False Then
+                            If arrOrdReqCode.Contains(drs(i).ItemArray(1).ToString.Trim()) = False Then
                                 arrOrdReqCode.Add(drs(i).ItemArray(1).ToString.Trim())
                             End If
                         End If
@@ -401,7 +405,7 @@ Partial Public Class frmReport
         For Each vtt As VTTOrderDataList In list
             Dim dr As DataRow = dt.NewRow()
             For Each pi As PropertyInfo In info
-                dr(pi.Name) = pi.GetValue(vtt, Nothing)
+                dr(pi.Name) = If(pi.GetValue(vtt, Nothing), DBNull.Value)
             Next
             dt.Rows.Add(dr)
         Next
