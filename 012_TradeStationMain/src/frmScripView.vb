@@ -262,7 +262,7 @@ Public Class frmScripView
 
 
             If txt_Series.Text.Length > 0 Then
-                strExp += "AND Series='" & txt_Series.Text & "' "
+                strExp += "AND Series='" & txt_Series.Text.Replace("'", "''") & "' "
                 Me.Cursor = Cursors.WaitCursor
             End If
 
@@ -272,7 +272,7 @@ Public Class frmScripView
                     ' Category Z also matches rows whose Wirecat is empty.
                     strExp += "AND Wirecat in ('Z','') "
                 Else
-                    strExp += "AND Wirecat='" & txt_Cat.Text.Trim & "' "
+                    strExp += "AND Wirecat='" & txt_Cat.Text.Trim.Replace("'", "''") & "' "
 
 
                 End If
@@ -283,6 +283,7 @@ Public Class frmScripView
             ElseIf chkT2T.Checked = True Then
                 strExp += "AND  TradeforTrade='Y' "
             End If
+            Dim strFilter As String = strExp
 
             If (chkBSECash.Checked = True Or chkNSECash.Checked = True) And (chkCall.Checked = True Or chkPut.Checked = True) Then
                 If chkCall.Checked = True And chkPut.Checked = True Then
@@ -293,7 +294,7 @@ Public Class frmScripView
                             ' With NSE Cash, the option clause is nested as "AND (ExchType='C' OR
                             ' (...))". Cash rows of the chosen exchange stay, and option rows must
                             ' match the strike and expiry terms.
-                            strExp += "AND (ExchType='C' OR (ExchType='D' AND CPType IN('CE','CA','PE','PA') AND Strikerate ='" & txt_Strike.Text & "' "
+                            strExp += "AND (ExchType='C' OR (ExchType='D' AND CPType IN('CE','CA','PE','PA') AND Strikerate ='" & txt_Strike.Text.Replace("'", "''") & "' "
                             If chkexp.Checked = True Then
                                 ' The list starts with a constant so that each optional expiry
                                 ' value can be appended with a leading comma and the list is never
@@ -313,7 +314,7 @@ Public Class frmScripView
                             End If
                             strExp += " )) "
                         ElseIf txt_Strike.Text.Length > 0 And (chkNear.Checked = False Or chkNext.Checked = False Or chkFar.Checked = False) Then
-                            strExp += "AND (ExchType='C' OR (ExchType='D' AND CPType IN('CE','CA','PE','PA') AND Strikerate ='" & txt_Strike.Text & "' )) "
+                            strExp += "AND (ExchType='C' OR (ExchType='D' AND CPType IN('CE','CA','PE','PA') AND Strikerate ='" & txt_Strike.Text.Replace("'", "''") & "' )) "
                         ElseIf txt_Strike.Text.Length = 0 And (chkNear.Checked = True Or chkNext.Checked = True Or chkFar.Checked = True) Then
                             strExp += "AND (ExchType='C' OR (ExchType='D' AND CPType IN('CE','CA','PE','PA') "
                             If chkexp.Checked = True Then
@@ -335,10 +336,10 @@ Public Class frmScripView
                         End If
                     ElseIf chkBSECash.Checked = True Then
                         If txt_Strike.Text.Length > 0 And (chkNear.Checked = True Or chkNext.Checked = True Or chkFar.Checked = True) Then
-                            ' With BSE Cash only, option rows are joined with OR rather than
-                            ' nested inside an AND. They become an alternative to the preceding
-                            ' Exch='B' clause, so they are not limited to that exchange.
-                            strExp += "OR  ((ExchType='D' AND CPType IN('CE','CA','PE','PA') AND Strikerate ='" & txt_Strike.Text & "' "
+                            ' With BSE Cash only, the option clause is nested the same way, so
+                            ' cash rows of that exchange stay and option rows stay limited to
+                            ' that exchange and must match the strike and expiry terms.
+                            strExp += "AND (ExchType='C' OR (ExchType='D' AND CPType IN('CE','CA','PE','PA') AND Strikerate ='" & txt_Strike.Text.Replace("'", "''") & "' "
                             If chkexp.Checked = True Then
                                 strExp += "AND  expiry in (1"
                                 If chkNear.Checked = True Then
@@ -354,9 +355,9 @@ Public Class frmScripView
                             End If
                             strExp += " )) "
                         ElseIf txt_Strike.Text.Length > 0 And (chkNear.Checked = False Or chkNext.Checked = False Or chkFar.Checked = False) Then
-                            strExp += "OR  ((ExchType='D' AND CPType IN ('CE','CA','PE','PA') AND Strikerate ='" & txt_Strike.Text & "'))"
+                            strExp += "AND (ExchType='C' OR (ExchType='D' AND CPType IN ('CE','CA','PE','PA') AND Strikerate ='" & txt_Strike.Text.Replace("'", "''") & "'))"
                         ElseIf txt_Strike.Text.Length = 0 And (chkNear.Checked = True Or chkNext.Checked = True Or chkFar.Checked = True) Then
-                            strExp += "OR  ((ExchType='D' AND CPType IN('CE','CA','PE','PA') "
+                            strExp += "AND (ExchType='C' OR (ExchType='D' AND CPType IN('CE','CA','PE','PA') "
                             If chkexp.Checked = True Then
                                 strExp += "AND  expiry in (1"
                                 If chkNear.Checked = True Then
@@ -372,13 +373,13 @@ Public Class frmScripView
                             End If
                             strExp += " )) "
                         Else
-                            strExp += "OR  ((ExchType='D' AND CPType IN('CE','CA','PA','PE'))) "
+                            strExp += "AND (ExchType='C' OR (ExchType='D' AND CPType IN('CE','CA','PA','PE'))) "
                         End If
                     End If
                 ElseIf chkCall.Checked = True And chkPut.Checked = False Then
                     If chkNSECash.Checked = True Then
                         If txt_Strike.Text.Length > 0 And (chkNear.Checked = True Or chkNext.Checked = True Or chkFar.Checked = True) Then
-                            strExp += "AND (ExchType='C' OR (ExchType='D' AND CPType IN('CE','CA') AND Strikerate ='" & txt_Strike.Text & "' "
+                            strExp += "AND (ExchType='C' OR (ExchType='D' AND CPType IN('CE','CA') AND Strikerate ='" & txt_Strike.Text.Replace("'", "''") & "' "
                             If chkexp.Checked = True Then
                                 strExp += "AND  expiry in (1"
                                 If chkNear.Checked = True Then
@@ -394,7 +395,7 @@ Public Class frmScripView
                             End If
                             strExp += " )) "
                         ElseIf txt_Strike.Text.Length > 0 And (chkNear.Checked = False Or chkNext.Checked = False Or chkFar.Checked = False) Then
-                            strExp += "AND (ExchType='C' OR (ExchType='D' AND CPType IN('CE','CA') AND Strikerate ='" & txt_Strike.Text & "' )) "
+                            strExp += "AND (ExchType='C' OR (ExchType='D' AND CPType IN('CE','CA') AND Strikerate ='" & txt_Strike.Text.Replace("'", "''") & "' )) "
                         ElseIf txt_Strike.Text.Length = 0 And (chkNear.Checked = True Or chkNext.Checked = True Or chkFar.Checked = True) Then
                             strExp += "AND (ExchType='C' OR (ExchType='D' AND CPType IN('CE','CA') "
                             If chkexp.Checked = True Then
@@ -416,7 +417,7 @@ Public Class frmScripView
                         End If
                     ElseIf chkBSECash.Checked = True Then
                         If txt_Strike.Text.Length > 0 And (chkNear.Checked = True Or chkNext.Checked = True Or chkFar.Checked = True) Then
-                            strExp += "OR  ((ExchType='D' AND CPType IN('CE','CA') AND Strikerate ='" & txt_Strike.Text & "'"
+                            strExp += "AND (ExchType='C' OR (ExchType='D' AND CPType IN('CE','CA') AND Strikerate ='" & txt_Strike.Text.Replace("'", "''") & "'"
                             If chkexp.Checked = True Then
                                 strExp += "AND  expiry in (1"
                                 If chkNear.Checked = True Then
@@ -432,9 +433,9 @@ Public Class frmScripView
                             End If
                             strExp += " )) "
                         ElseIf txt_Strike.Text.Length > 0 And (chkNear.Checked = False Or chkNext.Checked = False Or chkFar.Checked = False) Then
-                            strExp += "OR  ((ExchType='D' AND CPType IN('CE','CA') AND Strikerate ='" & txt_Strike.Text & "'))"
+                            strExp += "AND (ExchType='C' OR (ExchType='D' AND CPType IN('CE','CA') AND Strikerate ='" & txt_Strike.Text.Replace("'", "''") & "'))"
                         ElseIf txt_Strike.Text.Length = 0 And (chkNear.Checked = True Or chkNext.Checked = True Or chkFar.Checked = True) Then
-                            strExp += "OR  ((ExchType='D' AND CPType IN('CE','CA') "
+                            strExp += "AND (ExchType='C' OR (ExchType='D' AND CPType IN('CE','CA') "
                             If chkexp.Checked = True Then
                                 strExp += "AND  expiry in (1"
                                 If chkNear.Checked = True Then
@@ -450,13 +451,13 @@ Public Class frmScripView
                             End If
                             strExp += " )) "
                         Else
-                            strExp += "OR  ((ExchType='D' AND CPType IN('CE','CA'))) "
+                            strExp += "AND (ExchType='C' OR (ExchType='D' AND CPType IN('CE','CA'))) "
                         End If
                     End If
                 ElseIf chkPut.Checked = True And chkCall.Checked = False Then
                     If chkNSECash.Checked = True Then
                         If txt_Strike.Text.Length > 0 And (chkNear.Checked = True Or chkNext.Checked = True Or chkFar.Checked = True) Then
-                            strExp += "AND (ExchType='C' OR (ExchType='D' AND CPType IN('PE','PA') AND Strikerate ='" & txt_Strike.Text & "'"
+                            strExp += "AND (ExchType='C' OR (ExchType='D' AND CPType IN('PE','PA') AND Strikerate ='" & txt_Strike.Text.Replace("'", "''") & "'"
                             If chkexp.Checked = True Then
                                 strExp += "AND  expiry in (1"
                                 If chkNear.Checked = True Then
@@ -472,7 +473,7 @@ Public Class frmScripView
                             End If
                             strExp += " )) "
                         ElseIf txt_Strike.Text.Length > 0 And (chkNear.Checked = False Or chkNext.Checked = False Or chkFar.Checked = False) Then
-                            strExp += "AND (ExchType='C' OR (ExchType='D' AND CPType IN('PE','PA') AND Strikerate ='" & txt_Strike.Text & "')) "
+                            strExp += "AND (ExchType='C' OR (ExchType='D' AND CPType IN('PE','PA') AND Strikerate ='" & txt_Strike.Text.Replace("'", "''") & "')) "
                         ElseIf txt_Strike.Text.Length = 0 And (chkNear.Checked = True Or chkNext.Checked = True Or chkFar.Checked = True) Then
                             strExp += "AND (ExchType='C' OR (ExchType='D' AND CPType IN('PE','PA') "
                             If chkexp.Checked = True Then
@@ -495,7 +496,7 @@ Public Class frmScripView
 
                     ElseIf chkBSECash.Checked = True Then
                         If txt_Strike.Text.Length > 0 And (chkNear.Checked = True Or chkNext.Checked = True Or chkFar.Checked = True) Then
-                            strExp += "OR  ((ExchType='D' AND CPType IN('PE','PA') AND Strikerate ='" & txt_Strike.Text & "'"
+                            strExp += "AND (ExchType='C' OR (ExchType='D' AND CPType IN('PE','PA') AND Strikerate ='" & txt_Strike.Text.Replace("'", "''") & "'"
                             If chkexp.Checked = True Then
                                 strExp += "AND  expiry in (1"
                                 If chkNear.Checked = True Then
@@ -511,9 +512,9 @@ Public Class frmScripView
                             End If
                             strExp += " )) "
                         ElseIf txt_Strike.Text.Length > 0 And (chkNear.Checked = False Or chkNext.Checked = False Or chkFar.Checked = False) Then
-                            strExp += "OR  ((ExchType='D' AND CPType IN('PE','PA') AND Strikerate ='" & txt_Strike.Text & "')) "
+                            strExp += "AND (ExchType='C' OR (ExchType='D' AND CPType IN('PE','PA') AND Strikerate ='" & txt_Strike.Text.Replace("'", "''") & "')) "
                         ElseIf txt_Strike.Text.Length = 0 And (chkNear.Checked = True Or chkNext.Checked = True Or chkFar.Checked = True) Then
-                            strExp += "OR  ((ExchType='D' AND CPType IN('PE','PA') "
+                            strExp += "AND (ExchType='C' OR (ExchType='D' AND CPType IN('PE','PA') "
                             If chkexp.Checked = True Then
                                 strExp += "AND  expiry in (1"
                                 If chkNear.Checked = True Then
@@ -530,7 +531,7 @@ Public Class frmScripView
                             strExp += " )) "
 
                         Else
-                            strExp += "OR  ((ExchType='D' AND CPType IN('PE','PA'))) "
+                            strExp += "AND (ExchType='C' OR (ExchType='D' AND CPType IN('PE','PA'))) "
                         End If
                     End If
                 End If
@@ -545,9 +546,9 @@ Public Class frmScripView
 
             If chkNSCDeriv.Checked = True And (chkBSECash.Checked = True Or chkNSECash.Checked = True) Then
                 ' In a DataView expression AND binds tighter than OR. So this clause becomes a
-                ' separate alternative to everything built so far, and the exchange, series and
-                ' category clauses before it do not restrict these rows.
-                strExp += "OR  ExchType='D' AND CPType = 'XX' "
+                ' separate alternative to everything built so far, and it repeats the exchange,
+                ' series, category and trade-for-trade clauses so that they restrict these rows.
+                strExp += "OR  (ExchType='D' AND CPType = 'XX' " & strFilter & ") "
                 If chkexp.Checked = True Then
                     strExp += "AND  expiry in (1"
                     If chkNear.Checked = True Then
@@ -608,11 +609,11 @@ Public Class frmScripView
                     If txt_Strike.Text.Length > 0 Then
                         ' Strike is compared as quoted text, so the typed digits must match the
                         ' stored StrikeRate text exactly.
-                        strExp += "AND StrikeRate ='" & txt_Strike.Text & "' "
+                        strExp += "AND StrikeRate ='" & txt_Strike.Text.Replace("'", "''") & "' "
                     End If
                 ElseIf chkPut.Checked = True Or chkCall.Checked = True Then
                     If txt_Strike.Text.Length > 0 Then
-                        strExp += "AND StrikeRate ='" & txt_Strike.Text & "' "
+                        strExp += "AND StrikeRate ='" & txt_Strike.Text.Replace("'", "''") & "' "
                     End If
                 End If
             End If
@@ -844,9 +845,9 @@ Public Class frmScripView
                 For iCnt = 0 To iTotRow - 1
                     sText = ""
                     For jCnt = 0 To iTotCol - 1
-                        ' Each line ends with a comma, and values are written as they are, without
-                        ' quoting.
-                        sText += Grid1.Rows(iCnt).Cells(jCnt).Value & ","
+                        ' Each line ends with a comma. A value holding a comma, a double quote or a
+                        ' line break is written in double quotes, with any double quote doubled.
+                        sText += CsvField(Grid1.Rows(iCnt).Cells(jCnt).Value) & ","
                     Next
                     tw.WriteLine(sText)
                 Next
@@ -865,4 +866,12 @@ Public Class frmScripView
         End Try
         EnableDisableControls(True)
     End Sub
+
+    Private Function CsvField(ByVal oValue As Object) As String
+        Dim sValue As String = CStr(oValue & "")
+        If sValue.IndexOfAny(New Char() {","c, """"c, ControlChars.Cr, ControlChars.Lf}) >= 0 Then
+            Return """" & sValue.Replace("""", """""") & """"
+        End If
+        Return sValue
+    End Function
 End Class
