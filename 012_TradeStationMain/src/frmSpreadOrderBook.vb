@@ -484,7 +484,7 @@ Public Class frmSpreadOrderBook
                 arrOrdReqCode.Clear()
                 cmbReqcode.Items.Clear()
                 cmbReqcode.Items.Add("All")
-                If dr.Length > 0 Then
+                If dr IsNot Nothing AndAlso dr.Length > 0 Then
                     For i As Integer = 0 To dr.GetUpperBound(0)
                         '' Fill Order Requester Code
                         If arrOrdReqCode.Count = 0 Then
@@ -492,7 +492,7 @@ Public Class frmSpreadOrderBook
                             ' this depends on the column order of the history table.
                             arrOrdReqCode.Add(dr(i).ItemArray(1).ToString.Trim)
                         Else
-                            If arrOrdReqCode.Contains(dr(i).ItemArray(1).ToString.Trim.ToUpper) = False Then
+                            If arrOrdReqCode.Contains(dr(i).ItemArray(1).ToString.Trim) = False Then
                                 arrOrdReqCode.Add(dr(i).ItemArray(1).ToString.Trim)
                             End If
                         End If
@@ -584,7 +584,7 @@ Public Class frmSpreadOrderBook
                 .Cells(m_ExchOrderId).Value = DR("ExchOrderId")
                 If DR("ExchOrderTime") <> 0 Then
                     .Cells(m_ExchOrderTime).Value = MyFunc.SecondsFrom1980ToDt(DR("ExchOrderTime"))
-                    .Cells(m_ExchOrderTimeToSend).Value = MyFunc.SecondsFrom1980ToDt(DR("ExchOrderTime"))
+                    .Cells(m_ExchOrderTimeToSend).Value = DR("ExchOrderTime")
                 End If
 
                 If DR("OrderValidity") = 0 Then
@@ -680,6 +680,10 @@ Public Class frmSpreadOrderBook
                         MsgBox("Client Code can not be blank", MsgBoxStyle.Information, "TT")
                         Exit Sub
                     Else
+                        If Not (GlobalParam.iClientType = 6 And iPropritaryIDEQ = g_PropriteryIDEQ) AndAlso CTCLClientList.IndexOf(iPropritaryIDEQ.Trim) < 0 Then
+                            MsgBox("This is not a valid client code. Please Check it", MsgBoxStyle.Information, "Trade Station")
+                            Exit Sub
+                        End If
                         RequestForSpreadOrderBook(iPropritaryIDEQ)
                     End If
                 End If
