@@ -125,6 +125,7 @@ Public Class frmwebBrowser
         Try
             ' The client code is checked before any role handling, and a mismatch stops here.
             If CheckTLClientCode(Trim(quavotraClientCode.Text)) = False Then MsgBox("ClientCode is Not Match") : Exit Sub
+            Me.quavotraClientCode.Text = Me.quavotraClientCode.Text.Trim()
             If GlobalParam.UserRole = UserRole.Dealer Then
                 ' Dealers may only view codes already in CTCLClientList, compared trimmed and
                 ' upper-cased.
@@ -188,6 +189,7 @@ Public Class frmwebBrowser
                     g_IsCampaignClose = True
                     MessageBox.Show("You have not attanded the campaign and hence closing application, Kindly re-login and attand the campaign.", "Trade Station")
                     Application.Exit()
+                    Exit Sub
                 End If
             End If
             g_IsCampaignClose = False
