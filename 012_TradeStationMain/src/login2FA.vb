@@ -167,6 +167,7 @@ Public Class login2FA
             Encrypt(New UTF8Encoding().GetBytes(p_Dob), encDob)
 
             Dim request As HttpWebRequest = WebRequest.Create(MServiceURL & "/V1/LoginViaOTP")
+            request.CookieContainer = New CookieContainer()
             request.Headers.Clear()
             request.ContentType = "application/json; charset=utf-8"
             request.Method = "POST"
@@ -213,11 +214,10 @@ Public Class login2FA
                         ' Cookies are read from the response headers only when body.Status is 0,
                         ' so a failed login adds nothing to CookieJar.
                         Dim p_resp As String = httpRes.Headers("Set-cookie")
-                        ' The Set-Cookie value is split on commas into one entry per cookie, and
-                        ' each entry is split on semicolons into its attributes.
-                        For Each item As String In p_resp.Split({","c}, StringSplitOptions.RemoveEmptyEntries)
-                            Dim cookieAttributes As String() = item.Split({";"c}, StringSplitOptions.RemoveEmptyEntries)
-                            Dim var_cookie As New Net.Cookie(cookieAttributes(0), cookieAttributes(2))
+                        ' Each cookie parsed from the Set-Cookie headers is added with its path and domain,
+                        ' which CookieJar needs.
+                        For Each respCookie As Net.Cookie In httpRes.Cookies
+                            Dim var_cookie As New Net.Cookie(respCookie.Name, respCookie.Value, respCookie.Path, respCookie.Domain)
                             CookieJar.Add(var_cookie)
                         Next
 
@@ -301,7 +301,7 @@ Public Class login2FA
 
             ' The PIN is taken from the confirm field. btnsubmit_Click calls this only after the
             ' trimmed PIN and the trimmed confirm PIN match.
-            Encrypt(New UTF8Encoding().GetBytes(atbconfirmPin.Text), p_Pin)
+            Encrypt(New UTF8Encoding().GetBytes(atbconfirmPin.Text.Trim), p_Pin)
 
             Dim request As HttpWebRequest = WebRequest.Create(MServiceURL & "/V3/SetUserPin")
             request.Headers.Clear()
@@ -311,7 +311,7 @@ Public Class login2FA
 
             request.Headers.Add("UserID:" & MUserID)
             request.Headers.Add("Password:" & MPassword)
-            ' This is the only request in this form that attaches a cookie container. The other
+            ' This is the only request in this form that attaches the stored cookies. The other
             ' calls send no cookies.
             request.CookieContainer = CookieToken
 
@@ -367,6 +367,9 @@ Public Class login2FA
 
             Dim GetOTPForLogin_Res As New GetOTPForLogin_Res
             GetOTPForLogin_Res = GetOTPForLogin()
+            If GetOTPForLogin_Res Is Nothing Then
+                MsgBox("Unable to get the OTP. Please try again.", MsgBoxStyle.Information, "Trade Station")
+            End If
         Catch ex As Exception
             ErrorLog(ex.StackTrace, ex.ToString)
         End Try
@@ -390,8 +393,9 @@ Public Class login2FA
 
     Private Sub btnVerify_Click(sender As Object, e As EventArgs) Handles btnVerify.Click
         Try
-            If atbotp.Text.Trim.Length <> 6 Then
+            If atbotp.Text <> "" AndAlso atbotp.Text.Trim.Length <> 6 Then
                 MsgBox("Please enter the OTP in Numeric Format", MsgBoxStyle.Information, "Trade Station")
+                Return
             End If
             If atbotp.Text = "" Then
                 MsgBox("Please enter the OTP", MsgBoxStyle.Information, "Trade Station")
@@ -445,6 +449,7 @@ Public Class login2FA
             If atbsetPin.Text.Trim.Length = 6 AndAlso atbconfirmPin.Text.Trim.Length = 6 Then
                 If IsNumeric(atbsetPin.Text.Trim) = False Or IsNumeric(atbconfirmPin.Text.Trim) = False Then
                     MsgBox("Please enter the pin in Numeric format.", MsgBoxStyle.Information, "Trade Station")
+                    Return
                 End If
                 If atbsetPin.Text.Trim = atbconfirmPin.Text.Trim Then
 
@@ -454,7 +459,7 @@ Public Class login2FA
                     MsgBox("Please enter valid pin", MsgBoxStyle.Information, "Trade Station")
 
                 End If
-            ElseIf atbsetPin.Text.Trim.Length < 6 Then
+            Else
                 MsgBox("Please enter 6 digit pin", MsgBoxStyle.Information, "Trade Station")
             End If
         Catch ex As Exception
