@@ -198,6 +198,8 @@ Partial Module modWindows
             g_ClientCode = sClientCode.ToUpper
             ' From here on sBuySell holds "BUY" or "SELL" rather than "B" or "S".
             sBuySell = IIf(sBuySell = "B", "BUY", "SELL")
+            sExch = sExch.Trim
+            sExchType = sExchType.Trim
 
             If (sExch = "N" And sExchType = "C") Or (sExch = "B" And sExchType = "C") Then
                 Dim obj As New OrderSender
@@ -219,8 +221,11 @@ Partial Module modWindows
                 Dim obj As New OrderSender
                 obj.CreateAndSend_FOOrder(sClientCode, 0, sBuySell, sScripName, iQty, 0, 0, 0, 0, sExch, sExchType, sInstType, lExpiry, lStrikerate, sCptype, dPrice = 0, dPrice, dSLPrice, bIOC, (dSLPrice <> 0), lScripCode, "N", GlobalParam.MxLocalOrderID, True, False, False, 0, sALIASCode, False, sRequestCode, "D", lDisQty)
             ElseIf (sExch = "M" And sExchType = "D") OrElse (sExch = "M" And sExchType = "U") OrElse (sExch = "N" And sExchType = "X") Then
+                lExpiry = objScripsInHash.Expiry
                 Dim obj As New OrderSender
                 obj.CreateAndSend_CommOrder(sClientCode, 0, sBuySell, sScripName, iQty, lDisQty, 0, 0, 0, 0, sExch, sExchType, lExpiry, dPrice = 0, dPrice, dSLPrice, bIOC, (dSLPrice <> 0), lScripCode, "N", GlobalParam.MxLocalOrderID, True, False, False, 0, 0, IIf(bIOC, OrderValidity.IOC, OrderValidity.Day), GetDate, False, sRequestCode, "D")
+            Else
+                Return " Invalid Exchange/Segment. |"
             End If
             ' The order is recorded with status "P" only after the send call for its segment.
             SavePlaceOrder1(GlobalParam.MxLocalOrderID, dPrice = 0, (dSLPrice <> 0), lScripCode, "P", sScripName, sBuySell, iQty, dPrice, dSLPrice, sExchType, lDisQty, sExch, False, "D", sRequestCode, CType(IIf(bIOC, OrderValidity.IOC, OrderValidity.Day), OrderValidity), GetDate, "", 0, 0, 0, 0)
@@ -259,7 +264,7 @@ Partial Module modWindows
                 If dr.GetUpperBound(0) >= 0 Then sOrderIDCriteria = sOrderIDCriteria.Substring(0, sOrderIDCriteria.Length - 1) + ")"
                 If sOrderIDCriteria <> "" Then
                     Dim drDetailstoDelete() As DataRow = GetDataRow(g_DSSpreadOrderDetails, sOrderIDCriteria, "")
-                    SyncLock g_DSSpreadOrderHistory
+                    SyncLock g_DSSpreadOrderDetails
                         For i = 0 To drDetailstoDelete.GetUpperBound(0)
                             g_DSSpreadOrderDetails.Tables(0).Rows.Remove(drDetailstoDelete(i))
                         Next
@@ -339,7 +344,7 @@ Partial Module modWindows
                 If dr.GetUpperBound(0) >= 0 Then sOrderIDCriteria = sOrderIDCriteria.Substring(0, sOrderIDCriteria.Length - 1) + ")"
                 If sOrderIDCriteria <> "" Then
                     Dim drDetailstoDelete() As DataRow = GetDataRow(g_DSSpreadOrderDetails, sOrderIDCriteria, "")
-                    SyncLock g_DSSpreadOrderHistory
+                    SyncLock g_DSSpreadOrderDetails
                         For i = 0 To drDetailstoDelete.GetUpperBound(0)
                             g_DSSpreadOrderDetails.Tables(0).Rows.Remove(drDetailstoDelete(i))
                         Next
@@ -370,7 +375,7 @@ Partial Module modWindows
             End Try
 
             ' Book clearing and the refresh here run even for an empty client code. Exceptions in
-            ' the outer block are swallowed without logging.
+            ' the outer block are logged.
             If Not fReports Is Nothing Then
                 fReports.RefreshSelTab(-1)
             End If
@@ -391,7 +396,7 @@ Partial Module modWindows
 
             End If
         Catch ex As Exception
-
+            ErrorLog(ex.StackTrace, ex.ToString)
         End Try
     End Sub
 
