@@ -297,6 +297,7 @@ Partial Module modWindows
             Data = objEncrypter.GetBytes(sTime & sString)
             objMD5 = New System.Security.Cryptography.MD5CryptoServiceProvider
             Data = objMD5.ComputeHash(Data)
+            objMD5.Clear()
             Dim b As Byte
             For Each b In Data
                 Sb.Append(b.ToString("x2").ToUpper)
