@@ -197,6 +197,7 @@ Partial Module modWindows
             btn.Left = (fm.Width / 2) - (btn.Width / 2)
             fm.ShowDialog()
             fm.Close()
+            fm.Dispose()
         Catch ex As Exception
             ErrorLog(ex.StackTrace, ex.ToString)
         End Try
@@ -372,14 +373,13 @@ Partial Module modWindows
             oStrings = Split(p_sMessage, ";")
 
             EmpCode = oStrings(1)
-            ' The message is split on ";" and field 1 is stored in EmpCode before any check. A
-            ' field 1 shorter than five characters throws here, and the error is logged. An
+            ' The message is split on ";" and field 1 is stored in EmpCode before any check. An
             ' "Owner" prefix shows a warning, a "Mana" prefix does nothing, and anything else is
             ' sent upper-cased to BAQT_Link.
-            If oStrings(1).Substring(0, 5) = "Owner" Then
+            If oStrings(1).StartsWith("Owner", StringComparison.Ordinal) Then
                 MsgBox(oStrings(1) & vbCrLf & "This is important to attend the test.", MsgBoxStyle.Critical, "Trade Station")
 
-            ElseIf Not (oStrings(1).Substring(0, 4) = "Mana") Then
+            ElseIf Not oStrings(1).StartsWith("Mana", StringComparison.Ordinal) Then
                 If oStrings(1) Is Nothing = True Then
                     Exit Sub
                 Else
@@ -591,7 +591,9 @@ Partial Module modWindows
                         End SyncLock
                     End If
 
-                    CreateSpreadOrderDetail(strOrderDetails(10), odrr(0), odrrDetails(0), OrdStatusConfByExch, GetDate(), ConfirmationType.ExchConfirmation)
+                    If odrrDetails.GetUpperBound(0) >= 0 Then
+                        CreateSpreadOrderDetail(strOrderDetails(10), odrr(0), odrrDetails(0), OrdStatusConfByExch, GetDate(), ConfirmationType.ExchConfirmation)
+                    End If
                     If Not frmSpreadOrdBook Is Nothing Then
                         ' Field 10 gives the action. "Place" updates the grid by broker order id,
                         ' any other action by exchange order id.
