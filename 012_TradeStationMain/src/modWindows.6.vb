@@ -360,16 +360,12 @@ Partial Module modWindows
                     ' Option Strict Off lets the field objects convert implicitly to the Char
                     ' parameters.
                     If RightsForBCast(DR(i)("Exch"), DR(i)("ExchType")) Then
-                        If j < 99 Then
+                        If j < 100 Then
                             ScripReq.ScripMktDetails(j).Token = CType(DR(i)("ScripCode"), UInteger)
                             ScripReq.ScripMktDetails(j).Exch = Asc(DR(i)("Exch"))
                             ScripReq.ScripMktDetails(j).ExchType = Asc(DR(i)("ExchType"))
                             j = j + 1
                         Else
-                            ScripReq.ScripMktDetails(j).Token = CType(DR(i)("ScripCode"), UInteger)
-                            ScripReq.ScripMktDetails(j).Exch = Asc(DR(i)("Exch"))
-                            ScripReq.ScripMktDetails(j).ExchType = Asc(DR(i)("ExchType"))
-                            j = j + 1
 
                             ScripReq.NoOfScrips = j
                             ScripReq.DownloadComplete = 0
@@ -384,6 +380,10 @@ Partial Module modWindows
                             ' the next message are zero.
                             ReDim ScripReq.ScripMktDetails(99)
                             j = 0
+                            ScripReq.ScripMktDetails(j).Token = CType(DR(i)("ScripCode"), UInteger)
+                            ScripReq.ScripMktDetails(j).Exch = Asc(DR(i)("Exch"))
+                            ScripReq.ScripMktDetails(j).ExchType = Asc(DR(i)("ExchType"))
+                            j = j + 1
                         End If
                     End If
                 Next
