@@ -42,19 +42,15 @@ Partial Module modWindows
                     If CDbl(strToken) <= 0 Then Continue For
                     If RightsForBCast(Exch, ExchType) = False Then Continue For
 
-                    ' A batch holds 100 entries, indexes 0 to 99. Entries 0 to 98 are only filled,
-                    ' and the 100th is sent at once with DownloadComplete 0. For 250 valid scrips
+                    ' A batch holds 100 entries, indexes 0 to 99. A full batch is sent with
+                    ' DownloadComplete 0 only when a further entry comes. For 250 valid scrips
                     ' this sends 100 and 100 with flag 0, then 50 with flag 1.
-                    If j < 99 Then
+                    If j < 100 Then
                         objScripReq.ScripMktDetails(j).Token = CUInt(strToken)
                         objScripReq.ScripMktDetails(j).Exch = Asc(Exch)
                         objScripReq.ScripMktDetails(j).ExchType = Asc(ExchType)
                         j = j + 1
                     Else
-                        objScripReq.ScripMktDetails(j).Token = CUInt(strToken)
-                        objScripReq.ScripMktDetails(j).Exch = Asc(Exch)
-                        objScripReq.ScripMktDetails(j).ExchType = Asc(ExchType)
-                        j = j + 1
                         objScripReq.NoOfScrips = j
                         objScripReq.DownloadComplete = 0
                         Data = Functions.MyFunc.BuildByteArr(Data, objScripReq)
@@ -69,11 +65,15 @@ Partial Module modWindows
 
                         ReDim objScripReq.ScripMktDetails(99)
                         j = 0
+                        objScripReq.ScripMktDetails(j).Token = CUInt(strToken)
+                        objScripReq.ScripMktDetails(j).Exch = Asc(Exch)
+                        objScripReq.ScripMktDetails(j).ExchType = Asc(ExchType)
+                        j = j + 1
                     End If
                 Next
 
-                ' When the last full batch has just been sent and j was reset, no further packet
-                ' goes out, so no packet carries DownloadComplete 1 in that case.
+                ' j is 0 here only when no entry was valid; otherwise the last batch, full or
+                ' not, carries DownloadComplete 1.
                 If j = 0 Then Exit Sub
                 objScripReq.NoOfScrips = j
                 objScripReq.DownloadComplete = 1
@@ -129,9 +129,9 @@ Partial Module modWindows
                         Dim iScripCode As Long
                         tempStr = "ScripCode=" & iScripCode
                         Dim drr() As DataRow = GetDataRow(g_DSScripMaster, tempStr, "")
-                        ' When the scrip master has no matching row, the whole loop stops,
-                        ' including any MarketWatch windows not yet visited.
-                        If drr.GetUpperBound(0) < 0 Then Exit Sub
+                        ' When the scrip master has no matching row, this window is skipped and
+                        ' the loop goes on to the remaining windows.
+                        If drr.GetUpperBound(0) < 0 Then Continue For
                         bAlreadyPresent = True
                     End If
                 End If
@@ -351,6 +351,7 @@ Partial Module modWindows
                 orc.CreateAndSend_FOOrderV2Async(sClientCode, 0, sBuySell, sScrpName, iQty, 0, 0, 0, 0, sExch, sExchType, sInstType, lExpDate, iStrike, sCPType, bIsAtMarket, dPrice, dSLPrice, bIOC, bIsSL, lScripCode, "N", GlobalParam.MxLocalOrderID, True, False, False, 0, sALIASCode, False, strlocalOrderID, IntradayDelivery, lDisQty)
 
             ElseIf (sExch = "M" And sExchType = "D") OrElse (sExch = "M" And sExchType = "U") OrElse (sExch = "N" And sExchType = "X") Then
+                lExpDate = CLng(objScripsInHash.Expiry)
                 Dim OrderOBject As New OrderSender
                 SavePlaceOrder1(GlobalParam.MxLocalOrderID, bIsAtMarket, bIsSL, lScripCode, "P", sScrpName, sBuySell, iQty, dPrice, dSLPrice, sExchType, lDisQty, sExch, False, IntradayDelivery, strlocalOrderID, Validity, OrderValidityDate, "", 0, 0, 0, 0)
                 OrderOBject.CreateAndSend_CommOrderV2Async(sClientCode, 0, sBuySell, sScrpName, iQty, lDisQty, 0, 0, 0, 0, sExch, sExchType, lExpDate, bIsAtMarket, dPrice, dSLPrice, bIOC, bIsSL, lScripCode, "N", GlobalParam.MxLocalOrderID, True, False, False, 0, 0, Validity, OrderValidityDate, False, strlocalOrderID, IntradayDelivery)
@@ -395,11 +396,14 @@ Partial Module modWindows
                 stream.Close()
             End Using
 
-            Dim res As HttpWebResponse = DirectCast(req.GetResponse(), HttpWebResponse)
-            ' The response is decoded as Windows-1252, not UTF-8.
-            Dim enc As Global.System.Text.Encoding = System.Text.Encoding.GetEncoding(1252)
-            Dim loResponseStream As StreamReader = New StreamReader(res.GetResponseStream(), enc)
-            Dim Response As String = loResponseStream.ReadToEnd()
+            Dim Response As String
+            Using res As HttpWebResponse = DirectCast(req.GetResponse(), HttpWebResponse)
+                ' The response is decoded as Windows-1252, not UTF-8.
+                Dim enc As Global.System.Text.Encoding = System.Text.Encoding.GetEncoding(1252)
+                Using loResponseStream As StreamReader = New StreamReader(res.GetResponseStream(), enc)
+                    Response = loResponseStream.ReadToEnd()
+                End Using
+            End Using
 
             Dim js As Global.System.Web.Script.Serialization.JavaScriptSerializer = Nothing
             js = New Global.System.Web.Script.Serialization.JavaScriptSerializer()
@@ -429,8 +433,8 @@ Partial Module modWindows
                 g_AgentLogin.MdiParent = frmMDI
                 g_AgentLogin.Show()
             Else
-                frmMDI.MnuLogout.Enabled = True
-                frmMDI.mnuLogin.Enabled = False
+                frmMDI.mnuAgentLogout.Enabled = True
+                frmMDI.mnuAgentLogin.Enabled = False
             End If
         Catch ex As Exception
             ErrorLog(ex.StackTrace, ex.ToString)
