@@ -131,7 +131,8 @@ Public Class SecurityQuestions
             End If
             If str_ans = "" Then
                 MsgBox("You must be select any option")
-                btnClientcode.Enabled = True
+                btnsubmit.Enabled = True
+                m_Verificationcount -= 1
                 Exit Sub
             End If
             Radiostate(False)
@@ -207,8 +208,9 @@ Public Class SecurityQuestions
                     Radiostate(False)
                     txtClientCode.Visible = False
                     btnClientcode.Visible = False
-                    btnNext.Visible = True
-                    btnsubmit.Visible = False
+                    btnNext.Visible = m_TotalNumberOfQuestion > 1
+                    btnsubmit.Visible = m_TotalNumberOfQuestion <= 1
+                    btnsubmit.Enabled = True
                 ElseIf e.Result.DataSetName = "OverLimit" Then
                     MsgBox("You have cross the maximum attempt limit")
                     RaiseEvent ValidateClient(Trim(txtClientCode.Text), False)
@@ -221,6 +223,7 @@ Public Class SecurityQuestions
                 End If
             Else
                 MsgBox("Either Clientcode is not correct or Clientcode does not exist")
+                Module1.g_TLVerifyCli.Remove(Trim(txtClientCode.Text))
                 btnClientcode.Enabled = True
                 btnClientcode.Visible = True
             End If
