@@ -56,6 +56,7 @@ Namespace DSCompression
                 End If
                 Return ds
             Catch ex As Exception
+                ErrorLog(ex.StackTrace, ex.ToString)
             End Try
         End Function
         ' Reads data from a stream until the end is reached. The
@@ -75,6 +76,7 @@ Namespace DSCompression
 
                 End Using
             Catch ex As Exception
+                Throw
             End Try
 
         End Function
