@@ -20,9 +20,10 @@ Public Class GlobalMFOrderWindow
             ' With no handler attached, this does nothing.
             RaiseEvent MFOrder(RequestType, OrderType, Exch, ExchType, ScripCode, ScripName, Series, LimitPrice, CurrentPrice, QtyOrValue, DisQty, Pur_Type, ClientCode, TriggerPrice, IOC, AtMarket, InstrumentName, NAV_Date, StrikePrice, OptType, OldOrderNumber, OldOrderVolume, OldTradedQty, ExchOrderTime, AfterHours, OldBrokerOrderID, bForSquarOff, sPropritery, lTermianlID, sCategory, sOrderFor, bIsFullyExecuted, IsPrepForExch, IsALIASWindow, SLTriggered, OldOrderUnits, Callingfrm, Folio)
         Catch ex As Exception
-            ' A throwing handler stops the handlers after it. The error is logged and not
-            ' rethrown, so the caller cannot tell the order failed.
+            ' A throwing handler stops the handlers after it. The error is logged and
+            ' rethrown, so the caller can tell the order failed.
             ErrorLog(ex.StackTrace, ex.ToString)
+            Throw
         End Try
     End Sub
 End Class
