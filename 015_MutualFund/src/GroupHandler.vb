@@ -53,6 +53,7 @@ Module GroupHandler
             If bUserDefineGroup = True Then
                 MyXMLHandler.WriteInGroupMaster(DS)
             End If
+            Return True
 
         Catch ex As Exception
             Return False
@@ -113,7 +114,7 @@ Module GroupHandler
         Try
 
             Dim Fiterstring As String
-            Fiterstring = "(ClientCode = '" & g_OrderRequestCode & "')"
+            Fiterstring = "(ClientCode = '" & g_OrderRequestCode & "' AND GroupName = '" & Replace(GroupName, "'", "''") & "')"
 
             SCRIPCODE = ","
             Rows = GetDataRow(g_DSUserDefineDetailMF, Fiterstring)
@@ -122,7 +123,7 @@ Module GroupHandler
                 If SCRIPCODE.IndexOf("," & Rows(i).Item("SchemeCode") & ",") >= 0 Then
                 Else
                     SCRIPCODE = SCRIPCODE & Rows(i).Item("SchemeCode") & ","
-                    SCRIPCODE = SCRIPCODE & "'" & Rows(i).Item("ScripCode").ToString.Trim & "|" & Rows(i).Item("Exch").ToString.Trim
+                    SCRIPCODE = SCRIPCODE & "'" & Rows(i).Item("ScripCode").ToString.Trim & "|" & Rows(i).Item("Exch").ToString.Trim & "',"
                 End If
             Next
 
@@ -622,11 +623,11 @@ Module GroupHandler
                 For i As Integer = 0 To objlst.Count - 1
                     ListofWindow = objlst(i)
                     If ListofWindow.ClientCode = g_OrderRequestCode Then
-                        Exit For
+                        Return ListofWindow
                     End If
                 Next
 
-                Return ListofWindow
+                Return New SaveAllOtherWindow
 
             End If
         Catch ex As Exception
