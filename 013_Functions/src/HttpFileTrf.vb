@@ -13,11 +13,14 @@ Public Class HttpFileTrf
 
     Public Function Download(ByVal sUrl As String, ByVal sDestPath As String, ByVal Bytes2Read As UInt32) As Boolean
         Dim blReturn As Boolean = False
+        Dim IEObjResponse As HttpWebResponse = Nothing
+        Dim objStream As Stream = Nothing
+        Dim fs As FileStream = Nothing
         Try
             Dim objHttpWebRequest As HttpWebRequest = DirectCast(HttpWebRequest.Create(sUrl), HttpWebRequest)
 
-            Dim IEObjResponse As HttpWebResponse = DirectCast(objHttpWebRequest.GetResponse(), HttpWebResponse)
-            Dim objStream As Stream = IEObjResponse.GetResponseStream()
+            IEObjResponse = DirectCast(objHttpWebRequest.GetResponse(), HttpWebResponse)
+            objStream = IEObjResponse.GetResponseStream()
 
             Dim byReadBuffer As Byte() = New Byte(Bytes2Read) {}
             Dim iReadLength As Integer = byReadBuffer.Length
@@ -45,7 +48,11 @@ Public Class HttpFileTrf
                 RaiseEvent DownloadProgress(iProgressCount, iReadCount)
             Loop
 
-            Dim fs As FileStream = New FileStream(sDestPath, FileMode.Create, FileAccess.Write)
+            If ContinueProcess = False Then
+                Return False
+            End If
+
+            fs = New FileStream(sDestPath, FileMode.Create, FileAccess.Write)
             fs.Write(byReadBuffer, 0, iReadCount)
 
             objStream.Close()
@@ -67,6 +74,16 @@ Public Class HttpFileTrf
         Catch ex As Exception
             blReturn = False
             RaiseEvent MyError(ex)
+        Finally
+            If fs IsNot Nothing Then
+                fs.Close()
+            End If
+            If objStream IsNot Nothing Then
+                objStream.Close()
+            End If
+            If IEObjResponse IsNot Nothing Then
+                IEObjResponse.Close()
+            End If
         End Try
         Return blReturn
     End Function
@@ -81,7 +98,7 @@ Public Class HttpFileTrf
             Dim HTTP As HttpWebRequest = DirectCast(WebRequest.Create(sURL), HttpWebRequest)
 
             HTTP.Method = "Post"
-            HTTP.ContentLength = postData.Length
+            HTTP.ContentLength = System.Text.Encoding.UTF8.GetByteCount(postData)
             HTTP.ContentType = "multipart/form-data"
 
 
@@ -91,6 +108,7 @@ Public Class HttpFileTrf
                 requestData.Write(postData) 'Sending Post Data
             Catch ex As Exception
                 MsgBox(ex.ToString)
+                Return False
             Finally
                 If requestData IsNot Nothing Then
                     requestData.Close()
@@ -101,12 +119,14 @@ Public Class HttpFileTrf
             Dim Reader As New StreamReader(Response.GetResponseStream())
             Dim Buffer As String = Reader.ReadToEnd()
             Reader.Close()
+            Return True
 
         Catch ex As Exception
 
             MsgBox("Problem in sending file to server :" & ex.ToString)
 
         End Try
+        Return False
 
 
     End Function
