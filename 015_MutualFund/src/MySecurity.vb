@@ -28,8 +28,14 @@ Public Class MySecurity
                  RMCrypto.CreateDecryptor(Key, IV), _
                  CryptoStreamMode.Read)
 
-            Dim sr As StreamReader = New StreamReader(cs)
-            Return New ASCIIEncoding().GetBytes(sr.ReadToEnd())
+            Dim outMs As MemoryStream = New MemoryStream()
+            Dim buf(4095) As Byte
+            Dim n As Integer = cs.Read(buf, 0, buf.Length)
+            Do While n > 0
+                outMs.Write(buf, 0, n)
+                n = cs.Read(buf, 0, buf.Length)
+            Loop
+            Return outMs.ToArray()
 
 
         Catch textException As Exception
@@ -81,6 +87,7 @@ Public Class MySecurity
     Public Shared Function LoadEncryptedStringFromDisk(ByVal targetFile As String)
         Dim tDes As TripleDES = TripleDES.Create
         Dim fStream As FileStream = File.OpenRead(targetFile)
+        Try
         Dim decryptionStream As CryptoStream = _
         New CryptoStream(fStream, tDes.CreateDecryptor(ProgramCryptoKey, _
         ProgramCryptoSeed), CryptoStreamMode.Read)
@@ -91,6 +98,9 @@ Public Class MySecurity
         decryptionStream.Close()
         fStream.Close()
         Return outString
+        Finally
+            fStream.Close()
+        End Try
 
     End Function
 
