@@ -27,11 +27,11 @@ Public Class OrderSender
             End If
 
             If PlaceModCan = 0 Then
-                WebSerMethod.PlaceOrderMFonWeb(sClientCode, sOrdRequesterCode, sExchange, iShemeCode, sSymbol, sBuys_Sell, Pur_Type, lUnits, dNAV, dAmount, FolioNo, PlaceModCan, iOldOrderUnits, OldAmount, sOldOrderDate)
+                Return WebSerMethod.PlaceOrderMFonWeb(sClientCode, sOrdRequesterCode, sExchange, iShemeCode, sSymbol, sBuys_Sell, Pur_Type, lUnits, dNAV, dAmount, FolioNo, PlaceModCan, iOldOrderUnits, OldAmount, sOldOrderDate)
             ElseIf PlaceModCan = 1 Then
-                WebSerMethod.ModifyOrderMFonWeb(sClientCode, sOrdRequesterCode, sExchange, iShemeCode, sSymbol, sBuys_Sell, Pur_Type, lUnits, iOldOrderUnits, dOldOrderNumber, dNAV, dAmount, OldAmount, FolioNo, PlaceModCan, sOldOrderDate, ExchOrderTime)
+                Return WebSerMethod.ModifyOrderMFonWeb(sClientCode, sOrdRequesterCode, sExchange, iShemeCode, sSymbol, sBuys_Sell, Pur_Type, lUnits, iOldOrderUnits, dOldOrderNumber, dNAV, dAmount, OldAmount, FolioNo, PlaceModCan, sOldOrderDate, ExchOrderTime)
             ElseIf PlaceModCan = 2 Then
-                WebSerMethod.CancelOrderMFonWeb(sClientCode, sOrdRequesterCode, sExchange, iShemeCode, sSymbol, sBuys_Sell, Pur_Type, lUnits, iOldOrderUnits, dOldOrderNumber, dNAV, dAmount, OldAmount, FolioNo, PlaceModCan, sOldOrderDate, ExchOrderTime)
+                Return WebSerMethod.CancelOrderMFonWeb(sClientCode, sOrdRequesterCode, sExchange, iShemeCode, sSymbol, sBuys_Sell, Pur_Type, lUnits, iOldOrderUnits, dOldOrderNumber, dNAV, dAmount, OldAmount, FolioNo, PlaceModCan, sOldOrderDate, ExchOrderTime)
             End If
         Catch ex As Exception
             Call ErrorLog(ex.StackTrace, ex.ToString())
