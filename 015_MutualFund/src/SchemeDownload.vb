@@ -39,7 +39,7 @@ Public Class SchemeDownload
         Cursor = Cursors.WaitCursor
         Try
             DnldQueue.Clear()
-            If DnldQueue.Count > 0 Then
+            If chkNSE.Checked Or chkBSE.Checked Then
                 DownloadStart()
             Else
                 MsgBox("Invalid selection")
