@@ -122,6 +122,9 @@ Module WebSerMethod
             blnWebCallFailed = True
             ErrorLog(ex.StackTrace, ex.ToString())
         Finally
+            If blnWebCallFailed = True Then
+                MyMess.OrderConfirmation("Application not able to get the holding details.", sClientCode)
+            End If
         End Try
     End Sub
 
@@ -151,7 +154,7 @@ Module WebSerMethod
 
             Dim sOldOrderDateTmp, sOldOrderTime As String
             sOldOrderDateTmp = Format(sOldOrderDate, "dd MMM yyyy")
-            sOldOrderTime = Format(sOldOrderDate, "hh:mm:ss")
+            sOldOrderTime = Format(sOldOrderDate, "HH:mm:ss")
 
             ' The order goes into the order book with status "Send to evrera" before the web
             ' call, so it shows there even if the call then fails.
@@ -257,7 +260,7 @@ Module WebSerMethod
 
             Dim sOldOrderDateTmp, sOldOrderTime As String
             sOldOrderDateTmp = Format(sOldOrderDate, "dd MMM yyyy")
-            sOldOrderTime = Format(sOldOrderDate, "hh:mm:ss")
+            sOldOrderTime = Format(sOldOrderDate, "HH:mm:ss")
 
             UpdateOrderBook(sClientCode, sOrdRequesterCode, sExchange, iShemeCode, _
                               sSymbol, sBuy_Sell, Pur_Type, lUnits, dNAV, dAmount, Folio_Number, PlaceModify, dOldUnits, _
@@ -330,7 +333,7 @@ Module WebSerMethod
 
             Dim sOldOrderDateTmp, sOldOrderTime As String
             sOldOrderDateTmp = Format(sOldOrderDate, "dd MMM yyyy")
-            sOldOrderTime = Format(sOldOrderDate, "hh:mm:ss")
+            sOldOrderTime = Format(sOldOrderDate, "HH:mm:ss")
 
             UpdateOrderBook(sClientCode, sOrdRequesterCode, sExchange, iShemeCode, _
                                  sSymbol, sBuy_Sell, Pur_Type, lUnits, dNAV, dAmount, Folio_Number, PlaceModify, dOldUnits, _
