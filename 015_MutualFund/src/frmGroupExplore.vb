@@ -244,7 +244,9 @@ Public Class frmGroupExplore
             If e.Button = Windows.Forms.MouseButtons.Left Then
                 ' The drop handler reads lt. The item passed to DoDragDrop only starts the drag.
                 lt = ListView1.SelectedItems
+                CheckClick = False
                 Me.DoDragDrop(e.Item, DragDropEffects.Move)
+                CheckClick = True
             End If
         Catch ex As Exception
             ErrorLog(ex.StackTrace, ex.ToString)
@@ -255,7 +257,7 @@ Public Class frmGroupExplore
             ' KeyValue 67 is Keys.C.
             If e.Control And e.KeyValue = 67 Then ' Copy 
                 Call CopySchemes()
-            ElseIf e.Control And e.KeyValue = 80 Then ' Paste
+            ElseIf e.Control And e.KeyValue = 86 Then ' Paste
                 Call PasteSchemes()
             ElseIf e.KeyCode = Windows.Forms.Keys.Delete Then ' Delete            
                 mnuDeleteScrip_Click(sender, e)
@@ -269,7 +271,9 @@ Public Class frmGroupExplore
         Try
             If e.Button = Windows.Forms.MouseButtons.Left Then
                 lt = ListView2.SelectedItems
+                CheckClick = False
                 Me.DoDragDrop(e.Item, DragDropEffects.Move)
+                CheckClick = True
             End If
         Catch ex As Exception
             ErrorLog(ex.StackTrace, ex.ToString)
@@ -375,7 +379,7 @@ Public Class frmGroupExplore
                 CodeRow = g_DSGroupDetailsMF.Tables(0).Select("ClientCode='" & g_OrderRequestCode & "' AND GroupName='" & TV1.SelectedNode.Text & "'")
                 ReDim Schemes(CodeRow.GetUpperBound(0))
                 For iCtr = 0 To CodeRow.GetUpperBound(0)
-                    Schemes(iCtr) = CType(CodeRow(iCtr)("SchemeCode"), String)
+                    Schemes(iCtr) = Split(CType(CodeRow(iCtr)("SchemeCode"), String), ",")(0)
                 Next
 
                 For lstSelection = 0 To lt.Count - 1
@@ -386,7 +390,7 @@ Public Class frmGroupExplore
                     Else
                         Scheme = Split(Trim(lt(lstSelection).Text), "-")(0)
                     End If
-                    If Array.IndexOf(Schemes, Scheme) >= 0 Then SchemeExist = True : Exit For
+                    If Array.IndexOf(Schemes, Scheme) >= 0 Then SchemeExist = True
                     If Not SchemeExist Then
                         GroupHandler.AddScheme(Scheme, TV1.SelectedNode.Text)
                     End If
@@ -425,7 +429,7 @@ Public Class frmGroupExplore
     Private Sub LastSelectNo()
         Try
             For iCtr As Integer = 0 To TV1.Nodes.Count - 1
-                If LastSelectNode.Name.ToString = TV1.Nodes(iCtr).Text Then TV1.SelectedNode = LastSelectNode
+                If LastSelectNode Is TV1.Nodes(iCtr) OrElse LastSelectNode.Parent Is TV1.Nodes(iCtr) Then TV1.SelectedNode = LastSelectNode
             Next
         Catch ex As Exception
             ErrorLog(ex.StackTrace, ex.ToString)
@@ -589,6 +593,12 @@ Public Class frmGroupExplore
             ErrorLog(ex.StackTrace, ex.ToString)
         End Try
     End Function
+    Private Function SchemeIndex(ByVal sCode As String) As Integer
+        For i As Integer = 0 To m_SchemeMaster.Count - 1
+            If Split(CType(m_SchemeMaster(i), String), ",")(0) = sCode Then Return i
+        Next
+        Return -1
+    End Function
     Private Sub CopyToolStripMenuItem_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles CopyToolStripMenuItem.Click
         Try
             Call CopySchemes()
@@ -642,7 +652,7 @@ Public Class frmGroupExplore
                 End If
 
                 ' Schemes already listed in m_SchemeMaster are not added again.
-                If m_SchemeMaster.IndexOf(Schemes) >= 0 Then
+                If SchemeIndex(Schemes) >= 0 Then
                     scheme = True
                 End If
                 If scheme = False Then
@@ -771,7 +781,7 @@ Public Class frmGroupExplore
                             schemecode = Split(itmSelected(ctr).Text, "-")(0)
                         End If
                         If GroupHandler.DeleteScheme(schemecode, TV1.SelectedNode.Text) Then
-                            m_SchemeMaster.RemoveAt(m_SchemeMaster.IndexOf(schemecode))
+                            m_SchemeMaster.RemoveAt(SchemeIndex(schemecode))
                             ' Both views get the same items in the same order from
                             ' PopulateListView, so one index removes the same scheme from each.
                             ListView1.Items(iCtr).Remove()
@@ -807,7 +817,7 @@ Public Class frmGroupExplore
         Dim rr() As DataRow
         Dim Exch() As String
         Try
-            SearchString = "GroupName='" & sGroupName & "'"
+            SearchString = "GroupName='" & sGroupName.Replace("'", "''") & "'"
             SearchString = SearchString & " AND (ClientCode = 'ALL' OR ClientCode = '" & g_OrderRequestCode & "')"
 
             rrSearch = GetDataRow(g_DSGroupDetailsMF, SearchString)
@@ -846,6 +856,7 @@ Public Class frmGroupExplore
                 ListView1.Columns.Add("Scheme Name")
             End If
             ListView2.Clear()
+            m_SchemeMaster.Clear()
             ''############################################################################
         Catch ex As Exception
             ErrorLog(ex.StackTrace, ex.ToString)
@@ -880,7 +891,11 @@ Public Class frmGroupExplore
 
         If CheckGroupValidation() Then
             Try
+                For i As Integer = 0 To aSchemeCodes.Count - 1
+                    Code = Code & "'" & aSchemeCodes(i) & "', "
+                Next
                 If Code.Length <= 2 Then Exit Sub
+                Code = Code.Substring(0, Code.Length - 2)
                 sSearchString = "SchemeCode IN(" & Code & ") AND groupname='" & sGroupName & "'"
                 sSearchString = sSearchString & " AND clientcode='" & g_OrderRequestCode & "'"
                 Dim ExistedCodes() As DataRow
@@ -901,7 +916,7 @@ Public Class frmGroupExplore
                 ReDim ExistedCodes(-1)
                 Code = ""
                 For i As Integer = 0 To aSchemeCodes.Count - 1
-                    Code = Code & aSchemeCodes(i) & ", "
+                    Code = Code & Split(aSchemeCodes(i), ",")(0) & ", "
                 Next
                 If Code.Length <= 2 Then Exit Sub
                 Code = Code.Substring(0, Code.Length - 2)
