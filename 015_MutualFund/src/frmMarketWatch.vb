@@ -621,6 +621,9 @@ Public Class frmMarketWatch
         Try
             ' A new dialog is created on every open. ShowDialog blocks, and chosen schemes arrive
             ' through the AddScheme event while the dialog is still up.
+            If objAddScrip1 IsNot Nothing Then
+                objAddScrip1.Dispose()
+            End If
             objAddScrip1 = Nothing
             If objAddScrip1 Is Nothing Then
                 objAddScrip1 = New frmNewScheme
@@ -630,6 +633,9 @@ Public Class frmMarketWatch
             objAddScrip1.ShowInTaskbar = True
             objAddScrip1.clearBuffer()
             objAddScrip1.ShowDialog()
+            If objAddScrip1 IsNot Nothing Then
+                objAddScrip1.Dispose()
+            End If
 
         Catch ex As Exception
             ErrorLog(ex.StackTrace, ex.ToString)
@@ -788,7 +794,7 @@ Public Class frmMarketWatch
             If NSE.Length > 0 Then
                 data = GetDataRow(g_DSSchemeMaster, NSE)
             Else
-                data = GetDataRow(g_DSSchemeMaster, NSE = "Exch='O'")
+                data = GetDataRow(g_DSSchemeMaster, "Exch='O'")
             End If
 
             ' New rows go in directly above the selected row. With nothing selected, or only the
@@ -803,7 +809,7 @@ Public Class frmMarketWatch
             ' The rates are written into the master rows before they are copied into the grid.
             RequestForRate(data)
             FillGridFromDS(data, RowExist, False, ScripExistedonlocation)
-            bSaveMFMarketW = True
+            If data.GetUpperBound(0) >= 0 Then bSaveMFMarketW = True
 
         Catch ex As Exception
             ErrorLog(ex.StackTrace, ex.ToString)
@@ -825,7 +831,7 @@ Public Class frmMarketWatch
             With MyMWSetting
 
                 .ClientCode = g_OrderRequestCode
-                .GroupName = mMFGroupName
+                .GroupName = MyGroupName
 
                 .GridBColor = Grid.BackColor
 
@@ -990,7 +996,11 @@ Public Class frmMarketWatch
             If (e.KeyCode >= Keys.A And e.KeyCode <= Keys.LWin) Or (e.KeyCode >= Keys.NumPad0 And e.KeyCode <= Keys.NumPad9) Or (e.KeyCode = Keys.Space) Then
                 ' Keys.A to Keys.Z map through Chr to upper-case letters. The prefix compare below
                 ' is case-sensitive, so symbols must be stored in upper case to match.
-                SearchStr = SearchStr & Chr(e.KeyCode)
+                If e.KeyCode >= Keys.NumPad0 And e.KeyCode <= Keys.NumPad9 Then
+                    SearchStr = SearchStr & CStr(CInt(e.KeyCode) - CInt(Keys.NumPad0))
+                Else
+                    SearchStr = SearchStr & Chr(e.KeyCode)
+                End If
                 index = 1
             ElseIf e.KeyCode = Keys.Down And SearchStr <> "" Then
                 ' Down with an active search continues from the row after the current one.
