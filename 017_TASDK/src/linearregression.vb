@@ -64,7 +64,7 @@
             syy = sumYY - sumY * sumY / n 'YY
 
             slopeValue = sxy / sxx
-            interceptValue = 1 / n * sumY - CShort(n / 2) * slopeValue
+            interceptValue = 1 / n * sumY - sumX / n * slopeValue
             ' The forecast is the line evaluated at x = n, the newest record in the window.
             forecastValue = n * slopeValue + interceptValue
 
