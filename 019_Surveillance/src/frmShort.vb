@@ -54,19 +54,16 @@ Public Class frmShort
                         ' as a DataTable.Select literal.
                         sFilter = "ClientCode='" & sClientCode.Replace("'", "''") & "' AND NSECode = '" & iScripCode & "'"
 
-                        ' Set when a holding row matches on NSECode, so a client with no BSE row
-                        ' is not also listed as having no holding.
+                        ' Set when a holding row matches on either code, so a client with a
+                        ' holding is not also listed as having no holding.
                         bPosFound = False
+                        dBodQty = 0
                         DR = dsHold.Tables(0).Select(sFilter)
                         If UBound(DR) >= 0 Then
                             For iHold = 0 To UBound(DR)
                                 dHldQty = CDbl(DR(iHold)("BodQty").ToString.Trim)
                                 bPosFound = True
-                                ' Short only when sold beyond the start-of-day holding, e.g. sold
-                                ' 500, held 200, short 300.
-                                If dHldQty < dSellQty Then
-                                    AddShortPosition(sClientCode, iScripCode, sScripName, dSellQty, dHldQty, dSellQty - dHldQty, dValue, dNetwroth)
-                                End If
+                                dBodQty += dHldQty
                             Next
                         End If
 
@@ -76,18 +73,18 @@ Public Class frmShort
                         If UBound(DR) >= 0 Then
                             For iHold = 0 To UBound(DR)
                                 dHldQty = CDbl(DR(iHold)("BodQty").ToString.Trim)
-                                If dHldQty < dSellQty Then
-                                    ' A client with matching rows under both codes can be listed
-                                    ' twice for one trade.
-                                    AddShortPosition(sClientCode, iScripCode, sScripName, dSellQty, dHldQty, dSellQty - dHldQty, dValue, dNetwroth)
-                                End If
+                                bPosFound = True
+                                dBodQty += dHldQty
                             Next
-                        Else
-                            If bPosFound = False Then
-                                ' No holding under either code, so the whole sell quantity is
-                                ' short with BodQty 0.
-                                AddShortPosition(sClientCode, iScripCode, sScripName, dSellQty, 0, dSellQty, dValue, dNetwroth)
-                            End If
+                        End If
+                        If bPosFound = False Then
+                            ' No holding under either code, so the whole sell quantity is
+                            ' short with BodQty 0.
+                            AddShortPosition(sClientCode, iScripCode, sScripName, dSellQty, 0, dSellQty, dValue, dNetwroth)
+                        ElseIf dBodQty < dSellQty Then
+                            ' Short only when sold beyond the start-of-day holding, e.g. sold
+                            ' 500, held 200, short 300.
+                            AddShortPosition(sClientCode, iScripCode, sScripName, dSellQty, dBodQty, dSellQty - dBodQty, dValue, dNetwroth)
                         End If
                         DR = Nothing
                     End With
