@@ -417,6 +417,8 @@ Public Class frmWire
             Me.Cursor = Cursors.Arrow
             txtClientCode.SelectAll()
         Catch ex As Exception
+            Text = "WIRE:- Details For : " & txtClientCode.Text.Trim.ToUpper
+            Me.Cursor = Cursors.Arrow
             MsgBox(ex.ToString)
         End Try
     End Sub
@@ -469,7 +471,7 @@ Public Class frmWire
                 If p_clsClient.UnclChqDT.Trim() <> "" And Mid(p_clsClient.UnclChqDT.Trim(), 3, 1) <> "/" Then
                     Dim dDate As String = Mid(p_clsClient.UnclChqDT.Trim(), 7, 2) + "/" + Mid(p_clsClient.UnclChqDT.Trim(), 5, 2) + "/" + Mid(p_clsClient.UnclChqDT.Trim(), 1, 4)
                     Try
-                        If DateDiff(DateInterval.Day, CDate(dDate), Now) > 5 Then
+                        If DateDiff(DateInterval.Day, DateTime.ParseExact(dDate, "dd/MM/yyyy", Globalization.CultureInfo.InvariantCulture), Now) > 5 Then
                             .Cols(1).Item(9) = p_clsClient.UnclChq
                             .SetCellStyle(9, 1, objWhiteBack)
                         Else
@@ -477,6 +479,8 @@ Public Class frmWire
                             .SetCellStyle(9, 1, objBlackBack)
                         End If
                     Catch
+                        .Cols(1).Item(9) = p_clsClient.UnclChq
+                        .SetCellStyle(9, 1, objBlackBack)
                     End Try
                 Else
                     .Cols(1).Item(9) = FormatNumber(p_clsClient.UnclChq, 0, TriState.False, TriState.True)
@@ -729,6 +733,7 @@ Public Class frmWire
                 Exit Sub
             End If
             strIntExpLoc = CType(objRegKey.GetValue(Nothing, Nothing), String)
+            objRegKey.Close()
             strIntExpLoc = strIntExpLoc.Substring(1, strIntExpLoc.Length - 1)
             strIntExpLoc = strIntExpLoc.Substring(0, strIntExpLoc.IndexOf(""""))
             Shell(strIntExpLoc & sURL, AppWinStyle.NormalFocus)
