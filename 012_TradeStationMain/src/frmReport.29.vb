@@ -104,6 +104,8 @@ Partial Public Class frmReport
                                         sExchAfterHours = m_dtRow(0).Item("AfterHours")
                                         If Not IsDBNull(m_dtRow(0).Item("OrderValidityUpto")) Then
                                             dtExchangeOrderVal = m_dtRow(0).Item("OrderValidityUpto")
+                                        Else
+                                            dtExchangeOrderVal = Nothing
                                         End If
                                         ' Any PropriteryOrd value other than "N" counts as
                                         ' proprietary.
@@ -185,7 +187,7 @@ Partial Public Class frmReport
                                             If (.Cells(m_Exch).Value = "N" And .Cells(m_ExchType).Value = "C") Or (.Cells(m_Exch).Value = "B" And .Cells(m_ExchType).Value = "C") Then
                                                 Call SaveModifyOrCancelOrder(MxLocalOrderID, "C", .Cells(m_Qty).Value, 0, TextToDouble(.Cells(m_Rate).Value), .Cells(m_AtMarket).Value, Trim(.Cells(m_WithSL).Value), TextToDouble(.Cells(m_TriggerRate).Value), OrdStatusSent25p, .Cells(m_ExchangeOrderID).Value, .Cells(m_BrokerOrderID).Value, .Cells("Product").Value, m_OrderRequestCode, nordervalidity, dtExchangeOrderVal, sClientCode, "", 0, TextToDouble(.Cells(m_SMOProfitRate).Value), TextToDouble(.Cells(m_SMOSLTriggerRate).Value), TextToDouble(.Cells(m_SMOTrailingSL).Value))
                                                 Dim objectCash As New OrderSender
-                                                m_blnIsSLRaised = objectCash.CreateAndSend_CashOrderV2(sClientCode, 2, sides, .Cells(m_Name).Value, .Cells(m_Qty).Value, .Cells(m_ExchangeOrderID).Value, .Cells(m_Qty).Value, .Cells(m_TradedQty).Value, ExcOrdTime, .Cells(m_Exch).Value, Series, 0, IIf(.Cells(m_AtMarket).Value = "Y", True, False), TextToDouble(.Cells(m_Rate).Value), TextToDouble(.Cells(m_TriggerRate).Value), False, vtd_vald, Trim(.Cells(m_WithSL).Value) = "Y", .Cells(m_ScripCode).Value, sExchAfterHours, m_Row1, False, False, bln_IsProprietary, terminalID, clientType, False, "", Trim(.Cells(m_SLTriggered).Value) = "Y", m_OrderRequestCode, dtExchangeOrderVal, IIf(m_dtRow(0).Item("MTFFlag").ToString() = "Y", True, False))
+                                                m_blnIsSLRaised = objectCash.CreateAndSend_CashOrderV2(sClientCode, 2, sides, .Cells(m_Name).Value, .Cells(m_Qty).Value, .Cells(m_ExchangeOrderID).Value, .Cells(m_Qty).Value, .Cells(m_TradedQty).Value, ExcOrdTime, .Cells(m_Exch).Value, Series, 0, IIf(.Cells(m_AtMarket).Value = "Y", True, False), TextToDouble(.Cells(m_Rate).Value), TextToDouble(.Cells(m_TriggerRate).Value), False, vtd_vald, Trim(.Cells(m_WithSL).Value) = "Y", .Cells(m_ScripCode).Value, sExchAfterHours, m_Row1, False, False, bln_IsProprietary, terminalID, clientType, False, "", Trim(.Cells(m_SLTriggered).Value) = "Y", m_OrderRequestCode, dtExchangeOrderVal, IIf(m_dtRow.GetUpperBound(0) >= 0 AndAlso m_dtRow(0).Item("MTFFlag").ToString() = "Y", True, False))
 
                                             ElseIf (.Cells(m_Exch).Value = "N" Or .Cells(m_Exch).Value = "B") And .Cells(m_ExchType).Value = "U" Then
                                                 Call SaveModifyOrCancelOrder(MxLocalOrderID, "C", .Cells(m_Qty).Value, 0, TextToDouble(.Cells(m_Rate).Value), .Cells(m_AtMarket).Value, Trim(.Cells(m_WithSL).Value), TextToDouble(.Cells(m_TriggerRate).Value), OrdStatusSent25p, .Cells(m_ExchangeOrderID).Value, .Cells(m_BrokerOrderID).Value, .Cells("Product").Value, m_OrderRequestCode, nordervalidity, dtExchangeOrderVal, sClientCode, "", 0, TextToDouble(.Cells(m_SMOProfitRate).Value), TextToDouble(.Cells(m_SMOSLTriggerRate).Value), TextToDouble(.Cells(m_SMOTrailingSL).Value))
@@ -209,7 +211,7 @@ Partial Public Class frmReport
                                         ' zero bracket rates. The flag is then cleared so it
                                         ' cannot carry over to the next row.
                                         If m_blnIsSLRaised = True Then
-                                            Call SaveModifyOrCancelOrder(m_Row1, "C", .Cells(m_Qty).Value, 0, (.Cells(m_Rate).Value), .Cells(m_AtMarket).Value, .Cells(m_WithSL).Value, (.Cells(m_TriggerRate).Value), OrdStatusSent25p, .Cells(m_ExchangeOrderID).Value, .Cells(m_BrokerOrderID).Value, clientType, m_OrderRequestCode, nordervalidity, GetDate, sClientCode, "", 0, 0, 0, 0)
+                                            Call SaveModifyOrCancelOrder(m_Row1, "C", .Cells(m_Qty).Value, 0, (.Cells(m_Rate).Value), .Cells(m_AtMarket).Value, .Cells(m_WithSL).Value, (.Cells(m_TriggerRate).Value), OrdStatusSent25p, .Cells(m_ExchangeOrderID).Value, .Cells(m_BrokerOrderID).Value, .Cells("Product").Value, m_OrderRequestCode, nordervalidity, GetDate, sClientCode, "", 0, 0, 0, 0)
                                             m_blnIsSLRaised = False
                                         End If
                                         ' Only rows whose scrip was found reach this pause. At 70
