@@ -1623,7 +1623,7 @@ Partial Public Class frmMFReport
             Next
 
             SDialog1.Filter = "CSV (Comma Delimited)|*.csv"
-            SDialog1.ShowDialog()
+            If SDialog1.ShowDialog() <> System.Windows.Forms.DialogResult.OK Then Exit Sub
             If Trim(SDialog1.FileName <> "") Then
                 If MyFileIO.WriteToFile(SDialog1.FileName, sRet, True) = False Then
                     MsgBox("Unable to write data into file", MsgBoxStyle.Information, "Message")
