@@ -52,12 +52,15 @@ Partial Public Class frmReport
                         grHoldingsComm.Rows(RowCount).DefaultCellStyle.BackColor = Color.LightBlue
                         strFilter = "ClientCode='" & g_ClientCode & "' AND ScripCode='" & vScripNotInHolding(i) & "' AND DelvIntra='Delivery'"
                         Dim drFiltered() As DataRow = GetDataRow(g_DSTradesEquity, strFilter, "")
+                        If drFiltered.Length = 0 Then
+                            grHoldingsComm.Rows.RemoveAt(RowCount)
+                            Continue For
+                        End If
 
 
                         grHoldingsComm.Rows(RowCount).Cells(m_ScripCode).Value = CLng(vScripNotInHolding(i))
-                        ' drFiltered(0) needs at least one Delivery trade for the scrip. If there
-                        ' is none, the access throws and the outer catch logs it, leaving this row
-                        ' half filled.
+                        ' drFiltered(0) needs at least one Delivery trade for the scrip. A scrip
+                        ' with none has its new row removed above and is skipped.
                         grHoldingsComm.Rows(RowCount).Cells(m_Name).Value = drFiltered(0)("ScripName")
                         grHoldingsComm.Rows(RowCount).Cells(m_Exch).Value = drFiltered(0)(m_Exch)
                         grHoldingsComm.Rows(RowCount).Cells(m_ExchType).Value = drFiltered(0)("ExchType")
@@ -71,7 +74,7 @@ Partial Public Class frmReport
                         ' that, and any failed comparison on a row, into Nothing, meaning no order
                         ' quantities.
                         Try
-                            dtOrder = g_DSOrderHistory.Tables(0).AsEnumerable.Where(Function(Rw) Rw.Item("ClientCode") = g_ClientCode And (Rw.Item("Exch") = "M" And Rw.Item("ExchType") = "D") And Rw.Item("Order") = "CONFIRM" And Rw.Item("settflag") <> "795").CopyToDataTable
+                            dtOrder = g_DSOrderHistory.Tables(0).AsEnumerable.Where(Function(Rw) Rw.Item("ClientCode") = g_ClientCode And CStr(Rw.Item("ScripCode")) = CStr(vScripNotInHolding(i)) And (Rw.Item("Exch") = "M" And Rw.Item("ExchType") = "D") And Rw.Item("Order") = "CONFIRM" And Rw.Item("settflag") <> "795").CopyToDataTable
                         Catch ex As Exception
                             dtOrder = Nothing
                         End Try
