@@ -354,6 +354,25 @@ Public Class ReportsTests
         Assert.Equal("Pending", CStr(state.Cells("Status").Value))
     End Sub
 
+    ' Sells of INFY, TCS and INFY over the holding, all refused (no exchange order ID): expanding
+    ' the last one and collapsing it again takes away all its history rows and leaves the earlier
+    ' INFY order in the book.
+    <Fact>
+    Public Sub CollapseKeepsTheOtherRefusedOrderOfTheScrip()
+        PlaceOrder("S", "INFY", 1594, 901, 1500)
+        PlaceOrder("S", "TCS", 11536, 903, 3000)
+        PlaceOrder("S", "INFY", 1594, 902, 1500)
+        Dim f As frmReport = Books()
+        Dim row As DataGridViewRow = f.grOrders.Rows.Cast(Of DataGridViewRow).First(Function(r) CStr(r.Cells("Qty").Value) = "902")
+        For i As Integer = 1 To 2 ' Expand, then Collapse
+            f.grOrders.CurrentCell = row.Cells("Expand")
+            GetType(DataGridView).GetMethod("OnCellClick", Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance).Invoke(f.grOrders, {New DataGridViewCellEventArgs(row.Cells("Expand").ColumnIndex, row.Index)})
+        Next
+        Dim rows = f.grOrders.Rows.Cast(Of DataGridViewRow)
+        Assert.Contains(rows, Function(r) CStr(r.Cells("Qty").Value) = "901" AndAlso r.Cells("Expand").ToolTipText = "Expand")
+        Assert.DoesNotContain(rows, Function(r) r.Cells("Expand").ToolTipText = "")
+    End Sub
+
     ' The VTT tab lists an order placed with the window's VTD (good till date) validity.
     <Fact>
     Public Sub VttTabListsTheGttOrder()
