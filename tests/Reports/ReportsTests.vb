@@ -414,4 +414,15 @@ Public Class ReportsTests
         OrderWindowForOdin(1, 35001, False, "N", "D", 0, 75, "D", False, False)
         Assert.Equal(ColorTranslator.FromHtml("#E00000"), OrderFOOdinWin.BackColor)
     End Sub
+
+    ' A trade confirmation the trade book holds no row for (so no scrip key) while the day's
+    ' delivery trades carry keys: the net positions are rebuilt and the window goes on.
+    <Fact>
+    Public Sub NetPositionTakesATradeWithoutKey()
+        PlaceOrder("B", "INFY", 1594, 1, 1600)
+        Dim f As frmReport = Books()
+        Assert.Contains(g_DSTradesEquity.Tables(0).Select("ClientCode='CLIENT1' AND ExchType='C' AND delvIntra='Delivery'"), Function(r) (r("UniqueKey") & "").Trim <> "")
+        f.UpdateTradeConfirmation("CLIENT1", 1594, 1, 1, 1, 0, 1600, "B", "N"c, "C"c, "D"c)
+        Assert.Contains(f.grNetPos.Rows.Cast(Of DataGridViewRow), Function(r) CStr(r.Cells("Name").Value) = "INFY")
+    End Sub
 End Class
