@@ -107,7 +107,7 @@ Partial Public Class MarketWatch
             End If
 
             ObjWeb.WebDisplay.Navigate("http://www.solroria.com/Markets/Company/TT-Company-Search.aspx?" & _
-                                         "bcode=" & I_token & "&nsymb=" & I_symbol & "&compnm=0")
+                                         "bcode=" & I_token & "&nsymb=" & Uri.EscapeDataString(I_symbol) & "&compnm=0")
             ObjWeb.Show()
 
         Catch ex As Exception
