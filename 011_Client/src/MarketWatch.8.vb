@@ -152,7 +152,7 @@ Partial Public Class MarketWatch
                 ObjWeb = New frmwebBrowser
                 ObjWeb.MdiParent = frmMDI
             End If
-            ObjWeb.WebDisplay.Navigate("http://www.equityportal.example/Markets/Company/TT-Company-Search.aspx?bcode=" & lToken & "&nsymb=" & sScripCode & "&compnm=0")
+            ObjWeb.WebDisplay.Navigate("http://www.equityportal.example/Markets/Company/TT-Company-Search.aspx?bcode=" & lToken & "&nsymb=" & Uri.EscapeDataString(sScripCode) & "&compnm=0")
             ObjWeb.Show()
         Catch ex As Exception
             ErrorLog(ex.StackTrace, ex.ToString)
