@@ -84,7 +84,7 @@ Partial Public Class frmReport
                 If ObjWeb Is Nothing Then
                     ObjWeb = New frmwebBrowser
                 End If
-                ObjWeb.WebDisplay.Navigate("http://www.broker.example/Markets/Company/TT-Company-Search.aspx?bcode=" & lScripCode & "&nsymb=" & strScripName & "&compnm=0")
+                ObjWeb.WebDisplay.Navigate("http://www.broker.example/Markets/Company/TT-Company-Search.aspx?bcode=" & lScripCode & "&nsymb=" & Uri.EscapeDataString(strScripName & "") & "&compnm=0")
                 ObjWeb.MdiParent = frmMDI
                 ObjWeb.Show()
             ElseIf grHoldings.Columns(m_HistoricalChart).Index = e.ColumnIndex Then
