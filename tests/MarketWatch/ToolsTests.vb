@@ -68,6 +68,39 @@ Public Class BrowseTests
         NoErrors()
     End Sub
 
+    ' The scrip master window's Name column, sorted, with only the named boxes checked; the boxes
+    ' are unchecked again afterwards.
+    Private Shared Function ScripViewNames(ParamArray boxes() As String) As String()
+        Click(frmMDI, "mnuScripDetail_Click")
+        Dim f As Form = frmMDI.MdiChildren.First(Function(x) x.Name = "frmScripView")
+        For Each s As String In {"chkBSECash", "chkNSECash", "chkNSCDeriv", "chkCall", "chkPut", "chkT2T", "chkexp", "chkNear", "chkNext", "chkFar"}
+            CType(Prop(f, s), CheckBox).Checked = False
+        Next
+        For Each s As String In boxes
+            CType(Prop(f, s), CheckBox).Checked = True
+        Next
+        Dim names() As String = CType(Prop(f, "Grid1"), DataGridView).Rows.Cast(Of DataGridViewRow).Select(Function(r) CStr(r.Cells(3).Value)).OrderBy(Function(s) s).ToArray
+        For Each s As String In boxes
+            CType(Prop(f, s), CheckBox).Checked = False
+        Next
+        Return names
+    End Function
+
+    ' BSE Cash with Call: BSE's cash scrips (BSE has no calls here), not NSE's calls.
+    <Fact>
+    Public Sub ScripMasterBseCashWithCallKeepsToBse()
+        Assert.Equal({"INFY", "RELIANCE"}, ScripViewNames("chkBSECash", "chkCall"))
+        NoErrors()
+    End Sub
+
+    ' NSE Cash with Future: NSE's cash scrips and futures, not the futures of other exchanges.
+    <Fact>
+    Public Sub ScripMasterNseCashWithFutureKeepsToNse()
+        Dim want() As String = {"INFY", "RELIANCE", "TCS", "NIFTY 31 Dec 2026", "NIFTY 28 Jan 2027", "NIFTY 25 Feb 2027"}
+        Assert.Equal(want.OrderBy(Function(s) s).ToArray, ScripViewNames("chkNSECash", "chkNSCDeriv"))
+        NoErrors()
+    End Sub
+
     <Fact>
     Public Sub SecurityInfoOfTheSelectedRow()
         Dim mw As MarketWatch = NewWatch()
