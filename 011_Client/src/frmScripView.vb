@@ -287,7 +287,7 @@ Public Class frmScripView
             ' Series is inserted as typed. The box is limited to two characters and forced to
             ' upper case.
             If txt_Series.Text.Length > 0 Then
-                lstrQuery = lstrQuery & "AND Series='" & txt_Series.Text & "' "
+                lstrQuery = lstrQuery & "AND Series='" & txt_Series.Text.Replace("'", "''") & "' "
                 Me.Cursor = Cursors.WaitCursor
             End If
 
@@ -297,7 +297,7 @@ Public Class frmScripView
                 If txt_Cat.Text.Trim.ToUpper() = "Z" Then
                     lstrQuery = lstrQuery & "AND Wirecat in ('Z','') "
                 Else
-                    lstrQuery = lstrQuery & "AND Wirecat='" & txt_Cat.Text.Trim() & "' "
+                    lstrQuery = lstrQuery & "AND Wirecat='" & txt_Cat.Text.Trim().Replace("'", "''") & "' "
                 End If
             End If
 
@@ -315,14 +315,13 @@ Public Class frmScripView
             If (chkBSECash.Checked = True Or chkNSECash.Checked = True) And (chkCall.Checked = True Or chkPut.Checked = True) Then
                 If (chkCall.Checked = True And chkPut.Checked = True) Then
 
-                    ' With NSE cash, the option clause keeps cash rows and adds matching options
-                    ' inside one AND group. With only BSE cash (the branch below), options are
-                    ' added as an OR alternative instead.
+                    ' With NSE cash, and with only BSE cash (the branch below), the option clause
+                    ' keeps cash rows and adds matching options inside one AND group.
                     If chkNSECash.Checked = True Then
                         If txt_Strike.Text.Length > 0 And (chkNear.Checked = True Or chkNext.Checked = True Or chkFar.Checked = True) Then
                             ' Strikerate is compared as text, so the typed strike must match the
                             ' stored value's text exactly.
-                            lstrQuery = lstrQuery & "AND (ExchType='C' OR (ExchType='D' AND CPType IN('CE','CA','PE','PA') AND Strikerate ='" & txt_Strike.Text & "' "
+                            lstrQuery = lstrQuery & "AND (ExchType='C' OR (ExchType='D' AND CPType IN('CE','CA','PE','PA') AND Strikerate ='" & txt_Strike.Text.Replace("'", "''") & "' "
                             If chkexp.Checked = True Then
                                 ' The list starts with 1 so that each checked month can be
                                 ' appended as ",value" without tracking which one is first. With
@@ -343,7 +342,7 @@ Public Class frmScripView
 
                             lstrQuery = lstrQuery & " )) "
                         ElseIf txt_Strike.Text.Length > 0 And (chkNear.Checked = False Or chkNext.Checked = False Or chkFar.Checked = False) Then
-                            lstrQuery = lstrQuery & "AND (ExchType='C' OR (ExchType='D' AND CPType IN('CE','CA','PE','PA') AND Strikerate ='" & txt_Strike.Text & "' )) "
+                            lstrQuery = lstrQuery & "AND (ExchType='C' OR (ExchType='D' AND CPType IN('CE','CA','PE','PA') AND Strikerate ='" & txt_Strike.Text.Replace("'", "''") & "' )) "
                         ElseIf txt_Strike.Text.Length = 0 And (chkNear.Checked = True Or chkNext.Checked = True Or chkFar.Checked = True) Then
                             lstrQuery = lstrQuery & "AND (ExchType='C' OR (ExchType='D' AND CPType IN('CE','CA','PE','PA') "
                             If chkexp.Checked = True Then
@@ -368,7 +367,7 @@ Public Class frmScripView
 
                     ElseIf chkBSECash.Checked = True Then
                         If txt_Strike.Text.Length > 0 And (chkNear.Checked = True Or chkNext.Checked = True Or chkFar.Checked = True) Then
-                            lstrQuery = lstrQuery & "OR  ((ExchType='D' AND CPType IN('CE','CA','PE','PA') AND Strikerate ='" & txt_Strike.Text & "' "
+                            lstrQuery = lstrQuery & "AND (ExchType='C' OR (ExchType='D' AND CPType IN('CE','CA','PE','PA') AND Strikerate ='" & txt_Strike.Text.Replace("'", "''") & "' "
                             If chkexp.Checked = True Then
                                 lstrQuery = lstrQuery & "AND  expiry in (1"
                                 If chkNear.Checked = True Then
@@ -385,9 +384,9 @@ Public Class frmScripView
 
                             lstrQuery = lstrQuery & " )) "
                         ElseIf txt_Strike.Text.Length > 0 And (chkNear.Checked = False Or chkNext.Checked = False Or chkFar.Checked = False) Then
-                            lstrQuery = lstrQuery & "OR  ((ExchType='D' AND CPType IN ('CE','CA','PE','PA') AND Strikerate ='" & txt_Strike.Text & "'))"
+                            lstrQuery = lstrQuery & "AND (ExchType='C' OR (ExchType='D' AND CPType IN ('CE','CA','PE','PA') AND Strikerate ='" & txt_Strike.Text.Replace("'", "''") & "'))"
                         ElseIf txt_Strike.Text.Length = 0 And (chkNear.Checked = True Or chkNext.Checked = True Or chkFar.Checked = True) Then
-                            lstrQuery = lstrQuery & "OR  ((ExchType='D' AND CPType IN('CE','CA','PE','PA') "
+                            lstrQuery = lstrQuery & "AND (ExchType='C' OR (ExchType='D' AND CPType IN('CE','CA','PE','PA') "
                             If chkexp.Checked = True Then
                                 lstrQuery = lstrQuery & "AND  expiry in (1"
                                 If chkNear.Checked = True Then
@@ -404,7 +403,7 @@ Public Class frmScripView
 
                             lstrQuery = lstrQuery & " )) "
                         Else
-                            lstrQuery = lstrQuery & "OR  ((ExchType='D' AND CPType IN('CE','CA','PA','PE'))) "
+                            lstrQuery = lstrQuery & "AND (ExchType='C' OR (ExchType='D' AND CPType IN('CE','CA','PA','PE'))) "
                         End If
 
 
@@ -415,7 +414,7 @@ Public Class frmScripView
                     ' Call options only
                     If chkNSECash.Checked = True Then
                         If txt_Strike.Text.Length > 0 And (chkNear.Checked = True Or chkNext.Checked = True Or chkFar.Checked = True) Then
-                            lstrQuery = lstrQuery & "AND (ExchType='C' OR (ExchType='D' AND CPType IN('CE','CA') AND Strikerate ='" & txt_Strike.Text & "' "
+                            lstrQuery = lstrQuery & "AND (ExchType='C' OR (ExchType='D' AND CPType IN('CE','CA') AND Strikerate ='" & txt_Strike.Text.Replace("'", "''") & "' "
                             If chkexp.Checked = True Then
                                 lstrQuery = lstrQuery & "AND  expiry in (1"
                                 If chkNear.Checked = True Then
@@ -432,7 +431,7 @@ Public Class frmScripView
 
                             lstrQuery = lstrQuery & " )) "
                         ElseIf txt_Strike.Text.Length > 0 And (chkNear.Checked = False Or chkNext.Checked = False Or chkFar.Checked = False) Then
-                            lstrQuery = lstrQuery & "AND (ExchType='C' OR (ExchType='D' AND CPType IN('CE','CA') AND Strikerate ='" & txt_Strike.Text & "' )) "
+                            lstrQuery = lstrQuery & "AND (ExchType='C' OR (ExchType='D' AND CPType IN('CE','CA') AND Strikerate ='" & txt_Strike.Text.Replace("'", "''") & "' )) "
                         ElseIf txt_Strike.Text.Length = 0 And (chkNear.Checked = True Or chkNext.Checked = True Or chkFar.Checked = True) Then
                             lstrQuery = lstrQuery & "AND (ExchType='C' OR (ExchType='D' AND CPType IN('CE','CA') "
                             If chkexp.Checked = True Then
@@ -456,7 +455,7 @@ Public Class frmScripView
 
                     ElseIf chkBSECash.Checked = True Then
                         If txt_Strike.Text.Length > 0 And (chkNear.Checked = True Or chkNext.Checked = True Or chkFar.Checked = True) Then
-                            lstrQuery = lstrQuery & "OR  ((ExchType='D' AND CPType IN('CE','CA') AND Strikerate ='" & txt_Strike.Text & "'"
+                            lstrQuery = lstrQuery & "AND (ExchType='C' OR (ExchType='D' AND CPType IN('CE','CA') AND Strikerate ='" & txt_Strike.Text.Replace("'", "''") & "'"
                             If chkexp.Checked = True Then
                                 lstrQuery = lstrQuery & "AND  expiry in (1"
                                 If chkNear.Checked = True Then
@@ -473,9 +472,9 @@ Public Class frmScripView
 
                             lstrQuery = lstrQuery & " )) "
                         ElseIf txt_Strike.Text.Length > 0 And (chkNear.Checked = False Or chkNext.Checked = False Or chkFar.Checked = False) Then
-                            lstrQuery = lstrQuery & "OR  ((ExchType='D' AND CPType IN('CE','CA') AND Strikerate ='" & txt_Strike.Text & "'))"
+                            lstrQuery = lstrQuery & "AND (ExchType='C' OR (ExchType='D' AND CPType IN('CE','CA') AND Strikerate ='" & txt_Strike.Text.Replace("'", "''") & "'))"
                         ElseIf txt_Strike.Text.Length = 0 And (chkNear.Checked = True Or chkNext.Checked = True Or chkFar.Checked = True) Then
-                            lstrQuery = lstrQuery & "OR  ((ExchType='D' AND CPType IN('CE','CA') "
+                            lstrQuery = lstrQuery & "AND (ExchType='C' OR (ExchType='D' AND CPType IN('CE','CA') "
                             If chkexp.Checked = True Then
                                 lstrQuery = lstrQuery & "AND  expiry in (1"
                                 If chkNear.Checked = True Then
@@ -492,7 +491,7 @@ Public Class frmScripView
 
                             lstrQuery = lstrQuery & " )) "
                         Else
-                            lstrQuery = lstrQuery & "OR  ((ExchType='D' AND CPType IN('CE','CA'))) "
+                            lstrQuery = lstrQuery & "AND (ExchType='C' OR (ExchType='D' AND CPType IN('CE','CA'))) "
                         End If
 
                     End If
@@ -500,7 +499,7 @@ Public Class frmScripView
                     ' Put options only
                     If chkNSECash.Checked = True Then
                         If txt_Strike.Text.Length > 0 And (chkNear.Checked = True Or chkNext.Checked = True Or chkFar.Checked = True) Then
-                            lstrQuery = lstrQuery & "AND (ExchType='C' OR (ExchType='D' AND CPType IN('PE','PA') AND Strikerate ='" & txt_Strike.Text & "'"
+                            lstrQuery = lstrQuery & "AND (ExchType='C' OR (ExchType='D' AND CPType IN('PE','PA') AND Strikerate ='" & txt_Strike.Text.Replace("'", "''") & "'"
                             If chkexp.Checked = True Then
                                 lstrQuery = lstrQuery & "AND  expiry in (1"
                                 If chkNear.Checked = True Then
@@ -517,7 +516,7 @@ Public Class frmScripView
 
                             lstrQuery = lstrQuery & " )) "
                         ElseIf txt_Strike.Text.Length > 0 And (chkNear.Checked = False Or chkNext.Checked = False Or chkFar.Checked = False) Then
-                            lstrQuery = lstrQuery & "AND (ExchType='C' OR (ExchType='D' AND CPType IN('PE','PA') AND Strikerate ='" & txt_Strike.Text & "')) "
+                            lstrQuery = lstrQuery & "AND (ExchType='C' OR (ExchType='D' AND CPType IN('PE','PA') AND Strikerate ='" & txt_Strike.Text.Replace("'", "''") & "')) "
                         ElseIf txt_Strike.Text.Length = 0 And (chkNear.Checked = True Or chkNext.Checked = True Or chkFar.Checked = True) Then
                             lstrQuery = lstrQuery & "AND (ExchType='C' OR (ExchType='D' AND CPType IN('PE','PA') "
                             If chkexp.Checked = True Then
@@ -541,7 +540,7 @@ Public Class frmScripView
 
                     ElseIf chkBSECash.Checked = True Then
                         If txt_Strike.Text.Length > 0 And (chkNear.Checked = True Or chkNext.Checked = True Or chkFar.Checked = True) Then
-                            lstrQuery = lstrQuery & "OR  ((ExchType='D' AND CPType IN('PE','PA') AND Strikerate ='" & txt_Strike.Text & "'"
+                            lstrQuery = lstrQuery & "AND (ExchType='C' OR (ExchType='D' AND CPType IN('PE','PA') AND Strikerate ='" & txt_Strike.Text.Replace("'", "''") & "'"
                             If chkexp.Checked = True Then
                                 lstrQuery = lstrQuery & "AND  expiry in (1"
                                 If chkNear.Checked = True Then
@@ -558,9 +557,9 @@ Public Class frmScripView
 
                             lstrQuery = lstrQuery & " )) "
                         ElseIf txt_Strike.Text.Length > 0 And (chkNear.Checked = False Or chkNext.Checked = False Or chkFar.Checked = False) Then
-                            lstrQuery = lstrQuery & "OR  ((ExchType='D' AND CPType IN('PE','PA') AND Strikerate ='" & txt_Strike.Text & "')) "
+                            lstrQuery = lstrQuery & "AND (ExchType='C' OR (ExchType='D' AND CPType IN('PE','PA') AND Strikerate ='" & txt_Strike.Text.Replace("'", "''") & "')) "
                         ElseIf txt_Strike.Text.Length = 0 And (chkNear.Checked = True Or chkNext.Checked = True Or chkFar.Checked = True) Then
-                            lstrQuery = lstrQuery & "OR  ((ExchType='D' AND CPType IN('PE','PA') "
+                            lstrQuery = lstrQuery & "AND (ExchType='C' OR (ExchType='D' AND CPType IN('PE','PA') "
                             If chkexp.Checked = True Then
                                 lstrQuery = lstrQuery & "AND  expiry in (1"
                                 If chkNear.Checked = True Then
@@ -577,7 +576,7 @@ Public Class frmScripView
 
                             lstrQuery = lstrQuery & " )) "
                         Else
-                            lstrQuery = lstrQuery & "OR  ((ExchType='D' AND CPType IN('PE','PA'))) "
+                            lstrQuery = lstrQuery & "AND (ExchType='C' OR (ExchType='D' AND CPType IN('PE','PA'))) "
                         End If
                     End If
 
@@ -668,12 +667,12 @@ Public Class frmScripView
                     lstrQuery = lstrQuery & ")"
 
                     If txt_Strike.Text.Length > 0 Then
-                        lstrQuery = lstrQuery & "AND StrikeRate ='" & txt_Strike.Text & "' "
+                        lstrQuery = lstrQuery & "AND StrikeRate ='" & txt_Strike.Text.Replace("'", "''") & "' "
                     End If
                 Else
                     If (chkPut.Checked = True Or chkCall.Checked = True) Then
                         If txt_Strike.Text.Length > 0 Then
-                            lstrQuery = lstrQuery & "AND StrikeRate ='" & txt_Strike.Text & "' "
+                            lstrQuery = lstrQuery & "AND StrikeRate ='" & txt_Strike.Text.Replace("'", "''") & "' "
                         End If
                     End If
                 End If
