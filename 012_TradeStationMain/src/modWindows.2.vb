@@ -243,13 +243,13 @@ Partial Module modWindows
         Dim intpos As Integer = 0
         Try
             ' Search Scrip position in ticker
-            intpos = g_arrTickerScripCode.IndexOf(ScripCode & pExch & pExchType)
-            If intpos >= 0 Then
-                SyncLock g_arrTickerScripCode
+            SyncLock g_arrTickerScripCode
+                intpos = g_arrTickerScripCode.IndexOf(ScripCode & pExch & pExchType)
+                If intpos >= 0 Then
                     g_arrTickerScripCode.RemoveAt(intpos)
                     g_arrTickerDetail.RemoveAt(intpos)
-                End SyncLock
-            End If
+                End If
+            End SyncLock
         Catch ex As Exception
             ErrorLog(ex.StackTrace, ex.ToString)
         End Try
@@ -269,6 +269,7 @@ Partial Module modWindows
             If pExchType = "U" Then sDecimalPoint = "#0.0000"
 
             ' Search Scrip position in ticker
+            SyncLock g_arrTickerScripCode
             intPos = g_arrTickerScripCode.IndexOf(ScripCode & pExch & pExchType)
             If intPos < 0 Then
                 skey = pExch & pExchType & ScripCode
@@ -309,6 +310,7 @@ Partial Module modWindows
                 sName = Split(g_arrTickerDetail(intPos), ",")(0)
                 g_arrTickerDetail(intPos) = sName & "," & Format(Rate, sDecimalPoint)
             End If
+            End SyncLock
         Catch ex As Exception
             ErrorLog(ex.StackTrace, ex.ToString)
         End Try
