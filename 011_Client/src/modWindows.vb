@@ -1749,9 +1749,9 @@ Module modWindows
                     lScripCode = objChart.ScripToken
                     sFilter1 = "ScripCode=" & lScripCode
                     DR1 = GetDataRow(g_DSScripMaster, sFilter1)
-                    ' A chart whose scrip is not in the master returns from the whole routine, so
-                    ' MDI children after it are not re-requested.
-                    If (DR1.GetUpperBound(0) < 0) Then Exit Sub
+                    ' A chart whose scrip is not in the master is skipped, and the MDI children
+                    ' after it are still re-requested.
+                    If (DR1.GetUpperBound(0) < 0) Then Continue For
                     iFlag = True
                     sSymbol = objChart.Symbol
                     objChart.ClearChart()
@@ -1947,6 +1947,7 @@ Module modWindows
             frm.ShowDialog()
 
             frm.Close()
+            frm.Dispose()
         Catch ex As Exception
             ErrorLog(ex.StackTrace, ex.ToString())
         End Try
@@ -2124,8 +2125,8 @@ Module modWindows
 
     ''' <summary>
     ''' Splits on ";" and uses the second field. A field starting "Owner" shows a box and stops; one
-    ''' starting "Mana" stops quietly. A second field shorter than 5 characters, or a missing one,
-    ''' ends in the catch and nothing is sent.
+    ''' starting "Mana" stops quietly. A missing second field ends in the catch and nothing is
+    ''' sent.
     ''' </summary>
     Public Sub BAQTGetOwnerCode(ByVal p_sMessage As String)
         Try
@@ -2134,10 +2135,10 @@ Module modWindows
             sData = p_sMessage
             arrData = Split(sData, ";")
             EmpCode = arrData(1)
-            If arrData(1).Substring(0, 5) = "Owner" Then
+            If arrData(1).StartsWith("Owner", StringComparison.Ordinal) Then
                 MsgBox(arrData(1) & vbCrLf & "This is important to attend the test.", MsgBoxStyle.Critical, "Trader Terminal")
                 Exit Sub
-            ElseIf arrData(1).Substring(0, 4) = "Mana" Then
+            ElseIf arrData(1).StartsWith("Mana", StringComparison.Ordinal) Then
                 Exit Sub
             End If
             If arrData(1) Is Nothing Then
