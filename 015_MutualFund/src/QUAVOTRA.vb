@@ -122,10 +122,12 @@ Partial Public Class QUAVOTRA
         End Set
     End Property
     Protected Overrides Sub OnGotFocus(ByVal e As System.EventArgs)
+        MyBase.OnGotFocus(e)
         Me.SelectionStart = 0
         Me.SelectionLength = Text.Length
     End Sub
     Protected Overrides Sub OnKeyDown(ByVal e As System.Windows.Forms.KeyEventArgs)
+        MyBase.OnKeyDown(e)
         'This check for Return Key as Tab
         If e.KeyCode = Keys.Return And mTabOnReturnKey = True Then
             e.Handled = True
@@ -133,6 +135,7 @@ Partial Public Class QUAVOTRA
         End If
     End Sub
     Protected Overrides Sub OnKeyPress(ByVal e As System.Windows.Forms.KeyPressEventArgs)
+        MyBase.OnKeyPress(e)
         If Asc(e.KeyChar) = 22 Then       'Handles Pasting
             e.Handled = True
         End If
@@ -165,10 +168,12 @@ Partial Public Class QUAVOTRA
                 If Trim(Text) = "" Then
                     Throw New Exception("Cannot be left blank")
                 End If
-            Catch
-                Throw
+            Catch ex As Exception
+                MsgBox(ex.Message, MsgBoxStyle.Exclamation, "Message")
+                e.Cancel = True
             End Try
-        Else
+        End If
+        If e.Cancel = False Then
             If DataType = MyStringType.IPadd Then
                 Try
                     If IPAddressPattern.IsMatch(Text.ToString) = False Then
@@ -185,7 +190,8 @@ Partial Public Class QUAVOTRA
                         Throw New Exception("Improper EMail ID")
                     End If
                 Catch
-                    Throw
+                    MsgBox("Invalid EMail ID", MsgBoxStyle.Exclamation, "Message")
+                    e.Cancel = True
                 End Try
             End If
         End If
