@@ -16,7 +16,7 @@ Public Class QUAVOTRA
     ''' Four to twelve letters and digits that mix both kinds.
     ''' </summary>
     Private LoginIDPattern As New System.Text.RegularExpressions.Regex("(?!^[0-9]*$)(?!^[a-zA-Z]*$)^([0-9a-zA-Z]{4,12})$")
-    Private EMailIDPattern As New System.Text.RegularExpressions.Regex("^([a-zA-Z0-9_\-\.])+@(([0-2]?[0-5]?[0-5]\.[0-2]?[0-5]?[0-5]\.[0-2]?[0-5]?[0-5]\.[0-2]?[0-5]?[0-5])|((([a-zA-Z0-9\-])+\.)+([a-zA-Z\-])+))$")
+    Private EMailIDPattern As New System.Text.RegularExpressions.Regex("^([a-zA-Z0-9_\-\.])+@((((2[0-4]\d|25[0-5]|[01]?\d\d?)\.){3}(2[0-4]\d|25[0-5]|[01]?\d\d?))|((([a-zA-Z0-9\-])+\.)+([a-zA-Z\-])+))$")
     Private IPAddressPattern As New System.Text.RegularExpressions.Regex("^((2[0-4]\d|25[0-5]|[01]?\d\d?)\.){3}(2[0-4]\d|25[0-5]|[01]?\d\d?)$")
 
     Public Enum eCase
@@ -131,6 +131,7 @@ Public Class QUAVOTRA
 
     '=================================================================================================================================
     Protected Overrides Sub OnGotFocus(ByVal e As EventArgs)
+        MyBase.OnGotFocus(e)
         ' Selecting everything on focus makes typing replace the old value.
         Me.SelectionStart = 0
         Me.SelectionLength = Me.Text.Length
@@ -138,6 +139,7 @@ Public Class QUAVOTRA
 
     Public Event OnKeyDownCheck(ByVal KeyCode As Integer)
     Protected Overrides Sub OnKeyDown(ByVal e As System.Windows.Forms.KeyEventArgs)
+        MyBase.OnKeyDown(e)
         ' SendKeys moves focus to the next control in tab order. OnKeyDownCheck is still raised
         ' for every key, Enter included.
         If e.KeyCode = Keys.Return And mTabOnReturnKey Then
@@ -148,6 +150,7 @@ Public Class QUAVOTRA
     End Sub
 
     Protected Overrides Sub OnKeyPress(ByVal e As System.Windows.Forms.KeyPressEventArgs)
+        MyBase.OnKeyPress(e)
         ' Char 22 is what Ctrl+V produces in KeyPress, so marking it handled blocks keyboard
         ' paste.
         If Asc(e.KeyChar) = 22 Then e.Handled = True
@@ -199,9 +202,8 @@ Public Class QUAVOTRA
     End Sub
 
     ''' <summary>
-    ''' Required takes priority, so a required box skips the IP and e-mail checks. A blank required
-    ''' box or a bad e-mail throws from validation. A bad IP shows a message and keeps focus, and a
-    ''' blank IP passes.
+    ''' A blank required box, a bad IP or a bad e-mail shows a message and cancels validation; a
+    ''' required box that is filled is still checked for its format. A blank IP passes.
     ''' </summary>
     Protected Overrides Sub OnValidating(ByVal e As System.ComponentModel.CancelEventArgs)
         If mRequired Then
@@ -209,9 +211,11 @@ Public Class QUAVOTRA
                 If Trim(Me.Text) = "" Then
                     Throw New Exception("Cannot be left blank")
                 End If
-            Catch
-                Throw
+            Catch ex As Exception
+                MsgBox(ex.Message, MsgBoxStyle.Exclamation, "Message") : e.Cancel = True
             End Try
+        End If
+        If e.Cancel Then
         ElseIf DataType = MyStringType.IPadd Then
             Try
                 If IPAddressPattern.IsMatch(Me.Text) = False Then
@@ -226,7 +230,7 @@ Public Class QUAVOTRA
                     Throw New Exception("Improper EMail ID")
                 End If
             Catch
-                Throw
+                MsgBox("Invalid EMail ID", MsgBoxStyle.Exclamation, "Message") : e.Cancel = True
             End Try
         End If
         MyBase.OnValidating(e)
