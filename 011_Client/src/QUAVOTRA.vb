@@ -144,9 +144,10 @@ Public Class QUAVOTRA
     End Property
 
     ''' <summary>
-    ''' MyBase.OnGotFocus is not called, so GotFocus handlers are not raised.
+    ''' Selects the whole text, after the GotFocus handlers have run.
     ''' </summary>
     Protected Overrides Sub OnGotFocus(ByVal e As EventArgs)
+        MyBase.OnGotFocus(e)
         Me.SelectionStart = 0
         Me.SelectionLength = Me.Text.Length
     End Sub
@@ -154,8 +155,8 @@ Public Class QUAVOTRA
     Public Event OnKeyDownCheck As OnKeyDownCheckEventHandler
 
     Protected Overrides Sub OnKeyDown(ByVal e As KeyEventArgs)
-        ' Enter moves focus by sending a Tab. OnKeyDownCheck is still raised for every key, but
-        ' the base KeyDown event is not.
+        MyBase.OnKeyDown(e)
+        ' Enter moves focus by sending a Tab. OnKeyDownCheck is still raised for every key.
         If e.KeyCode = Keys.Enter And mTabOnReturnKey = True Then
             e.Handled = True
             SendKeys.Send("{tab}")
@@ -164,13 +165,14 @@ Public Class QUAVOTRA
     End Sub
 
     Protected Overrides Sub OnKeyPress(ByVal e As KeyPressEventArgs)
+        MyBase.OnKeyPress(e)
         ' Code 22 is Ctrl+V, so keyboard paste is blocked.
         If Asc(e.KeyChar) = 22 Then
             e.Handled = True
         End If
 
         ' Codes 26 and below, such as Backspace (8), pass through unfiltered. Case conversion runs
-        ' even when the character was rejected. The base KeyPress event is never raised.
+        ' even when the character was rejected.
         Select Case Asc(e.KeyChar)
             Case Is > 26
                 If (mDataType = MyStringType.AlphaNumeric) Then
@@ -219,7 +221,7 @@ Public Class QUAVOTRA
     End Sub
 
     ''' <summary>
-    ''' Only one check runs, and Required takes precedence over the IP and email checks. Blank and
+    ''' A required box that is filled is still checked for its IP or email format. Blank and
     ''' email failures show a message and set e.Cancel. An IP failure shows a message, refocuses
     ''' and sets e.Cancel, and empty IP text passes.
     ''' </summary>
@@ -234,6 +236,8 @@ Public Class QUAVOTRA
                 e.Cancel = True
             Finally
             End Try
+        End If
+        If e.Cancel Then
         ElseIf (Me.DataType = MyStringType.IPadd) Then
             Try
                 If Not (IPAddressPattern.IsMatch(Me.Text.ToString)) Then
