@@ -174,6 +174,7 @@ Public Class QUAVOTRA
     End Property
 
     Protected Overrides Sub OnGotFocus(ByVal e As System.EventArgs)
+        MyBase.OnGotFocus(e)
         Try
 
 
@@ -186,6 +187,7 @@ Public Class QUAVOTRA
     End Sub
 
     Protected Overrides Sub OnKeyDown(ByVal e As System.Windows.Forms.KeyEventArgs)
+        MyBase.OnKeyDown(e)
         Try
 
 
@@ -194,8 +196,7 @@ Public Class QUAVOTRA
                 e.Handled = True
                 SendKeys.Send("{tab}")
             End If
-            ' Raised for every key, Enter included. MyBase.OnKeyDown is not called, so the
-            ' standard KeyDown event does not fire for this control.
+            ' Raised for every key, Enter included.
             RaiseEvent OnKeyDownCheck(e.KeyCode)
         Catch ex As Exception
             ErrorLog(ex.StackTrace, ex.ToString)
@@ -203,6 +204,7 @@ Public Class QUAVOTRA
     End Sub
 
     Protected Overrides Sub OnKeyPress(ByVal e As System.Windows.Forms.KeyPressEventArgs)
+        MyBase.OnKeyPress(e)
         Try
 
 
@@ -268,7 +270,7 @@ Public Class QUAVOTRA
         Try
 
 
-            ' Required wins: when it is set, the IP and e-mail format checks are skipped.
+            ' A filled required box is still checked for its IP or e-mail format.
             If Me.mRequired Then
                 Try
                     If Trim(Me.Text) = "" Then
@@ -277,7 +279,8 @@ Public Class QUAVOTRA
                 Catch ex As Exception
                     Throw
                 End Try
-            ElseIf Me.DataType = MyStringType.IPadd Then
+            End If
+            If Me.DataType = MyStringType.IPadd Then
                 Try
                     If Not Me.IPAddressPattern.IsMatch(Me.Text) Then
                         Throw (New System.Exception("Improper IP Address"))
