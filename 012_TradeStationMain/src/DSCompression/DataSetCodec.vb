@@ -49,7 +49,7 @@ Public Class DataSetCodec
             End If
             Return ds
         Catch ex As Exception
-
+            ErrorLog(ex.StackTrace, ex.ToString)
         End Try
 
     End Function
@@ -70,7 +70,7 @@ Public Class DataSetCodec
                 End While
             End Using
         Catch ex As Exception
-
+            Throw
         End Try
 
     End Function
