@@ -11,7 +11,9 @@ Public Class MySecurity
             Dim Key() As Byte = Encoding.ASCII.GetBytes("KEY_PLACEHOLDER_24_BYTES")
             Dim Iv() As Byte = Encoding.ASCII.GetBytes("IV_PLACEHOLDER16")
             Dim cryptStream As New CryptoStream(New System.IO.MemoryStream(data, 0, data.Length), New RijndaelManaged().CreateDecryptor(Key, Iv), CryptoStreamMode.Read)
-            Return New ASCIIEncoding().GetBytes(New System.IO.StreamReader(cryptStream).ReadToEnd)
+            Dim plain As New System.IO.MemoryStream
+            cryptStream.CopyTo(plain)
+            Return plain.ToArray
         Catch ex As Exception
             ErrorLog(ex.StackTrace, ex.ToString)
         End Try
