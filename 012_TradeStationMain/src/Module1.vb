@@ -49,8 +49,9 @@ Public Class MySecurity
             Dim Crypto As New RijndaelManaged
             Dim cryptStream As CryptoStream
             cryptStream = New CryptoStream(mstream, Crypto.CreateDecryptor(Key, Iv), CryptoStreamMode.Read)
-            Dim reader As New System.IO.StreamReader(cryptStream)
-            Return New ASCIIEncoding().GetBytes(reader.ReadToEnd)
+            Dim plain As New System.IO.MemoryStream
+            cryptStream.CopyTo(plain)
+            Return plain.ToArray
         Catch ex As Exception
             Throw ex
         End Try
