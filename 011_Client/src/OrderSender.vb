@@ -167,6 +167,8 @@ Public Class OrderSender
                         FailedToSendOrder(LocalOrderID)
                         frmMDI.Write2MsgBoard("Failed to send. Reason: Due to connection fail, Application not able to place this order", True, ConfirmationType.TradeReject, cOrder.ClientCode)
                         frmMsg.ConfirmationsMess("Failed to send. Reason: Due to connection fail, Application not able to place this order", False, False)
+                    Else
+                        CreateAndSendCashOrder = True
                     End If
                 Else
                     If TCPWraper.IsServerConnected Then
@@ -174,6 +176,8 @@ Public Class OrderSender
                             FailedToSendOrder(LocalOrderID)
                             frmMDI.Write2MsgBoard("Failed to send. Reason: Due to connection fail, Application not able to place this order", True, ConfirmationType.TradeReject, cOrder.ClientCode)
                             frmMsg.ConfirmationsMess("Failed to send. Reason: Due to connection fail, Application not able to place this order", False, False)
+                        Else
+                            CreateAndSendCashOrder = True
                         End If
                     Else
                         FailedToSendOrder(LocalOrderID)
@@ -363,6 +367,8 @@ Public Class OrderSender
                         FailedToSendOrder(LocalOrderID)
                         frmMDI.Write2MsgBoard("Failed to send. Reason: Due to connection fail, Application not able to place this order", True, ConfirmationType.TradeReject, cOrder.ClientCode)
                         frmMsg.ConfirmationsMess("Failed to send. Reason: Due to connection fail, Application not able to place this order", False, False)
+                    Else
+                        CreateAndSendFOOrder = True
                     End If
 
                 Else
@@ -371,6 +377,8 @@ Public Class OrderSender
                             FailedToSendOrder(LocalOrderID)
                             frmMDI.Write2MsgBoard("Failed to send. Reason: Due to connection fail, Application not able to place this order", True, ConfirmationType.TradeReject, cOrder.ClientCode)
                             frmMsg.ConfirmationsMess("Failed to send. Reason: Due to connection fail, Application not able to place this order", False, False)
+                        Else
+                            CreateAndSendFOOrder = True
                         End If
                     Else
                         FailedToSendOrder(LocalOrderID)
@@ -513,6 +521,8 @@ Public Class OrderSender
                         FailedToSendOrder(LocalOrderID)
                         frmMDI.Write2MsgBoard("Failed to send. Reason: Due to connection fail, Application not able to place this order", True, ConfirmationType.TradeReject, cOrder.ClientCode)
                         frmMsg.ConfirmationsMess("Failed to send. Reason: Due to connection fail, Application not able to place this order", False, False)
+                    Else
+                        CreateAndSendCommOrder = True
                     End If
                 Else
                     If TCPWraper.IsServerConnected Then
@@ -520,6 +530,8 @@ Public Class OrderSender
                             FailedToSendOrder(LocalOrderID)
                             frmMDI.Write2MsgBoard("Failed to send. Reason: Due to connection fail, Application not able to place this order", True, ConfirmationType.TradeReject, cOrder.ClientCode)
                             frmMsg.ConfirmationsMess("Failed to send. Reason: Due to connection fail, Application not able to place this order", False, False)
+                        Else
+                            CreateAndSendCommOrder = True
                         End If
                     Else
                         FailedToSendOrder(LocalOrderID)
