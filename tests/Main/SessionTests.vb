@@ -194,6 +194,15 @@ Public Class SessionTests
         Assert.Null(frmLogin)
     End Sub
 
+    ' A reply with non-ASCII text in its UTF-8 XML decrypts to the very bytes the server encrypted.
+    <Fact>
+    Public Sub DecryptKeepsTheUtf8OfAReply()
+        Dim plain() As Byte = Text.Encoding.UTF8.GetBytes("<Msg>Caf" & ChrW(&HE9) & " " & ChrW(&H20B9) & "</Msg>")
+        Dim enc() As Byte = Nothing
+        MySecurity.Encrypt(plain, enc)
+        Assert.Equal(plain, MySecurity.Decrypt(enc))
+    End Sub
+
     ' Forgot MPIN after the TOTP asks OTP and date of birth, then sets the new PIN twice.
     <Fact>
     Public Sub ForgotMpinSetsANewPin()
