@@ -310,7 +310,7 @@ Partial Public Class frmMFReport
                     End If
 
                     lblHoldingWait.Width = 30
-                    lblOrderWait.Height = 40
+                    lblHoldingWait.Height = 40
                     lblHoldingWait.Name = "Wait"
                     lblHoldingWait.BringToFront()
                     grHoldings.SendToBack()
@@ -1715,7 +1715,7 @@ Partial Public Class frmMFReport
 
                     sNSETurn = ""
                 End If
-                Dim ScripSeries As String = drFor(0)("Series")
+                Dim ScripSeries As String = If(drFor.GetUpperBound(0) >= 0, drFor(0)("Series"), "")
 
                 ' sNSETurn always ends as "Z" here before it reaches
                 ' CheckValidModifyOrCancelOrder.
@@ -1736,7 +1736,7 @@ Partial Public Class frmMFReport
                 ' The NAV date in the scheme master is seconds since 1980. It is shown as
                 ' ddMMMyyyy: two-digit day, month abbreviation and four-digit year with no
                 ' separators.
-                Dim sNavDate As String = Format(MyFunc.SecondsFrom1980ToDt(drFor(0)("NAVDate")), "ddMMMyyyy")
+                Dim sNavDate As String = If(drFor.GetUpperBound(0) >= 0, Format(MyFunc.SecondsFrom1980ToDt(drFor(0)("NAVDate")), "ddMMMyyyy"), "")
 
                 If (rowGrid.Cells(m_Status).Value = OrdStatusAHPlaced) Or
                         (rowGrid.Cells(m_Status).Value = OrdStatusAHModified) Then
