@@ -68,7 +68,7 @@ Public Class XMLHandler
             With xmlWriter
                 .Indentation = 4
                 .IndentChar = CChar(" ")
-                .Formatting = xmlWriter.Indentation
+                .Formatting = Formatting.Indented
 
                 .WriteStartDocument()
                 .WriteStartElement("GroupHeaderMaster")
@@ -118,7 +118,7 @@ Public Class XMLHandler
             With xmlWriter
                 .Indentation = 4
                 .IndentChar = CChar(" ")
-                .Formatting = xmlWriter.Indentation
+                .Formatting = Formatting.Indented
 
                 .WriteStartDocument()
                 .WriteStartElement("GroupMaster")
@@ -154,7 +154,7 @@ Public Class XMLHandler
         Try
             xmlWriter.Indentation = 4
             xmlWriter.IndentChar = CChar(" ")
-            xmlWriter.Formatting = xmlWriter.Indentation
+            xmlWriter.Formatting = Formatting.Indented
 
             With xmlWriter
                 .WriteStartDocument()
@@ -197,7 +197,7 @@ Public Class XMLHandler
             With xmlWriter
                 .Indentation = 4
                 .IndentChar = CChar(" ")
-                .Formatting = xmlWriter.Indentation
+                .Formatting = Formatting.Indented
 
                 .WriteStartDocument()
                 .WriteStartElement("GroupDetail")
