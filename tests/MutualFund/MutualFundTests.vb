@@ -35,6 +35,38 @@ Public Class MutualFundTests
         Assert.Equal(2, xml.ReadFromUserDefineGroupDetails().Tables(0).Select("GroupName='G1' AND ClientCode='C1'").Length)
     End Sub
 
+    ' New Scheme in the group explorer: a scheme picked ("code,exch") for a user group is added to
+    ' the group and listed.
+    <Fact>
+    Public Sub GroupExplorerAddsThePickedScheme()
+        LoadSchemeMaster()
+        Dim saved() As DataSet = {Module1.g_DSGHMaster, Module1.g_DSGroupMaster, Module1.g_DSGroupDetailsMF, Module1.g_DSUserDefineDetailMF}
+        Module1.g_OrderRequestCode = "C7"
+        Dim Table = Function(cols As String, row() As Object)
+                        Dim ds As New DataSet, t As DataTable = ds.Tables.Add()
+                        For Each c As String In cols.Split(","c) : t.Columns.Add(c) : Next
+                        If row IsNot Nothing Then t.Rows.Add(row)
+                        Return ds
+                    End Function
+        Try
+            Module1.g_DSGHMaster = New DataSet
+            Module1.g_DSGroupMaster = Table("HeaderID,GroupName,ClientCode", {"0", "PICKS", "C7"})
+            Module1.g_DSGroupDetailsMF = Table("ClientCode,GroupName,SchemeCode,AddDate", Nothing)
+            Module1.g_DSUserDefineDetailMF = Table("ClientCode,GroupName,SchemeCode,AddDate", {"C7", "OTHER", "202,B", ""})
+            Using ge As New frmGroupExplore
+                ge.Show()
+                Dim tv As TreeView = CType(ge.Controls.Find("TV1", True)(0), TreeView)
+                tv.SelectedNode = tv.Nodes(0).Nodes(0)
+                ge.GetType.GetMethod("objAddSchemeCode1_AddScheme", Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance).Invoke(ge, {New ArrayList From {"101,N"}, CShort(0)})
+                Assert.Equal(1, Module1.g_DSUserDefineDetailMF.Tables(0).Select("GroupName='PICKS' AND SchemeCode='101,N'").Length)
+                Dim lv As ListView = CType(ge.Controls.Find("ListView1", True)(0), ListView)
+                Assert.Equal({"101"}, lv.Items.Cast(Of ListViewItem).Select(Function(i) i.Text))
+            End Using
+        Finally
+            Module1.g_DSGHMaster = saved(0) : Module1.g_DSGroupMaster = saved(1) : Module1.g_DSGroupDetailsMF = saved(2) : Module1.g_DSUserDefineDetailMF = saved(3)
+        End Try
+    End Sub
+
     ' A fresh purchase below the scheme's minimum, or with no amount, is refused; a good one passes.
     <Theory>
     <InlineData(0, False)>
