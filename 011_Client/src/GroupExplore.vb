@@ -259,7 +259,9 @@ Public Class GroupExplore
                 lt = ListView1.SelectedItems
                 ' The drop handler reads lt, not the dragged item passed here. So every selected
                 ' item moves, not only the one under the mouse.
+                CheckClick = False
                 Me.DoDragDrop(e.Item, DragDropEffects.Move)
+                CheckClick = True
             End If
         Catch exp As Exception
             ErrorLog(exp.StackTrace, exp.ToString)
@@ -285,7 +287,9 @@ Public Class GroupExplore
         Try
             If e.Button = MouseButtons.Left Then
                 lt = ListView2.SelectedItems
+                CheckClick = False
                 Me.DoDragDrop(e.Item, DragDropEffects.Move)
+                CheckClick = True
             End If
         Catch exp As Exception
             ErrorLog(exp.StackTrace, exp.ToString)
@@ -867,7 +871,7 @@ Public Class GroupExplore
         Dim myRowScrip As DataRow()
         Try
 
-            sSQL = "GroupName='" & sGroupName & "'"
+            sSQL = "GroupName='" & sGroupName.Replace("'", "''") & "'"
             sSQL = sSQL & " AND (ClientCode = 'ALL' OR ClientCode = '" & g_OrderRequestCode & "')"
             myRowDet = GetDataRow(g_DSGroupDetails, sSQL)
 
