@@ -273,7 +273,9 @@ Public Class GroupExplore
         Try
             If e.Button = MouseButtons.Left Then
                 lt = ListView1.SelectedItems
+                CheckClick = False
                 Me.DoDragDrop(e.Item, DragDropEffects.Move)
+                CheckClick = True
             End If
         Catch ex As Exception
             ErrorLog(ex.StackTrace, ex.ToString)
@@ -298,7 +300,9 @@ Public Class GroupExplore
         Try
             If e.Button = MouseButtons.Left Then
                 lt = ListView2.SelectedItems
+                CheckClick = False
                 Me.DoDragDrop(e.Item, DragDropEffects.Move)
+                CheckClick = True
             End If
         Catch ex As Exception
             ErrorLog(ex.StackTrace, ex.ToString)
@@ -948,7 +952,7 @@ Public Class GroupExplore
         Dim OScripData As New ScripMasterForHashTbl
         Try
 
-            sCriteria = "GroupName='" & sGroupName & "'"
+            sCriteria = "GroupName='" & sGroupName.Replace("'", "''") & "'"
             sCriteria = sCriteria & " AND (ClientCode = 'ALL' OR ClientCode = '" & g_OrderRequestCode & "')"
             drGD = GetDataRow(g_DSGroupDetails, sCriteria, "")
             PrepareListView()
