@@ -177,7 +177,7 @@ Public Class XMLHandler
                 ' Sets format Properties
                 .Indentation = 4            ' Number of indent characters
                 .IndentChar = " "c          ' Type of indent character
-                .Formatting = CType(.Indentation, Formatting)   ' Text format style
+                .Formatting = Formatting.Indented   ' Text format style
 
                 'Start the XML Document
                 .WriteStartDocument()
@@ -235,7 +235,7 @@ Public Class XMLHandler
                 ' Sets format Properties
                 .Indentation = 4            ' Number of indent characters
                 .IndentChar = " "c          ' Type of indent character
-                .Formatting = CType(.Indentation, Formatting)   ' Text format style
+                .Formatting = Formatting.Indented   ' Text format style
 
                 'Start the XML Document
                 .WriteStartDocument()
@@ -318,7 +318,7 @@ Public Class XMLHandler
                 ' Sets format Properties
                 .Indentation = 4            ' Number of indent characters
                 .IndentChar = " "c          ' Type of indent character
-                .Formatting = CType(.Indentation, Formatting)   ' Text format style
+                .Formatting = Formatting.Indented   ' Text format style
 
                 'Start the XML Document
                 .WriteStartDocument()
@@ -377,7 +377,7 @@ Public Class XMLHandler
                 ' Sets format Properties
                 .Indentation = 4            ' Number of indent characters
                 .IndentChar = " "c          ' Type of indent character
-                .Formatting = CType(.Indentation, Formatting)   ' Text format style
+                .Formatting = Formatting.Indented   ' Text format style
 
                 'Start the XML Document
                 .WriteStartDocument()
@@ -424,7 +424,7 @@ Public Class XMLHandler
                 ' Sets format Properties
                 .Indentation = 4            ' Number of indent characters
                 .IndentChar = " "c          ' Type of indent character
-                .Formatting = CType(.Indentation, Formatting)   ' Text format style
+                .Formatting = Formatting.Indented   ' Text format style
 
                 'Start the XML Document
                 .WriteStartDocument()
@@ -472,7 +472,7 @@ Public Class XMLHandler
                 ' Sets format Properties
                 .Indentation = 4            ' Number of indent characters
                 .IndentChar = " "c          ' Type of indent character
-                .Formatting = CType(.Indentation, Formatting)   ' Text format style
+                .Formatting = Formatting.Indented   ' Text format style
 
                 'Start the XML Document
                 .WriteStartDocument()
@@ -517,7 +517,7 @@ Public Class XMLHandler
                 ' Sets format Properties
                 .Indentation = 4            ' Number of indent characters
                 .IndentChar = " "c          ' Type of indent character
-                .Formatting = CType(.Indentation, Formatting)   ' Text format style
+                .Formatting = Formatting.Indented   ' Text format style
 
                 'Start the XML Document
                 .WriteStartDocument()
@@ -595,7 +595,7 @@ Public Class XMLHandler
                 ' Sets format Properties
                 .Indentation = 4            ' Number of indent characters
                 .IndentChar = " "c          ' Type of indent character
-                .Formatting = CType(.Indentation, Formatting)   ' Text format style
+                .Formatting = Formatting.Indented   ' Text format style
 
                 'Start the XML Document
                 .WriteStartDocument()
