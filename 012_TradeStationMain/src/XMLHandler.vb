@@ -360,7 +360,7 @@ Public Class XMLHandler
             With ObjXML
                 .Indentation = 4
                 .IndentChar = Chr(32)
-                .Formatting = .Indentation
+                .Formatting = Formatting.Indented
                 With ObjXML
                     .WriteStartDocument()
                     .WriteStartElement("ActivityLog")
@@ -427,7 +427,7 @@ Public Class XMLHandler
             With ObjXML
                 .Indentation = 4
                 .IndentChar = Chr(32)
-                .Formatting = .Indentation
+                .Formatting = Formatting.Indented
                 .WriteStartDocument()
                 .WriteStartElement("PriceAlert")
                 ' As a Short, i caps the list at 32767 fields, which is 2520 whole alerts.
@@ -487,7 +487,7 @@ Public Class XMLHandler
             With ObjXML1
                 .Indentation = 4
                 .IndentChar = Chr(32)
-                .Formatting = .Indentation
+                .Formatting = Formatting.Indented
                 .WriteStartDocument()
                 .WriteStartElement("GroupHeaderMaster")
                 Dim i As Integer
@@ -534,7 +534,7 @@ Public Class XMLHandler
             With ObjXML
                 .Indentation = 4
                 .IndentChar = Chr(32)
-                .Formatting = .Indentation
+                .Formatting = Formatting.Indented
                 .WriteStartDocument()
                 .WriteStartElement("GroupMaster")
                 Dim i As Integer
@@ -571,7 +571,7 @@ Public Class XMLHandler
             With ObjXML
                 .Indentation = 4
                 .IndentChar = Chr(32)
-                .Formatting = .Indentation
+                .Formatting = Formatting.Indented
                 With ObjXML
                     .WriteStartDocument()
                     .WriteStartElement("MaxValue")
@@ -615,7 +615,7 @@ Public Class XMLHandler
             With ObjXML
                 .Indentation = 4
                 .IndentChar = Chr(32)
-                .Formatting = .Indentation
+                .Formatting = Formatting.Indented
                 .WriteStartDocument()
                 .WriteStartElement("GroupDetail")
                 Dim i As Integer
