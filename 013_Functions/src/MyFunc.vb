@@ -237,16 +237,16 @@ Public Class MyFunc
 
     Public Shared Function CompressFile(ByVal sFile As String) As Byte()
         Try
-            Dim sInFile As New System.IO.FileStream(sFile, IO.FileMode.Open, IO.FileAccess.Read, IO.FileShare.Read)
-            ' The buffer is sized to the whole file, and one Read is expected to fill it.
-            ' Otherwise the exception makes the function return Nothing.
-            Dim buffer(sInFile.Length - 1) As Byte
-            Dim count As Integer = sInFile.Read(buffer, 0, buffer.Length())
-            If count <> buffer.Length() Then
-                sInFile.Close()
-                Throw New Exception("Test Failed: Unable to read data from file")
-            End If
-            sInFile.Close()
+            Dim buffer() As Byte
+            Using sInFile As New System.IO.FileStream(sFile, IO.FileMode.Open, IO.FileAccess.Read, IO.FileShare.Read)
+                ' The buffer is sized to the whole file, and one Read is expected to fill it.
+                ' Otherwise the exception makes the function return Nothing.
+                ReDim buffer(sInFile.Length - 1)
+                Dim count As Integer = sInFile.Read(buffer, 0, buffer.Length())
+                If count <> buffer.Length() Then
+                    Throw New Exception("Test Failed: Unable to read data from file")
+                End If
+            End Using
 
             Dim ms As New System.IO.MemoryStream()
             ' Passing True leaves ms open, so closing the GZip stream writes its trailer into ms.
@@ -256,6 +256,7 @@ Public Class MyFunc
             ' ToArray returns only the ms.Length bytes written, not the spare capacity.
             Return ms.ToArray()
         Catch ex As Exception
+            ErrorLog(ex.StackTrace, ex.ToString)
         End Try
     End Function
 
@@ -329,7 +330,7 @@ Public Class MyFunc
 
                 ' If we've reached the end of the buffer, check to see if there's
                 ' any more information
-                If read = buffer.Length() Then
+                If read = buffer.Length() AndAlso stream.DataAvailable Then
                     Dim nextByte As Integer = stream.ReadByte()
 
                     ' End of stream? If so, we're done
@@ -354,10 +355,11 @@ Public Class MyFunc
 
             ' Buffers are done. Copy the bytes read and return
 
-            Dim ret As Byte() = New Byte(read) {}
+            Dim ret As Byte() = New Byte(read - 1) {}
             Array.Copy(buffer, ret, read)
             Return ret
         Catch ex As Exception
+            ErrorLog(ex.StackTrace, ex.ToString)
         End Try
     End Function
 
@@ -393,6 +395,7 @@ Public Class MyFunc
             End Using
             Return sConn
         Catch ex As Exception
+            ErrorLog(ex.StackTrace, ex.ToString)
         End Try
     End Function
 
