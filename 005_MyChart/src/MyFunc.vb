@@ -198,14 +198,14 @@ Public Class MyFunc
 
     Public Shared Function CompressFile(ByVal sFile As String) As Byte()
         Try
-            Dim fileInputStream As FileStream = New FileStream(sFile, FileMode.Open, FileAccess.Read, FileShare.Read)
-            Dim buffer(fileInputStream.Length - 1) As Byte
-            Dim bytesRead As Integer = fileInputStream.Read(buffer, 0, buffer.Length)
-            If bytesRead <> buffer.Length Then
-                fileInputStream.Close()
-                Throw (New System.Exception("Test Failed: Unable to read data from file"))
-            End If
-            fileInputStream.Close()
+            Dim buffer() As Byte
+            Using fileInputStream As FileStream = New FileStream(sFile, FileMode.Open, FileAccess.Read, FileShare.Read)
+                ReDim buffer(fileInputStream.Length - 1)
+                Dim bytesRead As Integer = fileInputStream.Read(buffer, 0, buffer.Length)
+                If bytesRead <> buffer.Length Then
+                    Throw (New System.Exception("Test Failed: Unable to read data from file"))
+                End If
+            End Using
             Dim memoryOutputStream As MemoryStream = New MemoryStream()
             ' leaveOpen is True so the memory stream stays usable after the gzip stream is closed.
             ' Closing it flushes the gzip trailer.
@@ -214,6 +214,7 @@ Public Class MyFunc
             gzipOutputStream.Close()
             Return memoryOutputStream.ToArray
         Catch ex As Exception
+            MyFileIO.ErrorLog("CompressFile: " & ex.ToString)
         End Try
     End Function
 
@@ -297,6 +298,7 @@ Public Class MyFunc
             Array.Copy(buffer, returnBuffer, read)
             Return returnBuffer
         Catch ex As Exception
+            MyFileIO.ErrorLog("ReadFully: " & ex.ToString)
         End Try
     End Function
     ''' <summary>
@@ -326,7 +328,7 @@ Public Class MyFunc
             End Using
             Return sReturn
         Catch ex As Exception
-
+            MyFileIO.ErrorLog("GetConnectionString: " & ex.ToString)
         End Try
     End Function
     Public Shared Function UdlValue(ByVal sUDL As String, ByVal sParam As String) As String
