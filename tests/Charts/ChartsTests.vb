@@ -82,6 +82,22 @@ Public Class ChartsTests
         Assert.Equal({0.0, 0, 11, 13, 15}, Enumerable.Range(1, 5).Select(Function(i) ma.getValue("A", i)))
     End Sub
 
+    ' A straight line of closes is forecast on the line itself: the intercept is taken at the
+    ' window's mean x, (n + 1) / 2, here 2.5 for 4 periods.
+    <Fact>
+    Public Sub TimeSeriesForecastOfAStraightLineIsTheLine()
+        Dim file As String = IO.Path.GetTempFileName()
+        FileOpen(1, file, OpenMode.Output)
+        For Each c In {10, 12, 14, 16, 18}
+            Print(1, "03/02/2026," & c & ",", c & "," & c & "," & c & ",100" & vbCr)
+        Next
+        FileClose(1)
+        Dim db As New TASDK.Database
+        db.OpenDatabase(file, ",")
+        Dim tsf As TASDK.RecordSet = New TASDK.LinearRegression().TimeSeriesForecast(db, db.getRecordset.getField("Close"), 4, "F")
+        Assert.Equal({0.0, 0, 0, 16, 18}, Enumerable.Range(1, 5).Select(Function(i) tsf.getValue("F", i)))
+    End Sub
+
     <Fact>
     Public Sub MyChartOpensAnIntradayChartFromTickBytes()
         ' Parsed as the host's CreateChart1 does: header, then one Tick_Data after another.
