@@ -101,4 +101,38 @@ Public Class SecurityQuestionsTests
         If verified Then Assert.True(result) Else Assert.False(result.HasValue)
     End Sub
 
+    ' One question only: Submit is offered at once, and the right answer verifies the client.
+    <Fact>
+    Public Sub DialogWithOneQuestionOffersSubmit()
+        Dim ds As New DataSet("Question")
+        Dim q = ds.Tables.Add("Q")
+        For Each c As String In {"ID", "Question", "Answer", "Option1", "Option2", "Option3", "ClientCode"}
+            q.Columns.Add(c)
+        Next
+        q.Rows.Add("1", "Colour?", "Blue", "Red", "Green", "Black", "C1")
+        Dim url As String = ""
+        Dim svc = StartService(ds, url)
+        Dim result As Boolean? = Nothing
+        Threading.SynchronizationContext.SetSynchronizationContext(New WindowsFormsSynchronizationContext())
+        Dim closer As New Timer With {.Interval = 50, .Enabled = True}
+        AddHandler closer.Tick, Sub()
+                                    For Each f As Form In Application.OpenForms.Cast(Of Form).ToArray()
+                                        If f.GetType().Name.Contains("MessageBox") Then f.Close()
+                                    Next
+                                End Sub
+        Dim dlg As New ZalteRix.SecurityQuestions
+        AddHandler dlg.ValidateClient, Sub(code, ok) result = ok
+        dlg.TLVerifiedCli = New Hashtable
+        dlg.Show()
+        dlg.WebRefTL.Url = url
+        dlg.Controls.Find("txtClientCode", True)(0).Text = "CONE"
+        CType(dlg.Controls.Find("btnClientcode", True)(0), Button).PerformClick()
+        WaitFor(Function() dlg.Controls.Find("lblQuestions", True)(0).Text = "Colour?")
+        Choose(dlg, "Blue")
+        CType(dlg.Controls.Find("btnsubmit", True)(0), Button).PerformClick()
+        WaitFor(Function() result.HasValue)
+        svc.Stop()
+        Assert.True(result)
+    End Sub
+
 End Class
