@@ -152,17 +152,7 @@ Partial Public Class TcpReceiver
             End If
             If SendConf Then
                 ' The same confirmation text arriving again is not shown twice.
-                SyncLock (g_arrConQueue)
-                    If g_arrConQueue.IndexOf(Trim(WMsg.ToString)) >= 0 Then SendConf = False
-                    If SendConf AndAlso Not IsOrderSquareOff Then
-                        g_arrConQueue.Add(WMsg.ToString)
-                        ' The oldest entry is dropped once the count reaches 50, so the queue
-                        ' holds at most 49 entries after each add.
-                        If g_arrConQueue.Count >= 50 Then
-                            g_arrConQueue.RemoveAt(0)
-                        End If
-                    End If
-                End SyncLock
+                SendConf = IsNewConfirmation(WMsg.ToString, Not IsOrderSquareOff, WMsg.ToString)
                 If SendConf Then
                     ' The channel marker is appended only after the text is queued. The duplicate
                     ' check therefore ignores which channel the reply came by. One dot means
@@ -362,15 +352,7 @@ Partial Public Class TcpReceiver
             End If
 
             If SendConf Then
-                SyncLock (g_arrConQueue)
-                    If g_arrConQueue.IndexOf(Trim(WMsg.ToString)) >= 0 Then SendConf = False
-                    If SendConf Then
-                        g_arrConQueue.Add(Trim(WMsg.ToString))
-                        If g_arrConQueue.Count >= 50 Then
-                            g_arrConQueue.RemoveAt(0)
-                        End If
-                    End If
-                End SyncLock
+                SendConf = IsNewConfirmation(WMsg.ToString)
                 If SendConf Then
                     If p_MessageSource = ByteResSource.Broadcast Then
                         WMsg.Append(" .")

@@ -235,20 +235,9 @@ Partial Public Class TcpReceiver
                 ' The repeat check compares the text before the source dots are added below, so
                 ' one confirmation arriving over several channels is shown only once; the order
                 ' grid has already been updated above even when this exits.
-                SyncLock g_arrConQueue
-                    If g_arrConQueue.IndexOf(Trim(Msg.ToString)) >= 0 Then Exit Sub
-                    ' Exchange rejects are never queued, so a repeated reject passes the repeat check
-                    ' and is shown again.
-                    If IsExchRej = False Then
-
-
-                        g_arrConQueue.Add(Msg.ToString)
-                        ' The oldest entry is dropped once the queue reaches 50, so it holds at
-                        ' most 49 recent messages after each add.
-                        If g_arrConQueue.Count >= 50 Then g_arrConQueue.RemoveAt(0)
-
-                    End If
-                End SyncLock
+                ' Exchange rejects are never queued, so a repeated reject passes the repeat check
+                ' and is shown again.
+                If Not IsNewConfirmation(Msg.ToString, IsExchRej = False, Msg.ToString) Then Exit Sub
 
                 ' The trailing dots mark the source (one for Broadcast up to four for Web) and
                 ' must stay after the enqueue, or identical messages from different sources would

@@ -199,18 +199,7 @@ Partial Public Class TcpReceiver
                 ' The duplicate check uses the trimmed text before the source dots are added. A
                 ' confirmation that arrives over both TCP and UDP is therefore shown and logged
                 ' only once. A repeat also skips the -7 transfer below.
-                Dim bNewConf As Boolean
-                SyncLock (g_arrConQueue)
-                    bNewConf = (g_arrConQueue.IndexOf(Trim(ConformationMessage)) < 0)
-                    If bNewConf AndAlso byNowChek = False Then
-                        g_arrConQueue.Add(Trim(ConformationMessage))
-                        ' The oldest entry is dropped when the count reaches 50, so the queue
-                        ' holds at most 49 messages.
-                        If (g_arrConQueue.Count >= 50) Then
-                            g_arrConQueue.RemoveAt(0)
-                        End If
-                    End If
-                End SyncLock
+                Dim bNewConf As Boolean = IsNewConfirmation(ConformationMessage, byNowChek = False)
                 If bNewConf Then
                     ' The trailing dots mark the source: Broadcast " .", TCP "..", UDP "...", Web
                     ' "....".

@@ -87,20 +87,7 @@ Partial Public Class TcpReceiver
                 ' The check and the queue entry use the text before the source suffix is added.
                 ' The same reply arriving over both TCP and UDP therefore matches and is shown
                 ' only once.
-                Dim bIsNewMsg As Boolean = False
-                SyncLock (g_arrConQueue)
-                    If (g_arrConQueue.IndexOf(Trim(sConfirmationMsg)) < 0) Then
-                        bIsNewMsg = True
-                        If NoPrint = False Then
-                            g_arrConQueue.Add(Trim(sConfirmationMsg))
-                            ' The oldest entry is dropped once the count reaches 50, so the queue
-                            ' holds at most 49 recent messages.
-                            If (g_arrConQueue.Count >= 50) Then
-                                g_arrConQueue.RemoveAt(0)
-                            End If
-                        End If
-                    End If
-                End SyncLock
+                Dim bIsNewMsg As Boolean = IsNewConfirmation(sConfirmationMsg, NoPrint = False)
                 If bIsNewMsg Then
                     ' The trailing dots mark which channel delivered the reply: Broadcast " .",
                     ' TCP "..", UDP "...", Web "....".

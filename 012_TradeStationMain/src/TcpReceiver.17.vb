@@ -144,16 +144,7 @@ Partial Public Class TcpReceiver
                 ' The duplicate check runs before the source marker is added, and the queue stores
                 ' the unmarked text. The same confirmation arriving from a second source is
                 ' therefore not shown again.
-                Dim bNewConf As Boolean
-                SyncLock g_arrConQueue
-                    bNewConf = g_arrConQueue.IndexOf(Trim(strMessage.ToString)) < 0
-                    If bNewConf AndAlso blnSquareOff = False Then
-                        g_arrConQueue.Add(strMessage.ToString)
-                        ' Trimming after the add keeps at most 49 entries, dropping the oldest
-                        ' first.
-                        If g_arrConQueue.Count >= 50 Then g_arrConQueue.RemoveAt(0)
-                    End If
-                End SyncLock
+                Dim bNewConf As Boolean = IsNewConfirmation(strMessage.ToString, blnSquareOff = False, strMessage.ToString)
                 If bNewConf Then
                     ' The trailing dots show which channel delivered the response: Broadcast one,
                     ' InterActive two, UDP three, Web four.

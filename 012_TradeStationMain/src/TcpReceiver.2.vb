@@ -278,16 +278,7 @@ Partial Public Class TcpReceiver
 
                     ' The queue suppresses repeats of a message already shown. Once it reaches 50
                     ' entries the oldest one is dropped, so it holds at most 49.
-                    SyncLock g_arrConQueue
-                        If g_arrConQueue.IndexOf(Trim(p_Message)) >= 0 Then IsAllow = False
-                        If IsAllow = True Then
-                            g_arrConQueue.Add(Trim(p_Message))
-                            If g_arrConQueue.Count >= 50 Then
-                                g_arrConQueue.RemoveAt(0)
-                            End If
-                        End If
-                    End SyncLock
-                    If IsAllow = True Then
+                    If IsAllow = True AndAlso IsNewConfirmation(p_Message) Then
                         frmMDI.ConfirmationsMess(p_Message, False)
                         frmMDI.Write2MsgBoard(p_Message, p_ClientCode)
                     End If
@@ -332,16 +323,7 @@ Partial Public Class TcpReceiver
                         IsAllow = False
                     End If
 
-                    SyncLock g_arrConQueue
-                        If g_arrConQueue.IndexOf(Trim(p_Message)) >= 0 Then IsAllow = False
-                        If IsAllow = True Then
-                            g_arrConQueue.Add(Trim(p_Message))
-                            If g_arrConQueue.Count >= 50 Then
-                                g_arrConQueue.RemoveAt(0)
-                            End If
-                        End If
-                    End SyncLock
-                    If IsAllow = True Then
+                    If IsAllow = True AndAlso IsNewConfirmation(p_Message) Then
                         frmMDI.ConfirmationsMess(p_Message, False)
                         frmMDI.Write2MsgBoard(p_Message, p_ClientCode)
                     End If

@@ -382,14 +382,7 @@ Partial Public Class TcpReceiver
                 ' The queue is trimmed once it reaches 50, so it holds at most 49 recent texts. A
                 ' repeat still updates the stored rows above; only the alert and board entry are
                 ' skipped.
-                Dim IsNewConf As Boolean = False
-                SyncLock (g_arrConQueue)
-                    If g_arrConQueue.IndexOf(Trim(Msg.ToString)) < 0 Then
-                        g_arrConQueue.Add(Msg.ToString.Trim)
-                        If g_arrConQueue.Count >= 50 Then g_arrConQueue.RemoveAt(0)
-                        IsNewConf = True
-                    End If
-                End SyncLock
+                Dim IsNewConf As Boolean = IsNewConfirmation(Msg.ToString)
                 If IsNewConf Then
 
                     ' The dots are appended after the text is queued, so the duplicate check

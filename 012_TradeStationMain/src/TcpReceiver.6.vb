@@ -235,11 +235,7 @@ Partial Public Class TcpReceiver
             ' The check uses the text before the source dots are added, so the same fill arriving
             ' by broadcast, TCP, UDP and web is shown once. A repeat exits here and skips the
             ' beep, the display and the reports update.
-            SyncLock g_arrConQueue
-                If g_arrConQueue.IndexOf(Trim(strconfTrade)) >= 0 Then Exit Sub
-                g_arrConQueue.Add(Trim(strconfTrade))
-                If g_arrConQueue.Count >= 50 Then g_arrConQueue.RemoveAt(0)
-            End SyncLock
+            If Not IsNewConfirmation(strconfTrade) Then Exit Sub
 
             ' The dots record where the fill came from: " ." for broadcast, ".." for TCP, "..."
             ' for UDP and "...." for web.
@@ -479,11 +475,7 @@ Partial Public Class TcpReceiver
 
             ' The check uses the text before the source dots are added, so the same fill arriving
             ' by several channels is shown once.
-            SyncLock g_arrConQueue
-                If g_arrConQueue.IndexOf(Trim(strconfTrade)) >= 0 Then Exit Sub
-                g_arrConQueue.Add(Trim(strconfTrade))
-                If g_arrConQueue.Count >= 50 Then g_arrConQueue.RemoveAt(0)
-            End SyncLock
+            If Not IsNewConfirmation(strconfTrade) Then Exit Sub
 
             If p_MessageSource = TcpReceiver.ByteResSource.Broadcast Then
                 strconfTrade = strconfTrade & " ."

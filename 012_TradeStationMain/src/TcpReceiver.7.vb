@@ -161,11 +161,7 @@ Partial Public Class TcpReceiver
             Conf = Conf & " " & loc_Exchange & " Order ID: " & ExchOrdID
             ' If an identical confirmation is already queued, it is neither queued nor shown
             ' again.
-            SyncLock g_arrConQueue
-                If g_arrConQueue.IndexOf(Trim(Conf)) >= 0 Then GoTo L2
-                g_arrConQueue.Add(Trim(Conf))
-                If g_arrConQueue.Count >= 50 Then g_arrConQueue.RemoveAt(0)
-            End SyncLock
+            If Not IsNewConfirmation(Conf) Then GoTo L2
             frmMDI.ConfirmationsMess(Conf, False)
             frmMDI.Write2MsgBoard(Conf, loc_Account)
 

@@ -252,20 +252,7 @@ Partial Public Class TcpReceiver
             ' The duplicate check runs on the text before the source dots are appended. Because of
             ' this, the same confirmation arriving from Broadcast, UDP, Web and another database
             ' is shown only once.
-            Dim blnShowConfirmation As Boolean = False
-            SyncLock g_arrConQueue
-                If blnIsUserRoleClient AndAlso g_arrConQueue.IndexOf(Trim(strWTUser.ToString)) < 0 Then
-                    blnShowConfirmation = True
-                    If Not blnNoStrToAdd Then
-                        g_arrConQueue.Add(strWTUser.ToString())
-                        ' Adding the 50th entry drops the oldest one, so the queue holds at most
-                        ' 49 recent messages between calls.
-                        If g_arrConQueue.Count >= 50 Then
-                            g_arrConQueue.RemoveAt(0)
-                        End If
-                    End If
-                End If
-            End SyncLock
+            Dim blnShowConfirmation As Boolean = blnIsUserRoleClient AndAlso IsNewConfirmation(strWTUser.ToString, Not blnNoStrToAdd, strWTUser.ToString())
             If blnShowConfirmation Then
 
                 ' The suffix marks where the message came from: Broadcast " .", OtherDB "..", UDP
@@ -452,18 +439,7 @@ Partial Public Class TcpReceiver
                 fReports.AddRecordInOrderGrid(drBucket(0), True, 0, iBrokerIDForDayCorrection, iLocalID)
             End If
 
-            Dim blnShowConfirmation As Boolean = False
-            SyncLock g_arrConQueue
-                If blnIsUserRoleClient AndAlso g_arrConQueue.IndexOf(Trim(strWTUser.ToString)) < 0 Then
-                    blnShowConfirmation = True
-                    If Not blnNoStrToAdd Then
-                        g_arrConQueue.Add(strWTUser.ToString())
-                        If g_arrConQueue.Count >= 50 Then
-                            g_arrConQueue.RemoveAt(0)
-                        End If
-                    End If
-                End If
-            End SyncLock
+            Dim blnShowConfirmation As Boolean = blnIsUserRoleClient AndAlso IsNewConfirmation(strWTUser.ToString, Not blnNoStrToAdd, strWTUser.ToString())
             If blnShowConfirmation Then
 
                 If p_MessageSource = ByteResSource.Broadcast Then

@@ -338,4 +338,21 @@ Partial Public Class TcpReceiver
             ErrorLog(ex.StackTrace, ex.ToString)
         End Try
     End Sub
+
+    ''' <summary>
+    ''' The confirmation repeat check that every reply handler shares: True when the trimmed text
+    ''' is not in g_arrConQueue yet. A new text is then queued (trimmed, or as sQueued when given)
+    ''' unless bQueue is False, and the oldest entry is dropped once the queue reaches 50, so it
+    ''' holds at most 49. The check and the add are done under one lock.
+    ''' </summary>
+    Private Function IsNewConfirmation(ByVal sText As String, Optional ByVal bQueue As Boolean = True, Optional ByVal sQueued As String = Nothing) As Boolean
+        SyncLock g_arrConQueue
+            If g_arrConQueue.IndexOf(Trim(sText)) >= 0 Then Return False
+            If bQueue Then
+                g_arrConQueue.Add(If(sQueued, Trim(sText)))
+                If g_arrConQueue.Count >= 50 Then g_arrConQueue.RemoveAt(0)
+            End If
+        End SyncLock
+        Return True
+    End Function
 End Class
