@@ -70,37 +70,28 @@ Partial Public Class MarketWatch
 
             ' The old export is deleted so SaveAs writes to a fresh path. Each export replaces the
             ' previous file.
+            Dim bSaved As Boolean = False
             Try
                 If FileIO.FileSystem.FileExists(strFileName) = True Then
                     FileIO.FileSystem.DeleteFile(strFileName)
                 End If
                 wsSheet1.SaveAs(strFileName)
-            Catch
+                bSaved = True
+            Finally
+                ' Close and Quit failures are ignored so that the COM objects are still released,
+                ' and the file still opens. A book whose save failed is closed unsaved, and the
+                ' failure goes on to the log below.
                 Try
-                    wbBook.Close(False)
+                    If bSaved Then wbBook.Close() Else wbBook.Close(False)
                     objExcel.Quit()
                 Catch ex As Exception
 
                 End Try
+
                 releaseObject(objExcel)
                 releaseObject(wbBook)
                 releaseObject(wsSheet1)
-                Throw
             End Try
-
-
-            ' Close and Quit failures are ignored so that the COM objects are still released and
-            ' the file still opens.
-            Try
-                wbBook.Close()
-                objExcel.Quit()
-            Catch ex As Exception
-
-            End Try
-
-            releaseObject(objExcel)
-            releaseObject(wbBook)
-            releaseObject(wsSheet1)
 
             ' The saved workbook is opened again through the shell, where the RTD formulas start
             ' updating.
