@@ -11,15 +11,20 @@ Public Class LoginTests
     Private m_Shown As New List(Of String)
     Private m_Closed As New HashSet(Of Form)
     Private m_Log As String
+    Private m_Clicked As Date
 
+    ' A click that runs while a message box still holds the dialog is dropped, so a step still
+    ' shown three seconds after its click is clicked again.
     Private Sub Answer(ByVal sender As Object, ByVal e As EventArgs)
         For Each f As Form In Application.OpenForms.Cast(Of Form).ToList
             Dim otp As OTPVerification = TryCast(f, OTPVerification)
-            If otp IsNot Nothing AndAlso otp.pnlGenerateOTP.Visible AndAlso otp.atbotp.Text = "" Then
+            If otp IsNot Nothing AndAlso otp.pnlGenerateOTP.Visible AndAlso otp.btnVerify.Visible AndAlso (otp.atbotp.Text = "" OrElse Now > m_Clicked.AddSeconds(3)) Then
                 otp.atbotp.Text = File.ReadAllLines(m_Log).Last(Function(l) l.Contains("OTP for CLIENT1")).Split(" "c).Last
                 otp.atbdob.Text = "15011990"
+                m_Clicked = Now
                 otp.BeginInvoke(New Action(AddressOf otp.btnVerify.PerformClick))
-            ElseIf otp IsNot Nothing AndAlso otp.pnlSetuppin.Visible AndAlso otp.atbsetPin.Text = "" Then
+            ElseIf otp IsNot Nothing AndAlso otp.pnlSetuppin.Visible AndAlso (otp.atbsetPin.Text = "" OrElse Now > m_Clicked.AddSeconds(3)) Then
+                m_Clicked = Now
                 otp.atbsetPin.Text = "123456"
                 otp.atbconfirmPin.Text = "123456"
                 otp.BeginInvoke(New Action(AddressOf otp.btnsubmit.PerformClick))
