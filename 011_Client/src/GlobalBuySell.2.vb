@@ -528,7 +528,7 @@ Partial Public Class GlobalBuySell
             UserActionLog("frmOrderOdin", "btnSubmit_Click", g_OrderRequestCode + " " + quavotraSymbolEQ.Text + " " + txtClientCode.Text)
 
             ' Add connected exchange in place order
-            Dim osyo As New OrderSender
+            Dim objOrderSender As New OrderSender
             Dim sExch As String
             Dim sExchange As String
             If (m_Exch1 = enumExch.NSE) Then
@@ -543,7 +543,7 @@ Partial Public Class GlobalBuySell
 
             ' If m_Exch1 is neither NSE nor BSE, sExch and sExchange are left unset when they
             ' reach this check and the save call.
-            If osyo.IsValidCondition(txtClientCode.Text, sExch, "C", m_OldOrderNumber, txtClientCode, m_RequestType) = False Then Exit Sub
+            If objOrderSender.IsValidCondition(txtClientCode.Text, sExch, "C", m_OldOrderNumber, txtClientCode, m_RequestType) = False Then Exit Sub
 
 
             If IsValidOrder(m_RequestType) Then
