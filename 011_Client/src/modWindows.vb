@@ -1779,7 +1779,7 @@ Module modWindows
         Dim newTick As Custom.Tick_Data
         Dim iPostion As Integer, TickToken As Integer, iIntradayLength As Integer
         Dim newIntraday() As frmChart.Intraday
-        Dim ChForm As MyChart.frmChart, lRef As Long, sSymbol As String, Sym As System.Windows.Forms.Form
+        Dim ChForm As MyChart.frmChart, lRef As Long, sSymbol As String, mdiChild As System.Windows.Forms.Form
         Dim boldFont As New System.Drawing.Font("Microsoft Sans Serif", 8, System.Drawing.FontStyle.Bold)
 
         'Tick data
@@ -1841,9 +1841,9 @@ Module modWindows
                 g_preChartDetail.Add(newIntraday)
             End If
 
-            For Each Sym In frmMDI.MdiChildren
-                If Sym.Name.ToUpper = "frmChart".ToUpper Then
-                    ChForm = Sym
+            For Each mdiChild In frmMDI.MdiChildren
+                If mdiChild.Name.ToUpper = "frmChart".ToUpper Then
+                    ChForm = mdiChild
                     ' Only previous-day charts (type 2) showing the same ForDay are refreshed.
                     If ChForm.ScripToken = TickToken And ChForm.ChartType = 2 And ChForm.PreviousDayValue = Status.ForDay Then
                         sSymbol = ChForm.Symbol
