@@ -555,9 +555,9 @@ ByVal lTotalBidQty As Long, ByVal lTotalOffQty As Long)
         Try
             Dim pathKey As String = "htmlfile\shell\open\command"
             Dim drive As String = pathKey.Substring(0, 1)
-            Dim test As Microsoft.Win32.RegistryKey = Microsoft.Win32.Registry.ClassesRoot.OpenSubKey(pathKey, False)
-            Dim val As Object = test.GetValue(Nothing, Nothing)
-            test.Close()
+            Dim commandKey As Microsoft.Win32.RegistryKey = Microsoft.Win32.Registry.ClassesRoot.OpenSubKey(pathKey, False)
+            Dim val As Object = commandKey.GetValue(Nothing, Nothing)
+            commandKey.Close()
 
             Dim fullname As String = CStr(val)
 
