@@ -422,7 +422,7 @@ Partial Public Class MarketWatch
     End Sub
 
     Public Sub ShowScripDetail(ByVal p_bExtend As Boolean)
-        Dim lng As Long
+        Dim lGridHeight As Long
         Try
             If Grid.Rows.Count <= 0 Then Exit Sub
             If Grid.Selection.r1 < 0 Then Exit Sub
@@ -438,9 +438,9 @@ Partial Public Class MarketWatch
                         ' Raising Me.Height fires Resize while m_IsExtended is still False, and
                         ' that stretches the grid to fill the taller form. The saved height is
                         ' restored so the extra 314 pixels go to the detail panels instead.
-                        lng = Grid.Height
+                        lGridHeight = Grid.Height
                         Me.Height = Me.Height + 314
-                        Grid.Height = CInt(lng)
+                        Grid.Height = CInt(lGridHeight)
                         Panel1.Top = Grid.Height + Grid.Top
                     End If
                 End If
