@@ -470,7 +470,7 @@ Partial Public Class MainMDI
 
                     Mw = ActiveWin
                     ' Each entry is the scrip code text and the exchange, joined by a comma.
-                    MwScrip.Add(ScripAdd1.TxtScripCode.Text.ToString + "," + Exch)
+                    MwScrip.Add(ScripAdd1.TxtScripCode.Text + "," + Exch)
                     Mw.objAddScrip1_AddScrip(MwScrip, 0)
                 End If
             Else
@@ -491,7 +491,7 @@ Partial Public Class MainMDI
                     ' Lets the new window finish showing before scrips are added to it.
                     System.Windows.Forms.Application.DoEvents()
                 End If
-                MwScrip.Add(ScripAdd1.TxtScripCode.Text.ToString + "," + Exch)
+                MwScrip.Add(ScripAdd1.TxtScripCode.Text + "," + Exch)
                 Mw.objAddScrip1_AddScrip(MwScrip, 0)
 
             End If

@@ -240,7 +240,7 @@ Public Class QUAVOTRA
         If e.Cancel Then
         ElseIf (Me.DataType = MyStringType.IPadd) Then
             Try
-                If Not (IPAddressPattern.IsMatch(Me.Text.ToString)) Then
+                If Not (IPAddressPattern.IsMatch(Me.Text)) Then
                     Throw (New Exception("Improper IP Address"))
                 End If
             Catch
@@ -253,7 +253,7 @@ Public Class QUAVOTRA
             End Try
         ElseIf (Me.DataType = MyStringType.eMail) Then
             Try
-                If Not (EMailIDPattern.IsMatch(Me.Text.ToString)) Then
+                If Not (EMailIDPattern.IsMatch(Me.Text)) Then
                     Throw (New Exception("Improper EMail ID"))
                 End If
             Catch ex As Exception
