@@ -714,17 +714,17 @@ Public Class frmLoginNew
         Dim aMW As MarketWatch
         Dim arrOfStMarketWatchWindow As New ArrayList
         Dim stMarketWatchPosition As MarketWatchWindow
-        Dim Wnmber As Integer
+        Dim iWindow As Integer
         Dim ScripList As String
-        Dim str As StreamReader
+        Dim srDefaultScrip As StreamReader
 
 
         Try
 
             arrOfStMarketWatchWindow = GroupHandler.getMWPosition()
 
-            For Wnmber = 0 To arrOfStMarketWatchWindow.Count - 1
-                stMarketWatchPosition = CType(arrOfStMarketWatchWindow(Wnmber), MarketWatchWindow)
+            For iWindow = 0 To arrOfStMarketWatchWindow.Count - 1
+                stMarketWatchPosition = CType(arrOfStMarketWatchWindow(iWindow), MarketWatchWindow)
                 aMW = New MarketWatch
                 aMW.MdiParent = frmMDI
                 aMW.Show()
@@ -738,11 +738,11 @@ Public Class frmLoginNew
                 frmMarketWatch.Left = 2
                 frmMarketWatch.Top = 5
                 Application.DoEvents()
-                str = MyFileIO.ReadFile("DefaultScrip.txt")
-                If str Is Nothing Then
+                srDefaultScrip = MyFileIO.ReadFile("DefaultScrip.txt")
+                If srDefaultScrip Is Nothing Then
                     Exit Sub
                 End If
-                ScripList = str.ReadLine
+                ScripList = srDefaultScrip.ReadLine
                 frmMarketWatch.PopulateDefaultGrid(ScripList)
             End If
         Catch objex As Exception
