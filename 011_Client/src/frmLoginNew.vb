@@ -752,16 +752,16 @@ Public Class frmLoginNew
 
     Private Sub PopulateOtherWindows()
         Dim iCount As Integer
-        Dim StologonOn As New SaveAllOtherWindow
+        Dim objSaveAllOtherWindow As New SaveAllOtherWindow
         Dim stOtherWindow As OtherWindowPosition
 
         Try
-            StologonOn = GroupHandler.getOtherWinPosition()
+            objSaveAllOtherWindow = GroupHandler.getOtherWinPosition()
 
-            If StologonOn.ClientCode = "" Then Exit Sub
+            If objSaveAllOtherWindow.ClientCode = "" Then Exit Sub
 
-            For iCount = 0 To StologonOn.ArrLitOfWindow.Count - 1
-                stOtherWindow = CType(StologonOn.ArrLitOfWindow.Item(iCount), OtherWindowPosition)
+            For iCount = 0 To objSaveAllOtherWindow.ArrLitOfWindow.Count - 1
+                stOtherWindow = CType(objSaveAllOtherWindow.ArrLitOfWindow.Item(iCount), OtherWindowPosition)
 
                 If stOtherWindow.FormName Is Nothing Then Continue For
 
