@@ -1229,7 +1229,7 @@ Exit_Here:
         Dim strTicket As String = "", bShowPopUp As Boolean = True
         Dim shtSide As Short = 0, lNewBrokerOrderID As Integer = 0
         Dim MsgCode As MessageCodes = oBRes.MsgHeader.MsgCd, strFrom As String = "", bOrderRejected As Boolean = False
-        Dim strT1 As String, strT2 As String, strScripName As String, iLocalOrderID As Short = 0
+        Dim strQty As String, strRate As String, strScripName As String, iLocalOrderID As Short = 0
         Try
 
             If Not CheckClient(oBRes.ClientCode.Trim, False) Then Exit Sub
@@ -1269,19 +1269,19 @@ Exit_Here:
                 shtSide = 2
             End If
             strScripName = Trim(CStr(strRowOrder(0).Item("ScripName")))
-            strT1 = CStr(strRowOrder(0).Item("PendingQty"))
+            strQty = CStr(strRowOrder(0).Item("PendingQty"))
             If strRowOrder(0).Item("AtMarket") = "Y" Then
-                strT2 = "Market"
+                strRate = "Market"
             Else
-                strT2 = "Rs. " & Format(CType(strRowOrder(0).Item("Rate"), Double), "#00.00")
+                strRate = "Rs. " & Format(CType(strRowOrder(0).Item("Rate"), Double), "#00.00")
             End If
             If strRowOrder(0).Item("withSL") = "Y" Then
                 strAHSL = " with SL Rs." & strRowOrder(0).Item("SLTriggerRate")
             End If
             ' <<PMC>> is a placeholder that each case below replaces with the action word (place,
             ' modify, cancel).
-            strMsgSnd = oBRes.ClientCode & " your <<PMC>> order request to " & strSide & " " & strScripName & " " & strT1 & " at "
-            strMsgSnd = strMsgSnd & strT2 & strAHSL
+            strMsgSnd = oBRes.ClientCode & " your <<PMC>> order request to " & strSide & " " & strScripName & " " & strQty & " at "
+            strMsgSnd = strMsgSnd & strRate & strAHSL
 
             Select Case MsgCode
                 Case MessageCodes.OrderPrepForExchCancelResponse
@@ -1426,7 +1426,7 @@ Exit_Here:
         Dim rowScripMaster() As DataRow, strFrom As String = ""
         Dim rowOrder() As DataRow, bShowPopUp As Boolean = True
         Dim strCriteria As String = "", strSide As String = ""
-        Dim strT1 As String, strT4 As String, strTicket As String, strMsg As String, strVolume As String, strAfterHour As String = "N"
+        Dim strRate As String, strClientPrefix As String, strTicket As String, strMsg As String, strVolume As String, strAfterHour As String = "N"
         Dim shtSide As Short = 0, strSymbol As String = "", strOrdStatus As String = "", strMsg1 As String = ""
         Dim MsgCode As MessageCodes = MsgCd, strAHSL As String = ""
         Try
@@ -1458,24 +1458,24 @@ Exit_Here:
             strVolume = CStr(Volume)
             strAfterHour = "N"
             If AtMarket = True Then
-                strT1 = "Market"
+                strRate = "Market"
             Else
-                strT1 = "Rs. " & Format(Price, "#0.00")
+                strRate = "Rs. " & Format(Price, "#0.00")
             End If
 
             If SL = True Then
                 strAHSL = " with SL Rs." & TriggerPrice
             End If
 
-            strT4 = ClientCode
+            strClientPrefix = ClientCode
             If strAfterHour = "Y" Then
-                strT4 = strT4 & " your after hours"
+                strClientPrefix = strClientPrefix & " your after hours"
             Else
-                strT4 = strT4 & " your"
+                strClientPrefix = strClientPrefix & " your"
             End If
 
-            strMsg = strT4 & " <<PMC>> order request to " & strSide & " " & strSymbol & " " & strVolume & " at "
-            strMsg = strMsg & strT1 & strAHSL
+            strMsg = strClientPrefix & " <<PMC>> order request to " & strSide & " " & strSymbol & " " & strVolume & " at "
+            strMsg = strMsg & strRate & strAHSL
             strMsg1 = strMsg
             Select Case MsgCode
                 Case MessageCodes.OrderPlaceExchConf
