@@ -1585,15 +1585,15 @@ Exit_Here:
     Public Sub Handel_HoldingResponseWeb(ByVal BytesReq() As Byte)
         Dim bRecData() As Byte, bMore() As Byte
         Dim iHedLgth As Integer, i As Integer, iStrLgth As Integer
-        Dim strst1 As MSG_HEADER2
+        Dim strHEADER As MSG_HEADER2
         Dim INExchAgenciesResp As HoldingResponse
         Try
 
             If BytesReq Is Nothing Then Exit Sub
             If CheckValidStruct(BytesReq) = False Then Exit Sub
 
-            strst1 = CType(BuildStru(BytesReq, GetType(MSG_HEADER2)), MSG_HEADER2)
-            iHedLgth = Marshal.SizeOf(strst1)
+            strHEADER = CType(BuildStru(BytesReq, GetType(MSG_HEADER2)), MSG_HEADER2)
+            iHedLgth = Marshal.SizeOf(strHEADER)
 
             ' ReDim takes an upper bound, so bRecData gets one byte more than the copied body.
             ' That trailing byte stays zero.
@@ -1602,7 +1602,7 @@ Exit_Here:
             ReDim bMore(0 To (bRecData.Length))
             bMore = bRecData
 
-            For i = 0 To strst1.NoOfRecords - 1
+            For i = 0 To strHEADER.NoOfRecords - 1
 
                 INExchAgenciesResp = CType(BuildStru(bMore, GetType(HoldingResponse)), HoldingResponse)
 
@@ -1626,22 +1626,22 @@ Exit_Here:
     Public Sub Handel_CommHoldingResponseWeb(ByVal BytesReq() As Byte)
         Dim bRecData() As Byte, bMore() As Byte
         Dim iHedLgth As Integer, i As Integer, iStrLgth As Integer
-        Dim strst1 As MSG_HEADER2
+        Dim strHEADER As MSG_HEADER2
         Dim INExchAgenciesResp As HoldingResponseComm
         Try
 
             If BytesReq Is Nothing Then Exit Sub
             If CheckValidStruct(BytesReq) = False Then Exit Sub
 
-            strst1 = CType(BuildStru(BytesReq, GetType(MSG_HEADER2)), MSG_HEADER2)
-            iHedLgth = Marshal.SizeOf(strst1)
+            strHEADER = CType(BuildStru(BytesReq, GetType(MSG_HEADER2)), MSG_HEADER2)
+            iHedLgth = Marshal.SizeOf(strHEADER)
 
             ReDim bRecData(BytesReq.Length - iHedLgth)
             Array.Copy(BytesReq, iHedLgth, bRecData, 0, BytesReq.Length - iHedLgth)
             ReDim bMore(0 To (bRecData.Length))
             bMore = bRecData
 
-            For i = 0 To strst1.NoOfRecords - 1
+            For i = 0 To strHEADER.NoOfRecords - 1
 
                 INExchAgenciesResp = CType(BuildStru(bMore, GetType(HoldingResponseComm)), HoldingResponseComm)
 
