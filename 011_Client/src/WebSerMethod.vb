@@ -1643,7 +1643,7 @@ Module WebSerMethod
             Dim objBcast As BcastData
             Dim stFullTick As New Custom.FullTickData
             Dim iIdx As Integer = 0
-            Dim iBst As New ShowBcast
+            Dim objShowBcast As New ShowBcast
             Dim iStart As Integer = 0
             Dim bRetByte() As Byte = e.Result
             If bRetByte Is Nothing Then Exit Sub
@@ -1691,11 +1691,11 @@ Module WebSerMethod
                         bcastdata.UseInTickList = False
                     End If
                 End If
-                iBst.UseBcast_UDP(stFullTick, bcastdata, oldbcastdata)
+                objShowBcast.UseBcast_UDP(stFullTick, bcastdata, oldbcastdata)
 
                 iStart = iStart + iStdLen
             End While
-            iBst = Nothing
+            objShowBcast = Nothing
         Catch ex As System.Reflection.TargetInvocationException
             ErrorLog(ex.StackTrace, ex.ToString)
         Catch ex As Exception
@@ -1749,9 +1749,9 @@ Module WebSerMethod
             Dim stBidOff As MCastTransmit.CashNSE_Trans.CashNSE_BidOffer
             If e.Result Is Nothing = False Then
                 stBidOff = BuildStru(e.Result, stBidOff.GetType)
-                Dim iBst As New ShowBcast
-                iBst.ShowBidOff(stBidOff)
-                iBst = Nothing
+                Dim objShowBcast As New ShowBcast
+                objShowBcast.ShowBidOff(stBidOff)
+                objShowBcast = Nothing
             End If
         Catch ex As System.Reflection.TargetInvocationException
             ErrorLog(ex.StackTrace, ex.ToString)
