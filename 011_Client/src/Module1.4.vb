@@ -15,7 +15,6 @@ Partial Module Module1
     Public Function CreateMutualFundCondition(ByVal Caller As Short, ByVal Exch As String, Optional ByVal ScripCode As Long = 0, Optional ByVal Symbol As String = "", Optional ByVal Series As String = "") As String
         Dim strCondition As String
         Dim blnScripSelectionOK As Boolean
-        Dim strReturnCondition As String
         Try
 
             strCondition = ""
@@ -45,8 +44,7 @@ Partial Module Module1
             End If
 
             If blnScripSelectionOK = True Then
-                strReturnCondition = strCondition
-                Return strReturnCondition
+                Return strCondition
             End If
         Catch ex As Exception
             ErrorLog(ex.StackTrace, ex.ToString)
@@ -57,7 +55,6 @@ Partial Module Module1
     Public Function CreateDeriCondition(ByVal Caller As Short, Optional ByVal Instrument As String = "", Optional ByVal ScripName As String = "", Optional ByVal sDateString As String = "", Optional ByVal StrikeRate As Double = 0, Optional ByVal sOptionaType As String = "") As String
         Dim strCondition As String
         Dim blnScripSelectionOK As Boolean
-        Dim strReturnCondition As String
         Dim lExpiryDate As Long = 0
         Dim ExpDate As String = ""
         Try
@@ -128,8 +125,7 @@ Partial Module Module1
             End If
 
             If blnScripSelectionOK = True Then
-                strReturnCondition = strCondition
-                Return strReturnCondition
+                Return strCondition
             End If
         Catch ex As Exception
             ErrorLog(ex.StackTrace, ex.ToString)
@@ -225,7 +221,6 @@ Partial Module Module1
 
     Public Function UpdateActionArray(ByVal eOldData As Module1.BcastData, ByVal eNewData As Module1.BcastData) As String
         Dim newrs As Double
-        Dim strExcelAdd As String
         Try
             If eOldData.High < eNewData.High Or eOldData.Low > eNewData.Low Then
                 Dim Pos As Short = 0
@@ -276,8 +271,7 @@ Partial Module Module1
 
                 ' This returns "token,rate,action,time". It is returned only when a new high or
                 ' low was recorded; every other path returns "".
-                strExcelAdd = eNewData.Token & "," & newrs & "," & StrAction & "," & eNewData.Time
-                Return strExcelAdd
+                Return eNewData.Token & "," & newrs & "," & StrAction & "," & eNewData.Time
             End If
 
 skip:
