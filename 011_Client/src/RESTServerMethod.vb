@@ -186,8 +186,7 @@ Module RESTServerMethod
             Dim oMemoryStream As New MemoryStream(aData)
             Dim oCryptoStream As New CryptoStream(oMemoryStream, New System.Security.Cryptography.ToBase64Transform(), CryptoStreamMode.Read)
             Dim oSR As New StreamReader(oCryptoStream)
-            Dim decryptedMessage As String = oSR.ReadToEnd()
-            Return decryptedMessage
+            Return oSR.ReadToEnd()
         Catch ex As Exception
             ErrorLog(ex.StackTrace, ex.ToString)
         End Try
