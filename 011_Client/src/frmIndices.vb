@@ -269,10 +269,10 @@ Public Class frmIndices
     Private Sub ApplyIndices()
         Dim ArrIndices(-1, 1) As String
         Dim UBoundArray As Int16 = 0
-        Dim RByIndcies As Int16 = 0
+        Dim iSensexRow As Int16 = 0
         Try
             With Grid1
-                RByIndcies = 8
+                iSensexRow = 8
                 ' The array has room for the four possible entries per row, which is 73 slots for
                 ' 18 rows. Slots that are not used stay Nothing and are still passed on.
                 ReDim ArrIndices(.Rows.Count * 4, 1)
@@ -280,7 +280,7 @@ Public Class frmIndices
                     If .Rows(i).Cells(cCHECKALL).Value = True Then
                         ' SENSEX's row (8) is keyed 99, the ID its ticks come under, rather than its
                         ' index. Every other row uses its own index.
-                        If i <> RByIndcies Then
+                        If i <> iSensexRow Then
                             ArrIndices(UBoundArray, cCHECKALL) = i & "-0"
                             ArrIndices(UBoundArray, cINDEXNAME) = .Rows(i).Cells(cINDEXNAME).Value
                             UBoundArray += 1
