@@ -102,7 +102,7 @@ Public Class McastConnect
     ''Reading data from socket and writing in queue
     Private Sub Receiver_New()
         Try
-            Dim intSocBuffer As Short, intMsgLen As Int32, tmpMsgBytes() As Byte
+            Dim intLoopCount As Short, intMsgLen As Int32, tmpMsgBytes() As Byte
 
             Dim BytesRead As Integer, tm As DateTime = Now
             If bClsInitilized = False Then Throw New Exception("Init procedure not called.")
@@ -139,9 +139,9 @@ Public Class McastConnect
                     ErrorLog(ex.StackTrace, ex.ToString)
                 End Try
 
-                intSocBuffer += 1
-                If intSocBuffer Mod 80 = 0 Then
-                    intSocBuffer = 0
+                intLoopCount += 1
+                If intLoopCount Mod 80 = 0 Then
+                    intLoopCount = 0
                     System.Threading.Thread.Sleep(1)
                 End If
 
@@ -153,7 +153,7 @@ Public Class McastConnect
     End Sub
 
     Private Sub DeQueueRecv()
-        Dim intmain As Short
+        Dim intLoopCount As Short
         Try
             Dim BytesRes As Byte()
             StopDeQueue = False
@@ -182,9 +182,9 @@ Public Class McastConnect
                     ErrorLog(ex.StackTrace, ex.ToString)
                 End Try
 
-                intmain += 1
-                If intmain Mod 80 = 0 Then
-                    intmain = 0
+                intLoopCount += 1
+                If intLoopCount Mod 80 = 0 Then
+                    intLoopCount = 0
                     System.Threading.Thread.Sleep(1)
                 End If
 
