@@ -389,7 +389,7 @@ Public Class frmDashBoard
         Try
             modWindows.UserActionLog(Me.Name, System.Reflection.MethodInfo.GetCurrentMethod.Name, g_OrderRequestCode)
             If _key = Keys.F1 Then
-                FillBidWindowFromMW(3, dgMarketWatch)
+                FillBidWindowFromMW(OrderChangeStatus.Place, dgMarketWatch)
             End If
         Catch ex As Exception
             ErrorLog(Me.Name & " : dgMarketWatch_KeyDown : ", ex.ToString)
@@ -1145,9 +1145,9 @@ Public Class frmDashBoard
         Try
             modWindows.UserActionLog(Me.Name, System.Reflection.MethodInfo.GetCurrentMethod.Name, g_OrderRequestCode)
 
-            If KeyCode = 38 Then
+            If KeyCode = Keys.Up Then
                 quavotraPrice.Text = Format(CDbl(TextToDouble(quavotraPrice.Text) + _Tick_Size), "#0.00")
-            ElseIf KeyCode = 40 Then
+            ElseIf KeyCode = Keys.Down Then
                 If (TextToDouble(quavotraPrice.Text) - 0.05) > 0 Then
                     quavotraPrice.Text = Format(CDbl(TextToDouble(quavotraPrice.Text) - _Tick_Size), "#0.00")
                 End If
@@ -1198,9 +1198,9 @@ Public Class frmDashBoard
     Private Sub quavotraQty_OnKeyDownCheck(ByVal KeyCode As Integer) Handles quavotraQty.OnKeyDownCheck
         Try
             modWindows.UserActionLog(Me.Name, System.Reflection.MethodInfo.GetCurrentMethod.Name, g_OrderRequestCode)
-            If KeyCode = 38 Then
+            If KeyCode = Keys.Up Then
                 quavotraQty.Text = CDbl(TextToDouble(quavotraQty.Text) + 1)
-            ElseIf KeyCode = 40 Then
+            ElseIf KeyCode = Keys.Down Then
                 If (TextToDouble(quavotraQty.Text) - 1) > 0 Then
                     quavotraQty.Text = CDbl(TextToDouble(quavotraQty.Text) - 1)
                 End If
@@ -1215,7 +1215,7 @@ Public Class frmDashBoard
     Private Sub mnu_Buy_Click(ByVal sender As Object, ByVal e As System.EventArgs) Handles mnu_Buy.Click
         Try
             modWindows.UserActionLog(Me.Name, System.Reflection.MethodInfo.GetCurrentMethod.Name, g_OrderRequestCode)
-            FillBidWindowFromMW(3, dgMarketWatch)
+            FillBidWindowFromMW(OrderChangeStatus.Place, dgMarketWatch)
             sender = Nothing
         Catch ex As Exception
             ErrorLog(Me.Name & " : mnu_Buy_Click : ", ex.ToString)
