@@ -858,10 +858,10 @@ Public Class frmDashBoard
         Try
             modWindows.UserActionLog(Me.Name, System.Reflection.MethodInfo.GetCurrentMethod.Name, g_OrderRequestCode)
             If e.KeyCode = Keys.Up Then
-                quavotraPrice.Text = Format(CDbl(TextToDouble(quavotraPrice.Text) + (_Tick_Size / 100)), "#0.00")
+                quavotraPrice.Text = Format(TextToDouble(quavotraPrice.Text) + (_Tick_Size / 100), "#0.00")
             ElseIf e.KeyCode = Keys.Down Then
                 If (TextToDouble(quavotraPrice.Text) - 0.05) > 0 Then
-                    quavotraPrice.Text = Format(CDbl(TextToDouble(quavotraPrice.Text) - (_Tick_Size / 100)), "#0.00")
+                    quavotraPrice.Text = Format(TextToDouble(quavotraPrice.Text) - (_Tick_Size / 100), "#0.00")
                 End If
             End If
         Catch ex As Exception
@@ -873,10 +873,10 @@ Public Class frmDashBoard
         Try
             modWindows.UserActionLog(Me.Name, System.Reflection.MethodInfo.GetCurrentMethod.Name, g_OrderRequestCode)
             If e.KeyChar = ChrW(0) Then
-                quavotraPrice.Text = Format(CDbl(TextToDouble(quavotraPrice.Text) + (_Tick_Size / 100)), "#0.00")
+                quavotraPrice.Text = Format(TextToDouble(quavotraPrice.Text) + (_Tick_Size / 100), "#0.00")
             ElseIf e.KeyChar = ChrW(0) Then
                 If (TextToDouble(quavotraPrice.Text) - 0.05) > 0 Then
-                    quavotraPrice.Text = Format(CDbl(TextToDouble(quavotraPrice.Text) - (_Tick_Size / 100)), "#0.00")
+                    quavotraPrice.Text = Format(TextToDouble(quavotraPrice.Text) - (_Tick_Size / 100), "#0.00")
                 End If
             End If
         Catch ex As Exception
@@ -1146,10 +1146,10 @@ Public Class frmDashBoard
             modWindows.UserActionLog(Me.Name, System.Reflection.MethodInfo.GetCurrentMethod.Name, g_OrderRequestCode)
 
             If KeyCode = Keys.Up Then
-                quavotraPrice.Text = Format(CDbl(TextToDouble(quavotraPrice.Text) + _Tick_Size), "#0.00")
+                quavotraPrice.Text = Format(TextToDouble(quavotraPrice.Text) + _Tick_Size, "#0.00")
             ElseIf KeyCode = Keys.Down Then
                 If (TextToDouble(quavotraPrice.Text) - 0.05) > 0 Then
-                    quavotraPrice.Text = Format(CDbl(TextToDouble(quavotraPrice.Text) - _Tick_Size), "#0.00")
+                    quavotraPrice.Text = Format(TextToDouble(quavotraPrice.Text) - _Tick_Size, "#0.00")
                 End If
             End If
         Catch ex As Exception
@@ -1199,10 +1199,10 @@ Public Class frmDashBoard
         Try
             modWindows.UserActionLog(Me.Name, System.Reflection.MethodInfo.GetCurrentMethod.Name, g_OrderRequestCode)
             If KeyCode = Keys.Up Then
-                quavotraQty.Text = CDbl(TextToDouble(quavotraQty.Text) + 1)
+                quavotraQty.Text = TextToDouble(quavotraQty.Text) + 1
             ElseIf KeyCode = Keys.Down Then
                 If (TextToDouble(quavotraQty.Text) - 1) > 0 Then
-                    quavotraQty.Text = CDbl(TextToDouble(quavotraQty.Text) - 1)
+                    quavotraQty.Text = TextToDouble(quavotraQty.Text) - 1
                 End If
             End If
         Catch ex As Exception
