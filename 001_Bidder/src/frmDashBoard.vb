@@ -1013,7 +1013,7 @@ Public Class frmDashBoard
         Dim sMessage As String = ""
         Dim strAction As String = ""
         Try
-            Dim g_EqtOFSOrdPacket() As Byte
+            Dim OrderBytes() As Byte
             If OrdRequestType = OrderChangeStatus.Place Then
                 ORDR_Packet.MsgHeader.MsgCd = CustomStruct.MessageCodes.OrderPlaceRequest
                 strAction = "Place"
@@ -1063,8 +1063,8 @@ Public Class frmDashBoard
             End If
 
             ORDR_Packet.MsgHeader.MsgLen = Runtime.InteropServices.Marshal.SizeOf(ORDR_Packet)
-            g_EqtOFSOrdPacket = BidBytes(ORDR_Packet)
-            WebSerMethod.SendOrderOnWeb(g_EqtOFSOrdPacket, ORDR_Packet.UCC, False, CInt(Rnd()), True)
+            OrderBytes = BidBytes(ORDR_Packet)
+            WebSerMethod.SendOrderOnWeb(OrderBytes, ORDR_Packet.UCC, False, CInt(Rnd()), True)
 
             EnableDisable(True)
             SetControls()
