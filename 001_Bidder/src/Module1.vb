@@ -115,13 +115,13 @@ Public Module Module1
         Try
 
             ' Timestamps come from the session clock, in 12-hour form with AM/PM.
-            Dim Dlm As String = vbNewLine & Format(GetDate, "dd-MMM-yyyy hh:mm:ss tt")
+            Dim sLogEntry As String = vbNewLine & Format(GetDate, "dd-MMM-yyyy hh:mm:ss tt")
 
-            Dlm &= ": " & Trim(ClassNameFunctionName) & " ---- " & vbNewLine
+            sLogEntry &= ": " & Trim(ClassNameFunctionName) & " ---- " & vbNewLine
 
-            Dlm &= ErrMessage & vbNewLine
+            sLogEntry &= ErrMessage & vbNewLine
 
-            MyFileIO.WriteToFile(g_ErrLog, Dlm, False)
+            MyFileIO.WriteToFile(g_ErrLog, sLogEntry, False)
         Catch ex As Exception
             If Not m_InErrorLogRetry Then
                 m_InErrorLogRetry = True
