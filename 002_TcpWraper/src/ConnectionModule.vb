@@ -95,7 +95,7 @@ Public Class ConnectionModule
     Private _SyncObj1 As New ArrayList
     Private m_sServerIP As String
     Private m_lServerPort As Long
-    Private WithEvents MM As New ReConnectionOnThread
+    Private WithEvents m_Reconnector As New ReConnectionOnThread
     Private bAllowReConnectOnDisconnect As Boolean = True
 
     Private m_BcastRev As Date
@@ -259,25 +259,25 @@ Public Class ConnectionModule
                 sError += "You can also re-connect from Settings/Broadcast Settings/Reconnect menu" & vbNewLine & vbNewLine
                 sError += "NOTE: If problem persists, you can change the Server using Settings/Broadcast Settings/Change Server menu"
 
-                MM.MaxConnectionCount = 1
+                m_Reconnector.MaxConnectionCount = 1
             Else
                 RaiseEvent OnError("TcpConnect ServerNotAvlbMag", ErrorCode & " || " & ErrorMsg & " || " & m_ReConnectCount)
                 sError = "Interactive Server not available!" & vbNewLine
                 sError += "Do you want to re-connect ?" & vbNewLine
                 sError += "You can also re-connect from Settings/Broadcast Settings/Reconnect menu"
 
-                MM.MaxConnectionCount = 5
+                m_Reconnector.MaxConnectionCount = 5
             End If
 
-            MM.ReConnectionCount = m_ReConnectCount
-            MM.CycleCount = m_ConnectionCycleCount
+            m_Reconnector.ReConnectionCount = m_ReConnectCount
+            m_Reconnector.CycleCount = m_ConnectionCycleCount
             If ConnType = IPWorkConnect.ReceiverType.Bcast Then
-                MM.RT = ConnectionFor.BroadCast
+                m_Reconnector.RT = ConnectionFor.BroadCast
             Else
-                MM.RT = ConnectionFor.InterActive
+                m_Reconnector.RT = ConnectionFor.InterActive
             End If
-            MM.sMsg = sError
-            MM.Reconnect()
+            m_Reconnector.sMsg = sError
+            m_Reconnector.Reconnect()
 
         Catch ex As Exception
             RaiseEvent OnError(ex.StackTrace, ex.ToString)
@@ -584,11 +584,11 @@ Public Class ConnectionModule
         End Try
     End Function
 
-    Private Sub MM_AllReConnectAttemptsFailed(RT As ConnectionFor, Message As String) Handles MM.AllReConnectAttemptsFailed
+    Private Sub m_Reconnector_AllReConnectAttemptsFailed(RT As ConnectionFor, Message As String) Handles m_Reconnector.AllReConnectAttemptsFailed
         RaiseEvent ReConnectAttemptsFailed(RT, Message)
     End Sub
 
-    Private Sub MM_ChangeServer() Handles MM.ChangeServer
+    Private Sub m_Reconnector_ChangeServer() Handles m_Reconnector.ChangeServer
         Try
             m_ReConnectCount = 0
             m_ConnectionCycleCount += 1
@@ -598,11 +598,11 @@ Public Class ConnectionModule
         End Try
     End Sub
 
-    Private Sub MM_OnError(StackTrace As String, ErrMsg As String) Handles MM.OnError
+    Private Sub m_Reconnector_OnError(StackTrace As String, ErrMsg As String) Handles m_Reconnector.OnError
         RaiseEvent OnError(StackTrace, ErrMsg)
     End Sub
 
-    Private Sub MM_ReconnectNow(ByVal RT As ConnectionFor) Handles MM.ReconnectNow
+    Private Sub m_Reconnector_ReconnectNow(ByVal RT As ConnectionFor) Handles m_Reconnector.ReconnectNow
         Try
             MakeReConnection("Reconnect", m_sServerIP, m_lServerPort)
         Catch ex As Exception
