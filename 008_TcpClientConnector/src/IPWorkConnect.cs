@@ -290,7 +290,7 @@ namespace TcpClientConnector
 
                     default:
                         {
-                            DisconnectedEvent?.Invoke(0, ex.Message.ToString(), ConnType);
+                            DisconnectedEvent?.Invoke(0, ex.Message, ConnType);
                             Module1.ErrorLog(ex.StackTrace, ex.ToString());
                             break;
                         }
@@ -298,7 +298,7 @@ namespace TcpClientConnector
             }
             catch (Exception ex)
             {
-                DisconnectedEvent?.Invoke(0, ex.Message.ToString(), ConnType);
+                DisconnectedEvent?.Invoke(0, ex.Message, ConnType);
                 Module1.ErrorLog(ex.StackTrace, ex.ToString());
             }
 
