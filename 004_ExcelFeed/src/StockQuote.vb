@@ -277,7 +277,7 @@ Public Class StockQuote
                 Dim v_UpperBound As Integer = v_Array.GetUpperBound(0)
                 ' Starts at 1, so text before the first "|" is never read as a record.
                 For v_LoopCounter As Integer = 1 To v_UpperBound
-                    Dim V_Str As String = v_Array(v_LoopCounter).ToString
+                    Dim V_Str As String = v_Array(v_LoopCounter)
                     ' Each record is read by position: 0 token, 1 last, 2 open, 3 exchange, 4
                     ' exchange type, 5 last qty, 6 total qty, 7 high, 8 low, 9 previous close, 10
                     ' average, 11 bid qty, 12 bid, 13 offer qty, 14 offer, 15 last time. A record
