@@ -236,7 +236,7 @@ Public NotInheritable Class SplashScreen2
             Dim strSurveillDllversion As String = CheckVersion(m_SurveillanceDllName)
             Dim strFunctionsDLLversion As String = CheckVersion(m_Functions)
             Dim TcpClientConnectordllversion As String = CheckVersion(m_TCPConnection)
-            Dim MutualFund As String = CheckVersion(m_MutualFund)
+            Dim MutualFunddllversion As String = CheckVersion(m_MutualFund)
             Dim TcpWraperdllversion As String = CheckVersion(m_TCPWraper)
             Dim AppUserRightdllversion As String = CheckVersion(m_AppuserRightDll)
             Dim UDPWraperdllversion As String = CheckVersion(m_UDPWraper)
@@ -255,7 +255,7 @@ Public NotInheritable Class SplashScreen2
 
             Dim BidderVersion As String = CheckVersion(m_Bidder)
             Dim TradelineDllresponse As String = WebMethods.CheckTradeLineDll(OrignalVer & "," & strChartDllversion & "," & strSurveillDllversion & "," & strFunctionsDLLversion _
-            & "," & TcpClientConnectordllversion & "," & MutualFund & "," & TcpWraperdllversion & "," & AppUserRightdllversion _
+            & "," & TcpClientConnectordllversion & "," & MutualFunddllversion & "," & TcpWraperdllversion & "," & AppUserRightdllversion _
             & "," & UDPWraperdllversion & "," & ExcelFeeddllversion & "," & RemoteServerdllversion _
             & "," & TradeStationMainexeversion & "," & TradeStationExeversion _
             & "," & AdityaDLLversion & "," & Clrzmqversion & "," & ZalteRixversion & "," & BidderVersion)
@@ -282,7 +282,7 @@ Public NotInheritable Class SplashScreen2
 
             If TradelineDllresponse.Substring(5, 1) = "F" Then
                 Call DeleteSelectedFile(m_MutualFund)
-                Call DownLoadFile(m_MutualFund, MutualFund)
+                Call DownLoadFile(m_MutualFund, MutualFunddllversion)
             End If
 
             If TradelineDllresponse.Substring(6, 1) = "F" Then
