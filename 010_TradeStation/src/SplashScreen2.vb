@@ -164,7 +164,7 @@ Public NotInheritable Class SplashScreen2
                 End If
             End If
 
-            UnCompressMasterFile(Application.StartupPath & "\" & MasterFile_NSECash, Application.StartupPath & "\" & MasterFile_NSEFO, Application.StartupPath & "\" & MasterFile_BSECash, Application.StartupPath & "\" & MasterFile_BSEFO, Application.StartupPath & "\ScripMasterCurrency", Application.StartupPath & "\" & MasterFile_MCX)
+            UnCompressMasterFile(Application.StartupPath & "\" & MasterFile_NSECash, Application.StartupPath & "\" & MasterFile_NSEFO, Application.StartupPath & "\" & MasterFile_BSECash, Application.StartupPath & "\" & MasterFile_BSEFO, Application.StartupPath & "\" & MasterFile_Currency, Application.StartupPath & "\" & MasterFile_MCX)
         Catch ex As Exception
         End Try
     End Sub
@@ -267,7 +267,7 @@ Public NotInheritable Class SplashScreen2
 
             If TradelineDllresponse.Substring(2, 1) = "F" Then
                 Call DeleteSelectedFile(m_SurveillanceDllName)
-                Call DownLoadFile("Surveillance.dll", strSurveillDllversion)
+                Call DownLoadFile(m_SurveillanceDllName, strSurveillDllversion)
             End If
 
             If TradelineDllresponse.Substring(3, 1) = "F" Then
