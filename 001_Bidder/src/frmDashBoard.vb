@@ -294,8 +294,8 @@ Public Class frmDashBoard
             If dgOrderBook.CurrentRow.Index < 0 Then Exit Sub
 
             If dgOrderBook.CurrentRow.Index >= 0 Then
-                Dim dgOrdBook As DataGridViewRow = dgOrderBook.CurrentRow
-                If dgOrdBook.Cells(m_BidStatus).Value.ToString.Trim.ToUpper = m_RejByExchStatus.ToUpper Or dgOrdBook.Cells(m_BidStatus).Value.ToString.Trim.ToUpper = m_RejByBELDAVEXStatus.ToUpper Or dgOrdBook.Cells(m_BidStatus).Value.ToString.Trim.ToUpper = m_XmittedStatus.ToUpper Or dgOrdBook.Cells(m_BidStatus).Value.ToString.Trim.ToUpper = m_CancelledStatus.ToUpper Or dgOrdBook.Cells(m_BidStatus).Value.ToString.Trim.ToUpper = m_FrozenStatus.ToUpper Then
+                Dim OrdBookRow As DataGridViewRow = dgOrderBook.CurrentRow
+                If OrdBookRow.Cells(m_BidStatus).Value.ToString.Trim.ToUpper = m_RejByExchStatus.ToUpper Or OrdBookRow.Cells(m_BidStatus).Value.ToString.Trim.ToUpper = m_RejByBELDAVEXStatus.ToUpper Or OrdBookRow.Cells(m_BidStatus).Value.ToString.Trim.ToUpper = m_XmittedStatus.ToUpper Or OrdBookRow.Cells(m_BidStatus).Value.ToString.Trim.ToUpper = m_CancelledStatus.ToUpper Or OrdBookRow.Cells(m_BidStatus).Value.ToString.Trim.ToUpper = m_FrozenStatus.ToUpper Then
                     If Action = OrderChangeStatus.Modify Then
                         MsgBox("Pending Order can be Modified.", MsgBoxStyle.Critical, "Offer For Sale")
                         Exit Sub
@@ -305,31 +305,31 @@ Public Class frmDashBoard
                     End If
                 End If
 
-                _DR_OFS_Symbol_Selected = DS_OFSScripMaster.Tables(0).Select("Symbol= '" & dgOrdBook.Cells(m_OFSSymbol).Value & "' AND Exch = '" & dgOrdBook.Cells(m_Exch).Value & "'")
+                _DR_OFS_Symbol_Selected = DS_OFSScripMaster.Tables(0).Select("Symbol= '" & OrdBookRow.Cells(m_OFSSymbol).Value & "' AND Exch = '" & OrdBookRow.Cells(m_Exch).Value & "'")
                 If _DR_OFS_Symbol_Selected.GetUpperBound(0) < 0 Then
                     MsgBox("No Relevent Scrip Found", MsgBoxStyle.Exclamation, "Offer For Sale")
                     Exit Sub
                 End If
                 _Tick_Size = Convert.ToDouble(_DR_OFS_Symbol_Selected(0)(m_TickSize_MW))
-                _Exch_OrderID = Convert.ToInt64(dgOrdBook.Cells(m_ExchOrderId).Value)
-                _Broker_OrderID = Convert.ToInt64(dgOrdBook.Cells(m_BrokerOrderID).Value)
+                _Exch_OrderID = Convert.ToInt64(OrdBookRow.Cells(m_ExchOrderId).Value)
+                _Broker_OrderID = Convert.ToInt64(OrdBookRow.Cells(m_BrokerOrderID).Value)
 
-                quavotraClientCode.Text = dgOrdBook.Cells(m_ClientCode).Value
-                cmbExchange.SelectedIndex = IIf(dgOrdBook.Cells(m_Exch).Value = "B", 0, 1)
-                quavotraScripSymbol.Text = dgOrdBook.Cells(m_OFSSymbol).Value
+                quavotraClientCode.Text = OrdBookRow.Cells(m_ClientCode).Value
+                cmbExchange.SelectedIndex = IIf(OrdBookRow.Cells(m_Exch).Value = "B", 0, 1)
+                quavotraScripSymbol.Text = OrdBookRow.Cells(m_OFSSymbol).Value
                 If Action = OrderChangeStatus.Place Or Action = OrderChangeStatus.Modify Then
                     If FetchOFSCategories() Then
-                        _DR_OFS_SymbolCategory = DS_OFSCategories.Tables(0).Select("Symbol= '" & dgOrdBook.Cells(m_OFSSymbol).Value & "' AND Exch = '" & dgOrdBook.Cells(m_Exch).Value & "' AND ExchType = '" & dgOrdBook.Cells(m_ExchType).Value & "'")
+                        _DR_OFS_SymbolCategory = DS_OFSCategories.Tables(0).Select("Symbol= '" & OrdBookRow.Cells(m_OFSSymbol).Value & "' AND Exch = '" & OrdBookRow.Cells(m_Exch).Value & "' AND ExchType = '" & OrdBookRow.Cells(m_ExchType).Value & "'")
                         If _DR_OFS_SymbolCategory.GetUpperBound(0) >= 0 Then
                             cmbCategory.Items.Clear()
                             For i As Integer = 0 To _DR_OFS_SymbolCategory.Length - 1
                                 cmbCategory.Items.Add(_DR_OFS_SymbolCategory(i)(m_Category).ToString)
                             Next
-                            cmbCategory.SelectedItem = dgOrdBook.Cells(m_Category).Value.ToString.Trim
+                            cmbCategory.SelectedItem = OrdBookRow.Cells(m_Category).Value.ToString.Trim
                         Else
                             cmbCategory.Items.Clear()
-                            cmbCategory.Items.Add(dgOrdBook.Cells(m_Category).Value)
-                            cmbCategory.SelectedItem = dgOrdBook.Cells(m_Category).Value
+                            cmbCategory.Items.Add(OrdBookRow.Cells(m_Category).Value)
+                            cmbCategory.SelectedItem = OrdBookRow.Cells(m_Category).Value
                         End If
                     End If
 
@@ -353,11 +353,11 @@ Public Class frmDashBoard
                         quavotraScripSymbol.Enabled = False
                         cmbCategory.Enabled = False
 
-                        quavotraQty.Text = dgOrdBook.Cells(m_Quantity).Value
+                        quavotraQty.Text = OrdBookRow.Cells(m_Quantity).Value
                         quavotraQty.Focus()
                         quavotraQty.SelectAll()
 
-                        quavotraPrice.Text = Convert.ToDouble(dgOrdBook.Cells(m_Price).Value)
+                        quavotraPrice.Text = Convert.ToDouble(OrdBookRow.Cells(m_Price).Value)
                         quavotraPrice.SelectAll()
 
                         btnSubmitOrder.Text = "&" & _ReqType.ToString
@@ -365,12 +365,12 @@ Public Class frmDashBoard
                     quavotraValue.Text = CType(quavotraQty.Text, Double) * CType(quavotraPrice.Text, Double)
                 Else
                     cmbCategory.Items.Clear()
-                    cmbCategory.Items.Add(dgOrdBook.Cells(m_Category).Value)
+                    cmbCategory.Items.Add(OrdBookRow.Cells(m_Category).Value)
                     cmbCategory.SelectedIndex = 0
 
-                    quavotraQty.Text = dgOrdBook.Cells(m_Quantity).Value
-                    quavotraPrice.Text = dgOrdBook.Cells(m_Price).Value
-                    quavotraValue.Text = dgOrdBook.Cells(m_Quantity).Value * dgOrdBook.Cells(m_Price).Value
+                    quavotraQty.Text = OrdBookRow.Cells(m_Quantity).Value
+                    quavotraPrice.Text = OrdBookRow.Cells(m_Price).Value
+                    quavotraValue.Text = OrdBookRow.Cells(m_Quantity).Value * OrdBookRow.Cells(m_Price).Value
                     btnSubmitOrder.Text = "&" & _ReqType.ToString
                     If _ReqType = OrderChangeStatus.Cancel Then
                         EnableDisable(False)
