@@ -70,16 +70,16 @@ Public Class MyFileIO
     Public Shared Function ReadFromBin(ByVal sFile As String) As Byte()
         Dim BinReader As BinaryReader
         Dim ByteArr() As Byte
-        Dim iStart As Long
+        Dim iBytesToRead As Long
         Try
             If File.Exists(sFile) Then
                 BinReader = New BinaryReader(File.Open(sFile, FileMode.Open, FileAccess.Read, FileShare.ReadWrite))
                 ' This asks for one byte more than the file holds. ReadBytes returns only what is
                 ' available, so the array is exactly the file length, e.g. 100 bytes for a
                 ' 100-byte file.
-                iStart = BinReader.BaseStream.Length + 1
-                ReDim ByteArr(iStart)
-                ByteArr = BinReader.ReadBytes(iStart)
+                iBytesToRead = BinReader.BaseStream.Length + 1
+                ReDim ByteArr(iBytesToRead)
+                ByteArr = BinReader.ReadBytes(iBytesToRead)
                 BinReader.Close()
                 Return ByteArr
             End If
