@@ -13,14 +13,14 @@ Public Class HttpFileTrf
 
     Public Function Download(ByVal sUrl As String, ByVal sDestPath As String, ByVal Bytes2Read As UInt32) As Boolean
         Dim blReturn As Boolean = False
-        Dim IEObjResponse As HttpWebResponse = Nothing
+        Dim objHttpWebResponse As HttpWebResponse = Nothing
         Dim objStream As Stream = Nothing
         Dim fs As FileStream = Nothing
         Try
             Dim objHttpWebRequest As HttpWebRequest = DirectCast(HttpWebRequest.Create(sUrl), HttpWebRequest)
 
-            IEObjResponse = DirectCast(objHttpWebRequest.GetResponse(), HttpWebResponse)
-            objStream = IEObjResponse.GetResponseStream()
+            objHttpWebResponse = DirectCast(objHttpWebRequest.GetResponse(), HttpWebResponse)
+            objStream = objHttpWebResponse.GetResponseStream()
 
             Dim byReadBuffer As Byte() = New Byte(Bytes2Read) {}
             Dim iReadLength As Integer = byReadBuffer.Length
@@ -29,7 +29,7 @@ Public Class HttpFileTrf
 
             iProgressCount = 0
             Try
-                RaiseEvent DownloadFileSize(IEObjResponse.ContentLength)
+                RaiseEvent DownloadFileSize(objHttpWebResponse.ContentLength)
                 ' Some time you get system.exception because of code written in DownloadFileSize event
             Catch ex As Exception
 
@@ -81,8 +81,8 @@ Public Class HttpFileTrf
             If objStream IsNot Nothing Then
                 objStream.Close()
             End If
-            If IEObjResponse IsNot Nothing Then
-                IEObjResponse.Close()
+            If objHttpWebResponse IsNot Nothing Then
+                objHttpWebResponse.Close()
             End If
         End Try
         Return blReturn
