@@ -38,7 +38,7 @@ Public Class RecordSet
 ErrHandler:
         ' An unknown name raises 1110 in getIndex, but this handler catches it, so callers see
         ' 1105.
-        Err.Raise(1105, CStr("Recordset.renameField.ArrayOutOfBounds"), CStr("An unexpected out of bounds error has occured"))
+        Err.Raise(1105, "Recordset.renameField.ArrayOutOfBounds", "An unexpected out of bounds error has occured")
     End Sub
 
     Sub removeField(ByVal FieldName As String)
@@ -81,7 +81,7 @@ ErrHandler:
 
         Exit Sub
 ErrHandler:
-        Err.Raise(1105, CStr("Recordset.removeFields.ArrayOutOfBounds"), CStr("An unexpected out of bounds error has occured"))
+        Err.Raise(1105, "Recordset.removeFields.ArrayOutOfBounds", "An unexpected out of bounds error has occured")
     End Sub
 
     Function getValue(ByVal FieldName As String, ByVal RowIndex As Integer) As Double
@@ -93,7 +93,7 @@ ErrHandler:
 
         Exit Function
 ErrHandler:
-        Err.Raise(1105, CStr("Recordset.getValue.ArrayOutOfBounds"), CStr("An unexpected out of bounds error has occured"))
+        Err.Raise(1105, "Recordset.getValue.ArrayOutOfBounds", "An unexpected out of bounds error has occured")
     End Function
 
     Sub setValue(ByVal FieldName As String, ByVal RowIndex As Integer, ByVal Value As Double)
@@ -104,7 +104,7 @@ ErrHandler:
         FieldData(FieldIndex).setValue(RowIndex, Value)
         Exit Sub
 ErrHandler:
-        Err.Raise(1105, CStr("Recordset.setValue.ArrayOutOfBounds"), CStr("An unexpected out of bounds error has occured"))
+        Err.Raise(1105, "Recordset.setValue.ArrayOutOfBounds", "An unexpected out of bounds error has occured")
     End Sub
 
     Function getField(ByVal FieldName As String) As Field
@@ -115,7 +115,7 @@ ErrHandler:
         getField = FieldData(FieldIndex)
         Exit Function
 ErrHandler:
-        Err.Raise(1105, CStr("Recordset.getField.ArrayOutOfBounds"), CStr("An unexpected out of bounds error has occured"))
+        Err.Raise(1105, "Recordset.getField.ArrayOutOfBounds", "An unexpected out of bounds error has occured")
     End Function
 
     Function getIndex(ByVal FieldName As String) As Short
@@ -133,7 +133,7 @@ ErrHandler:
 
         ' With no fields the loop never runs, so every name raises 1110.
         If Not FoundField Then
-            Err.Raise(1110, CStr("Recordset.getIndex.InvalidFieldName"), CStr("Invalid FieldName"))
+            Err.Raise(1110, "Recordset.getIndex.InvalidFieldName", "Invalid FieldName")
         Else
             getIndex = Index
         End If
@@ -146,7 +146,7 @@ ErrHandler:
         getName = FieldData(FieldIndex).getName()
         Exit Function
 ErrHandler:
-        Err.Raise(1105, CStr("Recordset.getName.ArrayOutOfBounds"), CStr("An unexpected out of bounds error has occured"))
+        Err.Raise(1105, "Recordset.getName.ArrayOutOfBounds", "An unexpected out of bounds error has occured")
     End Function
 
     Function getFieldCount() As Short
