@@ -108,11 +108,11 @@ Public Class frmShort
         Me.Grid.Rows(iRowCount - 1).Item(2) = iScripCode
         Me.Grid.Rows(iRowCount - 1).Item(3) = sScripName
         ' The pattern has only # digits, so fractions are rounded away and zero shows blank.
-        Me.Grid.Rows(iRowCount - 1).Item(4) = Format(CDbl(dSellQty), "##,##,##,###")
-        Me.Grid.Rows(iRowCount - 1).Item(5) = Format(CDbl(dBodQty), "##,##,##,###")
-        Me.Grid.Rows(iRowCount - 1).Item(6) = Format(CDbl(dShortQty), "##,##,##,###")
-        Me.Grid.Rows(iRowCount - 1).Item(7) = Format(CDbl(dValue), "##,##,##,###")
-        Me.Grid.Rows(iRowCount - 1).Item(8) = Format(CDbl(dBodNet), "##,##,##,###")
+        Me.Grid.Rows(iRowCount - 1).Item(4) = Format(dSellQty, "##,##,##,###")
+        Me.Grid.Rows(iRowCount - 1).Item(5) = Format(dBodQty, "##,##,##,###")
+        Me.Grid.Rows(iRowCount - 1).Item(6) = Format(dShortQty, "##,##,##,###")
+        Me.Grid.Rows(iRowCount - 1).Item(7) = Format(dValue, "##,##,##,###")
+        Me.Grid.Rows(iRowCount - 1).Item(8) = Format(dBodNet, "##,##,##,###")
     End Sub
     Private Sub frmShortClients_Disposed(ByVal sender As Object, ByVal e As System.EventArgs) Handles Me.Disposed
         objfrmShortClient = New frmShort()
