@@ -693,7 +693,7 @@ Public Class ctlChart
                 StockChartX1.RemoveSeries(Me.m_ScripSymbol & ".volume")
             End If
             VolumePanel = CShort(StockChartX1.AddChartPanel)
-            StockChartX1.AddSeries(Me.m_ScripSymbol & ".volume", SeriesType.stVolumeChart, CShort(VolumePanel))
+            StockChartX1.AddSeries(Me.m_ScripSymbol & ".volume", SeriesType.stVolumeChart, VolumePanel)
             StockChartX1.set_SeriesColor(Me.m_ScripSymbol & ".volume", RGB(0, 102, 221))
             StockChartX1.set_SeriesWeight(Me.m_ScripSymbol & ".volume", 3)
             If Me.MyChartInterval = 0 Then
