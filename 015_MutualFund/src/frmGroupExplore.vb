@@ -254,10 +254,9 @@ Public Class frmGroupExplore
     End Sub
     Private Sub ListView1_KeyDown(ByVal sender As System.Object, ByVal e As System.Windows.Forms.KeyEventArgs) Handles ListView1.KeyDown, ListView2.KeyDown
         Try
-            ' KeyValue 67 is Keys.C.
-            If e.Control And e.KeyValue = 67 Then ' Copy 
+            If e.Control And e.KeyValue = Keys.C Then ' Copy 
                 Call CopySchemes()
-            ElseIf e.Control And e.KeyValue = 86 Then ' Paste
+            ElseIf e.Control And e.KeyValue = Keys.V Then ' Paste
                 Call PasteSchemes()
             ElseIf e.KeyCode = Windows.Forms.Keys.Delete Then ' Delete            
                 mnuDeleteScrip_Click(sender, e)
@@ -437,10 +436,9 @@ Public Class frmGroupExplore
     End Sub
     Private Sub TV1_KeyDown(ByVal sender As System.Object, ByVal e As System.Windows.Forms.KeyEventArgs) Handles TV1.KeyDown
         Try
-            ' KeyValue 67 is Keys.C and 86 is Keys.V.
-            If e.Control And e.KeyValue = 67 Then 'Copy
+            If e.Control And e.KeyValue = Keys.C Then 'Copy
                 Call CopySchemes()
-            ElseIf e.Control And e.KeyValue = 86 Then ' Paste
+            ElseIf e.Control And e.KeyValue = Keys.V Then ' Paste
                 If Not CheckGroupValidation() Then Exit Sub
                 Call PasteSchemes()
             ElseIf e.KeyCode = Windows.Forms.Keys.Delete Then

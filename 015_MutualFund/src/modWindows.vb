@@ -90,11 +90,10 @@ Module modWindows
 
     Public Sub ChangeQUAVOTRAValueForQty(ByVal KeyCode As Integer, ByRef QUAVOTRACntrol As QUAVOTRA)
         Try
-            ' Key codes 38 and 40 are the Up and Down arrow keys. Down stops at 1, so 2 becomes 1
-            ' and 1 stays 1.
-            If KeyCode = 38 Then
+            ' Down stops at 1, so 2 becomes 1 and 1 stays 1.
+            If KeyCode = Keys.Up Then
                 QUAVOTRACntrol.Text = TextToDouble(QUAVOTRACntrol.Text) + 1
-            ElseIf KeyCode = 40 Then
+            ElseIf KeyCode = Keys.Down Then
                 If TextToDouble(QUAVOTRACntrol.Text) - 1 > 0 Then
                     QUAVOTRACntrol.Text = TextToDouble(QUAVOTRACntrol.Text) - 1
                 End If
@@ -106,9 +105,9 @@ Module modWindows
 
     Public Sub ChangeQUAVOTRAValueForPrice(ByVal KeyCode As Integer, ByRef QUAVOTRACntrol As QUAVOTRA)
         Try
-            If KeyCode = 38 Then
+            If KeyCode = Keys.Up Then
                 QUAVOTRACntrol.Text = Format(TextToDouble(QUAVOTRACntrol.Text) + 0.05, "#0.00")
-            ElseIf KeyCode = 40 Then
+            ElseIf KeyCode = Keys.Down Then
                 ' Down never goes to zero or below, so 0.10 becomes 0.05 and 0.05 stays 0.05. The
                 ' result is always shown with two decimals.
                 If TextToDouble(QUAVOTRACntrol.Text) - 0.05 > 0 Then
