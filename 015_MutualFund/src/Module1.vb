@@ -471,9 +471,9 @@ Public Module Module1
         Try
             ' Each entry starts on a new line with the session time, then the caller text and the
             ' message.
-            Dim sData As String = Chr(13) + Chr(10) + Format(GetDate(), "dd-MMM-yyyy hh:mm:ss tt")
-            sData = sData & ": " & Trim(ClassNameFunctionName) & " ---- " & Chr(13) + Chr(10)
-            sData = sData & ErrMessage & Chr(13) + Chr(10)
+            Dim sData As String = vbCrLf + Format(GetDate(), "dd-MMM-yyyy hh:mm:ss tt")
+            sData = sData & ": " & Trim(ClassNameFunctionName) & " ---- " & vbCrLf
+            sData = sData & ErrMessage & vbCrLf
             MyFileIO.WriteToFile(g_ErrLog, sData, False)
         Catch ex As Exception
             If Not m_InErrorLogRetry Then

@@ -1512,7 +1512,7 @@ NextLoop1:
             End If
 
             For Row = 0 To sMWlist.Count - 1
-                ifile.Write(sMWlist(Row) & Chr(13) & Chr(10))
+                ifile.Write(sMWlist(Row) & vbCrLf)
             Next
             ifile.Close()
 
