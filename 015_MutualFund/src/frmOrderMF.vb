@@ -529,7 +529,7 @@ Public Class frmOrderMF
 
     Private Sub nudQty_GotFocus(ByVal sender As Object, ByVal e As System.EventArgs)
         Try
-            nudQty.Select(0, nudQty.Text.ToString.Trim.Length)
+            nudQty.Select(0, nudQty.Text.Trim.Length)
         Catch ex As Exception
             ErrorLog(ex.StackTrace, ex.ToString)
         End Try
