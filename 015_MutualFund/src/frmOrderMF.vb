@@ -347,9 +347,9 @@ Public Class frmOrderMF
     ''' Each failed rule is appended to ValidationMsg as its own line ending in vbCrLf.
     ''' </summary>
     Public Function IsValidOrder(ByVal iRequestType As Integer, ByVal SchemeName As String, ByVal SchemeCode As Integer, ByVal ExchMF As String, ByVal Qty As Decimal, ByVal Value As Decimal, ByVal PurType As String, ByVal Folio As String, ByRef ValidationMsg As String) As Boolean
-        Dim StrTemp As String = ""
+        Dim sFilter As String = ""
         ' 0.1 ^ 4 = 0.0001, the minimum unit count named in the message below.
-        Dim dTemp As Decimal = 0.1 ^ 4
+        Dim dMinUnits As Decimal = 0.1 ^ 4
 
 
         If Trim(SchemeName) = "" Then
@@ -361,10 +361,10 @@ Public Class frmOrderMF
             ' the expression. The exchange is matched on its first letter only, so "NSE" filters
             ' on 'N' and "BSE" on 'B'. An empty exchange makes Substring throw, and the function
             ' returns False.
-            StrTemp = StrTemp + "Symbol like '" & Trim(SchemeName).Replace("'", "''") & "' AND Exch= '" & ExchMF.Substring(0, 1).Replace("'", "''") & "' "
+            sFilter = sFilter + "Symbol like '" & Trim(SchemeName).Replace("'", "''") & "' AND Exch= '" & ExchMF.Substring(0, 1).Replace("'", "''") & "' "
             Dim drResult As DataRow()
 
-            drResult = g_DSSchemeMaster.Tables(0).Select(StrTemp)
+            drResult = g_DSSchemeMaster.Tables(0).Select(sFilter)
             ' At least one scheme row matched. Only the first row is used.
             If drResult.GetUpperBound(0) >= 0 Then
                 m_ScripCode = drResult(0)("SchemeCode")
@@ -373,7 +373,7 @@ Public Class frmOrderMF
                 lExpiryDt = drResult(0)("NAVDate")
                 ' The unit minimum applies only to sell orders, and not to cancel requests (type
                 ' 2).
-                If Qty < dTemp And iRequestType <> 2 And OrderType <> OrderBuySell.BUY Then
+                If Qty < dMinUnits And iRequestType <> 2 And OrderType <> OrderBuySell.BUY Then
                     ValidationMsg += "Minimum units can be 0.0001" & vbCrLf
                 End If
                 ' Buy orders are capped at a value of 10,000,000.
