@@ -1079,7 +1079,7 @@ Public Module Module1
 
         'For Bothe the condition when NewcolumnIntroduced or column removed Columnname, Col and ColWidth fields are empty
         Dim tempColumnNo(), tempColWidth() As String
-        Dim IndexofTempString As Integer = -1
+        Dim iNewColSlot As Integer = -1
 
 
         Try
@@ -1091,7 +1091,7 @@ Public Module Module1
 
             s = Split(MyMWGridSetting.ColumnName, ",")
 
-            IndexofTempString = sColName.GetUpperBound(0)
+            iNewColSlot = sColName.GetUpperBound(0)
 
             ' Saved Col and ColWidth are indexed by the saved name position, so they need at least
             ' as many entries as the saved ColumnName list.
@@ -1113,7 +1113,7 @@ Public Module Module1
                     ' A saved position past the last free end slot cannot be used, so the column
                     ' goes into the first slot still left unfilled (delStr(0) is never assigned,
                     ' so IndexOf finds an empty slot).
-                    If iFrom > IndexofTempString Then
+                    If iFrom > iNewColSlot Then
                         iz = Array.IndexOf(CColumnName, delStr(0))
                     End If
 
@@ -1121,10 +1121,10 @@ Public Module Module1
                     CCol(iz) = tempColumnNo(iFrom)
                     CColWidth(iz) = tempColWidth(iFrom)
                 Else
-                    CColumnName(IndexofTempString) = sColName(iy)
-                    CCol(IndexofTempString) = "1"
-                    CColWidth(IndexofTempString) = "30"
-                    IndexofTempString -= 1
+                    CColumnName(iNewColSlot) = sColName(iy)
+                    CCol(iNewColSlot) = "1"
+                    CColWidth(iNewColSlot) = "30"
+                    iNewColSlot -= 1
                 End If
             Next iy
 
