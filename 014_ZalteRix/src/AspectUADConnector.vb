@@ -131,7 +131,7 @@ Public Class AspectUADConnector
     Dim timerDelegate As New System.Threading.TimerCallback(AddressOf GetNextEvent)
     Private m_EventPollingTimer As System.Threading.Timer
 
-    Dim eventSSS As ZalteRix.EventWS.AgentEvent = Nothing
+    Dim currentEvent As ZalteRix.EventWS.AgentEvent = Nothing
     Dim timerDelegateKeepAlive As New System.Threading.TimerCallback(Sub(ByVal a0 As Object)
                                                                           KeepAlive()
                                                                       End Sub)
@@ -150,29 +150,29 @@ Public Class AspectUADConnector
             Try
                 ' Sends the last sequence value back as the acknowledgement; it starts at 0 before
                 ' any event is received.
-                eventSSS = EventWS.getNextAgentEventAck(m_AgentIndex, m_LastEventSeq)
-                If (eventSSS IsNot Nothing) Then
-                    m_LastEventSeq = eventSSS.eventTimestamp
-                    Select Case eventSSS.eventId
+                currentEvent = EventWS.getNextAgentEventAck(m_AgentIndex, m_LastEventSeq)
+                If (currentEvent IsNot Nothing) Then
+                    m_LastEventSeq = currentEvent.eventTimestamp
+                    Select Case currentEvent.eventId
                         Case ZalteRix.EventWS.AgentEventID.CONCERTO_EVENT_AGENT_UNREG_SUCCESS
                             ' Sets the stop flag, so the loop ends after the current sleep.
                             UnRegisterOnUAD()
                         Case ZalteRix.EventWS.AgentEventID.CONCERTO_EVENT_SCREEN_POP
                             Dim screenPop As ZalteRix.EventWS.UDScreenPop
-                            screenPop = eventSSS.payload
+                            screenPop = currentEvent.payload
                             RaiseEvent UADScreenPop(screenPop.callInfo.screenData.ani)
                             ' A screen pop is also reported through UADUnhandledResponse.
-                            RaiseEvent UADUnhandledResponse(eventSSS.eventId, eventSSS.eventDescription)
+                            RaiseEvent UADUnhandledResponse(currentEvent.eventId, currentEvent.eventDescription)
                         Case ZalteRix.EventWS.AgentEventID.CONCERTO_EVENT_CALLENDED
                             RaiseEvent UADCallEnded()
                             If g_TLVerifyCli.Count > 0 Then
                                 g_TLVerifyCli.Clear()
                             End If
                         Case ZalteRix.EventWS.AgentEventID.CONCERTO_EVENT_FAILED
-                            Dim concFail As ZalteRix.EventWS.UDError = eventSSS.payload
+                            Dim concFail As ZalteRix.EventWS.UDError = currentEvent.payload
                             RaiseEvent UADCallError(concFail.failCode, concFail.failReason)
                         Case Else
-                            RaiseEvent UADUnhandledResponse(eventSSS.eventId, eventSSS.eventDescription)
+                            RaiseEvent UADUnhandledResponse(currentEvent.eventId, currentEvent.eventDescription)
                     End Select
                 Else
                     ' An empty poll is reported as event 0 with description "*".
