@@ -459,7 +459,7 @@ Public Class frmMain
             Dim dZHV As Double
             Dim dSpan As Double
             Dim dNW As Double
-            Dim dACS As Double
+            Dim dScripM2M As Double
             Dim dMtM As Double
             Dim dAction As Double
             Dim dSTHV As Double
@@ -543,7 +543,7 @@ Public Class frmMain
             iBodQty = 0
             dPrevPrice = 0
             iTotPrevQty = 0
-            dACS = 0
+            dScripM2M = 0
             dMtM = 0
             dAction = 0
             dCurrRate = 0
@@ -577,7 +577,7 @@ Public Class frmMain
                     iBodQty = CInt(DS_Bal(iRowBal).Item("BodQty").ToString.Trim)
                     dPrevPrice = CDbl(DS_Bal(iRowBal).Item("PreviousClose").ToString.Trim)
                     iTotPrevQty = 0
-                    dACS = 0
+                    dScripM2M = 0
                     dMtM = 0
                     dAction = 0
                     iCountTrade = 0
@@ -617,7 +617,7 @@ Public Class frmMain
                     ' is passed as dNet and stored in the Net column.
                     iTotPrevQty = iBodQty + iBuyQty - iSellQty
 
-                    dACS = Calc.CalcM2M(iBodQty, iBuyQty, dTotBuyTraded, iSellQty, dTotSellTraded, dCurrRate, dPrevPrice, sExch)
+                    dScripM2M = Calc.CalcM2M(iBodQty, iBuyQty, dTotBuyTraded, iSellQty, dTotSellTraded, dCurrRate, dPrevPrice, sExch)
                     dREAL_ALB = Calc.CalcRTALB(iBuyQty, dTotBuyTraded, iSellQty, dTotSellTraded, sExch)
                     dREAL_GHV = Calc.CalcRtGHV(iBodQty, iBuyQty, dTotBuyTraded, iSellQty, dTotSellTraded, dCurrRate, sExch, sWireCat)
 
@@ -637,7 +637,7 @@ Public Class frmMain
                     dREAL_OPTPREM = Math.Round(dREAL_OPTPREM, 2)
                     dREAL_OPTSP = Math.Round(dREAL_OPTSP, 2)
                     dREAL_OPTM2M = Math.Round(dREAL_OPTM2M, 2)
-                    ClientScripAddRowSingle(sClientCode, iBseCode, iNseCode, sScripName, iBodQty, dPrevPrice, iTotPrevQty, iBuyQty, iSellQty, dACS, sM2MMTM, sExch, dREAL_ALB, dREAL_GHV, dREAL_THV, dREAL_SPAN, dREAL_OPTPREM, dREAL_OPTSP, dREAL_OPTM2M)
+                    ClientScripAddRowSingle(sClientCode, iBseCode, iNseCode, sScripName, iBodQty, dPrevPrice, iTotPrevQty, iBuyQty, iSellQty, dScripM2M, sM2MMTM, sExch, dREAL_ALB, dREAL_GHV, dREAL_THV, dREAL_SPAN, dREAL_OPTPREM, dREAL_OPTSP, dREAL_OPTM2M)
                     ReDim Preserve arrBseCodes(iPos)
                     arrBseCodes(iPos - 1) = iBseCode
                     arrBseCodes(iPos) = iNseCode
@@ -671,7 +671,7 @@ Public Class frmMain
                         iBodQty = 0
                         dPrevPrice = 0
                         iTotPrevQty = 0
-                        dACS = 0
+                        dScripM2M = 0
                         dMtM = 0
                         dAction = 0
                         iCountTrade = 0
@@ -702,7 +702,7 @@ Public Class frmMain
                         dCurrRate = GetCurrRateSingle(iBseCode, iNseCode, dStrikeRate, sWireCat, sExch, dSpanMgn, dExposureMGN)
                         iTotPrevQty = iBodQty + iBuyQty - iSellQty
 
-                        dACS = Calc.CalcM2M(iBodQty, iBuyQty, dTotBuyTraded, iSellQty, dTotSellTraded, dCurrRate, dPrevPrice, sExch)
+                        dScripM2M = Calc.CalcM2M(iBodQty, iBuyQty, dTotBuyTraded, iSellQty, dTotSellTraded, dCurrRate, dPrevPrice, sExch)
                         dREAL_ALB = Calc.CalcRTALB(iBuyQty, dTotBuyTraded, iSellQty, dTotSellTraded, sExch)
                         dREAL_GHV = Calc.CalcRtGHV(iBodQty, iBuyQty, dTotBuyTraded, iSellQty, dTotSellTraded, dCurrRate, sExch, sWireCat)
 
@@ -725,7 +725,7 @@ Public Class frmMain
                         dREAL_OPTPREM = Math.Round(dREAL_OPTPREM, 2)
                         dREAL_OPTSP = Math.Round(dREAL_OPTSP, 2)
                         dREAL_OPTM2M = Math.Round(dREAL_OPTM2M, 2)
-                        ClientScripAddRowSingle(sClientCode, iBseCode, iNseCode, sScripName, iBodQty, dPrevPrice, iTotPrevQty, iBuyQty, iSellQty, dACS, sM2MMTM, sExch, dREAL_ALB, dREAL_GHV, dREAL_THV, dREAL_SPAN, dREAL_OPTPREM, dREAL_OPTSP, dREAL_OPTM2M)
+                        ClientScripAddRowSingle(sClientCode, iBseCode, iNseCode, sScripName, iBodQty, dPrevPrice, iTotPrevQty, iBuyQty, iSellQty, dScripM2M, sM2MMTM, sExch, dREAL_ALB, dREAL_GHV, dREAL_THV, dREAL_SPAN, dREAL_OPTPREM, dREAL_OPTSP, dREAL_OPTM2M)
                         ' Each trade-only scrip adds one slot holding its trade scrip code, so
                         ' later trades of the same scrip are skipped by the check above.
                         ReDim Preserve arrBseCodes(iPos)
