@@ -399,7 +399,7 @@ Partial Public Class ctlChart
 
             Dim barr() As Byte
             Dim intRecordsCount As UInt32
-            Dim IntXM As Integer
+            Dim iOffset As Integer
             Dim Size As Integer
             If ChartType = eChartType.IntraDay Or ChartType = eChartType.None Then
                 barr = m_IntraDayChartData
@@ -429,11 +429,11 @@ Partial Public Class ctlChart
             For i As Integer = 0 To intRecordsCount - 1
                 TD = BuildStru(tmp1, TD.GetType)
 
-                IntXM += Marshal.SizeOf(TD)
+                iOffset += Marshal.SizeOf(TD)
                 ' The bytes that remain are copied to the front of tmp1 each pass, so BuildStru
                 ' always reads the next record at offset 0.
-                ReDim tmp1(barrHistory.Length - IntXM)
-                Array.Copy(barrHistory, IntXM, tmp1, 0, barrHistory.Length - IntXM)
+                ReDim tmp1(barrHistory.Length - iOffset)
+                Array.Copy(barrHistory, iOffset, tmp1, 0, barrHistory.Length - iOffset)
                 Dim mystDataTick As stTickData
                 If CULng(TD.High) = 0 Then
                     mystDataTick.High = TD.LastRate / m_NumDivider
