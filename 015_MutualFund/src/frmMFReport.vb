@@ -461,7 +461,7 @@ Partial Public Class frmMFReport
                         grOrders.Rows.Item(DR.GetUpperBound(0) - i).Cells(m_Symbol).Value = Trim(CStr(DR(i)(m_Symbol)))
                         grOrders.Rows.Item(DR.GetUpperBound(0) - i).Cells(m_SchemeName).Value = DR(i)(m_Name)
                         grOrders.Rows.Item(DR.GetUpperBound(0) - i).Cells(m_BuySell).Value = DR(i)(m_BuySell)
-                        Dim oClientType As Boolean = CBool((GlobalParam.iClientType = 15) Or (GlobalParam.iClientType = 16))
+                        Dim oClientType As Boolean = (GlobalParam.iClientType = 15) Or (GlobalParam.iClientType = 16)
 
                         ' QtyDecIndicator sets the decimals shown: 2 gives "#0.00", 3 gives
                         ' "#0.000", and any other value leaves the raw value. ValDecIndicator
@@ -1692,8 +1692,8 @@ Partial Public Class frmMFReport
                 Dim sOrderFor As String = ""
 
                 Dim sPur_Type As String = CType(rowGrid.Cells(m_PurType).Value, String)
-                Dim IsAtMarket As Boolean = "False"
-                Dim Afterhour As Boolean = CBool("False")
+                Dim IsAtMarket As Boolean = False
+                Dim Afterhour As Boolean = False
 
 
                 Dim sNSETurn As String = ""
