@@ -320,7 +320,7 @@ Public Class frmGroupExplore
     Private Sub TV1_DoubleClick(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles TV1.DoubleClick
         Dim objChildMDI As Form
         Dim m_Marketwatch As frmMarketWatch
-        Dim hWnd As Boolean = False
+        Dim bIsGroupSelect As Boolean = False
         Try
             If g_OrderRequestCode.ToUpper = "GUEST" Then Exit Sub
             If CheckGroupValidation() Then Me.Cursor = Cursors.WaitCursor
@@ -338,23 +338,23 @@ Public Class frmGroupExplore
                     If objChildMDI.Name = "MarketWatch" Then
                         m_Marketwatch = objChildMDI
                         If m_Marketwatch.hWnd = mMWhWnd Then
-                            hWnd = True
+                            bIsGroupSelect = True
                             Exit For
                         End If
                     End If
                 Next
-                If hWnd = False Then
+                If bIsGroupSelect = False Then
                     m_Marketwatch = New frmMarketWatch
-                    hWnd = True
+                    bIsGroupSelect = True
                 End If
             End If
             m_Marketwatch.GrpNmDataBeingAdded = TV1.SelectedNode.Text
             m_Marketwatch.MdiParent = frmMDI
-            ' hWnd is True on every path except the first one, where mMWhWnd is 0.
-            m_Marketwatch.IsGroupSelect = hWnd
+            ' bIsGroupSelect is True on every path except the first one, where mMWhWnd is 0.
+            m_Marketwatch.IsGroupSelect = bIsGroupSelect
             m_Marketwatch.Show()
             ' Close only hides this form, because FormClosing cancels it.
-            If hWnd Then Me.Close()
+            If bIsGroupSelect Then Me.Close()
         Catch ex As Exception
             ErrorLog(ex.StackTrace, ex.ToString)
         Finally
@@ -636,7 +636,7 @@ Public Class frmGroupExplore
     Private Sub PasteSchemes()
         Dim Schemes As String
         Dim iCtr As Integer
-        Dim scheme As Boolean = False
+        Dim bAlreadyListed As Boolean = False
         Try
             If Not CheckGroupValidation() Then
                 MsgBox("You cannot make any changes to system specified Groups", MsgBoxStyle.Exclamation, "Message")
@@ -651,12 +651,12 @@ Public Class frmGroupExplore
 
                 ' Schemes already listed in m_SchemeMaster are not added again.
                 If SchemeIndex(Schemes) >= 0 Then
-                    scheme = True
+                    bAlreadyListed = True
                 End If
-                If scheme = False Then
+                If bAlreadyListed = False Then
                     GroupHandler.AddScheme(Schemes, TV1.SelectedNode.Text)
                 End If
-                scheme = False
+                bAlreadyListed = False
 
             Next
 
