@@ -52,12 +52,12 @@ Public Class frmOrderMF
             m_BuySell = Value
             ' IIf returns Object. Option Strict Off lets it convert to Color. Blue means buy, red
             ' means sell.
-            Dim sOrderSide As Color = IIf(m_BuySell = OrderBuySell.BUY, Color.Blue, Color.Red)
+            Dim clrOrderSide As Color = IIf(m_BuySell = OrderBuySell.BUY, Color.Blue, Color.Red)
             ' Sell orders always use the "Fresh" purchase type.
             If m_BuySell = OrderBuySell.SELL Then
                 cmbPur_Type.Text = "Fresh"
             End If
-            Me.BackColor = sOrderSide
+            Me.BackColor = clrOrderSide
             ' Only this setter refreshes the title. The title uses the RequestType in force at
             ' this moment, so set RequestType first.
             HeaderText()
