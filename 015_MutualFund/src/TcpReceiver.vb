@@ -252,7 +252,7 @@ Public Class TcpReceiver
         Dim sFilter As String = ""
         Dim sStatus As String = ""
 
-        Dim strReverse As Byte()
+        Dim bRemaining As Byte()
 
         Dim H As Custom.MSG_HEADER2
 
@@ -269,20 +269,20 @@ Public Class TcpReceiver
             ReDim bReports(BytesRes.Length - iRequestLength)
             Array.Copy(BytesRes, iRequestLength, bReports, 0, BytesRes.Length - iRequestLength)
 
-            ReDim strReverse(bReports.Length)
+            ReDim bRemaining(bReports.Length)
             ' The first record is read from the start of the body. Each later pass copies the rest
             ' of the body, starting at the running offset.
-            strReverse = bReports
+            bRemaining = bReports
 
             For i = 0 To H.NoOfRecords - 1
-                p = MyFunc.BuildStru(strReverse, p.GetType)
+                p = MyFunc.BuildStru(bRemaining, p.GetType)
 
                 ' Running offset into the body. With 200-byte records, it is 600 after the third
                 ' record.
                 is_next_pointer = is_next_pointer + Marshal.SizeOf(p)
 
-                ReDim strReverse(bReports.Length - is_next_pointer)
-                Array.Copy(bReports, is_next_pointer, strReverse, 0, bReports.Length - is_next_pointer)
+                ReDim bRemaining(bReports.Length - is_next_pointer)
+                Array.Copy(bReports, is_next_pointer, bRemaining, 0, bReports.Length - is_next_pointer)
 
                 ' Status is derived before the filter is built, so matching compares against the
                 ' same derived text that is stored in new rows.
