@@ -469,9 +469,9 @@ Public Class frmWire
                 .Cols(1).Item(8) = FormatNumber(p_clsClient.M2M, 0, TriState.False, TriState.True)
 
                 If p_clsClient.UnclChqDT.Trim() <> "" And Mid(p_clsClient.UnclChqDT.Trim(), 3, 1) <> "/" Then
-                    Dim dDate As String = Mid(p_clsClient.UnclChqDT.Trim(), 7, 2) + "/" + Mid(p_clsClient.UnclChqDT.Trim(), 5, 2) + "/" + Mid(p_clsClient.UnclChqDT.Trim(), 1, 4)
+                    Dim sUnclChqDate As String = Mid(p_clsClient.UnclChqDT.Trim(), 7, 2) + "/" + Mid(p_clsClient.UnclChqDT.Trim(), 5, 2) + "/" + Mid(p_clsClient.UnclChqDT.Trim(), 1, 4)
                     Try
-                        If DateDiff(DateInterval.Day, DateTime.ParseExact(dDate, "dd/MM/yyyy", Globalization.CultureInfo.InvariantCulture), Now) > 5 Then
+                        If DateDiff(DateInterval.Day, DateTime.ParseExact(sUnclChqDate, "dd/MM/yyyy", Globalization.CultureInfo.InvariantCulture), Now) > 5 Then
                             .Cols(1).Item(9) = p_clsClient.UnclChq
                             .SetCellStyle(9, 1, objWhiteBack)
                         Else
