@@ -26,11 +26,11 @@ Public Class OrderSender
                 Exit Function
             End If
 
-            If PlaceModCan = 0 Then
+            If PlaceModCan = OrderType.Place Then
                 Return WebSerMethod.PlaceOrderMFonWeb(sClientCode, sOrdRequesterCode, sExchange, iShemeCode, sSymbol, sBuys_Sell, Pur_Type, lUnits, dNAV, dAmount, FolioNo, PlaceModCan, iOldOrderUnits, OldAmount, sOldOrderDate)
-            ElseIf PlaceModCan = 1 Then
+            ElseIf PlaceModCan = OrderType.Modify Then
                 Return WebSerMethod.ModifyOrderMFonWeb(sClientCode, sOrdRequesterCode, sExchange, iShemeCode, sSymbol, sBuys_Sell, Pur_Type, lUnits, iOldOrderUnits, dOldOrderNumber, dNAV, dAmount, OldAmount, FolioNo, PlaceModCan, sOldOrderDate, ExchOrderTime)
-            ElseIf PlaceModCan = 2 Then
+            ElseIf PlaceModCan = OrderType.Cancel Then
                 Return WebSerMethod.CancelOrderMFonWeb(sClientCode, sOrdRequesterCode, sExchange, iShemeCode, sSymbol, sBuys_Sell, Pur_Type, lUnits, iOldOrderUnits, dOldOrderNumber, dNAV, dAmount, OldAmount, FolioNo, PlaceModCan, sOldOrderDate, ExchOrderTime)
             End If
         Catch ex As Exception
