@@ -130,9 +130,9 @@ Public Class OrderSender
                 If dblLimitPrice = 0 Then
                     Return DispMsg("Limit Price = 0 is not acceptable", LimitPrice)
                 ElseIf PurType = "Fresh" Then
-                    If OrderType = 0 And dblTriggerPrice > dblLimitPrice Then
+                    If OrderType = OrderBuySell.BUY And dblTriggerPrice > dblLimitPrice Then
                         Return DispMsg("For a Buy Order, Limit Price should be greater than or equal to Trigger Price", LimitPrice)
-                    ElseIf OrderType = 1 And dblTriggerPrice < dblLimitPrice Then
+                    ElseIf OrderType = OrderBuySell.SELL And dblTriggerPrice < dblLimitPrice Then
                         Return DispMsg("For a Sell Order, Limit Price should be less than or equal to Trigger Price", LimitPrice)
                     End If
                 End If
