@@ -254,14 +254,14 @@ Public Class RestApi
         Dim exch As String = S(b, "Exch"), exchType As String = S(b, "ExchType"), code As Long = CLng(Val(S(b, "ScripCode")))
         Dim bs As String = Left(S(b, "BuySell").ToUpper, 1), other As String = If(bs = "B", "S", "B")
         Dim qty As Integer = CInt(Val(S(b, "Qty"))), rt As String = If(S(b, "RequestType") = "", "P", S(b, "RequestType").ToUpper)
-        Dim msg As String = "", m2 As String = "", m3 As String = "", day As String = Today.ToString("yyyy-MM-dd")
+        Dim msg As String = "", slMsg As String = "", profitMsg As String = "", day As String = Today.ToString("yyyy-MM-dd")
         Dim entry As DataRow = D.PlaceOrder(client, S(b, "OrderRequesterCode"), rt, exch, exchType, code, bs, qty, CInt(Val(S(b, "DisQty"))), CDec(Val(S(b, "LimitPriceInitialOrder"))),
                                             S(b, "AtMarket").ToLower = "true", CDec(Val(S(b, "TriggerPriceInitialOrder"))) > 0, CDec(Val(S(b, "TriggerPriceInitialOrder"))), True, CInt(Val(S(b, "LocalOrderIDNormal"))), S(b, "UniqueOrderIDNormal"), S(b, "ExchOrderId"), 0, msg, validUpTo:=day)
         Dim ok As Boolean = msg = "Order placed" OrElse msg = "Order modified" OrElse msg = "Order cancelled"
         Dim sl As DataRow = Nothing, profit As DataRow = Nothing
         If ok AndAlso rt = "P" Then
-            sl = D.PlaceOrder(client, S(b, "OrderRequesterCode"), "P", exch, exchType, code, other, qty, 0, CDec(Val(S(b, "LimitPriceForSL"))), CDec(Val(S(b, "LimitPriceForSL"))) = 0, True, CDec(Val(S(b, "TriggerPriceForSL"))), True, CInt(Val(S(b, "LocalOrderIDSL"))), S(b, "UniqueOrderIDSL"), "", 0, m2, validUpTo:=day)
-            If S(b, "OrderFor").ToUpper = "S" Then profit = D.PlaceOrder(client, S(b, "OrderRequesterCode"), "P", exch, exchType, code, other, qty, 0, CDec(Val(S(b, "LimitPriceProfitOrder"))), False, False, 0, True, CInt(Val(S(b, "LocalOrderIDLimit"))), S(b, "UniqueOrderIDLimit"), "", 0, m3, validUpTo:=day)
+            sl = D.PlaceOrder(client, S(b, "OrderRequesterCode"), "P", exch, exchType, code, other, qty, 0, CDec(Val(S(b, "LimitPriceForSL"))), CDec(Val(S(b, "LimitPriceForSL"))) = 0, True, CDec(Val(S(b, "TriggerPriceForSL"))), True, CInt(Val(S(b, "LocalOrderIDSL"))), S(b, "UniqueOrderIDSL"), "", 0, slMsg, validUpTo:=day)
+            If S(b, "OrderFor").ToUpper = "S" Then profit = D.PlaceOrder(client, S(b, "OrderRequesterCode"), "P", exch, exchType, code, other, qty, 0, CDec(Val(S(b, "LimitPriceProfitOrder"))), False, False, 0, True, CInt(Val(S(b, "LocalOrderIDLimit"))), S(b, "UniqueOrderIDLimit"), "", 0, profitMsg, validUpTo:=day)
         End If
         Return Reply(0, New JObject From {{"ClientCode", client}, {"Exch", exch}, {"ExchType", exchType}, {"RMSStatus", If(ok, 0, -1)}, {"RMSResponseCode", If(ok, 0, -1)}, {"Message", msg},
             {"LocalOrderIDNormal", CInt(Val(S(b, "LocalOrderIDNormal")))}, {"LocalOrderIDSL", CInt(Val(S(b, "LocalOrderIDSL")))}, {"LocalOrderIDProfit", CInt(Val(S(b, "LocalOrderIDLimit")))},
