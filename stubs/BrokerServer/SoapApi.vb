@@ -37,7 +37,7 @@ Public Class SoapApi
         Catch ex As MissingMethodException
             status = 500
             Program.Log("SOAP " & name & " is not answered here")
-            Return Envelope("<soap:Fault><faultcode>soap:Client</faultcode><faultstring>" & SecurityElement(ex.Message) & "</faultstring></soap:Fault>")
+            Return Envelope("<soap:Fault><faultcode>soap:Client</faultcode><faultstring>" & Escape(ex.Message) & "</faultstring></soap:Fault>")
         End Try
         Program.Log("SOAP " & name & "(" & String.Join(", ", p.Select(Function(x) If(x.Length > 40, x.Substring(0, 40) & "...", x))) & ")")
         Dim sb As New StringBuilder
@@ -58,7 +58,7 @@ Public Class SoapApi
         Return "<?xml version=""1.0"" encoding=""utf-8""?><soap:Envelope xmlns:soap=""http://schemas.xmlsoap.org/soap/envelope/"" xmlns:xsi=""http://www.w3.org/2001/XMLSchema-instance"" xmlns:xsd=""http://www.w3.org/2001/XMLSchema""><soap:Body>" & inner & "</soap:Body></soap:Envelope>"
     End Function
 
-    Private Shared Function SecurityElement(ByVal s As String) As String
+    Private Shared Function Escape(ByVal s As String) As String
         Return Security.SecurityElement.Escape(s)
     End Function
 
@@ -83,14 +83,14 @@ Public Class SoapApi
                 For Each r As DataRow In t.Rows
                     sb.Append("<" & t.TableName & ">")
                     For Each c As DataColumn In t.Columns
-                        If r(c) IsNot DBNull.Value Then sb.Append("<" & c.ColumnName & ">" & SecurityElement(Convert.ToString(r(c), Globalization.CultureInfo.InvariantCulture)) & "</" & c.ColumnName & ">")
+                        If r(c) IsNot DBNull.Value Then sb.Append("<" & c.ColumnName & ">" & Escape(Convert.ToString(r(c), Globalization.CultureInfo.InvariantCulture)) & "</" & c.ColumnName & ">")
                     Next
                     sb.Append("</" & t.TableName & ">")
                 Next
             Next
             Return sb.Append("</NewDataSet>").ToString
         End If
-        Return SecurityElement(Convert.ToString(o, Globalization.CultureInfo.InvariantCulture))
+        Return Escape(Convert.ToString(o, Globalization.CultureInfo.InvariantCulture))
     End Function
 
     ''' <summary>gzip of the DataSet XML with its schema (read back with XmlReadMode.ReadSchema).</summary>
