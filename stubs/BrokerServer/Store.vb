@@ -299,11 +299,11 @@ Public Class Store
     ''' or to his dealers); a client sees himself.</summary>
     Public Function MappedClients(ByVal code As String) As List(Of String)
         Dim l As New List(Of String)
-        Dim me1 As DataRow = FindUser(code)
-        If me1 Is Nothing Then Return l
-        If CInt(me1("ClientType")) = 1 Then l.Add(CStr(me1("LoginId"))) : Return l
+        Dim u As DataRow = FindUser(code)
+        If u Is Nothing Then Return l
+        If CInt(u("ClientType")) = 1 Then l.Add(CStr(u("LoginId"))) : Return l
         For Each r As DataRow In Users.Rows
-            If CInt(r("ClientType")) = 1 AndAlso (CStr(r("Manager")) = CStr(me1("LoginId")) OrElse (CStr(me1("Manager")) <> "" AndAlso CStr(r("Manager")) = CStr(me1("Manager")))) Then l.Add(CStr(r("LoginId")))
+            If CInt(r("ClientType")) = 1 AndAlso (CStr(r("Manager")) = CStr(u("LoginId")) OrElse (CStr(u("Manager")) <> "" AndAlso CStr(r("Manager")) = CStr(u("Manager")))) Then l.Add(CStr(r("LoginId")))
         Next
         Return l
     End Function
