@@ -179,7 +179,7 @@ Public Class Confirmations
         Dim r(399) As Byte
         Dim put As Action(Of Integer, String, Integer) = Sub(i, text, n) Ascii(text, n).CopyTo(r, i)
         BitConverter.GetBytes(CShort(r.Length)).CopyTo(r, 0)
-        BitConverter.GetBytes(CUShort(If(b("Market") = "T", 7115, 7015) + kind)).CopyTo(r, 2)
+        BitConverter.GetBytes(CUShort(If(b("Market") = "T", Custom.MessageCodes.OrderAdd_Response_OTB, Custom.MessageCodes.OFS_PlaceOrderResponse) + kind)).CopyTo(r, 2)
         put(4, b("Exch"), 1) : put(5, b("ScripName"), 10) : put(15, b("Category"), 5) : put(36, b("ClientCode"), 11)
         put(59, b("Qty"), 11) : put(70, CStr(CInt(Val(b("Rate")) * 100)), 7) : put(77, "0", 1) : put(78, b("BrokerOrderID"), 16)
         put(94, b("OrderRequesterCode"), 15) : put(109, b("ExchOrderID"), 16) : put(125, b("ExchOrderTime"), 19)
