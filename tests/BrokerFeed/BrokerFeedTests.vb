@@ -163,7 +163,7 @@ Public Class BrokerFeedTests
         p.MsgHeader.MsgCd = Bidder.CustomStruct.MessageCodes.OrderPlaceRequest
         p.MsgHeader.MsgLen = Runtime.InteropServices.Marshal.SizeOf(p)
         Call New TradeStationMain.JalriMex.Service With {.Url = Url & "/Tservice/service.asmx"}.PlaceOrderNew("CLIENT1", 1, Functions.MyFunc.BuildByteArr(Nothing, p), False, 6, 4, "")
-        Dim r As Bidder.CustomStruct.OFS_OrderDetails = Functions.MyFunc.BuildStru(Await(received, 7015), GetType(Bidder.CustomStruct.OFS_OrderDetails))
+        Dim r As Bidder.CustomStruct.OFS_OrderDetails = Functions.MyFunc.BuildStru(Await(received, Custom.MessageCodes.OFS_PlaceOrderResponse), GetType(Bidder.CustomStruct.OFS_OrderDetails))
         Assert.Equal({"CLIENT1", "DEALER1"}, {r.UCC, r.LoginID})
         Assert.Contains("is Pending at the exchange", r.Message)
     End Sub
