@@ -209,8 +209,8 @@ Partial Public Class frmReport
 
                                     grNetPos.Rows(drupdateRow.Index).Cells(m_BuyQty).Value = nBuyQty
                                     grNetPos.Rows(drupdateRow.Index).Cells(m_SellQty).Value = nSellQty
-                                    grNetPos.Rows(drupdateRow.Index).Cells(m_AvgBuyRate).Value = CDbl(nAvgBuyRate1)
-                                    grNetPos.Rows(drupdateRow.Index).Cells(m_AvgSellRate).Value = CDbl(nAvgSellRate1)
+                                    grNetPos.Rows(drupdateRow.Index).Cells(m_AvgBuyRate).Value = nAvgBuyRate1
+                                    grNetPos.Rows(drupdateRow.Index).Cells(m_AvgSellRate).Value = nAvgSellRate1
 
                                     ' Values and booked profit are computed only when the dropdown
                                     ' text is "N". Otherwise the values are left as they were, and

@@ -238,8 +238,8 @@ Partial Public Class frmReport
                                     grNetPos.Rows(row.Index).Cells(m_SellValue).Style.Format = "#,0.00"
 
 
-                                    grNetPos.Rows(row.Index).Cells(m_BuyQty).Value = CLng(iBuyQty)
-                                    grNetPos.Rows(row.Index).Cells(m_SellQty).Value = CLng(iSellQTY)
+                                    grNetPos.Rows(row.Index).Cells(m_BuyQty).Value = iBuyQty
+                                    grNetPos.Rows(row.Index).Cells(m_SellQty).Value = iSellQTY
 
                                     If cExchType = "U" Then
 
@@ -297,8 +297,8 @@ Partial Public Class frmReport
                                                 fBookedPL = Math.Min(iBuyQty, iSellQTY) * (fAvgSellRate - fAvgBuyRate) * iMult
                                             End If
                                         Else
-                                            grNetPos.Rows(row.Index).Cells(m_BuyValue).Value = CDbl(fBuyValue)
-                                            grNetPos.Rows(row.Index).Cells(m_SellValue).Value = CDbl(fSellValue)
+                                            grNetPos.Rows(row.Index).Cells(m_BuyValue).Value = fBuyValue
+                                            grNetPos.Rows(row.Index).Cells(m_SellValue).Value = fSellValue
                                             If nBodQty > 0 Then
                                                 NewNetQty = nBodQty + iBuyQty
                                                 fNewAvgBuyRate = ((lPrevCloseRate * nBodQty) + fBuyValue) / NewNetQty
@@ -310,8 +310,8 @@ Partial Public Class frmReport
                                                 fBookedPL = Math.Min(NewNetQty, iBuyQty) * (fNewAvgBuyRate - fAvgBuyRate)
                                             End If
                                             If nBodQty = 0 Then
-                                                grNetPos.Rows(iRowNo).Cells(m_BuyValue).Value = CDbl(fBuyValue)
-                                                grNetPos.Rows(iRowNo).Cells(m_SellValue).Value = CDbl(fSellValue)
+                                                grNetPos.Rows(iRowNo).Cells(m_BuyValue).Value = fBuyValue
+                                                grNetPos.Rows(iRowNo).Cells(m_SellValue).Value = fSellValue
                                                 fBookedPL = Math.Min(iBuyQty, iSellQTY) * (fAvgSellRate - fAvgBuyRate)
                                             End If
 
@@ -333,7 +333,7 @@ Partial Public Class frmReport
 
                                     ' Mtm PL and Current Rate are cleared here, and a fresh quote
                                     ' for the scrip is requested right after.
-                                    grNetPos.Rows(row.Index).Cells(m_BookedPL).Value = CDbl(fBookedPL)
+                                    grNetPos.Rows(row.Index).Cells(m_BookedPL).Value = fBookedPL
                                     grNetPos.Rows(row.Index).Cells(m_MtmPL).Value = 0.0
                                     grNetPos.Rows(row.Index).Cells(m_CurrRate).Value = 0.0
 
