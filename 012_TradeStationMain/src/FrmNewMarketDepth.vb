@@ -437,8 +437,8 @@ Public Class FrmNewMarketDepth
                 ' The key is code, then exchange, then segment, e.g. 500325 & "B" & "C" =
                 ' "500325BC". With no previous close and no cached entry, this update is not
                 ' shown.
-                If alBCastdata1.ContainsKey(CStr(iScripCode & Exch & ExchType)) = True Then
-                    Dim crnt As BcastData = alBCastdata1.Item(CStr(iScripCode & Exch & ExchType))
+                If alBCastdata1.ContainsKey(iScripCode & Exch & ExchType) = True Then
+                    Dim crnt As BcastData = alBCastdata1.Item(iScripCode & Exch & ExchType)
                     Close = crnt.Close
                     Open = crnt.Open
                     Heigh = crnt.High
@@ -517,7 +517,7 @@ Public Class FrmNewMarketDepth
 
             ' This must run after SetResistance has filled the level labels. While they still read
             ' "0", every level keeps its lighter shade.
-            checkResistanceWithLastRate(CDbl(LastRate), CStr(Exch), CStr(ExchType))
+            checkResistanceWithLastRate(LastRate, CStr(Exch), CStr(ExchType))
         Catch ex As Exception
             ErrorLog(ex.StackTrace, ex.ToString)
         End Try

@@ -1022,7 +1022,7 @@ Public Class frmMarketAnalEquity
                 ObjGrd.Rows(i).Cells(cCHANGE).Value = Format(CDbl(objTopGainer.Data(i).CurrentRate / iDividend - objTopGainer.Data(i).PreviousClose / iDividend), strFormat)
                 ' The absolute value is shown in both tabs, so a 5% loss reads 5.00 under %Loss.
                 ' The sign remains only in the Change column.
-                ObjGrd.Rows(i).Cells(cPCHANGE).Value = Format(Math.Abs(CDbl(dChange)), strFormat)
+                ObjGrd.Rows(i).Cells(cPCHANGE).Value = Format(Math.Abs(dChange), strFormat)
             Next
 
         Catch ex As Exception

@@ -169,7 +169,7 @@ Public NotInheritable Class frmNewChart
             CtlChart1.Exchange = Exch
             CtlChart1.ScripCode = CLng(Scripcode)
             CtlChart1.Name = Symbol
-            CtlChart1.ExchType = CStr(ExchType)
+            CtlChart1.ExchType = ExchType
             ' Price divider by exchange and type. FillNewChart repeats this table, so keep both
             ' copies the same.
             If CtlChart1.Exchange = "M" And CtlChart1.ExchType = "U" Then
@@ -535,7 +535,7 @@ Public NotInheritable Class frmNewChart
                     CtlChart1.Exchange = Exchange
                     CtlChart1.ScripCode = ScripCode
                     CtlChart1.Name = Symbol
-                    CtlChart1.ExchType = CStr(ExchType)
+                    CtlChart1.ExchType = ExchType
 
                     CtlChart1.SetDefaultSetting()
                     CtlChart1.HistoricalChart = Nothing

@@ -972,7 +972,7 @@ GORT:
             dDisclosedQty = (DisClosedQty / Qty) * 100
 
             QtySlice = IIf(Qty > Qtylimit, IIf(Qtylimit = 0, Qty, Qtylimit), Qty)
-            DQSlice = QtySlice * (CDec(dDisclosedQty) / 100)
+            DQSlice = QtySlice * (dDisclosedQty / 100)
 
         Catch ex As Exception
             ErrorLog(ex.StackTrace, ex.ToString)
