@@ -18,8 +18,7 @@ Partial Public Class frmReport
         Try
             ' Only the first match is returned if the list holds duplicate keys; Nothing when none
             ' match.
-            Dim holdingDetail = g_DSHoldingAPI.FirstOrDefault(Function(f) f.Exch = exch AndAlso f.ExchType = exchType AndAlso If(f.Exch = "B", f.BseCode, f.NseCode) = scrip)
-            Return holdingDetail
+            Return g_DSHoldingAPI.FirstOrDefault(Function(f) f.Exch = exch AndAlso f.ExchType = exchType AndAlso If(f.Exch = "B", f.BseCode, f.NseCode) = scrip)
         Catch ex As Exception
             ' Callers get Nothing here too, so a failed lookup looks the same as a missing
             ' holding.
