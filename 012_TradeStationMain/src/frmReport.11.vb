@@ -218,8 +218,8 @@ Partial Public Class frmReport
                                     If m_NetPosDropdownText = "N" Then
 
 
-                                        Dim Abs_BuySellQty As Long = 0
-                                        Dim Abs_nAvgSellRate1 As Double = 0
+                                        Dim nBlendedQty As Long = 0
+                                        Dim nBlendedAvgRate As Double = 0
 
                                         grNetPos.Rows(drupdateRow.Index).Cells(m_BuyValue).Value = nAvgBuyRate * (nPriceNumerator / nPriceDenominator) * nMktLot * (nGeneralNumerator / nGeneralDenominator)
                                         grNetPos.Rows(drupdateRow.Index).Cells(m_SellValue).Value = nAvgSellRate * (nPriceNumerator / nPriceDenominator) * nMktLot * (nGeneralNumerator / nGeneralDenominator)
@@ -229,9 +229,9 @@ Partial Public Class frmReport
                                         ' / 20 / 1 = 105. Selling 5 @ 120 then books min(20, 5) *
                                         ' (120 - 105) = 75.
                                         If nBodQty > 0 Then
-                                            Abs_BuySellQty = nBodQty + nBuyQty
-                                            Abs_nAvgSellRate1 = ((nBuyRate * nBodQty * nMktLot + nAvgBuyRate * nMktLot) / Abs_BuySellQty) / nMktLot
-                                            nBookedPL = Math.Min(Abs_BuySellQty, nSellQty) * (nAvgSellRate1 - Abs_nAvgSellRate1) * (nPriceNumerator / nPriceDenominator) * nMktLot * (nGeneralNumerator / nGeneralDenominator)
+                                            nBlendedQty = nBodQty + nBuyQty
+                                            nBlendedAvgRate = ((nBuyRate * nBodQty * nMktLot + nAvgBuyRate * nMktLot) / nBlendedQty) / nMktLot
+                                            nBookedPL = Math.Min(nBlendedQty, nSellQty) * (nAvgSellRate1 - nBlendedAvgRate) * (nPriceNumerator / nPriceDenominator) * nMktLot * (nGeneralNumerator / nGeneralDenominator)
 
 
                                         End If
@@ -240,9 +240,9 @@ Partial Public Class frmReport
                                         ' smaller of that total and today's buys, against the
                                         ' average buy rate.
                                         If nBodQty < 0 Then
-                                            Abs_BuySellQty = Math.Abs(nBodQty) + nSellQty
-                                            Abs_nAvgSellRate1 = ((nBuyRate * Math.Abs(nBodQty) * nMktLot + nAvgSellRate * nMktLot) / Abs_BuySellQty) / nMktLot
-                                            nBookedPL = Math.Min(Abs_BuySellQty, nBuyQty) * (Abs_nAvgSellRate1 - nAvgBuyRate1) * (nPriceNumerator / nPriceDenominator) * nMktLot * (nGeneralNumerator / nGeneralDenominator)
+                                            nBlendedQty = Math.Abs(nBodQty) + nSellQty
+                                            nBlendedAvgRate = ((nBuyRate * Math.Abs(nBodQty) * nMktLot + nAvgSellRate * nMktLot) / nBlendedQty) / nMktLot
+                                            nBookedPL = Math.Min(nBlendedQty, nBuyQty) * (nBlendedAvgRate - nAvgBuyRate1) * (nPriceNumerator / nPriceDenominator) * nMktLot * (nGeneralNumerator / nGeneralDenominator)
 
                                         End If
 
