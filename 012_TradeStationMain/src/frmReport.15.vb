@@ -16,27 +16,27 @@ Partial Public Class frmReport
             ' Clearing happens before the null check, so a null ds still empties the grid.
             grNetPos.Rows.Clear()
             Dim dr() As DataRow
-            Dim str1 As String = ""
+            Dim strSegmentFilter As String = ""
             ' Index 0, or any index above 4, sets no filter, and the unfiltered branch below then
             ' shows every row.
             If Me.cmbNetPosSegment.SelectedIndex = 1 Then    'CASH
-                str1 = str1 & "ExchType='C'"
+                strSegmentFilter = strSegmentFilter & "ExchType='C'"
             ElseIf Me.cmbNetPosSegment.SelectedIndex = 2 Then    'FUTURE
                 ' Futures means Exch N or B with ExchType D. Exch M with D is kept for the
                 ' commodity filter.
-                str1 = str1 & "(Exch='N' OR Exch='B') AND ExchType='D'"
+                strSegmentFilter = strSegmentFilter & "(Exch='N' OR Exch='B') AND ExchType='D'"
             ElseIf Me.cmbNetPosSegment.SelectedIndex = 3 Then    'OPTION
-                str1 = str1 & "ExchType='U'"
+                strSegmentFilter = strSegmentFilter & "ExchType='U'"
             ElseIf Me.cmbNetPosSegment.SelectedIndex = 4 Then    'COMMODITY
-                str1 = str1 & "Exch='M' AND ExchType='D'"
+                strSegmentFilter = strSegmentFilter & "Exch='M' AND ExchType='D'"
             End If
             If ds Is Nothing Then
                 Exit Sub
             End If
 
-            If str1 <> "" Then
+            If strSegmentFilter <> "" Then
                 Dim i As Integer = 0
-                dr = Module1.GetDataRow(ds, str1, "")
+                dr = Module1.GetDataRow(ds, strSegmentFilter, "")
                 grNetPos.Rows.Clear()
                 ' If no rows match the filter, the grid stays empty.
                 If dr.GetUpperBound(0) >= 0 Then
