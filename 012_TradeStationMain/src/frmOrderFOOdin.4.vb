@@ -17,7 +17,7 @@ Partial Public Class frmOrderFOOdin
         Dim DuplicateOrder As Boolean
         Dim uniqueOrderID As String = ""
         Dim ErrorNumber As String = ""
-        Dim temp As Boolean = False
+        Dim bValidOrder As Boolean = False
         Dim objVal As New Custom.FOorderDetails
 
         Try
@@ -58,20 +58,20 @@ Partial Public Class frmOrderFOOdin
             If (objVal.sExch = "M" AndAlso objVal.sExchType = "D") OrElse (objVal.sExch = "N" AndAlso objVal.sExchType = "X") Then
                 UserActionLog("frmOrderFOOdin for MCX", "btnSubmit_Click", g_OrderRequestCode)
                 ' A False result stops the order only when ErrorNumber is filled; False with an
-                ' empty ErrorNumber falls through. If m_IsCommFullyExecuted is True, temp stays
-                ' False and the order goes down the temp = False branch below.
+                ' empty ErrorNumber falls through. If m_IsCommFullyExecuted is True, bValidOrder stays
+                ' False and the order goes down the bValidOrder = False branch below.
                 If objOrderSender.IsValidConditionForCommodity(objVal.sClientCode, objVal.sExch, objVal.sExchType, objVal.dOldOrderNumber, quavotraClientCode, objVal.iRequestType, ErrorNumber) = False AndAlso ErrorNumber <> "" Then
                     MsgBox(ErrorNumber, MsgBoxStyle.Exclamation, "Required fields for the order")
                     Exit Sub
                 ElseIf m_IsCommFullyExecuted = False Then
-                    temp = IsValidOrderMCX(objVal.iRequestType, objVal.sExch, objVal.sExchType, ErrorNumber)
+                    bValidOrder = IsValidOrderMCX(objVal.iRequestType, objVal.sExch, objVal.sExchType, ErrorNumber)
                 End If
             Else
                 If objOrderSender.IsValidCondition(objVal.sClientCode, objVal.sExch, objVal.sExchType, objVal.dOldOrderNumber, quavotraClientCode, objVal.iRequestType, ErrorNumber) = False AndAlso ErrorNumber <> "" Then
                     MsgBox(ErrorNumber, MsgBoxStyle.Exclamation, "Required fields for the order")
                     Exit Sub
                 Else
-                    temp = IsValidOrder(objVal.iRequestType, ErrorNumber)
+                    bValidOrder = IsValidOrder(objVal.iRequestType, ErrorNumber)
                 End If
             End If
 
@@ -83,7 +83,7 @@ Partial Public Class frmOrderFOOdin
             End If
 
             ' Only the True branch shows ErrorNumber; the False branch carries on without it.
-            If temp = True Then
+            If bValidOrder = True Then
                 If ErrorNumber <> "" Then
                     MsgBox(ErrorNumber, MsgBoxStyle.Exclamation, "Required fields for the order")
                     Exit Sub
@@ -230,7 +230,7 @@ Partial Public Class frmOrderFOOdin
                     ' Closes whether or not the confirmation was accepted.
                     Me.Close()
                 End If
-            ElseIf temp = False Then
+            ElseIf bValidOrder = False Then
 
                 btnSubmit.Enabled = False
 
