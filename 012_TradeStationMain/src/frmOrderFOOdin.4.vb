@@ -117,7 +117,7 @@ Partial Public Class frmOrderFOOdin
 
                     ' Warnings are shown only for new and modify orders. Both branches look them up
                     ' with objVal.sClientCode.
-                    If (objVal.iRequestType = 0 Or objVal.iRequestType = 1) Then
+                    If (objVal.iRequestType = Module1.RequestType.Place Or objVal.iRequestType = Module1.RequestType.Modify) Then
                         DisplayOrderWarning((WebSerMethod.GetOrderWarning(objVal.sClientCode, objVal.sExch, objVal.sExchType, objVal.iScripCode)), objVal.sSymbol)
                     End If
 
@@ -151,7 +151,7 @@ Partial Public Class frmOrderFOOdin
                         End If
                         '*********************Slicing order************************************
 
-                        If (SliceEnable = True AndAlso objVal.iRequestType <> 2 AndAlso objVal.sExchType = "D" AndAlso lclquantityF > Qtylimit) Then
+                        If (SliceEnable = True AndAlso objVal.iRequestType <> Module1.RequestType.Cancel AndAlso objVal.sExchType = "D" AndAlso lclquantityF > Qtylimit) Then
 
                             WebSerMethod.OnlySingleOrder = True
                             Dim objOrder As New SlicingFNO
@@ -173,12 +173,12 @@ Partial Public Class frmOrderFOOdin
 
                                 ' Request type 0 is saved as a new order ("P"); 1 is sent as a
                                 ' modify ("M"), and anything else as a cancel ("C").
-                                If objVal.iRequestType = 0 Then
+                                If objVal.iRequestType = Module1.RequestType.Place Then
                                     '******************************************* insert new record in database *************************************
 
                                     SavePlaceOrder1(LocalID, TextToDouble(objVal.dLimitRate) = 0, objVal.bStopLoss, objVal.iScripCode, "P", objVal.sSymbol, By, IIf(objVal.sExchType = "S", TextToDouble(quavotraTotLot.Text), TextToDouble(objVal.lQty)), TextToDouble(objVal.dLimitRate), TextToDouble(objVal.dTriggerRate), objVal.sExchType, 0, objVal.sExch, objVal.bProCli, m_sOrderFor, uniqueOrderID, Valid, GetDate(), "", 0, 0, 0, 0)
                                 Else
-                                    If objVal.iRequestType = 1 Then
+                                    If objVal.iRequestType = Module1.RequestType.Modify Then
                                         ' A stop-loss modify on "N"/"D" resets SLTriggered before
                                         ' it is sent.
                                         If objVal.sExch = "N" And objVal.sExchType = "D" And objVal.bStopLoss = True Then
@@ -186,13 +186,13 @@ Partial Public Class frmOrderFOOdin
                                         End If
                                     End If
 
-                                    ModifyOrCancelOrder(LocalID, IIf(objVal.iRequestType = 1, "M", "C"), uniqueOrderID, g_ClientCode, Valid, Math.Round(TextToDouble(objVal.lQty)), objVal)
+                                    ModifyOrCancelOrder(LocalID, IIf(objVal.iRequestType = Module1.RequestType.Modify, "M", "C"), uniqueOrderID, g_ClientCode, Valid, Math.Round(TextToDouble(objVal.lQty)), objVal)
 
                                 End If
 
                                 ' Cancels clear the single-order flag; new and modify orders set
                                 ' it.
-                                If objVal.iRequestType <> 2 Then
+                                If objVal.iRequestType <> Module1.RequestType.Cancel Then
                                     WebSerMethod.OnlySingleOrder = True
                                 Else
                                     WebSerMethod.OnlySingleOrder = False
@@ -252,7 +252,7 @@ Partial Public Class frmOrderFOOdin
                     CustomOrder.IsDuplicateOrder = False
                 End If
 
-                If (objVal.iRequestType = 0 Or objVal.iRequestType = 1) Then
+                If (objVal.iRequestType = Module1.RequestType.Place Or objVal.iRequestType = Module1.RequestType.Modify) Then
                     DisplayOrderWarning((WebSerMethod.GetOrderWarning(objVal.sClientCode, objVal.sExch, objVal.sExchType, objVal.iScripCode)), objVal.sSymbol)
                 End If
 
@@ -279,18 +279,18 @@ Partial Public Class frmOrderFOOdin
 
                     If m_OrderInProgress = True Then
 
-                        If objVal.iRequestType = 0 Then
+                        If objVal.iRequestType = Module1.RequestType.Place Then
                             '******************************************* insert new record in database *************************************
 
                             SavePlaceOrder1(LocalID, TextToDouble(objVal.dLimitRate) = 0, objVal.bStopLoss, objVal.iScripCode, "P", objVal.sSymbol, By, IIf(objVal.sExchType = "S", TextToDouble(quavotraTotLot.Text), TextToDouble(objVal.lQty)), TextToDouble(objVal.dLimitRate), TextToDouble(objVal.dTriggerRate), objVal.sExchType, 0, objVal.sExch, objVal.bProCli, m_sOrderFor, uniqueOrderID, Valid, GetDate(), "", 0, 0, 0, 0)
                         Else
-                            If objVal.iRequestType = 1 Then
+                            If objVal.iRequestType = Module1.RequestType.Modify Then
                                 If objVal.sExch = "N" And objVal.sExchType = "D" And objVal.bStopLoss = True Then
                                     SLTriggered = False
                                 End If
                             End If
 
-                            ModifyOrCancelOrder(LocalID, IIf(objVal.iRequestType = 1, "M", "C"), uniqueOrderID, g_ClientCode, Valid, Math.Round(TextToDouble(objVal.lQty)), objVal)
+                            ModifyOrCancelOrder(LocalID, IIf(objVal.iRequestType = Module1.RequestType.Modify, "M", "C"), uniqueOrderID, g_ClientCode, Valid, Math.Round(TextToDouble(objVal.lQty)), objVal)
 
                         End If
 

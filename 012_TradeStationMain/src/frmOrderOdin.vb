@@ -809,7 +809,7 @@ Public Class frmOrderOdin
                 End If
                 intCounter = intCounter + 1
                 '********End Before Placing Or Modifing Order Check it is doublecliked ******************
-                If order.iRequestType = 0 Or order.iRequestType = 1 Then
+                If order.iRequestType = Module1.RequestType.Place Or order.iRequestType = Module1.RequestType.Modify Then
                     ' Order warnings are fetched only for place and modify. A cancel skips them.
                     Dim strOrdWarningRegNo As DataSet
                     strOrdWarningRegNo = WebSerMethod.GetOrderWarning(g_ClientCode, order.sExch, "C", order.iScripCode)
@@ -866,7 +866,7 @@ Public Class frmOrderOdin
                     ' qtysingle with Qtylimit.
                     If SliceEnable Then
                         ' A cancel is never sliced, whatever its quantity.
-                        If order.iRequestType = 2 Then
+                        If order.iRequestType = Module1.RequestType.Cancel Then
                             GoTo GORT
                         End If
                         If qtysingle > Qtylimit Then
@@ -902,22 +902,22 @@ GORT:
                             sUniqueID = g_OrderRequestCode.Trim + Format(GetDate, "ddHHmmssff") + CStr(GlobalParam.MxLocalOrderID)
                             ' A place request is saved locally first and then sent by SendOrder
                             ' below. Modify and cancel go through ModifyOrCancelOrder instead.
-                            If order.iRequestType = 0 Then
+                            If order.iRequestType = Module1.RequestType.Place Then
                                 'Place=0, modify=1, cancel=2
                                 SavePlaceOrdernew(lLocalOrderID, order.bAtMarket, order.bStopLoss, order.iScripCode, "P", order.sScripName, sBuySell, order.lQty, order.dCurrentRate, order.dTriggerRate, "C", order.lDisQty, order.sExch, order.bProCli, order.sOrderFor, sUniqueID, strOrderValidity, (order.p_dtOrderValidUpTo), CStr(0), 0, 0, 0, 0, order.Mtfflag)
                             Else
-                                If order.iRequestType = 1 Then
+                                If order.iRequestType = Module1.RequestType.Modify Then
                                     ' Modifying an NSE stop-loss order clears the triggered flag
                                     ' before the modify is saved and sent.
                                     If order.sExch = "N" And cmbOrderType.Text = "SL" Then
                                         SLTriggered = False
                                     End If
                                 End If
-                                ModifyOrCancelOrder(lLocalOrderID, IIf(order.iRequestType = 1, "M", "C"), order.sOrderFor, sUniqueID, g_ClientCode, strOrderValidity, dtValidUpTo, order.lQty, order.lDisQty, order)
+                                ModifyOrCancelOrder(lLocalOrderID, IIf(order.iRequestType = Module1.RequestType.Modify, "M", "C"), order.sOrderFor, sUniqueID, g_ClientCode, strOrderValidity, dtValidUpTo, order.lQty, order.lDisQty, order)
                             End If
 
                             ' OnlySingleOrder is True for place and modify and False for cancel.
-                            If order.iRequestType <> 2 Then
+                            If order.iRequestType <> Module1.RequestType.Cancel Then
                                 WebSerMethod.OnlySingleOrder = True
                             Else
                                 WebSerMethod.OnlySingleOrder = False
