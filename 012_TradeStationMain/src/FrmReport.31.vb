@@ -171,16 +171,16 @@ Partial Public Class frmReport
                         End Try
                         If Not lstTradeBook Is Nothing Then
                             For l = 0 To lstTradeBook.Count - 1
-                                Dim et As New TradeBookSummary
-                                et.BuySell = lstTradeBook.Item(l).BuySell
-                                et.UniqueKey = lstTradeBook.Item(l).UniqueKey
-                                If et.BuySell = "B" Then
-                                    et.TradedBuyQty = lstTradeBook.Item(l).TotQty
+                                Dim tradeSummary As New TradeBookSummary
+                                tradeSummary.BuySell = lstTradeBook.Item(l).BuySell
+                                tradeSummary.UniqueKey = lstTradeBook.Item(l).UniqueKey
+                                If tradeSummary.BuySell = "B" Then
+                                    tradeSummary.TradedBuyQty = lstTradeBook.Item(l).TotQty
                                 Else
-                                    et.TradedSellQty = lstTradeBook.Item(l).TotQty
+                                    tradeSummary.TradedSellQty = lstTradeBook.Item(l).TotQty
                                 End If
                                 If Not dtTradeBook Is Nothing Then
-                                    dtTradeBook.Add(et)
+                                    dtTradeBook.Add(tradeSummary)
                                 End If
                             Next
                         End If

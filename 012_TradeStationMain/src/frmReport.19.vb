@@ -104,16 +104,16 @@ Partial Public Class frmReport
                             For i As Integer = 0 To listT1.Count - 1 Step 1
                                 ' A cash side with no carry counterpart only contributes traded
                                 ' quantity. Its TotQty is not copied.
-                                Dim tstr As New TradeBookSummary
-                                tstr.BuySell = listT1(i).BuySell
-                                tstr.UniqueKey = listT1(i).UniqueKey
+                                Dim tradeSummary As New TradeBookSummary
+                                tradeSummary.BuySell = listT1(i).BuySell
+                                tradeSummary.UniqueKey = listT1(i).UniqueKey
 
-                                If tstr.BuySell = "B" Then
-                                    tstr.TradedBuyQty = listT1(i).TotQty
+                                If tradeSummary.BuySell = "B" Then
+                                    tradeSummary.TradedBuyQty = listT1(i).TotQty
                                 Else
-                                    tstr.TradedSellQty = listT1(i).TotQty
+                                    tradeSummary.TradedSellQty = listT1(i).TotQty
                                 End If
-                                listTradeBookSummary.Add(tstr)
+                                listTradeBookSummary.Add(tradeSummary)
                             Next
                         End If
 

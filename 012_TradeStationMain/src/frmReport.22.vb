@@ -228,15 +228,15 @@ Partial Public Class frmReport
                 End Try
                 If tbs IsNot Nothing Then
                     For i As Integer = 0 To tbs.Count - 1
-                        Dim tbsx As New TradeBookSummary
-                        tbsx.BuySell = tbs(i).BuySell
-                        tbsx.UniqueKey = tbs(i).UniqueKey
-                        If tbsx.BuySell = "B" Then
-                            tbsx.TradedBuyQty = tbs(i).TotQty
+                        Dim tradeSummary As New TradeBookSummary
+                        tradeSummary.BuySell = tbs(i).BuySell
+                        tradeSummary.UniqueKey = tbs(i).UniqueKey
+                        If tradeSummary.BuySell = "B" Then
+                            tradeSummary.TradedBuyQty = tbs(i).TotQty
                         Else
-                            tbsx.TradedSellQty = tbs(i).TotQty
+                            tradeSummary.TradedSellQty = tbs(i).TotQty
                         End If
-                        LstBuy.Add(tbsx)
+                        LstBuy.Add(tradeSummary)
                     Next
                 End If
             End If

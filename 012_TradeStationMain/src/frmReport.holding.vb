@@ -129,17 +129,17 @@ Partial Class frmReport
                 If NeDrIntra IsNot Nothing Then
 
                     For i = 0 To NeDrIntra.Count - 1
-                        Dim richange As New TradeBookSummary
-                        richange.BuySell = (NeDrIntra(i).BuySell)
-                        richange.UniqueKey = (NeDrIntra(i).UniqueKey)
-                        If richange.BuySell = "B" Then
-                            richange.TradedBuyQty = (NeDrIntra(i).TotQty)
+                        Dim tradeSummary As New TradeBookSummary
+                        tradeSummary.BuySell = (NeDrIntra(i).BuySell)
+                        tradeSummary.UniqueKey = (NeDrIntra(i).UniqueKey)
+                        If tradeSummary.BuySell = "B" Then
+                            tradeSummary.TradedBuyQty = (NeDrIntra(i).TotQty)
 
                         Else
-                            richange.TradedSellQty = (NeDrIntra(i).TotQty)
+                            tradeSummary.TradedSellQty = (NeDrIntra(i).TotQty)
                         End If
 
-                        lsTradeBuySell.Add(richange)
+                        lsTradeBuySell.Add(tradeSummary)
                     Next
 
                 End If
