@@ -29,7 +29,7 @@ Partial Public Class frmReport
         Try
             Dim pl As Double
             Dim btotal As Double
-            Dim bTemp As Boolean
+            Dim bHoldingUpdated As Boolean
             btotal = 0
 
             If grNetPos IsNot Nothing Then
@@ -130,7 +130,7 @@ Partial Public Class frmReport
             End If
 
             If grHoldings IsNot Nothing Then
-                bTemp = False
+                bHoldingUpdated = False
                 btotal = 0
                 ' The pairs M/D and N/X are looked up in grHoldingsComm. All other ticks are
                 ' looked up in grHoldings.
@@ -141,7 +141,7 @@ Partial Public Class frmReport
                             grHoldingsComm.Rows(rw).Cells(m_CurrRate).Value = LastRate
                             grHoldingsComm.Rows(rw).Cells(m_PrevRate).Value = PrevClose
                             grHoldingsComm.Rows(rw).Cells(m_MtmPL4Hold).Value = btotal
-                            bTemp = True
+                            bHoldingUpdated = True
                             ' Only the first matching row is updated.
                             Exit For
                         End If
@@ -184,14 +184,14 @@ Partial Public Class frmReport
                                     grHoldings.Rows(rw).Cells(m_McxSxRate).Value = Format(LastRate, "#0.0000")
                                 End If
                             End If
-                            bTemp = True
+                            bHoldingUpdated = True
                             Exit For
                         End If
                     Next
                 End If
 
                 ' Holding values are recomputed only when some row took the new rate.
-                If bTemp Then
+                If bHoldingUpdated Then
                     UpdateCurrentValueOfHolding()
                     m_bReturnValue = True
                 End If
