@@ -78,7 +78,7 @@ Partial Public Class frmReport
                 If grNetPos.CurrentRow.Index < 0 Then Exit Sub
                 Dim exchangerow As Integer
                 Dim dblRowRate As Double
-                Dim sExchTypeopr As String
+                Dim sProduct As String
 
                 ' Stops at RowCount - 2, so the last grid row is never squared off, in line with
                 ' the row skipped in grNetPos_CellContentClick. Exit For means only the first
@@ -94,7 +94,7 @@ Partial Public Class frmReport
                             Exit Sub
                         End If
                         ScripKeySplit(grNetPos.Rows(exchangerow).Cells(m_key).Value, grNetPos.Rows(exchangerow).Cells(m_Exchange).Value, sExch, sExchType, lScripCode)
-                        sExchTypeopr = grNetPos.Rows(exchangerow).Cells("Product").Value.ToString().Trim()
+                        sProduct = grNetPos.Rows(exchangerow).Cells("Product").Value.ToString().Trim()
                         Dim firstdigit As String = Mid(grNetPos.Rows(exchangerow).Cells("Product").Value, 1, 1)
                         dblRowRate = grNetPos.Rows(exchangerow).Cells(m_CurrRate).Value
                         Exit For
@@ -149,10 +149,10 @@ Partial Public Class frmReport
                     Or sExch = "N" And sExchType = "D" Or sExch = "N" And sExchType = "U" Or sExch = "M" And sExchType = "D" _
                         Or sExch = "B" And sExchType = "U" Then
                     Dim ProdType As String = "D"
-                    If sExchTypeopr.ToString() = "" Then
+                    If sProduct.ToString() = "" Then
 
                     Else
-                        ProdType = sExchTypeopr.ToString.Substring(0, 1)
+                        ProdType = sProduct.ToString.Substring(0, 1)
                         If ProdType = "S" Or ProdType = "C" Then
                             MsgBox("Sorry, You not allowed to place square off order for trader multiple product(S).", MsgBoxStyle.Information, "Message")
                             Exit Sub
