@@ -173,7 +173,7 @@ Public Class frmSelectFNO
         Dim sFSQL As String = ""
         Dim sESQL As String = ""
 
-        Dim sTEst As String = ""
+        Dim sTypeFilter As String = ""
         Dim sCond As String = ""
         Dim sSymbol As String = ""
         Dim sExpiry As String = ""
@@ -188,25 +188,25 @@ Public Class frmSelectFNO
             End If
 
             If chkTypeFilter.Checked = True Then
-                sTEst = " cptype IN ("
+                sTypeFilter = " cptype IN ("
                 If (chkFutures.Checked = True) Then
                     ' Futures rows carry cptype 'XX'. Calls accept both 'CA' and 'CE', and puts
                     ' accept both 'PA' and 'PE'.
-                    sTEst = sTEst & "'XX',"
+                    sTypeFilter = sTypeFilter & "'XX',"
                 End If
                 If (chkCall.Checked = True) Then
-                    sTEst = sTEst & "'CA','CE',"
+                    sTypeFilter = sTypeFilter & "'CA','CE',"
                 End If
                 If (chkPut.Checked = True) Then
-                    sTEst = sTEst & "'PA','PE',"
+                    sTypeFilter = sTypeFilter & "'PA','PE',"
                 End If
                 ' If no box in the group is ticked, the text still ends with "(", so the whole
                 ' type filter is dropped instead of producing an empty IN list.
-                If sTEst.Substring(sTEst.Length - 1, 1) = "," Then
-                    sTEst = sTEst.Substring(0, sTEst.Length - 1)
-                    sTEst = sTEst & ") "
+                If sTypeFilter.Substring(sTypeFilter.Length - 1, 1) = "," Then
+                    sTypeFilter = sTypeFilter.Substring(0, sTypeFilter.Length - 1)
+                    sTypeFilter = sTypeFilter & ") "
                 Else
-                    sTEst = ""
+                    sTypeFilter = ""
                 End If
             End If
             If chkExpiryFilter.Checked = True Then
@@ -241,14 +241,14 @@ Public Class frmSelectFNO
             End If
 
             ' Every active filter is added after the exchange condition, each followed by "AND ".
-            Dim iLen As Integer = sSymbol.Length + sTEst.Length + sExpiry.Length + sFiltAcvStatus.Length
+            Dim iLen As Integer = sSymbol.Length + sTypeFilter.Length + sExpiry.Length + sFiltAcvStatus.Length
             If (iLen > 0) Then
                 If (sSymbol.Length > 0) Then
                     sCond = sCond + sSymbol + "AND "
                 End If
 
-                If sTEst.Length > 0 Then
-                    sCond = sCond + sTEst + "AND "
+                If sTypeFilter.Length > 0 Then
+                    sCond = sCond + sTypeFilter + "AND "
                 End If
 
                 If sExpiry.Length > 0 Then
