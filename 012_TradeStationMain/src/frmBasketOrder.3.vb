@@ -228,7 +228,7 @@ Partial Public Class frmBasketOrder
         Dim SegmentCode As String
         Dim IsValid As Boolean = False
         Dim objOrder As New OrderSender
-        Dim flag1 As Boolean = False
+        Dim bChecksPassed As Boolean = False
         Try
             If quavotraClientCode.Text = "" Then
                 MsgBox("Please select client code.")
@@ -361,9 +361,9 @@ Partial Public Class frmBasketOrder
                 End If
                 ' Only a pass through both the segment check and the price and quantity checks
                 ' reaches this point.
-                flag1 = True
+                bChecksPassed = True
             End If
-            If flag1 Then
+            If bChecksPassed Then
                 FillOrderInGrid()
                 cmbExch.Focus()
             End If
