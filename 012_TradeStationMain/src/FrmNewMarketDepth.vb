@@ -633,17 +633,17 @@ Public Class FrmNewMarketDepth
               CDbl(TokenNo) = p_ScripCode Then
 
                 Dim strFormat As String
-                Dim bIntg As Int16
+                Dim iPriceDivisor As Int16
                 ' Limits arrive as scaled integers: /10000 for MCX currency, /100 otherwise.
                 ' Example: 123450 and 130000 show as "1,234.50-1,300.00".
                 If p_ExchType = "U" And p_Exch = "M" Then
                     strFormat = "#,##0.0000"
-                    bIntg = 10000
+                    iPriceDivisor = 10000
                 Else
                     strFormat = "#,##0.00"
-                    bIntg = 100
+                    iPriceDivisor = 100
                 End If
-                lbldpr.Text = Format(p_LowerLimit / bIntg, strFormat) & "-" & Format(p_UpperLimit / bIntg, strFormat)
+                lbldpr.Text = Format(p_LowerLimit / iPriceDivisor, strFormat) & "-" & Format(p_UpperLimit / iPriceDivisor, strFormat)
 
             End If
         Catch ex As Exception
