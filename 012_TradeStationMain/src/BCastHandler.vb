@@ -443,7 +443,7 @@ Public Class BCastHandler
     End Sub
 
     Private Sub CheckPriceAlertUDPNew(ByVal Watch As FullTickData)
-        Dim p As Integer = 100
+        Dim priceDivisor As Integer = 100
         Dim QtyTOt, perc As Decimal
         Try
             Dim Exchange As Char
@@ -454,9 +454,9 @@ Public Class BCastHandler
             ' Prices arrive as integers. The divisor is 100 by default, 10000 for BSE currency and
             ' 10000000 for NSE currency. For example, 745000000 for N/U gives 74.5.
             If Exchange = "B" AndAlso ExchType = "U" Then
-                p = 10000
+                priceDivisor = 10000
             ElseIf Exchange = "N" AndAlso ExchType = "U" Then
-                p = 10000000
+                priceDivisor = 10000000
             End If
 
             Dim key As String = Exchange & ExchType & Watch.Token
@@ -493,22 +493,22 @@ Public Class BCastHandler
                             If Exchange = "M" Then
                                 ' Turnover in thousands, scaled by the contract's price
                                 ' multiplier, general multiplier and lot size.
-                                QtyTOt = CDec(((Watch.AvgRate / p)) * ((stSymbolData.PriceNumerator / stSymbolData.PriceDenominator)) * (Watch.TotalQty * stSymbolData.MktLot) * (stSymbolData.GeneralNumerator / stSymbolData.GeneralDenumerator) / 1000)
+                                QtyTOt = CDec(((Watch.AvgRate / priceDivisor)) * ((stSymbolData.PriceNumerator / stSymbolData.PriceDenominator)) * (Watch.TotalQty * stSymbolData.MktLot) * (stSymbolData.GeneralNumerator / stSymbolData.GeneralDenumerator) / 1000)
                             ElseIf Exchange = "N" AndAlso ExchType = "X" Then
-                                QtyTOt = CDec(((Watch.AvgRate / p)) * ((stSymbolData.PriceNumerator / stSymbolData.PriceDenominator)) * ((Watch.TotalQty * stSymbolData.MktLot)) / 1000)
+                                QtyTOt = CDec(((Watch.AvgRate / priceDivisor)) * ((stSymbolData.PriceNumerator / stSymbolData.PriceDenominator)) * ((Watch.TotalQty * stSymbolData.MktLot)) / 1000)
                             End If
                         Else
-                            QtyTOt = CDec(((Watch.AvgRate / p) * ((Watch.TotalQty * stSymbolData.MktLot)) / 1000))
+                            QtyTOt = CDec(((Watch.AvgRate / priceDivisor) * ((Watch.TotalQty * stSymbolData.MktLot)) / 1000))
                         End If
                     Else
-                        ' Example: AvgRate 25050, p 100 and TotalQty 4000 give 250.5 * 4000 / 1000
+                        ' Example: AvgRate 25050, priceDivisor 100 and TotalQty 4000 give 250.5 * 4000 / 1000
                         ' = 1002.
-                        QtyTOt = CDec(((Watch.AvgRate / p) * Watch.TotalQty / 1000))
+                        QtyTOt = CDec(((Watch.AvgRate / priceDivisor) * Watch.TotalQty / 1000))
                     End If
 
                     ' Percent change from the previous close. For example, LastRate 10500 and
                     ' PClose 10000 give 5.
-                    perc = CDec((Watch.LastRate / p - Watch.PClose / p) / (Watch.PClose / p) * 100)
+                    perc = CDec((Watch.LastRate / priceDivisor - Watch.PClose / priceDivisor) / (Watch.PClose / priceDivisor) * 100)
 
 
                     Dim currentStatus As Boolean = False
@@ -519,13 +519,13 @@ Public Class BCastHandler
                     If Not pAlert.RateIndicator = 0 Then
                         Dim firstCondition As Boolean = True
                         If pAlert.RateIndicator = 1 Then
-                            If ((Watch.LastRate / p) >= pAlert.Rate) Then
+                            If ((Watch.LastRate / priceDivisor) >= pAlert.Rate) Then
                                 newStatus = True
                             Else
                                 newStatus = False
                             End If
                         Else
-                            If ((Watch.LastRate / p) <= pAlert.Rate) Then
+                            If ((Watch.LastRate / priceDivisor) <= pAlert.Rate) Then
                                 newStatus = True
                             Else
                                 newStatus = False
