@@ -8,7 +8,7 @@ Public Class GroupExplore
     ''' This is the source list's SelectedItems collection itself, read by TV1_DragDrop after the
     ''' drop.
     ''' </summary>
-    Private lt As ListView.SelectedListViewItemCollection
+    Private m_DraggedItems As ListView.SelectedListViewItemCollection
     Private SelectedList() As String
     ''' <summary>
     ''' This is the node whose scrips are shown; a drop onto a group with the same text is refused.
@@ -266,13 +266,13 @@ Public Class GroupExplore
     End Sub
 
     ''' <summary>
-    ''' lt is taken before DoDragDrop, which blocks until the drop ends. The drop handler uses lt,
-    ''' that is, every selected item, not just e.Item.
+    ''' m_DraggedItems is taken before DoDragDrop, which blocks until the drop ends. The drop
+    ''' handler uses m_DraggedItems, that is, every selected item, not just e.Item.
     ''' </summary>
     Private Sub ListView1_ItemDrag(ByVal sender As Object, ByVal e As System.Windows.Forms.ItemDragEventArgs) Handles ListView1.ItemDrag
         Try
             If e.Button = MouseButtons.Left Then
-                lt = ListView1.SelectedItems
+                m_DraggedItems = ListView1.SelectedItems
                 CheckClick = False
                 Me.DoDragDrop(e.Item, DragDropEffects.Move)
                 CheckClick = True
@@ -299,7 +299,7 @@ Public Class GroupExplore
     Private Sub ListView2_ItemDrag(ByVal sender As Object, ByVal e As System.Windows.Forms.ItemDragEventArgs) Handles ListView2.ItemDrag
         Try
             If e.Button = MouseButtons.Left Then
-                lt = ListView2.SelectedItems
+                m_DraggedItems = ListView2.SelectedItems
                 CheckClick = False
                 Me.DoDragDrop(e.Item, DragDropEffects.Move)
                 CheckClick = True
@@ -438,14 +438,14 @@ Public Class GroupExplore
                 For i = 0 To drDetails.GetUpperBound(0)
                     sScripCode(i) = drDetails(i)("ScripCode")
                 Next
-                For j = 0 To lt.Count - 1
+                For j = 0 To m_DraggedItems.Count - 1
                     If ListView1.Visible = True Then
-                        ScripCode = Trim(lt(j).Text)
+                        ScripCode = Trim(m_DraggedItems(j).Text)
                     Else
                         ' ListView2 items read "code-name", so the code is the part before the
                         ' first "-". For example, "12345-ABC" gives "12345". A non-numeric code
                         ' makes CInt throw, which ends the drop in the catch.
-                        ScripCode = Split(Trim(lt(j).Text), "-")(0)
+                        ScripCode = Split(Trim(m_DraggedItems(j).Text), "-")(0)
                     End If
                     If Array.IndexOf(sScripCode, ScripCode) >= 0 Then
                         ScripExist = True
@@ -458,14 +458,14 @@ Public Class GroupExplore
             LastSelectNo()
             ' Clearing the SelectedItems collection deselects the dragged items in the source
             ' list.
-            lt.Clear()
+            m_DraggedItems.Clear()
         Catch ex As Exception
             ErrorLog(ex.StackTrace, ex.ToString)
         End Try
     End Sub
     ''' <summary>
-    ''' Any drag is accepted as a move whatever its data; the drop handler reads lt, not the drag
-    ''' data.
+    ''' Any drag is accepted as a move whatever its data; the drop handler reads m_DraggedItems,
+    ''' not the drag data.
     ''' </summary>
     Private Sub TV1_DragEnter(ByVal sender As Object, ByVal e As System.Windows.Forms.DragEventArgs) Handles TV1.DragEnter
         Try
