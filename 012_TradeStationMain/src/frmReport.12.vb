@@ -264,8 +264,8 @@ Partial Public Class frmReport
 
                                         If cExchType = "U" Then
 
-                                            grNetPos.Rows(row.Index).Cells(m_BuyValue).Value = CDbl(fBuyValue * iMult)
-                                            grNetPos.Rows(row.Index).Cells(m_SellValue).Value = CDbl(fSellValue * iMult)
+                                            grNetPos.Rows(row.Index).Cells(m_BuyValue).Value = fBuyValue * iMult
+                                            grNetPos.Rows(row.Index).Cells(m_SellValue).Value = fSellValue * iMult
 
                                             If nBodQty > 0 Then
                                                 NewNetQty = nBodQty + iBuyQty
