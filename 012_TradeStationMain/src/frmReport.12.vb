@@ -260,7 +260,7 @@ Partial Public Class frmReport
                                     ' the "N" dropdown view. Otherwise Booked PL is written as 0.
                                     If m_NetPosDropdownText = "N" Then
                                         Dim NewNetQty As Long = 0
-                                        Dim fNewAvgBuyRate As Single = 0
+                                        Dim fBlendedAvgRate As Single = 0
 
                                         If cExchType = "U" Then
 
@@ -275,8 +275,8 @@ Partial Public Class frmReport
                                                 ' (value 6000), so NewNetQty is 200 and the average
                                                 ' is (5000+6000)/200 = 55. Sells of 150 at 58 then
                                                 ' book 150 × (58 − 55) = 450, times iMult.
-                                                fNewAvgBuyRate = ((lPrevCloseRate * nBodQty) + fBuyValue) / NewNetQty
-                                                fBookedPL = Math.Min(NewNetQty, iSellQTY) * (fAvgSellRate - fNewAvgBuyRate) * iMult
+                                                fBlendedAvgRate = ((lPrevCloseRate * nBodQty) + fBuyValue) / NewNetQty
+                                                fBookedPL = Math.Min(NewNetQty, iSellQTY) * (fAvgSellRate - fBlendedAvgRate) * iMult
                                             End If
                                             If nBodQty < 0 Then
                                                 NewNetQty = Math.Abs(nBodQty) + iSellQTY
@@ -287,8 +287,8 @@ Partial Public Class frmReport
                                                 ' 51 book 120 × (52 − 51) = 120, times iMult.
                                                 ' Division is reached only when nBodQty is nonzero,
                                                 ' so NewNetQty is at least 1.
-                                                fNewAvgBuyRate = ((lPrevCloseRate * Math.Abs(nBodQty)) + fSellValue) / NewNetQty
-                                                fBookedPL = Math.Min(NewNetQty, iBuyQty) * (fNewAvgBuyRate - fAvgBuyRate) * iMult
+                                                fBlendedAvgRate = ((lPrevCloseRate * Math.Abs(nBodQty)) + fSellValue) / NewNetQty
+                                                fBookedPL = Math.Min(NewNetQty, iBuyQty) * (fBlendedAvgRate - fAvgBuyRate) * iMult
                                             End If
                                             If nBodQty = 0 Then
                                                 ' With no opening quantity, only the matched part of
@@ -301,13 +301,13 @@ Partial Public Class frmReport
                                             grNetPos.Rows(row.Index).Cells(m_SellValue).Value = fSellValue
                                             If nBodQty > 0 Then
                                                 NewNetQty = nBodQty + iBuyQty
-                                                fNewAvgBuyRate = ((lPrevCloseRate * nBodQty) + fBuyValue) / NewNetQty
-                                                fBookedPL = Math.Min(NewNetQty, iSellQTY) * (fAvgSellRate - fNewAvgBuyRate)
+                                                fBlendedAvgRate = ((lPrevCloseRate * nBodQty) + fBuyValue) / NewNetQty
+                                                fBookedPL = Math.Min(NewNetQty, iSellQTY) * (fAvgSellRate - fBlendedAvgRate)
                                             End If
                                             If nBodQty < 0 Then
                                                 NewNetQty = Math.Abs(nBodQty) + iSellQTY
-                                                fNewAvgBuyRate = ((lPrevCloseRate * Math.Abs(nBodQty)) + fSellValue) / NewNetQty
-                                                fBookedPL = Math.Min(NewNetQty, iBuyQty) * (fNewAvgBuyRate - fAvgBuyRate)
+                                                fBlendedAvgRate = ((lPrevCloseRate * Math.Abs(nBodQty)) + fSellValue) / NewNetQty
+                                                fBookedPL = Math.Min(NewNetQty, iBuyQty) * (fBlendedAvgRate - fAvgBuyRate)
                                             End If
                                             If nBodQty = 0 Then
                                                 grNetPos.Rows(iRowNo).Cells(m_BuyValue).Value = fBuyValue
