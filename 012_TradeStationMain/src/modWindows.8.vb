@@ -161,8 +161,8 @@ Partial Module modWindows
             End Using
             Using dataStream As New System.IO.StreamReader(CType(request.GetResponse(), System.Net.HttpWebResponse).GetResponseStream())
                 Dim Jsonresponse As String = dataStream.ReadToEnd()
-                Dim objj As JavaScriptSerializer = New JavaScriptSerializer()
-                objRes = objj.Deserialize(Of Custom.GetClientSiteRes)(Jsonresponse)
+                Dim serializer As JavaScriptSerializer = New JavaScriptSerializer()
+                objRes = serializer.Deserialize(Of Custom.GetClientSiteRes)(Jsonresponse)
                 If Not objRes Is Nothing Then
                     If objRes.head.status = 0 Then
                         If objRes.body.lstClientSite.Count > 0 And objRes.body.Status = 0 Then
@@ -215,9 +215,9 @@ Partial Module modWindows
             Using dataStream As New System.IO.StreamReader(httpresponse.GetResponseStream())
 
                 Dim jsonresponse As String = dataStream.ReadToEnd()
-                Dim objj As JavaScriptSerializer = New JavaScriptSerializer()
+                Dim serializer As JavaScriptSerializer = New JavaScriptSerializer()
 
-                _objLoginresponse = objj.Deserialize(Of Custom.ClientLoginResponseV1)(jsonresponse)
+                _objLoginresponse = serializer.Deserialize(Of Custom.ClientLoginResponseV1)(jsonresponse)
 
                 ' If the response has no Set-Cookie header this is Nothing, the Split below
                 ' throws, and both ByRef cookies stay unchanged.
@@ -225,8 +225,8 @@ Partial Module modWindows
 
                 Dim separator() As Char
                 ' With a Nothing separator array, Split breaks the header on whitespace.
-                Dim some As String() = newSetCookieHeaders.Split(separator, StringSplitOptions.RemoveEmptyEntries)
-                For Each val As String In some
+                Dim cookieEntries As String() = newSetCookieHeaders.Split(separator, StringSplitOptions.RemoveEmptyEntries)
+                For Each val As String In cookieEntries
                     ' When several entries match, the last one wins.
                     If val.Contains("5paisacookie") Then
                         Dim ff As String = val
