@@ -229,20 +229,16 @@ Partial Module modWindows
                 For Each val As String In cookieEntries
                     ' When several entries match, the last one wins.
                     If val.Contains("5paisacookie") Then
-                        Dim ff As String = val
                         ' Group 2 is the value up to the first semicolon. An entry without a
                         ' trailing ";" does not match, so the cookie is left as it was.
-                        Dim mc As Match = Regex.Match(ff, "(.+?)=(.+?);")
+                        Dim mc As Match = Regex.Match(val, "(.+?)=(.+?);")
                         If mc.Captures.Count > 0 Then
-                            Dim gg As String = mc.Groups(2).Value
-                            cookie = gg
+                            cookie = mc.Groups(2).Value
                         End If
                     Else : If val.Contains("JwtToken") Then
-                            Dim ff As String = val
-                            Dim mc As Match = Regex.Match(ff, "(.+?)=(.+?);")
+                            Dim mc As Match = Regex.Match(val, "(.+?)=(.+?);")
                             If mc.Captures.Count > 0 Then
-                                Dim gg As String = mc.Groups(2).Value
-                                cookiejwt = gg
+                                cookiejwt = mc.Groups(2).Value
                             End If
                         End If
 
