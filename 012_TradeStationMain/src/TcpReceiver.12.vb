@@ -36,7 +36,7 @@ Partial Public Class TcpReceiver
 
     Public Sub Handel_OrderBookRes(ByVal p_RecBytes As Byte())
         Try
-            Dim jj As Int64
+            Dim iLotSize As Int64
             If CheckValidStruct(p_RecBytes) = False Then
                 ErrorLog("TcpReceiver", "Handel_TradesReportResWeb, Not a valid structure")
                 Exit Sub
@@ -44,24 +44,24 @@ Partial Public Class TcpReceiver
 
             Dim DSOrders As DataSet
             DSOrders = DecompressData(p_RecBytes)
-            jj = 0
+            iLotSize = 0
             If DSOrders Is Nothing OrElse DSOrders.Tables.Count = 0 OrElse DSOrders.Tables(0).Rows.Count = 0 Then Exit Sub
             Dim iTrd As Integer
             Dim RowsColl() As DataRow
-            Dim strTemp As String = ""
+            Dim strStatus As String = ""
             For iTrd = 0 To DSOrders.Tables(0).Rows.Count - 1
                 If DSOrders.Tables(0).Rows(iTrd)("Exch") = "M" Then
                     RowsColl = GetDataRow(DSOrders, CStr(DSOrders.Tables(0).Rows(iTrd)("Exch") = "M"), "")
-                    jj = GetLotSize(CLng(RowsColl(iTrd)("ScripCode")), CStr(RowsColl(iTrd)("Exch")), CStr(RowsColl(iTrd)("ExchType")))
+                    iLotSize = GetLotSize(CLng(RowsColl(iTrd)("ScripCode")), CStr(RowsColl(iTrd)("Exch")), CStr(RowsColl(iTrd)("ExchType")))
                     ' A lot size of 0 zeroes the quantities instead of dividing by zero.
-                    If jj <> 0 Then
+                    If iLotSize <> 0 Then
                         ' Exchange quantities are converted into lots, e.g. Qty 500 with lot size
                         ' 50 becomes 10.
-                        RowsColl(iTrd)("Qty") = RowsColl(iTrd)("Qty") / jj
-                        RowsColl(iTrd)("TradedQty") = RowsColl(iTrd)("TradedQty") / jj
-                        RowsColl(iTrd)("PendingQty") = RowsColl(iTrd)("PendingQty") / jj
-                        RowsColl(iTrd)("DisclosedQty") = RowsColl(iTrd)("DisclosedQty") / jj
-                        RowsColl(iTrd)("OldOrderQty") = RowsColl(iTrd)("OldOrderQty") / jj
+                        RowsColl(iTrd)("Qty") = RowsColl(iTrd)("Qty") / iLotSize
+                        RowsColl(iTrd)("TradedQty") = RowsColl(iTrd)("TradedQty") / iLotSize
+                        RowsColl(iTrd)("PendingQty") = RowsColl(iTrd)("PendingQty") / iLotSize
+                        RowsColl(iTrd)("DisclosedQty") = RowsColl(iTrd)("DisclosedQty") / iLotSize
+                        RowsColl(iTrd)("OldOrderQty") = RowsColl(iTrd)("OldOrderQty") / iLotSize
                     Else
                         RowsColl(iTrd)("Qty") = 0
                         RowsColl(iTrd)("TradedQty") = 0
@@ -69,9 +69,9 @@ Partial Public Class TcpReceiver
                         RowsColl(iTrd)("DisclosedQty") = 0
                         RowsColl(iTrd)("OldOrderQty") = 0
                     End If
-                    strTemp = OrderStatus(RowsColl(iTrd)("PendingQty"), RowsColl(iTrd)("Qty"), _
+                    strStatus = OrderStatus(RowsColl(iTrd)("PendingQty"), RowsColl(iTrd)("Qty"), _
                          RowsColl(iTrd)("RequestType"), RowsColl(iTrd)("Status"))
-                    RowsColl(iTrd)("Status") = strTemp
+                    RowsColl(iTrd)("Status") = strStatus
                 Else
                     RowsColl = GetDataRow(DSOrders, CStr(DSOrders.Tables(0).Rows(iTrd)("Exch") <> "M"), "")
                 End If
@@ -172,7 +172,7 @@ Partial Public Class TcpReceiver
         Dim lCounter As Integer
         Dim strFilter As String = ""
         Dim iLotSize1 As Int64 = 0
-        Dim strTemp As String = ""
+        Dim strStatus As String = ""
         p_RecBytes = p_bytes
         Try
             If CheckValidStruct(p_RecBytes) = False Then 'error check function
@@ -203,12 +203,12 @@ Partial Public Class TcpReceiver
 
                     ' Status is derived before the filter is built because the duplicate check
                     ' compares against the derived status, not the raw one.
-                    strTemp = OrderStatus(lpSendResponse.PendingQty, lpSendResponse.Qty, Chr(lpSendResponse.RequestType), lpSendResponse.Status)
+                    strStatus = OrderStatus(lpSendResponse.PendingQty, lpSendResponse.Qty, Chr(lpSendResponse.RequestType), lpSendResponse.Status)
 
                     strFilter = "ClientCode='" & lpSendResponse.ClientCode & "'"
                     strFilter = strFilter & " AND BrokerOrderID='" & lpSendResponse.BrokerOrderId & "'"
                     strFilter = strFilter & " AND ExchOrderId='" & lpSendResponse.ExchOrderId & "'"
-                    strFilter = strFilter & " AND Status='" & strTemp & "'"
+                    strFilter = strFilter & " AND Status='" & strStatus & "'"
 
                     Application.DoEvents()
 
@@ -256,7 +256,7 @@ Partial Public Class TcpReceiver
                     p_OrderRow("SLTriggered") = IIf(lpSendResponse.SLTriggered = 0, "", Chr(lpSendResponse.SLTriggered))
                     p_OrderRow("ExchOrderId") = lpSendResponse.ExchOrderId
                     p_OrderRow("ExchOrderTime") = lpSendResponse.ExchOrderTime
-                    p_OrderRow("Status") = strTemp
+                    p_OrderRow("Status") = strStatus
                     p_OrderRow("Reason") = ""
                     p_OrderRow("OrderFor") = Chr(lpSendResponse.DelvIntra)
 
@@ -376,8 +376,8 @@ Partial Public Class TcpReceiver
         Dim lpSendResponseBytes() As Byte
         Dim lpstr, sFileName As String
         Dim sr As StreamReader
-        Dim s2 As String
-        Dim iTemp As Short
+        Dim strErrorLog As String
+        Dim iDay As Short
         ' Data is given 50 elements (upper bound 49) before the struct is sized and serialized.
         ReDim lpSendResponse.Data(49)
         Try
@@ -385,9 +385,9 @@ Partial Public Class TcpReceiver
             ' NoOfdays is negated to step back in time, e.g. NoOfdays 1 selects yesterday's ErrLog
             ' file. This file is dated from Now, while the activity and order logs are dated from
             ' GlobalParam.ClearDt.
-            iTemp = lpSendRequest.NoOfdays * -1
+            iDay = lpSendRequest.NoOfdays * -1
 
-            sFileName = LogsFolder & "\ErrLog" & Format(DateAdd(DateInterval.Day, iTemp, Now), "yyyyMMdd") & ".txt"
+            sFileName = LogsFolder & "\ErrLog" & Format(DateAdd(DateInterval.Day, iDay, Now), "yyyyMMdd") & ".txt"
             lpSendResponse.MsgHeader.MsgCd = Custom.MessageCodes.LogResponse
             lpSendResponse.MsgHeader.MsgLen = Marshal.SizeOf(lpSendResponse)
             If IO.File.Exists(sFileName) = False Then
@@ -403,19 +403,19 @@ Partial Public Class TcpReceiver
             End If
 
             sr = Functions.MyFileIO.ReadFile(sFileName)
-            s2 = ""
+            strErrorLog = ""
             If Not sr Is Nothing Then
                 lpstr = sr.ReadLine()
 
                 While (Not lpstr Is Nothing)
                     ' The whole file is built into one string, with every line ended by CRLF,
                     ' before it is uploaded.
-                    s2 = s2 & lpstr & vbCrLf
+                    strErrorLog = strErrorLog & lpstr & vbCrLf
                     lpstr = sr.ReadLine()
                 End While
                 ' The upload name is prefixed with g_OrderRequestCode, so each requester's files
                 ' are named apart.
-                WebSerMethod.UploadFile(s2, g_OrderRequestCode & "ErrLog" & Format(DateAdd(DateInterval.Day, iTemp, Now), "yyyyMMdd") & ".txt")
+                WebSerMethod.UploadFile(strErrorLog, g_OrderRequestCode & "ErrLog" & Format(DateAdd(DateInterval.Day, iDay, Now), "yyyyMMdd") & ".txt")
                 lpSendResponse.NoOfRecords = 0
                 lpSendResponse.DownloadComplete = 1
                 lpSendResponseBytes = Functions.MyFunc.BuildByteArr(lpSendResponseBytes, lpSendResponse)
@@ -428,7 +428,7 @@ Partial Public Class TcpReceiver
         End Try
         ' Runs even after an exception above, so the activity and order log steps always follow
         ' the error log for the same day offset.
-        SendActivityLog(iTemp)
+        SendActivityLog(iDay)
 
         ' Returns the request size as the number of bytes this message takes.
         Return Marshal.SizeOf(lpSendRequest)
