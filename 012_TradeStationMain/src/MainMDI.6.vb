@@ -76,15 +76,15 @@ Partial Public Class MainMDI
             ' The order shortcuts do nothing before login, but the key time is still recorded.
             If AppLoginStatus = False Then Exit Sub
             If CStr(e.KeyChar) = "+" Then
-                Dim fg As Form = ActiveMdiChild
+                Dim activeChild As Form = ActiveMdiChild
                 ' The multiple-order windows are left alone so they receive these keys themselves.
-                If fg IsNot Nothing AndAlso (fg.Name = "SuperMultiple" Or fg.Name = "TraderMultipleFO") Then
+                If activeChild IsNot Nothing AndAlso (activeChild.Name = "SuperMultiple" Or activeChild.Name = "TraderMultipleFO") Then
                     Exit Sub
                 End If
-                If fg IsNot Nothing Then
+                If activeChild IsNot Nothing Then
                     ' Chart, market depth and spread order windows also keep these keys. Only the
                     ' first two names are compared without regard to case.
-                    If fg.Name.ToUpper <> "FRMCHART" And fg.Name.ToUpper <> "FRMMARKETDEPTH" And fg.Name <> "frmSpreadOrder" Then
+                    If activeChild.Name.ToUpper <> "FRMCHART" And activeChild.Name.ToUpper <> "FRMMARKETDEPTH" And activeChild.Name <> "frmSpreadOrder" Then
                         ' A plus key opens the window with 0. Minus opens it with 1.
                         OpenBuyWindow(0, "D", False, False)
                     End If
@@ -92,12 +92,12 @@ Partial Public Class MainMDI
                     OpenBuyWindow(0, "D", False, False)
                 End If
             ElseIf CStr(e.KeyChar) = "-" Then
-                Dim fg As Form = ActiveMdiChild
-                If fg IsNot Nothing AndAlso (fg.Name = "SuperMultiple" Or fg.Name = "TraderMultipleFO") Then
+                Dim activeChild As Form = ActiveMdiChild
+                If activeChild IsNot Nothing AndAlso (activeChild.Name = "SuperMultiple" Or activeChild.Name = "TraderMultipleFO") Then
                     Exit Sub
                 End If
-                If fg IsNot Nothing Then
-                    If fg.Name.ToUpper <> "FRMCHART" And fg.Name.ToUpper <> "FRMMARKETDEPTH" And fg.Name <> "frmSpreadOrder" Then
+                If activeChild IsNot Nothing Then
+                    If activeChild.Name.ToUpper <> "FRMCHART" And activeChild.Name.ToUpper <> "FRMMARKETDEPTH" And activeChild.Name <> "frmSpreadOrder" Then
                         OpenBuyWindow(1, "D", False, False)
                     End If
                 Else
