@@ -24,9 +24,9 @@ Partial Public Class MainMDI
             ' Only the pair "N" with "X" is labelled NCDEX. Every other combination is labelled
             ' MCX.
             If p_Exch = "N" And p_ExchType = "X" Then
-                TxtMessageComm.AppendText(Format(GetDate(), "hh:mm:ss tt") & " : " & "NCDEX : " & CleanString(BroadcastMessage.Trim.ToString) & vbCrLf)
+                TxtMessageComm.AppendText(Format(GetDate(), "hh:mm:ss tt") & " : " & "NCDEX : " & CleanString(BroadcastMessage.Trim) & vbCrLf)
             Else
-                TxtMessageComm.AppendText(Format(GetDate(), "hh:mm:ss tt") & " : " & "MCX : " & CleanString(BroadcastMessage.Trim.ToString) & vbCrLf)
+                TxtMessageComm.AppendText(Format(GetDate(), "hh:mm:ss tt") & " : " & "MCX : " & CleanString(BroadcastMessage.Trim) & vbCrLf)
             End If
             ' The tab is marked only when it is not selected, so new text on the tab being viewed
             ' does not change its look.
@@ -54,9 +54,9 @@ Partial Public Class MainMDI
             ' Only the exchange code is checked, and the type is ignored. Anything other than "N"
             ' is labelled MCX-SX.
             If p_Exch = "N" Then
-                rtxtCurrencyMessage.AppendText(Format(GetDate(), "hh:mm:ss tt") & " : " & "NSE : " & CleanString(BroadcastMessage.Trim.ToString) & vbCrLf)
+                rtxtCurrencyMessage.AppendText(Format(GetDate(), "hh:mm:ss tt") & " : " & "NSE : " & CleanString(BroadcastMessage.Trim) & vbCrLf)
             Else
-                rtxtCurrencyMessage.AppendText(Format(GetDate(), "hh:mm:ss tt") & " : " & "MCX-SX : " & CleanString(BroadcastMessage.Trim.ToString) & vbCrLf)
+                rtxtCurrencyMessage.AppendText(Format(GetDate(), "hh:mm:ss tt") & " : " & "MCX-SX : " & CleanString(BroadcastMessage.Trim) & vbCrLf)
             End If
             If Not tbCurrencyExchMessage.IsSelected Then
                 tbCurrencyExchMessage.TabForeColor = m_TabInfoColor

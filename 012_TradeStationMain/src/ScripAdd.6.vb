@@ -77,7 +77,7 @@ Partial Public Class ScripAdd
                         ' getInstrumentType never sets expiry for "U" contracts, so the field may
                         ' hold a previous contract's value. The expiry is built from the symbol
                         ' words instead.
-                        CmbExpiry.Text = ar(1).Trim.ToString + ar(2).Trim.ToString + ar(3).Trim.ToString
+                        CmbExpiry.Text = ar(1).Trim + ar(2).Trim + ar(3).Trim
                         TxtScriNameCurr.Focus()
                     Else
                         cmbExchType.SelectedIndex = 4
@@ -170,7 +170,7 @@ Partial Public Class ScripAdd
                         TypedName = txtScripNameBseCurr.Text.Trim
                         Condition = CreateCurrencyCondition_BSE(1, "", txtScripNameBseCurr.Text.Trim, "", 0, "")
                         GetDistinctExpiry(Condition)
-                        CmbExpiry.Text = ar(1).Trim.ToString + ar(2).Trim.ToString + ar(3).Trim.ToString
+                        CmbExpiry.Text = ar(1).Trim + ar(2).Trim + ar(3).Trim
 
                         txtScripNameBseCurr.Focus()
                     Else
@@ -239,7 +239,7 @@ Partial Public Class ScripAdd
                     cmbExchType.SelectedIndex = 0
                     TxtScripNameMcxSx.Text = Symbol
 
-                    CmbExpiry.Text = ar(1).Trim.ToString + ar(2).Trim.ToString + ar(3).Trim.ToString
+                    CmbExpiry.Text = ar(1).Trim + ar(2).Trim + ar(3).Trim
                 Else
                     cmbExchType.SelectedIndex = 1
                     TxtScripNameMcxSx.Text = Symbol

@@ -547,7 +547,7 @@ Partial Module modWindows
 
                 'Fetch the Data Row from OrderHistory according to Broker Order ID
                 strFilter = "ClientCode='" & strOrderDetails(0) & "' AND BrokerOrderId='" & strOrderDetails(1) & "'"
-                Dim odrr() As DataRow = GetDataRow(g_DSSpreadOrderHistory, strFilter.ToString(), "") 'Order History
+                Dim odrr() As DataRow = GetDataRow(g_DSSpreadOrderHistory, strFilter, "") 'Order History
                 Dim odrrDetails() As DataRow = GetDataRow(g_DSSpreadOrderDetails, "BrokerOrderId='" & strOrderDetails(1) & "'", "") 'Order Details
 
                 'Change the Status Accordingly
