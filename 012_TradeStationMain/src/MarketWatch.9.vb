@@ -240,8 +240,8 @@ Partial Public Class MarketWatch
                 newRow(cTotalOffQty) = bcd.TotalOffQty
                 newRow(cPremium) = 0.0
                 If bcd.Close > 0 Then
-                    Dim tott As Double = bcd.LastRate - bcd.Close
-                    newRow(cPCHG) = tott / bcd.Close * 100
+                    Dim dChange As Double = bcd.LastRate - bcd.Close
+                    newRow(cPCHG) = dChange / bcd.Close * 100
                 Else
                     newRow(cPCHG) = 0.0
                 End If
