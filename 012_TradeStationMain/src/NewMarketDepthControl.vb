@@ -406,8 +406,8 @@ Public Class NewMarketDepthControl
                     Dim per As Double = (postedata.LastRate - postedata.Close) / (postedata.Close)
 
                     ' #,##0 groups thousands, so 1234567 shows as "1,234,567".
-                    lblMD(cLBLTBQ).Text = "Total Qty :" & Format(postedata.TotalBidQty, "#,##0").ToString
-                    lblMD(cLBLTAQ).Text = "Total Qty :" & Format(postedata.TotalOffQty, "#,##0").ToString
+                    lblMD(cLBLTBQ).Text = "Total Qty :" & Format(postedata.TotalBidQty, "#,##0")
+                    lblMD(cLBLTAQ).Text = "Total Qty :" & Format(postedata.TotalOffQty, "#,##0")
 
                 End If
             End If
@@ -579,8 +579,8 @@ Public Class NewMarketDepthControl
                     Next
                 Next
 
-                lblMD(cLBLTBQ).Text = "Total Qty: " & Format(lTotalBidQty, "#,##0").ToString
-                lblMD(cLBLTAQ).Text = "Total Qty: " & Format(lTotalOffQty, "#,##0").ToString
+                lblMD(cLBLTBQ).Text = "Total Qty: " & Format(lTotalBidQty, "#,##0")
+                lblMD(cLBLTAQ).Text = "Total Qty: " & Format(lTotalOffQty, "#,##0")
 
             End If
 
