@@ -1597,36 +1597,36 @@ Public Class TraderMultipleFO
 
     Private Sub GetDistinctExpiryFo(ByVal Sql As String)
         Dim dt As DataTable = New DataTable
-        Dim dt2 As DataTable = New DataTable
-        Dim dt3 As DataTable = New DataTable
-        Dim dr3 As DataRow
+        Dim dtDistinctExpiry As DataTable = New DataTable
+        Dim dtExpiry As DataTable = New DataTable
+        Dim drExpiry As DataRow
         Try
             ' m_IsFormLoading stays True while the expiry list is rebound, so handlers that check
             ' it return early. It is cleared only at the end of the Try.
             m_IsFormLoading = True
             dt = FilterTable(g_DSScripMaster.Tables(0), Sql, "")
-            dt3.Columns.Add(New DataColumn("Expiry"))
-            dt3.Columns.Add(New DataColumn("ExpiryDate"))
-            dt3.Columns("Expiry").DataType = GetType(Integer)
+            dtExpiry.Columns.Add(New DataColumn("Expiry"))
+            dtExpiry.Columns.Add(New DataColumn("ExpiryDate"))
+            dtExpiry.Columns("Expiry").DataType = GetType(Integer)
             For i As Integer = 0 To dt.Rows.Count - 1
                 ' Expiry -1 and other non-positive values add no entry.
                 If dt.Rows(i)("Expiry") = -1 Then Continue For
-                dr3 = dt3.NewRow
-                dr3(0) = CDbl(dt.Rows(i)("Expiry"))
+                drExpiry = dtExpiry.NewRow
+                drExpiry(0) = CDbl(dt.Rows(i)("Expiry"))
                 If dt.Rows(i)("Expiry") > 0 Then
-                    dr3(1) = Format(SecondsFrom1980ToDt(CInt(dt.Rows(i)("Expiry"))), "ddMMMyyyy")
-                    dt3.Rows.Add(dr3)
+                    drExpiry(1) = Format(SecondsFrom1980ToDt(CInt(dt.Rows(i)("Expiry"))), "ddMMMyyyy")
+                    dtExpiry.Rows.Add(drExpiry)
                 End If
             Next
             ' Distinct rows collapse every strike and option type that share an expiry into one
             ' entry. The Integer column makes the sort numeric, and a bound DataTable shows its
             ' DefaultView, so the list appears in date order.
-            dt2 = dt3.DefaultView.ToTable(True, "Expiry", "ExpiryDate")
-            dt2.DefaultView.Sort = "Expiry"
+            dtDistinctExpiry = dtExpiry.DefaultView.ToTable(True, "Expiry", "ExpiryDate")
+            dtDistinctExpiry.DefaultView.Sort = "Expiry"
             cmbExpiryFO.DataSource = Nothing
             cmbExpiryFO.Items.Clear()
 
-            cmbExpiryFO.DataSource = dt2
+            cmbExpiryFO.DataSource = dtDistinctExpiry
             cmbExpiryFO.ValueMember = "Expiry"
             cmbExpiryFO.DisplayMember = "ExpiryDate"
             cmbExpiryFO.SelectedIndex = 0
