@@ -1011,9 +1011,9 @@ Public Class OTPVerification
 
             objreq.LoginId = m_sClientCode.Trim
             objreq.APIKey = APIKeyValue(objreq.LoginId.Trim)
-            Dim rj = JsonConvert.SerializeObject(objreq)
+            Dim jsonRequest = JsonConvert.SerializeObject(objreq)
             Dim encoding As New System.Text.UTF8Encoding()
-            Dim byteArray As Byte() = encoding.GetBytes(rj)
+            Dim byteArray As Byte() = encoding.GetBytes(jsonRequest)
             request1.ContentLength = byteArray.Length
             Using reqStream As Stream = request1.GetRequestStream
                 reqStream.Write(byteArray, 0, byteArray.Length)
@@ -1412,9 +1412,9 @@ Public Class OTPVerification
             objreq.body.DeviceID = Functions.MyFunc.MACAddress()
             objreq.body.APIKey = APIKeyValue(objreq.body.LoginId.Trim)
 
-            Dim rj = JsonConvert.SerializeObject(objreq)
+            Dim jsonRequest = JsonConvert.SerializeObject(objreq)
             Dim encoding As New System.Text.UTF8Encoding()
-            Dim byteArray As Byte() = encoding.GetBytes(rj)
+            Dim byteArray As Byte() = encoding.GetBytes(jsonRequest)
             request.ContentLength = byteArray.Length
             Using reqStream As Stream = request.GetRequestStream
                 reqStream.Write(byteArray, 0, byteArray.Length)
