@@ -21,11 +21,11 @@ Partial Module WebSerMethod
 
             Dim urls As New System.Uri(m_WebServiceURL & "Equity.asmx")
 
-            Dim mycookie6 As System.Net.Cookie
+            Dim authCookie As System.Net.Cookie
             ' The cookie is added again on every call so that the current token value goes with
             ' each request. No domain is set, so it is scoped to the host in urls.
-            mycookie6 = New System.Net.Cookie("5paisacookie", g_AuthTokenValueloginWebAPI)
-            webRefReports.CookieContainer.Add(urls, mycookie6)
+            authCookie = New System.Net.Cookie("5paisacookie", g_AuthTokenValueloginWebAPI)
+            webRefReports.CookieContainer.Add(urls, authCookie)
 
             Dim dsGetScripMaster As New DataSet
             Dim sResponseXml As Xml.XmlElement
@@ -58,10 +58,10 @@ Partial Module WebSerMethod
     Public Function ShowMsgOnLogin(ByVal ClientCode As String, ByVal ClientType As Short, ByVal ConnctivityType As Short) As String
         Try
             Dim urls As New System.Uri(m_WebServiceURL & "service.asmx")
-            Dim mycookie6 As System.Net.Cookie
-            mycookie6 = New System.Net.Cookie("5paisacookie", g_AuthTokenValueloginWebAPI)
-            mycookie6.Domain = My.Settings.CookieDomain
-            WebRefTTAdv.CookieContainer.Add(urls, mycookie6)
+            Dim authCookie As System.Net.Cookie
+            authCookie = New System.Net.Cookie("5paisacookie", g_AuthTokenValueloginWebAPI)
+            authCookie.Domain = My.Settings.CookieDomain
+            WebRefTTAdv.CookieContainer.Add(urls, authCookie)
 
             ' These stamps are set before the request so that CheckServer treats the session as
             ' recently used.
@@ -97,10 +97,10 @@ Partial Module WebSerMethod
 
             Dim urls As New System.Uri(m_WebServiceURL & "service.asmx")
 
-            Dim mycookie6 As System.Net.Cookie
-            mycookie6 = New System.Net.Cookie("5paisacookie", g_AuthTokenValueloginWebAPI)
-            mycookie6.Domain = My.Settings.CookieDomain
-            WebRefTTAdv.CookieContainer.Add(urls, mycookie6)
+            Dim authCookie As System.Net.Cookie
+            authCookie = New System.Net.Cookie("5paisacookie", g_AuthTokenValueloginWebAPI)
+            authCookie.Domain = My.Settings.CookieDomain
+            WebRefTTAdv.CookieContainer.Add(urls, authCookie)
 
             dtLastWebAcc = GetDate()
             g_dtLastAccessOfZalbevan = GetDate()
@@ -179,10 +179,10 @@ Partial Module WebSerMethod
 
         Try
             Dim urls As New System.Uri(m_WebServiceURL & "service.asmx")
-            Dim mycookie6 As System.Net.Cookie
-            mycookie6 = New System.Net.Cookie("5paisacookie", g_AuthTokenValueloginWebAPI)
-            mycookie6.Domain = My.Settings.CookieDomain
-            WebRefTTAdv.CookieContainer.Add(urls, mycookie6)
+            Dim authCookie As System.Net.Cookie
+            authCookie = New System.Net.Cookie("5paisacookie", g_AuthTokenValueloginWebAPI)
+            authCookie.Domain = My.Settings.CookieDomain
+            WebRefTTAdv.CookieContainer.Add(urls, authCookie)
 
             dtLastWebAcc = GetDate()
             g_dtLastAccessOfZalbevan = GetDate()
@@ -222,9 +222,9 @@ Partial Module WebSerMethod
 
             Dim urls As New System.Uri(m_WebServiceURL & "Equity.asmx")
 
-            Dim mycookie6 As System.Net.Cookie
-            mycookie6 = New System.Net.Cookie("5paisacookie", g_AuthTokenValueloginWebAPI)
-            webRefReports.CookieContainer.Add(urls, mycookie6)
+            Dim authCookie As System.Net.Cookie
+            authCookie = New System.Net.Cookie("5paisacookie", g_AuthTokenValueloginWebAPI)
+            webRefReports.CookieContainer.Add(urls, authCookie)
 
             ' This function always returns Nothing. The tick data arrives in
             ' webRefReports_Add_Remove_UDPScrips_ReturnCompleted.
@@ -378,9 +378,9 @@ Partial Module WebSerMethod
 
             Dim urls As New System.Uri(m_WebServiceURL & "Equity.asmx")
 
-            Dim mycookie6 As System.Net.Cookie
-            mycookie6 = New System.Net.Cookie("5paisacookie", g_AuthTokenValueloginWebAPI)
-            webRefReports.CookieContainer.Add(urls, mycookie6)
+            Dim authCookie As System.Net.Cookie
+            authCookie = New System.Net.Cookie("5paisacookie", g_AuthTokenValueloginWebAPI)
+            webRefReports.CookieContainer.Add(urls, authCookie)
 
             ' This function always returns Nothing. The depth data arrives in
             ' webRefReports_MarketDepth_UDPScrips_ReturnCompleted.
@@ -427,10 +427,10 @@ Partial Module WebSerMethod
 
             Dim urls As New System.Uri(m_WebServiceURL & "service.asmx")
 
-            Dim mycookie6 As System.Net.Cookie
-            mycookie6 = New System.Net.Cookie("5paisacookie", g_AuthTokenValueloginWebAPI)
-            mycookie6.Domain = My.Settings.CookieDomain
-            WebRefTTAdv.CookieContainer.Add(urls, mycookie6)
+            Dim authCookie As System.Net.Cookie
+            authCookie = New System.Net.Cookie("5paisacookie", g_AuthTokenValueloginWebAPI)
+            authCookie.Domain = My.Settings.CookieDomain
+            WebRefTTAdv.CookieContainer.Add(urls, authCookie)
 
             dtLastWebAcc = GetDate()
             g_dtLastAccessOfZalbevan = GetDate()
@@ -457,9 +457,9 @@ Partial Module WebSerMethod
 
         Try
             Dim urls As New System.Uri(m_WebServiceURL & "Equity.asmx")
-            Dim mycookie6 As System.Net.Cookie
-            mycookie6 = New System.Net.Cookie("5paisacookie", g_AuthTokenValueloginWebAPI)
-            webRefReports.CookieContainer.Add(urls, mycookie6)
+            Dim authCookie As System.Net.Cookie
+            authCookie = New System.Net.Cookie("5paisacookie", g_AuthTokenValueloginWebAPI)
+            webRefReports.CookieContainer.Add(urls, authCookie)
 
             ' This is a synchronous call, so it blocks until the server has removed all
             ' subscriptions for g_OrderRequestCode.
@@ -480,10 +480,10 @@ Partial Module WebSerMethod
             If DateDiff(DateInterval.Minute, g_dtLastAccessOfZalbevan, GetDate) > 9 Then
                 Dim urls As New System.Uri(m_WebServiceURL & "service.asmx")
 
-                Dim mycookie6 As System.Net.Cookie
-                mycookie6 = New System.Net.Cookie("5paisacookie", g_AuthTokenValueloginWebAPI)
-                mycookie6.Domain = My.Settings.CookieDomain
-                WebRefTTAdv.CookieContainer.Add(urls, mycookie6)
+                Dim authCookie As System.Net.Cookie
+                authCookie = New System.Net.Cookie("5paisacookie", g_AuthTokenValueloginWebAPI)
+                authCookie.Domain = My.Settings.CookieDomain
+                WebRefTTAdv.CookieContainer.Add(urls, authCookie)
 
                 WebRefTTAdv.CheckServiceAsync()
             End If
@@ -516,10 +516,10 @@ Partial Module WebSerMethod
 
             Dim _XmlElement As Xml.XmlElement
             Dim urls As New System.Uri(m_WebServiceURL & "service.asmx")
-            Dim mycookie6 As System.Net.Cookie
-            mycookie6 = New System.Net.Cookie("5paisacookie", g_AuthTokenValueloginWebAPI)
-            mycookie6.Domain = My.Settings.CookieDomain
-            WebRefTTAdv.CookieContainer.Add(urls, mycookie6)
+            Dim authCookie As System.Net.Cookie
+            authCookie = New System.Net.Cookie("5paisacookie", g_AuthTokenValueloginWebAPI)
+            authCookie.Domain = My.Settings.CookieDomain
+            WebRefTTAdv.CookieContainer.Add(urls, authCookie)
 
             _XmlElement = WebRefTTAdv.GetOrderWarningMessage(p_ClientCode, p_Exch, P_ExchType, p_ScripCode)
 
@@ -549,9 +549,9 @@ Partial Module WebSerMethod
     Public Sub GetVSATBlocked_Request()
         Try
             Dim urls As New System.Uri(m_WebServiceURL & "Equity.asmx")
-            Dim mycookie6 As System.Net.Cookie
-            mycookie6 = New System.Net.Cookie("5paisacookie", g_AuthTokenValueloginWebAPI)
-            webRefReports.CookieContainer.Add(urls, mycookie6)
+            Dim authCookie As System.Net.Cookie
+            authCookie = New System.Net.Cookie("5paisacookie", g_AuthTokenValueloginWebAPI)
+            webRefReports.CookieContainer.Add(urls, authCookie)
             webRefReports.GetVSAT_BlockRequestAsync(GlobalParam.stLogin.LocalIP, GetRandomNum("VSAT"))
         Catch webEx As System.Reflection.TargetInvocationException
             ErrorLog(webEx.StackTrace, webEx.ToString())
