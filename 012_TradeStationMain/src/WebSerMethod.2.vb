@@ -292,7 +292,7 @@ Partial Module WebSerMethod
 
             ' A WebException returns Nothing. Any other exception returns its message text in the
             ' same string a server reply would use.
-            SendForgotPasswordReqForClient = ex.Message.ToString
+            SendForgotPasswordReqForClient = ex.Message
 
         End Try
     End Function
@@ -306,7 +306,7 @@ Partial Module WebSerMethod
             ErrorLog(ex.StackTrace, ex.ToString)
         Catch ex As Exception
             ErrorLog(ex.StackTrace, ex.ToString)
-            SFA_Client_DeactivateSecureTrade = ex.Message.ToString
+            SFA_Client_DeactivateSecureTrade = ex.Message
         End Try
     End Function
     Public Function SFA_Manager_DeactivateSecureTrade(sDealerCode As String, sOwnerCode As String, sIWIN As String, AuthType As String) As String
@@ -320,7 +320,7 @@ Partial Module WebSerMethod
             ErrorLog(ex.StackTrace, ex.ToString)
         Catch ex As Exception
             ErrorLog(ex.StackTrace, ex.ToString)
-            SFA_Manager_DeactivateSecureTrade = ex.Message.ToString
+            SFA_Manager_DeactivateSecureTrade = ex.Message
         End Try
     End Function
     Public Function SendForgotPasswordReqForManager(sClientCode As String, sOwnerID As String, sIWIN As String) As String
@@ -342,7 +342,7 @@ Partial Module WebSerMethod
             ErrorLog(ex.StackTrace, ex.ToString)
             ' As with the client reset, a WebException returns Nothing and other exceptions return
             ' the message text.
-            SendForgotPasswordReqForManager = ex.Message.ToString
+            SendForgotPasswordReqForManager = ex.Message
         End Try
     End Function
 
@@ -365,7 +365,7 @@ Partial Module WebSerMethod
             ErrorLog(ex.StackTrace, ex.ToString)
             ' A WebException returns Nothing. Other exceptions return the message text as the
             ' result.
-            ResetPasswordReq = ex.Message.ToString
+            ResetPasswordReq = ex.Message
         End Try
     End Function
 
@@ -392,7 +392,7 @@ Partial Module WebSerMethod
             ErrorLog(ex.StackTrace, ex.ToString)
         Catch ex As Exception
             ErrorLog(ex.StackTrace, ex.ToString)
-            GetOwnerCodeReq = ex.Message.ToString
+            GetOwnerCodeReq = ex.Message
         End Try
     End Function
 

@@ -76,7 +76,7 @@ Partial Module WebSerMethod
             ErrorLog(webEx.StackTrace, webEx.ToString())
         Catch ex As Exception
             ErrorLog(ex.StackTrace, ex.ToString())
-            Return ex.Message.ToString
+            Return ex.Message
         End Try
     End Function
 
@@ -196,7 +196,7 @@ Partial Module WebSerMethod
             ErrorLog(webEx.StackTrace, webEx.ToString())
         Catch ex As Exception
             ErrorLog(ex.StackTrace, ex.ToString())
-            Return ex.Message.ToString
+            Return ex.Message
         End Try
     End Function
 
