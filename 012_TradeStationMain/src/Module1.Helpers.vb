@@ -285,16 +285,16 @@ Partial Public Module Module1
     End Sub
 
     Public Sub gridColorSetting(ByRef Grid As DataGridView, Optional ByVal NoOfColumn As String = "", Optional ByVal sFormat As String = "#0.00")
-        Dim srting() As String
+        Dim sColumns() As String
         Try
             With Grid
                 .ColumnHeadersDefaultCellStyle.BackColor = clrDARKRED
                 .ColumnHeadersDefaultCellStyle.ForeColor = Color.White
                 If NoOfColumn = "" Then Exit Try
-                srting = Split(NoOfColumn, ",")
-                For icount As Short = 0 To srting.GetUpperBound(0)
-                    If srting(icount) = "" Then Continue For
-                    Dim col As DataGridViewColumn = IIf(IsNumeric(srting(icount)), .Columns(CInt(Val(srting(icount)))), .Columns(srting(icount)))
+                sColumns = Split(NoOfColumn, ",")
+                For icount As Short = 0 To sColumns.GetUpperBound(0)
+                    If sColumns(icount) = "" Then Continue For
+                    Dim col As DataGridViewColumn = IIf(IsNumeric(sColumns(icount)), .Columns(CInt(Val(sColumns(icount)))), .Columns(sColumns(icount)))
                     If col Is Nothing Then Continue For
                     col.HeaderCell.Style.Alignment = DataGridViewContentAlignment.MiddleRight
                     col.DefaultCellStyle.Format = sFormat
