@@ -29,7 +29,7 @@ Public Class OTPVerification
     ''' <summary>
     ''' Filled by LoginViaOTP from loginV2 and used again when SetUserPin continues the login.
     ''' </summary>
-    Dim _ds2 As New DataSet
+    Dim _dsLoginV2 As New DataSet
     ''' <summary>
     ''' Set only after a successful OTP plus date-of-birth login.
     ''' </summary>
@@ -349,7 +349,7 @@ Public Class OTPVerification
     End Function
     ''' <summary>
     ''' Verifies the OTP plus date of birth, captures the session and JWT cookies, and calls
-    ''' loginV2. It then merges both replies into _ds2 and opens the PIN step. Returns the OTP
+    ''' loginV2. It then merges both replies into _dsLoginV2 and opens the PIN step. Returns the OTP
     ''' reply, or Nothing on exception.
     ''' </summary>
     Public Function LoginViaOTP() As DataSet
@@ -482,14 +482,14 @@ Public Class OTPVerification
 
                         ' loginV2 attaches WebSerMethod.CookieToken, so it has to run after the
                         ' loop above has stored the session cookie.
-                        _ds2 = loginV2()
-                        If Not _ds2 Is Nothing AndAlso _ds2.Tables.Count > 0 AndAlso _ds2.Tables(0).Rows.Count > 0 AndAlso Val(_ds2.Tables(0).Rows(0)("Status").ToString()) = 0 Then
+                        _dsLoginV2 = loginV2()
+                        If Not _dsLoginV2 Is Nothing AndAlso _dsLoginV2.Tables.Count > 0 AndAlso _dsLoginV2.Tables(0).Rows.Count > 0 AndAlso Val(_dsLoginV2.Tables(0).Rows(0)("Status").ToString()) = 0 Then
                             ' loginV2 parses its reply under the root name "body", and
                             ' Tables("body") depends on that name. Status is dropped because the
                             ' loop below adds every column of objds.Tables(0), and
                             ' DataColumnCollection.Add throws DuplicateNameException on a name
                             ' already present. The two tables must share no other column name.
-                            _ds2.Tables("body").Columns.Remove("Status")
+                            _dsLoginV2.Tables("body").Columns.Remove("Status")
                             ' Clone copies only the schema; Merge then copies the rows of
                             ' objds.Tables(0) into that copy.
                             Dim dtCloned As DataTable = objds.Clone().Tables(0)
@@ -499,17 +499,17 @@ Public Class OTPVerification
                             dtCloned.DataSet.Tables.Add()
                             For Each col As DataColumn In objds.Tables(0).Columns
                                 ' The added columns start as DBNull in every row of
-                                ' _ds2.Tables(0); UpdateDatasetRows fills them from objds.
-                                _ds2.Tables(0).Columns.Add(New DataColumn(col.ColumnName, col.DataType))
+                                ' _dsLoginV2.Tables(0); UpdateDatasetRows fills them from objds.
+                                _dsLoginV2.Tables(0).Columns.Add(New DataColumn(col.ColumnName, col.DataType))
                             Next
 
 
                             ' This must come after the columns are added, since UpdateDatasetRows
                             ' copies only columns that both tables hold.
-                            UpdateDatasetRows(_ds2, objds)
+                            UpdateDatasetRows(_dsLoginV2, objds)
 
 
-                            _dsLogin2FADone = _ds2
+                            _dsLogin2FADone = _dsLoginV2
                             ' State 0 opens Setup PIN. For "Oth", or "MPI" with TwoFA "Y",
                             ' reDrawUI goes straight on to state 3 (Enter PIN).
                             progressStatus = 0
@@ -895,9 +895,9 @@ Public Class OTPVerification
                 Exit Sub
             ElseIf atbsetPin.Text.Trim = atbconfirmPin.Text.Trim Then
                 ' Both values are equal here; SetUserPin sends atbconfirmPin.
-                objres = SetUserPin(_ds2)
+                objres = SetUserPin(_dsLoginV2)
             ElseIf atbconfirmPin.Text.Trim <> "" AndAlso (m_sAuthtype = "Oth" Or (m_sAuthtype = "MPI" AndAlso m_s2FA = "Y")) Then
-                objres = SetUserPin(_ds2)
+                objres = SetUserPin(_dsLoginV2)
 
             Else
                 MsgBox("Please enter valid pin", MsgBoxStyle.Information, "Trade Station")
@@ -913,7 +913,7 @@ Public Class OTPVerification
     ''' <summary>
     ''' Sends the PIN, encrypted and Base64-encoded, with the session cookie in CookieToken, so it
     ''' needs a prior successful LoginViaOTP. On success the dialog closes and login continues with
-    ''' _ds2.
+    ''' _dsLoginV2.
     ''' </summary>
     Public Function SetUserPin(ds As DataSet) As Custom.SetUserPinRes
 
@@ -975,7 +975,7 @@ Public Class OTPVerification
                     Me.Close()
                     ' The reply is closed first: left open, it holds one of the host's two connections for the whole login.
                     reader.Close()
-                    frmLogin.prelogin(_ds2)
+                    frmLogin.prelogin(_dsLoginV2)
 
                 Else
                     Timer1.Start()
