@@ -72,7 +72,7 @@ Public Class MarketDepthControl
     Private sSymbol As String
     Private sTokenNo As String = ""
     Private m_sExchType As String
-    Dim F As New Font("Arial", 9)
+    Dim m_LabelFont As New Font("Arial", 9)
     Dim nFormWidth As Int32, nTableSize As Int16
     Dim nFrmHeight, nFrmWidth As Int32
     Public Sub New()
@@ -181,11 +181,11 @@ Public Class MarketDepthControl
             CreateLabel(lblMD(cLBLBIDHDR), aColPosn(nC), nY, nHdrWidth - 4, nHeight, ContentAlignment.MiddleCenter)
             ' The font is set after CreateLabel, which would otherwise reset it to the plain table
             ' font.
-            SetLabelFont(lblMD(cLBLBIDHDR), New Font(F.FontFamily, F.Size + 1, FontStyle.Bold))
+            SetLabelFont(lblMD(cLBLBIDHDR), New Font(m_LabelFont.FontFamily, m_LabelFont.Size + 1, FontStyle.Bold))
             lblMD(cLBLBIDHDR).BringToFront()
             nC = 3
             CreateLabel(lblMD(cLBLASKHDR), aColPosn(nC), nY, nTableSize - 1 - nHdrWidth + 6, nHeight, ContentAlignment.MiddleCenter)
-            SetLabelFont(lblMD(cLBLASKHDR), New Font(F.FontFamily, F.Size + 1, FontStyle.Bold))
+            SetLabelFont(lblMD(cLBLASKHDR), New Font(m_LabelFont.FontFamily, m_LabelFont.Size + 1, FontStyle.Bold))
             For nCol = 0 To 5
                 ' Each row starts nHeight - 2 below the previous one, plus 1 for the first two
                 ' rows, so rows overlap. With nHeight 15, rows start at 14, 28, 41, 54, 67 and 80.
@@ -206,7 +206,7 @@ Public Class MarketDepthControl
     Private Sub CreateLabel(ByVal keyLabel As System.Windows.Forms.Label, ByVal nX As Int16, ByVal nY As Int16, ByVal nW As Int16, ByVal nH As Int16, Optional ByVal nAlignment As Int32 = ContentAlignment.MiddleRight, Optional ByVal bData As Boolean = False)
         Try
             With keyLabel
-                SetLabelFont(keyLabel, New Font(F.FontFamily, F.Size))
+                SetLabelFont(keyLabel, New Font(m_LabelFont.FontFamily, m_LabelFont.Size))
                 If bData = True Then
                     .BackColor = Color.FromArgb(255, 255, 255, 255)
                     .ForeColor = Color.FromArgb(50, 53, 58)
@@ -415,8 +415,8 @@ Public Class MarketDepthControl
         Dim objLabel As Label, nCtr As Int32
         Try
 
-            F.Dispose()
-            F = New Font("Arial", nFontSize)
+            m_LabelFont.Dispose()
+            m_LabelFont = New Font("Arial", nFontSize)
             nTableSize = CShort(nDefnTableSize * nFontSize / 8)
             nHeight = 20
             Me.Width = (nTableSize + 5)
@@ -476,10 +476,10 @@ Public Class MarketDepthControl
             'in case font size is changed, the column widths are maxintained in the form of ratio
             'The ratio is checked from column array and maintained. Additionally, font size is made
             'operational by DefnTableSize making it reader before the constants values change
-            F.Dispose()
-            F = New Font("Arial", nFontSize)
+            m_LabelFont.Dispose()
+            m_LabelFont = New Font("Arial", nFontSize)
             nTableSize = CShort(nDefnTableSize * nFontSize / 8)
-            nHeight = CShort(F.Height)
+            nHeight = CShort(m_LabelFont.Height)
             Me.Width = (nTableSize + 5)
             Me.Height = (8 * nHeight)
             aColPosn(0) = 0
