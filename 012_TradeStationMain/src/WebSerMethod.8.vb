@@ -304,14 +304,14 @@ Partial Module WebSerMethod
     Public Function getDownloadURLAPI(clientcod As String, clienttype As Int16) As String
         Try
             Dim req As HttpWebRequest = HttpWebRequest.Create(MServiceURL & "/DownloadURL")
-            Dim myres As New Custom.DownloadURLReq
-            myres.head.appName = "5PTRADE"
-            myres.head.appVer = "1.0"
-            myres.head.key = HeaderKey
-            myres.head.requestCode = "DownloadURL"
-            myres.head.osName = "WINDOWS"
-            myres.body.ClientCode = clientcod
-            myres.body.ClientType = clienttype
+            Dim objReq As New Custom.DownloadURLReq
+            objReq.head.appName = "5PTRADE"
+            objReq.head.appVer = "1.0"
+            objReq.head.key = HeaderKey
+            objReq.head.requestCode = "DownloadURL"
+            objReq.head.osName = "WINDOWS"
+            objReq.body.ClientCode = clientcod
+            objReq.body.ClientType = clienttype
 
             req.Headers.Clear()
             req.ContentType = "application/json; charset=utf-8"
@@ -321,7 +321,7 @@ Partial Module WebSerMethod
             req.Headers.Add("Password:" & MPassword)
             req.CookieContainer = CookieToken
 
-            Dim Objects = Newtonsoft.Json.JsonConvert.SerializeObject(myres)
+            Dim Objects = Newtonsoft.Json.JsonConvert.SerializeObject(objReq)
             Dim data As Byte() = New UTF8Encoding().GetBytes(Objects)
             req.ContentLength = data.Length
             Using stream As Stream = req.GetRequestStream()
