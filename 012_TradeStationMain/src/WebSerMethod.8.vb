@@ -220,8 +220,8 @@ Partial Module WebSerMethod
                 End If
             End If
 
-            Dim Objects = Newtonsoft.Json.JsonConvert.SerializeObject(myreq)
-            Dim data As Byte() = New UTF8Encoding().GetBytes(Objects)
+            Dim jsonRequest = Newtonsoft.Json.JsonConvert.SerializeObject(myreq)
+            Dim data As Byte() = New UTF8Encoding().GetBytes(jsonRequest)
 
             req.ContentLength = data.Length
             Using stream As Stream = req.GetRequestStream()
@@ -321,8 +321,8 @@ Partial Module WebSerMethod
             req.Headers.Add("Password:" & MPassword)
             req.CookieContainer = CookieToken
 
-            Dim Objects = Newtonsoft.Json.JsonConvert.SerializeObject(objReq)
-            Dim data As Byte() = New UTF8Encoding().GetBytes(Objects)
+            Dim jsonRequest = Newtonsoft.Json.JsonConvert.SerializeObject(objReq)
+            Dim data As Byte() = New UTF8Encoding().GetBytes(jsonRequest)
             req.ContentLength = data.Length
             Using stream As Stream = req.GetRequestStream()
                 stream.Write(data, 0, data.Length)
@@ -398,8 +398,8 @@ Login_Session:
             req.CookieContainer = CookieTokenJWT
             Dim myCook As New Cookie("5paisacookie", g_AuthTokenValueloginWebAPI) With {.Domain = ".broker.example"}
             req.CookieContainer.Add(myCook)
-            Dim Objects = Newtonsoft.Json.JsonConvert.SerializeObject(Request)
-            Dim data As Byte() = New UTF8Encoding().GetBytes(Objects)
+            Dim jsonRequest = Newtonsoft.Json.JsonConvert.SerializeObject(Request)
+            Dim data As Byte() = New UTF8Encoding().GetBytes(jsonRequest)
 
             req.ContentLength = data.Length
             Using stream As Stream = req.GetRequestStream()
