@@ -125,10 +125,10 @@ Partial Module modWindows
                 ElseIf fChild.Name.ToUpper = "frmChart".ToUpper() Then
                     ' bAlreadyPresent limits the chart lookup to the first chart window found.
                     If bAlreadyPresent = False Then
-                        Dim tempStr As String = ""
+                        Dim sFilter As String = ""
                         Dim iScripCode As Long
-                        tempStr = "ScripCode=" & iScripCode
-                        Dim drr() As DataRow = GetDataRow(g_DSScripMaster, tempStr, "")
+                        sFilter = "ScripCode=" & iScripCode
+                        Dim drr() As DataRow = GetDataRow(g_DSScripMaster, sFilter, "")
                         ' When the scrip master has no matching row, this window is skipped and
                         ' the loop goes on to the remaining windows.
                         If drr.GetUpperBound(0) < 0 Then Continue For
@@ -326,29 +326,29 @@ Partial Module modWindows
             ' on N or B is derivatives, and M D, M U and N X are commodity. Any other pair sends
             ' nothing and still returns an empty string.
             If (sExch = "N" And sExchType = "C") Or (sExch = "B" And sExchType = "C") Then
-                Dim orc As New OrderSender
+                Dim objOrderSender As New OrderSender
                 ' The local record and the sender get the same MxLocalOrderID and strlocalOrderID,
                 ' so the two can be matched.
                 SavePlaceOrder1(GlobalParam.MxLocalOrderID, bIsAtMarket, bIsSL, lScripCode, "P", sScrpName, sBuySell, iQty, dPrice, dSLPrice, sExchType, lDisQty, sExch, False, IntradayDelivery, strlocalOrderID, Validity, OrderValidityDate, "", 0, 0, 0, 0)
-                orc.CreateAndSend_CashOrderV2Async(sClientCode, 0, sBuySell, sScrpName, iQty, 0, 0, 0, 0, sExch, sSecType, lDisQty, bIsAtMarket, dPrice, dSLPrice, bIOC, bGTC, bIsSL, lScripCode, "N", GlobalParam.MxLocalOrderID, True, False, False, 0, IntradayDelivery, False, "", False, strlocalOrderID, OrderValidityDate)
+                objOrderSender.CreateAndSend_CashOrderV2Async(sClientCode, 0, sBuySell, sScrpName, iQty, 0, 0, 0, 0, sExch, sSecType, lDisQty, bIsAtMarket, dPrice, dSLPrice, bIOC, bGTC, bIsSL, lScripCode, "N", GlobalParam.MxLocalOrderID, True, False, False, 0, IntradayDelivery, False, "", False, strlocalOrderID, OrderValidityDate)
 
             ElseIf (sExch = "N" And sExchType = "U") Or (sExch = "B" And sExchType = "U") Then
                 sInstType = getInstrumentType(lScripCode)
                 lExpDate = CLng(objScripsInHash.Expiry)
                 iStrike = CLng(objScripsInHash.StrikeRate)
                 sCPType = objScripsInHash.CpType
-                Dim orc As New OrderSender
+                Dim objOrderSender As New OrderSender
                 SavePlaceOrder1(GlobalParam.MxLocalOrderID, bIsAtMarket, bIsSL, lScripCode, "P", sScrpName, sBuySell, iQty, dPrice, dSLPrice, sExchType, lDisQty, sExch, False, IntradayDelivery, strlocalOrderID, Validity, OrderValidityDate, "", 0, 0, 0, 0)
-                orc.CreateAndSend_CurrOrderV2Async(sClientCode, 0, sBuySell, sScrpName, iQty, 0, 0, 0, 0, sExch, sExchType, sInstType, lExpDate, iStrike, sCPType, bIsAtMarket, dPrice, dSLPrice, bIOC, bIsSL, lScripCode, "N", GlobalParam.MxLocalOrderID, True, False, False, 0, sALIASCode, False, strlocalOrderID, IntradayDelivery, lDisQty)
+                objOrderSender.CreateAndSend_CurrOrderV2Async(sClientCode, 0, sBuySell, sScrpName, iQty, 0, 0, 0, 0, sExch, sExchType, sInstType, lExpDate, iStrike, sCPType, bIsAtMarket, dPrice, dSLPrice, bIOC, bIsSL, lScripCode, "N", GlobalParam.MxLocalOrderID, True, False, False, 0, sALIASCode, False, strlocalOrderID, IntradayDelivery, lDisQty)
 
             ElseIf (sExch = "N" And sExchType = "D") Or (sExch = "B" And sExchType = "D") Then
                 sInstType = getInstrumentType(lScripCode)
                 lExpDate = CLng(objScripsInHash.Expiry)
                 iStrike = CLng(objScripsInHash.StrikeRate)
                 sCPType = objScripsInHash.CpType
-                Dim orc As New OrderSender
+                Dim objOrderSender As New OrderSender
                 SavePlaceOrder1(GlobalParam.MxLocalOrderID, bIsAtMarket, bIsSL, lScripCode, "P", sScrpName, sBuySell, iQty, dPrice, dSLPrice, sExchType, lDisQty, sExch, False, IntradayDelivery, strlocalOrderID, Validity, OrderValidityDate, "", 0, 0, 0, 0)
-                orc.CreateAndSend_FOOrderV2Async(sClientCode, 0, sBuySell, sScrpName, iQty, 0, 0, 0, 0, sExch, sExchType, sInstType, lExpDate, iStrike, sCPType, bIsAtMarket, dPrice, dSLPrice, bIOC, bIsSL, lScripCode, "N", GlobalParam.MxLocalOrderID, True, False, False, 0, sALIASCode, False, strlocalOrderID, IntradayDelivery, lDisQty)
+                objOrderSender.CreateAndSend_FOOrderV2Async(sClientCode, 0, sBuySell, sScrpName, iQty, 0, 0, 0, 0, sExch, sExchType, sInstType, lExpDate, iStrike, sCPType, bIsAtMarket, dPrice, dSLPrice, bIOC, bIsSL, lScripCode, "N", GlobalParam.MxLocalOrderID, True, False, False, 0, sALIASCode, False, strlocalOrderID, IntradayDelivery, lDisQty)
 
             ElseIf (sExch = "M" And sExchType = "D") OrElse (sExch = "M" And sExchType = "U") OrElse (sExch = "N" And sExchType = "X") Then
                 lExpDate = CLng(objScripsInHash.Expiry)
