@@ -143,7 +143,7 @@ Partial Public Class MarketWatch
             ' token & Exch & "C".
             If g_DeriPremiumScrip.IndexOf(CInt(ScripCode)) > -1 Then
 
-                iDeriPremiumIndex = CInt(g_DeriPremiumScrip.IndexOf(CInt(ScripCode)))
+                iDeriPremiumIndex = g_DeriPremiumScrip.IndexOf(CInt(ScripCode))
 
                 iCashToken = CInt(g_CashPremiumScrip.Item(iDeriPremiumIndex))
 
@@ -182,7 +182,7 @@ Partial Public Class MarketWatch
                 ' A cash token can be paired with several derivatives. Each pass searches again
                 ' from iCashIndex + 1 so every pairing is visited once, and every branch must
                 ' advance iCashIndex or the loop never ends.
-                iCashIndex = CInt(g_CashPremiumScrip.IndexOf(CInt(ScripCode)))
+                iCashIndex = g_CashPremiumScrip.IndexOf(CInt(ScripCode))
 
                 While (iCashIndex >= 0)
 
@@ -347,7 +347,7 @@ Partial Public Class MarketWatch
 
             ' ScripCode must be in g_DeriPremiumScrip; otherwise Item(-1) throws and the catch
             ' logs it.
-            iPremiumIndex = CInt(g_DeriPremiumScrip.IndexOf(CInt(ScripCode)))
+            iPremiumIndex = g_DeriPremiumScrip.IndexOf(CInt(ScripCode))
 
             iToken = CInt(g_CashPremiumScrip.Item(iPremiumIndex))
 
