@@ -481,10 +481,10 @@ Public Class XMLHandler
     End Function
 
     Public Function CreateGroupMasterHeader(ByVal Data As String) As Boolean
-        Dim ObjXML1 As XmlTextWriter = New XmlTextWriter(FGroupHeaderMaster, Nothing)
+        Dim ObjXML As XmlTextWriter = New XmlTextWriter(FGroupHeaderMaster, Nothing)
         Try
             Dim SplitVal() As String = Split(Data, ",")
-            With ObjXML1
+            With ObjXML
                 .Indentation = 4
                 .IndentChar = Chr(32)
                 .Formatting = Formatting.Indented
@@ -504,11 +504,11 @@ Public Class XMLHandler
                 .WriteEndElement()
                 .WriteEndDocument()
             End With
-            ObjXML1.Flush()
-            ObjXML1.Close()
+            ObjXML.Flush()
+            ObjXML.Close()
             CreateGroupMasterHeader = True
         Catch ex As Exception
-            ObjXML1.Close()
+            ObjXML.Close()
             CreateGroupMasterHeader = False
         End Try
     End Function
