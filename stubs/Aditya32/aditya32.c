@@ -1,5 +1,5 @@
 /* Stands in for Aditya32.dll, the broker's native broadcast decompressor (not in the repo, Windows only):
-   do_decompress as 002_TcpWraper declares it, handing on to LZO1X from Debian's liblzo2.
+   do_decompress as TcpWraper declares it, handing on to LZO1X from Debian's liblzo2.
    Its return codes are LZO's: -4 (input overrun) and -6 (lookbehind overrun) tell the caller the frame
    was not compressed. do_compress, the same codec the other way, is for the stand-in servers. */
 #include <stdlib.h>

@@ -1,8 +1,8 @@
 ' Stands in for the broker's interactive and broadcast feed servers. Both ports read the client's
 ' messages by MSG_HEADER.MsgLen. The interactive port (012 VSAT) sends each message as its own frame;
 ' the broadcast port sends frames [Int16 length][Int16 BunchBcastData][payload compressed with
-' Aditya32.dll's do_compress] that 002_TcpWraper undoes with do_decompress. The VSAT multicast
-' (009_UDPWraper) gets [MSG_HEADER][deflated messages] datagrams with every tick, kept on this host
+' Aditya32.dll's do_compress] that TcpWraper undoes with do_decompress. The VSAT multicast
+' (UDPWraper) gets [MSG_HEADER][deflated messages] datagrams with every tick, kept on this host
 ' (TTL 0, loopback on).
 Imports System.IO.Compression
 Imports System.Security.Cryptography

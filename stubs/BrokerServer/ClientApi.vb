@@ -1,4 +1,4 @@
-' Stands in for the broker's web service as 011_Client (the older Trader Terminal) calls it: its
+' Stands in for the broker's web service as Client (the older Trader Terminal) calls it: its
 ' binary login LoginRequestNew1 and password change, the indices snapshot, the manager's mapped
 ' clients, the broadcast server change, order entry (equity, F&O, currency and commodity), the order
 ' and trade books (one client's or all clients of a manager), the holdings, trade confirmations, the scrip detail,

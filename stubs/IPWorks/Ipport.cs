@@ -1,5 +1,5 @@
 // Stands in for nsoftware IPWorks Ipport (a commercial TCP client component that no registry serves):
-// only the members 008_TcpClientConnector calls, on System.Net.Sockets.
+// only the members TcpClientConnector calls, on System.Net.Sockets.
 using System;
 using System.Collections.Generic;
 using System.Net.Sockets;
