@@ -43,7 +43,7 @@ Public Class ShowBcast
     End Sub
 
     ''' <summary>
-    ''' The price alerts of the scrip (Market > Price Alerts) that its last rate reaches, as 012's tick
+    ''' The price alerts of the scrip (Market > Price Alerts) that its last rate reaches, as TradeStationMain's tick
     ''' path checks its alerts: each shows its message once, is marked executed and leaves the list.
     ''' </summary>
     Private Sub CheckPriceAlert(ByVal Token As UInteger, ByVal Exch As Char, ByVal LastRate As Double)

@@ -8,14 +8,14 @@ namespace STOCKCHARTXLib
     }
 
     /// <summary>
-    /// The event interface of the coclass; the wrapper (020) takes the events through the sink below.
+    /// The event interface of the coclass; the wrapper (AxSTOCKCHARTXLib) takes the events through the sink below.
     /// </summary>
     public interface _DStockChartXEvents_Event
     {
     }
 
     /// <summary>
-    /// The event sink the chart calls (AxStockChartXEventMulticaster in 020 implements it): the
+    /// The event sink the chart calls (AxStockChartXEventMulticaster in AxSTOCKCHARTXLib implements it): the
     /// events the chart raises and the hosts handle.
     /// </summary>
     public interface _DStockChartXEvents

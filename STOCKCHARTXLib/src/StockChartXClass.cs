@@ -612,7 +612,7 @@ namespace STOCKCHARTXLib {
         [MethodImpl(MethodImplOptions.PreserveSig | MethodImplOptions.InternalCall)]
         public virtual extern void Freeze(bool Freeze);
 
-        // The members added to _DStockChartX for the AxStockChartX wrapper (020).
+        // The members added to _DStockChartX for the AxStockChartX wrapper (AxSTOCKCHARTXLib).
 
         [DispId(1)]
         public virtual extern bool RealTimeXLabels { get; set; }

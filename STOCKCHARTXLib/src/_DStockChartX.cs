@@ -425,7 +425,7 @@ namespace STOCKCHARTXLib
         [DispId(177)]
         void Freeze(bool Freeze);
 
-        // The properties and SeriesWeight that the AxStockChartX wrapper (020) reads and writes.
+        // The properties and SeriesWeight that the AxStockChartX wrapper (AxSTOCKCHARTXLib) reads and writes.
 
         [DispId(1)]
         bool RealTimeXLabels { get; set; }

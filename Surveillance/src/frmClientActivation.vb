@@ -1,5 +1,5 @@
 ''' <summary>
-''' Client Activation (012 Manager menu): lists the activation records of the manager's clients
+''' Client Activation (TradeStationMain's Manager menu): lists the activation records of the manager's clients
 ''' that the back office holds (ClientActiData), one grid row per record, on opening and on Refresh.
 ''' </summary>
 Public Class frmClientActivation

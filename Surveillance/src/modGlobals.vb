@@ -11,7 +11,7 @@ Public Module modGlobals
 
     Public wserWire As New WebWireSurve.Service
 
-    ''' <summary>Length of the last decompressed reply (the ByRef argument of DecompressDataSet, from 015).</summary>
+    ''' <summary>Length of the last decompressed reply (the ByRef argument of DecompressDataSet, from MutualFund).</summary>
     Public i_gDsRecePay As Integer
 
     ''' <summary>Client codes already shown in Wire (also the code box's auto-complete list) and,

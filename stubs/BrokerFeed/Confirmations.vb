@@ -1,8 +1,8 @@
 ' Stands in for the broker's order server pushing confirmations: it watches orders.csv and
 ' trades.csv of the web stand-in (stubs/BrokerServer) and, for each order it sees placed, changed,
-' cancelled or rejected there and each new trade, raises the messages 012's TcpReceiver handles
+' cancelled or rejected there and each new trade, raises the messages TradeStationMain's TcpReceiver handles
 ' (OrderPlace/Modify/CancelRMS, ...ExchConf, TradeConf), and the exchange's replies to the OFS and
-' OTB bids of bids.csv. Rows present at start are taken as known. 011's links get their prices in
+' OTB bids of bids.csv. Rows present at start are taken as known. Client's links get their prices in
 ' paise (its order unit), its MCX exchange confirmation and its trade confirmation layouts.
 Imports System.Reflection
 
@@ -137,8 +137,8 @@ Public Class Confirmations
         Return msgs
     End Function
 
-    ''' <summary>An MCX order's exchange confirmation: 012's commodity codes (2171/2172/2173) in
-    ''' their layout, OrderEntryRequestForCommodity; to 011's links its own codes (2073/2074/2075) in
+    ''' <summary>An MCX order's exchange confirmation: TradeStationMain's commodity codes (2171/2172/2173) in
+    ''' their layout, OrderEntryRequestForCommodity; to Client's links its own codes (2073/2074/2075) in
     ''' its own layout of that structure.</summary>
     Private Function CommodityConf(ByVal o As Dictionary(Of String, String), ByVal r As Custom.BrokerOrderConfirmation, ByVal code As Custom.MessageCodes, ByVal older As Boolean) As Byte()
         Dim s() As String = Nothing
@@ -159,9 +159,9 @@ Public Class Confirmations
         If Not Date.TryParse(o("OrderValidityUpTo"), Globalization.CultureInfo.InvariantCulture, Globalization.DateTimeStyles.None, e.GTDDate) Then e.GTDDate = Now
         Dim bytes() As Byte = Functions.MyFunc.BuildByteArr(Nothing, e)
         If older Then
-            ' 011's layout: InstrumentName of 6 bytes, not 11 (what follows it sits 8 bytes earlier, its
+            ' Client's layout: InstrumentName of 6 bytes, not 11 (what follows it sits 8 bytes earlier, its
             ' alignment kept), and no IsIntraDelvi; in a message as long as its OrderEntryRequest, which
-            ' 011's handlers read first and count as read
+            ' Client's handlers read first and count as read
             Dim at As Func(Of String, Integer) = Function(f) Marshal.OffsetOf(GetType(Custom.OrderEntryRequestForCommodity), f).ToInt32
             Dim b(Marshal.SizeOf(GetType(Custom.OrderEntryRequest)) - 1) As Byte
             Array.Copy(bytes, b, at("pInstrumentName") + 6)
@@ -172,7 +172,7 @@ Public Class Confirmations
         Return bytes
     End Function
 
-    ''' <summary>The exchange's reply to an OFS or OTB bid of bids.csv (001's OFS_OrderDetails, 400
+    ''' <summary>The exchange's reply to an OFS or OTB bid of bids.csv (Bidder's OFS_OrderDetails, 400
     ''' bytes of text fields): 7015/7016/7017 for an OFS bid placed, modified or cancelled, 7115/7116/7117 for OTB.</summary>
     Private Function BidMessage(ByVal b As Dictionary(Of String, String)) As Byte()
         Dim kind As Integer = "PMC".IndexOf(b("RequestType"))
@@ -188,7 +188,7 @@ Public Class Confirmations
         Return r
     End Function
 
-    ''' <summary>TradeConf in the layout 012 reads for the trade's segment: NSE cash CashExchTradeMsg, NSE
+    ''' <summary>TradeConf in the layout TradeStationMain reads for the trade's segment: NSE cash CashExchTradeMsg, NSE
     ''' F&amp;O FnoExchTradeMsg, MCX FnoExchTradeMsgComm, NSE currency CurrExchTradeMsg, BSE BCTradeMsg. The
     ''' NSE fills' fields are private and in network order, so they are set on boxed copies (held As
     ''' ValueType, which VB does not copy on assignment).</summary>
@@ -281,7 +281,7 @@ Public Class Confirmations
         Return Functions.MyFunc.BuildByteArr(Nothing, b)
     End Function
 
-    ''' <summary>TradeConf in 011's layouts (host order, Pack 2): Exch, ExchType, then ResponseOrderNumber,
+    ''' <summary>TradeConf in Client's layouts (host order, Pack 2): Exch, ExchType, then ResponseOrderNumber,
     ''' AccountNum, BuySell, the volumes, fill number, quantity and price (paise) and time, then the symbol and
     ''' series for NSE cash (CashExchTradeMsg), the scrip code for F&amp;O, currency and MCX (FnoExchTradeMsg); BSE
     ''' in its BCTradeMsg: order and trade ids, scrip, client, "B"/"S" (a padding byte after it), quantity, rate,

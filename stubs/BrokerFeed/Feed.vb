@@ -1,5 +1,5 @@
 ' Stands in for the broker's interactive and broadcast feed servers. Both ports read the client's
-' messages by MSG_HEADER.MsgLen. The interactive port (012 VSAT) sends each message as its own frame;
+' messages by MSG_HEADER.MsgLen. The interactive port (TradeStationMain's VSAT) sends each message as its own frame;
 ' the broadcast port sends frames [Int16 length][Int16 BunchBcastData][payload compressed with
 ' Aditya32.dll's do_compress] that TcpWraper undoes with do_decompress. The VSAT multicast
 ' (UDPWraper) gets [MSG_HEADER][deflated messages] datagrams with every tick, kept on this host
@@ -136,8 +136,8 @@ Public Class Feed
 
 #Region "login"
     ''' <summary>Decrypts ClientLoginRequestWraper.Data with the terminal's MySecurity key (Rijndael, AES-192 CBC).
-    ''' 011 (the older terminal, older = True) sends 131 bytes with no EmailID after the client code: only its
-    ''' client code and password are read, moved to where 012's layout holds them.</summary>
+    ''' Client (the older terminal, older = True) sends 131 bytes with no EmailID after the client code: only its
+    ''' client code and password are read, moved to where TradeStationMain's layout holds them.</summary>
     Public Shared Function LoginRequest(ByVal msg() As Byte, ByRef older As Boolean) As Custom.ClientLoginRequestEnc
         Dim a As New RijndaelManaged, k() As Byte = Encoding.ASCII.GetBytes("KEY_PLACEHOLDER_24_BYTES"), iv() As Byte = Encoding.ASCII.GetBytes("IV_PLACEHOLDER16")
         Dim plain() As Byte = a.CreateDecryptor(k, iv).TransformFinalBlock(msg, 4, msg.Length - 4)

@@ -44,7 +44,7 @@ Public Class Quote
         Return Feed.Join(Functions.MyFunc.BuildByteArr(Nothing, head), Functions.MyFunc.BuildByteArr(Nothing, rec))
     End Function
 
-    ''' <summary>MW_F in 011's layout: FullTick head, one 64-byte FullTickData (Pack 2, 4-byte quantities,
+    ''' <summary>MW_F in Client's layout: FullTick head, one 64-byte FullTickData (Pack 2, 4-byte quantities,
     ''' currency rates in 10^4).</summary>
     Public Function TouchLine011() As Byte()
         Dim ms As New MemoryStream, w As New BinaryWriter(ms)
@@ -58,9 +58,9 @@ Public Class Quote
         Return ms.ToArray
     End Function
 
-    ''' <summary>BidOffer in 011's layout (140 bytes): token, total bid and offer quantity (4 bytes each), then ten
-    ''' 12-byte MBP records, best five bids and offers: quantity, rate in paise (011's depth divides every rate
-    ''' by 100), orders and side, in network byte order as 011's MBP_INFORMATION reads them.</summary>
+    ''' <summary>BidOffer in Client's layout (140 bytes): token, total bid and offer quantity (4 bytes each), then ten
+    ''' 12-byte MBP records, best five bids and offers: quantity, rate in paise (Client's depth divides every rate
+    ''' by 100), orders and side, in network byte order as Client's MBP_INFORMATION reads them.</summary>
     Public Function BestFive011() As Byte()
         Dim ms As New MemoryStream, w As New BinaryWriter(ms)
         w.Write(CShort(140)) : w.Write(CUShort(Custom.MessageCodes.BidOffer)) : w.Write(CByte(AscW(Exch))) : w.Write(CByte(AscW(ExchType))) : w.Write(CShort(0))
@@ -155,7 +155,7 @@ Public Class Market
     ''' <summary>The market analyser's lists of one segment from the quotes played so far (none
     ''' quoted from prices.csv alone), twenty scrips at most each: top traded (75, by total
     ''' quantity), gainers (77) and losers (79, by per cent change against the close). A list with
-    ''' no scrip in it is not sent. To 011's links (older) in its layouts, rates in paise: a 16-byte top traded record (MarketAnalyzerResponce1: Exch,
+    ''' no scrip in it is not sent. To Client's links (older) in its layouts, rates in paise: a 16-byte top traded record (MarketAnalyzerResponce1: Exch,
     ''' ExchType, Token, QtyOrValue) for each scrip, and gainers or losers in one 132-byte record of ten
     ''' slots (MarketAnalyzerResponce2: NoOfRecords, then Token, Change and PreviousClose).</summary>
     Public Function Analyser(ByVal exch As Char, ByVal exchType As Char, Optional ByVal older As Boolean = False) As List(Of Byte())

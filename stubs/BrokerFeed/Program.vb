@@ -2,7 +2,7 @@
 ' which cannot be reached from here. Start: mono BrokerFeed.exe --port 9002 --bport 9001 --data DIR
 ' [--group 239.1.1.1 --mport 9003 --interval 1000 --web http://127.0.0.1:8090]. DIR is the data folder of
 ' stubs/BrokerServer (scrips.csv, prices.csv, orders.csv, trades.csv); ticks.csv is copied there when
-' missing. --web is the address of stubs/BrokerServer, which takes the order requests of 011's links.
+' missing. --web is the address of stubs/BrokerServer, which takes the order requests of Client's links.
 Public Class Program
     Private Shared m_LogFile As String
     Private Shared ReadOnly m_LogLock As New Object

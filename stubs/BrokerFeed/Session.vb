@@ -1,6 +1,6 @@
 ' Stands in for one client link of the broker's feed servers: reads the client's messages by
 ' MSG_HEADER.MsgLen and answers them (connection type, login, scrip and index subscriptions,
-' market depth, heartbeat, logoff), and hands 011's order requests on to the web stand-in.
+' market depth, heartbeat, logoff), and hands Client's order requests on to the web stand-in.
 Public Class Session
     Private ReadOnly m_Feed As Feed
     Private ReadOnly m_Tcp As TcpClient
@@ -8,7 +8,7 @@ Public Class Session
     Public ReadOnly Broadcast As Boolean
     Public ClientCode As String
     Public ConnectionType As Custom.ClientConnectionTypes
-    ''' <summary>Logged in the way 011 does: its ticks go out in 011's layout.</summary>
+    ''' <summary>Logged in the way Client does: its ticks go out in Client's layout.</summary>
     Public Older As Boolean
     Private ReadOnly m_Scrips As New HashSet(Of String), m_Depth As New HashSet(Of String), m_Indices As New HashSet(Of Integer)
     Private m_Closed As Boolean
@@ -87,7 +87,7 @@ Public Class Session
         Dim res As Custom.ClientLoginResponse
         res.MsgHeader.MsgCd = Custom.MessageCodes.LoginResponse
         Dim user() As String = m_Feed.Books.User(req.ClientCode)
-        ' 011's password box types in capitals, so its passwords are compared without case
+        ' Client's password box types in capitals, so its passwords are compared without case
         If user Is Nothing OrElse (req.Password <> "" AndAlso String.Compare(req.Password, user(1), Older) <> 0) Then
             res.Success = 255 : res.Msg = "Invalid client code or password"
         Else
@@ -108,7 +108,7 @@ Public Class Session
         Program.Log(req.ClientCode & If(ClientCode Is Nothing, " refused", " logged in") & " on " & If(Broadcast, "broadcast", "interactive") & " link, connection type " & ConnectionType)
     End Sub
 
-    ''' <summary>An order request of 011 (place, modify, cancel), which it sends here for a user who is not an
+    ''' <summary>An order request of Client (place, modify, cancel), which it sends here for a user who is not an
     ''' internet client: handed on to the web stand-in's order entry (the commodity one for MCX and NCDEX),
     ''' whose RMS books it; its reply, the broker's order confirmation, is the answer.</summary>
     Private Function Order(ByVal msg() As Byte) As Byte()
@@ -164,7 +164,7 @@ Public Class Session
         If Broadcast Then SendQuotes(sent) : SendAnalyser(sent)
     End Sub
 
-    ''' <summary>The analyser's lists of the segments of these quotes, to a link that asked for them (in 011's
+    ''' <summary>The analyser's lists of the segments of these quotes, to a link that asked for them (in Client's
     ''' layouts on its links).</summary>
     Public Sub SendAnalyser(ByVal quotes As List(Of Quote))
         If Not m_Analyser Then Return
@@ -176,7 +176,7 @@ Public Class Session
     End Sub
 
     ''' <summary>Sends what this link asked for: touchline and open interest of its scrips, best five
-    ''' where it asked for depth, and its indices (every index to 011, which asks for none). A fresh
+    ''' where it asked for depth, and its indices (every index to Client, which asks for none). A fresh
     ''' subscription gets the current values at once.</summary>
     Public Sub SendQuotes(ByVal quotes As List(Of Quote))
         For Each q As Quote In quotes

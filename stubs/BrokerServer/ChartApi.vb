@@ -1,6 +1,6 @@
 ' Stands in for the broker's chart and tick-history web methods: the day's ticks of a scrip
-' (TickDataNew of 012, TickDataRequest of 011, GetHistoricalTickData of 012's tick view) from the
-' feed's DATA/ticks.csv, its rows dated today, and the daily bars of a scrip (EODRequest of 011) from
+' (TickDataNew of TradeStationMain, TickDataRequest of Client, GetHistoricalTickData of TradeStationMain's tick view) from the
+' feed's DATA/ticks.csv, its rows dated today, and the daily bars of a scrip (EODRequest of Client) from
 ' DATA/eod.csv (Date,Exch,ExchType,ScripCode,Open,High,Low,Close,Qty), its dates moved on by whole
 ' weeks so that its last day is in the week before today. Binary replies are a MSG_HEADER2 (Int32
 ' length, UInt16 code, Int16 count) and the terminals' Tick_Data (40 bytes, Pack 2) or EODResponse
@@ -27,7 +27,7 @@ Public Class ChartApi
                 Dim total As Decimal = 0, value As Decimal = 0, high As Decimal = 0, low As Decimal = 0
                 Dim code As UInteger = BitConverter.ToUInt32(req, 4)
                 Dim played As List(Of KeyValuePair(Of Date, Decimal())) = Ticks(ex, ty, code)
-                ' 011 asks an NSE index by its exchange token (NIFTY 20000); ticks.csv plays it as 012 names it, 9999 before it
+                ' Client asks an NSE index by its exchange token (NIFTY 20000); ticks.csv plays it as TradeStationMain names it, 9999 before it
                 If played.Count = 0 AndAlso name = "TickDataRequest" AndAlso ex = "N" AndAlso Csv("ticks.csv").Any(Function(v) v.Length > 9 AndAlso v(3) = "9999" & code AndAlso v(9) <> "") Then played = Ticks(ex, ty, CUInt("9999" & code))
                 For Each t In played.Where(Function(k) k.Key <= Now)
                     Dim rate As Decimal = t.Value(0), qty As Decimal = t.Value(1)
@@ -48,7 +48,7 @@ Public Class ChartApi
                 Return Records(29, recs)
             Case "GetHistoricalTickData"
                 ' p_sExch, p_sExchType, p_sScripCode, p_FromDate, p_Todate: the ticks from the day asked for
-                ' up to the time asked for (012 asks up to now)
+                ' up to the time asked for (TradeStationMain asks up to now)
                 Dim from As Date = XmlConvert.ToDateTime(p(3), XmlDateTimeSerializationMode.Local).Date
                 Dim upTo As Date = XmlConvert.ToDateTime(p(4), XmlDateTimeSerializationMode.Local)
                 Dim t As New DataTable("Table")

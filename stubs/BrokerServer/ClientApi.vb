@@ -6,7 +6,7 @@
 ' download folders: its scrip masters (www/Download/TTADVClient/ScripMaster*.bin), the default
 ' market-watch groups (www/download/Group*.xml) and the address page (www/myip.aspx).
 ' Answers come from the store (users.csv, scrips.csv, the feed's ticks.csv); the binary replies are
-' written in the byte layout of 011's Custom structures.
+' written in the byte layout of Client's Custom structures.
 Public Class ClientApi
     Private Shared ReadOnly Property D As Store
         Get
@@ -34,7 +34,7 @@ Public Class ClientApi
         Return ms.ToArray
     End Function
 
-    ''' <summary>Answers one of 011's web methods, or returns Nothing when the name is not one of them.</summary>
+    ''' <summary>Answers one of Client's web methods, or returns Nothing when the name is not one of them.</summary>
     Public Shared Function Invoke(ByVal name As String, ByVal op As XElement) As Object
         Dim p As List(Of String) = op.Elements.Select(Function(e) e.Value).ToList
         Dim ns As String = op.Name.NamespaceName
@@ -99,7 +99,7 @@ Public Class ClientApi
     Private Shared Function Login(ByVal req() As Byte) As Byte()
         Dim plain() As Byte = Decrypted(req)
         Dim code As String = Encoding.ASCII.GetString(plain, 0, 10).Trim(" "c, ChrW(0)), pw As String = Encoding.ASCII.GetString(plain, 10, 12).Trim(" "c, ChrW(0))
-        ' 011's password box types in capitals (CaseType UPPER), so its passwords are compared without case
+        ' Client's password box types in capitals (CaseType UPPER), so its passwords are compared without case
         Dim u As DataRow = D.FindUser(code)
         If u IsNot Nothing AndAlso Not String.Equals(CStr(u("Password")), pw, StringComparison.OrdinalIgnoreCase) Then u = Nothing
         Program.Log("011 login " & code & ": " & If(u Is Nothing, "refused", "accepted"))
@@ -165,7 +165,7 @@ Public Class ClientApi
         Return r
     End Function
 
-    ''' <summary>An OrderEntryRequest of 011 (280 bytes: MsgCd 100/110/120 place/modify/cancel, client code at 96,
+    ''' <summary>An OrderEntryRequest of Client (280 bytes: MsgCd 100/110/120 place/modify/cancel, client code at 96,
     ''' side 116, quantities 120/132, rates in paise 136/140, flags 152 (cash; F&O and currency 154), OERemark 156, old order 184, local id 194,
     ''' AtMarket 212, IntraDay 228, unique id 248) goes through the store's RMS; the reply is its Confirmation.</summary>
     Private Shared Function OrderEntry(ByVal b() As Byte) As Byte()
@@ -180,7 +180,7 @@ Public Class ClientApi
         Return Confirmation(code, client, BitConverter.ToUInt16(b, 194), b(4), b(156), o, msg)
     End Function
 
-    ''' <summary>An OrderEntryRequestForCommodity of 011 (184 bytes: MsgCd 100/110/120, exchange 4, type 5, scrip 12,
+    ''' <summary>An OrderEntryRequestForCommodity of Client (184 bytes: MsgCd 100/110/120, exchange 4, type 5, scrip 12,
     ''' local id 18, client code 64, requester 74, side 84, disclosed 88 and total quantity 96, rates in paise 100/104,
     ''' old order 128, at market 140, stop loss 144, validity 160, GTD date 168) goes through the store's RMS like an equity order.</summary>
     Private Shared Function CommOrderEntry(ByVal b() As Byte) As Byte()
@@ -217,7 +217,7 @@ Public Class ClientApi
         Return clients.Contains(CStr(r("ClientCode"))) AndAlso ("MD".Contains(CStr(r("Exch"))) = comm)
     End Function
 
-    ''' <summary>OrdersReportResWebEquity (168 bytes). The status goes in 011's words: an open order
+    ''' <summary>OrdersReportResWebEquity (168 bytes). The status goes in Client's words: an open order
     ''' "Placed", a refused one "Rejected By 5P"; a cancelled one keeps its untraded quantity pending.</summary>
     Private Shared Function OrderRecord(ByVal o As DataRow) As Byte()
         Dim r(167) As Byte, st As String = CStr(o("Status")), cancelled As Boolean = st = "Cancelled"
@@ -338,15 +338,15 @@ Public Class ClientApi
         Return Records(25, recs)
     End Function
 
-    ''' <summary>The scrip masters and the default groups 011 and 012 download: one header and one group per
+    ''' <summary>The scrip masters and the default groups Client and TradeStationMain download: one header and one group per
     ''' segment of the scrip master, holding its scrips (GroupHeaderMaster.xml, GroupMaster.xml, GroupDetails.xml).</summary>
     Private Shared Sub WriteDownloads()
-        ' the masters as 011's ReadMasters takes them: each segment a DataSetCodec of its rows
+        ' the masters as Client's ReadMasters takes them: each segment a DataSetCodec of its rows
         Dim master As String = Path.Combine(D.DataDir, "www", "Download", "TTADVClient")
         Directory.CreateDirectory(master)
         For Each m As String In "NseCash:NC,NseFO:ND,BseCash:BC,Currency:NU,MDComm:MD".Split(","c)
             Dim ds As New DataSet : ds.Tables.Add(D.MasterTable(m(m.Length - 2), m(m.Length - 1)))
-            ' 011 finds a derivative's kind in Series too (XX for a future, as SetExpiries looks them up),
+            ' Client finds a derivative's kind in Series too (XX for a future, as SetExpiries looks them up),
             ' holds the tick size as a whole number of paise (IsMultipleOfTick; its prices are whole paise,
             ' so currency's quarter paise is one), and looks contracts up by their expiry time: 2:30 PM (CreateDeriCondition,
             ' CreateCurrCondition), for MCX 23:59:59 (CreateCommodityCondition), as MasterTable holds them
@@ -371,7 +371,7 @@ Public Class ClientApi
                 If CStr(s("Exch")) & CStr(s("ExchType")) = seg Then dt.Add(New XElement("GDetail", New XElement("ClientCode", "ALL"), New XElement("GroupName", nm), New XElement("ScripCode", s("ScripCode")), New XElement("Exch", s("Exch")), New XElement("ExchType", s("ExchType")), New XElement("AddDate", Today.ToString("dd-MMM-yyyy"))))
             Next
         Next
-        ' 011 takes them from download, 012 (DownloadDefaultGroup, its scrips by Exch and ExchType too) from the masters' folder
+        ' Client takes them from download, TradeStationMain (DownloadDefaultGroup, its scrips by Exch and ExchType too) from the masters' folder
         For Each d As String In {dir, master}
             h.Save(Path.Combine(d, "GroupHeaderMaster.xml")) : g.Save(Path.Combine(d, "GroupMaster.xml")) : dt.Save(Path.Combine(d, "GroupDetails.xml"))
         Next
@@ -379,7 +379,7 @@ Public Class ClientApi
         File.WriteAllText(Path.Combine(D.DataDir, "www", "myip.aspx"), "Your IP: " & FeedIP.PadRight(15))
     End Sub
 
-    ''' <summary>011's GetExchConfirmation of an order it holds as sent to the exchange: the order's exchange confirmation
+    ''' <summary>Client's GetExchConfirmation of an order it holds as sent to the exchange: the order's exchange confirmation
     ''' as its link gets it (2073/2074/2075 after its last place, modify or cancel; 280 bytes, an OrderEntryRequest, for MCX
     ''' an OrderEntryRequestForCommodity: exchange 4, type 5, broker order 8, scrip 12, terminal 16, symbol 32,
     ''' exchange order 56, client 64, side 84, quantities 88/92/96, rates in paise 100/104, time 108, flags 136-144), or,

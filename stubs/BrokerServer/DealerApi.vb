@@ -1,9 +1,9 @@
 ' Stands in for the broker's dealer order entry of service.asmx: the binary order packets that
-' 012's order senders and 001's OFS bids hand to WebSerMethod.SendOrderOnWeb (PlaceOrderNew,
+' TradeStationMain's order senders and Bidder's OFS bids hand to WebSerMethod.SendOrderOnWeb (PlaceOrderNew,
 ' PlaceOrdersV1) and the exchange confirmation it asks for afterwards (GetExchConfirmationNew).
-' The packets are read at the offsets of 012's OrderPacket (184 bytes) and OrderPacketLatest (208);
+' The packets are read at the offsets of TradeStationMain's OrderPacket (184 bytes) and OrderPacketLatest (208);
 ' the order goes through the store's RMS and book; the reply is the BrokerOrderConfirmation (or
-' ...Latest) record 012's receiver reads. 001's OFS and OTB bids (OFSOrderPacket, OTBOrderPacket)
+' ...Latest) record TradeStationMain's receiver reads. Bidder's OFS and OTB bids (OFSOrderPacket, OTBOrderPacket)
 ' are booked in bids.csv and answered in their own confirmation layouts.
 Public Class DealerApi
     Private Shared ReadOnly Property D As Store
@@ -50,7 +50,7 @@ Public Class DealerApi
         oldOrder = If(latest, txt(88, 20), BitConverter.ToInt64(b, 88).ToString)
         ' the after-hours (AMO) flag, Y or N, as the window hands it to the packet's AfterHrs
         Dim afterHours As String = ChrW(b(If(latest, 144, 120)))
-        ' the validity flags (ioc, gtd, gtc: 012's cash packet's VTD, eos, aon: FOK) and the GTD/VTD day at 64
+        ' the validity flags (ioc, gtd, gtc: TradeStationMain's cash packet's VTD, eos, aon: FOK) and the GTD/VTD day at 64
         Dim validity As Integer = If((b(60) And 64) <> 0, 3, If((b(60) And 4) <> 0, 1, If((b(60) And 8) <> 0, If(latest, 2, 5), If((b(60) And 32) <> 0, 4, If((b(60) And 2) <> 0, 6, 0)))))
         Dim upTo As Date = If(validity = 1 OrElse validity = 5, Date.FromOADate(BitConverter.ToDouble(b, 64)), Today)
         Dim msg As String = ""
@@ -100,7 +100,7 @@ Public Class DealerApi
     End Property
     Private Shared m_Bids As DataTable
 
-    ''' <summary>An OFS bid (001's OFSOrderPacket, 152 bytes) or an OTB tender (OTBOrderPacket, 176):
+    ''' <summary>An OFS bid (Bidder's OFSOrderPacket, 152 bytes) or an OTB tender (OTBOrderPacket, 176):
     ''' checked against the open issue of ofs.csv / otb.csv (quantity, price and tick; funds for a
     ''' bid, the holding for a tender) and booked; the exchange takes it (bid id; status Pending,
     ''' Modified, Cancelled) from bids.csv, written once this reply has gone. The reply is the
@@ -174,7 +174,7 @@ Public Class DealerApi
         Return If(s Is Nothing, 0, D.HeldQty(client, exch, "C", CLng(s("ScripCode"))))
     End Function
 
-    ''' <summary>The exchange's confirmation of a booked order: 012's OrderEntryRequest (280 bytes,
+    ''' <summary>The exchange's confirmation of a booked order: TradeStationMain's OrderEntryRequest (280 bytes,
     ''' MsgCd 2073/2074/2075 for place/modify/cancel). An order not on the exchange yet gets the
     ''' 8-byte GetExchConfirmation back, so the terminal asks again.</summary>
     Private Shared Function ExchConfirmation(ByVal brokerId As Long, ByVal exch As Char, ByVal exchType As Char, ByVal count As Short) As Byte()

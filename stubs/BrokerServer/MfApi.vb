@@ -1,4 +1,4 @@
-' Stands in for the broker's mutual-fund web service (MFWeb Service.asmx of 015 Mutual_Fund):
+' Stands in for the broker's mutual-fund web service (MFWeb Service.asmx of MutualFund):
 ' the scheme master and NAVs of schemes.csv, MF orders kept in mforders.csv (pending until the
 ' first confirmation poll, then placed on the exchange, where they can be modified or cancelled
 ' until they are allotted at the NAV on a later day), holdings from mfholdings.csv plus allotted

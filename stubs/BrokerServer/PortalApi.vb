@@ -1,4 +1,4 @@
-' Stands in for the call-centre telephony portal that 014 ZalteRix talks to on port 8180 (SOAP
+' Stands in for the call-centre telephony portal that ZalteRix talks to on port 8180 (SOAP
 ' RPC/encoded): the agent portal (AgentWS getInfo, keepAlive) with the agents of agents.csv, and
 ' the event service (EventWS register/unregister of an agent's event subscriber and
 ' getNextAgentEventAck). Calls are fed by lines written to DIR/calls.txt, each one queued as an

@@ -71,7 +71,7 @@ Public Class Program
                 Dim reply As String = SoapApi.Handle(pathText, text, status)
                 body = Encoding.UTF8.GetBytes(reply)
             ElseIf pathText.StartsWith("/Core/Order/", StringComparison.OrdinalIgnoreCase) Then
-                ' the order core service (012 MServiceURLOrderCore), answered on its path
+                ' the order core service (TradeStationMain's MServiceURLOrderCore), answered on its path
                 type = "application/json; charset=utf-8"
                 body = Encoding.UTF8.GetBytes(RestApi.OrderHistory(pathText, status))
             ElseIf svc >= 0 OrElse c.Request.HttpMethod = "POST" Then

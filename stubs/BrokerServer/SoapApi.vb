@@ -111,19 +111,19 @@ Public Class SoapApi
                 If clients.Contains(CStr(r("ClientCode"))) Then t.ImportRow(r)
             Next
         End SyncLock
-        ' a trade's product goes in the words 012 reads from its trade book (Delivery, Intraday)
+        ' a trade's product goes in the words TradeStationMain reads from its trade book (Delivery, Intraday)
         If t.Columns.Contains("delvIntra") Then
             For Each r As DataRow In t.Select("delvIntra IN ('D','I')")
                 r("delvIntra") = If(CStr(r("delvIntra")) = "D", "Delivery", "Intraday")
             Next
         End If
-        ' 012 works an MCX order's status out from its pending quantity (none is fully executed): a cancelled or refused one keeps its untraded quantity
+        ' TradeStationMain works an MCX order's status out from its pending quantity (none is fully executed): a cancelled or refused one keeps its untraded quantity
         If t.Columns.Contains("Status") Then
             For Each r As DataRow In t.Select("Exch='M'")
                 r("PendingQty") = Store.PendingAsAnswered(r)
             Next
         End If
-        ' 012's book reads a cash order's validity 1 (GTD) as VTD with its day, and 5 as FOK: a cash VTD order (booked 5) goes as 1
+        ' TradeStationMain's book reads a cash order's validity 1 (GTD) as VTD with its day, and 5 as FOK: a cash VTD order (booked 5) goes as 1
         If t.Columns.Contains("OrderValidity") Then
             For Each r As DataRow In t.Select("ExchType='C' AND OrderValidity=5")
                 r("OrderValidity") = 1
@@ -146,7 +146,7 @@ Public Class SoapApi
 
     Private Shared Function Invoke(ByVal name As String, ByVal p As List(Of String), ByVal op As XElement) As Object
         D.MatchOrders()
-        ' the MF service's methods come in its namespace; 011's order service has a GetExchConfirmation of its own
+        ' the MF service's methods come in its namespace; Client's order service has a GetExchConfirmation of its own
         Dim mf As Object = If(op.Name.NamespaceName = "http://tempuri.org/", MfApi.Invoke(name, op), Nothing)
         If mf IsNot Nothing Then Return If(TypeOf mf Is DataSet, New XmlResult(CType(mf, DataSet)), mf)
         Dim surv As Object = SurvApi.Invoke(name, op) : If surv IsNot Nothing Then Return surv
@@ -199,7 +199,7 @@ Public Class SoapApi
                 t.Rows.Add(pp, 2 * pp - hlc(1), pp + hlc(0) - hlc(1), 2 * pp - hlc(0), pp - hlc(0) + hlc(1))
                 Dim ds As New DataSet : ds.Tables.Add(t) : Return New XmlResult(ds)
 
-            ' ---- OFS and OTB issues (001 Bidder): ofs.csv and otb.csv, open from IssueOpenDays to IssueCloseDays around today ----
+            ' ---- OFS and OTB issues (Bidder): ofs.csv and otb.csv, open from IssueOpenDays to IssueCloseDays around today ----
             Case "OFSScripMaster", "OTBScripMaster"
                 Dim t As DataTable = OpenIssues(If(name = "OFSScripMaster", "ofs.csv", "otb.csv"))
                 For Each r As DataRow In t.Select()
@@ -281,7 +281,7 @@ Public Class SoapApi
                 If u Is Nothing Then Return "You are not authorized"
                 Return "STUBBANK|" & CStr(u("LoginId"))
             Case "ChangeBCASTServerIPNew" : Return "127.0.0.1|127.0.0.1"
-            Case "GetDownloadURL_New" : Return Program.Site & "/TTAvatar/Download/ExeVersion4/TTManager.exe" ' 011's new build (RestApi.VersionChanged)
+            Case "GetDownloadURL_New" : Return Program.Site & "/TTAvatar/Download/ExeVersion4/TTManager.exe" ' Client's new build (RestApi.VersionChanged)
             Case "HOCallRequestNew1"
                 ' no calls: the header alone (length 8, HOCallResponse 85, no records)
                 Return New WithOut With {.Value = BitConverter.GetBytes(8).Concat(BitConverter.GetBytes(85US)).Concat(BitConverter.GetBytes(0S)).ToArray, .Name = "bIsCompress", .OutValue = False}
@@ -323,7 +323,7 @@ Public Class SoapApi
                 Dim u As DataRow = D.CheckPassword(p(0), p(1))
                 If u Is Nothing OrElse CInt(u("ClientType")) < 2 Then Return "2;Invalid user ID or password"
                 Return "5;Password verified for " & CStr(u("LoginId"))
-            ' ---- TLService (014 ZalteRix): caller verification for call-centre agents ----
+            ' ---- TLService (ZalteRix): caller verification for call-centre agents ----
             Case "TLSecurityQuestion" : Return New DataSetResult(Questions(p(0).Trim.ToUpper, CInt(Val(p(1)))))
             Case "TLSecurityCheck"
                 Dim want As DataSet = Questions(p(1).Trim.ToUpper, 0)
@@ -332,7 +332,7 @@ Public Class SoapApi
                 Dim ok As Boolean = want.Tables(0).Rows.Cast(Of DataRow).All(Function(r) given.Contains(CStr(r("ID")) & "|" & CStr(r("Answer"))))
                 Program.Log("security check of " & p(1) & ": " & If(ok, "passed", "failed"))
                 Return ok
-            ' ---- WebWireSurve (019 Surveillance): manager's view of a client ----
+            ' ---- WebWireSurve (Surveillance): manager's view of a client ----
             Case "WIRECheckValidClient" : Return D.MappedClients(p(0)).Contains(p(1).Trim.ToUpper)
             Case "WireBOD" : Return Store.Codec(WireBod(p(0), p(1).Trim.ToUpper))
             Case "WIRELmtStat"
@@ -417,7 +417,7 @@ Public Class SoapApi
     ''' new one must be 8-12 characters with a letter and a digit and differ from the old.</summary>
     Private Shared Function PasswordChange(ByVal req() As Byte) As Byte()
         Dim code As String = Field(req, 0, 10), oldPw As String = Field(req, 10, 12), newPw As String = Field(req, 22, 12)
-        ' 012's password boxes type in capitals (CaseType UPPER), so the old password is compared without case
+        ' TradeStationMain's password boxes type in capitals (CaseType UPPER), so the old password is compared without case
         Dim u As DataRow = D.FindUser(code)
         If u Is Nothing OrElse Not String.Equals(CStr(u("Password")), oldPw, StringComparison.OrdinalIgnoreCase) Then Return GeneralError(code, "Invalid old password")
         Dim t As DataTable = Table("Table", "Success,Msg,AddressFlag")
@@ -612,8 +612,8 @@ Public Class SoapApi
     End Function
 
     ''' <summary>MarginInfoResponse: MSG_HEADER (Short length, UShort code 41), 10-byte client code,
-    ''' padding to 4, fourteen Integers: ledger, ..., ALB, ..., gross margin, then the slot 012 shows as margin
-    ''' blocked for open positions and 011 (MarginInfoRequest) as their MTM (for 011 the money held in positions
+    ''' padding to 4, fourteen Integers: ledger, ..., ALB, ..., gross margin, then the slot TradeStationMain shows as margin
+    ''' blocked for open positions and Client (MarginInfoRequest) as their MTM (for Client the money held in positions
     ''' goes in undelivered value, off its ALB), margin blocked for pending orders, available margin.</summary>
     Private Shared Function MarginBytes(ByVal client As String, ByVal older As Boolean) As Byte()
         Dim m() As Decimal

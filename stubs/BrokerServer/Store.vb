@@ -354,8 +354,8 @@ Public Class Store
         Return v
     End Function
 
-    ''' <summary>The scrip-master DataSet in the terminal's columns (ScripMaster.xml), in the order the scrip pickers of 011 and
-    ''' 012 read them (frmNewScrip: Series before FullName; frmScripView: FullName after MktLot).</summary>
+    ''' <summary>The scrip-master DataSet in the terminal's columns (ScripMaster.xml), in the order the scrip pickers of Client and
+    ''' TradeStationMain read them (frmNewScrip: Series before FullName; frmScripView: FullName after MktLot).</summary>
     Public Function MasterTable(ByVal exch As String, ByVal exchType As String) As DataTable
         Dim t As New DataTable("Table")
         For Each c As String In "Exch,ExchType,ScripCode:I,Name,Series,Expiry:L,CpType,StrikeRate:D,TradeforTrade,WireCat,MktLot:I,FullName,TickSize:D,ISIN,Instrument,Units,PriceNumerator:I,PriceDenominator:I,GeneralNumerator:I,GeneralDenumerator:I,Multiplier:I,LastTradingDt:L".Split(","c)
@@ -375,7 +375,7 @@ Public Class Store
             ' the expiry day in seconds from 1970 (Expiry counts from 1980); 0 where there is none
             r("LastTradingDt") = If(CLng(r("Expiry")) > 0, CLng(r("Expiry")) + 315532800L, 0L)
             ' MCX contracts expire at 23:59:59 of their day, NSE F&O and NSE/BSE currency at 2:30 PM, BSE F&O at its start, in
-            ' the masters and the scrip updates alike (012's basket and 011 look them up so); MCX's Series is its CpType, as 011's
+            ' the masters and the scrip updates alike (TradeStationMain's basket and Client look them up so); MCX's Series is its CpType, as Client's
             If CStr(r("Exch")) = "M" AndAlso CLng(r("Expiry")) > 0 Then r("Expiry") = CLng(r("Expiry")) + 86399 : r("Series") = r("CpType")
             If {"ND", "NU", "BU"}.Contains(CStr(r("Exch")) & CStr(r("ExchType"))) AndAlso CLng(r("Expiry")) > 0 Then r("Expiry") = CLng(r("Expiry")) + 52200
             t.Rows.Add(r)

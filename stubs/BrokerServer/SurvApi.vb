@@ -1,4 +1,4 @@
-' Stands in for the back office's WebWireSurve methods of 019 Surveillance that SoapApi does not
+' Stands in for the back office's WebWireSurve methods of Surveillance that SoapApi does not
 ' answer: the clientwise summary (clients with their start-of-day figures and the scrip rates and
 ' margins, start-of-day holdings, today's trades of the manager's clients) and client activation.
 ' Everything comes from the server's own users, holdings, trades, scrips and prices.

@@ -164,7 +164,7 @@ Namespace C1.Win.C1FlexGrid
         End Sub
     End Class
 
-    ''' <summary>Declared by 012's spread order book and never used there.</summary>
+    ''' <summary>Declared by TradeStationMain's spread order book and never used there.</summary>
     Public Class GridTree
     End Class
 

@@ -3,7 +3,7 @@ Imports System.Net
 Imports System.Net.Sockets
 Imports System.Reflection
 
-' 001's OFS dashboard as 012 joins it: the host's login hands the dashboard its settings and
+' Bidder's OFS dashboard as TradeStationMain joins it: the host's login hands the dashboard its settings and
 ' services (frmLoginNew.UpdateBidderSetting), the OFS menu opens it against the broker stand-in
 ' (run in-process), and bids leave through the host's SendOrderOnWeb. Message boxes are answered
 ' Yes or closed; their texts are kept.

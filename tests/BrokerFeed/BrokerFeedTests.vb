@@ -1,7 +1,7 @@
 ' Runs the feed stand-in and the web stand-in in-process on free loopback ports over one fresh data
-' folder, and connects to the feed the way 012 does, through 002's ConnectionModule on the broadcast
-' link: connection type, encrypted login, scrip subscription (the tick goes on to 012's own broadcast
-' receiver); orders go through the web stand-in; the multicast is read by 009's UDPWraper.
+' folder, and connects to the feed the way TradeStationMain does, through TcpWraper's ConnectionModule on the broadcast
+' link: connection type, encrypted login, scrip subscription (the tick goes on to TradeStationMain's own broadcast
+' receiver); orders go through the web stand-in; the multicast is read by UDPWraper.
 Imports System.Collections.Concurrent
 Imports System.Net.Sockets
 Imports System.Security.Cryptography
@@ -31,7 +31,7 @@ Public Class BrokerFeedTests
         Return "http://127.0.0.1:" & web
     End Function
 
-    ''' <summary>A broadcast link as 012 opens it: connection type and login on connect; every message received is queued.</summary>
+    ''' <summary>A broadcast link as TradeStationMain opens it: connection type and login on connect; every message received is queued.</summary>
     Private Shared Function Connect(ByVal client As String, ByVal password As String, ByVal received As BlockingCollection(Of Byte())) As ConnectionModule
         Dim c As New ConnectionModule With {.CurrentConnectionFor = ConnectionModule.ConnectionFor.BroadCast}
         AddHandler c.OnDataIn, Sub(rt, data) received.Add(data)
@@ -48,7 +48,7 @@ Public Class BrokerFeedTests
         Return c
     End Function
 
-    ''' <summary>As 012's GetLoingBytes: ClientLoginRequestEnc, MySecurity.Encrypt, 192 bytes in a ClientLoginRequestWraper.</summary>
+    ''' <summary>As TradeStationMain's GetLoingBytes: ClientLoginRequestEnc, MySecurity.Encrypt, 192 bytes in a ClientLoginRequestWraper.</summary>
     Private Shared Function LoginBytes(ByVal client As String, ByVal password As String) As Byte()
         Dim r As New Custom.ClientLoginRequestEnc With {.ClientCode = client, .Password = password, .EmailID = "", .LocalIP = "127.0.0.1", .PublicIP = "127.0.0.1",
             .HDSerialNumber = "", .MACAddress = "", .MachineID = "", .VersionNo = "1.0", .sMy2PIN = "", .RequestNo = 2, .ConnectionType = Custom.ClientConnectionTypes.InternetPublic}
@@ -92,12 +92,12 @@ Public Class BrokerFeedTests
         Assert.Equal(255, Login("CLIENT1", "Wrong@1234", New BlockingCollection(Of Byte()))(4))
     End Sub
 
-    ''' <summary>Subscribes the scrip on a new link as 012 does; the touchline 012's broadcast receiver made of it.</summary>
+    ''' <summary>Subscribes the scrip on a new link as TradeStationMain does; the touchline TradeStationMain's broadcast receiver made of it.</summary>
     Private Shared Function Subscribed(ByVal exch As Char, ByVal exchType As Char, ByVal token As Integer) As TradeStationMain.Module1.BcastData
         Dim received As New BlockingCollection(Of Byte())
         Dim c As ConnectionModule = Connect("CLIENT2", "", received)
         Assert.NotNull(Await(received, Custom.MessageCodes.LoginResponse))
-        ' The rate request as 012's RequestForRate builds, registers and sends it.
+        ' The rate request as TradeStationMain's RequestForRate builds, registers and sends it.
         Dim req As New TradeStationMain.Custom.ScripDetailRequest With {.NoOfScrips = 1, .DownloadComplete = 1}
         ReDim req.ScripMktDetails(99)
         req.ScripMktDetails(0) = New TradeStationMain.Custom.IndividualScripDetailsReq With {.Exch = AscW(exch), .ExchType = AscW(exchType), .Token = token}
@@ -105,7 +105,7 @@ Public Class BrokerFeedTests
         req.MsgHeader.MsgLen = 812
         TradeStationMain.Module1.AddRequestedScripCode(req)
         c.SendDataToServer(Functions.MyFunc.BuildByteArr(Nothing, req), "rate")
-        ' The touchline goes to 012's broadcast receiver as modWindows.TCPWraper_OnDataIn hands it on.
+        ' The touchline goes to TradeStationMain's broadcast receiver as modWindows.TCPWraper_OnDataIn hands it on.
         TradeStationMain.Module1.BcastRecv.ProcessBytesRes(Await(received, Custom.MessageCodes.MW_F))
         Dim key As String = token & exch & exchType
         For i As Integer = 1 To 600
@@ -151,8 +151,8 @@ Public Class BrokerFeedTests
         Assert.Equal(152100, trade.TradeData.FillPrice)   ' filled at the price the feed played
     End Sub
 
-    ' A dealer's OFS bid for a client, in 001's packet sent as 012 sends it (PlaceOrderNew): the
-    ' exchange's reply (001's OFS_OrderDetails) comes to the dealer's link too, as an order's does.
+    ' A dealer's OFS bid for a client, in Bidder's packet sent as TradeStationMain sends it (PlaceOrderNew): the
+    ' exchange's reply (Bidder's OFS_OrderDetails) comes to the dealer's link too, as an order's does.
     <Fact>
     Public Sub DealersBidForAClientIsAnsweredOnTheDealersLink()
         Dim received As New BlockingCollection(Of Byte())

@@ -291,7 +291,7 @@ Public Class ChartsTests
         End Using
     End Sub
 
-    ' 011's history chart as candles, day d closing at 100 + d but at 110 on days 10 to 19: Bollinger(5,2)
+    ' Client's history chart as candles, day d closing at 100 + d but at 110 on days 10 to 19: Bollinger(5,2)
     ' is flat from the fifth of those ten equal closes to the tenth, on their volume lines (day 1's first).
     <Fact>
     Public Sub HistoryStudiesAreDrawnOnTheirCandles()
@@ -354,7 +354,7 @@ Public Class ChartsTests
         End Using
     End Sub
 
-    ' 011 reuses its history chart for the next scrip (ClearChart, OpenChartEOD): the scale spans
+    ' Client reuses its history chart for the next scrip (ClearChart, OpenChartEOD): the scale spans
     ' RELIANCE's own range, not down to INFY's low.
     <Fact>
     Public Sub ReusedHistoryChartTakesTheNewScripsLow()
@@ -368,7 +368,7 @@ Public Class ChartsTests
         End Using
     End Sub
 
-    ' 011's watch strip loads each selected scrip's day as candles (FillNewChart): the second scrip's
+    ' Client's watch strip loads each selected scrip's day as candles (FillNewChart): the second scrip's
     ' ticks are grouped into minute bars as the first one's were.
     <Fact>
     Public Sub TTChartStripDrawsTheCandlesOfEachScripSelected()

@@ -1,11 +1,11 @@
 Imports System.Net
 Imports System.Net.Sockets
 
-' 011's globals (its main window, its web proxies) and the stand-in's data folder are one per process,
+' Client's globals (its main window, its web proxies) and the stand-in's data folder are one per process,
 ' so the test classes of this assembly run one after another.
 <Assembly: CollectionBehavior(DisableTestParallelization:=True)>
 
-' 011's charts against the web stand-in (run in-process): the intraday chart from the day's ticks of
+' Client's charts against the web stand-in (run in-process): the intraday chart from the day's ticks of
 ' ticks.csv, the history chart from the daily bars of eod.csv, a broadcast tick that moves the
 ' open intraday chart, and the tick list of those ticks.
 Public Class ChartTests
@@ -30,7 +30,7 @@ Public Class ChartTests
     End Sub
 
     ' The web stand-in with the day's ticks INFY, TCS, INFY, in the second the test starts in (so already
-    ' past, at whatever hour it runs), and 011's main window with no chart open and nothing cached from an
+    ' past, at whatever hour it runs), and Client's main window with no chart open and nothing cached from an
     ' earlier test.
     Private Shared m_At As Date
     Private Shared Sub StartTicks()
@@ -166,7 +166,7 @@ Public Class ChartTests
         Assert.Equal({False, True}, opened)
     End Sub
 
-    ' Market > Indices with INFY's chart open: a double click on SP CNX NIFTY (row 0), which 011 asks for by its NSE
+    ' Market > Indices with INFY's chart open: a double click on SP CNX NIFTY (row 0), which Client asks for by its NSE
     ' token 20000, fills the chart with the day's NIFTY values the feed plays as 999920000 (index 0).
     <Fact>
     Public Sub DoubleClickOnNiftyInIndicesOpensItsChart()

@@ -1,4 +1,4 @@
-' What 011's tick path, its report window, its analyser and its Forgot Password show from the feed and
+' What Client's tick path, its report window, its analyser and its Forgot Password show from the feed and
 ' the web stand-in: index change and strip, the feed's index ticks, the watch's Best-5 pane, price alerts,
 ' trades of filled orders, net positions, activity log, margin and holdings, the MCX book.
 Partial Public Class ClientTests
@@ -62,7 +62,7 @@ Partial Public Class ClientTests
         Assert.Equal("6123.45", value("MFGLOBALCI"))
     End Sub
 
-    ' The feed's index ticks reach 011's broadcast link, which asks for none: NIFTY in Market > Indices moves
+    ' The feed's index ticks reach Client's broadcast link, which asks for none: NIFTY in Market > Indices moves
     ' from one played value to the next.
     <Fact>
     Public Sub FeedsIndexTicksMoveTheIndicesWindow()
@@ -141,8 +141,8 @@ Partial Public Class ClientTests
         Assert.Empty(g_PriceAlertDS.Tables(0).Rows)
     End Sub
 
-    ' A limit order of INFY above the market fills, on NSE and on BSE: the feed's trade confirmation on 011's link
-    ' (for BSE in 011's BSE layout) puts its trade in the trade book and its line in the confirmations.
+    ' A limit order of INFY above the market fills, on NSE and on BSE: the feed's trade confirmation on Client's link
+    ' (for BSE in Client's BSE layout) puts its trade in the trade book and its line in the confirmations.
     <Fact>
     Public Sub FilledLimitOrderReachesTheTradeBook()
         WebSession("CLIENT1")
@@ -163,7 +163,7 @@ Partial Public Class ClientTests
     End Sub
 
     ' The report window's Net Positions (of a trader's terminal, whose window fetches no books as it opens):
-    ' 5 INFY bought at 1521, as 011 books their trade, take each tick's rate as their current rate and MtmPL.
+    ' 5 INFY bought at 1521, as Client books their trade, take each tick's rate as their current rate and MtmPL.
     <Fact>
     Public Sub NetPositionTakesTheTicksRateAndMtm()
         WebSession("CLIENT1")

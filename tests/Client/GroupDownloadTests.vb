@@ -1,7 +1,7 @@
 Imports System.Net
 Imports System.Net.Sockets
 
-' 011's default groups, fetched from the web stand-in's download folder after a login, as the Download
+' Client's default groups, fetched from the web stand-in's download folder after a login, as the Download
 ' Masters window does on the first login.
 Public Class GroupDownloadTests
 

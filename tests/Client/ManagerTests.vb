@@ -1,9 +1,9 @@
-' 011's manager build: MANAGER1's orders for his client, which 011 sends on its link to the feed (he is not an
+' Client's manager build: MANAGER1's orders for his client, which Client sends on its link to the feed (he is not an
 ' internet client), booked by the broker, confirmed by exchange and traded, in his books.
 Partial Public Class ClientTests
 
-    ' MANAGER1 logged in on the feed's link as 011's manager build, placing orders for CLIENT1 (a manager, not an
-    ' internet client: 011 sends his orders on that link); the broker's stand-in takes them at its address.
+    ' MANAGER1 logged in on the feed's link as Client's manager build, placing orders for CLIENT1 (a manager, not an
+    ' internet client: Client sends his orders on that link); the broker's stand-in takes them at its address.
     Private Shared Sub ManagerSession()
         Dim sUrl As String = WebSession("CLIENT1")
         BrokerFeed.Program.Web = New Uri(sUrl).GetLeftPart(UriPartial.Authority)
@@ -31,7 +31,7 @@ Partial Public Class ClientTests
         End Try
     End Function
 
-    ' MANAGER1 buys 5 INFY for CLIENT1 at 1600 (above the market, so it fills) with 011's equity sender (the
+    ' MANAGER1 buys 5 INFY for CLIENT1 at 1600 (above the market, so it fills) with Client's equity sender (the
     ' path of its F&O orders too): confirmed by exchange on his link, and the trade in his trade book.
     <Fact>
     Public Sub ManagersOrderOnHisLinkIsConfirmedAndTraded()
@@ -40,7 +40,7 @@ Partial Public Class ClientTests
         Assert.Equal(5, CInt(Assert.Single(trades)("Qty")))
     End Sub
 
-    ' MANAGER1 sells a lot of GOLD for CLIENT1 at 76000 (below the market, so it fills) with 011's commodity
+    ' MANAGER1 sells a lot of GOLD for CLIENT1 at 76000 (below the market, so it fills) with Client's commodity
     ' sender: confirmed by exchange on his link, and the trade in his trade book.
     <Fact>
     Public Sub ManagersCommodityOrderOnHisLinkIsConfirmedAndTraded()
@@ -49,7 +49,7 @@ Partial Public Class ClientTests
         Assert.Equal(1, CInt(Assert.Single(trades)("Qty")))
     End Sub
 
-    ' F1 on a NIFTY CE watch row in MANAGER1's session, Client Code CLIENTZ (not one of his clients), Place: 011's
+    ' F1 on a NIFTY CE watch row in MANAGER1's session, Client Code CLIENTZ (not one of his clients), Place: Client's
     ' own refusal of the typed code, and nothing booked; the same window for CLIENT2 then (Send in the
     ' confirmation) is booked and traded.
     <Fact>

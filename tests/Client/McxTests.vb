@@ -1,8 +1,8 @@
-' 011's MCX order over its link to the feed: the exchange's confirmation and the trade; its validity.
+' Client's MCX order over its link to the feed: the exchange's confirmation and the trade; its validity.
 Partial Public Class ClientTests
 
-    ' A lot of GOLD sold at 76000 (below the market, so it fills) by 011's commodity sender is confirmed by
-    ' exchange on 011's link at its own price, and its trade is shown and booked at the fill's, 76500.
+    ' A lot of GOLD sold at 76000 (below the market, so it fills) by Client's commodity sender is confirmed by
+    ' exchange on Client's link at its own price, and its trade is shown and booked at the fill's, 76500.
     <Fact>
     Public Sub CommodityOrderIsConfirmedByExchangeAndTraded()
         WebSession("CLIENT1")
@@ -22,8 +22,8 @@ Partial Public Class ClientTests
         End Try
     End Sub
 
-    ' A lot of GOLD sold at 78400 by 011's commodity sender, in the commodity book 011 fetches, modified to 78500 and
-    ' then cancelled: each exchange confirmation on 011's link (in the commodity layout) turns the book's order, to
+    ' A lot of GOLD sold at 78400 by Client's commodity sender, in the commodity book Client fetches, modified to 78500 and
+    ' then cancelled: each exchange confirmation on Client's link (in the commodity layout) turns the book's order, to
     ' Modified and then to Cancelled, without a Refresh.
     <Fact>
     Public Sub CommodityModifyAndCancelConfirmedOnTheLinkTurnTheBooksOrder()
@@ -58,7 +58,7 @@ Partial Public Class ClientTests
     End Sub
 
     ' Sell (F2) on a GOLD watch row, one lot at 76000 with validity GTC, Place, Send, and one valid up to tomorrow
-    ' (GTD) from 011's commodity sender: the commodity book 011 then fetches holds each with its validity, the GTD
+    ' (GTD) from Client's commodity sender: the commodity book Client then fetches holds each with its validity, the GTD
     ' one with its day, as the broker booked them.
     <Fact>
     Public Sub CommodityOrderKeepsItsValidity()
@@ -86,7 +86,7 @@ Partial Public Class ClientTests
         End Try
     End Sub
 
-    ' A lot of GOLD sold GTC at 78000 from 011's commodity sender, in the commodity book 011 fetches; Reports > Modify
+    ' A lot of GOLD sold GTC at 78000 from Client's commodity sender, in the commodity book Client fetches; Reports > Modify
     ' opens the commodity window on it (the MCX list has no GTD, so GTC is not the list's third item) showing GTC, and
     ' the modify to 78100 sent from it keeps the book's order GTC.
     <Fact>
@@ -117,8 +117,8 @@ Partial Public Class ClientTests
         End Try
     End Sub
 
-    ' A lot of GOLD sold GTC at 78000, then modified to DAY at 78200, from 011's commodity sender: the commodity
-    ' book 011 then fetches holds it DAY, as the modify asked.
+    ' A lot of GOLD sold GTC at 78000, then modified to DAY at 78200, from Client's commodity sender: the commodity
+    ' book Client then fetches holds it DAY, as the modify asked.
     <Fact>
     Public Sub ModifyOfAGtcCommodityOrderToDayKeepsDay()
         WebSession("CLIENT1")
@@ -140,8 +140,8 @@ Partial Public Class ClientTests
         End Try
     End Sub
 
-    ' A lot of GOLD sold at 78200 and modified to 78300 by 011's commodity sender, in the commodity book 011 fetches,
-    ' waiting on the exchange link as 011 holds it once the RMS took the modify: 011 asks its order service for the
+    ' A lot of GOLD sold at 78200 and modified to 78300 by Client's commodity sender, in the commodity book Client fetches,
+    ' waiting on the exchange link as Client holds it once the RMS took the modify: Client asks its order service for the
     ' exchange confirmation, and its answer, read as the link's, confirms the modify (and opens no connection box).
     <Fact>
     Public Sub CommodityModifyIsConfirmedByTheOrderService()

@@ -1,4 +1,4 @@
-' What 011 puts on screen under Mono: its message board and confirmations box (RichTextBox),
+' What Client puts on screen under Mono: its message board and confirmations box (RichTextBox),
 ' a grid set up by its GridSetting (the action watch), the scrip picker of Charts > Historical and a
 ' market watch reopened as a login reopens it.
 Partial Public Class ClientTests
@@ -95,7 +95,7 @@ Partial Public Class ClientTests
         Assert.Equal(11, saved.Tables(0).Columns.Count)
     End Sub
 
-    ' The scrip picker of Charts > Historical, over the masters 011 downloads from the stand-in.
+    ' The scrip picker of Charts > Historical, over the masters Client downloads from the stand-in.
     Private Function HistoricalPicker() As frmNewScrip
         Dim sUrl As String = StartBroker()
         WebSerMethod.WebRefTTAdv = New JalriMex.Service With {.Url = sUrl}

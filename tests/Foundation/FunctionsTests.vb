@@ -3,7 +3,7 @@ Imports Functions
 
 Public Class FunctionsTests
 
-    ' The 4-byte header that 011 and 012 put in front of every message.
+    ' The 4-byte header that Client and TradeStationMain put in front of every message.
     Public Structure MSG_HEADER
         Public MsgLen As Short
         Public MsgCd As UShort

@@ -289,7 +289,7 @@ Public Class SessionTests
         End Try
     End Sub
 
-    ' The dealer's OFS dashboard (001 through the host) asks the client he bids for, as a dealer's
+    ' The dealer's OFS dashboard (Bidder through the host) asks the client he bids for, as a dealer's
     ' terminal does: his bid for CLIENT1 is placed, and Refresh lists CLIENT1's bids with it.
     <Fact>
     Public Sub DealerBidsForHisClientInOfs()

@@ -396,7 +396,7 @@ Public Class OrdersTests
         Assert.Contains(Shown, Function(m) m.Contains("single order quantity specified by N."))
     End Sub
 
-    ' A dealer's cash order goes out as 012's binary OrderPacket through SendOrderOnWeb
+    ' A dealer's cash order goes out as TradeStationMain's binary OrderPacket through SendOrderOnWeb
     ' (PlaceOrderNew) and lands in the broker's book through its RMS. The broker's replies come
     ' back on the window thread; the test waits for them, since xunit waits for a reply still
     ' queued there when the test ends, and no window loop runs then.
@@ -420,7 +420,7 @@ Public Class OrdersTests
     End Sub
 
     Private Shared m_FeedPort As Integer
-    ''' <summary>012's broadcast link to the feed stand-in (started once, on the broker's data folder).</summary>
+    ''' <summary>TradeStationMain's broadcast link to the feed stand-in (started once, on the broker's data folder).</summary>
     Private Shared Sub ConnectFeed()
         If m_FeedPort = 0 Then
             Do ' a free port and the next one, for the feed and its broadcast link; another pair if one of them is in use
@@ -442,7 +442,7 @@ Public Class OrdersTests
         Assert.True(Pump(Function() modWindows.TCPWraper.IsServerConnected))
     End Sub
 
-    ' An MCX future sold, then bought back, at market on 012's broadcast link to
+    ' An MCX future sold, then bought back, at market on TradeStationMain's broadcast link to
     ' the feed: the exchange's confirmation and the trade reach the trade book and the
     ' Confirmations pane.
     <Fact>
@@ -487,7 +487,7 @@ Public Class OrdersTests
     End Sub
 
     ' An F&O, a currency and a BSE currency future sold, then bought back, at
-    ' market on 012's broadcast link to the feed: the buy's trade confirmation (in its segment's
+    ' market on TradeStationMain's broadcast link to the feed: the buy's trade confirmation (in its segment's
     ' layout) shows the lot and the price it was filled at in the Confirmations pane.
     <Theory>
     <InlineData("N", "D", 35001L)>

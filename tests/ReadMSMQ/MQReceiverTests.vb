@@ -25,7 +25,7 @@ Public Class MQReceiverTests
         Assert.Empty(IO.Directory.GetFiles(folder))
     End Sub
 
-    ' 011 (client type 16) reads its queue with objTradeLineRead: "C|<code>" becomes the selected client, another tag "No Client".
+    ' Client (client type 16) reads its queue with objTradeLineRead: "C|<code>" becomes the selected client, another tag "No Client".
     <Fact>
     Public Sub TheTerminalTakesTheClientCodeWrittenToItsQueue()
         Dim writer As New System.Messaging.MessageQueue With {.Path = "FormatName:DIRECT=TCP:127.0.0.1\private$\IVRCLIENT"}

@@ -2,7 +2,7 @@ Imports System.IO
 Imports System.Net
 Imports System.Net.Sockets
 
-' The report window (books, positions, margin, holdings) and the mutual fund entries of 012,
+' The report window (books, positions, margin, holdings) and the mutual fund entries of TradeStationMain,
 ' through the program's own requests to the broker stand-in (run in-process).
 Public Class ReportsTests
     Implements IDisposable
