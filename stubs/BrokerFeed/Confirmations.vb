@@ -13,7 +13,7 @@ Public Class Confirmations
     Private ReadOnly m_Trades As New HashSet(Of String)
     Private ReadOnly m_Bids As New Dictionary(Of String, String)
     Private m_OrdersStamp, m_TradesStamp, m_BidsStamp As Date
-    Public Event Confirm(ByVal client As String, ByVal msgs As List(Of Byte()), ByVal msgs011 As List(Of Byte()))
+    Public Event Confirm(ByVal client As String, ByVal msgs As List(Of Byte()), ByVal msgsOlder As List(Of Byte()))
 
     Public Sub New(ByVal dir As String, ByVal market As Market)
         m_Dir = dir : m_Market = market
@@ -75,15 +75,15 @@ Public Class Confirmations
                 ' to the order's client and to its requester (a manager's or dealer's order for his client)
                 Dim o As Dictionary(Of String, String) = orders.FirstOrDefault(Function(r) r("ExchOrderId") = t("ExchangeOrderID"))
                 For Each code As String In {t("ClientCode"), o?("OrderRequesterCode")}.Where(Function(c) c <> "").Distinct
-                    Send(code, New List(Of Byte()) From {TradeMessage(t)}, New List(Of Byte()) From {TradeMessage011(t)})
+                    Send(code, New List(Of Byte()) From {TradeMessage(t)}, New List(Of Byte()) From {TradeMessageOlder(t)})
                 Next
             Next
         End If
     End Sub
 
-    Private Sub Send(ByVal client As String, ByVal msgs As List(Of Byte()), ByVal msgs011 As List(Of Byte()))
+    Private Sub Send(ByVal client As String, ByVal msgs As List(Of Byte()), ByVal msgsOlder As List(Of Byte()))
         Program.Log("confirmations to " & client & ": " & String.Join(" ", msgs.Select(Function(m) BitConverter.ToUInt16(m, 2))))
-        RaiseEvent Confirm(client, msgs, msgs011)
+        RaiseEvent Confirm(client, msgs, msgsOlder)
     End Sub
 
     ''' <summary>RMS reply (status 0, or -1 with the reason for a rejection), then the exchange confirmation.</summary>
@@ -286,7 +286,7 @@ Public Class Confirmations
     ''' series for NSE cash (CashExchTradeMsg), the scrip code for F&amp;O, currency and MCX (FnoExchTradeMsg); BSE
     ''' in its BCTradeMsg: order and trade ids, scrip, client, "B"/"S" (a padding byte after it), quantity, rate,
     ''' the time in parts (years from 1900), then the order's quantities and the symbol.</summary>
-    Private Function TradeMessage011(ByVal t As Dictionary(Of String, String)) As Byte()
+    Private Function TradeMessageOlder(ByVal t As Dictionary(Of String, String)) As Byte()
         Dim s() As String = Nothing
         m_Market.Scrips.TryGetValue(t("Exch") & t("ExchType") & t("ScripCode"), s)
         Dim cash As Boolean = t("Exch") = "N" AndAlso t("ExchType") = "C"

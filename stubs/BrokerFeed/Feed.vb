@@ -89,10 +89,10 @@ Public Class Feed
     End Sub
 
     ''' <summary>Confirmations go to every link where the order's client (or its requester) is logged in.</summary>
-    Private Sub Books_Confirm(ByVal client As String, ByVal msgs As List(Of Byte()), ByVal msgs011 As List(Of Byte())) Handles Books.Confirm
+    Private Sub Books_Confirm(ByVal client As String, ByVal msgs As List(Of Byte()), ByVal msgsOlder As List(Of Byte())) Handles Books.Confirm
         For Each s As Session In Sessions()
             If String.Equals(s.ClientCode, client, StringComparison.OrdinalIgnoreCase) Then
-                For Each m As Byte() In If(s.Older, msgs011, msgs)
+                For Each m As Byte() In If(s.Older, msgsOlder, msgs)
                     s.Send(m)
                 Next
             End If

@@ -46,7 +46,7 @@ Public Class Quote
 
     ''' <summary>MW_F in Client's layout: FullTick head, one 64-byte FullTickData (Pack 2, 4-byte quantities,
     ''' currency rates in 10^4).</summary>
-    Public Function TouchLine011() As Byte()
+    Public Function TouchLineOlder() As Byte()
         Dim ms As New MemoryStream, w As New BinaryWriter(ms)
         Dim r As Func(Of Decimal, UInteger) = Function(d) CUInt(d * If(ExchType = "U"c, 10000, 100))
         w.Write(CShort(70)) : w.Write(CUShort(Custom.MessageCodes.MW_F)) : w.Write(CShort(1))
@@ -61,7 +61,7 @@ Public Class Quote
     ''' <summary>BidOffer in Client's layout (140 bytes): token, total bid and offer quantity (4 bytes each), then ten
     ''' 12-byte MBP records, best five bids and offers: quantity, rate in paise (Client's depth divides every rate
     ''' by 100), orders and side, in network byte order as Client's MBP_INFORMATION reads them.</summary>
-    Public Function BestFive011() As Byte()
+    Public Function BestFiveOlder() As Byte()
         Dim ms As New MemoryStream, w As New BinaryWriter(ms)
         w.Write(CShort(140)) : w.Write(CUShort(Custom.MessageCodes.BidOffer)) : w.Write(CByte(AscW(Exch))) : w.Write(CByte(AscW(ExchType))) : w.Write(CShort(0))
         w.Write(Token) : w.Write(CUInt(Bids.Sum(Function(b) b.Value))) : w.Write(CUInt(Offers.Sum(Function(o) o.Value)))

@@ -184,8 +184,8 @@ Public Class Session
                 If q.IndexID >= 0 Then
                     If Older OrElse m_Indices.Contains(q.IndexID) Then Send(q.IndexValue)
                 ElseIf m_Scrips.Contains(q.Key) Then
-                    Send(If(Older, q.TouchLine011, q.TouchLine))
-                    If Older AndAlso m_Depth.Contains(q.Key) Then Send(q.BestFive011)
+                    Send(If(Older, q.TouchLineOlder, q.TouchLine))
+                    If Older AndAlso m_Depth.Contains(q.Key) Then Send(q.BestFiveOlder)
                     If Older Then Continue For
                     If q.OI > 0 Then Send(q.OpenInterest)
                     If m_Depth.Contains(q.Key) Then Send(q.BestFive)

@@ -102,7 +102,7 @@ Public Class ClientApi
         ' Client's password box types in capitals (CaseType UPPER), so its passwords are compared without case
         Dim u As DataRow = D.FindUser(code)
         If u IsNot Nothing AndAlso Not String.Equals(CStr(u("Password")), pw, StringComparison.OrdinalIgnoreCase) Then u = Nothing
-        Program.Log("011 login " & code & ": " & If(u Is Nothing, "refused", "accepted"))
+        Program.Log("Client login " & code & ": " & If(u Is Nothing, "refused", "accepted"))
         Dim b(239) As Byte
         BitConverter.GetBytes(CShort(b.Length)).CopyTo(b, 0) : BitConverter.GetBytes(CUShort(2)).CopyTo(b, 2)
         BitConverter.GetBytes(Now.ToOADate).CopyTo(b, 8)
@@ -157,7 +157,7 @@ Public Class ClientApi
             End SyncLock
             msg = "Your password has been changed" : changed = True
         End If
-        Program.Log("011 password change " & code & ": " & msg)
+        Program.Log("Client password change " & code & ": " & msg)
         Dim r(55) As Byte
         BitConverter.GetBytes(CShort(r.Length)).CopyTo(r, 0) : BitConverter.GetBytes(CUShort(39)).CopyTo(r, 2)
         r(4) = CByte(If(changed, 0, 1))

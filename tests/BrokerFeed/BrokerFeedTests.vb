@@ -116,7 +116,7 @@ Public Class BrokerFeedTests
     End Function
 
     <Fact>
-    Public Sub SubscribedScripTickIsParsedBy012sReceiver()
+    Public Sub SubscribedScripTickIsParsedByTradeStationMainsReceiver()
         Dim tick As TradeStationMain.Module1.BcastData = Subscribed("N"c, "C"c, 1594)
         Assert.Equal(1521.0, tick.LastRate)
         Assert.Equal(25, tick.LastQty)
