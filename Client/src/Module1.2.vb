@@ -159,7 +159,7 @@ Partial Public Module Module1
 
 #Region "Private Sub gridColorSetting()"
     Public Sub gridColorSetting(ByRef Grid As DataGridView, Optional ByVal NoOfColumn As String = "", Optional ByVal sFormat As String = "#0.00")
-        Dim srting() As String
+        Dim sColumns() As String
         Try
             With Grid
                 .ColumnHeadersDefaultCellStyle.BackColor = clrDARKRED
@@ -169,17 +169,17 @@ Partial Public Module Module1
                 If NoOfColumn = "" Then Exit Try
                 ' This is a comma list of column indexes or names, such as "2,3,Price". Empty
                 ' entries, like one after a trailing comma, are skipped.
-                srting = Split(NoOfColumn, ",")
-                For icount As Short = 0 To srting.GetUpperBound(0)
-                    If srting(icount) = "" Then Continue For
-                    If IsNumeric(srting(icount)) Then
-                        .Columns(CInt(srting(icount))).HeaderCell.Style.Alignment = DataGridViewContentAlignment.MiddleRight
-                        .Columns(CInt(srting(icount))).DefaultCellStyle.Format = sFormat
-                        .Columns(CInt(srting(icount))).DefaultCellStyle.Alignment = DataGridViewContentAlignment.MiddleRight
+                sColumns = Split(NoOfColumn, ",")
+                For icount As Short = 0 To sColumns.GetUpperBound(0)
+                    If sColumns(icount) = "" Then Continue For
+                    If IsNumeric(sColumns(icount)) Then
+                        .Columns(CInt(sColumns(icount))).HeaderCell.Style.Alignment = DataGridViewContentAlignment.MiddleRight
+                        .Columns(CInt(sColumns(icount))).DefaultCellStyle.Format = sFormat
+                        .Columns(CInt(sColumns(icount))).DefaultCellStyle.Alignment = DataGridViewContentAlignment.MiddleRight
                     Else
-                        .Columns(srting(icount)).HeaderCell.Style.Alignment = DataGridViewContentAlignment.MiddleRight
-                        .Columns(srting(icount)).DefaultCellStyle.Format = sFormat
-                        .Columns(srting(icount)).DefaultCellStyle.Alignment = DataGridViewContentAlignment.MiddleRight
+                        .Columns(sColumns(icount)).HeaderCell.Style.Alignment = DataGridViewContentAlignment.MiddleRight
+                        .Columns(sColumns(icount)).DefaultCellStyle.Format = sFormat
+                        .Columns(sColumns(icount)).DefaultCellStyle.Alignment = DataGridViewContentAlignment.MiddleRight
                     End If
                 Next
             End With
