@@ -85,7 +85,7 @@ Public Class TickList
         End Try
     End Sub
     Private Delegate Sub uUpdateTick1(ByVal p_LastRate As Double, ByVal p_LastQty As Long, ByVal Dt As Date, ByVal pclose As Double, ByVal high As Double, ByVal low As Double, ByVal NumberFormater As String)
-    Public Sub UpdateTick1(ByVal p_LastRate As Double, ByVal p_LastQty As Long, ByVal Dt As Date, ByVal pclose As Long, ByVal high As Long, ByVal low As Long, Optional ByVal NumberFormater As String = "#0.00")
+    Public Sub UpdateTick1(ByVal p_LastRate As Double, ByVal p_LastQty As Long, ByVal Dt As Date, ByVal pclose As Double, ByVal high As Double, ByVal low As Double, Optional ByVal NumberFormater As String = "#0.00")
         Try
             Dim Lst As ListViewItem
             Dim vals(5) As String

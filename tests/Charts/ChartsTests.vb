@@ -454,4 +454,15 @@ Public Class ChartsTests
         End Using
     End Sub
 
+    ' A live bar on TSChart's grouped tick list keeps its prices' decimals.
+    <Fact>
+    Public Sub TSChartTickListShowsTheBarsDecimals()
+        Using list As New TSChart.TickList
+            list.SetData(New List(Of TSChart.Module1.stGroupedData), Nothing, True)
+            list.UpdateTick1(100.25, 7, #3/2/2026 9:16:00 AM#, 100.75, 101.5, 99.25)
+            Dim row = CType(list.Controls.Find("ListView1", True)(0), ListView).Items(0)
+            Assert.Equal({"100.25", "100.75", "101.50", "99.25"}, Enumerable.Range(1, 4).Select(Function(i) row.SubItems(i).Text))
+        End Using
+    End Sub
+
 End Class
