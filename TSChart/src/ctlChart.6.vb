@@ -312,9 +312,9 @@ Partial Public Class ctlChart
                 FromStartDateindex = 0
             Else
                 ' Rows are matched on the calendar date only, formatted as dd-MMM-yyyy, so the
-                ' time of day is ignored.
+                ' time of day is ignored. The range ends at the last row on or before the end date.
                 FromStartDateindex = p_TData.FindIndex(Function(ByVal p As stGroupedData) (DateTime.Parse(StockChartX1.FromJulianDate(p.jDate))).ToString("dd-MMM-yyyy") = LStartDate.ToString("dd-MMM-yyyy"))
-                FromEndDateindex = p_TData.FindLastIndex(Function(ByVal p As stGroupedData) (DateTime.Parse(StockChartX1.FromJulianDate(p.jDate))).ToString("dd-MMM-yyyy") = LEndDate.ToString("dd-MMM-yyyy"))
+                FromEndDateindex = p_TData.FindLastIndex(Function(ByVal p As stGroupedData) DateTime.Parse(StockChartX1.FromJulianDate(p.jDate)).Date <= LEndDate.Date)
             End If
             If FromEndDateindex = 0 Then FromEndDateindex = p_TData.Count - 1
 
@@ -340,7 +340,7 @@ Partial Public Class ctlChart
             dtFromPeriod.Value = LStartDate
             dtToPeriod.Value = LEndDate
 
-            For i As Long = FromStartDateindex To p_TData.Count - 1
+            For i As Long = FromStartDateindex To FromEndDateindex
                 If IsStartOfPeriod Then
                     objGroupData.Open = p_TData(i).Open
                     objGroupData.High = p_TData(i).High

@@ -465,4 +465,35 @@ Public Class ChartsTests
         End Using
     End Sub
 
+    ' TSChart's history of one row a day (close 100 + the row's number), the days given as days before today,
+    ' drawn as the host loads it and then over the custom period fromDay to toDay days ago: the records the chart holds.
+    Private Shared Function TSChartHistoryRecords(ByVal days As IEnumerable(Of Integer), ByVal fromDay As Integer, ByVal toDay As Integer) As Integer
+        Using form As New Form, chart As New TSChart.ctlChart
+            form.Controls.Add(chart)
+            form.Show()
+            chart.NumberDivider = 100
+            chart.ScripSymbol = "ABC"
+            chart.HistoricalChart = Reply(days.Select(Function(d, i)
+                                                          Dim b(39) As Byte
+                                                          BitConverter.GetBytes(7UI).CopyTo(b, 0)
+                                                          BitConverter.GetBytes(Date.Today.AddDays(-d).ToOADate).CopyTo(b, 8)
+                                                          For Each at In {16, 20, 24, 28} : BitConverter.GetBytes(CUInt(10000 + 100 * i)).CopyTo(b, at) : Next
+                                                          BitConverter.GetBytes(1000UI).CopyTo(b, 32)
+                                                          Return b
+                                                      End Function).ToArray)
+            chart.LoadHistoricalData()
+            chart.LoadChart(True, TSChart.ctlChart.eChartType.Historical)
+            TSChart.Module1.FromDate = Date.Today.AddDays(-fromDay)
+            TSChart.Module1.ToDate = Date.Today.AddDays(-toDay)
+            chart.ChangeDrawPeriodForHistorical(0)
+            Return chart.Controls.Find("StockChartX1", True).OfType(Of AxSTOCKCHARTXLib.AxStockChartX).Single.RecordCount
+        End Using
+    End Function
+
+    ' Thirty days of history to 11 days ago, shown from 35 to 26 days ago: the ten days of the period, none after.
+    <Fact>
+    Public Sub TSChartCustomPeriodEndsOnItsEndDate()
+        Assert.Equal(10, TSChartHistoryRecords(Enumerable.Range(11, 30).Reverse, 35, 26))
+    End Sub
+
 End Class
