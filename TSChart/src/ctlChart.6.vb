@@ -311,9 +311,10 @@ Partial Public Class ctlChart
             If PeriodInDay = -1 Or p_TData.Count - (PeriodInDay + 1) <= 0 Then
                 FromStartDateindex = 0
             Else
-                ' Rows are matched on the calendar date only, formatted as dd-MMM-yyyy, so the
-                ' time of day is ignored. The range ends at the last row on or before the end date.
-                FromStartDateindex = p_TData.FindIndex(Function(ByVal p As stGroupedData) (DateTime.Parse(StockChartX1.FromJulianDate(p.jDate))).ToString("dd-MMM-yyyy") = LStartDate.ToString("dd-MMM-yyyy"))
+                ' Rows are matched on the calendar date only, so the time of day is ignored. The
+                ' range runs from the first row on or after the start date to the last row on or
+                ' before the end date.
+                FromStartDateindex = p_TData.FindIndex(Function(ByVal p As stGroupedData) DateTime.Parse(StockChartX1.FromJulianDate(p.jDate)).Date >= LStartDate.Date)
                 FromEndDateindex = p_TData.FindLastIndex(Function(ByVal p As stGroupedData) DateTime.Parse(StockChartX1.FromJulianDate(p.jDate)).Date <= LEndDate.Date)
             End If
             If FromEndDateindex = 0 Then FromEndDateindex = p_TData.Count - 1

@@ -496,4 +496,10 @@ Public Class ChartsTests
         Assert.Equal(10, TSChartHistoryRecords(Enumerable.Range(11, 30).Reverse, 35, 26))
     End Sub
 
+    ' The same history without the day 35 days ago (a holiday), shown from that day: from the day after it.
+    <Fact>
+    Public Sub TSChartPeriodStartingOnADayWithoutTradesStartsOnTheNext()
+        Assert.Equal(9, TSChartHistoryRecords(Enumerable.Range(11, 30).Reverse.Where(Function(d) d <> 35), 35, 26))
+    End Sub
+
 End Class
