@@ -395,8 +395,8 @@ Public Class ctlChart
     End Sub
 
     ''' <summary>
-    ''' Runs on the worker thread for each dequeued tick. Data is created by LoadData, so LoadData
-    ''' has to run before ticks arrive.
+    ''' Called by the worker for each dequeued tick and run on the UI thread. Data is created by
+    ''' LoadData, so LoadData has to run before ticks arrive.
     ''' </summary>
     Private Sub AddTickProcessor(ByVal TData As stTickData)
         ' The data list and the chart belong to the UI thread, so the tick is handled there.
