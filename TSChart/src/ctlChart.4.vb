@@ -196,15 +196,15 @@ Partial Public Class ctlChart
                 StockChartX1.set_SeriesVisible(m_ScripSymbol & ".Pclose", False)
                 For i = 0 To DataGr.Count - 1
                     StockChartX1.AppendValue(m_ScripSymbol & ".close", DataGr(i).jDate, DataGr(i).Close)
-                    StockChartX1.AppendValue(m_ScripSymbol & ".high", Data(i).jDate, DataGr(i).High)
-                    StockChartX1.AppendValue(m_ScripSymbol & ".low", Data(i).jDate, DataGr(i).Low)
-                    StockChartX1.AppendValue(m_ScripSymbol & ".open", Data(i).jDate, DataGr(i).Open)
-                    StockChartX1.AppendValue(m_ScripSymbol & ".Pclose", Data(i).jDate, DataGr(i).Close)
+                    StockChartX1.AppendValue(m_ScripSymbol & ".high", DataGr(i).jDate, DataGr(i).High)
+                    StockChartX1.AppendValue(m_ScripSymbol & ".low", DataGr(i).jDate, DataGr(i).Low)
+                    StockChartX1.AppendValue(m_ScripSymbol & ".open", DataGr(i).jDate, DataGr(i).Open)
+                    StockChartX1.AppendValue(m_ScripSymbol & ".Pclose", DataGr(i).jDate, DataGr(i).Close)
                     If m_Open > 0 Then
-                        StockChartX1.AppendValue(m_ScripSymbol & ".openLine", Data(i).jDate, m_Open)
+                        StockChartX1.AppendValue(m_ScripSymbol & ".openLine", DataGr(i).jDate, m_Open)
                     End If
                     If m_PClose > 0 Then
-                        StockChartX1.AppendValue(m_ScripSymbol & ".closeLine", Data(i).jDate, m_PClose)
+                        StockChartX1.AppendValue(m_ScripSymbol & ".closeLine", DataGr(i).jDate, m_PClose)
                     End If
                     If m_ShowVolumePanel Then
                         StockChartX1.AppendValue(m_ScripSymbol & ".volume", DataGr(i).jDate, DataGr(i).Volume)
@@ -300,11 +300,11 @@ Partial Public Class ctlChart
                     StockChartX1.AppendValue(m_ScripSymbol & ".close", DataGr(i).jDate, DataGr(i).Close)
                     If Me.m_ChartType = ctlChart.eChartType.IntraDay Or Me.m_ChartType = ctlChart.eChartType.LastThreeDay Then
                         If m_Open > 0 Then
-                            StockChartX1.AppendValue(m_ScripSymbol & ".openLine", Data(i).jDate, m_Open)
+                            StockChartX1.AppendValue(m_ScripSymbol & ".openLine", DataGr(i).jDate, m_Open)
                         End If
                         If m_PClose > 0 Then
 
-                            StockChartX1.AppendValue(m_ScripSymbol & ".closeLine", Data(i).jDate, m_PClose)
+                            StockChartX1.AppendValue(m_ScripSymbol & ".closeLine", DataGr(i).jDate, m_PClose)
                         End If
                     End If
                 Next
@@ -410,10 +410,10 @@ Partial Public Class ctlChart
                     StockChartX1.AppendValue(m_ScripSymbol & ".close", DataGr(Index).jDate, DataGr(Index).Close)
                     StockChartX1.AppendValue(m_ScripSymbol & ".Pclose", DataGr(Index).jDate, DataGr(Index).Close)
                     If m_Open > 0 Then
-                        StockChartX1.AppendValue(m_ScripSymbol & ".openLine", Data(Index).jDate, m_Open)
+                        StockChartX1.AppendValue(m_ScripSymbol & ".openLine", DataGr(Index).jDate, m_Open)
                     End If
                     If m_PClose > 0 Then
-                        StockChartX1.AppendValue(m_ScripSymbol & ".closeLine", Data(Index).jDate, m_PClose)
+                        StockChartX1.AppendValue(m_ScripSymbol & ".closeLine", DataGr(Index).jDate, m_PClose)
                     End If
                 Else
                     StockChartX1.EditValue(m_ScripSymbol & ".high", DataGr(Index).jDate, DataGr(Index).High)

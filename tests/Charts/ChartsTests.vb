@@ -502,4 +502,26 @@ Public Class ChartsTests
         Assert.Equal(9, TSChartHistoryRecords(Enumerable.Range(11, 30).Reverse.Where(Function(d) d <> 35), 35, 26))
     End Sub
 
+    ' An intraday candle chart with the day's open (its reference line) shown at 5 Minutes: forty ticks half a
+    ' minute apart close bars at 9:20, 9:25 and 9:30, and the open line runs on those bars, adding no records.
+    <Fact>
+    Public Sub TSChartOpenLineRunsOnTheGroupedBars()
+        Using form As New Form, chart As New TSChart.ctlChart
+            form.Controls.Add(chart)
+            form.Show()
+            Dim sx = chart.Controls.Find("StockChartX1", True).OfType(Of AxSTOCKCHARTXLib.AxStockChartX).Single
+            chart.ChartType = TSChart.ctlChart.eChartType.IntraDay
+            chart.ScripSymbol = "ABC"
+            chart.NumberDivider = 100
+            chart.SetDefaultSetting()
+            chart.ChartDrawType = TSChart.ctlChart.enumChartDrawType.Candle
+            chart.Open = 100
+            chart.ChartData = Reply(Enumerable.Range(0, 40).Select(Function(i) TickBytes(7, #3/2/2026 9:15:00 AM#.AddSeconds(30 * i), CUInt(10000 + 40 * (i Mod 9)), 5)).ToArray)
+            chart.LoadIntraDayChartNew(True)
+            ' as the 5 Minute menu item does, without saving the interval as the next charts' setting
+            GetType(TSChart.ctlChart).GetMethod("ChangeChartDrawType", Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance).Invoke(chart, {300L, TSChart.ctlChart.eChartType.IntraDay})
+            Assert.Equal(3, sx.RecordCount)
+        End Using
+    End Sub
+
 End Class
