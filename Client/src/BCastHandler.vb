@@ -390,12 +390,11 @@ Public Class BCastHandler
 
                     objBcastData.Token = objBestBidOff1.Token
                     objBcastData.BidQty = CInt(objBestBidOff1.BidQty)
-                    ' Unlike Handel_MW_BidOff1, there is no "U" branch here, so every rate is
-                    ' divided by 100.
-                    objBcastData.BidRate = objBestBidOff1.BidRate / 100
+                    ' As in Handel_MW_BidOff1, ExchType "U" rates are in 1/10000, all others in 1/100.
+                    objBcastData.BidRate = objBestBidOff1.BidRate / IIf(Chr(objBestBidOff1.ExchType) = "U", 10000, 100)
 
                     objBcastData.OffQty = CInt(objBestBidOff1.OffQty)
-                    objBcastData.OffRate = objBestBidOff1.OffRate / 100
+                    objBcastData.OffRate = objBestBidOff1.OffRate / IIf(Chr(objBestBidOff1.ExchType) = "U", 10000, 100)
 
                     objBcastData.TotalBidQty = objBestBidOff1.TBidQ
                     objBcastData.TotalOffQty = objBestBidOff1.TOffQ

@@ -307,4 +307,17 @@ Partial Public Class ClientTests
         Assert.Contains("RELIANCE", losers)
     End Sub
 
+    ' A VSAT best bid/offer packet (one record after its header) for USDINR, a currency scrip whose rates come in
+    ' 1/10000: its bid of 84.7600 and offer of 84.7700 are stored at those rates.
+    <Fact>
+    Public Sub VsatBestBidOfferOfACurrencyScripKeepsItsRates()
+        Dim head As New Custom.FullTick With {.RecordCount = 1}
+        head.MsgHeader.MsgCd = Custom.MessageCodes.BO1_COM
+        Dim rec As New MCastTransmit.CashNSE_Trans.Best1BO_VSAT With {.Exch = AscW("N"c), .ExchType = AscW("U"c), .Token = 1001, .BidQty = 1000, .BidRate = 847600, .OffQty = 2000, .OffRate = 847700}
+        Call New BCastHandler().Handel_MW_BidOff1_VSAT(Functions.MyFunc.BuildByteArr(Nothing, head).Concat(Functions.MyFunc.BuildByteArr(Nothing, rec)).ToArray)
+        Dim d As BcastData = alBCastdata(alBCastScripCodes.IndexOf("1001NU"))
+        Assert.Equal(84.76, d.BidRate)
+        Assert.Equal(84.77, d.OffRate)
+    End Sub
+
 End Class
