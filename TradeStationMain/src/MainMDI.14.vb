@@ -389,12 +389,13 @@ Partial Public Class MainMDI
     Public Sub OpenPrefilledOrderWindow(DR As DataRow)
         Try
             Dim _OrderType As emOrderType
-            ' Any RequestType other than "P" or "M" leaves _OrderType at its default value.
+            ' RequestType "P", "M" and "C" open the window as a place (0), modify (1) or cancel
+            ' (2); any other value leaves _OrderType at its default value, a place.
             If DR("RequestType") = "P" Then
                 _OrderType = emOrderType.Order
             ElseIf DR("RequestType") = "M" Then
                 _OrderType = emOrderType.SuperMultiple
-            ElseIf DR("RequestType") = "P" Then
+            ElseIf DR("RequestType") = "C" Then
                 _OrderType = emOrderType.SmartOrder
             End If
             Dim m_ScripCode As Long = Convert.ToInt64(DR("ScripCode"))

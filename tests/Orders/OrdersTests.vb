@@ -35,6 +35,19 @@ Public Class OrdersTests
         Assert.Equal("", Errors)
     End Sub
 
+    ' An order whose cancel request waits on the client (the row the payment or authorization page
+    ' reopens) opens again as a cancel of that order, not as a new order.
+    <Fact>
+    Public Sub PrefilledCancelRequestOpensACancelWindow()
+        Dim o As DataRow = PlaceCash(0, 1594, 1, "1450.00")
+        Dim c As DataRow = o.Table.NewRow
+        c.ItemArray = o.ItemArray
+        c("RequestType") = "C" : c("OldBrokerOrderId") = o("BrokerOrderId") ' as SaveModifyOrCancelOrder writes a cancel
+        frmMDI.OpenPrefilledOrderWindow(c)
+        Assert.True(objOdinBuySell IsNot Nothing AndAlso objOdinBuySell.Visible, Errors())
+        Assert.Equal(2S, objOdinBuySell.RequestType)
+    End Sub
+
     ' In the cash window the quantity, all selected as on entering it, takes no dot, and a price of
     ' two decimals takes no third typed right after the dot; a digit over the selected decimals goes in.
     <Fact>
