@@ -51,7 +51,7 @@ Partial Public Class frmBasketOrder
                 ElseIf exchtype = "D" And strikePrice <> "" Then
                     searchString = searchString & " AND CPtype='" & CPtype & "' and StrikeRate='" & strikePrice & "'"
                 End If
-            ElseIf exch = "NCDEX" Then
+            ElseIf exch = "N" And exchtype = "X" Then
                 searchString = searchString & "Exch='" & exch & "' AND ExchType='X'  AND [Name] like '" & scripname & " %'"
                 If expiry = "-315532800" Or expiry = "" Then
                     searchString = searchString & " AND [Expiry] =-315532800"

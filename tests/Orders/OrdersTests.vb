@@ -378,6 +378,29 @@ Public Class OrdersTests
         Assert.True(Pump(Function() Book(1594).Length = n + 2), String.Join(vbLf, Shown) & Errors())
     End Sub
 
+    ' A basket file line of an NCDEX contract (N, X) with no scrip code is given that contract's
+    ' code, not the first scrip of the master.
+    <Fact>
+    Public Sub BasketFileFindsAnNcdexContractsCode()
+        Dim t As DataTable = g_DSScripMaster.Tables(0)
+        Dim r As DataRow = t.NewRow
+        r.ItemArray = t.Select("Exch='M' AND ScripCode=4001")(0).ItemArray
+        r("Exch") = "N" : r("ExchType") = "X" : r("ScripCode") = 7001 : r("Name") = "CASTORSEED 19DEC2026" : r("Expiry") = -315532800
+        t.Rows.Add(r)
+        Dim f As New frmBasketOrder With {.MdiParent = frmMDI}
+        Try
+            f.Show()
+            Dim file As String = IO.Path.Combine(IO.Path.GetTempPath, "BasketOrdersTests.txt")
+            IO.File.WriteAllText(file, g_ClientCode & ",N,X,,CASTORSEED,,,,,B,6000,1,0,N,N,0,D,DAY," & Format(Today, "dd-MMM-yyyy") & vbCrLf)
+            CType(Field(f, "txtUploadFile"), Control).Text = file
+            Run(f, "FillOrderInGridFromFile")
+            Assert.Equal("7001", CStr(CType(Field(f, "grdOrderData"), DataGridView).Rows(0).Cells(3).Value))
+        Finally
+            f.Close()
+            t.Rows.Remove(r)
+        End Try
+    End Sub
+
     ' MCX > Futures > GOLD in the scrip bar lists the contract's expiry, and Add hands the
     ' contract to the watch.
     <Fact>
