@@ -106,6 +106,21 @@ Public Class MutualFundTests
         Assert.Equal("NSE", row.Cells("Exchange").Value)
         rpt.Dispose()
     End Sub
+
+    ' A compressed DataSet reads back whole; one that carries an object of another type (here in
+    ' its extended properties) is refused, none of it built, and reads as no DataSet.
+    <Fact>
+    Public Sub CodecReadsBackOnlyADataSet()
+        Dim ds As New DataSet
+        ds.Tables.Add("T").Columns.Add("Name")
+        ds.Tables(0).Rows.Add("Top 100 Fund")
+        Dim bytes As Byte() = DSCompression.DataSetCodec.CompressDataSet(ds)
+        Assert.Equal("Top 100 Fund", DSCompression.DataSetCodec.DecompressDataSet(bytes, bytes.Length).Tables(0).Rows(0)(0))
+
+        ds.ExtendedProperties("Note") = New Text.StringBuilder("not a DataSet's")
+        bytes = DSCompression.DataSetCodec.CompressDataSet(ds)
+        Assert.Null(DSCompression.DataSetCodec.DecompressDataSet(bytes, bytes.Length))
+    End Sub
 End Class
 
 ' The MF windows against the broker stand-in (run in-process), joined as the hosts join the library at login.

@@ -2,6 +2,7 @@ Imports System
 Imports System.IO
 Imports System.Data
 Imports System.IO.Compression
+Imports System.Runtime.Serialization
 Imports System.Runtime.Serialization.Formatters.Binary
 
 
@@ -48,8 +49,9 @@ Namespace DSCompression
 
                 ms1.Seek(0, SeekOrigin.Begin)
                 ds.RemotingFormat = SerializationFormat.Binary
-                'deserialize DataSet
+                'deserialize DataSet (only the types of a DataSet's graph are built)
                 Dim bin As BinaryFormatter = New BinaryFormatter()
+                bin.Binder = New DataSetBinder()
                 len = CInt(ms1.Length)
                 If ms1.Length > 0 Then
                     ds = CType(bin.Deserialize(ms1, Nothing), System.Data.DataSet)
@@ -80,5 +82,18 @@ Namespace DSCompression
             End Try
 
         End Function
+
+        ' Binds the types a binary-remoting DataSet writes around its tables (System.Data reads the
+        ' tables' schemas itself) and refuses any other, so the bytes build no object of their choice.
+        Private Class DataSetBinder
+            Inherits SerializationBinder
+            Private Shared ReadOnly m_Types() As Type = {GetType(System.Data.DataSet), GetType(SerializationFormat), GetType(PropertyCollection), GetType(Version), GetType(ArrayList), GetType(BitArray), GetType(Hashtable)}
+            Public Overrides Function BindToType(ByVal assemblyName As String, ByVal typeName As String) As Type
+                For Each t As Type In m_Types
+                    If t.FullName = typeName Then Return t
+                Next
+                Throw New SerializationException("Type " & typeName & " is not part of a DataSet")
+            End Function
+        End Class
     End Class
 End Namespace
