@@ -203,6 +203,21 @@ Public Class SessionTests
         Assert.Equal(plain, MySecurity.Decrypt(enc))
     End Sub
 
+    ' A compressed DataSet reads back whole; one that carries an object of another type (here in
+    ' its extended properties) is refused, none of it built, and reads as no DataSet.
+    <Fact>
+    Public Sub CodecReadsBackOnlyADataSet()
+        Dim ds As New DataSet
+        ds.Tables.Add("T").Columns.Add("Symbol")
+        ds.Tables(0).Rows.Add("RELIANCE")
+        Dim bytes As Byte() = DSCompression.DataSetCodec.CompressDataSet(ds)
+        Assert.Equal("RELIANCE", DSCompression.DataSetCodec.DecompressDataSet(bytes, bytes.Length).Tables(0).Rows(0)(0))
+
+        ds.ExtendedProperties("Note") = New Text.StringBuilder("not a DataSet's")
+        bytes = DSCompression.DataSetCodec.CompressDataSet(ds)
+        Assert.Null(DSCompression.DataSetCodec.DecompressDataSet(bytes, bytes.Length))
+    End Sub
+
     ' Forgot MPIN after the TOTP asks OTP and date of birth, then sets the new PIN twice.
     <Fact>
     Public Sub ForgotMpinSetsANewPin()
