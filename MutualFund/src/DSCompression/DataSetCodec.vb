@@ -87,7 +87,7 @@ Namespace DSCompression
         ' tables' schemas itself) and refuses any other, so the bytes build no object of their choice.
         Private Class DataSetBinder
             Inherits SerializationBinder
-            Private Shared ReadOnly m_Types() As Type = {GetType(System.Data.DataSet), GetType(SerializationFormat), GetType(PropertyCollection), GetType(Version), GetType(ArrayList), GetType(BitArray), GetType(Hashtable)}
+            Private Shared ReadOnly m_Types() As Type = {GetType(System.Data.DataSet), GetType(SerializationFormat), GetType(PropertyCollection), GetType(Version), GetType(ArrayList), GetType(BitArray), GetType(Hashtable), GetType(Guid)}
             Public Overrides Function BindToType(ByVal assemblyName As String, ByVal typeName As String) As Type
                 For Each t As Type In m_Types
                     If t.FullName = typeName Then Return t
