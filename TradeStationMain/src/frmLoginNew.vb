@@ -722,6 +722,7 @@ Public Class frmLoginNew
                 quavotraPassword.Clear()
                 quavotraUsername.Focus()
                 frmMDI.grbMessageBox.Visible = False
+                Exit Sub
             Else
                 'sometime the failed message will be displayed with the login response
                 DisplayMessage(drCurrentRow("Msg"), "Logon failed")
@@ -730,6 +731,7 @@ Public Class frmLoginNew
                 quavotraPanDob.Clear()
                 quavotraUsername.Focus()
                 frmMDI.grbMessageBox.Visible = False
+                Exit Sub
             End If
             g_ClientPlan = drCurrentRow("CustomerType")
             drCurrentRow = Nothing

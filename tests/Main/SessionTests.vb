@@ -184,6 +184,34 @@ Public Class SessionTests
         Assert.Equal("", g_OrderRequestCode)
     End Sub
 
+    ' A login the server answers with a failed status (a wrong password) is told, and the login
+    ' window stays open to try again.
+    <Fact>
+    Public Sub FailedLoginStatusLeavesTheLoginWindowOpen()
+        LoggedOut()
+        Dim t As New DataTable("Table")
+        For Each c As String In {"Status", "Msg", "CustomerType"}
+            t.Columns.Add(c)
+        Next
+        t.Rows.Add(-1, "Invalid user ID or password", "BASIC")
+        Dim ds As New DataSet
+        ds.Tables.Add(t)
+        Dim closed As Boolean = False
+        Dim keep As FormClosingEventHandler = Sub(s, e)
+                                                  closed = True
+                                                  e.Cancel = True ' closed before a login, it would end the program
+                                              End Sub
+        AddHandler frmLogin.FormClosing, keep
+        Try
+            Answering(Sub() frmLogin.OnLoginDone(ds))
+        Finally
+            RemoveHandler frmLogin.FormClosing, keep
+        End Try
+        Assert.Contains("Invalid user ID or password", Shown)
+        Assert.False(closed, "the login window closed")
+        Assert.True(frmLogin.quavotraUsername.Enabled AndAlso frmLogin.btnLogin.Enabled)
+    End Sub
+
     ' A TOTP user's authenticator code moves the dialog on to the PIN, and the PIN logs in.
     <Fact>
     Public Sub TotpThenPinLogsIn()
