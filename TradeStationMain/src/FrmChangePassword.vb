@@ -60,14 +60,20 @@ Public Class frmChangePassword
                             Me.Close()
                         Else
                             MsgBox(dsData.Tables(0).Rows(0).Item("Msg"), MsgBoxStyle.OkOnly, "Message")
+                            txtNewPassword.Enabled = True : txtOldPassword.Enabled = True : txtConfirmPassword.Enabled = True
                             cmdOk.Enabled = True
                             cmdCancel.Enabled = True
                         End If
                     Else
                         MsgBox("Null response from the server", MsgBoxStyle.OkOnly, "Message")
+                        txtNewPassword.Enabled = True : txtOldPassword.Enabled = True : txtConfirmPassword.Enabled = True
                         cmdOk.Enabled = True
                         cmdCancel.Enabled = True
                     End If
+                Else
+                    txtNewPassword.Enabled = True : txtOldPassword.Enabled = True : txtConfirmPassword.Enabled = True
+                    cmdOk.Enabled = True
+                    cmdCancel.Enabled = True
                 End If
             End If
         Catch ex As Exception
@@ -126,8 +132,8 @@ Public Class frmChangePassword
 
                 stReqWraper.Data = enc
                 reqBytes = MyFunc.BuildByteArr(reqBytes, stReqWraper)
-                ' Both buttons stay disabled during the blocking call; a failure reply or an
-                ' exception re-enables them.
+                ' Both buttons, like the boxes, stay disabled during the blocking call; a failure
+                ' reply, no reply or an exception re-enables them all.
                 cmdOk.Enabled = False
                 cmdCancel.Enabled = False
                 ' Here the reply is passed in directly on the UI thread, so OnResponse runs
@@ -138,6 +144,7 @@ Public Class frmChangePassword
         Catch ex As Exception
             ErrorLog(ex.StackTrace, ex.ToString)
             MsgBox(ex.Message.ToString)
+            txtNewPassword.Enabled = True : txtOldPassword.Enabled = True : txtConfirmPassword.Enabled = True
             cmdOk.Enabled = True
             cmdCancel.Enabled = True
         End Try

@@ -440,7 +440,7 @@ Public Class SessionTests
     End Sub
 
     ' My Account › Profile › Password change after an OTP login changes it on the server,
-    ' typed again after a wrong old password.
+    ' typed again after a wrong old password and after a request that did not reach the server.
     <Fact>
     Public Sub PasswordChangeReachesTheServer()
         LoggedIn("CLIENT1", "15011990", "123456")
@@ -453,6 +453,14 @@ Public Class SessionTests
         Assert.Contains("Invalid old password", Seen())
         Assert.True(aObjChangePassword.txtOldPassword.Enabled AndAlso aObjChangePassword.cmdOk.Enabled, "the dialog is usable again")
         aObjChangePassword.txtOldPassword.Text = pw.ToUpper ' the boxes type in capitals
+        Dim sUrl As String = WebSerMethod.WebRefTTAdv.Url
+        WebSerMethod.WebRefTTAdv.Url = "http://127.0.0.1:9/Tservice/service.asmx" ' no server there
+        Try
+            Answering(AddressOf aObjChangePassword.cmdOk.PerformClick)
+        Finally
+            WebSerMethod.WebRefTTAdv.Url = sUrl
+        End Try
+        Assert.True(aObjChangePassword.txtNewPassword.Enabled AndAlso aObjChangePassword.cmdOk.Enabled, "the dialog is usable after the unsent request")
         Answering(AddressOf aObjChangePassword.cmdOk.PerformClick)
         Assert.NotNull(BrokerServer.Program.Data.CheckPassword("CLIENT1", "NEWPASS77"))
     End Sub
