@@ -54,7 +54,7 @@ Partial Public Class TcpReceiver
 
             ErrorLog(ex.StackTrace, ex.ToString)
         Finally
-            fReports.WaitSignForOrderTrade = frmReport.WaitSignCloseStatus.CloseForHolding
+            If fReports IsNot Nothing Then fReports.WaitSignForOrderTrade = frmReport.WaitSignCloseStatus.CloseForHolding
         End Try
     End Sub
 
@@ -98,7 +98,7 @@ Partial Public Class TcpReceiver
 
             ErrorLog(ex.StackTrace, ex.ToString)
         Finally
-            fReports.WaitSignForOrderTrade = frmReport.WaitSignCloseStatus.CloseForHolding
+            If fReports IsNot Nothing Then fReports.WaitSignForOrderTrade = frmReport.WaitSignCloseStatus.CloseForHolding
         End Try
     End Sub
 
@@ -107,7 +107,7 @@ Partial Public Class TcpReceiver
 
         Try
         Finally
-            fReports.WaitSignForOrderTrade = frmReport.WaitSignCloseStatus.CloseForHolding
+            If fReports IsNot Nothing Then fReports.WaitSignForOrderTrade = frmReport.WaitSignCloseStatus.CloseForHolding
         End Try
     End Sub
 #End Region

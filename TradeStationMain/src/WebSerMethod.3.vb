@@ -64,7 +64,7 @@ Partial Module WebSerMethod
             ErrorLog(ex.StackTrace, ex.ToString)
         Finally
             ' A failed send raises no completion event, so the wait sign is closed here instead.
-            If bError = True Then fReports.WaitSignForOrderTrade = frmReport.WaitSignCloseStatus.CloseForHolding
+            If bError = True AndAlso fReports IsNot Nothing Then fReports.WaitSignForOrderTrade = frmReport.WaitSignCloseStatus.CloseForHolding
         End Try
     End Sub
 
@@ -104,7 +104,7 @@ Partial Module WebSerMethod
             bError = True
             ErrorLog(ex.StackTrace, ex.ToString)
         Finally
-            If bError = True Then fReports.WaitSignForOrderTrade = frmReport.WaitSignCloseStatus.CloseForHolding
+            If bError = True AndAlso fReports IsNot Nothing Then fReports.WaitSignForOrderTrade = frmReport.WaitSignCloseStatus.CloseForHolding
         End Try
     End Sub
 

@@ -472,7 +472,7 @@ Partial Module WebSerMethod
             bError = True
             ErrorLog(ex.StackTrace, ex.ToString)
         Finally
-            If bError Then
+            If bError AndAlso fReports IsNot Nothing Then
                 fReports.WaitSignForOrderTrade = frmReport.WaitSignCloseStatus.CloseForHolding
             End If
         End Try

@@ -40,7 +40,7 @@ Partial Module WebSerMethod
             ErrorLog(ex.StackTrace, ex.ToString)
             Exit Sub
         Finally
-            If doneit = True Then
+            If doneit = True AndAlso fReports IsNot Nothing Then
                 fReports.WaitSignForOrderTrade = frmReport.WaitSignCloseStatus.CloseForHolding
             End If
         End Try

@@ -155,6 +155,31 @@ Public Class ReportsTests
         Assert.True(Ink(g, g.Columns("Exchange").Index, row.Index) > 0)
     End Sub
 
+    ' Holdings that come while the report window is not open are kept, by each handler the
+    ' holding reply goes through.
+    <Fact>
+    Public Sub HoldingsComeWithTheReportWindowClosed()
+        Dim t As New DataTable("Holding")
+        For Each c As String In {"Qty", "ScripName", "BSECode", "NSECode", "UniqueKey", "ExchType", "AvgRate", "PledgeQty", "DPqty", "Exch"}
+            t.Columns.Add(c, If(c = "ScripName" OrElse c.StartsWith("Exch") OrElse c = "UniqueKey", GetType(String), GetType(Double)))
+        Next
+        t.Rows.Add(40, "INFY", 500209, 1594, "INE009A01021", "C", 1450.5, 0, 40, "N")
+        Dim ds As New DataSet
+        ds.Tables.Add(t)
+        Dim f As frmReport = fReports, holding As DataSet = g_DSHolding
+        fReports = Nothing
+        g_DSHolding = MyXMLHandler.getHoldingDs()
+        Try
+            Receiver.Handel_HoldingResponseWeb(ds)
+            Receiver.Handel_CommHoldingResponseWeb(ds)
+            Receiver.Handel_NonPOAHoldingResponseWeb(ds)
+            Assert.Equal({"1594 N 40"}, g_DSHolding.Tables(0).Rows.Cast(Of DataRow).Select(Function(r) r("ScripCode") & " " & r("Exch") & " " & r("Qty")))
+        Finally
+            fReports = f
+            g_DSHolding = holding
+        End Try
+    End Sub
+
     ' Order and trade confirmations and a rejection reach the Confirmations tab, newest first,
     ' and the Activity Log.
     <Fact>
