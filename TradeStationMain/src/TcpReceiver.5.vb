@@ -40,13 +40,13 @@ Partial Public Class TcpReceiver
                 OrderRespPRow(0).BeginEdit()
                 OrderRejectedby5P(OrderRespPRow(0), OrderConfStruct.Msg)
                 ' Keep the broker order id that arrived before the struct is switched to
-                ' OldBrokerOrderId. ShowMessage1 then gets the incoming id separately from the
-                ' struct.
+                ' OldBrokerOrderId; a row without one keeps the incoming id, as the struct does.
+                ' ShowMessage1 then gets the incoming id separately from the struct.
                 BrokerOrderId = OrderConfStruct.BrokerOrderID
                 If Not IsDBNull(OrderRespPRow(0).Item("OldBrokerOrderId")) Then
                     OrderConfStruct.BrokerOrderID = OrderRespPRow(0).Item("OldBrokerOrderId")
                 Else
-                    OrderConfStruct.BrokerOrderID = Convert.ToUInt32(OrderRespPRow(0).Item("OldBrokerOrderId"))
+                    OrderRespPRow(0).Item("BrokerOrderId") = BrokerOrderId
                 End If
                 OrderRespPRow(0).EndEdit()
                 ' The order history is shared, so committing its changes is done under a lock on

@@ -180,6 +180,35 @@ Public Class ReportsTests
         End Try
     End Sub
 
+    ' A cancel the exchange refuses, of a pending order with no old broker id, is taken whole:
+    ' the row gets its old values back under its own id, no edit left open, and the refusal is
+    ' shown.
+    <Fact>
+    Public Sub CancelRejectOfAnOrderWithoutAnOldBrokerIdIsTaken()
+        SavePlaceOrder1(92, False, False, 2885, "P", "RELIANCE", "BUY", 1, 2700, 0, "C", 0, "N", False, "D", "", OrderValidity.Day, Today)
+        Dim row As DataRow = GetDataRow(g_DSOrderHistory, "LocalOrderId='92'")(0)
+        For Each kv As String() In {({"BrokerOrderId", "987654"}), ({"Status", OrdStatusSentToExch}), ({"OldOrderStatus", OrdStatusSentToExch}), ({"OldOrderFor", "D"}), ({"OldOrderQty", "1"}), ({"OldDisclosedQty", "0"}), ({"OldRate", "2700"}), ({"OldPendingQty", "1"}), ({"OldWithSL", "N"}), ({"OldSLTriggerRate", "0"})}
+            row(kv(0)) = kv(1)
+        Next
+        g_DSOrderHistory.Tables(0).AcceptChanges()
+        Dim rej As New Custom.BrokerOrderConfirmation
+        rej.MsgHeader.MsgCd = Custom.MessageCodes.OrderCancelExchReject
+        rej.ClientCode = "CLIENT1"
+        rej.LocalOrderID = 92
+        rej.BrokerOrderID = 987654
+        rej.Exch = AscW("N"c)
+        rej.ExchType = AscW("C"c)
+        rej.Msg = "Order is already traded"
+        g_ErrorLog25.Clear()
+        Receiver.Handel_OrderCancelExchReject(Global.Functions.MyFunc.BuildByteArr(Nothing, rej), TcpReceiver.ByteResSource.InterActive)
+        Assert.False(row.HasVersion(DataRowVersion.Proposed), "the row is left mid-edit")
+        Assert.Equal({"987654", OrdStatusSentToExch, "Order is already traded"}, {CStr(row("BrokerOrderId")), CStr(row("Status")), CStr(row("Reason"))})
+        WaitFor(Function() frmMDI.rtxtConfirmation.Text.Contains("cancel order request to BUY RELIANCE 1 at Rs. 2700.00 is rejected by exchange : Order is already traded"))
+        Assert.Contains("cancel order request to BUY RELIANCE 1 at Rs. 2700.00 is rejected by exchange : Order is already traded", frmMDI.rtxtConfirmation.Text)
+        Dim sLog As String = String.Join(vbLf, g_ErrorLog25.Cast(Of String))
+        Assert.True(sLog = "", sLog)
+    End Sub
+
     ' Order and trade confirmations and a rejection reach the Confirmations tab, newest first,
     ' and the Activity Log.
     <Fact>
