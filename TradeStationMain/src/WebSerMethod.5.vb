@@ -396,7 +396,7 @@ Module WebSerMethod
     Public Function SoftTokenAuth(ByVal Clientcode As String, ByVal OTP As String, ByRef sMsg As String, ByRef ValidOTP As Boolean) As Boolean
         Try
 
-            SecondFactorAuth(ValidOTP, sMsg)
+            SecondFactorAuth(Clientcode, ValidOTP, sMsg)
             ' ValidOTP False compares equal to 0, so a failed or cancelled dialog returns False
             ' with the dialog's reply message in sMsg. An exception also returns False.
             If ValidOTP = 0 Then
@@ -415,7 +415,7 @@ Module WebSerMethod
 
     Dim frm_SecondFactor As Form
 
-    Private Sub SecondFactorAuth(ByRef ValidOTP As Boolean, ByRef sMsg As String)
+    Private Sub SecondFactorAuth(ByVal Clientcode As String, ByRef ValidOTP As Boolean, ByRef sMsg As String)
         Try
             ' A new set of controls is added on every call, so the form is reused only while it
             ' has not been closed. The FormClosed handler clears it so the next call builds a
@@ -488,6 +488,15 @@ Module WebSerMethod
 
             AddHandler frm_SecondFactor.FormClosed, AddressOf m_SecondFactorBox_FormClosed
             AddHandler llinkDeActivate.Click, AddressOf linkDeActivate_Click
+            ' Verify asks the server about the typed OTP and closes the dialog with its answer.
+            AddHandler Login_Button.Click, Sub()
+                                               Try
+                                                   IsValidOTP = WebRefTTAdv.AuthenticateSoftToken(Clientcode, quavotraEnterOTP.Text, sReplyMsg)
+                                                   frm_SecondFactor.Close()
+                                               Catch ex As Exception
+                                                   ErrorLog(ex.StackTrace, ex.ToString)
+                                               End Try
+                                           End Sub
 
             frm_SecondFactor.Text = "SecureTrade"
             frm_SecondFactor.StartPosition = FormStartPosition.CenterScreen

@@ -209,6 +209,62 @@ Public Class ReportsTests
         Assert.True(sLog = "", sLog)
     End Sub
 
+    ' SecureTrade's OTP dialog: Verify asks the server about the typed OTP, and the dialog
+    ' answers with the server's verdict and message.
+    <Fact>
+    Public Sub SoftTokenVerifyAsksTheServer()
+        Dim t As New TcpListener(IPAddress.Loopback, 0)
+        t.Start()
+        Dim port As Integer = CType(t.LocalEndpoint, IPEndPoint).Port
+        t.Stop()
+        Dim l As New HttpListener
+        l.Prefixes.Add("http://127.0.0.1:" & port & "/")
+        l.Start()
+        ' the broker's AuthenticateSoftToken: CLIENT1's OTP is AB12CD34
+        Dim serve As New Threading.Thread(Sub()
+                                              While l.IsListening
+                                                  Try
+                                                      Dim c As HttpListenerContext = l.GetContext()
+                                                      Dim body As String = New StreamReader(c.Request.InputStream).ReadToEnd
+                                                      Dim ok As Boolean = body.Contains("<ClientCode>CLIENT1</ClientCode>") AndAlso body.Contains("<STPassword>AB12CD34</STPassword>")
+                                                      Dim b() As Byte = Text.Encoding.UTF8.GetBytes("<?xml version=""1.0"" encoding=""utf-8""?><soap:Envelope xmlns:soap=""http://schemas.xmlsoap.org/soap/envelope/""><soap:Body><AuthenticateSoftTokenResponse xmlns=""http://tradeservice.example/""><AuthenticateSoftTokenResult>" & If(ok, "true", "false") & "</AuthenticateSoftTokenResult><sMsg>" & If(ok, "OTP verified", "Invalid OTP") & "</sMsg></AuthenticateSoftTokenResponse></soap:Body></soap:Envelope>")
+                                                      c.Response.ContentType = "text/xml; charset=utf-8"
+                                                      c.Response.OutputStream.Write(b, 0, b.Length)
+                                                      c.Response.Close()
+                                                  Catch
+                                                      Exit While
+                                                  End Try
+                                              End While
+                                          End Sub) With {.IsBackground = True}
+        serve.Start()
+        Dim sUrl As String = WebSerMethod.WebRefTTAdv.Url
+        WebSerMethod.WebRefTTAdv.Url = "http://127.0.0.1:" & port & "/Tservice/service.asmx"
+        Dim otp As String = "", until As Date
+        Dim tm As New Timer With {.Interval = 100}
+        AddHandler tm.Tick, Sub()
+                                Dim d As Form = Application.OpenForms.Cast(Of Form).FirstOrDefault(Function(x) x.Text = "SecureTrade")
+                                If d Is Nothing Then Exit Sub
+                                If Now > until Then d.Close() : Exit Sub ' unanswered: the user gives up
+                                If d.Controls("quavotraOTP").Text <> "" Then Exit Sub
+                                d.Controls("quavotraOTP").Text = otp
+                                CType(d.Controls("btnVerify"), Button).PerformClick()
+                            End Sub
+        tm.Start()
+        Try
+            Dim results As New List(Of String)
+            For Each otp In {"ZZ99ZZ99", "AB12CD34"}
+                Dim sMsg As String = "", bValid As Boolean
+                until = Now.AddSeconds(10)
+                results.Add(WebSerMethod.SoftTokenAuth("CLIENT1", "", sMsg, bValid) & " " & bValid & " " & sMsg)
+            Next
+            Assert.Equal({"False False Invalid OTP", "True True "}, results)
+        Finally
+            tm.Dispose()
+            WebSerMethod.WebRefTTAdv.Url = sUrl
+            l.Stop()
+        End Try
+    End Sub
+
     ' Order and trade confirmations and a rejection reach the Confirmations tab, newest first,
     ' and the Activity Log.
     <Fact>
