@@ -386,14 +386,17 @@ Partial Public Class TcpReceiver
                 dr(0).BeginEdit()
 
                 Module1.OrderRejectedby5P(dr(0), objBrokerOrderConf.Msg)
-                ' The reply's BrokerOrderID is saved before the next line replaces it with the
-                ' row's OldBrokerOrderId. ShowMessage1 then gets the old id in the structure and
+                ' The reply's BrokerOrderID is saved before it is replaced with the row's
+                ' OldBrokerOrderId. ShowMessage1 then gets the old id in the structure and
                 ' the reply's id as its third argument. When no row matches, the third argument
                 ' stays 0.
                 intConfMsgCode = objBrokerOrderConf.BrokerOrderID
-                ' A DBNull in OldBrokerOrderId cannot convert to Long. The catch then logs it and
-                ' ShowMessage1 is not reached.
-                objBrokerOrderConf.BrokerOrderID = dr(0)("OldBrokerOrderId")
+                ' A row without an OldBrokerOrderId keeps the reply's id, as the structure does.
+                If Not IsDBNull(dr(0)("OldBrokerOrderId")) Then
+                    objBrokerOrderConf.BrokerOrderID = dr(0)("OldBrokerOrderId")
+                Else
+                    dr(0)("BrokerOrderId") = intConfMsgCode
+                End If
                 dr(0).EndEdit()
                 Module1.CreateOrderDetail("Modify", dr(0), "ModifiedRejectedByExch", GetDate(), ConfirmationType.ExchConfirmation)
                 System.Windows.Forms.Application.DoEvents()

@@ -180,33 +180,38 @@ Public Class ReportsTests
         End Try
     End Sub
 
-    ' A cancel the exchange refuses, of a pending order with no old broker id, is taken whole:
-    ' the row gets its old values back under its own id, no edit left open, and the refusal is
-    ' shown.
+    ' A cancel and a modify the exchange refuses, of a pending order with no old broker id, are
+    ' taken whole: the row gets its old values back under its own id, no edit left open, and the
+    ' refusal is shown.
     <Fact>
-    Public Sub CancelRejectOfAnOrderWithoutAnOldBrokerIdIsTaken()
-        SavePlaceOrder1(92, False, False, 2885, "P", "RELIANCE", "BUY", 1, 2700, 0, "C", 0, "N", False, "D", "", OrderValidity.Day, Today)
-        Dim row As DataRow = GetDataRow(g_DSOrderHistory, "LocalOrderId='92'")(0)
-        For Each kv As String() In {({"BrokerOrderId", "987654"}), ({"Status", OrdStatusSentToExch}), ({"OldOrderStatus", OrdStatusSentToExch}), ({"OldOrderFor", "D"}), ({"OldOrderQty", "1"}), ({"OldDisclosedQty", "0"}), ({"OldRate", "2700"}), ({"OldPendingQty", "1"}), ({"OldWithSL", "N"}), ({"OldSLTriggerRate", "0"})}
-            row(kv(0)) = kv(1)
+    Public Sub RejectsOfAnOrderWithoutAnOldBrokerIdAreTaken()
+        For Each iLocal As Integer In {92, 93}
+            Dim sWord As String = If(iLocal = 92, "cancel", "modify")
+            SavePlaceOrder1(iLocal, False, False, 2885, "P", "RELIANCE", "BUY", 1, 2700, 0, "C", 0, "N", False, "D", "", OrderValidity.Day, Today)
+            Dim row As DataRow = GetDataRow(g_DSOrderHistory, "LocalOrderId='" & iLocal & "'")(0)
+            For Each kv As String() In {({"BrokerOrderId", "98765" & iLocal}), ({"Status", OrdStatusSentToExch}), ({"OldOrderStatus", OrdStatusSentToExch}), ({"OldOrderFor", "D"}), ({"OldOrderQty", "1"}), ({"OldDisclosedQty", "0"}), ({"OldRate", "2700"}), ({"OldPendingQty", "1"}), ({"OldWithSL", "N"}), ({"OldSLTriggerRate", "0"})}
+                row(kv(0)) = kv(1)
+            Next
+            g_DSOrderHistory.Tables(0).AcceptChanges()
+            Dim rej As New Custom.BrokerOrderConfirmation
+            rej.MsgHeader.MsgCd = If(iLocal = 92, Custom.MessageCodes.OrderCancelExchReject, Custom.MessageCodes.OrderModifyExchReject)
+            rej.ClientCode = "CLIENT1"
+            rej.LocalOrderID = iLocal
+            rej.BrokerOrderID = CUInt("98765" & iLocal)
+            rej.Exch = AscW("N"c)
+            rej.ExchType = AscW("C"c)
+            rej.Msg = "Order is already traded"
+            g_ErrorLog25.Clear()
+            Dim b() As Byte = Global.Functions.MyFunc.BuildByteArr(Nothing, rej)
+            If iLocal = 92 Then Receiver.Handel_OrderCancelExchReject(b, TcpReceiver.ByteResSource.InterActive) Else Receiver.Handel_OrderModifyExchReject(b, TcpReceiver.ByteResSource.InterActive)
+            Assert.False(row.HasVersion(DataRowVersion.Proposed), sWord & ": the row is left mid-edit")
+            Assert.Equal({"98765" & iLocal, OrdStatusSentToExch, "Order is already traded"}, {CStr(row("BrokerOrderId")), CStr(row("Status")), CStr(row("Reason"))})
+            Dim sShown As String = sWord & " order request to BUY RELIANCE 1 at Rs. 2700.00 is rejected by exchange : Order is already traded"
+            WaitFor(Function() frmMDI.rtxtConfirmation.Text.Contains(sShown))
+            Assert.Contains(sShown, frmMDI.rtxtConfirmation.Text)
+            Dim sLog As String = String.Join(vbLf, g_ErrorLog25.Cast(Of String))
+            Assert.True(sLog = "", sLog)
         Next
-        g_DSOrderHistory.Tables(0).AcceptChanges()
-        Dim rej As New Custom.BrokerOrderConfirmation
-        rej.MsgHeader.MsgCd = Custom.MessageCodes.OrderCancelExchReject
-        rej.ClientCode = "CLIENT1"
-        rej.LocalOrderID = 92
-        rej.BrokerOrderID = 987654
-        rej.Exch = AscW("N"c)
-        rej.ExchType = AscW("C"c)
-        rej.Msg = "Order is already traded"
-        g_ErrorLog25.Clear()
-        Receiver.Handel_OrderCancelExchReject(Global.Functions.MyFunc.BuildByteArr(Nothing, rej), TcpReceiver.ByteResSource.InterActive)
-        Assert.False(row.HasVersion(DataRowVersion.Proposed), "the row is left mid-edit")
-        Assert.Equal({"987654", OrdStatusSentToExch, "Order is already traded"}, {CStr(row("BrokerOrderId")), CStr(row("Status")), CStr(row("Reason"))})
-        WaitFor(Function() frmMDI.rtxtConfirmation.Text.Contains("cancel order request to BUY RELIANCE 1 at Rs. 2700.00 is rejected by exchange : Order is already traded"))
-        Assert.Contains("cancel order request to BUY RELIANCE 1 at Rs. 2700.00 is rejected by exchange : Order is already traded", frmMDI.rtxtConfirmation.Text)
-        Dim sLog As String = String.Join(vbLf, g_ErrorLog25.Cast(Of String))
-        Assert.True(sLog = "", sLog)
     End Sub
 
     ' SecureTrade's OTP dialog: Verify asks the server about the typed OTP, and the dialog
