@@ -529,7 +529,6 @@ Partial Public Class ctlChart
                 LoadHistoricalData()
                 LoadChart(True, eChartType.Historical)
             Else
-                MyChartIntervalForHistorical = IntervalInMonth
                 RaiseEvent RequestForChartData(eChartType.Historical, m_Exch, m_ScripCode, m_name, CStr(m_ExchType))
             End If
         Catch ex As Exception
