@@ -237,7 +237,7 @@ Partial Public Class frmChart
             ' Int rounds down. For example, a Low of 101.75 becomes 101 and a High of 205.4
             ' becomes 205.
             Low = Int(Low)
-            High = Int(High)
+            High = Int(High) + 1
             DrawChartEOD()
         Catch ex As Exception
             ErrorLog(Me.Name, "objDateCri_DateCriteriaChange", ex.ToString)
@@ -262,7 +262,7 @@ Partial Public Class frmChart
                 If EODList(ctr).Volume > HighVol Then HighVol = EODList(ctr).Volume
             Next
             Low = Int(Low)
-            High = Int(High)
+            High = Int(High) + 1
             DrawChartEOD()
         Catch ex As Exception
             ErrorLog(Me.Name, "mnuDailyPeriods_Click", ex.ToString)
@@ -314,7 +314,7 @@ Partial Public Class frmChart
             ' data row.
             ReDim Preserve EODList(i)
             Low = Int(Low)
-            High = Int(High)
+            High = Int(High) + 1
             DrawChartEOD()
         Catch ex As Exception
             ErrorLog(Me.Name, "mnuWeeklyPeriods_Click", ex.ToString)
@@ -347,7 +347,7 @@ Partial Public Class frmChart
 
             ReDim Preserve EODList(i)
             Low = Int(Low)
-            High = Int(High)
+            High = Int(High) + 1
             DrawChartEOD()
         Catch ex As Exception
             ErrorLog(Me.Name, "mnuWeeklyPeriods_Click", ex.ToString)
@@ -394,7 +394,7 @@ Partial Public Class frmChart
 
             ReDim Preserve EODList(i)
             Low = Int(Low)
-            High = Int(High)
+            High = Int(High) + 1
             DrawChartEOD()
         Catch ex As Exception
             ErrorLog(Me.Name, "mnuQuarterlyPerioda_Click", ex.ToString)
@@ -436,7 +436,7 @@ Partial Public Class frmChart
             Next
             ReDim Preserve EODList(i)
             Low = Int(Low)
-            High = Int(High)
+            High = Int(High) + 1
             DrawChartEOD()
         Catch ex As Exception
             ErrorLog(Me.Name, "mnuHalfYearlyperiods_Click", ex.ToString)

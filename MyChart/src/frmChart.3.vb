@@ -55,9 +55,9 @@ Partial Public Class frmChart
                 rc = rc + 1
             Next
             FinalEODList = EODList
-            ' Both bounds are cut to whole units so the axis loop starts on an integer price.
+            ' Both bounds are whole units, Low cut and High above it, so the axis loop starts on an integer price.
             Low = Int(Low)
-            High = Int(High)
+            High = Int(High) + 1
 
             Me.Text = Trim(Symbol & " - " & EODList(UBound(EODList) - 1).mDate & " - " & EODList(UBound(EODList) - 1).Close & " (" & EODList(UBound(EODList) - 1).Volume & ") [EOD] " & ZoomInfo)
 

@@ -335,6 +335,24 @@ Public Class ChartsTests
         End Using
     End Sub
 
+    ' Client's history chart as candles: days all within one unit (100.10 to 100.90) are drawn, and days whose
+    ' highs have a fraction (day d: low 99 + 2d, high 103.5 + 2d) keep the top of the highest candle in the panel.
+    <Fact>
+    Public Sub HistoryCandlesStayInsideThePanel()
+        Dim tops As New List(Of Integer)
+        For Each bars In {String.Join(",", Enumerable.Range(0, 30).Select(Function(d) Format(#3/1/2026#.AddDays(d), "dd/MM/yyyy") & ",100.3,100.9,100.1,100.7,1000")),
+                          String.Join(",", Enumerable.Range(0, 30).Select(Function(d) Format(#3/1/2026#.AddDays(d), "dd/MM/yyyy") & "," & (100 + 2 * d) & "," & (103.5 + 2 * d) & "," & (99 + 2 * d) & "," & (102 + 2 * d) & ",1000"))}
+            Using chart As New MyChart.frmChart
+                chart.Show()
+                chart.OpenChartEOD(1594, "INFY", bars)
+                MenuItem(chart.Controls.Find("picChart", True)(0).ContextMenuStrip.Items, "CandlestickToolStripMenuItem").PerformClick()
+                Dim candles As List(Of Point) = Points(Pane(chart, "picChart"), Color.Lime)
+                tops.Add(If(candles.Count = 0, -1, candles.Min(Function(p) p.Y)))
+            End Using
+        Next
+        Assert.All(tops, Sub(y) Assert.True(y > 0))
+    End Sub
+
     ' Show Ticklisting and Display Properties open as dialogs of the chart: closed (Escape, Close),
     ' each leaves the chart taking input.
     <Fact>
