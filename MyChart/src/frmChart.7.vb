@@ -293,7 +293,7 @@ Partial Public Class frmChart
                 xVal1 = xVal
                 xVal = xVal + DrawXWidth
                 tmpData = MyData.getValue("A", i)
-                If tmpData > 0 Then
+                If i > MyStudy.StudyValue1 Then
                     yCur = CInt(picStudy.Height / m_BottumStCount) - ((MyData.getValue("A", i) - Min) * iInterval)
 
                     yCur = yCur + lHeightStart

@@ -353,6 +353,23 @@ Public Class ChartsTests
         Assert.All(tops, Sub(y) Assert.True(y > 0))
     End Sub
 
+    ' Client's history chart of closes falling a unit a day: Momentum(5), -5 from the sixth record of the study
+    ' file on, is drawn (cyan) on that record's volume line and every one after it.
+    <Fact>
+    Public Sub FallingMomentumIsDrawn()
+        Dim bars = String.Join(",", Enumerable.Range(0, 30).Select(Function(d) Format(#3/1/2026#.AddDays(d), "dd/MM/yyyy") & ",200,210,190," & (200 - d) & ",1000"))
+        Using chart As New MyChart.frmChart, answer As Timer = Answering(5)
+            chart.Show()
+            chart.OpenChartEOD(1594, "INFY", bars)
+            Dim menu As ToolStripItemCollection = chart.Controls.Find("picChart", True)(0).ContextMenuStrip.Items
+            For Each item In {"ToolStripMenuItem7", "tsmRemoveStudy", "MomentumToolStripMenuItem"}
+                MenuItem(menu, item).PerformClick()
+            Next
+            Dim days() As Integer = VolumeLines(chart), mom As List(Of Point) = Points(Pane(chart, "picStudy"), Color.Cyan)
+            Assert.All(days.Skip(5).Take(24), Sub(x) Assert.Contains(mom, Function(p) p.X = x))
+        End Using
+    End Sub
+
     ' Show Ticklisting and Display Properties open as dialogs of the chart: closed (Escape, Close),
     ' each leaves the chart taking input.
     <Fact>
