@@ -97,9 +97,8 @@ Partial Public Class frmChart
                 xVal = xVal + DrawXWidth
 
                 tmpData = MyData.getValue("A", i)
-                ' Only values above zero are drawn. A zero or negative record leaves no point, and
-                ' the next positive point joins from the last drawn y.
-                If tmpData > 0 Then
+                ' The first record has no value and leaves no point; the line starts on the second.
+                If i > 1 Then
                     yCur = (picStudy.Height / m_BottumStCount) - ((MyData.getValue("A", i) - Min) * iInterval)
 
                     yCur = yCur + lHeightStart

@@ -370,6 +370,25 @@ Public Class ChartsTests
         End Using
     End Sub
 
+    ' Client's history chart of closes falling a unit a day: On Balance Volume, falling 1000 a day from the
+    ' study file's second record, is drawn (cyan) from that record on to the last.
+    <Fact>
+    Public Sub FallingOnBalanceVolumeIsDrawn()
+        Dim bars = String.Join(",", Enumerable.Range(0, 30).Select(Function(d) Format(#3/1/2026#.AddDays(d), "dd/MM/yyyy") & ",200,210,190," & (200 - d) & ",1000"))
+        Using chart As New MyChart.frmChart, answer As Timer = Answering(5)
+            chart.Show()
+            chart.OpenChartEOD(1594, "INFY", bars)
+            Dim menu As ToolStripItemCollection = chart.Controls.Find("picChart", True)(0).ContextMenuStrip.Items
+            For Each item In {"ToolStripMenuItem7", "tsmRemoveStudy", "OnBalanceVolumeToolStripMenuItem"}
+                MenuItem(menu, item).PerformClick()
+            Next
+            Dim days() As Integer = VolumeLines(chart), obv As List(Of Point) = Points(Pane(chart, "picStudy"), Color.Cyan)
+            Assert.NotEmpty(obv)
+            Assert.InRange(obv.Min(Function(p) p.X), 0, days(1))
+            Assert.InRange(obv.Max(Function(p) p.X), days(27), days(28))
+        End Using
+    End Sub
+
     ' Show Ticklisting and Display Properties open as dialogs of the chart: closed (Escape, Close),
     ' each leaves the chart taking input.
     <Fact>
