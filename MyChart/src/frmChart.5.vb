@@ -564,40 +564,40 @@ nextii:
             Dim l2 As Long = 0
 
             If DrawYWidthV = 0 Or (HighVol = 0) Then
-                StepVal = 1
+                StepVal1 = 1
             Else
                 ' This reduces to 20 * HighVol / picVolume.Height, the volume covered by about 20
                 ' pixels. HighVol 50000 on a 150 pixel pane gives 6667.
-                StepVal = CLng(HighVol / (HighVol * 10 * DrawYWidthV) * 20)
+                StepVal1 = CLng(HighVol / (HighVol * 10 * DrawYWidthV) * 20)
             End If
 
             ' The value is cut down to its leading digit followed by zeros, so 6667 becomes 6000
             ' and 1234 becomes 1000. A single-digit value is kept as it is.
-            tmpString = CStr(StepVal)
+            tmpString = CStr(StepVal1)
             If tmpString.Length > 1 Then
                 tmpString = tmpString.Substring(1)
-                l2 = StepVal - CLng(tmpString)
+                l2 = StepVal1 - CLng(tmpString)
             Else
-                l2 = StepVal
+                l2 = StepVal1
             End If
 
             'Code to make HighVol in round factor
             If HighVol < 1000 Then
-                StepVal = 100
+                StepVal1 = 100
             ElseIf HighVol < 10000 Then
-                StepVal = 1000
+                StepVal1 = 1000
             ElseIf HighVol < 50000 Then
-                StepVal = 5000
+                StepVal1 = 5000
             ElseIf HighVol < 100000 Then
-                StepVal = 10000
+                StepVal1 = 10000
             ElseIf HighVol < 500000 Then
-                StepVal = 50000
+                StepVal1 = 50000
             ElseIf HighVol < 1000000 Then
-                StepVal = 100000
+                StepVal1 = 100000
             ElseIf HighVol < 5000000 Then
-                StepVal = 500000
+                StepVal1 = 500000
             Else
-                StepVal = 1000000
+                StepVal1 = 1000000
             End If
 
             grV.DrawLine(cLines, 0, 0, picVolume.Width - 60, 0)

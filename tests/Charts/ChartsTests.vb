@@ -389,6 +389,24 @@ Public Class ChartsTests
         End Using
     End Sub
 
+    ' An intraday chart of ticks at 100, 200 and 300 (20000 each) takes a tick at 2000: the price axis, too wide
+    ' for its own step, keeps the step of its last scale (a mark every 200 or so), not one mark for the range.
+    <Fact>
+    Public Sub WidePriceAxisKeepsItsMarks()
+        Dim ticks() As MyChart.frmChart.Intraday = TicksFromTheOpen(3)
+        For i = 0 To 2
+            ticks(i).LTP = 100 * (i + 1)
+            ticks(i).LTV = 20000
+        Next
+        Using chart As New MyChart.frmChart
+            ShowIntraday(chart, "WIDE", ticks)
+            chart.UpdateTickNew(7, #3/2/2026 9:16:00 AM#, 2000, 20000, 0, 2000, 100)
+            Dim bmp As Bitmap = Pane(chart, "picChart")
+            Dim marks As Integer = Enumerable.Range(0, bmp.Height).Count(Function(y) bmp.GetPixel(bmp.Width - 57, y).A > 0)
+            Assert.InRange(marks, 5, 40)
+        End Using
+    End Sub
+
     ' Show Ticklisting and Display Properties open as dialogs of the chart: closed (Escape, Close),
     ' each leaves the chart taking input.
     <Fact>
