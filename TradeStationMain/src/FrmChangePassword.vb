@@ -22,6 +22,10 @@ Public Class frmChangePassword
                     Dim byt() As Byte = MySecurity.Decrypt(stRes)
                     Dim str As String = UTF.GetString(byt)
                     If str.Trim = "" Then
+                        MsgBox("Null response from the server", MsgBoxStyle.OkOnly, "Message")
+                        txtNewPassword.Enabled = True : txtOldPassword.Enabled = True : txtConfirmPassword.Enabled = True
+                        cmdOk.Enabled = True
+                        cmdCancel.Enabled = True
                         Return
                     End If
                     Dim g_Text As New StringReader(str)
@@ -78,6 +82,9 @@ Public Class frmChangePassword
             End If
         Catch ex As Exception
             ErrorLog(ex.StackTrace, ex.ToString)
+            txtNewPassword.Enabled = True : txtOldPassword.Enabled = True : txtConfirmPassword.Enabled = True
+            cmdOk.Enabled = True
+            cmdCancel.Enabled = True
         End Try
     End Sub
     Private Sub AddressVarification(ByVal p_DisplayFlag As String)

@@ -440,7 +440,8 @@ Public Class SessionTests
     End Sub
 
     ' My Account › Profile › Password change after an OTP login changes it on the server,
-    ' typed again after a wrong old password and after a request that did not reach the server.
+    ' typed again after a wrong old password, after a request that did not reach the server and
+    ' after an empty reply.
     <Fact>
     Public Sub PasswordChangeReachesTheServer()
         LoggedIn("CLIENT1", "15011990", "123456")
@@ -461,6 +462,15 @@ Public Class SessionTests
             WebSerMethod.WebRefTTAdv.Url = sUrl
         End Try
         Assert.True(aObjChangePassword.txtNewPassword.Enabled AndAlso aObjChangePassword.cmdOk.Enabled, "the dialog is usable after the unsent request")
+        Dim blank() As Byte = Nothing
+        MySecurity.Encrypt(Text.Encoding.UTF8.GetBytes(" "), blank)
+        aObjChangePassword.cmdOk.Enabled = False : aObjChangePassword.cmdCancel.Enabled = False : aObjChangePassword.txtNewPassword.Enabled = False
+        Answering(Sub() aObjChangePassword.OnResponse(blank))
+        Assert.True(aObjChangePassword.txtNewPassword.Enabled AndAlso aObjChangePassword.cmdOk.Enabled AndAlso aObjChangePassword.cmdCancel.Enabled, "the dialog is usable after an empty reply")
+        Assert.Contains("Null response from the server", Seen())
+        aObjChangePassword.cmdOk.Enabled = False : aObjChangePassword.cmdCancel.Enabled = False : aObjChangePassword.txtNewPassword.Enabled = False
+        Answering(Sub() aObjChangePassword.OnResponse(New Byte() {}))
+        Assert.True(aObjChangePassword.txtNewPassword.Enabled AndAlso aObjChangePassword.cmdOk.Enabled AndAlso aObjChangePassword.cmdCancel.Enabled, "the dialog is usable after a reply of no bytes")
         Answering(AddressOf aObjChangePassword.cmdOk.PerformClick)
         Assert.NotNull(BrokerServer.Program.Data.CheckPassword("CLIENT1", "NEWPASS77"))
     End Sub
