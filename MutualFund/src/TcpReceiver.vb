@@ -204,6 +204,12 @@ Public Class TcpReceiver
 
             p = MyFunc.BuildStru(BytesRes, p.GetType)
 
+            ' Only the order this message names (client, scheme, side and quantity) matches, and
+            ' only while it still waits on a reply, so no other order's row is rewritten.
+            sFilter = "ClientCode='" & p.ClientCode & "' AND ScripName='" & p.ScripName.Replace("'", "''") & "'"
+            sFilter = sFilter & " AND BuySell='" & Chr(p.BuySell) & "' AND Qty='" & p.Volume & "'"
+            sFilter = sFilter & " AND Status IN ('" & OrdStatusSent25p & "','" & OrdStatusRecvBy5p & "','" & OrdStatusPrepforExch & "','" & OrdStatusSentToExch & "')"
+
             arrDRGrid = GetDataRow(g_DSOrderHistory, sFilter)
 
             If arrDRGrid.GetUpperBound(0) >= 0 Then

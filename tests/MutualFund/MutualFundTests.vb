@@ -121,6 +121,34 @@ Public Class MutualFundTests
         bytes = DSCompression.DataSetCodec.CompressDataSet(ds)
         Assert.Null(DSCompression.DataSetCodec.DecompressDataSet(bytes, bytes.Length))
     End Sub
+
+    ' An exchange confirmation marks only the order it names (client, scheme, side, quantity) as
+    ' placed at its price; another order waiting in the history keeps its status and rate.
+    <Fact>
+    Public Sub ExchangeConfirmationMarksOnlyItsOwnOrder()
+        Dim saved As DataSet = Module1.g_DSOrderHistory
+        Dim t As New DataTable
+        For Each c As String In {"ClientCode", "ScripName", "BuySell", "Status"}
+            t.Columns.Add(c)
+        Next
+        t.Columns.Add("Qty", GetType(Long)) : t.Columns.Add("Rate", GetType(Double)) : t.Columns.Add("ExchReplyCode", GetType(Integer))
+        t.Rows.Add("C2", "OTHER FUND", "S", OrdStatusPrepforExch, 40L, 12.5, 0)
+        t.Rows.Add("C1", "TOP 100 FUND", "B", OrdStatusPrepforExch, 100L, 0.0, 0)
+        Dim conf As New Custom.OrderEntryRequest
+        conf.MsgHeader.MsgCd = Custom.MessageCodes.OrderPlaceExchConf
+        conf.ClientCode = "C1" : conf.OrderRequestorCode = "C1" : conf.Symbol = "HDFCTOP" : conf.ScripName = "TOP 100 FUND"
+        conf.Series = "GR" : conf.InstrumentName = "MF"
+        conf.BuySell = Asc("B") : conf.Volume = 100 : conf.Price = 12345
+        Try
+            Module1.g_DSOrderHistory = New DataSet
+            Module1.g_DSOrderHistory.Tables.Add(t)
+            Call New TcpReceiver().ProcessBytesRes(Functions.MyFunc.BuildByteArr(Nothing, conf), TcpReceiver.ByteResSource.InterActive)
+            Assert.Equal({OrdStatusPrepforExch, "12.5"}, {CStr(t.Rows(0)("Status")), CStr(t.Rows(0)("Rate"))})
+            Assert.Equal({OrdStatusConfByExch, "123.45"}, {CStr(t.Rows(1)("Status")), CStr(t.Rows(1)("Rate"))})
+        Finally
+            Module1.g_DSOrderHistory = saved
+        End Try
+    End Sub
 End Class
 
 ' The MF windows against the broker stand-in (run in-process), joined as the hosts join the library at login.
