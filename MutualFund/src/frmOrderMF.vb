@@ -495,6 +495,8 @@ Public Class frmOrderMF
                     If Not (m_RequestType = 0 And m_BuySell = OrderBuySell.BUY) And Not (m_RequestType = 0 And m_BuySell = OrderBuySell.SELL) Then
                         ModifyOrCancelOrder(LocalOrderID, IIf(m_RequestType = 1, "M", "C"))
                     End If
+                    ' Every request type, place included, is then sent to the web service.
+                    CheckObj.CreateAndSendFOOrder(m_sClientCode, g_OrderRequestCode, cmbExchange.Text, m_ScripCode, quavotraSymbol.Text, sOrderSide.Substring(0, 1), cmbPur_Type.Text, nudQty.Text, m_OldOrderNumber, m_OldOrderUnits, TextToDouble(quavotraLimitPrice.Text), nudValueLimit.Text, m_OldOrderAmount, m_FolioNumber, m_RequestType, Date.Today, m_ExchOrderTime)
                 End If
                 ' The window closes once validation passes, whether the user confirmed or
                 ' declined.

@@ -243,6 +243,33 @@ Public Class MutualFundStandInTests
         End Using
     End Sub
 
+    ' Place in the MF order window: a new purchase, once confirmed, is sent and reaches the book,
+    ' placed on the exchange at the first confirmation poll.
+    <Fact>
+    Public Sub OrderWindowPlacesTheConfirmedPurchase()
+        Using rpt As frmMFReport = Report(), frm As New frmOrderMF
+            frm.RequestType = 0 : frm.OrderType = Module1.OrderBuySell.BUY
+            frm.Show()
+            For Each box As String() In {({"quavotraSymbol", "HDFCLIQUID"}), ({"cmbPur_Type", "Fresh"}), ({"nudQty", "0"}), ({"nudValueLimit", "6000"}), ({"quavotraLimitPrice", "4890.1234"})}
+                frm.Controls.Find(box(0), True)(0).Text = box(1)
+            Next
+            Dim tm As New Timer With {.Interval = 50}
+            AddHandler tm.Tick, Sub()
+                                    For Each f As Form In Application.OpenForms.Cast(Of Form).ToArray
+                                        If TypeOf f Is frm_Confirm AndAlso f.Visible Then Click(f, "btnConfirm_Click")
+                                    Next
+                                End Sub
+            tm.Start()
+            Try
+                Click(frm, "btnSubmit_Click")
+            Finally
+                tm.Dispose()
+            End Try
+            Assert.True(Pump(Function() rpt.grOrders.RowCount = 1 AndAlso CStr(rpt.grOrders.Rows(0).Cells("Status").Value) = OrdStatusConfByExch))
+            Assert.Equal({"HDFCLIQUID", "6000.0000"}, {rpt.grOrders.Rows(0).Cells("Symbol").Value, rpt.grOrders.Rows(0).Cells("Amount").Value})
+        End Using
+    End Sub
+
     ' Add Scheme in the MF watch: the picker's OK adds the scheme and ends the modal picker, leaving
     ' the watch usable (a picker still up 10 s later is closed by force and counted); closing the
     ' watch then disposes it without a message.
