@@ -234,8 +234,8 @@ Partial Public Class frmChart
                 End If
             Next
             ReDim Preserve EODList(i)
-            ' Int rounds down. For example, a Low of 101.75 becomes 101 and a High of 205.4
-            ' becomes 205.
+            ' Low is cut to a whole unit and High raised above it. For example, a Low of 101.75
+            ' becomes 101 and a High of 205.4 becomes 206.
             Low = Int(Low)
             High = Int(High) + 1
             DrawChartEOD()

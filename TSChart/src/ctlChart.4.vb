@@ -529,6 +529,7 @@ Partial Public Class ctlChart
                 LoadHistoricalData()
                 LoadChart(True, eChartType.Historical)
             Else
+                MyChartIntervalForHistorical = 1
                 RaiseEvent RequestForChartData(eChartType.Historical, m_Exch, m_ScripCode, m_name, CStr(m_ExchType))
             End If
         Catch ex As Exception
