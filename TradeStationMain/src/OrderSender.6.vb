@@ -155,8 +155,8 @@ Partial Public Class OrderSender
                 dataStream.Close()
             End Using
             ' GetResponse throws a WebException on an error status or a failed connection. The
-            ' outer handler only logs it, so that request gets no confirmation and no OrderLog
-            ' entry.
+            ' outer handler logs it and marks the order failed to send, so that request gets no
+            ' confirmation and no OrderLog entry.
             Dim response As System.Net.HttpWebResponse = request.GetResponse()
             Dim enc As System.Text.Encoding = System.Text.Encoding.GetEncoding(1252)
             Dim loResponseStream As New StreamReader(response.GetResponseStream(), enc)
@@ -219,6 +219,9 @@ Partial Public Class OrderSender
                 dExchOrderTime, sUniqueOrderIDNormal, ConfirmationType.SendTo5P)
         Catch ex As Exception
             ErrorLog(ex.StackTrace, ex.ToString)
+            FailedToSendOrder(LocalOrderIDNormal)
+            frmMDI.Write2MsgBoard("Failed to send. Reason: Due to connection fail, Application not able to place this order", sClientCode)
+            frmMDI.ConfirmationsMess("Failed to send. Reason: Due to connection fail, Application not able to place this order", False)
         End Try
 
     End Function

@@ -244,6 +244,19 @@ Public Class OrdersTests
         Submit(frmSuperMultiple, "btnSubmit_Click")
     End Sub
 
+    ' A bracket order whose post cannot reach the broker is marked failed to send, not left as sent.
+    <Fact>
+    Public Sub UnreachedBracketOrderIsMarkedFailedToSend()
+        WebSerMethod.MServiceURL = "http://127.0.0.1:9"
+        Try
+            BracketOrder(1594, "N", 5)
+        Finally
+            WebSerMethod.MServiceURL = Url & "/Mob/Service1.svc"
+        End Try
+        Dim o As DataRow = g_DSOrderHistory.Tables(0).Rows(g_DSOrderHistory.Tables(0).Rows.Count - 1)
+        Assert.Equal({"1594", "5", OrdStatusFailedToSend}, {CStr(o("ScripCode")), CStr(o("Qty")), CStr(o("Status"))})
+    End Sub
+
     ' A contract's expiry in the windows' form, as the stand-in moves it on with the calendar.
     Private Shared Function Expiry(ByVal exch As String, ByVal code As Long) As String
         Return New Date(1980, 1, 1).AddSeconds(CLng(BrokerServer.Program.Data.FindScrip(exch, "D", code)("Expiry"))).ToString("ddMMMyyyy")
