@@ -236,10 +236,10 @@ Partial Public Class frmReport
 
                 End If
 
-                ' sScripName and sExchType hold whatever the search loop last split. If that loop
-                ' found no match, this may not be the traded scrip.
-                RequestForSingleScripDetail(lScripCode, sScripName, sExchType)
-                AddScripCodeInArr(lScripCode, sScripName, sExchType)
+                ' The traded scrip is asked for under its own exchange and type, not those of the
+                ' row the search loop last split.
+                RequestForSingleScripDetail(lScripCode, Exch, ExchType)
+                AddScripCodeInArr(lScripCode, Exch, ExchType)
 
                 Dim dBuyValueSUm As Double = 0.0, dSellValueSUm As Double = 0.0, dBookedPLSUm As Double = 0.0, dNetMTMSUm As Double = 0.0
                 Dim bshldFill As Boolean

@@ -391,6 +391,21 @@ Public Class ReportsTests
         End Try
     End Sub
 
+    ' A BSE trade confirmation while the net positions hold only an NSE row of the same type and
+    ' product: the scrip is asked for and registered under the trade's own exchange.
+    <Fact>
+    Public Sub TradeConfirmationAsksForTheTradedScripItself()
+        Dim f As frmReport = Books()
+        f.grNetPos.Rows.Clear()
+        Dim i As Integer = f.grNetPos.Rows.Add()
+        f.grNetPos.Rows(i).Cells("Key").Value = "NC2885"
+        f.grNetPos.Rows(i).Cells("Exchange").Value = "NSE"
+        f.grNetPos.Rows(i).Cells("Product").Value = "Delivery"
+        f.grNetPos.Rows.Add() ' the totals row
+        f.UpdateTradeConfirmation("CLIENT1", 500112, 1, 1, 1, 0, 600, "B", "B"c, "C"c, "D"c)
+        Assert.Equal({"500112BC"}, f.m_ContainScrip.Cast(Of String).Where(Function(k) k.StartsWith("500112")))
+    End Sub
+
     ' Two intraday shorts ticked and squared off together (Square Off): each is bought back. TCS and
     ' USDINR, whose positions no other test reads.
     <Fact>
