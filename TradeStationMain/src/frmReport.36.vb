@@ -374,8 +374,8 @@ Partial Public Class frmReport
                     OpenWebChart(iNseScripCode, "N"c, grHoldingsAPI.Rows(e.RowIndex).Cells(m_ExchType).Value.ToString, grHoldingsAPI.Rows(e.RowIndex).Cells(m_Name).Value, GeneralMWSetting.OptionForChartOpen)
                 ElseIf iBseScripCode <> 0 And grHoldingsAPI.Rows(e.RowIndex).Cells(m_Exchange).Value.ToString.ToUpper() = "BSE" Then
                     OpenWebChart(iBseScripCode, "B"c, grHoldingsAPI.Rows(e.RowIndex).Cells(m_ExchType).Value.ToString, grHoldingsAPI.Rows(e.RowIndex).Cells(m_Name).Value, GeneralMWSetting.OptionForChartOpen)
-                ElseIf iBseScripCode <> 0 And grHoldingsAPI.Rows(e.RowIndex).Cells(m_Exchange).Value.ToString.ToUpper() = "M" Then
-                    OpenWebChart(iBseScripCode, "B"c, grHoldingsAPI.Rows(e.RowIndex).Cells(m_ExchType).Value.ToString, grHoldingsAPI.Rows(e.RowIndex).Cells(m_Name).Value, GeneralMWSetting.OptionForChartOpen)
+                ElseIf iNseScripCode <> 0 And grHoldingsAPI.Rows(e.RowIndex).Cells(m_Exchange).Value.ToString.ToUpper() = "M" Then
+                    OpenWebChart(iNseScripCode, "M"c, grHoldingsAPI.Rows(e.RowIndex).Cells(m_ExchType).Value.ToString, grHoldingsAPI.Rows(e.RowIndex).Cells(m_Name).Value, GeneralMWSetting.OptionForChartOpen)
                 End If
             ElseIf grHoldingsAPI.Columns(m_BuyHolding).Index = e.ColumnIndex Then
                 ' Buy always opens with quantity 1 and the BUY-side rate.

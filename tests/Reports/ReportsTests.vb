@@ -155,6 +155,25 @@ Public Class ReportsTests
         Assert.True(Ink(g, g.Columns("Exchange").Index, row.Index) > 0)
     End Sub
 
+    ' The Chart cell of an MCX holding (exchange M, its code before the "/") opens its chart.
+    <Fact>
+    Public Sub HoldingsChartOpensForAnMcxRow()
+        frmMDI.OpenReportWindow(5, False)
+        Dim g As DataGridView = fReports.grHoldingsAPI
+        Dim row As DataGridViewRow = g.Rows(g.Rows.Add())
+        row.Cells("Name").Value = "GOLD"
+        row.Cells("Scrip Code").Value = "4001/0"
+        CType(row.Cells("Exchange"), DataGridViewComboBoxCell).Items.Add("M")
+        row.Cells("Exchange").Value = "M"
+        row.Cells("Exch Type").Value = "D"
+        row.Cells("Total Qty").Value = 1
+        GetType(DataGridView).GetMethod("OnCellClick", Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance).Invoke(g, {New DataGridViewCellEventArgs(g.Columns("Chart").Index, row.Index)})
+        g.Rows.Remove(row)
+        Dim chart As Form = frmMDI.MdiChildren.FirstOrDefault(Function(x) TypeOf x Is FrmWebChart AndAlso CType(x, FrmWebChart).ScripCode = 4001)
+        If chart IsNot Nothing Then chart.Close()
+        Assert.True(chart IsNot Nothing AndAlso CType(chart, FrmWebChart).Exchange = "M"c, "chart of GOLD on M")
+    End Sub
+
     ' Holdings that come while the report window is not open are kept, by each handler the
     ' holding reply goes through.
     <Fact>
