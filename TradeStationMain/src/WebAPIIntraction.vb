@@ -120,6 +120,7 @@ Public Class WebAPIIntraction
             End Using
 
         Catch ex As WebException
+            Throw
         End Try
 
         Return ResultData

@@ -503,6 +503,21 @@ Public Class ReportsTests
         Assert.Equal("Pending", CStr(state.Cells("Status").Value))
     End Sub
 
+    ' The order history the Expand cell asks for, from a broker that cannot be reached or answers
+    ' with an error status, fails to its caller instead of coming back as no reply.
+    <Fact>
+    Public Sub OrderHistoryFailureReachesTheCaller()
+        Dim sUrl As String = WebSerMethod.MServiceURLOrderCore
+        Try
+            For Each u As String In {"http://127.0.0.1:9", sUrl & "/NoSuchService"}
+                WebSerMethod.MServiceURLOrderCore = u
+                Assert.Throws(Of WebException)(Function() New WebAPIIntraction().sendOrderDetails("CLIENT1", "N", "C", "1"))
+            Next
+        Finally
+            WebSerMethod.MServiceURLOrderCore = sUrl
+        End Try
+    End Sub
+
     ' Sells of INFY, TCS and INFY over the holding, all refused (no exchange order ID): expanding
     ' the last one and collapsing it again takes away all its history rows and leaves the earlier
     ' INFY order in the book.
