@@ -38,8 +38,8 @@ Partial Public Class GlobalBuySell
 
     ''' <summary>
     ''' Index order in ExchType is 0 cash, 1 and 2 derivatives, 3 commodity, 4 currency, 5 mutual
-    ''' fund. The equity, derivatives and commodity panels are hidden first, so only the selected
-    ''' one is left visible.
+    ''' fund. The equity, derivatives, commodity and mutual fund panels are hidden first, so only
+    ''' the selected one is left visible.
     ''' </summary>
     Private Sub ExchType_SelectedIndexChanged(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles ExchType.SelectedIndexChanged
         Try
@@ -47,6 +47,7 @@ Partial Public Class GlobalBuySell
             PanelEQ.Visible = False
             PanelFO.Visible = False
             PanelCommodity.Visible = False
+            PanelMF.Visible = False
             ' Cash always starts on NSE. Use the BSE radio button to switch to BSE.
             If ExchType.SelectedIndex = 0 Then
                 cmbExchange.SelectedIndex = 0

@@ -135,6 +135,27 @@ Partial Public Class ClientTests
         Assert.Equal({"RELIANCE", "RELIANCE"}, ticked)
     End Sub
 
+    ' The order window on Mutual Fund, then Equity, Futures, Commodity or Currency: the fund's panel goes, so it
+    ' no longer covers the panel of the segment chosen.
+    <Fact>
+    Public Sub OrderWindowHidesTheFundPanelForTheNextSegment()
+        If frmMDI Is Nothing Then frmMDI = New MainMDI
+        frmMsg = New frmMessages
+        frmMDI.Show()
+        g_ClientCode = "CLIENT1" : g_OrderRequestCode = "CLIENT1"
+        Dim f As New GlobalBuySell With {.MdiParent = frmMDI}
+        f.Show()
+        Dim segment As ComboBox = CType(Named(f, "ExchType"), ComboBox)
+        Dim shown As New List(Of Boolean)
+        For Each i As Integer In {0, 1, 3, 4}
+            segment.SelectedIndex = 5
+            segment.SelectedIndex = i
+            shown.Add(Named(f, "PanelMF").Visible)
+        Next
+        f.Dispose()
+        Assert.Equal({False, False, False, False}, shown)
+    End Sub
+
     ' CLIENT1's new watch of INFY, at the height given.
     Private Function InfyWatch(ByVal iHeight As Integer) As MarketWatch
         InfyMaster()
