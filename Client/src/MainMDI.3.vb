@@ -83,9 +83,10 @@ Partial Public Class MainMDI
     End Sub
     Private Sub ClosseFormsOnLogOff()
         Try
-            ' Dropping the reference here means the next add-scrip request builds a fresh form
-            ' instead of reusing one from the previous session.
+            ' Dropping the references here means the next add-scrip request and a guest's next
+            ' market watch build fresh forms instead of reusing ones from the previous session.
             frmAddScrip = Nothing
+            frmMarketWatch = Nothing
             For Each objFrm As Form In frmMDI.MdiChildren
 
                 ' Names are compared upper-cased, so the match ignores case. The messages window
@@ -172,8 +173,8 @@ Partial Public Class MainMDI
         Try
             g_LastKPressTime = GetDate()
             ' A guest gets at most one market watch, while other users get a new window on every
-            ' click. frmMarketWatch is never cleared in this class, so a guest's first window is
-            ' the only one.
+            ' click. frmMarketWatch is cleared in this class only at logout, so a guest's first
+            ' window of a session is the only one.
             If g_OrderRequestCode.ToUpper = "GUEST" Then
                 If Not frmMarketWatch Is Nothing Then
                     Exit Sub
