@@ -779,7 +779,8 @@ Public Class ScripAdd
                 CmbOptionType.Items.Clear()
                 CmbStrikeRate.Items.Clear()
 
-                If CmbExchType.Text.ToUpper = "Currency".ToUpper Then
+                ' MCX hides the segment box but leaves its text, which may still say Currency.
+                If CmbExch.Text.ToUpper <> "MCX".ToUpper And CmbExchType.Text.ToUpper = "Currency".ToUpper Then
                     sFilter = CreateCurrCondition(2, Trim(CmbInstrument.Text), TxtDerivScripName.Text.Trim, CmbExpiry.Text.Trim, 0, "", "0")
                     If sFilter <> "" Then
                         FillCurrencyData(sFilter)
