@@ -87,6 +87,12 @@ Partial Public Class MainMDI
             ' market watch build fresh forms instead of reusing ones from the previous session.
             frmAddScrip = Nothing
             frmMarketWatch = Nothing
+            ' These are otherwise cleared only by their FormClosing handlers, which Dispose below
+            ' does not raise.
+            objSnapQuoteEquity = Nothing
+            objSnapQuoteDerivativ = Nothing
+            objAboutUs = Nothing
+            ObjAppDiagnosisT = Nothing
             For Each objFrm As Form In frmMDI.MdiChildren
 
                 ' Names are compared upper-cased, so the match ignores case. The messages window
