@@ -354,39 +354,28 @@ Public Class ChartsTests
     End Sub
 
     ' Client's history chart of closes falling a unit a day: Momentum(5), -5 from the sixth record of the study
-    ' file on, is drawn (cyan) on that record's volume line and every one after it.
+    ' file on, and On Balance Volume, falling 1000 a day from the second record, are drawn (cyan) from there on.
     <Fact>
-    Public Sub FallingMomentumIsDrawn()
+    Public Sub FallingStudiesAreDrawn()
         Dim bars = String.Join(",", Enumerable.Range(0, 30).Select(Function(d) Format(#3/1/2026#.AddDays(d), "dd/MM/yyyy") & ",200,210,190," & (200 - d) & ",1000"))
-        Using chart As New MyChart.frmChart, answer As Timer = Answering(5)
-            chart.Show()
-            chart.OpenChartEOD(1594, "INFY", bars)
-            Dim menu As ToolStripItemCollection = chart.Controls.Find("picChart", True)(0).ContextMenuStrip.Items
-            For Each item In {"ToolStripMenuItem7", "tsmRemoveStudy", "MomentumToolStripMenuItem"}
-                MenuItem(menu, item).PerformClick()
-            Next
-            Dim days() As Integer = VolumeLines(chart), mom As List(Of Point) = Points(Pane(chart, "picStudy"), Color.Cyan)
-            Assert.All(days.Skip(5).Take(24), Sub(x) Assert.Contains(mom, Function(p) p.X = x))
-        End Using
-    End Sub
-
-    ' Client's history chart of closes falling a unit a day: On Balance Volume, falling 1000 a day from the
-    ' study file's second record, is drawn (cyan) from that record on to the last.
-    <Fact>
-    Public Sub FallingOnBalanceVolumeIsDrawn()
-        Dim bars = String.Join(",", Enumerable.Range(0, 30).Select(Function(d) Format(#3/1/2026#.AddDays(d), "dd/MM/yyyy") & ",200,210,190," & (200 - d) & ",1000"))
-        Using chart As New MyChart.frmChart, answer As Timer = Answering(5)
-            chart.Show()
-            chart.OpenChartEOD(1594, "INFY", bars)
-            Dim menu As ToolStripItemCollection = chart.Controls.Find("picChart", True)(0).ContextMenuStrip.Items
-            For Each item In {"ToolStripMenuItem7", "tsmRemoveStudy", "OnBalanceVolumeToolStripMenuItem"}
-                MenuItem(menu, item).PerformClick()
-            Next
-            Dim days() As Integer = VolumeLines(chart), obv As List(Of Point) = Points(Pane(chart, "picStudy"), Color.Cyan)
-            Assert.NotEmpty(obv)
-            Assert.InRange(obv.Min(Function(p) p.X), 0, days(1))
-            Assert.InRange(obv.Max(Function(p) p.X), days(27), days(28))
-        End Using
+        For Each study In {"MomentumToolStripMenuItem", "OnBalanceVolumeToolStripMenuItem"}
+            Using chart As New MyChart.frmChart, answer As Timer = Answering(5)
+                chart.Show()
+                chart.OpenChartEOD(1594, "INFY", bars)
+                Dim menu As ToolStripItemCollection = chart.Controls.Find("picChart", True)(0).ContextMenuStrip.Items
+                For Each item In {"ToolStripMenuItem7", "tsmRemoveStudy", study}
+                    MenuItem(menu, item).PerformClick()
+                Next
+                Dim days() As Integer = VolumeLines(chart), drawn As List(Of Point) = Points(Pane(chart, "picStudy"), Color.Cyan)
+                If study = "MomentumToolStripMenuItem" Then
+                    Assert.All(days.Skip(5).Take(24), Sub(x) Assert.Contains(drawn, Function(p) p.X = x))
+                Else
+                    Assert.NotEmpty(drawn)
+                    Assert.InRange(drawn.Min(Function(p) p.X), 0, days(1))
+                    Assert.InRange(drawn.Max(Function(p) p.X), days(27), days(28))
+                End If
+            End Using
+        Next
     End Sub
 
     ' An intraday chart of ticks at 100, 200 and 300 (20000 each) takes a tick at 2000: the price axis, too wide
