@@ -2,7 +2,6 @@ Imports System
 Imports System.IO
 Imports System.Data
 Imports System.IO.Compression
-Imports System.Runtime.Serialization
 Imports System.Runtime.Serialization.Formatters.Binary
 
 
@@ -51,7 +50,7 @@ Namespace DSCompression
                 ds.RemotingFormat = SerializationFormat.Binary
                 'deserialize DataSet (only the types of a DataSet's graph are built)
                 Dim bin As BinaryFormatter = New BinaryFormatter()
-                bin.Binder = New DataSetBinder()
+                bin.Binder = New Functions.DataSetBinder()
                 len = CInt(ms1.Length)
                 If ms1.Length > 0 Then
                     ds = CType(bin.Deserialize(ms1, Nothing), System.Data.DataSet)
@@ -82,18 +81,5 @@ Namespace DSCompression
             End Try
 
         End Function
-
-        ' Binds the types a binary-remoting DataSet writes around its tables (System.Data reads the
-        ' tables' schemas itself) and refuses any other, so the bytes build no object of their choice.
-        Private Class DataSetBinder
-            Inherits SerializationBinder
-            Private Shared ReadOnly m_Types() As Type = {GetType(System.Data.DataSet), GetType(SerializationFormat), GetType(PropertyCollection), GetType(Version), GetType(ArrayList), GetType(BitArray), GetType(Hashtable), GetType(Guid)}
-            Public Overrides Function BindToType(ByVal assemblyName As String, ByVal typeName As String) As Type
-                For Each t As Type In m_Types
-                    If t.FullName = typeName Then Return t
-                Next
-                Throw New SerializationException("Type " & typeName & " is not part of a DataSet")
-            End Function
-        End Class
     End Class
 End Namespace

@@ -1,7 +1,6 @@
 Imports System.IO
 Imports System.IO.Compression
 Imports System.Data
-Imports System.Runtime.Serialization
 Imports System.Runtime.Serialization.Formatters.Binary
 Namespace DSCompression
 Public Class DataSetCodec
@@ -44,7 +43,7 @@ Public Class DataSetCodec
 
             ds.RemotingFormat = SerializationFormat.Binary
             Dim bf As New BinaryFormatter()
-            bf.Binder = New DataSetBinder() ' only the types of a DataSet's graph are built
+            bf.Binder = New Functions.DataSetBinder() ' only the types of a DataSet's graph are built
             len = stm.Length
             If stm.Length > 0 Then
                 ds = bf.Deserialize(stm, Nothing)
@@ -125,18 +124,6 @@ Public Class DataSetCodec
 
     End Sub
 
-    ' Binds the types a binary-remoting DataSet writes around its tables (System.Data reads the
-    ' tables' schemas itself) and refuses any other, so the bytes build no object of their choice.
-    Private Class DataSetBinder
-        Inherits SerializationBinder
-        Private Shared ReadOnly m_Types() As Type = {GetType(DataSet), GetType(SerializationFormat), GetType(PropertyCollection), GetType(Version), GetType(ArrayList), GetType(BitArray), GetType(Hashtable), GetType(Guid)}
-        Public Overrides Function BindToType(ByVal assemblyName As String, ByVal typeName As String) As Type
-            For Each t As Type In m_Types
-                If t.FullName = typeName Then Return t
-            Next
-            Throw New SerializationException("Type " & typeName & " is not part of a DataSet")
-        End Function
-    End Class
 
 End Class
 End Namespace
