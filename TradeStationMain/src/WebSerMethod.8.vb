@@ -351,7 +351,7 @@ Partial Module WebSerMethod
 
     Public Async Function MarginRequired(ByVal Exch As String, ByVal Exchtype As String, ByVal scripcode As Integer, ByVal RequestType As String, ByVal BuySell As String, ByVal Atmarket As String, ByVal LimitRate As Double, ByVal Volume As Long, ByVal OldTradedQty As Long, ByVal ProductType As Char, ByVal ExchOrderId As String, ByVal mtf As Char) As Task(Of Custom.OrdPreMarginCalculationV2Res)
         Try
-
+            Dim bTokenRenewed As Boolean = False
 Login_Session:
             Dim WithOldTradeQty As Long
             ServicePointManager.SecurityProtocol = SecurityProtocolType.Tls12 Or SecurityProtocolType.Tls11 Or SecurityProtocolType.Tls Or SecurityProtocolType.Ssl3
@@ -419,8 +419,9 @@ Login_Session:
             If Not myres Is Nothing And myres.body.Status = 0 Then
                 Return myres
             ElseIf myres.body.Status = 9 Then
-                If WebSerMethod.GetToken() = "Success" Then
+                If Not bTokenRenewed AndAlso WebSerMethod.GetToken() = "Success" Then
                     UserActionLog("WebSerMethod", "MarginRequired", "Session Connected")
+                    bTokenRenewed = True
                     GoTo Login_Session
                 Else
                     UserActionLog("WebSerMethod", "MarginRequired", "Session Expired")

@@ -675,4 +675,43 @@ Public Class OrdersTests
         Next
         Assert.True(ink > 0, "no digits left of the spin buttons")
     End Sub
+
+    ' The margin asked while the broker answers "token expired" (status 9) though it grants each new
+    ' token: one new token and one more ask, then the session is reported expired, not asked again and again.
+    <Fact>
+    Public Sub MarginAskedWithARefusedTokenEnds()
+        Dim t As New Net.Sockets.TcpListener(Net.IPAddress.Loopback, 0)
+        t.Start()
+        Dim port As Integer = CType(t.LocalEndpoint, Net.IPEndPoint).Port
+        t.Stop()
+        Dim l As New Net.HttpListener, asks As Integer = 0
+        l.Prefixes.Add("http://127.0.0.1:" & port & "/")
+        l.Start()
+        Dim serve As New Threading.Thread(Sub()
+                                              While l.IsListening
+                                                  Try
+                                                      Dim c As Net.HttpListenerContext = l.GetContext()
+                                                      Dim margin As Boolean = c.Request.Url.AbsolutePath.EndsWith("PreOrdMarginCalculation")
+                                                      If margin Then Threading.Interlocked.Increment(asks)
+                                                      Dim b() As Byte = Text.Encoding.UTF8.GetBytes("{""body"":{""Status"":" & If(margin, 9, 0) & ",""Token"":""T1""}}")
+                                                      c.Response.OutputStream.Write(b, 0, b.Length)
+                                                      c.Response.Close()
+                                                  Catch
+                                                      Exit While
+                                                  End Try
+                                              End While
+                                          End Sub) With {.IsBackground = True}
+        serve.Start()
+        Dim urls() As String = {WebSerMethod.MServiceURL, WebSerMethod.MServiceURLJWT}
+        WebSerMethod.MServiceURL = "http://127.0.0.1:" & port & "/Mob/Service1.svc"
+        WebSerMethod.MServiceURLJWT = "http://127.0.0.1:" & port & "/PreOrderMargin/Service1.svc"
+        Try
+            Dim x As Task(Of Custom.OrdPreMarginCalculationV2Res) = Task.Run(Function() WebSerMethod.MarginRequired("N", "C", 1594, "0", "B", "N", 1500, 1, 0, "D"c, "0", "N"c))
+            Assert.True(x.Wait(10000) AndAlso x.Result Is Nothing, asks & " asks in 10 s")
+            Assert.Equal(2, asks)
+        Finally
+            l.Stop() ' a round of asks still going ends on the refused connection
+            WebSerMethod.MServiceURL = urls(0) : WebSerMethod.MServiceURLJWT = urls(1)
+        End Try
+    End Sub
 End Class
