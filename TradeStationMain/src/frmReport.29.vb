@@ -234,8 +234,9 @@ Partial Public Class frmReport
 
         Catch ex As Exception
             ' An exception on any row ends the whole loop, so later rows are not cancelled. It is
-            ' only logged, and the user sees no message.
+            ' logged, and the user is told that the cancel-all stopped partway.
             ErrorLog(ex.StackTrace, ex.ToString)
+            MsgBox("Cancel All stopped before all orders were cancelled. Please check the order book for open orders.", MsgBoxStyle.Exclamation, "Trade Station")
 
         Finally
             Me.Cursor = Cursors.Default

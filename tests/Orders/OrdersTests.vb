@@ -714,4 +714,28 @@ Public Class OrdersTests
             WebSerMethod.MServiceURL = urls(0) : WebSerMethod.MServiceURLJWT = urls(1)
         End Try
     End Sub
+
+    ' Cancel All that stops at an order it cannot read (its history row lacks the after-hours flag)
+    ' tells the user so, the orders it did not reach being still open.
+    <Fact>
+    Public Sub CancelAllStoppedPartwayIsReported()
+        frmMDI.OpenReportWindow(0, False)
+        fReports.cmbOrderExchange.SelectedIndex = 2 ' BSE: the book lists no other test's orders
+        Dim o As DataRow = Nothing
+        Try
+            OrderWindowForOdin(0, 500209, False, "B", "C", 0, 0, "D", False, False)
+            objOdinBuySell.quavotraTotalQty.Text = "25"
+            objOdinBuySell.quavotraPrice.Text = "1300.00"
+            Submit(objOdinBuySell, "btnSubmit_Click")
+            o = g_DSOrderHistory.Tables(0).Rows(g_DSOrderHistory.Tables(0).Rows.Count - 1)
+            Receiver.Handel_OrderBookRes(WebSerMethod.webRefReports.OrdersBookCombinedEqComm(g_ClientCode, GlobalParam.stLogin.ConnectionType))
+            Assert.True(Pump(Function() fReports.grOrders.Rows.Cast(Of DataGridViewRow).Any(Function(r) CStr(r.Cells("Broker OrderID").Value) = CStr(o("BrokerOrderId")) AndAlso CStr(r.Cells(frmReport.m_Status).Value) = "Pending")), Errors())
+            o("AfterHours") = DBNull.Value
+            Submit(fReports, "btnCancelAll_Click")
+            Assert.Contains(Shown, Function(m) m.StartsWith("Cancel All stopped"))
+        Finally
+            If o IsNot Nothing Then o("AfterHours") = "N" : Submit(fReports, "btnCancelAll_Click") ' the order is cancelled after all
+            fReports.cmbOrderExchange.SelectedIndex = 0
+        End Try
+    End Sub
 End Class
