@@ -401,6 +401,9 @@ Partial Public Class OrderSender
              lOldOrderVolume - lOldTradedQty, 0, dOldOrderNumber, dExchOrderTime, UniqueOrderID, ConfirmationType.SendTo5P)
         Catch ex As Exception
             ErrorLog(ex.StackTrace, ex.ToString)
+            FailedToSendOrder(LocalOrderIDNormal)
+            frmMDI.Write2MsgBoard("Failed to send. Reason: Due to connection fail, Application not able to place this order", sClientCode)
+            frmMDI.ConfirmationsMess("Failed to send. Reason: Due to connection fail, Application not able to place this order", False)
         End Try
     End Function
 

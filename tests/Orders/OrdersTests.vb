@@ -257,6 +257,24 @@ Public Class OrdersTests
         Assert.Equal({"1594", "5", OrdStatusFailedToSend}, {CStr(o("ScripCode")), CStr(o("Qty")), CStr(o("Status"))})
     End Sub
 
+    ' A bracket order's modify whose post cannot reach the broker is reported failed to send, not dropped unseen.
+    <Fact>
+    Public Sub UnreachedBracketModifyIsReportedFailedToSend()
+        BracketOrder(1594, "N", 6)
+        Dim o As DataRow = g_DSOrderHistory.Tables(0).Select("ScripCode=1594 AND Qty=6 AND BuySell='B'").Last
+        Dim failed As Func(Of Integer) = Function() frmMDI.rtxtConfirmation.Text.Split({"Failed to send"}, StringSplitOptions.None).Length
+        Dim n As Integer = failed()
+        Errors()
+        WebSerMethod.MServiceURL = "http://127.0.0.1:9"
+        Try
+            Call New OrderSender().ModifySLProfitOrders(g_ClientCode, 1, "BUY", CStr(o("ScripName")), 6, CLng(o("ExchOrderId")), 6, 0, 0, "N", CStr(o("ExchType")), "EQ", 0, False, 1505, 0, False, CStr(o("WithSL")) = "Y", 1594, "N", GlobalParam.MxLocalOrderID + 1, "", False, False, False, 0, "S", False, "", False, 1560, 1480, 1481, 1505, 0, 0)
+        Finally
+            WebSerMethod.MServiceURL = Url & "/Mob/Service1.svc"
+        End Try
+        Assert.Contains("WebException", Errors())
+        Assert.True(Pump(Function() failed() = n + 1), frmMDI.rtxtConfirmation.Text)
+    End Sub
+
     ' A contract's expiry in the windows' form, as the stand-in moves it on with the calendar.
     Private Shared Function Expiry(ByVal exch As String, ByVal code As Long) As String
         Return New Date(1980, 1, 1).AddSeconds(CLng(BrokerServer.Program.Data.FindScrip(exch, "D", code)("Expiry"))).ToString("ddMMMyyyy")
