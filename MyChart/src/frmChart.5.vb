@@ -446,8 +446,9 @@ nextii:
                     B5MaxQty = B5MaxQty - B5MinQty
                     ' The spread between the largest and smallest of the ten quantities maps to 6%
                     ' of the plot width. With max 5000, min 1000 and a plot width of 1000, B5Mult
-                    ' is 0.015, so a quantity of 5000 draws a 75 pixel bar.
-                    B5Mult = ((picChart.Width - 60) * 0.06 / B5MaxQty)
+                    ' is 0.015, so a quantity of 5000 draws a 75 pixel bar. Ten equal quantities have
+                    ' no spread, and B5Mult stays 0.
+                    If B5MaxQty > 0 Then B5Mult = ((picChart.Width - 60) * 0.06 / B5MaxQty)
 
                     ' Each level is a horizontal bar at its price, drawn leftward from the price
                     ' axis with a length proportional to its quantity. Offers use the up pen and

@@ -396,6 +396,29 @@ Public Class ChartsTests
         End Using
     End Sub
 
+    ' Best 5 Bid/Offer with all ten quantities equal (500, or 0 before any depth has come) has no spread to scale
+    ' its bars by: the chart is drawn, with no bar running out over the chart (as many pixels of the up and down
+    ' colours left of the price axis as with Best 5 Bid/Offer off).
+    <Fact>
+    Public Sub BidOfferOfEqualQuantitiesIsDrawn()
+        Using chart As New MyChart.frmChart
+            Dim menu As ToolStripItemCollection = ShowIntraday(chart, "DEPTH", TicksFromTheOpen(3))
+            Dim pens = {"cUpColor", "cDownColor"}.Select(Function(n) CType(GetType(MyChart.frmChart).Assembly.GetType("MyChart.modSettings").GetField(n).GetValue(Nothing), Pen).Color.ToArgb).ToList
+            Dim lit = Function() As Integer
+                          Dim bmp As Bitmap = Pane(chart, "picChart")
+                          Return (From x In Enumerable.Range(0, bmp.Width - 60) From y In Enumerable.Range(0, bmp.Height) Where pens.Contains(bmp.GetPixel(x, y).ToArgb)).Count
+                      End Function
+            MenuItem(menu, "ToolStripMenuItem4").PerformClick()
+            chart.UpdateBest5Offer(500, 101.2, 500, 101.3, 500, 101.4, 500, 101.5, 500, 101.6)
+            chart.UpdateBest5Bid(500, 100.6, 500, 100.5, 500, 100.4, 500, 100.3, 500, 100.2)
+            chart.UpdateTickNew(7, #3/2/2026 9:16:00 AM#, 102, 1, 0, 102, 100)
+            Dim sTitle As String = chart.Text, iShown As Integer = lit()
+            MenuItem(menu, "ToolStripMenuItem4").PerformClick()
+            Assert.StartsWith("[7]DEPTH 102.00", sTitle)
+            Assert.Equal(lit(), iShown)
+        End Using
+    End Sub
+
     ' Show Ticklisting and Display Properties open as dialogs of the chart: closed (Escape, Close),
     ' each leaves the chart taking input.
     <Fact>
