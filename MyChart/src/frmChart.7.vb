@@ -17,7 +17,7 @@ Partial Public Class frmChart
 
             Dim yCur As Single, yPrev As Single            'Y coordinates
             Dim xVal As Single             'X coordinate
-            Dim i As Integer                             'Counter
+            Dim i As Long                                'Counter
             Dim l_StudyTitle As String
             Dim addVal As String
             Dim tmpData As Double

@@ -354,14 +354,16 @@ Public Class ChartsTests
     End Sub
 
     ' Client's history chart of closes falling a unit a day: Momentum(5), -5 from the sixth record of the study
-    ' file on, and On Balance Volume, falling 1000 a day from the second record, are drawn (cyan) from there on.
+    ' file on, and On Balance Volume, falling 1000 a day from the second record (or 200 million a day, to some
+    ' -5.8 billion), are drawn (cyan) from there on.
     <Fact>
     Public Sub FallingStudiesAreDrawn()
-        Dim bars = String.Join(",", Enumerable.Range(0, 30).Select(Function(d) Format(#3/1/2026#.AddDays(d), "dd/MM/yyyy") & ",200,210,190," & (200 - d) & ",1000"))
-        For Each study In {"MomentumToolStripMenuItem", "OnBalanceVolumeToolStripMenuItem"}
+        Dim bars = Function(iVolume As Integer) String.Join(",", Enumerable.Range(0, 30).Select(Function(d) Format(#3/1/2026#.AddDays(d), "dd/MM/yyyy") & ",200,210,190," & (200 - d) & "," & iVolume))
+        For Each run In {("MomentumToolStripMenuItem", 1000), ("OnBalanceVolumeToolStripMenuItem", 1000), ("OnBalanceVolumeToolStripMenuItem", 200000000)}
+            Dim study As String = run.Item1
             Using chart As New MyChart.frmChart, answer As Timer = Answering(5)
                 chart.Show()
-                chart.OpenChartEOD(1594, "INFY", bars)
+                chart.OpenChartEOD(1594, "INFY", bars(run.Item2))
                 Dim menu As ToolStripItemCollection = chart.Controls.Find("picChart", True)(0).ContextMenuStrip.Items
                 For Each item In {"ToolStripMenuItem7", "tsmRemoveStudy", study}
                     MenuItem(menu, item).PerformClick()
