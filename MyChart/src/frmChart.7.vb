@@ -606,8 +606,8 @@ Partial Public Class frmChart
 
             For i = Min To Max Step 10
                 Application.DoEvents()
-                ' Here a value of 0 maps to the band bottom, and Min only widens the scale.
-                yCur = (picStudy.Height / m_BottumStCount) - (i * iInterval)
+                ' Min maps to the bottom of the band and Max to the top.
+                yCur = (picStudy.Height / m_BottumStCount) - ((i - Min) * iInterval)
                 yCur = yCur + lHeightStart
                 GRStudy.DrawLine(cLines, picStudy.Width - 60, yCur, picStudy.Width - 55, yCur)
                 GRStudy.DrawString(i, chartFont, cTextColor, picStudy.Width - 50, yCur)
@@ -617,7 +617,7 @@ Partial Public Class frmChart
                 xVal1 = xVal
                 xVal = xVal + DrawXWidth
                 If MyData.getValue("A", i) > 0 Then
-                    yCur = (picStudy.Height / m_BottumStCount) - (MyData.getValue("A", i) * iInterval)
+                    yCur = (picStudy.Height / m_BottumStCount) - ((MyData.getValue("A", i) - Min) * iInterval)
                     yCur = yCur + lHeightStart
                     If yPrev = 0 Then
                         yPrev = yCur

@@ -353,13 +353,14 @@ Public Class ChartsTests
         Assert.All(tops, Sub(y) Assert.True(y > 0))
     End Sub
 
-    ' Client's history chart of closes falling a unit a day: Momentum(5), -5 from the sixth record of the study
-    ' file on, and On Balance Volume, falling 1000 a day from the second record (or 200 million a day, to some
-    ' -5.8 billion), are drawn (cyan) from there on.
+    ' Client's history chart of closes falling a unit a day: Momentum(5), -5, and Average True Range(5), some 20
+    ' to 35 (placed from its low, as the others), from the sixth record of the study file on, and On Balance
+    ' Volume, falling 1000 a day (or 200 million a day, to some -5.8 billion) from the second record, are drawn
+    ' (cyan) from there on.
     <Fact>
     Public Sub FallingStudiesAreDrawn()
         Dim bars = Function(iVolume As Integer) String.Join(",", Enumerable.Range(0, 30).Select(Function(d) Format(#3/1/2026#.AddDays(d), "dd/MM/yyyy") & ",200,210,190," & (200 - d) & "," & iVolume))
-        For Each run In {("MomentumToolStripMenuItem", 1000), ("OnBalanceVolumeToolStripMenuItem", 1000), ("OnBalanceVolumeToolStripMenuItem", 200000000)}
+        For Each run In {("MomentumToolStripMenuItem", 1000), ("OnBalanceVolumeToolStripMenuItem", 1000), ("OnBalanceVolumeToolStripMenuItem", 200000000), ("AverageTrueRangeToolStripMenuItem", 1000)}
             Dim study As String = run.Item1
             Using chart As New MyChart.frmChart, answer As Timer = Answering(5)
                 chart.Show()
@@ -369,7 +370,7 @@ Public Class ChartsTests
                     MenuItem(menu, item).PerformClick()
                 Next
                 Dim days() As Integer = VolumeLines(chart), drawn As List(Of Point) = Points(Pane(chart, "picStudy"), Color.Cyan)
-                If study = "MomentumToolStripMenuItem" Then
+                If study <> "OnBalanceVolumeToolStripMenuItem" Then
                     Assert.All(days.Skip(5).Take(24), Sub(x) Assert.Contains(drawn, Function(p) p.X = x))
                 Else
                     Assert.NotEmpty(drawn)
