@@ -677,9 +677,10 @@ Public Class ScripAdd
             DRA = GetDataRow(g_DSScripMaster, SQL)
             If DRA.GetUpperBound(0) >= 0 Then
                 ScripFullName = DRA(0).Item("FullName").ToString
+            Else
+                ScripFullName = ""
             End If
-            ' When no row matches, the field keeps the value of the last successful lookup, and
-            ' that value is returned.
+            ' When no row matches, e.g. a mutual fund missing from the master, the name is empty.
             Return ScripFullName
         Catch ex As Exception
             ErrorLog(ex.StackTrace, ex.ToString)
