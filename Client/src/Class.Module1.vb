@@ -36,6 +36,9 @@ Public Class ListViewItemComparer
     ''' </summary>
     Public Function Compare(ByVal x As Object, ByVal y As Object) As Integer Implements IComparer.Compare
         Dim returnVal As Integer = -1
+        ' Footer rows, tagged with their place (frmIntegratedNet's separator 1, totals 2), stay below
+        ' the untagged data rows and in that order, whichever way the column sorts.
+        If Not Equals(CType(x, ListViewItem).Tag, CType(y, ListViewItem).Tag) Then Return Val(CType(x, ListViewItem).Tag & "").CompareTo(Val(CType(y, ListViewItem).Tag & ""))
         ' String.Compare is culture-sensitive, so numbers sort as text, for example "10"
         ' before "9".
         returnVal = [String].Compare(CType(x, ListViewItem).SubItems(col).Text, CType(y, ListViewItem).SubItems(col).Text)

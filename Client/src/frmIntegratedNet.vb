@@ -551,7 +551,8 @@ Public Class frmIntegratedNet
 
     ''' <summary>
     ''' Adds the two footer rows: a dashed separator, then the totals. UpdateFooter and
-    ''' UpdatecurrentRate rely on them being the last two items.
+    ''' UpdatecurrentRate rely on them being the last two items. Their Tags (1 and 2) keep them last
+    ''' when a column header sorts the grid (ListViewItemComparer).
     ''' </summary>
     Private Sub AddFooter(ByVal lBuyQty As Long, ByVal lSellQty As Long, ByVal dBuyVal As Double, ByVal dSellVal As Double, ByVal lNetQty As Long, ByVal dNetVal As Double, ByVal dMTMVPos As Double, ByVal dMTMPL As Double)
         Try
@@ -562,9 +563,11 @@ Public Class frmIntegratedNet
                 kItem.SubItems.Add("---------------")
             Next iLoop
             kItem.SubItems(0).Text = "---------------"
+            kItem.Tag = 1
             lsvGrid.Items.AddRange(New ListViewItem() {kItem})
 
             kItem = New ListViewItem
+            kItem.Tag = 2
             For iLoop = 0 To lsvGrid.Columns.Count - 2
                 kItem.SubItems.Add("")
             Next iLoop
