@@ -116,11 +116,16 @@ Module RESTServerMethod
 
             strReturn = HttpPost("http://tradeserver.example/PubREST1/Order/", paramNames, paramValues)
             bytes = Str2Byte(strReturn)
+            ' Str2Byte gives Nothing for a reply it cannot decode: the order is then reported failed, as on a network error.
+            If bytes Is Nothing Then Throw New FormatException("The order reply could not be decoded")
 
             If Not bytes Is Nothing AndAlso bytes.Length > 0 Then
                 Receiver.ProcessBytesRes(bytes, TcpReceiver.ByteResSource.Web)
             End If
         Catch ex As Exception
+            FailedToSendOrder(p_oOrder.iLocalOrderID)
+            frmMDI.Write2MsgBoard("Failed to send. Reason: Due to connection fail, Application not able to place this order", True, ConfirmationType.TradeReject, p_oOrder.sClientCode)
+            frmMsg.ConfirmationsMess("Failed to send. Reason: Due to connection fail, Application not able to place this order", False, False)
             ErrorLog(ex.StackTrace, ex.ToString)
         End Try
     End Sub
