@@ -77,17 +77,18 @@ Public Class AspectUADConnector
             ' Reset before the threads start, or a flag left set by an earlier unregister would
             ' end both loops at once.
             StopReceivingEvents = False
+            m_Generation += 1
             Dim ReceiveEventThread As New Thread(AddressOf GetNextEvent)
 
             ' Start the event monitor thread
             ReceiveEventThread.IsBackground = True
-            ReceiveEventThread.Start()
+            ReceiveEventThread.Start(m_Generation)
 
             Dim KeepAliveThread As New Thread(AddressOf KeepAlive)
 
             ' Start the KeepAliveThread thread
             KeepAliveThread.IsBackground = True
-            KeepAliveThread.Start()
+            KeepAliveThread.Start(m_Generation)
 
             RaiseEvent UADRegistered()
         Catch ex As Exception
@@ -110,9 +111,9 @@ Public Class AspectUADConnector
     ''' Checks once a second but sends a keep-alive only after more than 180 seconds. A failed send
     ''' leaves the timestamp unchanged, so it is retried on the next check.
     ''' </summary>
-    Private Sub KeepAlive()
+    Private Sub KeepAlive(ByVal state As Object)
         Dim dtm_Time As Date = Now()
-        While StopReceivingEvents = False
+        While StopReceivingEvents = False AndAlso CInt(state) = m_Generation
             If user IsNot Nothing Then
                 Try
                     If DateDiff(DateInterval.Second, dtm_Time, Now()) > 180 Then
@@ -133,11 +134,13 @@ Public Class AspectUADConnector
 
     Dim currentEvent As ZalteRix.EventWS.AgentEvent = Nothing
     Dim timerDelegateKeepAlive As New System.Threading.TimerCallback(Sub(ByVal a0 As Object)
-                                                                          KeepAlive()
+                                                                          KeepAlive(m_Generation)
                                                                       End Sub)
     Private m_EventPollingTimerKeepAlive As New System.Threading.Timer(timerDelegateKeepAlive, Me, System.Threading.Timeout.Infinite, System.Threading.Timeout.Infinite)
 
     Private StopReceivingEvents As Boolean
+    ' Counts registrations; the threads of an earlier one end when it no longer matches.
+    Private m_Generation As Integer
 
     ''' <summary>
     ''' Runs on a background thread, so every event handler raised here runs on that thread, not the
@@ -146,7 +149,7 @@ Public Class AspectUADConnector
     Private Sub GetNextEvent(ByVal state As Object)
         StopReceivingEvents = False
 
-        While StopReceivingEvents = False
+        While StopReceivingEvents = False AndAlso CInt(state) = m_Generation
             Try
                 ' Sends the last sequence value back as the acknowledgement; it starts at 0 before
                 ' any event is received.
