@@ -60,11 +60,9 @@ Public Class StockQuote
             Try
                 If (m_colRTDData.Contains(strToken)) Then
                     objRtdData = CType(m_colRTDData(strToken), BELDAVEXData)
-                    ' -1 marks an entry the feed created before any cell asked for it; the first
-                    ' subscriber claims it.
-                    If objRtdData.TopicID = -1 Then
-                        objRtdData.TopicID = TopicID
-                    End If
+                    ' -1 marks an entry the feed created before any cell asked for it; a cell
+                    ' entered again gets a new topic, so the latest subscriber takes the entry.
+                    objRtdData.TopicID = TopicID
                 Else
                     ' A new subscription shows 0 until the feed supplies the key.
                     objRtdData = New BELDAVEXData(strToken, 0, TopicID)

@@ -64,6 +64,13 @@ Public Class ExcelFeedTests
         Assert.Equal("102", CStr(found(1)))
         Assert.False(found.ContainsKey(2))
         Assert.True(found.ContainsKey(3))
+
+        ' The cell deleted and entered again gets a new topic before the old one is let go.
+        rtd.ConnectData(4, New Object() {"2885NCL"}, True)
+        rtd.DisconnectData(1)
+        Tick(server, "2885NC", 103)
+        Assert.True(Brought(callback, 4))
+        Assert.Equal("103", CStr(Cells(rtd)(4)))
         rtd.ServerTerminate()
     End Sub
 
