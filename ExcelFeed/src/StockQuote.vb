@@ -58,16 +58,18 @@ Public Class StockQuote
             ' keys such as "Lo".
             strToken = UCase(Strings(0))
             Try
-                If (m_colRTDData.Contains(strToken)) Then
-                    objRtdData = CType(m_colRTDData(strToken), BELDAVEXData)
-                    ' -1 marks an entry the feed created before any cell asked for it; a cell
-                    ' entered again gets a new topic, so the latest subscriber takes the entry.
-                    objRtdData.TopicID = TopicID
-                Else
-                    ' A new subscription shows 0 until the feed supplies the key.
-                    objRtdData = New BELDAVEXData(strToken, 0, TopicID)
-                    m_colRTDData.Add(objRtdData, strToken)
-                End If
+                SyncLock m_colRTDData
+                    If (m_colRTDData.Contains(strToken)) Then
+                        objRtdData = CType(m_colRTDData(strToken), BELDAVEXData)
+                        ' -1 marks an entry the feed created before any cell asked for it; a cell
+                        ' entered again gets a new topic, so the latest subscriber takes the entry.
+                        objRtdData.TopicID = TopicID
+                    Else
+                        ' A new subscription shows 0 until the feed supplies the key.
+                        objRtdData = New BELDAVEXData(strToken, 0, TopicID)
+                        m_colRTDData.Add(objRtdData, strToken)
+                    End If
+                End SyncLock
             Catch ex As Exception
                 Return "ERROR IN QUOTE1"
             End Try
@@ -81,9 +83,11 @@ Public Class StockQuote
     Public Sub DisconnectData(ByVal TopicID As Integer) Implements Microsoft.Office.Interop.Excel.IRtdServer.DisconnectData
         Try
             ' Only this topic's entry is released; the feed stops once the last topic has gone.
-            For Each objRtdData As BELDAVEXData In m_colRTDData
-                If objRtdData.TopicID = TopicID Then objRtdData.TopicID = -1
-            Next
+            SyncLock m_colRTDData
+                For Each objRtdData As BELDAVEXData In m_colRTDData
+                    If objRtdData.TopicID = TopicID Then objRtdData.TopicID = -1
+                Next
+            End SyncLock
             If m_ConnectionCount <= 1 Then m_RemoteClient.StopServer()
 
             ' The timer stops only once no entries remain.
@@ -113,30 +117,32 @@ Public Class StockQuote
 
         Dim intCount As Integer
         Dim jdx As Integer
-        ' Sized to every entry; an empty collection gives a 2-by-0 array.
-        Dim varOutput(1, m_colRTDData.Count - 1) As Object
-        Dim objRTDData As BELDAVEXData
+        SyncLock m_colRTDData
+            ' Sized to every entry; an empty collection gives a 2-by-0 array.
+            Dim varOutput(1, m_colRTDData.Count - 1) As Object
+            Dim objRTDData As BELDAVEXData
 
-        Try
+            Try
 
-            ' Collection items are numbered from 1.
-            For jdx = 1 To m_colRTDData.Count
-                objRTDData = CType(m_colRTDData.Item(jdx), BELDAVEXData)
-                ' Subscribed entries fill the columns from the first, one per counted topic.
-                If Not (objRTDData.TopicID = -1) Then
-                    varOutput(0, intCount) = objRTDData.TopicID
-                    varOutput(1, intCount) = objRTDData.Value
-                    intCount = intCount + 1
-                Else
-                End If
-            Next
+                ' Collection items are numbered from 1.
+                For jdx = 1 To m_colRTDData.Count
+                    objRTDData = CType(m_colRTDData.Item(jdx), BELDAVEXData)
+                    ' Subscribed entries fill the columns from the first, one per counted topic.
+                    If Not (objRTDData.TopicID = -1) Then
+                        varOutput(0, intCount) = objRTDData.TopicID
+                        varOutput(1, intCount) = objRTDData.Value
+                        intCount = intCount + 1
+                    Else
+                    End If
+                Next
 
-            TopicCount = intCount
+                TopicCount = intCount
 
-        Catch ex As Exception
-        End Try
+            Catch ex As Exception
+            End Try
 
-        Return varOutput
+            Return varOutput
+        End SyncLock
     End Function
 
 
@@ -247,13 +253,15 @@ Public Class StockQuote
         Try
             Dim objRtdData As BELDAVEXData
             Try
-                If (m_colRTDData.Contains(p_strToken)) Then
-                    objRtdData = CType(m_colRTDData(p_strToken), BELDAVEXData)
-                    objRtdData.Update(Value)
-                Else
-                    objRtdData = New BELDAVEXData(p_strToken, Value, -1)
-                    m_colRTDData.Add(objRtdData, p_strToken)
-                End If
+                SyncLock m_colRTDData
+                    If (m_colRTDData.Contains(p_strToken)) Then
+                        objRtdData = CType(m_colRTDData(p_strToken), BELDAVEXData)
+                        objRtdData.Update(Value)
+                    Else
+                        objRtdData = New BELDAVEXData(p_strToken, Value, -1)
+                        m_colRTDData.Add(objRtdData, p_strToken)
+                    End If
+                End SyncLock
             Catch ex As Exception
             End Try
         Catch ex As Exception

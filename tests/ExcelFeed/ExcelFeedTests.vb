@@ -74,4 +74,26 @@ Public Class ExcelFeedTests
         rtd.ServerTerminate()
     End Sub
 
+    ' The timer thread adds the feed's entries while Excel's thread connects cells and refreshes:
+    ' no connected cell may be lost.
+    <Fact>
+    Public Sub EntriesTheFeedAddsWhileCellsConnectAreNotLost()
+        Dim rtd As New ExcelFeed.StockQuote()
+        rtd.ServerStart(New Notify)
+        Dim feed As New Threading.Thread(Sub()
+                                             For i As Integer = 1 To 2000
+                                                 rtd.UpdateFeed("F" & i, 10, 10, "N"c, "C"c, 1, 1, 10, 10, 10, 10, 1, 10, 1, 10, "10:15:00")
+                                             Next
+                                         End Sub)
+        feed.Start()
+        For t As Integer = 1000 To 2999
+            rtd.ConnectData(t, New Object() {"C" & t}, True)
+            If t Mod 100 = 0 Then Cells(rtd)
+        Next
+        feed.Join()
+        Dim found = Cells(rtd)
+        Assert.Equal(2000, Enumerable.Range(1000, 2000).Count(Function(t) found.ContainsKey(t)))
+        rtd.ServerTerminate()
+    End Sub
+
 End Class
