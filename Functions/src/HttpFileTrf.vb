@@ -91,19 +91,22 @@ Public Class HttpFileTrf
     Public Function UploadFile(ByVal sURL As String, ByVal sFileName As String) As Boolean
         Dim requestData As StreamWriter = Nothing
         Try
+            Dim boundary As String = Guid.NewGuid().ToString("N")
+            ' Latin-1 gives each byte of the file one character, so its bytes are sent unchanged.
+            Dim Latin1 As System.Text.Encoding = System.Text.Encoding.GetEncoding(28591)
             Dim postData As String 'Postings
-            postData = "method=upLoadList"
-            postData += "&FileToUpload=" & sFileName
+            postData = "--" & boundary & vbCrLf & "Content-Disposition: form-data; name=""method""" & vbCrLf & vbCrLf & "upLoadList" & vbCrLf
+            postData += "--" & boundary & vbCrLf & "Content-Disposition: form-data; name=""FileToUpload""; filename=""" & Path.GetFileName(sFileName) & """" & vbCrLf & vbCrLf & File.ReadAllText(sFileName, Latin1) & vbCrLf & "--" & boundary & "--" & vbCrLf
 
             Dim HTTP As HttpWebRequest = DirectCast(WebRequest.Create(sURL), HttpWebRequest)
 
             HTTP.Method = "Post"
-            HTTP.ContentLength = System.Text.Encoding.UTF8.GetByteCount(postData)
-            HTTP.ContentType = "multipart/form-data"
+            HTTP.ContentLength = Latin1.GetByteCount(postData)
+            HTTP.ContentType = "multipart/form-data; boundary=" & boundary
 
 
             Try
-                requestData = New StreamWriter(HTTP.GetRequestStream())
+                requestData = New StreamWriter(HTTP.GetRequestStream(), Latin1)
 
                 requestData.Write(postData) 'Sending Post Data
             Catch ex As Exception

@@ -61,4 +61,33 @@ Public Class FunctionsTests
         Assert.Equal(0.0, MyFunc.TextToDouble("  "))
     End Sub
 
+
+    ' The file's own bytes go out as the FileToUpload part of the multipart body the content type names.
+    <Fact>
+    Public Sub UploadFileSendsTheFilesContents()
+        Dim port As Integer = New Random().Next(20000, 40000)
+        Dim l As New Net.HttpListener
+        l.Prefixes.Add("http://127.0.0.1:" & port & "/")
+        l.Start()
+        Dim type As String = "", body As String = ""
+        Dim t As New Threading.Thread(Sub()
+                                          Dim c = l.GetContext()
+                                          type = c.Request.ContentType
+                                          body = New IO.StreamReader(c.Request.InputStream, Text.Encoding.GetEncoding(28591)).ReadToEnd()
+                                          c.Response.Close()
+                                      End Sub)
+        t.Start()
+        Dim f As String = IO.Path.Combine(IO.Path.GetTempPath(), "upload" & port & ".bin")
+        IO.File.WriteAllBytes(f, New Byte() {65, 233, 0, 255, 13, 10})
+        Try
+            Assert.True(New HttpFileTrf().UploadFile("http://127.0.0.1:" & port & "/upload", f))
+            t.Join()
+            Dim boundary As String = type.Substring(type.IndexOf("boundary=") + 9)
+            Assert.StartsWith("multipart/form-data", type)
+            Assert.Contains("name=""FileToUpload""; filename=""upload" & port & ".bin""" & vbCrLf & vbCrLf & "A" & ChrW(233) & ChrW(0) & ChrW(255) & vbCrLf & vbCrLf & "--" & boundary & "--", body)
+        Finally
+            l.Stop()
+            IO.File.Delete(f)
+        End Try
+    End Sub
 End Class
