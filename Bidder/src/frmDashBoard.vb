@@ -1044,7 +1044,8 @@ Public Class frmDashBoard
             ORDR_Packet.ScripCode = 0
             ORDR_Packet.Symbol = quavotraScripSymbol.Text.Trim.ToUpper
             ORDR_Packet.UCC = quavotraClientCode.Text.Trim.ToUpper
-            ORDR_Packet.UniqueOrderID = ORDR_Packet.UCC & Now.Millisecond
+            GlobalParam.MxLocalOrderID += 1
+            ORDR_Packet.UniqueOrderID = ORDR_Packet.UCC & Format(GetDate, "ddHHmmssff") & GlobalParam.MxLocalOrderID
 
             sMessage = ORDR_Packet.UCC & " your " & strAction & " order request to " & BidSide & " " & ORDR_Packet.Symbol & " " & ORDR_Packet.Qty & " at Rs. " & Format(ORDR_Packet.Price / 100, "#0.00")
             sMessage = sMessage & " in " & cmbExchange.SelectedItem.ToString & " is Sending to evrera"

@@ -192,6 +192,24 @@ Public Class BidderTests
         Assert.Equal({"INFY", "Pending", "10", "1800.00"}, {ob.Rows(0).Cells("Symbol").Value, ob.Rows(0).Cells("Status").Value, CStr(ob.Rows(0).Cells("Qty").Value), ob.Rows(0).Cells("Rate").Value})
     End Sub
 
+    ' Bids sent at the same millisecond of different seconds still get order ids of their own.
+    <Fact>
+    Public Sub BidsSentAtTheSameMillisecondGetIdsOfTheirOwn()
+        Dim f As Bidder.frmDashBoard = Open()
+        Dim mw As DataGridView = C(Of DataGridView)(f, "dgMarketWatch")
+        Dim ids As New List(Of String)
+        For i As Integer = 1 To 3
+            mw.CurrentCell = mw.Rows(0).Cells("Symbol")
+            f.CheckControlFocus(Keys.F1, mw)
+            C(Of TextBox)(f, "quavotraQty").Text = "10"
+            While Now.Millisecond <> 500
+            End While
+            CallHost(f, "SendOrder")
+            ids.Add(CType(Functions.MyFunc.BuildStru(m_Sent, GetType(Bidder.CustomStruct.OFSOrderPacket)), Bidder.CustomStruct.OFSOrderPacket).UniqueOrderID)
+        Next
+        Assert.Equal(3, ids.Distinct.Count)
+    End Sub
+
     <Fact>
     Public Sub DealerCannotSeeTheBidsOfAClientNotMappedToHim()
         Dim f As Bidder.frmDashBoard = Open()
