@@ -1451,6 +1451,7 @@ Public Class frmDashBoard
                     End If
                 End If
             Else
+                _DR_OFS_Symbol_Selected = DS_OFSScripMaster.Tables(0).Select("Symbol= '" & quavotraScripSymbol.Text.Trim.ToUpper & "' AND Exch = '" & cmbExchange.SelectedItem.ToString.Substring(0, 1) & "'")
                 quavotraPrice.Text = Convert.ToDouble(_DR_OFS_Symbol_Selected(0)(m_FloorPrice_MW))
                 quavotraPrice.Enabled = True
             End If

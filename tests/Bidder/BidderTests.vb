@@ -210,6 +210,19 @@ Public Class BidderTests
         Assert.Equal(3, ids.Distinct.Count)
     End Sub
 
+    ' A symbol typed by hand and left fills its categories; a category other than RIC picked then,
+    ' after the price was changed, shows the scrip's floor price again.
+    <Fact>
+    Public Sub CategoryPickedForATypedSymbolShowsItsFloorPrice()
+        Dim f As Bidder.frmDashBoard = Open()
+        C(Of ComboBox)(f, "cmbExchange").SelectedItem = "NSE"
+        C(Of TextBox)(f, "quavotraScripSymbol").Text = "RELIANCE"
+        CallHost(f, "quavotraScripSymbol_LostFocus", Nothing, EventArgs.Empty)
+        C(Of TextBox)(f, "quavotraPrice").Text = "1"
+        C(Of ComboBox)(f, "cmbCategory").SelectedItem = "NON"
+        Assert.Equal("2700", C(Of TextBox)(f, "quavotraPrice").Text)
+    End Sub
+
     <Fact>
     Public Sub DealerCannotSeeTheBidsOfAClientNotMappedToHim()
         Dim f As Bidder.frmDashBoard = Open()
