@@ -17,16 +17,16 @@ Imports BaseClass.Custom
 Public Class ListViewItemComparer
     Implements IComparer
     Private col As Integer
-    Private order As SortOrder
+    Private order As Windows.Forms.SortOrder
     ''' <summary>
     ''' Defaults to the first column, ascending.
     ''' </summary>
     Public Sub New()
         col = 0
-        order = SortOrder.Ascending
+        order = Windows.Forms.SortOrder.Ascending
     End Sub
 
-    Public Sub New(ByVal column As Integer, ByVal order As SortOrder)
+    Public Sub New(ByVal column As Integer, ByVal order As Windows.Forms.SortOrder)
         col = column
         Me.order = order
     End Sub
@@ -42,7 +42,7 @@ Public Class ListViewItemComparer
         ' String.Compare is culture-sensitive, so numbers sort as text, for example "10"
         ' before "9".
         returnVal = [String].Compare(CType(x, ListViewItem).SubItems(col).Text, CType(y, ListViewItem).SubItems(col).Text)
-        If (order = SortOrder.Descending) Then
+        If (order = Windows.Forms.SortOrder.Descending) Then
             ' Descending just inverts the ascending result. Equal items stay 0.
             returnVal *= -1
         End If
