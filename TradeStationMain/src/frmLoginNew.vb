@@ -1523,7 +1523,7 @@ Public Class frmLoginNew
         Dim iTotalRow As Short = 0
         Try
             Dim sAllIndices(,) As String = GetIndices()
-            ReDim arrIndexMaster(1, 3)
+            ReDim arrIndexMaster(Math.Max(1, sAllIndices.GetUpperBound(0)), 3)
             If sAllIndices.GetUpperBound(0) >= 0 Then
 
                 For iCtr = 0 To sAllIndices.GetUpperBound(0)

@@ -589,4 +589,27 @@ Public Class SessionTests
             g_marketDepthPos.IsExtended = False
         End Try
     End Sub
+
+    ' An indices file of the older terminal's layout, more rows than the two tickers, is rewritten
+    ' whole when the index master has changed.
+    <Fact>
+    Public Sub ChangedIndexMasterRewritesAnIndicesFileOfMoreRows()
+        LoggedOut()
+        Dim master As Hashtable = CType(g_HashIndexId.Clone, Hashtable)
+        For Each k As String In {"0", "8"} ' both active
+            g_HashIndexId(k) = New IndexMasterHash With {.IndexId = k, .IndexName = "Index" & k, .ScripCode = k, .Active = "Y"}
+        Next
+        Dim saved(,) As String = GetIndices()
+        Dim old(2, 3) As String
+        old(0, 0) = "0-0" : old(1, 0) = "0-1" : old(2, 0) = "99-0"
+        SaveIndices(old)
+        Try
+            GetType(frmLoginNew).GetMethod("ReplaceIndicesFile", Reflection.BindingFlags.Instance Or Reflection.BindingFlags.NonPublic).Invoke(frmLogin, Nothing)
+            Dim rows(,) As String = GetIndices()
+            Assert.Equal({"0-0", "0-1", "8-0"}, Enumerable.Range(0, rows.GetLength(0)).Select(Function(i) rows(i, 0)))
+        Finally
+            SaveIndices(saved)
+            g_HashIndexId = master
+        End Try
+    End Sub
 End Class
