@@ -377,8 +377,8 @@ Partial Module modWindows
             objRec.head.key = WebSerMethod.HeaderKey
             objRec.head.requestCode = "5PDPHolding"
             objRec.head.osName = "WINDOWS"
-            ' The request is built for the current g_ClientCode.
-            objRec.body.ClientCode = g_ClientCode
+            ' The request is built for the client code passed in.
+            objRec.body.ClientCode = ClientCode
             req.Headers.Clear()
             req.ContentType = "application/json; charset=utf-8"
             req.Method = "POST"

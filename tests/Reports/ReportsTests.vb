@@ -589,4 +589,11 @@ Public Class ReportsTests
         f.UpdateTradeConfirmation("CLIENT1", 1594, 1, 1, 1, 0, 1600, "B", "N"c, "C"c, "D"c)
         Assert.Contains(f.grNetPos.Rows.Cast(Of DataGridViewRow), Function(r) CStr(r.Cells("Name").Value) = "INFY")
     End Sub
+
+    ' The non-POA holding list of the client asked for, not of the client on screen.
+    <Fact>
+    Public Sub NonPoaHoldingIsOfTheClientAskedFor()
+        GetNonPoaDPHolding("CLIENT2")
+        Assert.Equal({"TCS"}, g_NonPoaHoldingList.Select(Function(h) h.ScripName))
+    End Sub
 End Class
