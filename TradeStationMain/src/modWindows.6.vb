@@ -272,7 +272,7 @@ Partial Module modWindows
     ''' <summary>
     ''' Rows are sent in batches of up to 100 permitted scrips. For example, 250 permitted rows go
     ''' out as 100 and 100 with DownloadComplete = 0, then 50 with DownloadComplete = 1. If the
-    ''' permitted rows fill whole batches exactly, no message carries DownloadComplete = 1.
+    ''' permitted rows fill whole batches exactly, the last full batch carries DownloadComplete = 1.
     ''' </summary>
     Public Sub RequestForRate_VSAT(ByVal DR() As DataRow, ByVal isFoScrip As Boolean)
         Dim ScripReq As Custom.ScripDetailRequest
@@ -309,7 +309,7 @@ Partial Module modWindows
                             ScripReq.ScripMktDetails(j).Token = CType(DR(i)("ScripCode"), UInteger)
                             j = j + 1
                             ScripReq.NoOfScrips = j
-                            ScripReq.DownloadComplete = 0
+                            ScripReq.DownloadComplete = IIf(DR.Skip(i + 1).Any(Function(r) RightsForBCast(Chr(Asc(r("Exch"))), Chr(Asc(r("ExchType"))))), 0, 1)
                             sndData = Functions.MyFunc.BuildByteArr(sndData, ScripReq)
                             Module1.AddRequestedScripCode(ScripReq)
                             If GlobalParam.stLogin.ConnectionType = Custom.ClientConnectionTypes.VSAT Then

@@ -596,4 +596,40 @@ Public Class ReportsTests
         GetNonPoaDPHolding("CLIENT2")
         Assert.Equal({"TCS"}, g_NonPoaHoldingList.Select(Function(h) h.ScripName))
     End Sub
+
+    ' A VSAT rate request of exactly 100 permitted scrips goes out as one batch that signals the
+    ' end of the download.
+    <Fact>
+    Public Sub VsatRateRequestOfAFullBatchSignalsTheEnd()
+        Dim t As New TcpListener(IPAddress.Loopback, 0)
+        t.Start()
+        Dim sUrl As String = WebSerMethod.webRefReports.Url
+        WebSerMethod.webRefReports.Url = "http://127.0.0.1:" & CType(t.LocalEndpoint, IPEndPoint).Port & "/Equity.asmx"
+        Dim ct As Custom.ClientConnectionTypes = GlobalParam.stLogin.ConnectionType
+        GlobalParam.stLogin.ConnectionType = Custom.ClientConnectionTypes.VSAT
+        Dim body As String = ""
+        Try
+            RequestForRate(Enumerable.Repeat(g_DSScripMaster.Tables(0).Select("Exch='N' AND ExchType='C'")(0), 100).ToArray, False)
+            ' the posted SOAP request, read up to its rate request
+            WaitFor(Function() t.Pending)
+            Assert.True(t.Pending, String.Join(vbLf, g_ErrorLog25.Cast(Of String)))
+            Using c As TcpClient = t.AcceptTcpClient, r As New StreamReader(c.GetStream)
+                c.GetStream.Write(Text.Encoding.ASCII.GetBytes("HTTP/1.1 100 Continue" & vbCrLf & vbCrLf), 0, 25)
+                Dim buf(4095) As Char
+                Do
+                    body &= New String(buf, 0, r.Read(buf, 0, buf.Length))
+                Loop Until body.Contains("</p_ScripBytes>")
+                Dim answer() As Byte = Text.Encoding.ASCII.GetBytes("HTTP/1.1 404 Not Found" & vbCrLf & "Content-Length: 0" & vbCrLf & "Connection: close" & vbCrLf & vbCrLf)
+                c.GetStream.Write(answer, 0, answer.Length)
+                ' the refusal reaches the reply's handler, which logs it
+                WaitFor(Function() g_ErrorLog25.Count > 0 AndAlso CStr(g_ErrorLog25(g_ErrorLog25.Count - 1)).Contains("UDPScrips"))
+            End Using
+        Finally
+            t.Stop()
+            WebSerMethod.webRefReports.Url = sUrl
+            GlobalParam.stLogin.ConnectionType = ct
+        End Try
+        Dim req() As Byte = Convert.FromBase64String(body.Split({"<p_ScripBytes>", "</p_ScripBytes>"}, StringSplitOptions.None)(1))
+        Assert.Equal({100, 1}, {CInt(BitConverter.ToInt16(req, 4)), CInt(req(808))})
+    End Sub
 End Class
