@@ -411,7 +411,7 @@ Partial Public Class MarketWatch
 
     End Sub
 
-    Private Function HasMoreBCastScrips(ByVal DR() As DataRow, ByVal start As Integer) As Boolean
+    Friend Shared Function HasMoreBCastScrips(ByVal DR() As DataRow, ByVal start As Integer) As Boolean
         For k As Integer = start To DR.GetUpperBound(0)
             If modWindows.RightsForBCast(CChar(DR(k)(cEXCH)), CChar(DR(k)("ExchType"))) = True Then Return True
         Next

@@ -309,7 +309,7 @@ Partial Module modWindows
                             ScripReq.ScripMktDetails(j).Token = CType(DR(i)("ScripCode"), UInteger)
                             j = j + 1
                             ScripReq.NoOfScrips = j
-                            ScripReq.DownloadComplete = IIf(DR.Skip(i + 1).Any(Function(r) RightsForBCast(Chr(Asc(r("Exch"))), Chr(Asc(r("ExchType"))))), 0, 1)
+                            ScripReq.DownloadComplete = IIf(MarketWatch.HasMoreBCastScrips(DR, i + 1), 0, 1)
                             sndData = Functions.MyFunc.BuildByteArr(sndData, ScripReq)
                             Module1.AddRequestedScripCode(ScripReq)
                             If GlobalParam.stLogin.ConnectionType = Custom.ClientConnectionTypes.VSAT Then
