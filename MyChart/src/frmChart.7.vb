@@ -99,7 +99,7 @@ Partial Public Class frmChart
                 tmpData = MyData.getValue("A", i)
                 ' The first record has no value and leaves no point; the line starts on the second.
                 If i > 1 Then
-                    yCur = (picStudy.Height / m_BottumStCount) - ((MyData.getValue("A", i) - Min) * iInterval)
+                    yCur = (picStudy.Height / m_BottumStCount) - ((tmpData - Min) * iInterval)
 
                     yCur = yCur + lHeightStart
                     ' yPrev = 0 marks "no point yet", so the first segment starts flat at its own
@@ -293,7 +293,7 @@ Partial Public Class frmChart
                 xVal = xVal + DrawXWidth
                 tmpData = MyData.getValue("A", i)
                 If i > MyStudy.StudyValue1 Then
-                    yCur = CInt(picStudy.Height / m_BottumStCount) - ((MyData.getValue("A", i) - Min) * iInterval)
+                    yCur = CInt(picStudy.Height / m_BottumStCount) - ((tmpData - Min) * iInterval)
 
                     yCur = yCur + lHeightStart
                     If yPrev = 0 Then
