@@ -65,7 +65,10 @@ Public Class FunctionsTests
     ' The file's own bytes go out as the FileToUpload part of the multipart body the content type names.
     <Fact>
     Public Sub UploadFileSendsTheFilesContents()
-        Dim port As Integer = New Random().Next(20000, 40000)
+        Dim free As New Net.Sockets.TcpListener(Net.IPAddress.Loopback, 0)
+        free.Start()
+        Dim port As Integer = CType(free.LocalEndpoint, Net.IPEndPoint).Port
+        free.Stop()
         Dim l As New Net.HttpListener
         l.Prefixes.Add("http://127.0.0.1:" & port & "/")
         l.Start()

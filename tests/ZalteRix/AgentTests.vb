@@ -29,7 +29,10 @@ Public Class AgentTests
     ' call's end clears it; File › AgentLogout unregisters.
     <Fact>
     Public Sub AgentLoginPopsUpTheCallersClientUntilTheCallEnds()
-        Dim port As Integer = New Random().Next(20000, 40000)
+        Dim free As New Net.Sockets.TcpListener(Net.IPAddress.Loopback, 0)
+        free.Start()
+        Dim port As Integer = CType(free.LocalEndpoint, Net.IPEndPoint).Port
+        free.Stop()
         Dim dir As String = Path.Combine(Path.GetTempPath, "AgentTests" & port)
         BrokerServer.Program.Start(port, dir)
         Dim portal = BrokerServer.PortalApi.Start(8180)

@@ -7,7 +7,10 @@ Public Class SecurityQuestionsTests
     ' Answers the two TLService calls the dialog makes: the questions as a "Question" DataSet, and
     ' the check, True only when every answer sent is the right one.
     Private Shared Function StartService(ByVal ds As DataSet, ByRef url As String) As HttpListener
-        Dim port As Integer = New Random().Next(20000, 40000)
+        Dim free As New Net.Sockets.TcpListener(Net.IPAddress.Loopback, 0)
+        free.Start()
+        Dim port As Integer = CType(free.LocalEndpoint, Net.IPEndPoint).Port
+        free.Stop()
         url = "http://127.0.0.1:" & port & "/TLService/Service.asmx"
         Dim l As New HttpListener
         l.Prefixes.Add("http://127.0.0.1:" & port & "/")
