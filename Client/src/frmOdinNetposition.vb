@@ -1310,6 +1310,7 @@ Public Class frmOdinNetposition
         Dim sName As String = ""
         Dim sSeries As String = ""
         Dim sClientCode As String = ""
+        Dim sScripCode As String = ""
         Try
             If Not GlobalParam.AppLoginStatus Then Exit Sub
             Try
@@ -1323,12 +1324,16 @@ Public Class frmOdinNetposition
             TreeNode = trvHeader.SelectedNode
 
             With lsvGrid.Items(lsvGrid.FocusedItem.Index)
-                ' Under a client node the client is the selected node; otherwise it comes from the
-                ' row's Client Code column.
+                ' Under a client node the client is the selected node and the scrip comes from the
+                ' row's ScripCode column. Under a security node the grid has no scrip columns, so the
+                ' client comes from the row's Client Code column and the scrip is the code after the
+                ' last space of the node's key.
                 If TreeNode.Parent.Name = m_NodeBClientwise Or TreeNode.Parent.Name = m_NodeNClientwise Then
                     sClientCode = TreeNode.Text
+                    sScripCode = .SubItems(lsvGrid.Columns.Item(m_ScripCode).Index).Text
                 Else
                     sClientCode = .SubItems(lsvGrid.Columns.Item(m_Clientcode).Index).Text.Trim
+                    sScripCode = TreeNode.Name.Substring(TreeNode.Name.LastIndexOf(" ")).Trim
                 End If
                 iQty = CInt(Math.Abs(TextToDouble(.SubItems(lsvGrid.Columns.Item(m_NetQty).Index).Text)))
                 ' A flat position gets a message, and no order window opens.
@@ -1337,7 +1342,7 @@ Public Class frmOdinNetposition
                     Exit Sub
                 End If
 
-                strFilter = "ScripCode='" & .SubItems(lsvGrid.Columns.Item(m_ScripCode).Index).Text & "'"
+                strFilter = "ScripCode='" & sScripCode & "'"
 
                 rowComp = GetDataRow(g_DSScripMaster, strFilter)
                 If (rowComp.GetUpperBound(0)) >= 0 Then
@@ -1346,7 +1351,7 @@ Public Class frmOdinNetposition
                     sProduct = rowComp(0)("WireCat")
                     sName = rowComp(0)("Name")
                     sSeries = rowComp(0)("Series")
-                    InstrumenType = getInstrumentType(CLng(.SubItems(lsvGrid.Columns.Item(m_ScripCode).Index).Text))
+                    InstrumenType = getInstrumentType(CLng(sScripCode))
                     sCPType = rowComp(0)("CPType")
                     ExpDate = Format(SecondsFrom1980ToDt(CUInt(rowComp(0)("Expiry"))), "dd/MMM/yyyy")
                     Strike = CInt(rowComp(0)("StrikeRate"))
@@ -1362,13 +1367,13 @@ Public Class frmOdinNetposition
                 If CDbl(.SubItems(lsvGrid.Columns.Item(m_NetQty).Index).Text) > 0 Then
                     iBuySell = 1
                 End If
-                curRate = getCurrentRate(CLng(.SubItems(lsvGrid.Columns.Item(m_ScripCode).Index).Text), IIf(iBuySell = 0, OrderBuySell.BUY, OrderBuySell.SELL), Exch, Exchtype)
+                curRate = getCurrentRate(CLng(sScripCode), IIf(iBuySell = 0, OrderBuySell.BUY, OrderBuySell.SELL), Exch, Exchtype)
 
                 ' If the scrip is not in the scrip master, Exch stays empty and no window opens.
                 If Exch = "N" Or Exch = "B" Then
-                    OpenOrderWindowODIN_EQ_Deriv_Curr(0, iBuySell, .SubItems(lsvGrid.Columns.Item(m_Exch).Index).Text, .SubItems(lsvGrid.Columns.Item(m_ExchType).Index).Text, .SubItems(lsvGrid.Columns.Item(m_ScripCode).Index).Text, sName, sSeries, .SubItems(lsvGrid.Columns.Item(m_CurrRate).Index).Text, curRate, iQty, 0, False, sClientCode, 0, False, True, InstrumenType, ExpDate, Strike, sCPType, 0, 0, 0, 0, False, 0, True, strSendersCode, 0, sProduct, "D", False, False, False, False)
+                    OpenOrderWindowODIN_EQ_Deriv_Curr(0, iBuySell, Exch, Exchtype, sScripCode, sName, sSeries, .SubItems(lsvGrid.Columns.Item(m_CurrRate).Index).Text, curRate, iQty, 0, False, sClientCode, 0, False, True, InstrumenType, ExpDate, Strike, sCPType, 0, 0, 0, 0, False, 0, True, strSendersCode, 0, sProduct, "D", False, False, False, False)
                 ElseIf Exch = "M" Then
-                    OpenOrderWindowForCommodity(0, iBuySell, .SubItems(lsvGrid.Columns.Item(m_Exch).Index).Text, .SubItems(lsvGrid.Columns.Item(m_ExchType).Index).Text, .SubItems(lsvGrid.Columns.Item(m_ScripCode).Index).Text, sName, .SubItems(lsvGrid.Columns.Item(m_CurrRate).Index).Text, curRate, iQty, 0, False, sClientCode, 0, True, ExpDate, 0, 0, 0, 0, False, 0, True, strSendersCode, 0, "D", False, False, Custom.OrderValidity.Day, GetDate(), False)
+                    OpenOrderWindowForCommodity(0, iBuySell, Exch, Exchtype, sScripCode, sName, .SubItems(lsvGrid.Columns.Item(m_CurrRate).Index).Text, curRate, iQty, 0, False, sClientCode, 0, True, ExpDate, 0, 0, 0, 0, False, 0, True, strSendersCode, 0, "D", False, False, Custom.OrderValidity.Day, GetDate(), False)
                 End If
             End With
         Catch ex As Exception

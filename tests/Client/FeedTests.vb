@@ -203,6 +203,32 @@ Partial Public Class ClientTests
         End Try
     End Sub
 
+    ' Square-Off on the row of BSE Daily > Security Wise > INFY 500209 (3 bought), a grid with no scrip columns, opens
+    ' the order window on the 3 INFY of BSE.
+    <Fact>
+    Public Sub OdinNetPositionSquaresOffARowOfASecurity()
+        WebSession("CLIENT1")
+        GlobalParam.iClientType = Custom.ClientType.Trader : GlobalParam.AppLoginStatus = True
+        Try
+            ConnectFeed(BrokerServer.Program.Data.DataDir)
+            Receiver.UpdateTradeData("CLIENT1", "B", "C", 500209, "INFY", 1, 3, 150000, 3, 0, 1100000000042, 5000042, 0, TcpReceiver.ByteResSource.Web)
+            GenSetting(1)
+            frmGlobalBuySell = Nothing
+            Dim f As New frmOdinNetposition
+            f.Show()
+            Dim tree As TreeView = CType(Field(f, "trvHeader"), TreeView), grid As ListView = CType(Field(f, "lsvGrid"), ListView)
+            tree.SelectedNode = tree.Nodes(frmOdinNetposition.m_NodeBSEDaily).Nodes(frmOdinNetposition.m_NodeBSecurityWise).Nodes("INFY 500209")
+            grid.Items(0).Focused = True
+            CType(Field(f, "mnuSquareOff"), ToolStripMenuItem).PerformClick()
+            f.Close()
+            modWindows.TCPWraper.SendDisconnectMessage(New Byte() {4, 0, &H20, &H79}, True)
+            Assert.NotNull(frmGlobalBuySell)
+            Assert.Equal({"500209", "3", "BSE"}, {frmGlobalBuySell.quavotraCodeEQ.Text, frmGlobalBuySell.txtTotQtyEQ.Text, frmGlobalBuySell.cmbExchange.Text})
+        Finally
+            StopReceiving()
+        End Try
+    End Sub
+
     ' The report window's Activity Log lists each line of the day, newest first.
     <Fact>
     Public Sub ActivityLogListsEachLine()
