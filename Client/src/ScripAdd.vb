@@ -1046,6 +1046,7 @@ Public Class ScripAdd
                 ' MCX.
                 CmbExch.SelectedIndex = 0
                 If ExchType = "C" Then
+                    CmbExchType.SelectedIndex = 0
                     TxtScripName.Text = Symbol
                     ' The handler ignores sender and e, so placeholders are passed. It resolves
                     ' the code exactly as leaving the box would.
