@@ -593,20 +593,20 @@ Public Class frmMain
                             If ds_Trades(iTrdScrp).Item("BuySell").ToString.Trim = "B" Then
                                 iBuyCount += 1
                                 iBuyQty += CDbl(ds_Trades(iTrdScrp).Item("Qty").ToString.Trim.Trim)
-                                dTotBuyTraded += CDbl(ds_Trades(iTrdScrp).Item("Rate").ToString.Trim.Trim)
+                                dTotBuyTraded += CDbl(ds_Trades(iTrdScrp).Item("Qty").ToString.Trim.Trim) * CDbl(ds_Trades(iTrdScrp).Item("Rate").ToString.Trim.Trim)
 
                             ElseIf ds_Trades(iTrdScrp).Item("BuySell").ToString.Trim = "S" Then
                                 iSellCount += 1
                                 iSellQty += CDbl(ds_Trades(iTrdScrp).Item("Qty").ToString.Trim.Trim)
-                                dTotSellTraded += CDbl(ds_Trades(iTrdScrp).Item("Rate").ToString.Trim.Trim)
+                                dTotSellTraded += CDbl(ds_Trades(iTrdScrp).Item("Qty").ToString.Trim.Trim) * CDbl(ds_Trades(iTrdScrp).Item("Rate").ToString.Trim.Trim)
                             End If
                         End If
                     Next
-                    ' dTotBuyTraded and dTotSellTraded now hold the plain mean of the trade rates,
-                    ' not weighted by quantity. Buys of 10 at 100 and 90 at 110 give 105. A side
+                    ' dTotBuyTraded and dTotSellTraded now hold the mean of the trade rates
+                    ' weighted by quantity. Buys of 10 at 100 and 90 at 110 give 109. A side
                     ' with no trades gets 0 instead of dividing by zero.
-                    dTotBuyTraded = IIf(iBuyCount <= 0, 0, dTotBuyTraded / iBuyCount)
-                    dTotSellTraded = IIf(iSellCount <= 0, 0, dTotSellTraded / iSellCount)
+                    dTotBuyTraded = IIf(iBuyCount <= 0, 0, dTotBuyTraded / iBuyQty)
+                    dTotSellTraded = IIf(iSellCount <= 0, 0, dTotSellTraded / iSellQty)
 
 
                     ' The exchange type, strike rate, wire category and the two margins come back
@@ -686,17 +686,17 @@ Public Class frmMain
                                 If ds_Trades(iTrdScrp).Item("BuySell").ToString.Trim = "B" Then
                                     iBuyCount += 1
                                     iBuyQty += CDbl(ds_Trades(iTrdScrp).Item("Qty").ToString.Trim.Trim)
-                                    dTotBuyTraded += CDbl(ds_Trades(iTrdScrp).Item("Rate").ToString.Trim.Trim)
+                                    dTotBuyTraded += CDbl(ds_Trades(iTrdScrp).Item("Qty").ToString.Trim.Trim) * CDbl(ds_Trades(iTrdScrp).Item("Rate").ToString.Trim.Trim)
 
                                 ElseIf ds_Trades(iTrdScrp).Item("BuySell").ToString.Trim = "S" Then
                                     iSellCount += 1
                                     iSellQty += CDbl(ds_Trades(iTrdScrp).Item("Qty").ToString.Trim.Trim)
-                                    dTotSellTraded += CDbl(ds_Trades(iTrdScrp).Item("Rate").ToString.Trim.Trim)
+                                    dTotSellTraded += CDbl(ds_Trades(iTrdScrp).Item("Qty").ToString.Trim.Trim) * CDbl(ds_Trades(iTrdScrp).Item("Rate").ToString.Trim.Trim)
                                 End If
                             End If
                         Next
-                        dTotBuyTraded = IIf(iBuyCount <= 0, 0, dTotBuyTraded / iBuyCount)
-                        dTotSellTraded = IIf(iSellCount <= 0, 0, dTotSellTraded / iSellCount)
+                        dTotBuyTraded = IIf(iBuyCount <= 0, 0, dTotBuyTraded / iBuyQty)
+                        dTotSellTraded = IIf(iSellCount <= 0, 0, dTotSellTraded / iSellQty)
 
 
                         dCurrRate = GetCurrRateSingle(iBseCode, iNseCode, dStrikeRate, sWireCat, sExch, dSpanMgn, dExposureMGN)
