@@ -305,10 +305,11 @@ Partial Public Class frmChart
             objGraphicsV.DrawLine(cLines, picVolume.Width - 60, 0, picVolume.Width - 60, picVolume.Height)
 
             ' Labels are placed at I * 1000 * DrawYWidthV while bars use Volume * 10, so each
-            ' label sits where a bar of 100 times its value ends. With HighVol 5,000,000 and a 100
-            ' px panel, DrawYWidthV is 0.000002, and label 20000 lands 40 px up, level with a
-            ' 2,000,000 bar.
-            For I = 0 To HighVol Step 20000
+            ' label sits where a bar of 100 times its value ends (the caption's Vol*100). They run
+            ' to HighVol / 100, a step of about 20 px apart: with HighVol 5,000,000 and a 100 px
+            ' panel, DrawYWidthV is 0.000002, the step 10000, and label 10000 lands 20 px up, level
+            ' with a 1,000,000 bar.
+            For I = 0 To HighVol / 100 Step Math.Max(1, CLng(HighVol / 5 / picVolume.Height))
                 objGraphicsV.DrawString(I, chartFont, cTextColor, picVolume.Width - 50, picVolume.Height - ((I * 1000) * DrawYWidthV))
             Next
 

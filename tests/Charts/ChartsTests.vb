@@ -353,6 +353,21 @@ Public Class ChartsTests
         Assert.All(tops, Sub(y) Assert.True(y > 0))
     End Sub
 
+    ' Client's history chart of days trading 5 million, or 50 million: the volume axis (in hundreds, Vol*100)
+    ' of a 120 px panel has some six marks on it, apart (runs of rows with label pixels right of the axis).
+    <Fact>
+    Public Sub HistoryVolumeAxisHasSomeSixMarks()
+        For Each iVolume In {5000000, 50000000}
+            Using chart As New MyChart.frmChart With {.Height = 874}
+                chart.Show()
+                chart.OpenChartEOD(1594, "INFY", String.Join(",", Enumerable.Range(0, 30).Select(Function(d) Format(#3/1/2026#.AddDays(d), "dd/MM/yyyy") & ",100,140,90,120," & iVolume)))
+                Dim vol As Bitmap = Pane(chart, "picVolume")
+                Dim lit() As Boolean = Enumerable.Range(0, vol.Height).Select(Function(y) Enumerable.Range(vol.Width - 50, 50).Any(Function(x) vol.GetPixel(x, y).A > 0)).ToArray
+                Assert.InRange(Enumerable.Range(0, vol.Height).Count(Function(y) lit(y) AndAlso (y = 0 OrElse Not lit(y - 1))), 5, 7)
+            End Using
+        Next
+    End Sub
+
     ' Client's history chart of closes falling a unit a day: Momentum(5), -5, and Average True Range(5), some 20
     ' to 35 (placed from its low, as the others), from the sixth record of the study file on, and On Balance
     ' Volume, falling 1000 a day (or 200 million a day, to some -5.8 billion) from the second record, are drawn
