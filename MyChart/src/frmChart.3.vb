@@ -8,7 +8,7 @@ Partial Public Class frmChart
     ''' high, low, close, volume. It then tracks the price and volume extremes and redraws.
     ''' </summary>
     Private Sub LoadDataEOD(ByVal Data As String)
-        Dim I As Short
+        Dim I As Integer
         Dim rc As Integer = 0
         Dim chartFont As New Font("Microsoft Sans Serif", 8, FontStyle.Bold)
         Try

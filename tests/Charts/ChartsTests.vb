@@ -335,12 +335,14 @@ Public Class ChartsTests
         End Using
     End Sub
 
-    ' Client's history chart as candles: days all within one unit (100.10 to 100.90) are drawn, and days whose
-    ' highs have a fraction (day d: low 99 + 2d, high 103.5 + 2d) keep the top of the highest candle in the panel.
+    ' Client's history chart as candles: days all within one unit (100.10 to 100.90) are drawn, for a month or
+    ' for 6000 days (some 24 years), and days whose highs have a fraction (day d: low 99 + 2d, high 103.5 + 2d)
+    ' keep the top of the highest candle in the panel.
     <Fact>
     Public Sub HistoryCandlesStayInsideThePanel()
         Dim tops As New List(Of Integer)
-        For Each bars In {String.Join(",", Enumerable.Range(0, 30).Select(Function(d) Format(#3/1/2026#.AddDays(d), "dd/MM/yyyy") & ",100.3,100.9,100.1,100.7,1000")),
+        Dim flat = Function(iDays As Integer) String.Join(",", Enumerable.Range(0, iDays).Select(Function(d) Format(#3/1/2026#.AddDays(d), "dd/MM/yyyy") & ",100.3,100.9,100.1,100.7,1000"))
+        For Each bars In {flat(30), flat(6000),
                           String.Join(",", Enumerable.Range(0, 30).Select(Function(d) Format(#3/1/2026#.AddDays(d), "dd/MM/yyyy") & "," & (100 + 2 * d) & "," & (103.5 + 2 * d) & "," & (99 + 2 * d) & "," & (102 + 2 * d) & ",1000"))}
             Using chart As New MyChart.frmChart
                 chart.Show()
