@@ -567,7 +567,7 @@ Public Class ctlChart
     ''' Draws the price as .ltp with four helper series on the main panel.
     ''' </summary>
     Private Sub LoadLineChart()
-        Dim i As Short
+        Dim i As Integer
 
         Try
             MainPanel = CShort(StockChartX1.AddChartPanel)
@@ -587,8 +587,6 @@ Public Class ctlChart
             ' TickLow, Open and PClose at every tick's time; with grouping those series are hidden
             ' and carry the bar values instead.
             If Me.MyChartInterval = 0 Then
-                ' i is a Short, so more than 32,768 points overflow when the loop bound is
-                ' converted.
                 For i = 0 To Me.Data.Count - 1
                     StockChartX1.AppendValue(Me.m_ScripSymbol & ".ltp", Me.Data.Item(i).jDate, Me.Data.Item(i).LTP)
                     StockChartX1.AppendValue(Me.m_ScripSymbol & ".high", Me.Data.Item(i).jDate, Me.TickHigh)
@@ -686,7 +684,7 @@ Public Class ctlChart
     ''' name is never added twice.
     ''' </summary>
     Private Sub AddVolumePanel()
-        Dim i As Short
+        Dim i As Integer
         Try
             If Me.m_ShowVolumePanel = False Then Exit Sub
             If StockChartX1.GetPanelBySeriesName(Me.m_ScripSymbol & ".volume") > -1 Then

@@ -473,11 +473,18 @@ Public Class ChartsTests
     End Sub
 
     ' Client's watch strip loads each selected scrip's day as candles (FillNewChart): the second scrip's
-    ' ticks are grouped into minute bars as the first one's were.
+    ' ticks are grouped into minute bars as the first one's were. Its day grown past 32767 ticks is then
+    ' shown tick by tick (Line, then Full): every tick is a record.
     <Fact>
     Public Sub TTChartStripDrawsTheCandlesOfEachScripSelected()
         Dim candles As New List(Of Integer)
-        Using form As New Form, chart As New TTChart.ctlChart
+        Using form As New Form, chart As New TTChart.ctlChart, answer As New Timer With {.Interval = 100, .Enabled = True}
+            ' a message box of an error is closed, so the error comes out here
+            AddHandler answer.Tick, Sub()
+                                        For Each dlg As Form In Application.OpenForms.Cast(Of Form).Where(Function(f) f.Modal AndAlso f.Visible).ToList
+                                            dlg.Close()
+                                        Next
+                                    End Sub
             form.Controls.Add(chart)
             form.Show()
             Dim sx = chart.Controls.Find("StockChartX1", True).OfType(Of AxSTOCKCHARTXLib.AxStockChartX).Single
@@ -485,14 +492,27 @@ Public Class ChartsTests
                 ' ticks 20 s apart from 9:15 to 9:19:40: bars close at 9:16, 9:17, 9:18 and 9:19
                 chart.ChartData = Reply(Enumerable.Range(0, 15).Select(Function(i) TickBytes(token, #3/2/2026 9:15:00 AM#.AddSeconds(20 * i), CUInt(10000 + 10 * i), 5)).ToArray)
                 chart.ChartType = TTChart.ctlChart.enumChartType.Candle
+                chart.ShowVolumePanel = True
                 chart.LoadData()
                 chart.LoadChart(True)
                 candles.Add(sx.RecordCount)
             Next
             ' its tick worker stopped: Mono aborts it at exit into a message box that holds the host
             GetType(TTChart.ctlChart).GetField("StopDeQueing", Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance).SetValue(chart, True)
+            ' the day grown past 32767 ticks, one a second after its last
+            Dim data As IList = GetType(TTChart.ctlChart).GetField("Data", Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance).GetValue(chart)
+            Dim jDate As Reflection.FieldInfo = data(0).GetType.GetField("jDate")
+            While data.Count < 32768
+                Dim tick As ValueType = data(data.Count - 1)
+                jDate.SetValue(tick, CDbl(jDate.GetValue(tick)) + 1 / 86400)
+                data.Add(tick)
+            End While
+            For Each item In {"LineToolStripMenuItem", "FullToolStripMenuItem"}
+                MenuItem(chart.ContextMenuStrip.Items, item).PerformClick()
+            Next
+            candles.Add(sx.RecordCount)
         End Using
-        Assert.Equal({4, 4}, candles)
+        Assert.Equal({4, 4, 32768}, candles)
     End Sub
 
     <Fact>
