@@ -256,6 +256,9 @@ Partial Public Class TcpReceiver
                 ' order-history time is also touched only for new trades.
                 l_sFilter = "ExchangeOrderID='" & linsStru.ExchangeOrderID & "'"
                 l_sFilter &= " AND ExchangeTradeID='" & linsStru.ExchangeTradeID & "' "
+                ' The check and the add are under the trade book's lock, which the equity handler
+                ' also merges under, so no other worker adds to the book in between.
+                SyncLock g_DSTradesEquity
                 dRows = GetDataRow(g_DSTradesEquity, l_sFilter, "")
                 If dRows.GetUpperBound(0) < 0 Then
                     lQty = GetLotSize(linsStru.ScripCode, Chr(linsStru.Exch), Chr(linsStru.ExchType))
@@ -297,12 +300,8 @@ Partial Public Class TcpReceiver
                             lTempRow("delvIntra") = ""
                         End If
                     End With
-                    ' The trade book is also merged into by the equity handler under this same
-                    ' lock.
-                    SyncLock g_DSTradesEquity
-                        g_DSTradesEquity.Tables(0).Rows.Add(lTempRow)
-                        g_DSTradesEquity.Tables(0).AcceptChanges()
-                    End SyncLock
+                    g_DSTradesEquity.Tables(0).Rows.Add(lTempRow)
+                    g_DSTradesEquity.Tables(0).AcceptChanges()
 
                     ' The order-history table names its order ID column ExchOrderId, not
                     ' ExchangeOrderID.
@@ -321,6 +320,7 @@ Partial Public Class TcpReceiver
                         End If
                     End SyncLock
                 End If
+                End SyncLock
             Next
 
             If fReports IsNot Nothing Then
@@ -420,6 +420,7 @@ Partial Public Class TcpReceiver
             For i = 0 To dt.Rows.Count - 1
                 l_sFilter = "ExchangeOrderID='" & dt.Rows(i)("ExchangeOrderID") & "'"
                 l_sFilter &= " AND ExchangeTradeID='" & dt.Rows(i)("ExchangeTradeID") & "' "
+                SyncLock g_DSTradesEquity
                 dRows = GetDataRow(g_DSTradesEquity, l_sFilter, "")
                 If dRows.GetUpperBound(0) < 0 Then
                     ' The lot size comes from the incoming row's own scrip, exchange and type.
@@ -458,10 +459,8 @@ Partial Public Class TcpReceiver
                         End If
                         lTempRow("UniqueKey") = .Rows(i)("UniqueKey")
                     End With
-                    SyncLock g_DSTradesEquity
-                        g_DSTradesEquity.Tables(0).Rows.Add(lTempRow)
-                        g_DSTradesEquity.Tables(0).AcceptChanges()
-                    End SyncLock
+                    g_DSTradesEquity.Tables(0).Rows.Add(lTempRow)
+                    g_DSTradesEquity.Tables(0).AcceptChanges()
 
                     l_sFilter = "ExchOrderId='" & dt.Rows(i)("ExchangeOrderID") & "'"
                     dRows = GetDataRow(g_DSOrderHistory, l_sFilter, "")
@@ -476,6 +475,7 @@ Partial Public Class TcpReceiver
                         End If
                     End SyncLock
                 End If
+                End SyncLock
             Next
             dt = Nothing
             If fReports IsNot Nothing Then

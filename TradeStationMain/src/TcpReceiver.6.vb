@@ -34,6 +34,9 @@ Partial Public Class TcpReceiver
 
         Try
             FindStr = "ExchangeOrderID='" & lExchangeOrderID & "' AND ExchangeTradeID='" & lExchangeTradeID & "'"
+            ' The check and the add are under the trade book's lock, so a fill arriving by two
+            ' links at once is added once.
+            SyncLock g_DSTradesEquity
             drFindNew = GetDataRow(g_DSTradesEquity, FindStr, "")   'find if the trade already exists or not 
 
             ' Any value other than 1 counts as a sell.
@@ -121,11 +124,10 @@ Partial Public Class TcpReceiver
                 End If
                 ' The lock guards the shared trades dataset, and AcceptChanges marks the new row
                 ' as unchanged.
-                SyncLock g_DSTradesEquity
-                    g_DSTradesEquity.Tables(0).Rows.Add(drnew) 'write it into grid by adding in data table
-                    g_DSTradesEquity.Tables(0).AcceptChanges()
-                End SyncLock
+                g_DSTradesEquity.Tables(0).Rows.Add(drnew) 'write it into grid by adding in data table
+                g_DSTradesEquity.Tables(0).AcceptChanges()
             End If
+            End SyncLock
 
             ' Pending UI messages are processed here, so the bound grids can repaint and other
             ' queued handlers may run before the order history is looked up.
@@ -301,6 +303,7 @@ Partial Public Class TcpReceiver
             ' A fill is identified by its exchange order ID and trade ID together, so a repeat of
             ' either alone still counts as new.
             FindStr = "ExchangeOrderID='" & lExchangeOrderID & "' AND ExchangeTradeID='" & lExchangeTradeID & "'"
+            SyncLock g_DSTradesEquity
             drFindNew = GetDataRow(g_DSTradesEquity, FindStr, "")   'find if the trade already exists or not 
 
             strActivity = IIf(cBuySell = 1, "BUY", "SELL")
@@ -374,11 +377,10 @@ Partial Public Class TcpReceiver
                     drnew("UniqueKey") = MyFunc.SecondsFrom1980ToDt(drFind(0)("Expiry")).ToString("yyyyMMdd") & drFind(0)("CPType") & drFind(0)("StrikeRate") & drFind(0)("ISIN")
                 End If
 
-                SyncLock g_DSTradesEquity
-                    g_DSTradesEquity.Tables(0).Rows.Add(drnew) 'write it into grid by adding in data table
-                    g_DSTradesEquity.Tables(0).AcceptChanges()
-                End SyncLock
+                g_DSTradesEquity.Tables(0).Rows.Add(drnew) 'write it into grid by adding in data table
+                g_DSTradesEquity.Tables(0).AcceptChanges()
             End If
+            End SyncLock
 
             Application.DoEvents()
 

@@ -553,6 +553,46 @@ Public Class OrdersTests
         End Try
     End Sub
 
+    ' Trades reaching the trade book twice at once, as the MCX trade book's reply of two refreshes
+    ' and as fills by the broadcast link and the web, are booked by two threads (the report window
+    ' not open): the book stays whole and holds each trade once.
+    <Fact>
+    Public Sub TradesArrivingTwiceAtOnceAreBookedOnce()
+        Dim report As frmReport = fReports
+        fReports = Nothing
+        Try
+            Dim rec As New Custom.TradesReportRes With {.ClientCode = g_ClientCode, .ScripName = "GOLD", .Exch = Asc("M"), .ExchType = Asc("D"), .BuySell = Asc("B"), .ScripCode = 4001, .Qty = 1, .OrgQty = 1, .Rate = 7000000, .TradeType = "ON", .OrderFor = Asc("D"), .ExchangeOrderID = 9100000000001L}
+            Dim b As New List(Of Byte)(BitConverter.GetBytes(8 + Runtime.InteropServices.Marshal.SizeOf(rec) * 300)) ' MSG_HEADER2: length, code 0, 300 trades
+            b.AddRange(BitConverter.GetBytes(0US))
+            b.AddRange(BitConverter.GetBytes(300S))
+            For i As Integer = 1 To 300
+                rec.ExchangeTradeID = i
+                b.AddRange(Functions.MyFunc.BuildByteArr(Nothing, rec))
+            Next
+            Dim done As Func(Of Integer) = Function() Split(frmMDI.txtSys.Text, "TradeEquity process Complete.").Length - 1
+            Dim before As Integer = done()
+            Receiver.Handel_TradesResportRes(b.ToArray, TcpReceiver.ReportRqFor.MCX)
+            Receiver.Handel_TradesResportRes(b.ToArray, TcpReceiver.ReportRqFor.MCX)
+            Assert.True(Pump(Function() done() = before + 2))
+            Assert.True(g_DSTradesEquity.Tables.Count = 1, Errors())
+            Dim ids = g_DSTradesEquity.Tables(0).Select("ExchangeOrderID='9100000000001'").Select(Function(r) CInt(r("ExchangeTradeID")))
+            Assert.Equal(Enumerable.Range(1, 300), ids.OrderBy(Function(x) x))
+            Dim deliver = Sub(src As TcpReceiver.ByteResSource)
+                              For i As Integer = 1 To 100
+                                  Receiver.UpdateTradeData(g_ClientCode, "N", "C", 2885, "RELIANCE", 1, 1, 280000, 100, 100 - i, 9100000000002L, i, 0, src, "D"c)
+                              Next
+                          End Sub
+            Dim links() As Threading.Thread = {New Threading.Thread(Sub() deliver(TcpReceiver.ByteResSource.Broadcast)), New Threading.Thread(Sub() deliver(TcpReceiver.ByteResSource.Web))}
+            Array.ForEach(links, Sub(t) t.Start())
+            Assert.True(Pump(Function() links.All(Function(t) Not t.IsAlive)))
+            Assert.True(g_DSTradesEquity.Tables.Count = 1, Errors())
+            ids = g_DSTradesEquity.Tables(0).Select("ExchangeOrderID='9100000000002'").Select(Function(r) CInt(r("ExchangeTradeID")))
+            Assert.Equal(Enumerable.Range(1, 100), ids.OrderBy(Function(x) x))
+        Finally
+            fReports = report
+        End Try
+    End Sub
+
     ' An F&O, a currency and a BSE currency future sold, then bought back, at
     ' market on TradeStationMain's broadcast link to the feed: the buy's trade confirmation (in its segment's
     ' layout) shows the lot and the price it was filled at in the Confirmations pane.
