@@ -1052,8 +1052,10 @@ Public Class TcpReceiver
             lPendingQty = 0
             ' A trade is identified by its exchange order id plus exchange trade id. The same fill
             ' arriving by TCP, UDP, broadcast or web adds only one row, and later copies return
-            ' here before any order or UI update.
+            ' here before any order or UI update. The check and the add are under the trade book's
+            ' lock, so a fill arriving by two links at once is added once.
             strSql = "ExchangeOrderID='" & lExchangeOrderID & "' AND ExchangeTradeID='" & lExchangeTradeID & "'"
+            SyncLock g_DSTradesEquity
             rowOrder = GetDataRow(g_DSTradesEquity, strSql)
             If rowOrder.GetUpperBound(0) >= 0 Then Exit Sub
             rowTrade = g_DSTradesEquity.Tables(0).NewRow
@@ -1076,9 +1078,8 @@ Public Class TcpReceiver
             rowTrade.Item("ExchangeTradeID") = lExchangeTradeID
             rowTrade.Item("ExchangeTradeTime") = lExchangeTradeTime
             rowTrade.Item("TradeType") = "ON"
-            SyncLock g_DSTradesEquity
-                g_DSTradesEquity.Tables(0).Rows.Add(rowTrade)
-                g_DSTradesEquity.Tables(0).AcceptChanges()
+            g_DSTradesEquity.Tables(0).Rows.Add(rowTrade)
+            g_DSTradesEquity.Tables(0).AcceptChanges()
             End SyncLock
             System.Windows.Forms.Application.DoEvents()
 
@@ -1709,6 +1710,7 @@ Exit_Here:
                 Array.Copy(bRecData, iStrLgth, bMore, 0, bRecData.Length - iStrLgth)
                 sSqlCriteria = "ExchangeOrderID='" & strTradesReportResWeb.ExchangeOrderID & "'"
                 sSqlCriteria &= " AND ExchangeTradeID='" & strTradesReportResWeb.ExchangeTradeID & "'"
+                SyncLock g_DSTradesEquity
                 rowTradeBook = GetDataRow(g_DSTradesEquity, sSqlCriteria)
                 ' A trade already in the book, with the same exchange order id and trade id, is
                 ' skipped. Live confirmations and a later report therefore never duplicate a fill.
@@ -1738,9 +1740,8 @@ Exit_Here:
                 Else
                     rowScripMaster.Item("TradeType") = "OF"
                 End If
-                SyncLock g_DSTradesEquity
-                    g_DSTradesEquity.Tables(0).Rows.Add(rowScripMaster)
-                    g_DSTradesEquity.Tables(0).AcceptChanges()
+                g_DSTradesEquity.Tables(0).Rows.Add(rowScripMaster)
+                g_DSTradesEquity.Tables(0).AcceptChanges()
                 End SyncLock
 
                 sSqlCriteria = "ExchOrderId='" & strTradesReportResWeb.ExchangeOrderID & "'"
@@ -1799,6 +1800,7 @@ Exit_Here:
                 Array.Copy(bRecData, iStrLgth, bMore, 0, bRecData.Length - iStrLgth)
                 sSqlCriteria = "ExchangeOrderID='" & strTradesReportResWeb.ExchangeOrderID & "'"
                 sSqlCriteria &= " AND ExchangeTradeID='" & strTradesReportResWeb.ExchangeTradeID & "'"
+                SyncLock g_DSTradesEquity
                 rowTradeBook = GetDataRow(g_DSTradesEquity, sSqlCriteria)
                 If rowTradeBook.GetUpperBound(0) >= 0 Then Continue For
                 lLotSize = GetLotSize(strTradesReportResWeb.ScripCode)
@@ -1822,9 +1824,8 @@ Exit_Here:
                 Else
                     rowScripMaster.Item("TradeType") = "OF"
                 End If
-                SyncLock g_DSTradesEquity
-                    g_DSTradesEquity.Tables(0).Rows.Add(rowScripMaster)
-                    g_DSTradesEquity.Tables(0).AcceptChanges()
+                g_DSTradesEquity.Tables(0).Rows.Add(rowScripMaster)
+                g_DSTradesEquity.Tables(0).AcceptChanges()
                 End SyncLock
                 sSqlCriteria = "ExchOrderId='" & strTradesReportResWeb.ExchangeOrderID & "'"
                 rowOrderHistory = GetDataRow(g_DSOrderHistory, sSqlCriteria)
