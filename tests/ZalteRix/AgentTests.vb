@@ -29,10 +29,7 @@ Public Class AgentTests
     ' call's end clears it; File › AgentLogout unregisters.
     <Fact>
     Public Sub AgentLoginPopsUpTheCallersClientUntilTheCallEnds()
-        Dim free As New Net.Sockets.TcpListener(Net.IPAddress.Loopback, 0)
-        free.Start()
-        Dim port As Integer = CType(free.LocalEndpoint, Net.IPEndPoint).Port
-        free.Stop()
+        Dim port As Integer = SecurityQuestionsTests.FreePort()
         Dim dir As String = Path.Combine(Path.GetTempPath, "AgentTests" & port)
         BrokerServer.Program.Start(port, dir)
         Dim portal = BrokerServer.PortalApi.Start(8180)

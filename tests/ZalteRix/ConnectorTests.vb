@@ -6,10 +6,7 @@ Public Class ConnectorTests
     ' the empty polls (event 0, "*") still come one per two seconds, not from the old thread too.
     <Fact>
     Public Sub RegisteringAgainLeavesOnePoller()
-        Dim free As New Net.Sockets.TcpListener(Net.IPAddress.Loopback, 0)
-        free.Start()
-        Dim port As Integer = CType(free.LocalEndpoint, Net.IPEndPoint).Port
-        free.Stop()
+        Dim port As Integer = SecurityQuestionsTests.FreePort()
         Dim server = BrokerServer.Program.Start(port, Path.Combine(Path.GetTempPath, "ConnectorTests" & port))
         Dim portal = BrokerServer.PortalApi.Start(8180)
         Try

@@ -4,13 +4,18 @@ Imports Xunit
 
 Public Class SecurityQuestionsTests
 
+    ' A port no socket holds now, as the system hands out for port 0.
+    Friend Shared Function FreePort() As Integer
+        Dim free As New Sockets.TcpListener(IPAddress.Loopback, 0)
+        free.Start()
+        FreePort = CType(free.LocalEndpoint, IPEndPoint).Port
+        free.Stop()
+    End Function
+
     ' Answers the two TLService calls the dialog makes: the questions as a "Question" DataSet, and
     ' the check, True only when every answer sent is the right one.
     Private Shared Function StartService(ByVal ds As DataSet, ByRef url As String) As HttpListener
-        Dim free As New Net.Sockets.TcpListener(Net.IPAddress.Loopback, 0)
-        free.Start()
-        Dim port As Integer = CType(free.LocalEndpoint, Net.IPEndPoint).Port
-        free.Stop()
+        Dim port As Integer = FreePort()
         url = "http://127.0.0.1:" & port & "/TLService/Service.asmx"
         Dim l As New HttpListener
         l.Prefixes.Add("http://127.0.0.1:" & port & "/")
